@@ -1,0 +1,4 @@
+Public Enum ItemType
+    File
+    Folder
+End Enum

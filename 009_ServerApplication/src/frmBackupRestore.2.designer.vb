@@ -1,0 +1,4 @@
+Partial Class frmBackupRestore
+    Inherits DevExpress.XtraEditors.XtraForm
+
+End Class

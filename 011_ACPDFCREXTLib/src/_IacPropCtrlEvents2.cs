@@ -1,0 +1,10 @@
+using System.Runtime.InteropServices;
+
+namespace ACPDFCREXTLib
+{
+	/// <summary>
+	/// The DispId 3 SelectedObjectChanged event is delivered through this delegate.
+	/// </summary>
+	[ComVisible(false)]
+	public delegate void _IacPropCtrlEvents_SelectedObjectChangedEventHandler();
+}

@@ -1,0 +1,57 @@
+Partial Class FrmUsersAndGroups
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents PanelControl1 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents PanelControl2 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents tcUserAndGroup As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents XtraTabPageExternalUsers As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents XtraTabPageUsers As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents XtraTabPageConcurrentUser As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents XtraTabPageGroups As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents XtraTabPageADSetting As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents tpConcAllUser As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents tpConcADUser As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents PanelControl22 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents btnConcActAdd As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents tcUsers As DevExpress.XtraTab.XtraTabControl
+    Public WithEvents tpAllUsers As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents PanelControl9 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents cmdAddUser As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdEditUser As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdDeleteUser As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents tpADUsers As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents PanelControl12 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents cmdAddADUsers As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents PanelControl16 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents btnNewExtUser As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnExditExtUser As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnDelExtUser As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents pnlADSetting As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents PanelControl15 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents cmdAddGroup As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdEditGroup As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdDeleteGroup As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents GridView1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridView2 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents AdConfigUserControl1 As DVUser.ADConfigUserControl
+    Friend WithEvents NavBarControl1 As DevExpress.XtraNavBar.NavBarControl
+    Friend WithEvents NBGUsers As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents NbitemUser As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NBGConnectedUsers As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents imgFolder As DevExpress.Utils.ImageCollection
+    Friend WithEvents NavBarItem1 As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents PanelControl3 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents gdUsers As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvUsers As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents PanelControl4 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents gdADUsers As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvADUsers As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents PanelControl5 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents gdExtUser As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvExtUser As DevExpress.XtraGrid.Views.Grid.GridView
+    Public WithEvents tcConcUsers As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents PanelControl21 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents btnConcNew As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnConcEdit As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnConcDelete As DevExpress.XtraEditors.SimpleButton
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmAddFileFolder
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents gcsource As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents chkOriSystem As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkImportDelete As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents trvAdd As DevExpress.XtraTreeList.TreeList
+    Friend WithEvents grpProfProp As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents btnApply As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents lblSection As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lkupSection As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lblDescription As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtDesc As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents gcpp As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents imgViewer As DevExpress.Utils.ImageCollection
+    Friend WithEvents barViewer As DevExpress.XtraBars.BarManager
+    Friend WithEvents bbiRotateLeft As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiRotateRight As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiZoonIn As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiZoomOut As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiAutoZoom As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiFitToScreen As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiPan As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiFirstPage As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiNextPage As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiPreviousPage As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiLastPage As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiWheel As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents bbiPageChanging As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiPageScrolling As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents bbiZoomChanging As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents cmdImport As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdCancel As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents txtVersionNote As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents btnApplytoSubFolders As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents toolTipsAddTree As DevExpress.Utils.ToolTipController
+    Friend WithEvents Name_Tree As DevExpress.XtraTreeList.Columns.TreeListColumn
+    Friend WithEvents Path As DevExpress.XtraTreeList.Columns.TreeListColumn
+    Friend WithEvents Dir As DevExpress.XtraTreeList.Columns.TreeListColumn
+    Friend WithEvents FileFolder As DevExpress.XtraTreeList.Columns.TreeListColumn
+    Friend WithEvents PropProf As ProfileProperty.ProfileProperty
+    Friend WithEvents chkOCR As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents pnlMain As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents pnlTree As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents pnlTreeTop As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents lblCount As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents pnlTreeBottom As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents lblTreeTopLine As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblTreeBottomLine As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents btnRemove As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnAdd As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents PopupRename As DevExpress.XtraBars.PopupMenu
+End Class

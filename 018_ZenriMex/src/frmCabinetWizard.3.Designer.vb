@@ -1,0 +1,51 @@
+Partial Class frmCabinetWizard
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents chkCheckedInE As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedOwnerE As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkSecurityE As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAddE As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAllE As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents PanelControl1 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents PanelControl4 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents tabpageGeneral As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents cmdCancel As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdFinish As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdNext As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdPrev As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents lblDesc As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblName As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtName As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents txtDesc As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents PictIcon As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents lblIcon As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblProgress As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents tabPageSection As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents PanelControl5 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents PanelControl6 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents chkFromTempProfile As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkFromTempSec As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents imgUser As DevExpress.Utils.ImageCollection
+    Friend WithEvents chkFromTempAudit As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents lkupAuditTemplate As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lblAuditEvents As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents ChkAudit As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkVersion As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkSubsettings As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkView As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkRoute As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkRestore As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkRename As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkPerDeleted As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkProfile As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkMoved2Trash As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkCheckedout As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkMove As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkCopy As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkCheckedin As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedOwner As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkSecurity As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAdd As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAll As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents ChkPropertyDisplay As DevExpress.XtraEditors.CheckEdit
+End Class

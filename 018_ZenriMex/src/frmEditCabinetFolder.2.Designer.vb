@@ -1,0 +1,49 @@
+Partial Class frmEditCabinetFolder
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents cmbDay As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents cmbNotifyType As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents Label5 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents Label4 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtEmailAlertName As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents cmdDelAlert As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents pnlAlert As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents lkupSecurityTemplate As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents rdoSecurityOption As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents lblSTTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lkupProfieTemplate As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents rdoProfileOption As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents lblPTTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents rdoAuditOption As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents lkupAuditTemplate As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lblATTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents pnlIcon As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents hypAddRemove As DevExpress.XtraEditors.HyperLinkEdit
+    Friend WithEvents cmdIconClose As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents HypChangeIcon As DevExpress.XtraEditors.HyperLinkEdit
+    Friend WithEvents cmdOK As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents PictIcon As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents pnlOwner As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents HypChangeOwner As DevExpress.XtraEditors.HyperLinkEdit
+    Friend WithEvents lblOwnershipText As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblOwnership As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents HypChangeOwnership As DevExpress.XtraEditors.HyperLinkEdit
+    Friend WithEvents lblOwner As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblOwnerName As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents tabSection As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents PanelControl1 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents grpSection As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents cmdRemoveSection As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents gdSection As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvSection As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridView2 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents cmdAddSection As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LabelControl5 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents PanelControl2 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents LabelControl6 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents cmdEditSection As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents grpSectionAssign As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents LabelControl3 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents cmdDownSec As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdUpSec As DevExpress.XtraEditors.SimpleButton
+End Class

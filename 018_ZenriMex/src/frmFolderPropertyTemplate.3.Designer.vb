@@ -1,0 +1,4 @@
+Partial Class frmFolderPropertyTemplate
+    Inherits DevExpress.XtraEditors.XtraForm
+
+End Class

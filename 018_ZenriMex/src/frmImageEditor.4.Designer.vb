@@ -1,0 +1,4 @@
+Partial Class frmImageEditor
+    Inherits DevExpress.XtraEditors.XtraForm
+
+End Class

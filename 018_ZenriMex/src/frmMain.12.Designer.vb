@@ -1,0 +1,51 @@
+Partial Class frmMain
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents btbnShareDocument As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem30 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem31 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbtnSharedSpaceEdit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbtnSharedSpaceDelete As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popupSharedSpace As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents tbtnSharedSpaceRequest As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barSharedSpace As DevExpress.XtraBars.Bar
+    Friend WithEvents btbnSharedNew As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents StandaloneBarDockControlSharedSpace As DevExpress.XtraBars.StandaloneBarDockControl
+    Friend WithEvents pnlSharedSpace As System.Windows.Forms.Panel
+    Friend WithEvents btbnSharedEdit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btbnSharedDelete As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents brdSharedSpace As DevExpress.XtraEditors.BreadCrumbEdit
+    Friend WithEvents pnlBread As System.Windows.Forms.Panel
+    Friend WithEvents tbtnSharedWithMe As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbtnSharedByMe As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbtnSSWithMe As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbtnSSByMe As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem33 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarStaticItem2 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents RepositoryItemPictureEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
+    Friend WithEvents BarStaticItem4 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BarStaticItem3 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents tbtnDefaultSiteURL As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents pnldropzone As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents wf_export As dvListExportAs.dvListExportas
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents popSharedSpaceTree As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popCreatePDFVersionGrid As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbWFPriority As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarDockControl4 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents BarDockControl11 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl12 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl13 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl14 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl3 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl2 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl1 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl5 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl6 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl7 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl8 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl9 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents BarDockControl10 As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents miView As DevExpress.XtraBars.BarButtonItem
+End Class

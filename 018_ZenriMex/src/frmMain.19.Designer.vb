@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents mnuActivateMelranex As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuGiveFeedback As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuReportBug As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuAbout As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popEmailTo As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents popSendtoFolder As DevExpress.XtraBars.BarButtonItem
+    Private WithEvents popEmail As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popCreateLinkGrid As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents pnlTreeMain As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents pnlTreeSub As System.Windows.Forms.Panel
+    Friend WithEvents pnlProfile As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents pnlProperty As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents grpProfile As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents pnlTask As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents pnlTab As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents tcmain As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents chkCaramel As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents chkAsphalt As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents chkLiquidSky As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents chkCoffee As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents chkStardust As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents chkGlassOceans As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents chkMoneyTwins As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents chkiMaginary As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents chkLilian As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents chkLondonLiqSky As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents mnuMyProfile As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barFile As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents barEdit As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents barView As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents barTool As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents barHelp As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents mnuSubRightPanel As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents mnuChkProfile As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents mnuChkTask As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents mnuChkNote As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents mnuSubArrangeIcon As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents mnuChangePassword As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PopupNotify As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents popOpenConnect As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popLogOut As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popHelp As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popAbout As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popOption As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popExit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuLogOutIn As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuCreateLink As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbtnLogout As DevExpress.XtraBars.BarLargeButtonItem
+End Class

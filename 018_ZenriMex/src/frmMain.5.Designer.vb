@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents poprefresh_wftree As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popupTreeWF As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents popupSaveSearchrefine As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarStaticItem1 As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents popViewAlerts As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents grpAfterSearch As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents pnlsrchsavesrch As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents cmdSaveSearch As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents pnlsrchRefinsrch As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents cmdRefineSrch As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents popupsavesearchEdit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popRelationGrid As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents popSetNewRelation As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popRemoveAllRelationGrid As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents TRVSOWNER As DevExpress.XtraTreeList.Columns.TreeListColumn
+    Friend WithEvents TRVSECURITY As DevExpress.XtraTreeList.Columns.TreeListColumn
+    Friend WithEvents SpiltpropertyNotes As DevExpress.XtraEditors.SplitterControl
+    Friend WithEvents spiltNotesTasks As DevExpress.XtraEditors.SplitterControl
+    Friend WithEvents lblVernote As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents pnSplitSearchFolder As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents pnlNotes As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents pnlSpiltSearchBottom As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents mnuNoteCounts As DevExpress.XtraBars.BarLargeButtonItem
+    Friend WithEvents tmrSystemIdle As System.Windows.Forms.Timer
+    Friend WithEvents tbtnFillingArea As DevExpress.XtraBars.BarLargeButtonItem
+    Friend WithEvents popmnuCnvrtTiff As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popmnutifftopdf_allfiles As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popSeparateAllPages As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents txtOCRStatus As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblOCRStatus As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents tpRetention As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents lblHoldReasonValue As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblHoldReason As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblRecTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblHoldTypeValue As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblHoldtype As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblRTNCOUser As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblCheckOutTo As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblDispDateValue As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblBasedateVaule As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblDispDate As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblBasedate As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblRTNDurationValue As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblRTNDuration As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblRecDesc As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents rpilkpsortby As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
+    Friend WithEvents mnuNewRecord As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem7 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents lblRecSeriesDescValue As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents tbtnEmailWith As DevExpress.XtraBars.BarLargeButtonItem
+End Class

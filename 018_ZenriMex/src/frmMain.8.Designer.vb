@@ -1,0 +1,49 @@
+Partial Class frmMain
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents scrollRetention As DevExpress.XtraEditors.XtraScrollableControl
+    Friend WithEvents popRouteDocument As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents mnuTaskOut As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuPersonal As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuRouteDocs As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents mnuTaskOutFile As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuPersonalFile As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents lblDigitalSignStatus As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblDigitalSign As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents grpFolderproperty As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents SplitFolderProf As DevExpress.XtraEditors.SplitterControl
+    Friend WithEvents profpropFolderProp As ProfileProperty.ProfileProperty
+    Friend WithEvents ctlWFTop As ctlWFTopPanel
+    Friend WithEvents popupWFTakeOwnership As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarStaticItemPath As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BarStaticPath As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popupWFDocsList As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popWFDocListGrid As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents lbltxtDocumentID As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblDocumentID As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents popBtmSharedLink As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents popbtmCreateLink As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popbtmCopyLink As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popbtmEditLink As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popbtmDelLink As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents standaloneWF As DevExpress.XtraBars.StandaloneBarDockControl
+    Friend WithEvents Bar1 As DevExpress.XtraBars.Bar
+    Friend WithEvents tbWFDelegateTask As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbWFTakeOwnerShip As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbWFCancel As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbWFDocList As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents tbWFHistory As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popRequestCheckIn As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popupNewFolderCSV As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents imgComboDocStatus As DevExpress.XtraEditors.ImageComboBoxEdit
+    Friend WithEvents BarButtonItem18 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem19 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barIncompleteForms As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents PopupEForm As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents tbtnEForm As DevExpress.XtraBars.BarLargeButtonItem
+    Friend WithEvents BarHeaderItem1 As DevExpress.XtraBars.BarHeaderItem
+    Friend WithEvents BarButtonItem20 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarHeaderItem2 As DevExpress.XtraBars.BarHeaderItem
+    Friend WithEvents Reports As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarHeaderItem3 As DevExpress.XtraBars.BarHeaderItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmNewFolderTemplate
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents cmdCancel As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdSave As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents chkPreventEdit As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtDesc As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lblDesc As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtTemplate As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents btnAddFile As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnRoot As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents tabctrlNew As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents tabpagProf As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents grdProperty As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvProperty As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridView9 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents gdProfile As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvProfile As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents gvprofile1 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents lblFolProf As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents Label1 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents tabpageSec As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents Label5 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents gdRight As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvRight As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents tabpageAud As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents pnlAuditSetting As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents Label6 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblAuditEvents As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents chkScanned As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents ChkAudit As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkVersion As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkView As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkRoute As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkRestore As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkRename As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkPerDeleted As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkProfile As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkMoved2Trash As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkCheckedout As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkMove As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkCopy As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkCheckedin As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkChangedOwner As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkSecurity As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAdd As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents chkAll As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents tabColumnChoser As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents grpDefProp As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents gdAvailProp As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvAvailProp As DevExpress.XtraGrid.Views.Grid.GridView
+End Class

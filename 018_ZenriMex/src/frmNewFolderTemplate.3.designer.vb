@@ -1,0 +1,49 @@
+Partial Class frmNewFolderTemplate
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents gdDefCol As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvDefCol As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridColumn2 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents grpAssgProp As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents gdAssgProp As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvAssgProp As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents cmdRemoveAll As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdRemoveProperty As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdAddAll As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdAddProperty As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdDown As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdUp As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents ChkPropertyDisplay As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents trvFolder As DevExpress.XtraTreeList.TreeList
+    Friend WithEvents LabelControl2 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblPTTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents grpTrvFolder As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents grpFolderSetting As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents lblSTTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblATTitle As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents cmbPSSetting As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents rdoProfileOption As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents rdoSecurityOption As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents rdoAuditOption As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents lkupProfieTemplate As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lkupSecurityTemplate As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lkupAuditTemplate As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents popupFolderTemplate As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents barMain As DevExpress.XtraBars.BarManager
+    Friend WithEvents RepositoryItemMRUEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemMRUEdit
+    Friend WithEvents RepositoryItemZoomTrackBar1 As DevExpress.XtraEditors.Repository.RepositoryItemZoomTrackBar
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents RepositoryItemTextEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
+    Friend WithEvents zoomtbbar As DevExpress.XtraEditors.Repository.RepositoryItemTrackBar
+    Friend WithEvents RepositoryItemTrackBar2 As DevExpress.XtraEditors.Repository.RepositoryItemTrackBar
+    Friend WithEvents popupAddFolder As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popupAddFile As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popupRename As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popupDelete As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents lkupProfile As DevExpress.XtraEditors.LookUpEdit
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmNewfolder
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents lblDesc As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents PictIcon As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents HypChangeIcon As DevExpress.XtraEditors.HyperLinkEdit
+    Friend WithEvents lblName As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtName As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents txtDesc As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents pnlFoder As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents pnlProperties As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents cmdSave As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents CmdCancel As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents PropProf As ProfileProperty.ProfileProperty
+    Friend WithEvents pnlIcon As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents gdIcon As DevExpress.XtraGrid.GridControl
+    Friend WithEvents layoutIcon As DevExpress.XtraGrid.Views.Layout.LayoutView
+    Friend WithEvents layoutIconCard As DevExpress.XtraGrid.Views.Layout.LayoutViewCard
+    Friend WithEvents cmdIconOk As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents hypAddRemove As DevExpress.XtraEditors.HyperLinkEdit
+    Friend WithEvents cmdIconClose As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents rdoNormal As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents rdoTemplate As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents lkupFolderTemplate As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lblSection As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lkupSection As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lblIcon As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblTemplateName As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents pnlFolderCSV As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents lblCsvFile As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents btnBrowseCSV As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents txtCSVFileName As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lblSelectCSVFile As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblIconCSV As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblSectionCSV As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lkupSectionCSV As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lblDescCSV As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents PictIconCSV As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents HypChangeIconCSV As DevExpress.XtraEditors.HyperLinkEdit
+    Friend WithEvents lblColumns As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtDescCSV As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents ckbHeader As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents cmbColumnName As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents lblNotes As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtNotes As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents lblNotesCSV As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtNotesCSV As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents pnlCSVProperties As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents pnlProfile As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents PanelControl1 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents cmdCreateProfile As DevExpress.XtraEditors.SimpleButton
+    Public WithEvents lkpProfile As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lblProfile As DevExpress.XtraEditors.LabelControl
+    Public WithEvents gdProfile As DevExpress.XtraGrid.GridControl
+End Class

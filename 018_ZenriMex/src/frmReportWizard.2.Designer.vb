@@ -1,0 +1,56 @@
+Partial Class frmReportWizard
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents tcReport As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents tpPage1 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents tpPage2 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents btnNext As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnPrev As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents tpPage3 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents btnDeleteCat As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnEditCat As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnAddCat As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents lkpCategory As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents MemoDesc As DevExpress.XtraEditors.MemoEdit
+    Friend WithEvents txtReportname As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents rdgSecurity As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents btnfinish As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents pnlAdvSearch As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents grpSearchOpt As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents chkcrntfolder As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents cmbsearchfor As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LabelControl5 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lkupCheckout As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents Label2 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents btnEdit As DevExpress.XtraEditors.ButtonEdit
+    Friend WithEvents lkupOwner As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents lblLookin As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents lblOwner As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents grpProfile As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents pnlProfileSearch As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents btnAddPropCond As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents gdProfilePropSearch As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvProfPropSearch As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents chkProfileSearch As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents rdgProfileProp As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents LabelControl6 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents grpSearchText As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents ChkAnnotation As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents cbkInsideFile As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents cbkDescription As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents cbkFileName As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents lblLine As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents rdoVersion As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents cbkversionnote As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents GroupControl2 As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents GrpFlag As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents imgCmbFlag As DevExpress.XtraEditors.ImageComboBoxEdit
+    Friend WithEvents lblflag As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents cbkflag As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents grpSize As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents spnSize As DevExpress.XtraEditors.SpinEdit
+    Friend WithEvents Label4 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents cmbSize As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents cbkSize As DevExpress.XtraEditors.CheckEdit
+End Class

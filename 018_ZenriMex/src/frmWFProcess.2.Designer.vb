@@ -1,0 +1,51 @@
+Partial Class frmWFProcess
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents btnCancel As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnSave As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents pnlMain As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents dvAttachParticipants As dvAttachment.dvAttachment
+    Friend WithEvents LabelControl2 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtStepInstructions As DevExpress.XtraEditors.MemoEdit
+    Friend WithEvents LabelControl5 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents dvAttachRefDoc As dvAttachment.dvAttachment
+    Friend WithEvents LabelControl9 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl3 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl8 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents dvAttachDocs As dvAttachment.dvAttachment
+    Friend WithEvents LabelControl10 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents gdNotes As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvNotes As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents imglst As DevExpress.Utils.ImageCollection
+    Friend WithEvents lbDocuments As DevExpress.XtraEditors.ImageListBoxControl
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents imgMenu As DevExpress.Utils.ImageCollection
+    Friend WithEvents miView As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents miOpenwith As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents miCheckIN As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents miCheckOut As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents miUndoCheckOut As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents miProperty As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents popupDoc As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents pnlNextAction As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents chkDelegate As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents dvNextActionDocs As dvAttachment.dvAttachment
+    Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtComments As DevExpress.XtraEditors.MemoEdit
+    Friend WithEvents pnlCheckBox As System.Windows.Forms.Panel
+    Friend WithEvents chkAction As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents pnlDropDown As System.Windows.Forms.Panel
+    Friend WithEvents cmbAction As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents LabelControl4 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents pnlRadio As System.Windows.Forms.Panel
+    Friend WithEvents rdAction As DevExpress.XtraEditors.RadioGroup
+    Friend WithEvents cmbUser As DevExpress.XtraEditors.ImageComboBoxEdit
+    Friend WithEvents ImgUser As DevExpress.Utils.ImageCollection
+    Friend WithEvents popupOpenLoc As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
+    Friend WithEvents ToolTipController2 As DevExpress.Utils.ToolTipController
+End Class
