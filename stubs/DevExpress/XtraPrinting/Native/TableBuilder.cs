@@ -15,22 +15,23 @@ namespace DevExpress.XtraPrinting.Native
     /// <summary>Lays out a table (captions and rows) across a width: a header block and one block per row.</summary>
     internal static class TableBuilder
     {
+        /// <summary>Without captions (null) the table has no header row.</summary>
         public static List<Block> Build(IList<string> captions, IList<object[]> rows, float width, Font font, Font headerFont, out Block header)
         {
-            int n = captions.Count;
+            int n = captions?.Count ?? (rows.Count == 0 ? 0 : rows.Max(r => r.Length));
             var widths = new float[n];
             for (int c = 0; c < n; c++)
             {
-                float w = TextLayout.MeasureWidth(captions[c], headerFont);
+                float w = captions == null ? 0 : TextLayout.MeasureWidth(captions[c], headerFont);
                 foreach (object[] row in rows.Take(200))
-                    w = Math.Max(w, Math.Min(300f, TextLayout.MeasureWidth(DataOutput.Text(row[c]), font)));
+                    w = Math.Max(w, Math.Min(300f, TextLayout.MeasureWidth(DataOutput.Text(c < row.Length ? row[c] : null), font)));
                 widths[c] = w + 10f;
             }
             float sum = widths.Sum();
             if (sum > 0)
                 for (int c = 0; c < n; c++) widths[c] = widths[c] * width / sum;
 
-            header = Row(captions.Cast<object>().ToArray(), widths, headerFont, Color.FromArgb(230, 230, 230));
+            header = captions == null ? null : Row(captions.Cast<object>().ToArray(), widths, headerFont, Color.FromArgb(230, 230, 230));
             var blocks = new List<Block>();
             foreach (object[] row in rows)
                 blocks.Add(Row(row, widths, font, Color.Transparent));

@@ -1,0 +1,99 @@
+// Stand-in for the DevExpress suite (not served by any registry): DevExpress.Pdf.PdfDocumentProcessor.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Drawing.Drawing2D;
+using System.IO;
+using System.Linq;
+using System.Text;
+using System.Windows.Forms;
+using PdfSharp.Pdf.IO;
+using PdfSharp.Pdf.Security;
+
+namespace DevExpress.Pdf
+{
+    /// <summary>Loads, changes (graphics on pages) and saves PDF files through PDFsharp, encrypted on request.</summary>
+    public class PdfDocumentProcessor : IDisposable
+    {
+        public event PdfPasswordRequestedEventHandler PasswordRequested;
+
+        public PdfDocument Document { get; private set; }
+
+        /// <summary>Loads a PDF; an encrypted one raises PasswordRequested and, as no password is given, fails.</summary>
+        public void LoadDocument(string path)
+        {
+            LoadDocument(new MemoryStream(File.ReadAllBytes(path)));
+        }
+
+        public void LoadDocument(Stream stream)
+        {
+            CloseDocument();
+            var copy = new MemoryStream();
+            stream.CopyTo(copy);
+            copy.Position = 0;
+            PdfSharp.Pdf.PdfDocument doc = PdfReader.Open(copy, PdfDocumentOpenMode.Modify, args =>
+            {
+                PasswordRequested?.Invoke(this, new PdfPasswordRequestedEventArgs());
+                args.Abort = true;
+            });
+            Document = new PdfDocument(doc);
+        }
+
+        public void CloseDocument()
+        {
+            Document?.Document.Dispose();
+            Document = null;
+        }
+
+        public void SaveDocument(string path)
+        {
+            SaveDocument(path, null);
+        }
+
+        public void SaveDocument(string path, PdfSaveOptions options)
+        {
+            using (var ms = new MemoryStream())
+            {
+                SaveDocument(ms, options);
+                File.WriteAllBytes(path, ms.ToArray());
+            }
+        }
+
+        public void SaveDocument(Stream stream, PdfSaveOptions options)
+        {
+            if (Document == null) throw new InvalidOperationException("No document is loaded.");
+            PdfSharp.Pdf.PdfDocument doc = Document.Document;
+            PdfEncryptionOptions enc = options?.EncryptionOptions;
+            if (enc != null)
+            {
+                PdfSecuritySettings s = doc.SecuritySettings;
+                s.OwnerPassword = enc.OwnerPasswordString ?? "";
+                s.UserPassword = enc.UserPasswordString ?? "";
+                PdfStandardSecurityHandler h = doc.SecurityHandler;
+                if (enc.Algorithm == PdfEncryptionAlgorithm.ARC4) h.SetEncryptionToV2With128Bits();
+                else if (enc.Algorithm == PdfEncryptionAlgorithm.AES256) h.SetEncryptionToV5(true);
+                else h.SetEncryptionToV4UsingAES(true);
+                s.PermitModifyDocument = enc.ModificationPermissions == PdfDocumentModificationPermissions.Allowed;
+                s.PermitAssembleDocument = enc.ModificationPermissions != PdfDocumentModificationPermissions.NotAllowed;
+                s.PermitAnnotations = enc.ModificationPermissions == PdfDocumentModificationPermissions.Allowed;
+                s.PermitFormsFill = enc.ModificationPermissions == PdfDocumentModificationPermissions.Allowed;
+                s.PermitPrint = enc.PrintingPermissions != PdfDocumentPrintingPermissions.NotAllowed;
+                s.PermitFullQualityPrint = enc.PrintingPermissions == PdfDocumentPrintingPermissions.Allowed;
+            }
+            doc.Save(stream, false);
+        }
+
+        /// <summary>Graphics to draw onto pages of the loaded document.</summary>
+        public PdfGraphics CreateGraphics()
+        {
+            return new PdfGraphics();
+        }
+
+        public void Dispose()
+        {
+            CloseDocument();
+        }
+    }
+}

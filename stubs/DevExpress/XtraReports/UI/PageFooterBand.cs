@@ -1,0 +1,19 @@
+// Stand-in for the DevExpress suite (not served by any registry): DevExpress.XtraReports.UI.PageFooterBand.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Drawing.Drawing2D;
+using System.IO;
+using System.Linq;
+using System.Text;
+using System.Windows.Forms;
+
+namespace DevExpress.XtraReports.UI
+{
+    /// <summary>Printed at the bottom of every page.</summary>
+    public class PageFooterBand : Band
+    {
+    }
+}

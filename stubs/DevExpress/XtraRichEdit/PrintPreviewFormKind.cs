@@ -1,0 +1,21 @@
+// Stand-in for the DevExpress suite (not served by any registry): DevExpress.XtraRichEdit.PrintPreviewFormKind.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Drawing.Drawing2D;
+using System.IO;
+using System.Linq;
+using System.Text;
+using System.Windows.Forms;
+
+namespace DevExpress.XtraRichEdit
+{
+    /// <summary>Which preview window printing opens.</summary>
+    public enum PrintPreviewFormKind
+    {
+        Bars = 0,
+        Ribbon = 1
+    }
+}
