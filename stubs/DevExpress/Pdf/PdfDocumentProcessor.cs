@@ -33,11 +33,21 @@ namespace DevExpress.Pdf
             var copy = new MemoryStream();
             stream.CopyTo(copy);
             copy.Position = 0;
-            PdfSharp.Pdf.PdfDocument doc = PdfReader.Open(copy, PdfDocumentOpenMode.Modify, args =>
+            bool asked = false;
+            PdfSharp.Pdf.PdfDocument doc;
+            try
             {
-                PasswordRequested?.Invoke(this, new PdfPasswordRequestedEventArgs());
-                args.Abort = true;
-            });
+                doc = PdfReader.Open(copy, PdfDocumentOpenMode.Modify, args =>
+                {
+                    asked = true;
+                    PasswordRequested?.Invoke(this, new PdfPasswordRequestedEventArgs());
+                    args.Abort = true;
+                });
+            }
+            catch (Exception ex) when (asked)
+            {
+                throw new UnauthorizedAccessException("The document is protected by a password and none was given.", ex);
+            }
             Document = new PdfDocument(doc);
         }
 
@@ -64,25 +74,39 @@ namespace DevExpress.Pdf
         public void SaveDocument(Stream stream, PdfSaveOptions options)
         {
             if (Document == null) throw new InvalidOperationException("No document is loaded.");
-            PdfSharp.Pdf.PdfDocument doc = Document.Document;
-            PdfEncryptionOptions enc = options?.EncryptionOptions;
-            if (enc != null)
+            // PDFsharp writes a document only once: save its bytes, keep holding a fresh copy of them,
+            // and encrypt another copy when asked to.
+            byte[] bytes;
+            using (var ms = new MemoryStream())
             {
-                PdfSecuritySettings s = doc.SecuritySettings;
-                s.OwnerPassword = enc.OwnerPasswordString ?? "";
-                s.UserPassword = enc.UserPasswordString ?? "";
+                Document.Document.Save(ms, false);
+                bytes = ms.ToArray();
+            }
+            Document.Document.Dispose();
+            Document = new PdfDocument(PdfReader.Open(new MemoryStream(bytes), PdfDocumentOpenMode.Modify));
+            PdfEncryptionOptions enc = options?.EncryptionOptions;
+            if (enc == null)
+            {
+                stream.Write(bytes, 0, bytes.Length);
+                return;
+            }
+            using (PdfSharp.Pdf.PdfDocument doc = PdfReader.Open(new MemoryStream(bytes), PdfDocumentOpenMode.Modify))
+            {
                 PdfStandardSecurityHandler h = doc.SecurityHandler;
                 if (enc.Algorithm == PdfEncryptionAlgorithm.ARC4) h.SetEncryptionToV2With128Bits();
                 else if (enc.Algorithm == PdfEncryptionAlgorithm.AES256) h.SetEncryptionToV5(true);
                 else h.SetEncryptionToV4UsingAES(true);
+                PdfSecuritySettings s = doc.SecuritySettings;
+                s.OwnerPassword = enc.OwnerPasswordString ?? "";
+                s.UserPassword = enc.UserPasswordString ?? "";
                 s.PermitModifyDocument = enc.ModificationPermissions == PdfDocumentModificationPermissions.Allowed;
                 s.PermitAssembleDocument = enc.ModificationPermissions != PdfDocumentModificationPermissions.NotAllowed;
                 s.PermitAnnotations = enc.ModificationPermissions == PdfDocumentModificationPermissions.Allowed;
                 s.PermitFormsFill = enc.ModificationPermissions == PdfDocumentModificationPermissions.Allowed;
                 s.PermitPrint = enc.PrintingPermissions != PdfDocumentPrintingPermissions.NotAllowed;
                 s.PermitFullQualityPrint = enc.PrintingPermissions == PdfDocumentPrintingPermissions.Allowed;
+                doc.Save(stream, false);
             }
-            doc.Save(stream, false);
         }
 
         /// <summary>Graphics to draw onto pages of the loaded document.</summary>

@@ -143,6 +143,7 @@ namespace DevExpress.XtraReports.Native
 
         private class Entry
         {
+            public int Order;
             public RectangleF Rect;
             public readonly List<PageItem> Items = new List<PageItem>();
             public float Delta;
@@ -156,11 +157,15 @@ namespace DevExpress.XtraReports.Native
             float kb = 100f / band.Dpi;
             float height = band.HeightF * kb;
             var entries = new List<Entry>();
+            int order = 0;
             foreach (XRControl c in band.Controls)
             {
+                order++;
                 if (!c.Visible || c.RaiseBeforePrint()) continue;
                 Entry e = Control(c, ctx);
-                if (e != null) entries.Add(e);
+                if (e == null) continue;
+                e.Order = order;
+                entries.Add(e);
             }
             entries = entries.OrderBy(e => e.Rect.Top).ToList();
             const float eps = 0.5f;
@@ -173,7 +178,8 @@ namespace DevExpress.XtraReports.Native
             }
             var block = new Block();
             float bottom = 0;
-            foreach (Entry e in entries)
+            // The first control of the collection is in front: draw from the last one.
+            foreach (Entry e in entries.OrderByDescending(x => x.Order))
             {
                 foreach (PageItem item in e.Items)
                 {
