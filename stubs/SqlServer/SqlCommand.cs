@@ -1,0 +1,155 @@
+// Stand-in for System.Data.SqlClient.SqlCommand: a T-SQL statement or a stored-procedure call
+// on the SQL Server connection. It runs on the Firebird database that stands in for SQL Server:
+// T-SQL text is adapted (TSql.Adapt) and its @names bound; a stored procedure takes its
+// parameters by name, as SQL Server does, and they are put in the order the Firebird procedure
+// declares them (missing ones as NULL, or left to their default at the end of the list); a
+// selectable procedure is read with SELECT * FROM, an executable one with EXECUTE PROCEDURE, and
+// the Output/InputOutput parameters take the procedure's output columns of the same name (or,
+// failing a name, the next output column in order).
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Linq;
+using System.Text.RegularExpressions;
+using FirebirdSql.Data.FirebirdClient;
+
+namespace SqlServerStandIn
+{
+    public class SqlCommand : IDisposable
+    {
+        public string CommandText { get; set; }
+        public CommandType CommandType { get; set; }
+        public SqlConnection Connection { get; set; }
+        public SqlTransaction Transaction { get; set; }
+        public SqlParameterCollection Parameters { get; private set; }
+
+        FbCommand firebird;
+        bool procedure;
+
+        public SqlCommand(string cmdText, SqlConnection connection)
+        {
+            CommandText = cmdText;
+            Connection = connection;
+            CommandType = CommandType.Text;
+            Parameters = new SqlParameterCollection();
+        }
+
+        static readonly Regex BareName = new Regex(@"^\s*((\[?dbo\]?)\.)?\[?[A-Za-z_][A-Za-z0-9_$#]*\]?\s*;?\s*$", RegexOptions.IgnoreCase);
+
+        /// <summary>The Firebird command that runs this command.</summary>
+        public FbCommand ToFirebird()
+        {
+            if (firebird != null) firebird.Dispose();
+            firebird = new FbCommand { Connection = Connection.Firebird, Transaction = Transaction == null ? null : Transaction.Firebird };
+            // SQL Server runs a batch that is only a procedure name as a call of that procedure.
+            procedure = CommandType == CommandType.StoredProcedure || BareName.IsMatch(CommandText);
+            if (procedure) BindProcedure(firebird);
+            else BindText(firebird);
+            return firebird;
+        }
+
+        public FbDataReader ExecuteReader() { return ToFirebird().ExecuteReader(); }
+
+        public object ExecuteScalar() { return ToFirebird().ExecuteScalar(); }
+
+        public int ExecuteNonQuery()
+        {
+            FbCommand c = ToFirebird();
+            if (!procedure) return c.ExecuteNonQuery();
+            using (FbDataReader r = c.ExecuteReader())
+            {
+                bool row = r.Read();
+                SetOutputs(r, row);
+                while (row && r.Read()) { }
+                return r.RecordsAffected;
+            }
+        }
+
+        public void Dispose()
+        {
+            if (firebird != null) firebird.Dispose();
+        }
+
+        void BindText(FbCommand c)
+        {
+            c.CommandText = TSql.Adapt(CommandText);
+            var seen = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
+            foreach (Match m in Regex.Matches(c.CommandText, @"(?<![\w@])@([A-Za-z_][A-Za-z0-9_$#]*)"))
+            {
+                SqlParameter p = Parameters.Find(m.Groups[1].Value);
+                if (p != null && seen.Add(m.Groups[1].Value)) c.Parameters.Add(p.ToFirebird("@" + m.Groups[1].Value));
+            }
+        }
+
+        class ProcedureParameter { public string Name; public bool Output; public bool HasDefault; }
+
+        void BindProcedure(FbCommand c)
+        {
+            string name = CommandText.Trim().TrimEnd(';').Trim();
+            name = Regex.Replace(name, @"^(\[?dbo\]?)\.", "", RegexOptions.IgnoreCase).Trim('[', ']').ToUpperInvariant();
+
+            int type = 0;
+            var declared = new List<ProcedureParameter>();
+            using (var meta = new FbCommand("SELECT RDB$PROCEDURE_TYPE FROM RDB$PROCEDURES WHERE RDB$PROCEDURE_NAME = @N AND RDB$PACKAGE_NAME IS NULL", c.Connection, c.Transaction))
+            {
+                meta.Parameters.Add("@N", name);
+                object t = meta.ExecuteScalar();
+                if (t == null) throw new InvalidOperationException("Could not find stored procedure '" + name + "'.");
+                type = t == DBNull.Value ? 0 : Convert.ToInt32(t);
+            }
+            using (var meta = new FbCommand("SELECT TRIM(RDB$PARAMETER_NAME), RDB$PARAMETER_TYPE, IIF(RDB$DEFAULT_SOURCE IS NULL, 0, 1) FROM RDB$PROCEDURE_PARAMETERS WHERE RDB$PROCEDURE_NAME = @N AND RDB$PACKAGE_NAME IS NULL ORDER BY RDB$PARAMETER_TYPE, RDB$PARAMETER_NUMBER", c.Connection, c.Transaction))
+            {
+                meta.Parameters.Add("@N", name);
+                using (FbDataReader r = meta.ExecuteReader())
+                    while (r.Read())
+                        declared.Add(new ProcedureParameter { Name = r.GetString(0), Output = r.GetInt32(1) == 1, HasDefault = r.GetInt32(2) == 1 });
+            }
+
+            var inputs = declared.Where(d => !d.Output).ToList();
+            var given = inputs.Select(d =>
+            {
+                SqlParameter p = Parameters.Find(d.Name);
+                return p != null && p.Direction != ParameterDirection.Output && p.Direction != ParameterDirection.ReturnValue ? p : null;
+            }).ToList();
+            int count = given.Count;
+            while (count > 0 && given[count - 1] == null && inputs[count - 1].HasDefault) count--;
+
+            var args = new List<string>();
+            for (int i = 0; i < count; i++)
+            {
+                string marker = "@P" + i;
+                args.Add(marker);
+                c.Parameters.Add(given[i] != null ? given[i].ToFirebird(marker) : new FbParameter(marker, DBNull.Value));
+            }
+            string call = Quote(name) + (args.Count > 0 ? "(" + string.Join(", ", args) + ")" : "");
+            c.CommandText = type == 1 ? "SELECT * FROM " + call : "EXECUTE PROCEDURE " + call;
+        }
+
+        static string Quote(string name)
+        {
+            return Regex.IsMatch(name, @"^[A-Z][A-Z0-9_$]*$") ? name : "\"" + name.Replace("\"", "\"\"") + "\"";
+        }
+
+        void SetOutputs(FbDataReader r, bool row)
+        {
+            var used = new HashSet<int>();
+            var outputs = Parameters.Where(p => p.Direction != ParameterDirection.Input).ToList();
+            var byName = new Dictionary<SqlParameter, int>();
+            foreach (SqlParameter p in outputs)
+                for (int i = 0; i < r.FieldCount; i++)
+                    if (string.Equals(r.GetName(i), p.BareName, StringComparison.OrdinalIgnoreCase) && used.Add(i)) { byName[p] = i; break; }
+            int next = 0;
+            foreach (SqlParameter p in outputs)
+            {
+                int at;
+                if (!byName.TryGetValue(p, out at))
+                {
+                    while (used.Contains(next)) next++;
+                    at = next;
+                    used.Add(at);
+                }
+                p.Value = row && at < r.FieldCount ? r.GetValue(at) : DBNull.Value;
+            }
+        }
+    }
+}
