@@ -3,7 +3,7 @@
 // constructs the suite's given SQL uses are adapted: N'..' literals, [..] names, dbo. prefixes,
 // TOP n, GETDATE(), ISNULL, LEN, SUBSTRING(s,i,n), CHARINDEX, LTRIM/RTRIM, YEAR/MONTH/DAY,
 // DATEADD/DATEDIFF units, CONVERT(type,x[,style]) and CAST type names, string + and 'alias'
-// names; a SELECT without FROM reads from RDB$DATABASE.
+// names, = 'True'/'False' on a bit; a SELECT without FROM reads from RDB$DATABASE.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -165,6 +165,7 @@ namespace SqlServerStandIn
             RewriteFunctions(list);
             RewriteTop(list);
             QuoteStringAliases(list);
+            BitLiterals(list);
             foreach (Node n in list) if (n.Kind == Kind.Group) n.Stringy = Concatenate(n.Items) || n.Stringy;
             Concatenate(list);
             AddFromClause(list);
@@ -240,7 +241,7 @@ namespace SqlServerStandIn
             switch (name)
             {
                 case "GETDATE":
-                    return a.Count == 0 ? "CURRENT_TIMESTAMP" : null;
+                    return a.Count == 0 ? "LOCALTIMESTAMP" : null;
                 case "ISNULL":
                     return a.Count == 2 ? "COALESCE(" + Arg(a, 0) + ", " + Arg(a, 1) + ")" : null;
                 case "LEN":
@@ -397,6 +398,21 @@ namespace SqlServerStandIn
                 int j = NextSolid(list, i + 1);
                 if (j < list.Count && list[j].Kind == Kind.Str)
                     list[j] = QuotedName(list[j].Text.Substring(1, list[j].Text.Length - 2).Replace("''", "'"));
+            }
+        }
+
+        /// <summary>SQL Server compares a bit with 'True'/'False'; the bit is a 0/1 SMALLINT here.</summary>
+        static void BitLiterals(List<Node> list)
+        {
+            for (int i = 0; i < list.Count; i++)
+            {
+                if (list[i].Kind != Kind.Str) continue;
+                string v = list[i].Text.Trim('\'').ToUpperInvariant();
+                if (v != "TRUE" && v != "FALSE") continue;
+                int p = i - 1;
+                while (p >= 0 && list[p].Kind == Kind.Space) p--;
+                if (p >= 0 && list[p].Kind == Kind.Op && (list[p].Text == "=" || list[p].Text == "<>" || list[p].Text == "!="))
+                    list[i] = new Node(Kind.Num, v == "TRUE" ? "1" : "0");
             }
         }
 

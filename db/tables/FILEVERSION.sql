@@ -1,0 +1,11 @@
+-- Versions of a file: FILEID is the file's FILEID (10 characters) followed by the version's suffix.
+CREATE TABLE FILEVERSION (
+    FILEID         VARCHAR(20) NOT NULL PRIMARY KEY,
+    VERSION        INTEGER,
+    FILESIZE       BIGINT,
+    VERSIONNOTE    VARCHAR(2000),
+    USERID         CHAR(6),
+    FILECREATEDATE TIMESTAMP,
+    INDEXFLG       CHAR(1) DEFAULT 'N',
+    SAVEASEXTNAME  VARCHAR(20)
+);

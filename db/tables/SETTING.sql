@@ -1,0 +1,9 @@
+-- The installation's settings: one row, SR_NO 1.
+CREATE TABLE SETTING (
+    SR_NO           INTEGER NOT NULL PRIMARY KEY,
+    COMPANYNAME     VARCHAR(200),
+    DBVERSION       VARCHAR(20),
+    OCRENABLE       SMALLINT DEFAULT 0,
+    USERID          CHAR(6),
+    USERSETTING_XML BLOB SUB_TYPE TEXT
+);
