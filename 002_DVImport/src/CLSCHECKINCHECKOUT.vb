@@ -93,7 +93,7 @@ Public Class CLSCHECKINCHECKOUT
         Try
             Dim STRIDPATH As String
             Dim STRNAME As String
-            Dim STRCHECKOUTFOLDER As String = SetChekoutPath(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.CHECKOUTPATH))
+            Dim STRCHECKOUTFOLDER As String = SetChekoutPath(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH))
             If STRCHECKOUTFOLDER = "" Then
                 Return False
             End If
@@ -182,7 +182,7 @@ Public Class CLSCHECKINCHECKOUT
                 Else
                     If BLNOPENFILE Then
                         If BLNOPENWITH = False Then
-                            If objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.NEWPDFWINDOW) And STRFILEPATH(1).ToString.ToUpper(Cl_En).EndsWith(".PDF", StringComparison.OrdinalIgnoreCase) Then
+                            If objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.NEWPDFWINDOW) And STRFILEPATH(1).ToString.ToUpper(Cl_En).EndsWith(".PDF", StringComparison.OrdinalIgnoreCase) Then
                                 If hstfrmPdfEditor.Contains(Path.GetFileName(STRFILEPATH(0))) Then
                                     hstfrmPdfEditor(Path.GetFileName(STRFILEPATH(0))).ACTIVATE()
                                 End If
@@ -302,14 +302,14 @@ Public Class CLSCHECKINCHECKOUT
                 If IsCheckOut(STROBJID.ToString.Trim) = False Then ' if folder is not already checked out then check out that folder 
                     objcheck = "UPDATE FOLDERSTRUCTURE SET CHECKOUTFLG =1,CHECKOUTBY ='" & strUserId.Trim() & "' WHERE FOLDERID ='" & STROBJID.ToString & "'"
                     objDB.cmdExecuteNonQuery(objcheck)
-                    AddEvent(STROBJID.ToString, AuditEvent.CheckedOut, String.Format(My.Resources.Resources.AuditRemarks_Checkout, objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.CHECKOUTPATH)), AuditAccess.Access, 2)
+                    AddEvent(STROBJID.ToString, AuditEvent.CheckedOut, String.Format(My.Resources.Resources.AuditRemarks_Checkout, objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)), AuditAccess.Access, 2)
                 End If
             ElseIf INTPARA = 1 Or INTPARA = 2 Then
                 If INTPARA = 1 Then
                     If IsCheckOut(STROBJID.ToString.Trim) = True Then 'if folder is already checked out then undo checkout that folder 
                         objcheck = "UPDATE FOLDERSTRUCTURE SET CHECKOUTFLG=0,CHECKOUTBY=NULL WHERE FOLDERID='" & STROBJID.ToString.Trim & "'"
                         objDB.cmdExecuteNonQuery(objcheck)
-                        AddEvent(STROBJID.ToString, AuditEvent.UndoCheckout, String.Format(My.Resources.Resources.AuditRemarks_Checkout, objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.CHECKOUTPATH)), AuditAccess.Access, 2)
+                        AddEvent(STROBJID.ToString, AuditEvent.UndoCheckout, String.Format(My.Resources.Resources.AuditRemarks_Checkout, objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)), AuditAccess.Access, 2)
                     End If
                 Else
                     If IsCheckOut(STROBJID.ToString.Trim) = True And IsCheckoutByMe(STROBJID.ToString.Trim) = True Then
@@ -415,11 +415,11 @@ Public Class CLSCHECKINCHECKOUT
             End If
             STRIDPATH = STRFILEPATH(0).ToString & STREXTENSION
             STRFILEPATH(1) = RemovePeriodFromFolderName(STRFILEPATH(1))
-            Dim STRCHECKOUTFILEPATH As String = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.CHECKOUTPATH)
+            Dim STRCHECKOUTFILEPATH As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)
             Dim STRCHECKOUTFOLDER As String
             If String.IsNullOrEmpty(STRCHECKOUTFILEPATH) Then
                 STRCHECKOUTFOLDER = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & "\Docsvault Checkout Folder\"
-                objUserDefaults.SetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.CHECKOUTPATH, "%Userprofile%\Documents\Docsvault Checkout Folder\")
+                objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, "%Userprofile%\Documents\Docsvault Checkout Folder\")
             Else
                 STRCHECKOUTFOLDER = STRCHECKOUTFILEPATH
             End If
@@ -627,7 +627,7 @@ Public Class CLSCHECKINCHECKOUT
             STRFILEPATH(1) = RemovePeriodFromFolderName(STRFILEPATH(1))
             Dim STRCHECKOUTFOLDER As String = Nothing
             If (IsCheckoutByMe(STRIDPATH.Substring(STRIDPATH.LastIndexOf("\") + 1, 10)) = True) OrElse FileFolderRight(STRIDPATH.Substring(STRIDPATH.LastIndexOf("\") + 1, 10), RIGHT.UNDOCHECKOUT) = True Then
-                Dim fileIsOpen As Boolean = clsFile.IsFileOpen(CStr(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.CHECKOUTPATH) & STRFILEPATH(1).ToString))
+                Dim fileIsOpen As Boolean = clsFile.IsFileOpen(CStr(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH) & STRFILEPATH(1).ToString))
                 If fileIsOpen = True Then
                     DevExpress.XtraEditors.XtraMessageBox.Show(Message("A138"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                     Return False
@@ -648,7 +648,7 @@ Public Class CLSCHECKINCHECKOUT
             Else
                 DevExpress.XtraEditors.XtraMessageBox.Show(Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
-            STRCHECKOUTFOLDER = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.CHECKOUTPATH)
+            STRCHECKOUTFOLDER = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)
             If IsFileFolderPhysicallyExist(STRCHECKOUTFOLDER & "\" & STRFILEPATH(1)) Then
                 System.IO.File.SetAttributes(STRCHECKOUTFOLDER & "\" & STRFILEPATH(1), FileAttributes.Normal)
                 Application.DoEvents()

@@ -6,7 +6,7 @@ Imports DevExpress.XtraEditors
 Imports System.Runtime.InteropServices
 Imports OpenVault
 Imports DVCommon
-Imports DocsvaultBL.DocsvaultUserSettings
+Imports MelranexBL.MelranexUserSettings
 
 Public Class clsIPC
     Inherits NativeWindow

@@ -1,7 +1,7 @@
 Imports DVCommon.ModMain
 Imports DVImport.MainModule
 Imports SQLiteDataAccess
-Imports DocsvaultBL
+Imports MelranexBL
 Imports System
 Imports System.Drawing
 Imports System.Data
@@ -116,7 +116,7 @@ Public NotInheritable Class ThisAddIn
                         ' profile, 1 notes, 2 description, 3 show pane, 6 pane width. For
                         ' "1,1,0,1,x,y,300" the profile and notes are shown and the pane is 300
                         ' wide.
-                        Dim objUserPanel As String() = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Usertileshownsetting, Nothing).ToString.Split(",")
+                        Dim objUserPanel As String() = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Usertileshownsetting, Nothing).ToString.Split(",")
                         ctpDVTaspPane.Width = objUserPanel(6)
                         ctpDVTaspPane.Visible = True
 
@@ -390,7 +390,7 @@ Public NotInheritable Class ThisAddIn
     Public Function IsDocumentCheckedout()
         Try
             If Not ArrCheckOutDocument.Contains(Application.ActiveDocument.FullName) Then
-                If Application.ActiveDocument.FullName.ToString.ToUpperInvariant.Contains(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Certficatenode, Nothing).ToString.ToUpperInvariant) Then
+                If Application.ActiveDocument.FullName.ToString.ToUpperInvariant.Contains(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Certficatenode, Nothing).ToString.ToUpperInvariant) Then
                     Return True
                 End If
                 Return False
@@ -426,7 +426,7 @@ Public NotInheritable Class ThisAddIn
 
             If (Application.ActiveDocument.Path = "") Then
                 If strPathTemp = "" Then
-                    Dim DocSrcPath As String = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.VaultPath, Nothing)
+                    Dim DocSrcPath As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.VaultPath, Nothing)
                     ' VaultPath is joined with no separator, so it must end in a backslash.
                     ' CreateDirectory does nothing when the folder already exists.
                     Directory.CreateDirectory(DocSrcPath & "Docsvault\Addins\Src")
@@ -549,7 +549,7 @@ Public NotInheritable Class ThisAddIn
     End Function
     Public Function NewDocSaveAsDoc() As Boolean
         Try
-            Dim docPath As String = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.VaultPath, Nothing)
+            Dim docPath As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.VaultPath, Nothing)
             docPath += "Docsvault\Addins\Src\"
             Dim docFullName As String = Application.ActiveDocument.FullName
             ' Only documents inside the Src staging folder are rebuilt. Any other document is left
@@ -746,7 +746,7 @@ Public NotInheritable Class ThisAddIn
             ElseIf ArrCheckOutDocument.ContainsKey(Application.ActiveDocument.FullName) Then
                 strCheckoutFileValue = "0"
                 strChkOutFilePath = ""
-            ElseIf Application.ActiveDocument.FullName.ToString.Contains(CStr(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.VaultPath, Nothing) & "Docsvault")) Then
+            ElseIf Application.ActiveDocument.FullName.ToString.Contains(CStr(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.VaultPath, Nothing) & "Docsvault")) Then
                 ' A document under the vault folder sends its ArrOpenDocument value. A missing
                 ' entry concatenates as an empty field in the message.
                 strCheckoutFileValue = ArrOpenDocument(Application.ActiveDocument.FullName)
@@ -834,7 +834,7 @@ Public NotInheritable Class ThisAddIn
             Dim objUserPanel() As String
             If Not dvPanel Is Nothing Then
                 If Not dvPanel.Disposing Then
-                    arrValue = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Usertileshownsetting, Nothing).ToString.Split(",")
+                    arrValue = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Usertileshownsetting, Nothing).ToString.Split(",")
 
                     ' Fields 0 to 3 hold "1" or "0", the form written back below, and are
                     ' converted to Boolean on assignment.
@@ -948,18 +948,18 @@ Public NotInheritable Class ThisAddIn
 
                     ' This test always decides the final visibility of the pane and overrides the
                     ' two blocks above.
-                    If objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.ChkUsertileshownsetting, Nothing) = "1" Then
+                    If objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.ChkUsertileshownsetting, Nothing) = "1" Then
                         Globals.ThisAddIn.ctpDVTaspPane.Visible = True
                         IsckbAll_checked = True
-                        objUserPanel = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Usertileshownsetting, Nothing).ToString.Split(",")
+                        objUserPanel = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Usertileshownsetting, Nothing).ToString.Split(",")
                         ' Rewrites only field 3 so that it matches the visibility just chosen; the
                         ' other six fields are copied back unchanged.
-                        objUserDefaults.SetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Usertileshownsetting, objUserPanel(0) & "," & objUserPanel(1) & "," & objUserPanel(2) & "," & "1" & "," & objUserPanel(4) & "," & objUserPanel(5) & "," & objUserPanel(6))
+                        objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Usertileshownsetting, objUserPanel(0) & "," & objUserPanel(1) & "," & objUserPanel(2) & "," & "1" & "," & objUserPanel(4) & "," & objUserPanel(5) & "," & objUserPanel(6))
                     Else
                         Globals.ThisAddIn.ctpDVTaspPane.Visible = False
                         IsckbAll_checked = False
-                        objUserPanel = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Usertileshownsetting, Nothing).ToString.Split(",")
-                        objUserDefaults.SetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Usertileshownsetting, objUserPanel(0) & "," & objUserPanel(1) & "," & objUserPanel(2) & "," & "0" & "," & objUserPanel(4) & "," & objUserPanel(5) & "," & objUserPanel(6))
+                        objUserPanel = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Usertileshownsetting, Nothing).ToString.Split(",")
+                        objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Usertileshownsetting, objUserPanel(0) & "," & objUserPanel(1) & "," & objUserPanel(2) & "," & "0" & "," & objUserPanel(4) & "," & objUserPanel(5) & "," & objUserPanel(6))
                     End If
                     ribbonObj.InvalidateRibbon()
                 End If
@@ -997,7 +997,7 @@ Public NotInheritable Class ThisAddIn
             ctpDVTaspPane.Control.Dock = DockStyle.Left
             ctpDVTaspPane.DockPosition = MsoCTPDockPosition.msoCTPDockPositionRight
             ctpDVTaspPane.DockPositionRestrict = MsoCTPDockPositionRestrict.msoCTPDockPositionRestrictNoHorizontal
-            Dim userpanel = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Usertileshownsetting, Nothing).ToString.Split(",")
+            Dim userpanel = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Usertileshownsetting, Nothing).ToString.Split(",")
             ctpDVTaspPane.Width = userpanel(6)
             ctpDVTaspPane.Visible = True
         Catch ex As Exception

@@ -27,7 +27,7 @@ Imports DevExpress.XtraEditors.Repository
 Imports DevExpress.XtraBars
 Imports DevExpress.XtraGrid
 Imports DevExpress.XtraEditors.ListBoxControl
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DVCommon
 Imports Microsoft.Win32.TaskScheduler
 
@@ -438,8 +438,8 @@ Partial Public Class frmServer
 
     Private Sub FillDataExport()
         Try
-            Dim objExportBL As New DocsvaultBL.DataExport
-            Dim drJobs As DataTable = objExportBL.GetDataExportJobsData(DocsvaultBL.DataFillFormat.FullDetails)
+            Dim objExportBL As New MelranexBL.DataExport
+            Dim drJobs As DataTable = objExportBL.GetDataExportJobsData(MelranexBL.DataFillFormat.FullDetails)
             drJobs.Columns.Add("RUNAT", Type.GetType("System.String"))
             drJobs.Columns.Add("LASTRUN", Type.GetType("System.DateTime"))
             drJobs.Columns.Add("NEXTRUN", Type.GetType("System.DateTime"))

@@ -2,9 +2,9 @@ Imports MsgReader
 Imports DVCommon
 Imports DVCommon.ModMain
 Imports DVCommon.SMTPSettings
-Imports DocsvaultBL
-Imports DocsvaultBL.DocsvaultWorkflow
-Imports DocsvaultBL.Docsvault
+Imports MelranexBL
+Imports MelranexBL.MelranexWorkflow
+Imports MelranexBL.Melranex
 Imports DVSendEmail.clsSendEmail
 Public Class WFEmail
     Implements IDisposable

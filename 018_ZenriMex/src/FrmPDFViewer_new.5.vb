@@ -3,8 +3,8 @@ Imports System.IO
 Imports DevExpress.XtraBars
 Imports DevExpress.XtraPrinting
 Imports DevExpress.XtraEditors
-Imports DocsvaultBL.DocsvaultUserSettings.UserSettings
-Imports DocsvaultBL.DocsvaultUserSettings
+Imports MelranexBL.MelranexUserSettings.UserSettings
+Imports MelranexBL.MelranexUserSettings
 Imports DVCommon.ModMain
 
 Partial Public Class FrmPDFViewer_new

@@ -2,11 +2,11 @@ Imports DevExpress.XtraEditors
 Imports System.Windows.Forms
 Imports System.IO
 Imports DVCommon.ModMain
-Imports DocsvaultBL.DocsvaultUserSettings.UserSettings
+Imports MelranexBL.MelranexUserSettings.UserSettings
 Imports DevExpress.XtraBars
 Imports System.Data
 Imports DVCommon
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DevExpress.XtraSpellChecker
 Imports System.Drawing.Printing
 Imports DVDevPDFViewer

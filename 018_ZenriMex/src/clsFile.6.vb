@@ -1,4 +1,4 @@
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DevExpress.XtraEditors
 Imports System.IO
 Imports System.Data.OleDb

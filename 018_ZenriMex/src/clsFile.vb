@@ -4,7 +4,7 @@ Imports System.IO
 Imports System.Security.AccessControl
 Imports DevExpress.XtraReports.UI
 Imports DevExpress.XtraEditors
-Imports DocsvaultBL.DocsvaultUserSettings
+Imports MelranexBL.MelranexUserSettings
 Imports DVCommon
 Imports System.Drawing.Drawing2D
 Imports System.Windows.Forms

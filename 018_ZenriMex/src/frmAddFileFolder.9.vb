@@ -14,7 +14,7 @@ Imports DevExpress.Utils.Drawing
 Imports DevExpress.Data
 Imports DevExpress.Pdf
 Imports Microsoft.Win32
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DVCommon
 
 

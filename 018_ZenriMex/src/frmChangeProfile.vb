@@ -137,12 +137,12 @@ Public Class frmChangeProfile
                         Dim strDefaultProfile As Boolean = query.First().Item("ISLIVE")
                         lkpAutoProfiles.EditValue = strSelectedProfId
 
-                    ElseIf Not objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.PROFILENAME, Nothing) Is Nothing Then
+                    ElseIf Not objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.PROFILENAME, Nothing) Is Nothing Then
                         Dim queryDefault = From row In dtAllProfiles
-                            Where row("PROFILEID") = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.PROFILENAME, Nothing).ToString() Select row
+                            Where row("PROFILEID") = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.PROFILENAME, Nothing).ToString() Select row
                         If queryDefault.Count > 0 Then
 
-                            strSelectedProfId = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.PROFILENAME, Nothing).ToString()
+                            strSelectedProfId = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.PROFILENAME, Nothing).ToString()
                             Dim strDefaultProfile As Boolean = queryDefault.First().Item("ISLIVE")
                             lkpAutoProfiles.EditValue = strSelectedProfId
 

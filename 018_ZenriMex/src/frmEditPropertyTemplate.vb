@@ -3,7 +3,7 @@ Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.Utils
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DevExpress.XtraEditors.Repository
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

@@ -24,7 +24,7 @@ Public Class frmListEmailCollection
         End Try
     End Sub
     Private Function refreshgrid()
-        Dim bcc As New DocsvaultBL.EMAILCOLLECTION
+        Dim bcc As New MelranexBL.EMAILCOLLECTION
         bcc.USERID = MainModule.strUserId
         bcc.EMAILID = ""
         bcc.ENAME = ""
@@ -113,7 +113,7 @@ Public Class frmListEmailCollection
         Try
             If gvEmailList.FocusedRowHandle >= 0 Then
                 If XtraMessageBox.Show(Message("A446"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
-                    Dim de As New DocsvaultBL.EMAILCOLLECTION
+                    Dim de As New MelranexBL.EMAILCOLLECTION
                     de.ID = CInt(gvEmailList.GetFocusedRowCellValue("ID").ToString())
                     de.USERID = MainModule.strUserId
                     de.EMAILID = gvEmailList.GetFocusedRowCellValue("EMAILID").ToString()

@@ -13,7 +13,7 @@ Imports System.ComponentModel
 
 Imports System.Runtime.InteropServices
 Imports System.Web
-Imports DocsvaultBL.DocsvaultUserSettings.UserSettings
+Imports MelranexBL.MelranexUserSettings.UserSettings
 Imports DevExpress.XtraEditors.Filtering
 Imports DevExpress.XtraEditors.Repository
 Imports DevExpress.XtraGrid.Columns

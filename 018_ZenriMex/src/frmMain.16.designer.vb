@@ -148,9 +148,9 @@ Partial Class frmMain
         DevExpress.LookAndFeel.LookAndFeelHelper.ForceDefaultLookAndFeelChanged()
 
         If String.IsNullOrEmpty(MainModule.strSkinName) Then
-            MainModule.strSkinName = CStr(MainModule.objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.SkinName, Nothing))
+            MainModule.strSkinName = CStr(MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.SkinName, Nothing))
         Else
-            MainModule.objUserDefaults.SetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.SkinName, MainModule.strSkinName)
+            MainModule.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.SkinName, MainModule.strSkinName)
         End If
 
         If Not String.IsNullOrEmpty(MainModule.strSkinName) Then
@@ -160,7 +160,7 @@ Partial Class frmMain
             MainModule.strSkinName = "Modern"
         End If
 
-        MainModule.blnIsSpellCheckEnabled = CBool(MainModule.objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.EnableSpellCheck, Nothing))
+        MainModule.blnIsSpellCheckEnabled = CBool(MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EnableSpellCheck, Nothing))
 
         InitPDFControl()
     End Sub

@@ -1,5 +1,5 @@
-Imports DocsvaultBL
-Imports DocsvaultBL.DocsvaultWorkflow
+Imports MelranexBL
+Imports MelranexBL.MelranexWorkflow
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DVCommon.ModMain
 

@@ -4,7 +4,7 @@ Imports DVCommon.ModNotifications
 Imports System.IO
 Imports System.Data.SqlClient
 Imports DevExpress.Docs
-Imports DocsvaultBL.TWO_FA
+Imports MelranexBL.TWO_FA
 Imports DevExpress.XtraCharts
 Imports DevExpress.Export
 Imports DevExpress.Pdf
@@ -67,7 +67,7 @@ Partial Public Class frmMain
                     ' Files the built-in viewer cannot show, or any file when both viewer settings
                     ' are off, go to the external opener and are tracked in HashOpenDocuments
                     ' under the ID's first 10 characters.
-                    If (CanOpenbyGDPictureViewer(System.IO.Path.GetExtension(gvVersion.GetRowCellValue(gvVersion.FocusedRowHandle, gvVersion.Columns("SAVEASEXTNAME")).ToString()).ToUpper(Cl_En)) = False) OrElse (objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.ShowPDFusingDVviewer, Nothing) = False AndAlso objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.ShowPDFusingPDFTron, Nothing) = False) Then
+                    If (CanOpenbyGDPictureViewer(System.IO.Path.GetExtension(gvVersion.GetRowCellValue(gvVersion.FocusedRowHandle, gvVersion.Columns("SAVEASEXTNAME")).ToString()).ToUpper(Cl_En)) = False) OrElse (objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.ShowPDFusingDVviewer, Nothing) = False AndAlso objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.ShowPDFusingPDFTron, Nothing) = False) Then
 
 
                         ' Substring(0, 10) requires an ID of at least 10 characters; a shorter one
@@ -77,7 +77,7 @@ Partial Public Class frmMain
 
                         AddHashTableData(HashOpenDocuments, strDownloadPath.ToString() & "\" & strdownloadfilename, strViewFileID.Substring(0, 10))
 
-                    ElseIf (objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.ShowPDFusingDVviewer, Nothing) = True AndAlso strExt.ToUpper(Cl_En) = ".PDF") OrElse (objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.ShowPDFusingPDFTron, Nothing) = True AndAlso strExt.ToUpper(Cl_En) <> ".PDF") Then
+                    ElseIf (objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.ShowPDFusingDVviewer, Nothing) = True AndAlso strExt.ToUpper(Cl_En) = ".PDF") OrElse (objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.ShowPDFusingPDFTron, Nothing) = True AndAlso strExt.ToUpper(Cl_En) <> ".PDF") Then
 
 
                         ' One viewer window per file name of path part 0; viewing it again
@@ -110,7 +110,7 @@ Partial Public Class frmMain
                 Else
                     ' When the download fails, this opens the same name under the configured
                     ' download path instead.
-                    clsFile.FileOpen(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.DownloadPath, Nothing) & "\" & strdownloadfilename)
+                    clsFile.FileOpen(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.DownloadPath, Nothing) & "\" & strdownloadfilename)
                 End If
 
 
@@ -147,11 +147,11 @@ Partial Public Class frmMain
 
                 ' With the popup setting on, the dialog is preset from user settings; otherwise
                 ' the same settings are applied without asking.
-                If objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.ShowCheckoutPopup, Nothing) = True Then
+                If objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.ShowCheckoutPopup, Nothing) = True Then
                     If blnIsLink Then
                         'If file is check out the details from User Settings is only Considered
                         objForm.blnFileCheckout = False
-                        objForm.blnSubFld = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.CheckoutOpenSubFolder, Nothing)
+                        objForm.blnSubFld = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CheckoutOpenSubFolder, Nothing)
                         objForm.ChkSubFolders.Checked = objForm.blnSubFld
                         objForm.ChkSubFolders.Enabled = True
                         objForm.rbtnOpen.Enabled = False
@@ -167,7 +167,7 @@ Partial Public Class frmMain
                         objForm.rbtnOpen.Enabled = True
                         ' A value of 0 selects the first open option; any other value selects the
                         ' second.
-                        If objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.OpenWhileCheckout, Nothing) = 0 Then
+                        If objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.OpenWhileCheckout, Nothing) = 0 Then
 
                             objForm.rbtnOpen.SelectedIndex = 0
                         Else
@@ -183,9 +183,9 @@ Partial Public Class frmMain
                         'If file is check out the details from User Settings is only Considered
                         objForm.blnOpenFile = False
                     Else
-                        objForm.blnOpenFile = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.CheckoutOpenFile, Nothing)
+                        objForm.blnOpenFile = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CheckoutOpenFile, Nothing)
                         If objForm.blnOpenFile Then
-                            If objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.OpenWhileCheckout, Nothing) = 0 Then
+                            If objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.OpenWhileCheckout, Nothing) = 0 Then
 
                                 objForm.rbtnOpen.SelectedIndex = 0
                             Else

@@ -3,7 +3,7 @@ Imports DevExpress.XtraSpellChecker
 Imports System.Data.OleDb
 Imports DevExpress.XtraRichEdit.API.Native
 Imports System.Xml
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraPrinting
 Imports DevExpress.XtraGrid
@@ -330,10 +330,10 @@ Partial Public Class frmMain
 						Dim ss As String = System.IO.Path.GetFileName(frmOpenvault.arrIDPath(i).ToString)
 						arr_list_file.Add(ss)
 					Next
-					Call UpdateFavorites(DocsvaultBL.mainmodule.FavoriteSaveMode.ADD, arr_list_file)
+					Call UpdateFavorites(MelranexBL.mainmodule.FavoriteSaveMode.ADD, arr_list_file)
 				End If
 			Else
-				Call UpdateFavorites(DocsvaultBL.mainmodule.FavoriteSaveMode.ADD)
+				Call UpdateFavorites(MelranexBL.mainmodule.FavoriteSaveMode.ADD)
 			End If
 		Catch ex As Exception
 			WriteLog(ex.ToString())
@@ -345,7 +345,7 @@ Partial Public Class frmMain
 
 	Private Sub popRemoveFav_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popRemoveFav.ItemClick
 		Try
-			Call UpdateFavorites(DocsvaultBL.mainmodule.FavoriteSaveMode.DELETE)
+			Call UpdateFavorites(MelranexBL.mainmodule.FavoriteSaveMode.DELETE)
 			' Removal always runs first; the refresh then reloads the focused MWFL or MWFD folder.
 			If CBool(trvExplorer.FocusedNode.Tag = "MWFL" Or trvExplorer.FocusedNode.Tag = "MWFD") Then
 				mnuRefresh_ItemClick(Nothing, Nothing)
@@ -362,7 +362,7 @@ Partial Public Class frmMain
 	''' grid or, when arr_list is given, for those names only. The favourites toolbar is rebuilt
 	''' afterwards.
 	''' </summary>
-	Public Sub UpdateFavorites(ByVal upmode As DocsvaultBL.mainmodule.FavoriteSaveMode, Optional ByVal arr_list As ArrayList = Nothing)
+	Public Sub UpdateFavorites(ByVal upmode As MelranexBL.mainmodule.FavoriteSaveMode, Optional ByVal arr_list As ArrayList = Nothing)
 		Try
 			Dim selectedRow() As Integer = objMain.gvActiveView.GetSelectedRows()
 			' An empty selection passes this check; nothing is written, but the toolbar is still
@@ -388,7 +388,7 @@ Partial Public Class frmMain
 					arr_files_folders.Add(arr_list.Item(i))
 				Next
 			End If
-			Dim favObj As New DocsvaultBL.DocsvaultMisc.Favorites
+			Dim favObj As New MelranexBL.MelranexMisc.Favorites
 			For j As Int16 = 0 To arr_files_folders.Count - 1
 				' One call per entry. An exception part-way leaves the earlier entries written and
 				' skips the toolbar rebuild.

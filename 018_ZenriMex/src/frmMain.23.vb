@@ -2,9 +2,9 @@ Imports System.Data.SqlClient
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraTreeList
-Imports WorkflowProcess = DocsvaultBL.DocsvaultWorkflow.Workflow
-Imports WorkflowInstance = DocsvaultBL.DocsvaultWorkflow.WFInstance
-Imports WorkflowSteps = DocsvaultBL.DocsvaultWorkflow.WFSteps
+Imports WorkflowProcess = MelranexBL.MelranexWorkflow.Workflow
+Imports WorkflowInstance = MelranexBL.MelranexWorkflow.WFInstance
+Imports WorkflowSteps = MelranexBL.MelranexWorkflow.WFSteps
 Partial Public Class frmMain
     Inherits DevExpress.XtraEditors.XtraForm
 
@@ -129,7 +129,7 @@ Partial Public Class frmMain
                     popWorkflow.AddItem(WFHeaderItem)
 
                     Dim objWFStep As WorkflowSteps = New WorkflowSteps(objWFInstance.CurrentStep)
-                    For Each objWFTransition As DocsvaultBL.DocsvaultWorkflow.WFStepTransitions In objWFStep.STEPTRANSITIONS
+                    For Each objWFTransition As MelranexBL.MelranexWorkflow.WFStepTransitions In objWFStep.STEPTRANSITIONS
                         WFItem = New DevExpress.XtraBars.BarButtonItem
                         WFItem.Caption = "     " & objWFTransition.ACTIONNAME.Replace("&", "&&")
                         ' Transitions are tagged with their TRANSID, unlike the fixed items, which
@@ -141,7 +141,7 @@ Partial Public Class frmMain
                     ' This stays True only if every transition of the current step has
                     ' TRANSOCCURSWHEN equal to 0.
                     Dim blnNoTrigger As Boolean = True
-                    For Each objWFTransition As DocsvaultBL.DocsvaultWorkflow.WFStepTransitions In objWFStep.STEPTRANSITIONS
+                    For Each objWFTransition As MelranexBL.MelranexWorkflow.WFStepTransitions In objWFStep.STEPTRANSITIONS
                         If (objWFTransition.TRANSOCCURSWHEN <> 0) Then
                             blnNoTrigger = False
                             Exit For

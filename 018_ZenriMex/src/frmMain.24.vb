@@ -36,12 +36,12 @@ Imports DevExpress.XtraSpreadsheet
 Imports DevExpress.XtraSpellChecker
 Imports DVCommon
 Imports DVCommon.clsCommon
-Imports DocsvaultBL.DocsvaultUserSettings
+Imports MelranexBL.MelranexUserSettings
 
 Imports Microsoft.Win32.TaskScheduler
 Imports DevExpress.XtraReports.UI
 Imports DevExpress.XtraRichEdit
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DevExpress.XtraCharts
 
 #End Region

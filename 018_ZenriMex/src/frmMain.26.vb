@@ -19,7 +19,7 @@ Imports DevExpress.XtraGrid.Views.Grid.ViewInfo
 Imports DevExpress.XtraRichEdit
 Imports DevExpress.XtraSpellChecker
 Imports DevExpress.XtraTreeList.Nodes
-Imports DocsvaultBL.DocsvaultLuceneServerIndexing
+Imports MelranexBL.MelranexLuceneServerIndexing
 Imports DVCommon.ModMain
 Imports TwoFactorAuth.Net
 Imports System.Web
@@ -143,13 +143,13 @@ Partial Public Class frmMain
         Try
             ' The object is loaded by share ID. Its other fields are blanked and the expiry set to
             ' now before the DeleteMode save.
-            Dim objSharedSpace As New DocsvaultBL.DocsvaultSharedSpaceLink.SharedSpace(gvActiveView.GetFocusedRowCellValue("SHAREDSPACEID").ToString())
+            Dim objSharedSpace As New MelranexBL.MelranexSharedSpaceLink.SharedSpace(gvActiveView.GetFocusedRowCellValue("SHAREDSPACEID").ToString())
             objSharedSpace.FILEFOLDERID = ""
             objSharedSpace.SHAREDWITH = ""
             objSharedSpace.SHAREDBY = ""
             objSharedSpace.ACCESSRIGHTS = ""
             objSharedSpace.EXPIRYDATE = Date.Now
-            objSharedSpace.SaveSharedSpace(DocsvaultBL.SharedSpaceSaveMode.DeleteMode, objSharedSpace)
+            objSharedSpace.SaveSharedSpace(MelranexBL.SharedSpaceSaveMode.DeleteMode, objSharedSpace)
             ' The object is disposed before FillTabPage, so the refill does not touch it.
             objSharedSpace.Dispose()
             FillTabPage()
@@ -277,7 +277,7 @@ Partial Public Class frmMain
             If gvActiveView.FocusedRowHandle >= 0 AndAlso XtraMessageBox.Show(Message("A14") & " Shared Space?", strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
                 Dim arrSelectedItem = gvActiveView.GetSelectedRows()
                 For index = 0 To arrSelectedItem.Length - 1
-                    Dim objSharedSpace As New DocsvaultBL.DocsvaultSharedSpaceLink.SharedSpace
+                    Dim objSharedSpace As New MelranexBL.MelranexSharedSpaceLink.SharedSpace
                     objSharedSpace.SHAREDSPACEID = gvActiveView.GetRowCellValue(arrSelectedItem(index), "SHAREDSPACEID").ToString()
                     objSharedSpace.FILEFOLDERID = gvActiveView.GetRowCellValue(arrSelectedItem(index), "ID").ToString()
                     objSharedSpace.SHAREDWITH = gvActiveView.GetRowCellValue(arrSelectedItem(index), "SHAREDWITH").ToString()
@@ -290,9 +290,9 @@ Partial Public Class frmMain
                     ' DeleteMode is used, and the button caption is switched to match in the
                     ' toggle handlers.
                     If tbtnSSWithMe.Down Then
-                        objSharedSpace.SaveSharedSpace(DocsvaultBL.SharedSpaceSaveMode.DestroyMode, objSharedSpace)
+                        objSharedSpace.SaveSharedSpace(MelranexBL.SharedSpaceSaveMode.DestroyMode, objSharedSpace)
                     Else
-                        objSharedSpace.SaveSharedSpace(DocsvaultBL.SharedSpaceSaveMode.DeleteMode, objSharedSpace)
+                        objSharedSpace.SaveSharedSpace(MelranexBL.SharedSpaceSaveMode.DeleteMode, objSharedSpace)
                     End If
 
                 Next

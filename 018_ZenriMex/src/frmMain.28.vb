@@ -5,7 +5,7 @@ Imports DevExpress.Services
 Imports System.ComponentModel
 Imports DevExpress.XtraBars
 Imports System.Collections
-Imports DocsvaultBL
+Imports MelranexBL
 
 Imports DevExpress.XtraTreeList.Nodes
 Imports DVCommon
@@ -28,9 +28,9 @@ Partial Public Class frmMain
     Private Sub popDefaultEmailApp_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles popDefaultEmailApp.ItemClick
         Try
             ' EMAILUSING 0 means Outlook and 1 means Simple MAPI. Any other value does nothing.
-            If CInt(objUserDefaults.GetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.EMAILUSING)) = 0 Then 'Email Using Outlook !
+            If CInt(objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.EMAILUSING)) = 0 Then 'Email Using Outlook !
                 EmailDefaultClient(True)
-            ElseIf CInt(objUserDefaults.GetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.EMAILUSING)) = 1 Then 'Email using Simple MAPI !
+            ElseIf CInt(objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.EMAILUSING)) = 1 Then 'Email using Simple MAPI !
                 EmailDefaultClient(False)
             End If
         Catch ex As Exception
@@ -40,9 +40,9 @@ Partial Public Class frmMain
 
     Private Sub popTbDefaultEmailApp_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles popTbDefaultEmailApp.ItemClick
         Try
-            If CInt(objUserDefaults.GetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.EMAILUSING)) = 0 Then 'Email Using Outlook !
+            If CInt(objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.EMAILUSING)) = 0 Then 'Email Using Outlook !
                 EmailDefaultClient(True)
-            ElseIf CInt(objUserDefaults.GetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.EMAILUSING)) = 1 Then 'Email using Simple MAPI !
+            ElseIf CInt(objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.EMAILUSING)) = 1 Then 'Email using Simple MAPI !
                 EmailDefaultClient(False)
             End If
         Catch ex As Exception
@@ -143,7 +143,7 @@ Partial Public Class frmMain
                 Return False
             End If
 
-            Dim objShare As DocsvaultBL.DocsvaultSharedLink.ShareLink = New DocsvaultBL.DocsvaultSharedLink.ShareLink
+            Dim objShare As MelranexBL.MelranexSharedLink.ShareLink = New MelranexBL.MelranexSharedLink.ShareLink
             Dim dtChkExift As DataTable
             ' The lookup key is the whole DocID, which for several rows is the comma-joined list
             ' in selection order.
@@ -286,9 +286,9 @@ ExistingLink:
             ' EMAILUSING 0 sends through Outlook and 1 through Simple MAPI. Any other value sends
             ' nothing, and the function returns False.
             If OpName = "Email" Then
-                If CInt(objUserDefaults.GetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.EMAILUSING)) = 0 Then ' Email Using Outlook !
+                If CInt(objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.EMAILUSING)) = 0 Then ' Email Using Outlook !
                     If CreateEmailWithSignatureAndAttachments(strSubject, strExLinkText) = True Then Return True Else Return False
-                ElseIf CInt(objUserDefaults.GetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.EMAILUSING)) = 1 Then 'Email using Simple MAPI !
+                ElseIf CInt(objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.EMAILUSING)) = 1 Then 'Email using Simple MAPI !
                     If SendMailUsingSimpleMapi(, , strExLinkText, strSubject) = True Then Return True Else Return False
                 End If
             ElseIf OpName = "Copy" Then
@@ -362,7 +362,7 @@ ExistingLink:
                 End If
                 DocName = gvActiveView.GetFocusedRowCellValue("NAME")
             End If
-            Dim objShare As DocsvaultBL.DocsvaultRequestLink.RequestLink = New DocsvaultBL.DocsvaultRequestLink.RequestLink
+            Dim objShare As MelranexBL.MelranexRequestLink.RequestLink = New MelranexBL.MelranexRequestLink.RequestLink
             Dim dtChkExift As DataTable
             dtChkExift = objShare.CheckForExistingRequestLink(DocID, strUserId)
 
@@ -485,9 +485,9 @@ ExistingLink:
 linkcreation:
             strExLinkText = "<br><br><a href='" + strSharedLnk + "'>" + strSharedLnk + "</a>"
             If opName = "Email" Then
-                If CInt(objUserDefaults.GetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.EMAILUSING)) = 0 Then ' Email Using Outlook !
+                If CInt(objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.EMAILUSING)) = 0 Then ' Email Using Outlook !
                     If CreateEmailWithSignatureAndAttachments(strSubject, strExLinkText) = True Then Return True Else Return False
-                ElseIf CInt(objUserDefaults.GetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.EMAILUSING)) = 1 Then 'Email using Simple MAPI !
+                ElseIf CInt(objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.EMAILUSING)) = 1 Then 'Email using Simple MAPI !
                     If SendMailUsingSimpleMapi(, , strExLinkText, strSubject) = True Then Return True Else Return False
                 End If
             ElseIf opName = "Copy" Then
@@ -541,9 +541,9 @@ linkcreation:
             End If
             ' Only the text before the first "♠" of the returned value is used as the body.
             Dim bodyText As String = CStr(SetDVRLTextToClipBoard(hstLnkList, True)).Split("♠")(0)
-            If CInt(objUserDefaults.GetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.EMAILUSING)) = 0 Then
+            If CInt(objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.EMAILUSING)) = 0 Then
                 CreateEmailWithSignatureAndAttachments("", bodyText)
-            ElseIf CInt(objUserDefaults.GetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.EMAILUSING)) = 1 Then
+            ElseIf CInt(objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.EMAILUSING)) = 1 Then
                 SendMailUsingSimpleMapi(, , bodyText, "")
             End If
         Catch ex As Exception

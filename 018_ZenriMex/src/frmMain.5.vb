@@ -19,7 +19,7 @@ Imports System.ServiceProcess
 Imports System.Runtime.InteropServices
 Imports System.Globalization
 Imports DevExpress.LookAndFeel.DesignService
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DevExpress.XtraTreeList.Nodes
 Imports DevExpress.XtraTab
 Imports DevExpress.XtraTreeList
@@ -293,7 +293,7 @@ Partial Public Class frmMain
                                 ' the SQL literals.
                                 index = CType(objSql.cmdExecuteScalar("SELECT ORDERID FROM FOLDERSETTING WHERE FOLDERID IS NULL AND USERID='" & Replace(strUserId, "'", "''") & "' AND PROPERTYID='TH0000'", False), Integer)
                                 If index = -1 Then
-                                    If CInt(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 0 Then
+                                    If CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 0 Then
                                         blnthumbnail = False
                                     Else
                                         blnthumbnail = True
@@ -307,7 +307,7 @@ Partial Public Class frmMain
                             ElseIf trvExplorer.FocusedNode.RootNode.Tag = "DV" Then
                                 index = CType(objSql.cmdExecuteScalar("SELECT ORDERID FROM FOLDERSETTING WHERE FOLDERID='" & Replace(strTemp, "'", "''") & "'AND USERID='" & Replace(strUserId, "'", "''") & "' AND PROPERTYID='TH0000'", False), Integer)
                                 If index = -1 Then
-                                    If CInt(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 0 Then
+                                    If CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 0 Then
                                         blnthumbnail = False
                                     Else
                                         blnthumbnail = True
@@ -351,7 +351,7 @@ Partial Public Class frmMain
 
                             ' With REFRESH_DOCVIEWER set to 0, the reused tab is left as it is and
                             ' nothing below runs. The Finally still resets the flags.
-                            If objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.REFRESH_DOCVIEWER, Nothing) = 0 Then
+                            If objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.REFRESH_DOCVIEWER, Nothing) = 0 Then
                                 Exit Sub
                             End If
 
@@ -581,7 +581,7 @@ Partial Public Class frmMain
                             If trvExplorer.FocusedNode.Tag = "DV" Then
                                 zoomIndex = CType(objSql.cmdExecuteScalar("SELECT ORDERID FROM FOLDERSETTING WHERE FOLDERID IS NULL AND USERID='" & Replace(strUserId, "'", "''") & "' AND PROPERTYID='TH0000'", False), Integer)
                                 If zoomIndex = -1 Then
-                                    If CInt(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 0 Then
+                                    If CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 0 Then
                                         blnthumbnail = False
                                     Else
                                         blnthumbnail = True
@@ -595,7 +595,7 @@ Partial Public Class frmMain
                             ElseIf trvExplorer.FocusedNode.RootNode.Tag = "DV" Then
                                 zoomIndex = CType(objSql.cmdExecuteScalar("SELECT ORDERID FROM FOLDERSETTING WHERE FOLDERID='" & Replace(strTemp, "'", "''") & "'AND USERID='" & Replace(strUserId, "'", "''") & "' AND PROPERTYID='TH0000'", False), Integer)
                                 If zoomIndex = -1 Then
-                                    If CInt(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 0 Then
+                                    If CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 0 Then
                                         blnthumbnail = False
                                     Else
                                         blnthumbnail = True
@@ -622,10 +622,10 @@ Partial Public Class frmMain
                             ' For a "WF" root, a USERDEFAULT of 1 gives thumbnails. zoomIndex -1
                             ' then makes the zoom fall back to 75. Any other value leaves
                             ' blnthumbnail as set before.
-                            If CInt(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 1 Then
+                            If CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 1 Then
                                 blnthumbnail = True
                                 zoomIndex = -1
-                            ElseIf CInt(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 0 Then
+                            ElseIf CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.USERDEFAULT, Nothing)) = 0 Then
                                 blnthumbnail = False
                             End If
                         Else

@@ -18,8 +18,8 @@ Imports DevExpress.XtraTab
 Imports DevExpress.XtraTab.ViewInfo
 Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraTreeList.Nodes
-Imports DocsvaultBL
-Imports DocsvaultBL.DocsvaultUserSettings
+Imports MelranexBL
+Imports MelranexBL.MelranexUserSettings
 Imports DVCommon
 Imports DVUser
 Imports DVWorkflow

@@ -13,7 +13,7 @@ Imports DevExpress.XtraTreeList.Nodes
 Imports DevExpress.XtraEditors.Repository
 Imports DevExpress.XtraRichEdit
 Imports System.Security.Cryptography
-Imports DocsvaultBL
+Imports MelranexBL
 Imports dvAttachment
 Imports ProfileProperty
 Imports DevExpress.XtraRichEdit.Commands

@@ -1,4 +1,4 @@
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DVCommon
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraGrid.Columns
@@ -674,9 +674,9 @@ SaveData:
                 ' The user-list choice is remembered only for "Task Out". Index 0 stores "ALL" and
                 ' any other index stores "FAVORITES".
                 If rbtnUsers.SelectedIndex = 0 Then
-                    objUserDefaults.SetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.TASKSUSERS, "ALL")
+                    objUserDefaults.SetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.TASKSUSERS, "ALL")
                 Else
-                    objUserDefaults.SetTagCodeValue(DocsvaultUserSettings.UserSettings.UserProperty.TASKSUSERS, "FAVORITES")
+                    objUserDefaults.SetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.TASKSUSERS, "FAVORITES")
                 End If
 
 

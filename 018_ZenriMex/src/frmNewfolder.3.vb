@@ -1,7 +1,7 @@
 Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.XtraEditors.Repository
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DVCommon
 
 Partial Public Class frmNewfolder
@@ -356,8 +356,8 @@ Partial Public Class frmNewfolder
     ''' </summary>
     Public Sub clear_lkpProfile(ByVal strUserId As String, ByVal constr As String)
         Try
-            DocsvaultBL.mainmodule.ConnectionString = constr
-            MainModule.objUserDefaults = New DocsvaultBL.DocsvaultUserSettings.UserSettings(strUserId, DocsvaultBL.DocsvaultUserSettings.UserSettings.UseAt.BL)
+            MelranexBL.mainmodule.ConnectionString = constr
+            MainModule.objUserDefaults = New MelranexBL.MelranexUserSettings.UserSettings(strUserId, MelranexBL.MelranexUserSettings.UserSettings.UseAt.BL)
             lkpProfile.Properties.DataSource = Nothing
             lkpProfile.Properties.Columns.Clear()
         Catch ex As Exception

@@ -1,4 +1,4 @@
-Imports DocsVaultApp = DocsvaultBL.Docsvault
+Imports DocsVaultApp = MelranexBL.Melranex
 Imports DVCommon
 Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.Utils

@@ -47,7 +47,7 @@ Partial Public Class frmOptions
 
                         ' An Immediate frequency means no scheduled alert, so chkAlert is
                         ' unchecked. Any other type checks it.
-                        If objWFUserOption.FrequencyType = DocsvaultBL.WFFrequencyType.Immediate Then
+                        If objWFUserOption.FrequencyType = MelranexBL.WFFrequencyType.Immediate Then
                             chkAlert.Checked = False
                         Else
                             chkAlert.Checked = True

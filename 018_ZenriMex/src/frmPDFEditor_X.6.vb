@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.IO
 Imports AxPDFXEdit
 Imports DevExpress.XtraEditors
-Imports DocsvaultBL.DocsvaultUserSettings
+Imports MelranexBL.MelranexUserSettings
 Imports DVCommon
 Imports Microsoft.Win32
 Imports Microsoft.Win32.TaskScheduler

@@ -68,7 +68,7 @@ Public Class frmPreview
         Try
             ' The profile location is concatenated without a separator, so it must end in one. For
             ' example, "C:\Profile\" gives "C:\Profile\Docsvault".
-            Dim strRootfolder As String = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Profilelocation, Nothing) & "Docsvault"
+            Dim strRootfolder As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Profilelocation, Nothing) & "Docsvault"
             Dim filePath As String = System.IO.Path.Combine(strRootfolder, e.FileName)
             Dim strFilePaths As New List(Of String)
             If Not System.IO.Directory.Exists(strRootfolder) Then
@@ -85,11 +85,11 @@ Public Class frmPreview
 
             ' A setting of 0 composes with a signature and 1 uses Simple MAPI. Any other value
             ' writes the file but creates no mail.
-            If CInt(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.EmailClient, Nothing)) = 0 Then
+            If CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EmailClient, Nothing)) = 0 Then
                 If objMain.CreateEmailWithSignatureAndAttachments("", "", strFilePaths) = False Then
                     Exit Sub
                 End If
-            ElseIf CInt(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.EmailClient, Nothing)) = 1 Then
+            ElseIf CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EmailClient, Nothing)) = 1 Then
                 objMain.SendMailUsingSimpleMapi(Nothing, Nothing, "", "", strFilePaths)
             End If
         Catch ex As Exception
@@ -99,7 +99,7 @@ Public Class frmPreview
 
     Private Sub DvPDFViewer1_SaveToDvEvent(e As DVDevPDFViewer.PDFViewer.SaveToDVArg) Handles DvPDFViewer1.SaveToDvEvent
         Try
-            Dim strRootfolder As String = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Profilelocation, Nothing) & "Docsvault"
+            Dim strRootfolder As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Profilelocation, Nothing) & "Docsvault"
             Dim filePath As String = System.IO.Path.Combine(strRootfolder, e.Filename)
             If Not System.IO.Directory.Exists(strRootfolder) Then
                 System.IO.Directory.CreateDirectory(strRootfolder)
@@ -124,7 +124,7 @@ Public Class frmPreview
 
     Private Sub DvDocViewer_AttachAsEmailEventChanged(e As dvDocViewer.dvDocViewer.EmailAsAttachArg) Handles DvDocViewer.AttachAsEmailEventChanged
         Try
-            Dim strRootfolder As String = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Profilelocation, Nothing) & "Docsvault"
+            Dim strRootfolder As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Profilelocation, Nothing) & "Docsvault"
             Dim filePath As String = System.IO.Path.Combine(strRootfolder, e.FileName)
             Dim strFilePaths As New List(Of String)
             If Not System.IO.Directory.Exists(strRootfolder) Then
@@ -135,11 +135,11 @@ Public Class frmPreview
             End Using
             strFilePaths.Add(filePath)
 
-            If CInt(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.EmailClient, Nothing)) = 0 Then
+            If CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EmailClient, Nothing)) = 0 Then
                 If objMain.CreateEmailWithSignatureAndAttachments("", "", strFilePaths) = False Then
                     Exit Sub
                 End If
-            ElseIf CInt(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.EmailClient, Nothing)) = 1 Then
+            ElseIf CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EmailClient, Nothing)) = 1 Then
                 objMain.SendMailUsingSimpleMapi(Nothing, Nothing, "", "", strFilePaths)
             End If
         Catch ex As Exception
@@ -167,7 +167,7 @@ Public Class frmPreview
             ' copy.
             If String.IsNullOrEmpty(e.FilePath) Then
                 If e.FileContent IsNot Nothing Then
-                    Dim strRootfolder As String = objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.Profilelocation, Nothing) & "Docsvault"
+                    Dim strRootfolder As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Profilelocation, Nothing) & "Docsvault"
                     strFilePath = System.IO.Path.Combine(strRootfolder, e.Filename)
                     If Not System.IO.Directory.Exists(strRootfolder) Then
                         System.IO.Directory.CreateDirectory(strRootfolder)

@@ -5,7 +5,7 @@ Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraEditors.Repository
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DVCommon.ModMain
 
 Partial Public Class frmReportDisplay

@@ -1,6 +1,6 @@
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraEditors.Controls
-Imports DocsvaultBL.DocsvaultSharedSpaceLink
+Imports MelranexBL.MelranexSharedSpaceLink
 Imports DVCommon.ModMain
 Public Class frmSharedSpace
     Private strmode, filefolderID As String

@@ -293,7 +293,7 @@ Partial Public Class frmSignDocument
 						AddSignatureLog(strid, CType(dr("CERTIFY"), CertifyMethod), CStr(dr("REASON")), CStr(DTCERT.Rows(0)("CRID")))
 					End If
 				Next
-                Dim objDocsvaultWorkflow As New DocsvaultBL.DocsvaultWorkflow.Workflow
+                Dim objDocsvaultWorkflow As New MelranexBL.MelranexWorkflow.Workflow
                 If strid = "" Then
                     objDocsvaultWorkflow.ActionWhenDocumentDigitallySigned(IO.Path.GetFileName(objMain.gvActiveView.GetFocusedRowCellValue("ID").ToString), strUserId)
                 Else
@@ -407,7 +407,7 @@ Partial Public Class frmSignDocument
 						AddSignatureLog(strid, CType(dr("CERTIFY"), CertifyMethod), CStr(dr("REASON")), CStr(DTCERT.Rows(0)("CRID")))
 					End If
 				Next
-				Dim objDocsvaultWorkflow As New DocsvaultBL.DocsvaultWorkflow.Workflow
+				Dim objDocsvaultWorkflow As New MelranexBL.MelranexWorkflow.Workflow
 				If strid = "" Then
                     objDocsvaultWorkflow.ActionWhenDocumentDigitallySigned(IO.Path.GetFileName(objMain.gvActiveView.GetFocusedRowCellValue("ID").ToString), strUserId)
                 Else

@@ -53,19 +53,19 @@ Public Class frmWFDelegateTask
     End Sub
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         Try
-            Dim objTasks As DocsvaultBL.DocsvaultWorkflow.WFUserActions
-            Dim objWFInstance As DocsvaultBL.DocsvaultWorkflow.WFInstance
+            Dim objTasks As MelranexBL.MelranexWorkflow.WFUserActions
+            Dim objWFInstance As MelranexBL.MelranexWorkflow.WFInstance
 
             ' A blank or missing choice shows a warning and keeps the dialog open.
             If cmbUser.EditValue Is Nothing Or cmbUser.EditValue = "" Then
                 XtraMessageBox.Show(Me, Message("W15"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
-            objTasks = New DocsvaultBL.DocsvaultWorkflow.WFUserActions
-            objWFInstance = New DocsvaultBL.DocsvaultWorkflow.WFInstance(WFInstanceID)
-            Dim objIdenityDetails As New DocsvaultBL.DocsvaultWorkflow.WFinstanceDetails
+            objTasks = New MelranexBL.MelranexWorkflow.WFUserActions
+            objWFInstance = New MelranexBL.MelranexWorkflow.WFInstance(WFInstanceID)
+            Dim objIdenityDetails As New MelranexBL.MelranexWorkflow.WFinstanceDetails
             ' Uses the detail row for the instance's current process.
-            objIdenityDetails = objWFInstance.InstanceDetails.Find(Function(m As DocsvaultBL.DocsvaultWorkflow.WFinstanceDetails) m.ProcessID = objWFInstance.ProcessID)
+            objIdenityDetails = objWFInstance.InstanceDetails.Find(Function(m As MelranexBL.MelranexWorkflow.WFinstanceDetails) m.ProcessID = objWFInstance.ProcessID)
             If objTasks.DelegateTaskTo(objIdenityDetails.ProcessID, strUserId, cmbUser.EditValue) Then
                 ' Only a successful delegation closes the dialog with OK; otherwise it stays open.
                 Me.DialogResult = DialogResult.OK

@@ -1,7 +1,7 @@
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraEditors.Repository
 Imports DevExpress.XtraTreeList
-Imports DocsvaultBL
+Imports MelranexBL
 Imports DVCommon
 Imports DevExpress.utils
 Imports DevExpress.XtraBars

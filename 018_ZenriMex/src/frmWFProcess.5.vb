@@ -13,8 +13,8 @@ Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Columns
 Imports dvAttachment.dvAttachment
 Imports DevExpress.XtraEditors.Controls
-Imports DocsvaultBL
-Imports DocsvaultBL.DocsvaultWorkflow
+Imports MelranexBL
+Imports MelranexBL.MelranexWorkflow
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraGrid.Views.Grid.ViewInfo
 Imports DVCommon

@@ -39,11 +39,11 @@ Partial Public Class frmWFProcess
     ''' A class-level Dim is Private. These references start as Nothing and must be assigned before
     ''' any member is read.
     ''' </summary>
-    Dim objWFInstance As DocsvaultBL.DocsvaultWorkflow.WFInstance
+    Dim objWFInstance As MelranexBL.MelranexWorkflow.WFInstance
     Dim TransID As String
     Dim WFInstanceID As String
-    Dim objWFSteps As DocsvaultBL.DocsvaultWorkflow.WFSteps
-    Dim objCurInstanceDetails As DocsvaultBL.DocsvaultWorkflow.WFinstanceDetails
+    Dim objWFSteps As MelranexBL.MelranexWorkflow.WFSteps
+    Dim objCurInstanceDetails As MelranexBL.MelranexWorkflow.WFinstanceDetails
     ''' <summary>
     ''' These flags start as False until set.
     ''' </summary>
@@ -66,5 +66,5 @@ Partial Public Class frmWFProcess
     ''' <summary>
     ''' Nothing until a list is assigned, so reading Count or enumerating it before then throws.
     ''' </summary>
-    Dim wfTrans As List(Of DocsvaultBL.DocsvaultWorkflow.WFStepTransitions)
+    Dim wfTrans As List(Of MelranexBL.MelranexWorkflow.WFStepTransitions)
 End Class

@@ -41,8 +41,8 @@ Partial Public Class frmWatchFolderFiling
             gvFiledata.FocusRectStyle = DrawFocusRectStyle.None
             gvFiledata.OptionsSelection.EnableAppearanceFocusedCell = False
             gvFiledata.OptionsSelection.EnableAppearanceHideSelection = True
-            gvFiledata.OptionsView.EnableAppearanceEvenRow = CBool(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.ResultGridRowOdd))
-            gvFiledata.OptionsView.EnableAppearanceOddRow = CBool(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.ResultGridRowEven))
+            gvFiledata.OptionsView.EnableAppearanceEvenRow = CBool(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.ResultGridRowOdd))
+            gvFiledata.OptionsView.EnableAppearanceOddRow = CBool(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.ResultGridRowEven))
             gvFiledata.OptionsMenu.EnableColumnMenu = False
             gvFiledata.OptionsMenu.EnableFooterMenu = False
             gvFiledata.OptionsMenu.EnableGroupPanelMenu = True
@@ -164,7 +164,7 @@ Partial Public Class frmWatchFolderFiling
             ' The saved order uses 1 and 2 as direction codes. For example, "NAME 1,PATH 2"
             ' becomes "TAG,NAME ASC,PATH DESC". A missing setting converts to an empty string and
             ' gives "TAG" alone.
-            sortString_WF = Convert.ToString(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.SortOrder_WF))
+            sortString_WF = Convert.ToString(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.SortOrder_WF))
 
 
             If sortString_WF <> String.Empty Then
@@ -224,7 +224,7 @@ Partial Public Class frmWatchFolderFiling
             objDB.sqlcmd.Dispose()
 
 
-            sortString_WF = Convert.ToString(objUserDefaults.GetTagCodeValue(DocsvaultBL.DocsvaultUserSettings.UserSettings.UserProperty.SortOrder_WF))
+            sortString_WF = Convert.ToString(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.SortOrder_WF))
 
             If sortString_WF <> String.Empty Then
                 sortString_WF = sortString_WF.Replace(" 1", " ASC")

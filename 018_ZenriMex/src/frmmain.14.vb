@@ -12,8 +12,8 @@ Imports DevExpress.XtraEditors
 Imports CustomEditor
 Imports DevExpress.XtraGrid.Views.Base
 Imports System.Drawing.Drawing2D
-Imports DocsvaultBL
-Imports DocsvaultBL.DocsvaultUserSettings
+Imports MelranexBL
+Imports MelranexBL.MelranexUserSettings
 Imports DVCommon
 
 Partial Public Class frmMain
