@@ -1,0 +1,19 @@
+// Stand-in for the DevExpress WinForms suite (not served by any registry): EditorButtonImageOptions.
+using System.Drawing;
+
+namespace DevExpress.XtraEditors
+{
+    /// <summary>Image settings of an editor button.</summary>
+    public class EditorButtonImageOptions
+    {
+        public EditorButtonImageOptions() { }
+        public Image Image { get; set; }
+        public object Images { get; set; }
+        public int ImageIndex { get; set; } = -1;
+        public object SvgImage { get; set; }
+        public Size SvgImageSize { get; set; }
+        public ImageLocation Location { get; set; }
+        public bool EnableTransparency { get; set; }
+        internal Image ResolvedImage => Image ?? DevExpress.Utils.ImageCollection.GetImageListImage(Images, ImageIndex);
+    }
+}

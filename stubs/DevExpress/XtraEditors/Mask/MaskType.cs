@@ -1,0 +1,5 @@
+// Stand-in for the DevExpress WinForms suite (not served by any registry): MaskType.
+namespace DevExpress.XtraEditors.Mask
+{
+    public enum MaskType { None = 0, DateTime = 1, DateTimeAdvancingCaret = 2, Numeric = 3, RegEx = 4, Regular = 5, Simple = 6, Custom = 7, TimeSpan = 8, TimeSpanAdvancingCaret = 9 }
+}

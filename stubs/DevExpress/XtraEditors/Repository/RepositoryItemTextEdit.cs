@@ -1,0 +1,34 @@
+// Stand-in for the DevExpress WinForms suite (not served by any registry): RepositoryItemTextEdit.
+using System;
+using System.Windows.Forms;
+using DevExpress.Utils;
+using DevExpress.XtraEditors.Mask;
+
+namespace DevExpress.XtraEditors.Repository
+{
+    public class RepositoryItemTextEdit : RepositoryItem
+    {
+        int maxLength; char passwordChar; bool useSystemPasswordChar, hideSelection = true, allowNullInput = true, validateOnEnterKey;
+        CharacterCasing characterCasing; string nullText = "", nullValuePrompt = "";
+        readonly MaskProperties mask = new MaskProperties();
+        readonly MaskSettings maskSettings = new MaskSettings();
+
+        public RepositoryItemTextEdit() { maskSettings.Mask = mask; }
+
+        public override string EditorTypeName => "TextEdit";
+        public int MaxLength { get => maxLength; set { maxLength = value; OnPropertiesChanged(); } }
+        public char PasswordChar { get => passwordChar; set { passwordChar = value; OnPropertiesChanged(); } }
+        public bool UseSystemPasswordChar { get => useSystemPasswordChar; set { useSystemPasswordChar = value; OnPropertiesChanged(); } }
+        public CharacterCasing CharacterCasing { get => characterCasing; set { characterCasing = value; OnPropertiesChanged(); } }
+        public bool HideSelection { get => hideSelection; set { hideSelection = value; OnPropertiesChanged(); } }
+        public string NullText { get => nullText; set { nullText = value ?? ""; OnPropertiesChanged(); } }
+        public string NullValuePrompt { get => nullValuePrompt; set { nullValuePrompt = value ?? ""; OnPropertiesChanged(); } }
+        public bool NullValuePromptShowForEmptyValue { get; set; }
+        public bool ShowNullValuePromptWhenFocused { get; set; }
+        public bool AllowNullInput { get => allowNullInput; set => allowNullInput = value; }
+        public bool ValidateOnEnterKey { get => validateOnEnterKey; set => validateOnEnterKey = value; }
+        public MaskProperties Mask => mask;
+        public MaskSettings MaskSettings => maskSettings;
+        public bool AutoHeightMode { get; set; }
+    }
+}

@@ -1,0 +1,48 @@
+// Stand-in for the DevExpress WinForms suite (not served by any registry): XtraForm.
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+using DevExpress.LookAndFeel;
+using DevExpress.Utils;
+
+namespace DevExpress.XtraEditors
+{
+    /// <summary>A form: a real Form with Appearance (font, colours) applied; skin settings are remembered.</summary>
+    public class XtraForm : Form
+    {
+        readonly AppearanceObject appearance = new AppearanceObject();
+        readonly UserLookAndFeel lookAndFeel;
+        FormIconOptions iconOptions;
+
+        public XtraForm()
+        {
+            lookAndFeel = new UserLookAndFeel(this);
+            appearance.Changed += (s, e) => ApplyAppearance();
+        }
+
+        public AppearanceObject Appearance => appearance;
+        public UserLookAndFeel LookAndFeel => lookAndFeel;
+        public FormIconOptions IconOptions => iconOptions ?? (iconOptions = new FormIconOptions(this));
+        public FormBorderEffect FormBorderEffect { get; set; }
+        public bool AllowFormSkin { get; set; } = true;
+        public bool AllowMdiBar { get; set; }
+        public DefaultBoolean ShowMdiChildCaptionInParentTitle { get; set; }
+        public string MdiChildCaptionFormatString { get; set; } = "{1} - {0}";
+        public Color InactiveGlowColor { get; set; }
+        public Color ActiveGlowColor { get; set; }
+        public string HtmlText { get => Text; set => Text = HtmlTextPlain(value); }
+        public FormShowMode ShowMode { get; set; }
+        public bool AllowDisplaySuperTips { get; set; }
+
+        static string HtmlTextPlain(string s) => DevExpress.Utils.HtmlText.ToPlain(s);
+
+        void ApplyAppearance()
+        {
+            var a = appearance;
+            if (a.Options.UseFont && a.FontOrNull != null) Font = a.GetFont(Font);
+            if (a.Options.UseForeColor && !a.ForeColor.IsEmpty) ForeColor = a.ForeColor;
+            if (a.Options.UseBackColor && !a.BackColor.IsEmpty) BackColor = a.BackColor;
+        }
+    }
+}
