@@ -1,0 +1,65 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraBars.BarButtonItem, a button shown as a menu item or a
+// toolbar button; check-style buttons keep a pressed state, drop-down buttons open their popup menu or control.
+using System.Windows.Forms;
+
+namespace DevExpress.XtraBars
+{
+    public class BarButtonItem : BarBaseButtonItem
+    {
+        private BarButtonStyle buttonStyle = BarButtonStyle.Default;
+
+        public BarButtonItem()
+        {
+        }
+
+        public BarButtonItem(BarManager manager, string caption)
+        {
+            Caption = caption;
+            Manager = manager;
+        }
+
+        public BarButtonItem(BarManager manager, string caption, int imageIndex) : this(manager, caption)
+        {
+            ImageIndex = imageIndex;
+        }
+
+        public BarButtonStyle ButtonStyle
+        {
+            get { return buttonStyle; }
+            set { buttonStyle = value; UpdateUI(); }
+        }
+
+        public bool Down
+        {
+            get { return IsDown; }
+            set { IsDown = value; }
+        }
+
+        public object DropDownControl { get; set; }
+        public bool ActAsDropDown { get; set; }
+
+        internal override bool Checkable
+        {
+            get { return buttonStyle == BarButtonStyle.Check || buttonStyle == BarButtonStyle.CheckDropDown; }
+        }
+
+        private bool HasDropDown
+        {
+            get { return (buttonStyle == BarButtonStyle.DropDown || buttonStyle == BarButtonStyle.CheckDropDown) && DropDownControl != null; }
+        }
+
+        internal override ToolStripItem CreateEntry(BarItemLink link, BarPlace place)
+        {
+            if (!HasDropDown) return base.CreateEntry(link, place);
+            ToolStripDropDownItem entry;
+            if (place == BarPlace.Menu || place == BarPlace.MainMenu) entry = new ToolStripMenuItem();
+            else if (ActAsDropDown) entry = new ToolStripDropDownButton();
+            else entry = new ToolStripSplitButton();
+            ToolStripSplitButton split = entry as ToolStripSplitButton;
+            if (split != null) split.ButtonClick += delegate { OnClick(link); };
+            else if (!ActAsDropDown) entry.Click += delegate { if (!entry.HasDropDownItems) OnClick(link); };
+            PopupMenu.Attach(entry, DropDownControl);
+            return entry;
+        }
+    }
+}

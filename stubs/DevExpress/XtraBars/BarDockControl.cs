@@ -1,0 +1,56 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraBars.BarDockControl, the strip along a form's edge that
+// holds a BarManager's bars; it sizes itself to the bars it shows.
+using System.Linq;
+using System.Windows.Forms;
+
+namespace DevExpress.XtraBars
+{
+    public class BarDockControl : Panel
+    {
+        private BarManager manager;
+
+        public BarManager Manager
+        {
+            get { return manager; }
+            set
+            {
+                manager = value;
+                if (manager != null && !manager.DockControls.Contains(this)) manager.DockControls.Add(this);
+            }
+        }
+
+        // Puts the given bars in this control, first rows at the edge, and fits the control's size to them.
+        internal void PlaceBars(Bar[] bars)
+        {
+            SuspendLayout();
+            foreach (Bar bar in Controls.OfType<Bar>().Except(bars).ToArray()) Controls.Remove(bar);
+            bool vertical = Dock == DockStyle.Left || Dock == DockStyle.Right;
+            DockStyle edge = Dock == DockStyle.Bottom ? DockStyle.Bottom : Dock == DockStyle.Right ? DockStyle.Right : vertical ? DockStyle.Left : DockStyle.Top;
+            // A docked control added later is laid out nearer the edge, so the first row goes in last.
+            foreach (Bar bar in bars.OrderByDescending(b => b.DockRow).ThenByDescending(b => b.DockCol))
+            {
+                bar.Dock = edge;
+                if (vertical) bar.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow;
+                if (bar.Parent != this) Controls.Add(bar);
+                bar.BringToFront();
+            }
+            ResumeLayout(true);
+            FitBars();
+        }
+
+        // Sizes the control to its visible bars.
+        internal void FitBars()
+        {
+            if (Dock == DockStyle.Fill) return;
+            bool vertical = Dock == DockStyle.Left || Dock == DockStyle.Right;
+            int size = 0;
+            foreach (Bar bar in Controls.OfType<Bar>())
+            {
+                if (!bar.Visible) continue;
+                size += vertical ? bar.PreferredSize.Width : bar.PreferredSize.Height;
+            }
+            if (vertical) Width = size;
+            else Height = size;
+        }
+    }
+}

@@ -1,0 +1,64 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraBars.BarSubItem, a submenu: a menu item or toolbar
+// drop-down button whose drop-down shows the item's links; Popup is raised each time it opens.
+using System;
+using System.Windows.Forms;
+
+namespace DevExpress.XtraBars
+{
+    public class BarSubItem : BarLinkContainerItem
+    {
+        public BarSubItem()
+        {
+        }
+
+        public BarSubItem(BarManager manager, string caption)
+        {
+            Caption = caption;
+            Manager = manager;
+        }
+
+        public event EventHandler Popup;
+        public event EventHandler CloseUp;
+
+        internal override bool ExpandsInline
+        {
+            get { return false; }
+        }
+
+        internal override void OnLinksChanged()
+        {
+            foreach (BarItemLink link in Links)
+            {
+                foreach (ToolStripItem shown in link.Shown.ToArray())
+                {
+                    ToolStripDropDownItem dropDown = shown as ToolStripDropDownItem;
+                    if (dropDown != null) BarUI.Fill(dropDown.DropDownItems, ItemLinks, BarPlace.Menu);
+                }
+            }
+        }
+
+        internal override ToolStripItem CreateEntry(BarItemLink link, BarPlace place)
+        {
+            ToolStripDropDownItem entry;
+            if (place == BarPlace.Menu || place == BarPlace.MainMenu) entry = new ToolStripMenuItem();
+            else entry = new ToolStripDropDownButton();
+            BarUI.Fill(entry.DropDownItems, ItemLinks, BarPlace.Menu);
+            entry.DropDownOpening += delegate
+            {
+                Popup?.Invoke(this, EventArgs.Empty);
+                BarUI.Fill(entry.DropDownItems, ItemLinks, BarPlace.Menu);
+            };
+            entry.DropDownClosed += delegate { CloseUp?.Invoke(this, EventArgs.Empty); };
+            entry.Click += delegate
+            {
+                // An empty submenu gets its links from its Popup handler.
+                if (entry.DropDownItems.Count > 0) return;
+                Popup?.Invoke(this, EventArgs.Empty);
+                BarUI.Fill(entry.DropDownItems, ItemLinks, BarPlace.Menu);
+                if (entry.DropDownItems.Count > 0) entry.ShowDropDown();
+            };
+            entry.Disposed += delegate { BarUI.Clear(entry.DropDownItems); };
+            return entry;
+        }
+    }
+}

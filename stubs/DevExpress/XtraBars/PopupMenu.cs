@@ -1,0 +1,167 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraBars.PopupMenu, a context menu of bar item links, shown
+// as a real ContextMenuStrip; BeforePopup (cancelable) and Popup are raised before it opens, CloseUp after it closes.
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace DevExpress.XtraBars
+{
+    public class PopupMenu : ContextMenuStrip, ISupportInitialize
+    {
+        private readonly BarItemLinkCollection itemLinks;
+        private readonly LinksInfo linksPersistInfo;
+        private bool prepared;
+        private Ribbon.RibbonControl ribbon;
+
+        public PopupMenu()
+        {
+            itemLinks = new BarItemLinkCollection(this, OnLinksChanged);
+            linksPersistInfo = new LinksInfo(itemLinks);
+        }
+
+        public PopupMenu(IContainer container) : this()
+        {
+            if (container != null) container.Add(this);
+        }
+
+        public PopupMenu(BarManager manager) : this()
+        {
+            Manager = manager;
+        }
+
+        public event CancelEventHandler BeforePopup;
+        public event EventHandler Popup;
+        public event EventHandler CloseUp;
+
+        public BarManager Manager { get; set; }
+
+        // A ribbon's popup menu uses the ribbon's items.
+        public Ribbon.RibbonControl Ribbon
+        {
+            get { return ribbon; }
+            set
+            {
+                ribbon = value;
+                if (value != null) Manager = value.Manager;
+            }
+        }
+
+        public BarItemLinkCollection ItemLinks
+        {
+            get { return itemLinks; }
+        }
+
+        public LinksInfo LinksPersistInfo
+        {
+            get { return linksPersistInfo; }
+        }
+
+        public BarItemLink AddItem(BarItem item)
+        {
+            return itemLinks.Add(item);
+        }
+
+        public void AddItems(BarItem[] items)
+        {
+            itemLinks.AddRange(items);
+        }
+
+        public void ClearLinks()
+        {
+            itemLinks.Clear();
+        }
+
+        // Opens the menu at a point in screen coordinates.
+        public void ShowPopup(Point point)
+        {
+            if (!Prepare()) return;
+            prepared = true;
+            try
+            {
+                Show(point);
+            }
+            finally
+            {
+                prepared = false;
+            }
+        }
+
+        public void ShowPopup(BarManager manager, Point point)
+        {
+            if (manager != null) Manager = manager;
+            ShowPopup(point);
+        }
+
+        public void HidePopup()
+        {
+            Close();
+        }
+
+        public void BeginInit()
+        {
+        }
+
+        public void EndInit()
+        {
+        }
+
+        // Raises BeforePopup and Popup and fills the menu; false when a handler canceled it.
+        private bool Prepare()
+        {
+            CancelEventArgs cancel = new CancelEventArgs();
+            BeforePopup?.Invoke(this, cancel);
+            if (cancel.Cancel) return false;
+            Popup?.Invoke(this, EventArgs.Empty);
+            BarUI.Fill(Items, itemLinks, BarPlace.Menu);
+            return true;
+        }
+
+        protected override void OnOpening(CancelEventArgs e)
+        {
+            // Opened as a control's context menu rather than by ShowPopup.
+            if (!prepared) e.Cancel = !Prepare();
+            if (!e.Cancel) e.Cancel = Items.Count == 0;
+            base.OnOpening(e);
+        }
+
+        protected override void OnClosed(ToolStripDropDownClosedEventArgs e)
+        {
+            base.OnClosed(e);
+            CloseUp?.Invoke(this, EventArgs.Empty);
+        }
+
+        private void OnLinksChanged()
+        {
+            if (Visible) BarUI.Fill(Items, itemLinks, BarPlace.Menu);
+        }
+
+        // Lets a drop-down entry (of a drop-down button) show a popup menu's links or a popup control.
+        internal static void Attach(ToolStripDropDownItem entry, object dropDownControl)
+        {
+            PopupMenu menu = dropDownControl as PopupMenu;
+            if (menu != null)
+            {
+                BarUI.Fill(entry.DropDownItems, menu.itemLinks, BarPlace.Menu);
+                entry.DropDownOpening += delegate
+                {
+                    CancelEventArgs cancel = new CancelEventArgs();
+                    menu.BeforePopup?.Invoke(menu, cancel);
+                    menu.Popup?.Invoke(menu, EventArgs.Empty);
+                    BarUI.Fill(entry.DropDownItems, menu.itemLinks, BarPlace.Menu);
+                };
+                entry.DropDownClosed += delegate { menu.CloseUp?.Invoke(menu, EventArgs.Empty); };
+                entry.Disposed += delegate { BarUI.Clear(entry.DropDownItems); };
+                return;
+            }
+            Control control = dropDownControl as Control;
+            if (control != null)
+            {
+                ToolStripControlHost host = new ToolStripControlHost(control);
+                entry.DropDownItems.Add(host);
+                // The control stays the caller's: it is taken out of the host before the entry goes.
+                entry.Disposed += delegate { entry.DropDownItems.Remove(host); };
+            }
+        }
+    }
+}

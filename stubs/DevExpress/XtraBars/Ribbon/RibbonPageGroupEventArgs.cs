@@ -1,0 +1,15 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraBars.Ribbon.RibbonPageGroupEventArgs.
+using System;
+
+namespace DevExpress.XtraBars.Ribbon
+{
+    public class RibbonPageGroupEventArgs : EventArgs
+    {
+        internal RibbonPageGroupEventArgs(RibbonPageGroup pageGroup)
+        {
+            PageGroup = pageGroup;
+        }
+
+        public RibbonPageGroup PageGroup { get; private set; }
+    }
+}

@@ -1,0 +1,8 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraBars.StandaloneBarDockControl, a dock control placed
+// anywhere on a form, holding the bars that name it.
+namespace DevExpress.XtraBars
+{
+    public class StandaloneBarDockControl : BarDockControl
+    {
+    }
+}
