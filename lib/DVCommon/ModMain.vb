@@ -267,9 +267,11 @@ Public Module ModMain
 
 #Region " Messages "
     ''' <summary>
-    ''' The text of a message code from the embedded message table (msgDVCommon.xml). A code the
-    ''' table does not hold is logged and gives Nothing.
+    ''' The text of a message code from the embedded message table (msgDVCommon.xml). Where the
+    ''' table gives a code its own text in the calling program (a message with the program's root
+    ''' namespace), that text is taken. A code the table does not hold is logged and gives Nothing.
     ''' </summary>
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
     Public Function Message(ByVal tag As String) As String
         Try
             SyncLock GetType(ModMain)
@@ -281,11 +283,22 @@ Public Module ModMain
                     xmlMessages = doc
                 End If
             End SyncLock
-            For Each node As XmlNode In xmlMessages.DocumentElement.ChildNodes
-                If node.NodeType = XmlNodeType.Element AndAlso node.Attributes("code") IsNot Nothing AndAlso node.Attributes("code").Value = tag Then
-                    Return node.InnerText
+            Dim strCaller As String = ""
+            Dim callerType As Type = New StackFrame(1).GetMethod().DeclaringType
+            If callerType IsNot Nothing AndAlso callerType.Namespace IsNot Nothing Then
+                strCaller = callerType.Namespace.Split("."c)(0)
+            End If
+            Dim strText As String = Nothing
+            For Each node As XmlElement In xmlMessages.DocumentElement.SelectNodes("message")
+                If node.GetAttribute("code") = tag Then
+                    If node.GetAttribute("namespace") = strCaller Then
+                        Return node.InnerText
+                    ElseIf Not node.HasAttribute("namespace") Then
+                        strText = node.InnerText
+                    End If
                 End If
             Next
+            If strText IsNot Nothing Then Return strText
             WriteLog("Message: no text for code " & tag)
         Catch ex As Exception
             WriteLog(ex.ToString)
