@@ -137,6 +137,10 @@ namespace ACPDFCREXTLib
 		[DispId(3)]
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
 		public virtual extern void InitializeV([In][MarshalAs(UnmanagedType.Struct)] object Var);
+
+		public virtual extern event _IacBookmarkCtrlEvents_DoubleClickEventHandler DoubleClick;
+
+		public virtual extern event _IacBookmarkCtrlEvents_SizeToZeroEventHandler SizeToZero;
 	}
 
 	[ClassInterface(ClassInterfaceType.None)]
@@ -262,6 +266,12 @@ namespace ACPDFCREXTLib
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
 		[DispId(4)]
 		public virtual extern int Closing();
+
+		public virtual extern event _IacPropCtrlEvents_OpeningChildDialogEventHandler OpeningChildDialog;
+
+		public virtual extern event _IacPropCtrlEvents_ClosingChildDialogEventHandler ClosingChildDialog;
+
+		public virtual extern event _IacPropCtrlEvents_SelectedObjectChangedEventHandler SelectedObjectChanged;
 	}
 
 	[ClassInterface(ClassInterfaceType.None)]
@@ -324,5 +334,11 @@ namespace ACPDFCREXTLib
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
 		[DispId(7)]
 		public virtual extern void RedrawAllThumbs();
+
+		public virtual extern event _IacThumbnailCtrlEvents_ThumbActivatedEventHandler ThumbActivated;
+
+		public virtual extern event _IacThumbnailCtrlEvents_DeleteSelectedPagesEventHandler DeleteSelectedPages;
+
+		public virtual extern event _IacThumbnailCtrlEvents_ThumbSelectedEventHandler ThumbSelected;
 	}
 }
