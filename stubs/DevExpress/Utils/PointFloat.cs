@@ -1,20 +1,26 @@
-// Stand-in for the DevExpress WinForms suite (not served by any registry): PointFloat.
+// Stand-in for the DevExpress suite (not served by any registry): DevExpress.Utils.PointFloat.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
 using System.Drawing;
+using System.Drawing.Drawing2D;
+using System.IO;
+using System.Linq;
+using System.Text;
+using System.Windows.Forms;
 
 namespace DevExpress.Utils
 {
-    /// <summary>A point with float coordinates.</summary>
+    /// <summary>A location with float coordinates (report controls).</summary>
     public struct PointFloat
     {
-        public static readonly PointFloat Empty = new PointFloat();
-        public PointFloat(float x, float y) { X = x; Y = y; }
-        public PointFloat(PointF p) { X = p.X; Y = p.Y; }
+        public PointFloat(float x, float y)
+        {
+            X = x;
+            Y = y;
+        }
         public float X { get; set; }
         public float Y { get; set; }
-        public bool IsEmpty => X == 0 && Y == 0;
-        public PointF ToPointF() => new PointF(X, Y);
-        public static implicit operator PointF(PointFloat p) => new PointF(p.X, p.Y);
-        public static implicit operator PointFloat(PointF p) => new PointFloat(p.X, p.Y);
-        public override string ToString() => "{X=" + X + ", Y=" + Y + "}";
     }
 }

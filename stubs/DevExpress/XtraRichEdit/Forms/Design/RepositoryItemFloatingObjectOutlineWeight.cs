@@ -1,0 +1,21 @@
+// Stand-in for the DevExpress suite (not served by any registry): DevExpress.XtraRichEdit.Forms.Design.RepositoryItemFloatingObjectOutlineWeight.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Drawing.Drawing2D;
+using System.IO;
+using System.Linq;
+using System.Text;
+using System.Windows.Forms;
+using DevExpress.XtraEditors.Repository;
+
+namespace DevExpress.XtraRichEdit.Forms.Design
+{
+    /// <summary>The outline weight list of a rich-edit bar (floating objects).</summary>
+    public class RepositoryItemFloatingObjectOutlineWeight : RepositoryItemComboBox
+    {
+        public DevExpress.XtraRichEdit.RichEditControl Control { get; set; }
+    }
+}

@@ -1,0 +1,26 @@
+// Stand-in for the DevExpress suite (not served by any registry): DevExpress.XtraRichEdit.UI.FileSaveAsItem.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Drawing.Drawing2D;
+using System.IO;
+using System.Linq;
+using System.Text;
+using System.Windows.Forms;
+using DevExpress.XtraBars;
+
+namespace DevExpress.XtraRichEdit.UI
+{
+    /// <summary>A rich-edit bar command the RichTextBox-based editor has no counterpart for: shown disabled.</summary>
+    public class FileSaveAsItem : BarButtonItem, IRichEditItem
+    {
+        public FileSaveAsItem()
+        {
+            Enabled = false;
+        }
+
+        RichEditControl IRichEditItem.RichEditControl { get; set; }
+    }
+}
