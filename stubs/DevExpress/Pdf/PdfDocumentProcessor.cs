@@ -44,10 +44,13 @@ namespace DevExpress.Pdf
                     args.Abort = true;
                 });
             }
-            catch (Exception ex) when (asked)
+            catch (Exception ex)
             {
+                if (!asked) throw;
                 throw new UnauthorizedAccessException("The document is protected by a password and none was given.", ex);
             }
+            if (doc == null)
+                throw new UnauthorizedAccessException("The document is protected by a password and none was given.");
             Document = new PdfDocument(doc);
         }
 
