@@ -3,7 +3,8 @@
 // constructs the suite's given SQL uses are adapted: N'..' literals, [..] names, dbo. prefixes,
 // TOP n, GETDATE(), ISNULL, LEN, SUBSTRING(s,i,n), CHARINDEX, LTRIM/RTRIM, YEAR/MONTH/DAY,
 // DATEADD/DATEDIFF units, CONVERT(type,x[,style]) and CAST type names, string + and 'alias'
-// names, = 'True'/'False' on a bit; a SELECT without FROM reads from RDB$DATABASE.
+// names, = 'True'/'False' on a bit, DELETE without FROM, column names Firebird reserves, a
+// UNION's ORDER BY names; a SELECT without FROM reads from RDB$DATABASE.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -166,6 +167,9 @@ namespace SqlServerStandIn
             RewriteTop(list);
             QuoteStringAliases(list);
             BitLiterals(list);
+            QuoteFirebirdKeywords(list);
+            DeleteFrom(list);
+            UnionOrderByPosition(list);
             foreach (Node n in list) if (n.Kind == Kind.Group) n.Stringy = Concatenate(n.Items) || n.Stringy;
             Concatenate(list);
             AddFromClause(list);
@@ -295,13 +299,13 @@ namespace SqlServerStandIn
 
         static bool IsCharType(string type)
         {
-            string t = type.Trim().ToUpperInvariant();
+            string t = type.Trim().ToUpperInvariant().Replace("\"", "");
             return t.StartsWith("VARCHAR") || t.StartsWith("NVARCHAR") || t.StartsWith("CHAR") || t.StartsWith("NCHAR") || t == "TEXT" || t == "NTEXT";
         }
 
         static string DatePart(string unit)
         {
-            switch (unit.Trim().Trim('\'').ToLowerInvariant())
+            switch (unit.Trim().Trim('\'', '"').ToLowerInvariant())
             {
                 case "year": case "yy": case "yyyy": return "YEAR";
                 case "month": case "mm": case "m": return "MONTH";
@@ -318,7 +322,8 @@ namespace SqlServerStandIn
         /// <summary>The Firebird name of a SQL Server type in CAST/CONVERT.</summary>
         static string FirebirdType(string type)
         {
-            string t = type.Trim().ToUpperInvariant().Replace(" ", "");
+            // A type word Firebird reserves (DATE, TIME) comes here already quoted as a name.
+            string t = type.Trim().ToUpperInvariant().Replace(" ", "").Replace("\"", "");
             string size = "";
             int open = t.IndexOf('(');
             if (open >= 0) { size = t.Substring(open); t = t.Substring(0, open); }
@@ -414,6 +419,73 @@ namespace SqlServerStandIn
                 if (p >= 0 && list[p].Kind == Kind.Op && (list[p].Text == "=" || list[p].Text == "<>" || list[p].Text == "!="))
                     list[i] = new Node(Kind.Num, v == "TRUE" ? "1" : "0");
             }
+        }
+
+        // Words Firebird reserves that T-SQL lets stand as column names (the function and type
+        // uses of them are rewritten before this runs).
+        static readonly HashSet<string> FirebirdKeywords = new HashSet<string>(StringComparer.OrdinalIgnoreCase)
+        {
+            "TIMESTAMP", "POSITION", "VALUE", "ROWS", "ROW", "TIME", "DATE", "YEAR", "MONTH", "DAY", "HOUR",
+            "MINUTE", "SECOND", "START", "COLUMN", "OFFSET", "RETURN", "TRIGGER", "VARIABLE", "PARAMETER"
+        };
+
+        /// <summary>A column named with a Firebird reserved word is quoted (tables give it as "NAME").</summary>
+        static void QuoteFirebirdKeywords(List<Node> list)
+        {
+            for (int i = 0; i < list.Count; i++)
+            {
+                if (list[i].Kind != Kind.Ident || !FirebirdKeywords.Contains(list[i].Text)) continue;
+                int next = NextSolid(list, i + 1);
+                if (next < list.Count && (list[next].Kind == Kind.Group || list[next].Kind == Kind.Str)) continue;
+                list[i] = QuotedName(list[i].Text);
+            }
+        }
+
+        /// <summary>T-SQL's DELETE may leave out FROM.</summary>
+        static void DeleteFrom(List<Node> list)
+        {
+            for (int i = 0; i < list.Count; i++)
+            {
+                if (!list[i].Is("DELETE")) continue;
+                int next = NextSolid(list, i + 1);
+                if (next < list.Count && (list[next].Kind == Kind.Ident || list[next].Kind == Kind.QIdent) && !list[next].Is("FROM"))
+                    list.Insert(next, new Node(Kind.Raw, "FROM "));
+            }
+        }
+
+        /// <summary>Firebird orders a UNION by column position only: names of the first SELECT's
+        /// columns in its ORDER BY become their positions.</summary>
+        static void UnionOrderByPosition(List<Node> list)
+        {
+            int union = list.FindIndex(n => n.Is("UNION"));
+            int first = list.FindIndex(n => n.Is("SELECT"));
+            if (union < 0 || first < 0 || first > union) return;
+            int order = -1;
+            for (int i = list.Count - 1; i > union; i--)
+                if (list[i].Is("ORDER")) { order = i; break; }
+            if (order < 0) return;
+            int from = list.FindIndex(first, n => n.Is("FROM"));
+            if (from < 0 || from > union) return;
+            var names = new List<string>();
+            foreach (List<Node> item in Split(list.GetRange(first + 1, from - first - 1)))
+            {
+                Node last = item.LastOrDefault(n => n.Kind != Kind.Space);
+                names.Add(last != null && (last.Kind == Kind.Ident || last.Kind == Kind.QIdent) ? last.Text.Trim('"') : "");
+            }
+            int by = NextSolid(list, order + 1);
+            var items = Split(list.GetRange(by + 1, list.Count - by - 1));
+            var rebuilt = new List<Node>();
+            for (int k = 0; k < items.Count; k++)
+            {
+                if (k > 0) rebuilt.Add(new Node(Kind.Comma, ","));
+                List<Node> solid = items[k].Where(n => n.Kind != Kind.Space).ToList();
+                int at = solid.Count > 0 && (solid[0].Kind == Kind.Ident || solid[0].Kind == Kind.QIdent)
+                    ? names.FindIndex(n => string.Equals(n, solid[0].Text.Trim('"'), StringComparison.OrdinalIgnoreCase)) : -1;
+                if (at >= 0 && solid.Count <= 2) { rebuilt.Add(new Node(Kind.Raw, " " + (at + 1) + (solid.Count == 2 ? " " + solid[1].Text : ""))); }
+                else rebuilt.AddRange(items[k]);
+            }
+            list.RemoveRange(by + 1, list.Count - by - 1);
+            list.AddRange(rebuilt);
         }
 
         static readonly HashSet<string> Breaks = new HashSet<string>(StringComparer.OrdinalIgnoreCase)

@@ -40,7 +40,8 @@ Public Class DBOperationTests
         Dim dt As DataTable = objDB.cmdDataTable("SELECT TAGVAL, TAGPARAM FROM SERVERSETTINGS WHERE TAGNAME='TESTTAG'")
         Assert.Equal("False", dt.Rows(0)("TAGVAL"))
         Assert.Equal("p", dt.Rows(0)("TAGPARAM"))
-        objDB.cmdExecuteNonQuery("DELETE FROM SERVERSETTINGS WHERE TAGNAME='TESTTAG'")
+        objDB.cmdExecuteNonQuery("DELETE SERVERSETTINGS WHERE TAGNAME='TESTTAG'")
+        Assert.Equal("0", CStr(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM SERVERSETTINGS WHERE TAGNAME='TESTTAG'", False)))
     End Sub
 
     <Fact>
@@ -80,6 +81,8 @@ Public Class DBOperationTests
     <InlineData("SELECT CASE WHEN DATEADD(Day, 2, GETDATE()) > GETDATE() THEN 'later' END", "later")>
     <InlineData("SELECT SUBSTRING(GROUPNAME,0,3) FROM GROUPMASTER WHERE GROUPID='GR0001'", "Ad")>
     <InlineData("SELECT COUNT(*) FROM GROUPMASTER WHERE READONLYGROUP='FALSE' AND GROUPNAME = 'ADMINISTRATORS'", "1")>
+    <InlineData("SELECT USERID AS ID, 1 ORDERKEY FROM USERMASTER UNION SELECT GROUPID, 2 ORDERKEY FROM GROUPMASTER ORDER BY ORDERKEY DESC", "GR0001")>
+    <InlineData("SELECT T.TIMESTAMP FROM (SELECT 'x' AS TIMESTAMP FROM USERMASTER) T", "x")>
     Public Sub TSqlConstructIsAdapted(ByVal tsql As String, ByVal expected As String)
         Dim objDB As New DBOperation.clsSQLDBOperation(SqlConn)
         Assert.Equal(expected, Convert.ToString(objDB.cmdExecuteScalar(tsql, False)))
