@@ -64,6 +64,7 @@ create() {
   echo "CREATE DATABASE 'localhost:$file' USER 'DVSBSA' PASSWORD '$pw' PAGE_SIZE 16384 DEFAULT CHARACTER SET UTF8 COLLATION UNICODE_CI;" \
     | isql-fb -q -bail
   shopt -s nullglob
+  run_files "$alias" "$here"/domains/*.sql
   run_files "$alias" "$here"/tables/*.sql
   run_files "$alias" "$here"/functions/*.sql "$here"/procedures/*.sql
   run_files "$alias" "$here"/seed/*.sql

@@ -1,4 +1,4 @@
--- Users. USERID UR0001 is the administrator; DELFLAG '1' = in use, '0' = deleted; bit columns are 0/1 SMALLINT.
+-- Users. USERID UR0001 is the administrator; DELFLAG '1' = in use, '0' = deleted; bit columns are of the domain BIT.
 CREATE TABLE USERMASTER (
     USERID              CHAR(6) NOT NULL PRIMARY KEY,
     USERNAME            VARCHAR(100),
@@ -6,14 +6,14 @@ CREATE TABLE USERMASTER (
     PASSWARD            VARCHAR(500),
     EMAIL               VARCHAR(200),
     DELFLAG             CHAR(1) DEFAULT '1',
-    ACTIVE              SMALLINT DEFAULT 1,
-    LOGIN               SMALLINT DEFAULT 0,
+    ACTIVE              BIT      DEFAULT 1,
+    LOGIN               BIT      DEFAULT 0,
     AUTHENTICATION      VARCHAR(50),
     COMPUTERNAME        VARCHAR(100),
     APPRIGHT            VARCHAR(500),
-    GENERALEMAILALERT   SMALLINT DEFAULT 0,
-    GENERALNOTIFICATION SMALLINT DEFAULT 0,
-    READONLYUSER        SMALLINT DEFAULT 0,
+    GENERALEMAILALERT   BIT      DEFAULT 0,
+    GENERALNOTIFICATION BIT      DEFAULT 0,
+    READONLYUSER        BIT      DEFAULT 0,
     TASKEMAILALERT      VARCHAR(10),
     TWOFACODE           VARCHAR(100),
     USERSETTING_XML     BLOB SUB_TYPE TEXT,

@@ -95,7 +95,7 @@ Public Class clsDBOperation
     Public Function cmdExecuteScalar(ByVal strSql As String, Optional ByVal blnNothing As Boolean = False) As Object
         Dim value As Object
         Using cmd As FbCommand = TextCommand(strSql, Nothing, Nothing, Nothing, Nothing)
-            value = cmd.ExecuteScalar()
+            value = Scalar(cmd)
         End Using
         If value Is Nothing OrElse value Is DBNull.Value Then
             If blnNothing Then Return Nothing
@@ -118,17 +118,13 @@ Public Class clsDBOperation
     ''' <summary>Fills the table of that name in ds (a new DataSet when ds is Nothing).</summary>
     Public Function cmdDataset(ByVal strSql As String, ByRef ds As DataSet, ByVal strTable As String) As DataSet
         If ds Is Nothing Then ds = New DataSet
-        Using adapter As New FbDataAdapter(TextCommand(strSql, Nothing, Nothing, Nothing, Nothing))
-            If String.IsNullOrEmpty(strTable) Then adapter.Fill(ds) Else adapter.Fill(ds, strTable)
-        End Using
+        Fill(TextCommand(strSql, Nothing, Nothing, Nothing, Nothing), ds, strTable, Nothing, False)
         Return ds
     End Function
 
     Public Function cmdDataTable(ByVal strSql As String) As DataTable
         Dim dt As New DataTable
-        Using adapter As New FbDataAdapter(TextCommand(strSql, Nothing, Nothing, Nothing, Nothing))
-            adapter.Fill(dt)
-        End Using
+        Fill(TextCommand(strSql, Nothing, Nothing, Nothing, Nothing), Nothing, Nothing, dt, False)
         Return dt
     End Function
 
@@ -141,9 +137,7 @@ Public Class clsDBOperation
     ''' <summary>Adds to ds the columns (types, lengths, keys) of the query's result, as table strTable.</summary>
     Public Function cmdSchema(ByVal strSql As String, ByRef ds As DataSet, ByVal strTable As String) As DataSet
         If ds Is Nothing Then ds = New DataSet
-        Using adapter As New FbDataAdapter(TextCommand(strSql, Nothing, Nothing, Nothing, Nothing))
-            adapter.FillSchema(ds, SchemaType.Source, strTable)
-        End Using
+        Fill(TextCommand(strSql, Nothing, Nothing, Nothing, Nothing), ds, strTable, Nothing, True)
         Return ds
     End Function
 
@@ -164,7 +158,7 @@ Public Class clsDBOperation
     ''' <summary>The first column of the procedure's first row (Nothing when there is none).</summary>
     Public Function storeProcedureScalar(ByVal strProcName As String, ByVal arrParam As ArrayList, ByVal arrValue As ArrayList, ByVal arrDirection As ArrayList, ByVal arrReturn As ArrayList, ByVal arrType As ArrayList, ByVal arrSize As ArrayList) As Object
         Using cmd As FbCommand = ProcedureCommand(strProcName, arrParam, arrValue, arrDirection, arrType, arrSize)
-            Return cmd.ExecuteScalar()
+            Return Scalar(cmd)
         End Using
     End Function
 
@@ -189,9 +183,7 @@ Public Class clsDBOperation
     ''' <summary>Fills dt (a new DataTable when dt is Nothing) with the procedure's rows.</summary>
     Public Function storeProcedureDataTable(ByVal strProcName As String, ByRef dt As DataTable, ByVal arrParam As ArrayList, ByVal arrValue As ArrayList, ByVal arrDirection As ArrayList) As DataTable
         If dt Is Nothing Then dt = New DataTable
-        Using adapter As New FbDataAdapter(ProcedureCommand(strProcName, arrParam, arrValue, arrDirection, Nothing, Nothing))
-            adapter.Fill(dt)
-        End Using
+        Fill(ProcedureCommand(strProcName, arrParam, arrValue, arrDirection, Nothing, Nothing), Nothing, Nothing, dt, False)
         Return dt
     End Function
 
@@ -202,12 +194,27 @@ Public Class clsDBOperation
     End Function
 
     Private Sub FillProcedure(ByVal ds As DataSet, ByVal strTable As String, ByVal strProcName As String, ByVal arrParam As ArrayList, ByVal arrValue As ArrayList, ByVal arrDirection As ArrayList, ByVal arrType As ArrayList, ByVal arrSize As ArrayList)
-        Using adapter As New FbDataAdapter(ProcedureCommand(strProcName, arrParam, arrValue, arrDirection, arrType, arrSize))
-            If String.IsNullOrEmpty(strTable) Then adapter.Fill(ds) Else adapter.Fill(ds, strTable)
-        End Using
+        Fill(ProcedureCommand(strProcName, arrParam, arrValue, arrDirection, arrType, arrSize), ds, strTable, Nothing, False)
     End Sub
 
     ' ---- how a call reaches the database (clsSQLDBOperation goes through the SQL Server stand-in) ----
+
+    Protected Overridable Function Scalar(ByVal cmd As FbCommand) As Object
+        Return cmd.ExecuteScalar()
+    End Function
+
+    ''' <summary>Fills dt, or the table strTable of ds ("Table" when not named); only its columns when blnSchema.</summary>
+    Protected Overridable Sub Fill(ByVal cmd As FbCommand, ByVal ds As DataSet, ByVal strTable As String, ByVal dt As DataTable, ByVal blnSchema As Boolean)
+        Using adapter As New FbDataAdapter(cmd)
+            If dt IsNot Nothing Then
+                adapter.Fill(dt)
+            ElseIf blnSchema Then
+                adapter.FillSchema(ds, SchemaType.Source, strTable)
+            Else
+                adapter.Fill(ds, If(String.IsNullOrEmpty(strTable), "Table", strTable))
+            End If
+        End Using
+    End Sub
 
     ''' <summary>A Firebird command for the text, joined to the open transaction; @names bound from the lists.</summary>
     Protected Overridable Function TextCommand(ByVal strSql As String, ByVal arrParam As ArrayList, ByVal arrValue As ArrayList, ByVal arrType As ArrayList, ByVal arrSize As ArrayList) As FbCommand

@@ -51,6 +51,11 @@ Public Class clsSQLDBOperation
         Return sqlcmd.ToFirebird()
     End Function
 
+    ''' <summary>SQL Server gives a bit as Boolean.</summary>
+    Protected Overrides Function Scalar(ByVal cmd As FbCommand) As Object
+        Return sqlcmd.ExecuteScalar()
+    End Function
+
     Protected Overrides Function ExecuteProcedure(ByVal strProcName As String, ByVal arrParam As ArrayList, ByVal arrValue As ArrayList, ByVal arrDirection As ArrayList, ByVal arrReturn As ArrayList, ByVal arrType As ArrayList, ByVal arrSize As ArrayList) As Integer
         ProcedureCommand(strProcName, arrParam, arrValue, arrDirection, arrType, arrSize)
         Dim count As Integer = sqlcmd.ExecuteNonQuery()
@@ -59,6 +64,18 @@ Public Class clsSQLDBOperation
         Next
         Return count
     End Function
+
+    ''' <summary>Through the SQL Server adapter, so bit columns come back as Boolean.</summary>
+    Protected Overrides Sub Fill(ByVal cmd As FbCommand, ByVal ds As DataSet, ByVal strTable As String, ByVal dt As DataTable, ByVal blnSchema As Boolean)
+        Dim adapter As New SqlServerStandIn.SqlDataAdapter(sqlcmd)
+        If dt IsNot Nothing Then
+            adapter.Fill(dt)
+        ElseIf blnSchema Then
+            adapter.FillSchema(ds, SchemaType.Source, strTable)
+        Else
+            adapter.Fill(ds, If(String.IsNullOrEmpty(strTable), "Table", strTable))
+        End If
+    End Sub
 
     ''' <summary>Named parameters; a missing type is taken from the value.</summary>
     Private Sub AddParameters(ByVal arrParam As ArrayList, ByVal arrValue As ArrayList, ByVal arrDirection As ArrayList, ByVal arrType As ArrayList, ByVal arrSize As ArrayList)

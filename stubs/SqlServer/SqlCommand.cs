@@ -50,7 +50,20 @@ namespace SqlServerStandIn
 
         public FbDataReader ExecuteReader() { return ToFirebird().ExecuteReader(); }
 
-        public object ExecuteScalar() { return ToFirebird().ExecuteScalar(); }
+        /// <summary>The first column of the first row (a bit as Boolean), or null when there is no row.</summary>
+        public object ExecuteScalar()
+        {
+            FbCommand c = ToFirebird();
+            using (FbDataReader r = c.ExecuteReader())
+            {
+                if (!r.Read()) return null;
+                object value = r.GetValue(0);
+                return BitColumns.Find(c, r.GetSchemaTable())[0] ? BitColumns.ToBoolean(value) : value;
+            }
+        }
+
+        /// <summary>The Firebird command last made for this command, made now if there is none.</summary>
+        internal FbCommand Prepared() { return firebird ?? ToFirebird(); }
 
         public int ExecuteNonQuery()
         {

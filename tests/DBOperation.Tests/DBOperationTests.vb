@@ -19,6 +19,15 @@ Public Class DBOperationTests
     End Sub
 
     <Fact>
+    Public Sub BitColumnsComeBackAsBooleanAsFromSqlServer()
+        Dim objDB As New DBOperation.clsSQLDBOperation(SqlConn)
+        Assert.Equal(True, objDB.cmdDataTable("SELECT USERID, ACTIVE FROM USERMASTER WHERE USERID='UR0001'").Rows(0)("ACTIVE"))
+        Assert.Equal(False, objDB.cmdExecuteScalar("SELECT READONLYGROUP FROM GROUPMASTER WHERE GROUPID='GR0001'", False))
+        ' The Firebird class keeps Firebird's SMALLINT.
+        Assert.Equal(CShort(1), New DBOperation.clsDBOperation(FbConn).cmdExecuteScalar("SELECT ACTIVE FROM USERMASTER WHERE USERID='UR0001'", False))
+    End Sub
+
+    <Fact>
     Public Sub FailedConnectIsKeptNotThrown()
         Dim objDB As New DBOperation.clsDBOperation("Server=localhost;Database=NOSUCHDB;User=SYSDBA;Password=" & Pwd)
         Assert.False(objDB.blnConOpen)

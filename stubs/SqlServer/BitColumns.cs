@@ -1,0 +1,69 @@
+// Part of the SQL Server stand-in: SQL Server's bit comes back as Boolean. The Firebird database
+// keeps a bit as a 0/1 SMALLINT of the domain BIT (so T-SQL's "= 1" still works); this finds
+// which result columns are of that domain and turns their values into Boolean.
+using System;
+using System.Collections.Concurrent;
+using System.Collections.Generic;
+using System.Data;
+using FirebirdSql.Data.FirebirdClient;
+
+namespace SqlServerStandIn
+{
+    static class BitColumns
+    {
+        static readonly ConcurrentDictionary<string, HashSet<string>> ByDatabase = new ConcurrentDictionary<string, HashSet<string>>();
+
+        /// <summary>"TABLE.COLUMN" of every BIT column of the command's database.</summary>
+        static HashSet<string> Of(FbCommand c)
+        {
+            return ByDatabase.GetOrAdd(c.Connection.ConnectionString, _ =>
+            {
+                var set = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
+                using (var q = new FbCommand("SELECT TRIM(RDB$RELATION_NAME) || '.' || TRIM(RDB$FIELD_NAME) FROM RDB$RELATION_FIELDS WHERE RDB$FIELD_SOURCE = 'BIT'", c.Connection, c.Transaction))
+                using (FbDataReader r = q.ExecuteReader())
+                    while (r.Read()) set.Add(r.GetString(0));
+                return set;
+            });
+        }
+
+        /// <summary>Per result column: is it a BIT column.</summary>
+        internal static bool[] Find(FbCommand c, DataTable schema)
+        {
+            HashSet<string> bits = Of(c);
+            var found = new bool[schema.Rows.Count];
+            for (int i = 0; i < found.Length; i++)
+                found[i] = bits.Contains(Convert.ToString(schema.Rows[i]["BaseTableName"]).Trim() + "." + Convert.ToString(schema.Rows[i]["BaseColumnName"]).Trim());
+            return found;
+        }
+
+        internal static bool[] Find(FbCommand c)
+        {
+            using (FbDataReader r = c.ExecuteReader(CommandBehavior.SchemaOnly))
+                return Find(c, r.GetSchemaTable());
+        }
+
+        internal static object ToBoolean(object value)
+        {
+            return value == null || value == DBNull.Value ? value : (object)(Convert.ToInt64(value) != 0);
+        }
+
+        /// <summary>Turns the table's bit columns (by position, from the result's first column) into Boolean ones.</summary>
+        internal static void Apply(DataTable t, bool[] bits, int first)
+        {
+            for (int i = 0; i < bits.Length && first + i < t.Columns.Count; i++)
+            {
+                DataColumn old = t.Columns[first + i];
+                if (!bits[i] || old.DataType == typeof(bool)) continue;
+                if (t.Rows.Count == 0) { old.DataType = typeof(bool); continue; }
+                var col = new DataColumn(old.ColumnName + "\u0001", typeof(bool)) { AllowDBNull = old.AllowDBNull };
+                t.Columns.Add(col);
+                foreach (DataRow row in t.Rows) row[col] = ToBoolean(row[old]);
+                int ordinal = old.Ordinal;
+                string name = old.ColumnName;
+                t.Columns.Remove(old);
+                col.ColumnName = name;
+                col.SetOrdinal(ordinal);
+            }
+        }
+    }
+}
