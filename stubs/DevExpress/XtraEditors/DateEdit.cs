@@ -16,7 +16,7 @@ namespace DevExpress.XtraEditors
             dp.CloseUp += (s, e) => { if (!UpdatingInner && (EditValue == null || EditValue is DBNull)) SetEditValue(dp.Value, false); };
             dp.KeyDown += (s, e) =>
             {
-                if ((e.KeyCode == Keys.Delete || e.KeyCode == Keys.Back) && !Properties.ReadOnly && Properties.AllowNullInput) { EditValue = null; e.Handled = true; }
+                if ((e.KeyCode == Keys.Delete || e.KeyCode == Keys.Back) && !Properties.ReadOnly && Properties.AllowNullInput != DevExpress.Utils.DefaultBoolean.False) { EditValue = null; e.Handled = true; }
             };
         }
 

@@ -35,6 +35,7 @@ namespace DevExpress.XtraEditors.Repository
         public event KeyPressEventHandler KeyPress;
         public event MouseEventHandler MouseDown;
         public event MouseEventHandler MouseUp;
+        public event EventHandler MouseLeave;
         public event EventHandler Enter;
         public event EventHandler Leave;
         public event CancelEventHandler Validating;
@@ -172,6 +173,7 @@ namespace DevExpress.XtraEditors.Repository
         internal void RaiseKeyPress(object sender, KeyPressEventArgs e) { if (EventsLocked) return; KeyPress?.Invoke(Sender(sender), e); source?.KeyPress?.Invoke(Sender(sender), e); }
         internal void RaiseMouseDown(object sender, MouseEventArgs e) { if (EventsLocked) return; MouseDown?.Invoke(Sender(sender), e); source?.MouseDown?.Invoke(Sender(sender), e); }
         internal void RaiseMouseUp(object sender, MouseEventArgs e) { if (EventsLocked) return; MouseUp?.Invoke(Sender(sender), e); source?.MouseUp?.Invoke(Sender(sender), e); }
+        internal void RaiseMouseLeave(object sender, EventArgs e) { if (EventsLocked) return; MouseLeave?.Invoke(Sender(sender), e); source?.MouseLeave?.Invoke(Sender(sender), e); }
         internal void RaiseEnter(object sender, EventArgs e) { if (EventsLocked) return; Enter?.Invoke(Sender(sender), e); source?.Enter?.Invoke(Sender(sender), e); }
         internal void RaiseLeave(object sender, EventArgs e) { if (EventsLocked) return; Leave?.Invoke(Sender(sender), e); source?.Leave?.Invoke(Sender(sender), e); }
         internal void RaiseValidating(object sender, CancelEventArgs e) { if (EventsLocked) return; Validating?.Invoke(Sender(sender), e); source?.Validating?.Invoke(Sender(sender), e); }

@@ -24,7 +24,7 @@ namespace DevExpress.XtraEditors.Repository
         public bool ImmediatePopup { get; set; }
         public int PopupWidth { get; set; }
         public bool AutoSearchColumnIndex { get; set; }
-        public DevExpress.Utils.DefaultBoolean AllowNullInput { get; set; }
+        public bool HotTrackItems { get; set; } = true;
 
         /// <summary>The rows of DataSource as a list (a DataTable gives its default view).</summary>
         internal IList Rows

@@ -8,7 +8,7 @@ namespace DevExpress.XtraEditors.Repository
 {
     public class RepositoryItemTextEdit : RepositoryItem
     {
-        int maxLength; char passwordChar; bool useSystemPasswordChar, hideSelection = true, allowNullInput = true, validateOnEnterKey;
+        int maxLength; char passwordChar; bool useSystemPasswordChar, hideSelection = true, validateOnEnterKey;
         CharacterCasing characterCasing; string nullText = "", nullValuePrompt = "";
         readonly MaskProperties mask = new MaskProperties();
         readonly MaskSettings maskSettings = new MaskSettings();
@@ -25,7 +25,7 @@ namespace DevExpress.XtraEditors.Repository
         public string NullValuePrompt { get => nullValuePrompt; set { nullValuePrompt = value ?? ""; OnPropertiesChanged(); } }
         public bool NullValuePromptShowForEmptyValue { get; set; }
         public bool ShowNullValuePromptWhenFocused { get; set; }
-        public bool AllowNullInput { get => allowNullInput; set => allowNullInput = value; }
+        public DevExpress.Utils.DefaultBoolean AllowNullInput { get; set; } = DevExpress.Utils.DefaultBoolean.Default;
         public bool ValidateOnEnterKey { get => validateOnEnterKey; set => validateOnEnterKey = value; }
         public MaskProperties Mask => mask;
         public MaskSettings MaskSettings => maskSettings;

@@ -1,0 +1,9 @@
+// Stand-in for the DevExpress WinForms suite (not served by any registry): ObjectPainter.
+namespace DevExpress.Utils.Drawing
+{
+    /// <summary>Base of painters: draws an object described by ObjectInfoArgs.</summary>
+    public class ObjectPainter
+    {
+        public virtual void DrawObject(ObjectInfoArgs e) { }
+    }
+}

@@ -1,0 +1,15 @@
+// Stand-in for the DevExpress WinForms suite (not served by any registry): PageAppearance.
+using DevExpress.Utils;
+
+namespace DevExpress.XtraTab
+{
+    /// <summary>Appearances of a tab page's header states and client area.</summary>
+    public class PageAppearance
+    {
+        public AppearanceObject Header { get; } = new AppearanceObject();
+        public AppearanceObject HeaderActive { get; } = new AppearanceObject();
+        public AppearanceObject HeaderDisabled { get; } = new AppearanceObject();
+        public AppearanceObject HeaderHotTracked { get; } = new AppearanceObject();
+        public AppearanceObject PageClient { get; } = new AppearanceObject();
+    }
+}
