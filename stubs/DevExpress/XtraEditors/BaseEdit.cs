@@ -195,6 +195,8 @@ namespace DevExpress.XtraEditors
         }
 
         public UserLookAndFeel LookAndFeel => properties.LookAndFeel;
+        /// <summary>The bar manager or ribbon that would show this editor's menus (kept; the editors' menus are WinForms menus).</summary>
+        public DevExpress.Utils.Menu.IDXMenuManager MenuManager { get; set; }
         public BorderStyles BorderStyle { get => properties.BorderStyle; set => properties.BorderStyle = value; }
 
         // ---- settings ----

@@ -1,0 +1,49 @@
+// Stand-in for the DevExpress WinForms suite (not served by any registry): EditorPopupWindow.
+using System;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace DevExpress.XtraEditors.Popup
+{
+    /// <summary>The drop-down window of a popup editor: a real ToolStripDropDown hosting a control under the editor.</summary>
+    internal class EditorPopupWindow : ToolStripDropDown
+    {
+        readonly ToolStripControlHost host;
+        readonly Control content;
+        Control previousParent;
+
+        public EditorPopupWindow(Control content)
+        {
+            this.content = content;
+            previousParent = content.Parent;
+            AutoSize = false;
+            Padding = Padding.Empty;
+            host = new ToolStripControlHost(content) { AutoSize = false, Margin = Padding.Empty, Padding = Padding.Empty };
+            Items.Add(host);
+        }
+
+        public event EventHandler PopupClosed;
+
+        public void ShowUnder(Control editor, Size size)
+        {
+            content.Visible = true;
+            host.Size = size;
+            Size = new Size(size.Width + 2, size.Height + 2);
+            Show(editor, new Point(0, editor.Height));
+        }
+
+        protected override void OnClosed(ToolStripDropDownClosedEventArgs e)
+        {
+            base.OnClosed(e);
+            PopupClosed?.Invoke(this, EventArgs.Empty);
+        }
+
+        /// <summary>Gives the hosted control back to where it was (a popup container control stays out of sight there).</summary>
+        public void Release()
+        {
+            Items.Remove(host);
+            host.Control.Visible = false;
+            if (previousParent != null && !previousParent.IsDisposed) previousParent.Controls.Add(content);
+        }
+    }
+}
