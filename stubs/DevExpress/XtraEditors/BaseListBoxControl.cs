@@ -87,9 +87,9 @@ namespace DevExpress.XtraEditors
         protected override void OnDrawItem(DrawItemEventArgs e)
         {
             if (e.Index < 0 || e.Index >= Items.Count) { e.DrawBackground(); return; }
-            var args = new ListBoxDrawItemEventArgs(e.Graphics, appearance, e.Bounds, Items[e.Index], e.Index, e.State);
+            var args = new ListBoxDrawItemEventArgs(e.Graphics, (AppearanceObject)appearance.Clone(), e.Bounds, Items[e.Index], e.Index, e.State);
             DrawItem?.Invoke(this, args);
-            if (!args.Handled) DrawItemCore(e);
+            if (!args.Handled) { itemAppearance = args.Appearance; DrawItemCore(e); itemAppearance = null; }
         }
 
         /// <summary>Draws one item: background, then text (subclasses add a check box or an image).</summary>
@@ -100,12 +100,15 @@ namespace DevExpress.XtraEditors
             if (ShowFocusRect) e.DrawFocusRectangle();
         }
 
+        AppearanceObject itemAppearance;
+
         protected void DrawItemText(DrawItemEventArgs e, Rectangle r)
         {
-            var fore = (e.State & DrawItemState.Selected) != 0 ? SystemColors.HighlightText : ForeColor;
+            var a = itemAppearance;
+            var fore = (e.State & DrawItemState.Selected) != 0 ? SystemColors.HighlightText : a != null && a.Options.UseForeColor && !a.ForeColor.IsEmpty ? a.ForeColor : ForeColor;
             bool enabled = !(Items[e.Index] is CheckedListBoxItem ci) || ci.Enabled;
             if (!enabled || !Enabled) fore = SystemColors.GrayText;
-            TextRenderer.DrawText(e.Graphics, GetItemText(Items[e.Index]), Font, r, fore,
+            TextRenderer.DrawText(e.Graphics, GetItemText(Items[e.Index]), a != null ? a.GetFont(Font) : Font, r, fore,
                 TextFormatFlags.VerticalCenter | TextFormatFlags.Left | TextFormatFlags.EndEllipsis | TextFormatFlags.NoPrefix);
         }
 

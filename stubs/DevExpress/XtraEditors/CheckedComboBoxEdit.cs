@@ -13,7 +13,8 @@ namespace DevExpress.XtraEditors
     /// <summary>A drop-down of check boxes (a real checked list box in a drop-down). EditValue is the checked values joined by SeparatorChar.</summary>
     public class CheckedComboBoxEdit : PopupBaseEdit
     {
-        EditorPopupWindow window;
+        PopupCheckedListBoxForm window;
+        public override PopupBaseForm PopupWindow => window;
         CheckedListBoxControl list;
 
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemCheckedComboBoxEdit();
@@ -40,7 +41,7 @@ namespace DevExpress.XtraEditors
             list = new CheckedListBoxControl { CheckOnClick = true, BorderStyle = BorderStyles.NoBorder };
             foreach (CheckedListBoxItem i in Properties.Items) list.Items.Add(i);
             int h = Math.Min(Math.Max(1, Properties.Items.Count), Math.Max(1, Properties.DropDownRows)) * list.ItemHeight + 4;
-            window = new EditorPopupWindow(list);
+            window = new PopupCheckedListBoxForm(list);
             window.PopupClosed += (s, e) => { EditValue = Properties.CheckedValues(); OnPopupWindowClosed(PopupCloseMode.Normal, true); window.Dispose(); window = null; list = null; };
             window.ShowUnder(this, new Size(Math.Max(Width, 120), h));
         }

@@ -10,7 +10,7 @@ namespace DevExpress.XtraEditors
 {
     /// <summary>An editor with a drop-down. Editors whose inner control is a ComboBox or DateTimePicker use its own drop-down;
     /// QueryPopUp/Popup/QueryCloseUp/CloseUp/Closed are raised around it.</summary>
-    public class PopupBaseEdit : ButtonEdit
+    public class PopupBaseEdit : ButtonEdit, DevExpress.Utils.Win.IPopupControl
     {
         bool popupOpen;
 
@@ -40,6 +40,9 @@ namespace DevExpress.XtraEditors
         public event CloseUpEventHandler CloseUp { add => Properties.CloseUp += value; remove => Properties.CloseUp -= value; }
         public event ClosedEventHandler Closed { add => Properties.Closed += value; remove => Properties.Closed -= value; }
 
+        /// <summary>The open drop-down window of editors with an own popup (null otherwise).</summary>
+        public virtual DevExpress.XtraEditors.Popup.PopupBaseForm PopupWindow => null;
+
         public bool IsPopupOpen => popupOpen || (InnerControl is ComboBox cb && cb.DroppedDown);
 
         void OnInnerClosed()
@@ -59,7 +62,7 @@ namespace DevExpress.XtraEditors
             if (Properties.ReadOnly || !Properties.RaiseQueryPopUp(this)) return;
             if (InnerControl is ComboBox cb) { cb.Focus(); cb.DroppedDown = true; }
             else if (InnerControl is DateTimePicker dp) { dp.Focus(); SendKeys.Send("%{DOWN}"); }
-            else { popupOpen = true; Properties.RaisePopup(this); OpenPopupWindow(); }
+            else { popupOpen = true; OpenPopupWindow(); if (popupOpen) Properties.RaisePopup(this); }
         }
 
         /// <summary>Editors with a popup of their own (popup container, colour) show it here.</summary>

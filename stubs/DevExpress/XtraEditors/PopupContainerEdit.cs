@@ -12,7 +12,8 @@ namespace DevExpress.XtraEditors
     /// <summary>An editor whose drop-down shows a PopupContainerControl (Properties.PopupControl).</summary>
     public class PopupContainerEdit : PopupBaseEdit
     {
-        EditorPopupWindow window;
+        PopupBaseForm window;
+        public override PopupBaseForm PopupWindow => window;
 
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemPopupContainerEdit();
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
@@ -25,7 +26,7 @@ namespace DevExpress.XtraEditors
             if (c == null) { OnPopupWindowClosed(PopupCloseMode.Cancel, false); return; }
             c.OwnerEdit = this;
             var size = new Size(Math.Max(c.Width, Properties.PopupFormMinSize.Width), Math.Max(c.Height, Properties.PopupFormMinSize.Height));
-            window = new EditorPopupWindow(c);
+            window = new PopupBaseForm(c);
             window.PopupClosed += (s, e) =>
             {
                 var w = window; window = null;

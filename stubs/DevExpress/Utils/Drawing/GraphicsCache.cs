@@ -22,6 +22,7 @@ namespace DevExpress.Utils.Drawing
         public void FillRectangle(Color color, Rectangle r) => Graphics.FillRectangle(GetSolidBrush(color), r);
         public void DrawRectangle(Pen pen, Rectangle r) => Graphics.DrawRectangle(pen, r);
         public void DrawString(string s, Font font, Brush brush, Rectangle r, StringFormat format) => Graphics.DrawString(s, font, brush, r, format);
+        public void DrawString(string s, Font font, Brush brush, Rectangle r, StringFormatInfo format) => Graphics.DrawString(s, font, brush, r, format?.Value);
 
         public void Dispose()
         {

@@ -1,4 +1,4 @@
-// Stand-in for the DevExpress WinForms suite (not served by any registry): EditorPopupWindow.
+// Stand-in for the DevExpress WinForms suite (not served by any registry): PopupBaseForm.
 using System;
 using System.Drawing;
 using System.Windows.Forms;
@@ -6,13 +6,13 @@ using System.Windows.Forms;
 namespace DevExpress.XtraEditors.Popup
 {
     /// <summary>The drop-down window of a popup editor: a real ToolStripDropDown hosting a control under the editor.</summary>
-    internal class EditorPopupWindow : ToolStripDropDown
+    public class PopupBaseForm : ToolStripDropDown
     {
         readonly ToolStripControlHost host;
         readonly Control content;
         Control previousParent;
 
-        public EditorPopupWindow(Control content)
+        internal PopupBaseForm(Control content)
         {
             this.content = content;
             previousParent = content.Parent;
@@ -22,9 +22,9 @@ namespace DevExpress.XtraEditors.Popup
             Items.Add(host);
         }
 
-        public event EventHandler PopupClosed;
+        internal event EventHandler PopupClosed;
 
-        public void ShowUnder(Control editor, Size size)
+        internal void ShowUnder(Control editor, Size size)
         {
             content.Visible = true;
             host.Size = size;
@@ -39,7 +39,7 @@ namespace DevExpress.XtraEditors.Popup
         }
 
         /// <summary>Gives the hosted control back to where it was (a popup container control stays out of sight there).</summary>
-        public void Release()
+        internal void Release()
         {
             Items.Remove(host);
             host.Control.Visible = false;

@@ -1,0 +1,5 @@
+// Stand-in for the DevExpress WinForms suite (not served by any registry): SummaryItemType.
+namespace DevExpress.Data
+{
+    public enum SummaryItemType { Sum = 0, Min = 1, Max = 2, Count = 3, Average = 4, Custom = 5, None = 6 }
+}
