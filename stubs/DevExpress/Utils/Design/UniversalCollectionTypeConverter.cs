@@ -1,9 +1,9 @@
-// Stand-in for the DevExpress WinForms suite (not served by any registry): UniversalCollectionTypeConverter.
+// Stand-in for the DevExpress ASP.NET suite (not served by any registry): UniversalCollectionTypeConverter.
 using System.ComponentModel;
 
 namespace DevExpress.Utils.Design
 {
-    /// <summary>Type converter for collection properties (shows "(Collection)" in property grids).</summary>
+    /// <summary>Designer converter of a collection property: shown as "(Collection)", edited by the collection editor.</summary>
     public class UniversalCollectionTypeConverter : CollectionConverter
     {
     }
