@@ -30,8 +30,11 @@ Public Module ModMain
     Public Cl As CultureInfo = CultureInfo.CurrentCulture
     Public Cl_En As CultureInfo = New CultureInfo("en-US")
 
-    ' The logged-in user and the database the program works on.
+    ' The logged-in user, the user's settings and the database the program works on.
     Public strUserId As String
+    Public objUserDefaults As MelranexBL.MelranexUserSettings.UserSettings
+    ''' <summary>The program's database: a clsDBOperation (Firebird) or its SQL Server flavour clsSQLDBOperation.</summary>
+    Public objDB As DBOperation.clsDBOperation
     Public connectionString As String
     Public strConnectMode As String
     Public DBName As String
@@ -188,6 +191,12 @@ Public Module ModMain
         PDFViewer = 3
         Pdf = 3
         OtherImages = 4
+    End Enum
+
+    ''' <summary>The state of the disc burner control: idle, or writing.</summary>
+    Public Enum MediaAVailability
+        None = 0
+        MediaBusy = 1
     End Enum
 
     Public Enum FileOpenMode
@@ -591,6 +600,91 @@ Public Module ModMain
     End Function
 #End Region
 
+#Region " Server manager "
+    Private Declare Auto Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal procHandle As IntPtr, ByVal min As Int32, ByVal max As Int32) As Boolean
+
+    ''' <summary>Frees what the process no longer uses; on Windows its working set is trimmed too.</summary>
+    Public Sub OptimizeMemory()
+        Try
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+                SetProcessWorkingSetSize(Process.GetCurrentProcess().Handle, -1, -1)
+            End If
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>The number of named users created (not deleted, not read-only), the system user left out.</summary>
+    Public Function noUserCreated() As Integer
+        Return CInt(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM USERMASTER WHERE DELFLAG='1' AND USERTYPE=0 AND READONLYUSER=0 AND USERID<>'UR0000'", False))
+    End Function
+
+    ''' <summary>The number of read-only users created.</summary>
+    Public Function noReadOnlyUserCreated() As Integer
+        Return CInt(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM USERMASTER WHERE DELFLAG='1' AND USERTYPE=0 AND READONLYUSER=1 AND USERID<>'UR0000'", False))
+    End Function
+
+    ''' <summary>The number of external users created.</summary>
+    Public Function noExternalUserCreated() As Integer
+        Return CInt(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM EXTERNALUSER WHERE DELFLAG='1'", False))
+    End Function
+
+    ''' <summary>
+    ''' Points a directory searcher (made when Nothing) at the Active Directory the server is set up
+    ''' with (ADDomain, ADServer, ADPort, ADUser, ADPwd under HKLM\Software\Melranex\DVSB\Server)
+    ''' and binds to it; False when the directory cannot be reached.
+    ''' </summary>
+    Public Function GetActiveDirectoryUser(ByRef searcher As DirectoryServices.DirectorySearcher) As Boolean
+        Try
+            Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", False)
+            Dim strDomain As String = CStr(key.GetValue("ADDomain", ""))
+            Dim strPath As String = "LDAP://" & CStr(key.GetValue("ADServer", "")) & ":" & CStr(key.GetValue("ADPort", "389")) & "/DC=" & strDomain.Replace(".", ",DC=")
+            Dim entry As New DirectoryServices.DirectoryEntry(strPath, CStr(key.GetValue("ADUser", "")), DecryptString(CStr(key.GetValue("ADPwd", ""))))
+            Dim objBind As Object = entry.NativeObject
+            If searcher Is Nothing Then
+                searcher = New DirectoryServices.DirectorySearcher
+            End If
+            searcher.SearchRoot = entry
+            Return True
+        Catch ex As Exception
+            WriteLogServer(ex.ToString)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>Before a restore: stops the file server and the indexer so no file is in use.</summary>
+    Public Sub RestoreOptimization_StopService()
+        For Each service As ServiceProcess.ServiceController In New ServiceProcess.ServiceController() {docsGuard, docsIndexer}
+            Try
+                service.Refresh()
+                If service.Status = ServiceProcess.ServiceControllerStatus.Running Then
+                    service.Stop()
+                    service.WaitForStatus(ServiceProcess.ServiceControllerStatus.Stopped, TimeSpan.FromMinutes(2))
+                End If
+            Catch ex As Exception
+                WriteLogServer(ex.ToString)
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>After a restore: starts the indexer and the file server again.</summary>
+    Public Sub RestoreOptimization_StartService()
+        For Each service As ServiceProcess.ServiceController In New ServiceProcess.ServiceController() {docsIndexer, docsGuard}
+            Try
+                service.Refresh()
+                If service.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
+                    service.Start()
+                    service.WaitForStatus(ServiceProcess.ServiceControllerStatus.Running, TimeSpan.FromMinutes(2))
+                End If
+            Catch ex As Exception
+                WriteLogServer(ex.ToString)
+            End Try
+        Next
+    End Sub
+#End Region
+
 #Region " Strings, dates and files "
     ''' <summary>True when StrValue holds any one character of Pattern.</summary>
     Public Function Checkstring(ByVal StrValue As String, ByVal Pattern As String) As Boolean
@@ -686,6 +780,34 @@ Public Module ModMain
             Case Else
                 Return ViewerType.None
         End Select
+    End Function
+
+    ''' <summary>
+    ''' The vault path of a file or folder as "idpath>namepath" (procedure GETPATH); "False>False"
+    ''' when it has none or the lookup fails.
+    ''' </summary>
+    Public Function GetPath(ByVal filefolderid As String, Optional ByVal strState As String = "N") As String
+        Dim reader As IDataReader = Nothing
+        Dim arrPathParam As New ArrayList
+        Dim arrPathValue As New ArrayList
+        GetPath = "False>False"
+        Try
+            arrPathParam.Add("FID")
+            arrPathValue.Add(filefolderid)
+            arrPathParam.Add("STATE")
+            arrPathValue.Add(strState)
+            reader = objDB.storeProcedureReader("GETPATH", arrPathParam, arrPathValue)
+            If reader.Read() AndAlso Not IsDBNull(reader(0)) AndAlso reader(0).ToString <> "" Then
+                GetPath = reader(0).ToString
+            End If
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            If show_error Then
+                MsgBox(ex.ToString)
+            End If
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+        End Try
     End Function
 
     ''' <summary>Deletes a folder with everything in it, read-only files too.</summary>
