@@ -8,6 +8,7 @@ Public Class ModMainTests
     Public Sub Message_GivesTheTextOfAKnownCode()
         Assert.Equal("You do not have the rights to do this.", ModMain.Message("A49"))
         Assert.Equal("The value is too long. It can have at most 255 characters.", String.Format(ModMain.Message("A11"), 255))
+        Assert.Equal("Are you sure you want to delete the selected flag?", ModMain.Message("A268"))
     End Sub
 
     <Fact>
@@ -56,6 +57,20 @@ Public Class ModMainTests
         Assert.DoesNotContain("server " & strMark, strClient)
         Assert.Contains("server " & strMark, strServer)
         Assert.Contains("[SchedulerService] System.InvalidOperationException: job " & strMark, strServer)
+    End Sub
+
+    <Fact>
+    Public Sub CheckOutAndViewLists_TellWhichVaultDocumentALocalFileIs()
+        Dim strDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        Dim strCheckedOut As String = Path.Combine(strDir, "Report.docx")
+        Dim strViewed As String = Path.Combine(strDir, "Plan.xlsx")
+        ModMain.AddCheckOutXML("FI00000001", strCheckedOut)
+        ModMain.AddViewFileXML(strViewed, "FI00000002")
+        Assert.Equal("FI00000001", ModMain.FindXMlText(strCheckedOut.ToUpperInvariant))
+        Assert.Null(ModMain.FindXMlText(strViewed))
+        Assert.Equal("FI00000002", ModMain.FindViewFileXmlValue(strViewed))
+        ModMain.RemoveCheckOutXML("FI00000001")
+        Assert.Null(ModMain.FindXMlText(strCheckedOut))
     End Sub
 
 End Class
