@@ -1,0 +1,9 @@
+-- Sections of a cabinet (SECTYPE 0) or of its files (SECTYPE 1), in ORDERID order.
+CREATE TABLE SECTION (
+    SECTIONID      CHAR(10) NOT NULL PRIMARY KEY,
+    SECTIONNAME    VARCHAR(100),
+    FOLDERID       CHAR(10),
+    DEFAULTSECTION BIT      DEFAULT 0,
+    ORDERID        INTEGER,
+    SECTYPE        SMALLINT DEFAULT 0
+);
