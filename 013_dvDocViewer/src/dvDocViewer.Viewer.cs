@@ -8,7 +8,6 @@ using System.IO;
 using System.Runtime.InteropServices;
 using System.Windows.Forms;
 using DevExpress.XtraBars;
-using DevExpress.XtraRichEdit;
 using DVCommon;
 using DVCommon.Events;
 using Docnet.Core;
@@ -26,8 +25,6 @@ namespace dvDocViewer
     {
         /// <summary>PDFium's error code for a document that needs a password.</summary>
         private const uint FPDF_ERR_PASSWORD = 4;
-
-        private static readonly string[] ImageExtensions = { ".BMP", ".JPG", ".JPEG", ".JPE", ".PNG", ".GIF", ".TIF", ".TIFF", ".ICO", ".EMF", ".WMF" };
 
         public event DocumentCheckoutEventHandler DocumentCheckout;
         public event ShowFullScreenEventHandler ShowFullScreen;
@@ -174,27 +171,24 @@ namespace dvDocViewer
             string extension = Path.GetExtension(name ?? "").ToUpperInvariant();
             try
             {
-                DocumentFormat format;
-                if (TryGetRichEditFormat(extension, out format))
+                switch (ModMain.CanOpenbyDevExpress(extension))
                 {
-                    using (var stream = new MemoryStream(data))
-                        richEdit.LoadDocument(stream, format);
-                    HighlightSearchText(searchText);
-                    ShowView(richEdit);
-                }
-                else if (Array.IndexOf(ImageExtensions, extension) >= 0)
-                {
-                    LoadImagePages(data);
-                    ShowView(pnlPages);
-                }
-                else if (extension == ".PDF")
-                {
-                    LoadPdfPages(data);
-                    ShowView(pnlPages);
-                }
-                else
-                {
-                    return ShowMessage(DocumentLoadStatus.NoPreview);
+                    case ModMain.ViewerType.Office:
+                        if (!LoadText(data, extension))
+                            return ShowMessage(DocumentLoadStatus.NoPreview);
+                        HighlightSearchText(searchText);
+                        ShowView(richEdit);
+                        break;
+                    case ModMain.ViewerType.OtherImages:
+                        LoadImagePages(data);
+                        ShowView(pnlPages);
+                        break;
+                    case ModMain.ViewerType.PDFViewer:
+                        LoadPdfPages(data);
+                        ShowView(pnlPages);
+                        break;
+                    default:
+                        return ShowMessage(DocumentLoadStatus.NoPreview);
                 }
             }
             catch (DocnetLoadDocumentException ex) when (ex.ErrorCode == FPDF_ERR_PASSWORD)
@@ -212,23 +206,46 @@ namespace dvDocViewer
             return LoadStatus;
         }
 
-        /// <summary>The rich edit format of the types the client also opens with its rich edit server.</summary>
-        private static bool TryGetRichEditFormat(string extension, out DocumentFormat format)
+        /// <summary>
+        /// Puts a text, RTF or HTML document into the rich edit control. The word-processor files
+        /// (.doc, .docx, .odt, .epub, .mht) have no engine here to lay them out: false.
+        /// </summary>
+        private bool LoadText(byte[] data, string extension)
         {
             switch (extension)
             {
-                case ".RTF": format = DocumentFormat.Rtf; return true;
-                case ".DOC": format = DocumentFormat.Doc; return true;
-                case ".DOCX": case ".DOCM": format = DocumentFormat.OpenXml; return true;
-                case ".MHT": format = DocumentFormat.Mht; return true;
-                case ".HTML": case ".HTM": format = DocumentFormat.Html; return true;
-                case ".ODT": format = DocumentFormat.OpenDocument; return true;
-                case ".EPUB": format = DocumentFormat.ePub; return true;
-                case ".TXT": case ".LOG": case ".INI": case ".SQL": case ".CONFIG": case ".XML": case ".CSV":
-                    format = DocumentFormat.PlainText; return true;
+                case ".RTF":
+                    using (var stream = new MemoryStream(data))
+                        richEdit.LoadFile(stream, RichTextBoxStreamType.RichText);
+                    return true;
+                case ".HTML": case ".HTM":
+                    richEdit.HtmlText = Decode(data);
+                    return true;
+                case ".TXT": case ".LOG": case ".INI": case ".SQL": case ".CONFIG": case ".XML":
+                    richEdit.Text = Decode(data);
+                    return true;
             }
-            format = DocumentFormat.PlainText;
             return false;
+        }
+
+        /// <summary>The text of a file: by its byte order mark, else UTF-8.</summary>
+        private static string Decode(byte[] data)
+        {
+            using (var reader = new StreamReader(new MemoryStream(data), System.Text.Encoding.UTF8, true))
+                return reader.ReadToEnd();
+        }
+
+        /// <summary>The vault document's content, read through the database class the client uses.</summary>
+        private byte[] ReadDocument(string fileId)
+        {
+            if (string.IsNullOrEmpty(ConnectionString))
+                return null;
+            using (var db = new DBOperation.clsSQLDBOperation(ConnectionString))
+            using (var command = new SqlServerStandIn.SqlCommand("SELECT DOCUMENT FROM CONTAINER WHERE FILEID = @FILEID", db.sqlcon))
+            {
+                command.Parameters.AddWithValue("@FILEID", fileId);
+                return command.ExecuteScalar() as byte[];
+            }
         }
 
         /// <summary>One page per image frame (a multi-page TIFF gives several).</summary>
@@ -407,12 +424,12 @@ namespace dvDocViewer
 
         private void btnCheckOut_ItemClick(object sender, ItemClickEventArgs e)
         {
-            DocumentCheckout?.Invoke(CheckoutArg());
+            DocumentCheckout?.Invoke(new DocumentCheckoutArg());
         }
 
         private void btnFullScreen_ItemClick(object sender, ItemClickEventArgs e)
         {
-            ShowFullScreen?.Invoke(CheckoutArg());
+            ShowFullScreen?.Invoke(new DocumentCheckoutArg());
         }
 
         private void btnClose_ItemClick(object sender, ItemClickEventArgs e)

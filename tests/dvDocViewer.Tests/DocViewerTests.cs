@@ -42,6 +42,29 @@ public class DocViewerTests : IDisposable
     }
 
     [Fact]
+    public void AVaultDocumentIsReadByIdWithItsSearchWordsMarked()
+    {
+        // The test database that db/setup.sh creates, as the client connects to it.
+        string connection = "Data Source=localhost;Initial Catalog=DVSBTEST;User ID=DVSBSA;Password=" + (Environment.GetEnvironmentVariable("DB_PASSWORD") ?? "masterkey");
+        using (var db = new DBOperation.clsSQLDBOperation(connection))
+        {
+            db.cmdExecuteNonQuery("DELETE FROM CONTAINER WHERE FILEID = 'FL990001'");
+            using (var insert = new SqlServerStandIn.SqlCommand("INSERT INTO CONTAINER (FILEID, FILENAME, DOCUMENT) VALUES ('FL990001', 'notes.txt', @DOC)", db.sqlcon))
+            {
+                insert.Parameters.AddWithValue("@DOC", System.Text.Encoding.UTF8.GetBytes("total of the invoice: 12"));
+                insert.ExecuteNonQuery();
+            }
+        }
+        viewer.ConnectionString = connection;
+        viewer.DocumentLoadType = DVCommon.ModMain.DocLoadType.Connection;
+        Assert.Equal(Viewer.DocumentLoadStatus.Success, viewer.PreviewDocument("FL990001", "notes.txt", "invoice", "UR0001"));
+        var text = Part<RichTextBox>("richEdit");
+        text.Select(text.Text.IndexOf("invoice"), 7);
+        Assert.Equal(Color.Yellow.ToArgb(), text.SelectionBackColor.ToArgb());
+        Assert.Equal(Viewer.DocumentLoadStatus.NoPreview, viewer.PreviewDocument("FL990002", "gone.txt", null, "UR0001"));
+    }
+
+    [Fact]
     public void AnImageDocumentIsShownAsAPage()
     {
         byte[] png;
