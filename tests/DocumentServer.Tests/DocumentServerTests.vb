@@ -9,8 +9,8 @@ Imports Xunit
 Public Class DocumentServerTests
     Implements IClassFixture(Of DocumentServerTests.Running), IDisposable
 
-    ' The stand-in on a free loopback port, pointed at a test database holding two named users
-    ' (one of them deleted), one read-only user and one external user.
+    ' The stand-in on a free loopback port, pointed at the test database DVSBTEST that
+    ' db/setup.sh creates (password DB_PASSWORD, default masterkey).
     Public Class Running
         Implements IDisposable
         Public ReadOnly Settings As New Global.DocumentServer.ServerSettings()
@@ -20,40 +20,29 @@ Public Class DocumentServerTests
         Public Sub New()
             Settings.Port = 0
             Settings.SQLInstanceName = "localhost"
-            Settings.DBName = IO.Path.Combine(IO.Path.GetTempPath(), "docserver-tests.fdb")
-            Settings.DBUser = "SYSDBA"
-            Settings.DBPassword = TestDatabasePassword()
+            Settings.DBName = "DVSBTEST"
+            Settings.DBUser = "DVSBSA"
+            Settings.DBPassword = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
             Settings.DBpwd = "c3RvcmVkLWZvcm0="
             Settings.AD = "True"
             Settings.DomainUsers("alice") = "pw-alice"
-            FbConnection.CreateDatabase(Settings.ConnectionString, True)
-            Using connection As New FbConnection(Settings.ConnectionString)
-                connection.Open()
-                For Each statement In {"CREATE TABLE USERMASTER (USERID VARCHAR(10), DELFLAG CHAR(1), READONLYUSER SMALLINT)",
-                                 "CREATE TABLE EXTERNALUSER (USERID VARCHAR(10), DELFLAG CHAR(1))",
-                                 "INSERT INTO USERMASTER VALUES ('UR0001', '1', 0)", "INSERT INTO USERMASTER VALUES ('UR0002', '1', 0)",
-                                 "INSERT INTO USERMASTER VALUES ('UR0003', '0', 0)", "INSERT INTO USERMASTER VALUES ('UR0004', '1', 1)",
-                                 "INSERT INTO EXTERNALUSER VALUES ('EX0001', '1')"}
-                    Using command As New FbCommand(statement, connection)
-                        command.ExecuteNonQuery()
-                    End Using
-                Next
-            End Using
             Server = New Global.DocumentServer.DocumentServer(Settings)
             Port = Server.Start()
         End Sub
 
-        Private Shared Function TestDatabasePassword() As String
-            For Each line In IO.File.ReadAllLines("/etc/firebird/3.0/SYSDBA.password")
-                If line.StartsWith("ISC_PASSWORD=") Then Return line.Substring(13).Trim(""""c)
-            Next
-            Return Nothing
-        End Function
+        ' Runs one statement on the test database with its values as parameters @P0, @P1 ...
+        Public Sub Execute(statement As String, ParamArray values() As Object)
+            Using connection As New FbConnection(Settings.ConnectionString), command As New FbCommand(statement, connection)
+                For i = 0 To values.Length - 1
+                    command.Parameters.AddWithValue("@P" & i, values(i))
+                Next
+                connection.Open()
+                command.ExecuteNonQuery()
+            End Using
+        End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
             Server.Stop()
-            FbConnection.ClearAllPools()
-            FbConnection.DropDatabase(Settings.ConnectionString)
         End Sub
     End Class
 
@@ -93,17 +82,29 @@ Public Class DocumentServerTests
         Dim servermessage = Ask("DBI5")
         Assert.Equal("DBI5", servermessage.Substring(0, 4))
         Dim strUserInfo As String() = servermessage.Substring(4).Split(">"c)
-        Assert.Equal({fixture.Settings.DBName, "localhost", "c3RvcmVkLWZvcm0=", "True"}, strUserInfo)
+        Assert.Equal({"DVSBTEST", "localhost", "c3RvcmVkLWZvcm0=", "True"}, strUserInfo)
     End Sub
 
     ' GETALLUSERCOUNTS: "AUC5" -> "AUC5" and the fields FrmDVnewuser reads: (1) licensed,
-    ' (2) named, (3) read-only, (4) external users, (5)-(7) licence keys.
+    ' (2) named, (3) read-only, (4) external users, (5)-(7) licence keys. A read-only, a deleted
+    ' and an external user added to the database show in the next answer.
     <Fact>
     Public Sub AllUserCountsComeFromTheUserTables()
-        Dim servermessage = Ask("AUC5")
-        Assert.Equal("AUC5", servermessage.Substring(0, 4))
-        Dim strResult() As String = servermessage.Substring(4).Split(","c)
-        Assert.Equal({"3", "False", "2", "1", "1", "0", "0", "0"}, strResult)
+        Dim before() As String = Ask("AUC5").Substring(4).Split(","c)
+        Try
+            fixture.Execute("INSERT INTO USERMASTER (USERID, USERNAME, DELFLAG, READONLYUSER) VALUES (@P0, @P1, @P2, @P3)", "UT0001", "reader", "1", 1)
+            fixture.Execute("INSERT INTO USERMASTER (USERID, USERNAME, DELFLAG, READONLYUSER) VALUES (@P0, @P1, @P2, @P3)", "UT0002", "gone", "0", 0)
+            fixture.Execute("INSERT INTO EXTERNALUSER (USERID, USERNAME, DELFLAG) VALUES (@P0, @P1, @P2)", "UT0003", "guest", "1")
+            Dim servermessage = Ask("AUC5")
+            Assert.Equal("AUC5", servermessage.Substring(0, 4))
+            Dim strResult() As String = servermessage.Substring(4).Split(","c)
+            Assert.Equal({CInt(before(0)) + 1, CInt(before(2)), CInt(before(3)) + 1, CInt(before(4)) + 1},
+                         {CInt(strResult(0)), CInt(strResult(2)), CInt(strResult(3)), CInt(strResult(4))})
+            Assert.Equal({"False", "0", "0", "0"}, {strResult(1), strResult(5), strResult(6), strResult(7)})
+        Finally
+            fixture.Execute("DELETE FROM USERMASTER WHERE USERID IN (@P0, @P1)", "UT0001", "UT0002")
+            fixture.Execute("DELETE FROM EXTERNALUSER WHERE USERID = @P0", "UT0003")
+        End Try
     End Sub
 
     ' Enterprise_Validate ("WCN5"), eForm_Validate ("WEF5"), EmailReminderJobs_Validate ("ERJ5")
