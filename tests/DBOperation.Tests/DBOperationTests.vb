@@ -19,6 +19,15 @@ Public Class DBOperationTests
     End Sub
 
     <Fact>
+    Public Sub BitColumnsComeBackAsBooleanAsFromSqlServer()
+        Dim objDB As New DBOperation.clsSQLDBOperation(SqlConn)
+        Assert.Equal(True, objDB.cmdDataTable("SELECT USERID, ACTIVE FROM USERMASTER WHERE USERID='UR0001'").Rows(0)("ACTIVE"))
+        Assert.Equal(False, objDB.cmdExecuteScalar("SELECT READONLYGROUP FROM GROUPMASTER WHERE GROUPID='GR0001'", False))
+        ' The Firebird class keeps Firebird's SMALLINT.
+        Assert.Equal(CShort(1), New DBOperation.clsDBOperation(FbConn).cmdExecuteScalar("SELECT ACTIVE FROM USERMASTER WHERE USERID='UR0001'", False))
+    End Sub
+
+    <Fact>
     Public Sub FailedConnectIsKeptNotThrown()
         Dim objDB As New DBOperation.clsDBOperation("Server=localhost;Database=NOSUCHDB;User=SYSDBA;Password=" & Pwd)
         Assert.False(objDB.blnConOpen)
@@ -40,7 +49,8 @@ Public Class DBOperationTests
         Dim dt As DataTable = objDB.cmdDataTable("SELECT TAGVAL, TAGPARAM FROM SERVERSETTINGS WHERE TAGNAME='TESTTAG'")
         Assert.Equal("False", dt.Rows(0)("TAGVAL"))
         Assert.Equal("p", dt.Rows(0)("TAGPARAM"))
-        objDB.cmdExecuteNonQuery("DELETE FROM SERVERSETTINGS WHERE TAGNAME='TESTTAG'")
+        objDB.cmdExecuteNonQuery("DELETE SERVERSETTINGS WHERE TAGNAME='TESTTAG'")
+        Assert.Equal("0", CStr(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM SERVERSETTINGS WHERE TAGNAME='TESTTAG'", False)))
     End Sub
 
     <Fact>
@@ -80,6 +90,8 @@ Public Class DBOperationTests
     <InlineData("SELECT CASE WHEN DATEADD(Day, 2, GETDATE()) > GETDATE() THEN 'later' END", "later")>
     <InlineData("SELECT SUBSTRING(GROUPNAME,0,3) FROM GROUPMASTER WHERE GROUPID='GR0001'", "Ad")>
     <InlineData("SELECT COUNT(*) FROM GROUPMASTER WHERE READONLYGROUP='FALSE' AND GROUPNAME = 'ADMINISTRATORS'", "1")>
+    <InlineData("SELECT USERID AS ID, 1 ORDERKEY FROM USERMASTER UNION SELECT GROUPID, 2 ORDERKEY FROM GROUPMASTER ORDER BY ORDERKEY DESC", "GR0001")>
+    <InlineData("SELECT T.TIMESTAMP FROM (SELECT 'x' AS TIMESTAMP FROM USERMASTER) T", "x")>
     Public Sub TSqlConstructIsAdapted(ByVal tsql As String, ByVal expected As String)
         Dim objDB As New DBOperation.clsSQLDBOperation(SqlConn)
         Assert.Equal(expected, Convert.ToString(objDB.cmdExecuteScalar(tsql, False)))
