@@ -17,26 +17,12 @@ Partial Public Class frmEditCabinetFolder
     Inherits DevExpress.XtraEditors.XtraForm
 
 
-    Dim rpilookupedit As New RepositoryItemLookUpEdit
-
     Dim dtGrid As DataTable
 
 
 
-    Dim RepoPict As New DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
-    ''' <summary>
-    ''' Field initializers run before the constructor body, so this connection string is built from
-    ''' MainModule's server, name and password when the form is created. Those values must be set
-    ''' before any instance is made, and later changes are not picked up by an open dialog.
-    ''' </summary>
-    Dim connectionStringSize As String = GetSQLConnectionStringBuilder(MainModule.strDBServerName, "docsvault", MainModule.dbPwd, MainModule.dbName, "True", "True", Nothing, CStr(0), "True")
 
 
-    ''' <summary>
-    ''' Bound once per instance to this form's DisplaySize, so calls through the delegate act on
-    ''' this dialog's fields.
-    ''' </summary>
-    Dim display As Display_Size = AddressOf DisplaySize
 
     Public Sub New()
         InitializeComponent()

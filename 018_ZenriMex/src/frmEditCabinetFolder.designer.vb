@@ -26,7 +26,6 @@ Partial Class frmEditCabinetFolder
     Friend WithEvents gvAssgProp As GridView
     Friend WithEvents grpDefProp As DevExpress.XtraEditors.GroupControl
     Friend WithEvents grpAssgProp As DevExpress.XtraEditors.GroupControl
-    Friend WithEvents rpilookupedit As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
     Friend WithEvents tabEmailAlert As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents chkAuditE As DevExpress.XtraEditors.CheckEdit
     Friend WithEvents chkVersionE As DevExpress.XtraEditors.CheckEdit
