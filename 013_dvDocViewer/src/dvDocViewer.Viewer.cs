@@ -74,6 +74,8 @@ namespace dvDocViewer
         /// <summary>The database a document previewed by id is read from.</summary>
         public string ConnectionString { get; set; }
 
+        /// <summary>Where the host says documents come from; a document previewed by id is read
+        /// from the database of ConnectionString whatever the kind.</summary>
         public ModMain.DocLoadType DocumentLoadType { get; set; }
 
         /// <summary>The id of the document shown; null when nothing is shown.</summary>
@@ -123,8 +125,15 @@ namespace dvDocViewer
         {
             this.userId = userId;
             byte[] data = null;
-            if (!string.IsNullOrEmpty(fileId))
-                data = ReadDocument(fileId);
+            try
+            {
+                if (!string.IsNullOrEmpty(fileId))
+                    data = ReadDocument(fileId);
+            }
+            catch (Exception ex)
+            {
+                ModMain.WriteLogError(ModMain.LogLocation.Client, ex);
+            }
             return ShowDocument(data, fileName, null, fileId, searchText);
         }
 
@@ -196,8 +205,9 @@ namespace dvDocViewer
                 ReleaseGDPImage();
                 return ShowMessage(DocumentLoadStatus.PasswordProtectred);
             }
-            catch (Exception)
+            catch (Exception ex)
             {
+                ModMain.WriteLogError(ModMain.LogLocation.Client, ex);
                 ReleaseGDPImage();
                 return ShowMessage(DocumentLoadStatus.NoPreview);
             }
