@@ -32,6 +32,7 @@ namespace dvDocViewer
             this.btnCheckOut = new BarButtonItem(this.barManager, "Check Out");
             this.btnFullScreen = new BarButtonItem(this.barManager, "Full Screen");
             this.btnClose = new BarButtonItem(this.barManager, "Close");
+            this.barDockControlTop = new BarDockControl();
             this.lblCaption = new Label();
             this.pnlView = new Panel();
             this.richEdit = new RichEditControl();
@@ -44,6 +45,9 @@ namespace dvDocViewer
             // barManager, barTools
             //
             this.barManager.Form = this;
+            this.barDockControlTop.CausesValidation = false;
+            this.barDockControlTop.Dock = DockStyle.Top;
+            this.barDockControlTop.Manager = this.barManager;
             this.barTools.DockStyle = BarDockStyle.Top;
             this.barTools.AddItems(new BarItem[] { this.btnPrint, this.btnExportAs, this.btnEmail, this.btnSaveToDv, this.btnCheckOut, this.btnFullScreen, this.btnClose });
             this.btnPrint.ItemClick += new ItemClickEventHandler(this.btnPrint_ItemClick);
@@ -65,6 +69,7 @@ namespace dvDocViewer
             //
             this.richEdit.Dock = DockStyle.Fill;
             this.richEdit.ReadOnly = true;
+            this.richEdit.BackColor = SystemColors.Window;
             this.richEdit.Name = "richEdit";
             //
             // pnlPages
@@ -94,6 +99,7 @@ namespace dvDocViewer
             //
             this.Controls.Add(this.pnlView);
             this.Controls.Add(this.lblCaption);
+            this.Controls.Add(this.barDockControlTop);
             this.Name = "dvDocViewer";
             this.Size = new Size(400, 500);
             this.pnlView.ResumeLayout(false);
@@ -103,6 +109,7 @@ namespace dvDocViewer
 
         private BarManager barManager;
         private Bar barTools;
+        private BarDockControl barDockControlTop;
         private BarButtonItem btnPrint;
         private BarButtonItem btnExportAs;
         private BarButtonItem btnEmail;
