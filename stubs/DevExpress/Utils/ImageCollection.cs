@@ -34,6 +34,14 @@ namespace DevExpress.Utils
         public void AddImage(Image image, string key) { images.Add(image, key); }
         public void Clear() { images.Clear(); }
 
+        /// <summary>Puts an image of the built-in gallery at the index (its name becomes the key).</summary>
+        public void InsertGalleryImage(string imageName, string resourceName, Image image, int index)
+        {
+            index = Math.Max(0, Math.Min(index, images.Count));
+            images.Insert(index, image);
+            images.SetKeyName(index, imageName);
+        }
+
         void OnChanged() { imageList?.Dispose(); imageList = null; Changed?.Invoke(this, EventArgs.Empty); }
 
         /// <summary>A WinForms ImageList holding these images, for real controls that take one.</summary>

@@ -28,6 +28,9 @@ namespace DevExpress.XtraEditors
             set => EditValue = value?.Value;
         }
 
+        /// <summary>The value of the chosen item (the editor's value).</summary>
+        public object Value { get => EditValue; set => EditValue = value; }
+
         protected override object ItemValue(object item) => item is ImageComboBoxItem i ? i.Value : item;
 
         protected override void ApplyProperties()

@@ -17,6 +17,8 @@ namespace DevExpress.XtraEditors
         public override string EditorTypeName => "MemoEdit";
         protected override System.Drawing.Size DefaultSize => new System.Drawing.Size(100, 96);
 
+        public override DevExpress.XtraEditors.ViewInfo.BaseEditViewInfo GetViewInfo() => new DevExpress.XtraEditors.ViewInfo.MemoEditViewInfo(this);
+
         public string[] Lines
         {
             get => ((TextBox)InnerControl).Lines;

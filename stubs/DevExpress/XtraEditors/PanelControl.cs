@@ -15,12 +15,14 @@ namespace DevExpress.XtraEditors
         readonly AppearanceObject appearance = new AppearanceObject();
         readonly UserLookAndFeel lookAndFeel;
         BorderStyles borderStyle;
+        readonly ControlToolTips tips;
         Image contentImage;
         ContentAlignment contentImageAlignment = ContentAlignment.MiddleCenter;
 
         public PanelControl()
         {
             lookAndFeel = new UserLookAndFeel(this);
+            tips = new ControlToolTips(this);
             appearance.Changed += (s, e) => ApplyAppearance();
             base.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             SetStyle(ControlStyles.ResizeRedraw | ControlStyles.OptimizedDoubleBuffer, true);
@@ -45,6 +47,9 @@ namespace DevExpress.XtraEditors
         public bool ShowCaption { get; set; }
         public bool UseCompatibleStatusBarFrameStyle { get; set; }
         public bool AllowTouchScroll { get; set; }
+        public ToolTipController ToolTipController { get => tips.Controller; set => tips.Controller = value; }
+        public bool FireScrollEventOnMouseWheel { get; set; }
+        public int ScrollBarSmallChange { get => VerticalScroll.SmallChange; set { VerticalScroll.SmallChange = value; HorizontalScroll.SmallChange = value; } }
 
         protected virtual void ApplyAppearance()
         {

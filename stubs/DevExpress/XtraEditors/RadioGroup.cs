@@ -31,6 +31,15 @@ namespace DevExpress.XtraEditors
 
         public event EventHandler SelectedIndexChanged { add => Properties.SelectedIndexChanged += value; remove => Properties.SelectedIndexChanged -= value; }
 
+        /// <summary>The bounds of an item's radio button within the editor.</summary>
+        public Rectangle GetItemRectangle(int index)
+        {
+            if (index < 0 || index >= buttons.Count) return Rectangle.Empty;
+            var r = buttons[index].Bounds;
+            r.Offset(panel.Left, panel.Top);
+            return r;
+        }
+
         public int SelectedIndex
         {
             get => Properties.Items.GetItemIndexByValue(EditValue);

@@ -4,5 +4,6 @@ namespace DevExpress.XtraEditors
     /// <summary>A panel with rounded corners in the suite (a plain panel here).</summary>
     public class RoundedSkinPanel : PanelControl
     {
+        public new RoundedPanelBorderStyle BorderStyle { get; set; }
     }
 }

@@ -34,6 +34,19 @@ namespace DevExpress.XtraEditors
         public UserLookAndFeel LookAndFeel => lookAndFeel;
         public SimpleButtonImageOptions ImageOptions => imageOptions;
         public BorderStyles ButtonStyle { get; set; }
+        /// <summary>NoBorder draws the button flat without a frame.</summary>
+        public BorderStyles BorderStyle
+        {
+            get => borderStyle;
+            set { borderStyle = value; FlatStyle = value == BorderStyles.NoBorder ? FlatStyle.Flat : FlatStyle.Standard; if (value == BorderStyles.NoBorder) FlatAppearance.BorderSize = 0; }
+        }
+        BorderStyles borderStyle;
+        /// <summary>Where the image sits (older setting; Near = left, Far = right, Center = behind the text).</summary>
+        public HorzAlignment ImageAlignment
+        {
+            get => imageOptions.Location == ImageLocation.MiddleRight ? HorzAlignment.Far : imageOptions.Location == ImageLocation.MiddleCenter ? HorzAlignment.Center : HorzAlignment.Near;
+            set => imageOptions.Location = value == HorzAlignment.Far ? ImageLocation.MiddleRight : value == HorzAlignment.Center ? ImageLocation.MiddleCenter : ImageLocation.MiddleLeft;
+        }
         public PaintStyles PaintStyle { get; set; }
         public DefaultBoolean ShowFocusRectangle { get; set; }
         public DefaultBoolean AllowHtmlDraw { get; set; }

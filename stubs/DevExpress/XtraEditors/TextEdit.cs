@@ -32,6 +32,14 @@ namespace DevExpress.XtraEditors
         public TextBoxMaskBox MaskBox => InnerControl as TextBoxMaskBox;
 
         /// <summary>The user typed: the text becomes the value.</summary>
+        public event TextEditCustomHighlightTextEventHandler CustomHighlightText;
+
+        protected override void OnTextChanged(EventArgs e)
+        {
+            base.OnTextChanged(e);
+            CustomHighlightText?.Invoke(this, new TextEditCustomHighlightTextEventArgs(Text));
+        }
+
         protected virtual void OnInnerTextChanged()
         {
             if (UpdatingInner) return;

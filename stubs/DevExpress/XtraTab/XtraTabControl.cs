@@ -57,6 +57,9 @@ namespace DevExpress.XtraTab
         public DevExpress.XtraEditors.Controls.BorderStyles BorderStylePage { get; set; }
         public int TabPageWidth { get; set; }
         public bool AllowDrag { get; set; }
+        public ToolTipController ToolTipController { get; set; }
+        public void BeginUpdate() { SuspendLayout(); }
+        public void EndUpdate() { ResumeLayout(); SyncPages(); }
         public DefaultBoolean AllowHotTrack { get; set; }
         public DevExpress.XtraTab.Buttons.CustomHeaderButtonCollection CustomHeaderButtons { get; } = new DevExpress.XtraTab.Buttons.CustomHeaderButtonCollection();
 

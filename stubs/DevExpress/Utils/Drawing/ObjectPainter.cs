@@ -5,5 +5,7 @@ namespace DevExpress.Utils.Drawing
     public class ObjectPainter
     {
         public virtual void DrawObject(ObjectInfoArgs e) { }
+        /// <summary>The object's bounds for the given client bounds (no frame: the same).</summary>
+        public virtual System.Drawing.Rectangle CalcBoundsByClientRectangle(ObjectInfoArgs e) => e.Bounds;
     }
 }

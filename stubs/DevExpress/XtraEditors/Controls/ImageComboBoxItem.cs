@@ -2,7 +2,7 @@
 namespace DevExpress.XtraEditors.Controls
 {
     /// <summary>An item of an image combo box: a value, its description and an image index.</summary>
-    public class ImageComboBoxItem
+    public class ImageComboBoxItem : ComboBoxItem
     {
         public ImageComboBoxItem() : this("", null, -1) { }
         public ImageComboBoxItem(object value) : this(value?.ToString(), value, -1) { }
@@ -11,7 +11,6 @@ namespace DevExpress.XtraEditors.Controls
         public ImageComboBoxItem(string description, int imageIndex) : this(description, description, imageIndex) { }
         public ImageComboBoxItem(string description, object value, int imageIndex) { Description = description; Value = value; ImageIndex = imageIndex; }
         public string Description { get; set; }
-        public object Value { get; set; }
         public int ImageIndex { get; set; }
         public object Tag { get; set; }
         public override string ToString() => Description ?? System.Convert.ToString(Value);

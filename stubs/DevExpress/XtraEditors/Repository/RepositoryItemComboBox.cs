@@ -32,6 +32,7 @@ namespace DevExpress.XtraEditors.Repository
         public bool UseCtrlScroll { get; set; }
         public bool HighlightedItemStyle { get; set; }
         public int DropDownItemHeight { get; set; }
+        public bool ImmediatePopup { get; set; }
 
         internal void RaiseSelectedIndexChanged(object sender)
         {

@@ -18,6 +18,8 @@ namespace DevExpress.XtraEditors.Repository
 
         public override string EditorTypeName => "LookUpEdit";
         public LookUpColumnInfoCollection Columns => columns;
+        /// <summary>The item itself (code written for editors reaches the settings through Properties).</summary>
+        public RepositoryItemLookUpEdit Properties => this;
         public bool ShowHeader { get; set; } = true;
         public bool ShowFooter { get; set; } = true;
         public bool ShowLines { get; set; } = true;

@@ -18,6 +18,7 @@ namespace DevExpress.XtraEditors.Repository
         public string NullText { get; set; } = "";
         public ContentAlignment PictureAlignment { get; set; } = ContentAlignment.MiddleCenter;
         public int ZoomPercent { get; set; } = 100;
+        public System.Drawing.Size SvgImageSize { get; set; }
         public bool ShowZoomSubMenu { get; set; }
         public bool ShowScrollBars { get; set; }
         public System.Drawing.Imaging.ImageFormat PictureStoreFormat { get; set; }

@@ -21,7 +21,7 @@ namespace DevExpress.XtraEditors.Repository
         public bool ShowPopupCloseButton { get; set; } = true;
         public bool CloseOnLostFocus { get; set; } = true;
         public bool CloseOnOuterMouseClick { get; set; } = true;
-        public DevExpress.Utils.DefaultBoolean ShowDropDown { get; set; }
+        public ShowDropDown ShowDropDown { get; set; }
         public bool ShowPopupShadow { get; set; } = true;
         public DevExpress.Utils.AppearanceObject AppearanceDropDown { get; } = new DevExpress.Utils.AppearanceObject();
 

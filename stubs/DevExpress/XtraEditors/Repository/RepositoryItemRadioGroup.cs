@@ -20,7 +20,7 @@ namespace DevExpress.XtraEditors.Repository
         public int Columns { get => columns; set { columns = value; OnPropertiesChanged(); } }
         public RadioGroupItemsLayout ItemsLayout { get; set; }
         public HorzAlignment GlyphAlignment { get; set; }
-        public int ItemHorzAlignment { get; set; }
+        public RadioItemHorzAlignment ItemHorzAlignment { get; set; }
         public bool EnableFocusRect { get; set; }
 
         public override string GetDisplayText(FormatInfo format, object editValue)

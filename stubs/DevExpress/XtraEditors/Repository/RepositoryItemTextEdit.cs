@@ -29,6 +29,6 @@ namespace DevExpress.XtraEditors.Repository
         public bool ValidateOnEnterKey { get => validateOnEnterKey; set => validateOnEnterKey = value; }
         public MaskProperties Mask => mask;
         public MaskSettings MaskSettings => maskSettings;
-        public bool AutoHeightMode { get; set; }
+        public bool AllowMouseWheel { get; set; } = true;
     }
 }

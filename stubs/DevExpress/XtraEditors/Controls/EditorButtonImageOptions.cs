@@ -1,7 +1,7 @@
 // Stand-in for the DevExpress WinForms suite (not served by any registry): EditorButtonImageOptions.
 using System.Drawing;
 
-namespace DevExpress.XtraEditors
+namespace DevExpress.XtraEditors.Controls
 {
     /// <summary>Image settings of an editor button.</summary>
     public class EditorButtonImageOptions

@@ -1,0 +1,5 @@
+// Stand-in for the DevExpress WinForms suite (not served by any registry): TextEditCustomHighlightTextEventHandler.
+namespace DevExpress.XtraEditors
+{
+    public delegate void TextEditCustomHighlightTextEventHandler(object sender, TextEditCustomHighlightTextEventArgs e);
+}
