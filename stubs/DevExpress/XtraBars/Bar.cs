@@ -15,6 +15,7 @@ namespace DevExpress.XtraBars
         private bool visible = true;
         private bool dirty = true;
         private BarPlace shownAs = BarPlace.Toolbar;
+        private BarItemAppearances barAppearance;
 
         public Bar()
         {
@@ -37,6 +38,32 @@ namespace DevExpress.XtraBars
         public int DockRow { get; set; }
         public Point FloatLocation { get; set; }
         public int Offset { get; set; }
+        public BarCanDockStyle CanDockStyle { get; set; } = BarCanDockStyle.All;
+        public Size FloatSize { get; set; }
+        public int BarItemHorzIndent { get; set; } = -1;
+        public int BarItemVertIndent { get; set; } = -1;
+
+        // The bar's looks; the normal look (colours, font) shows on the toolbar.
+        public BarItemAppearances BarAppearance
+        {
+            get
+            {
+                if (barAppearance == null)
+                {
+                    barAppearance = new BarItemAppearances();
+                    barAppearance.Normal.Changed += delegate { ShowAppearance(); };
+                }
+                return barAppearance;
+            }
+        }
+
+        private void ShowAppearance()
+        {
+            DevExpress.Utils.AppearanceObject normal = barAppearance.Normal;
+            if (normal.Options.UseBackColor) BackColor = normal.BackColor;
+            if (normal.Options.UseForeColor) ForeColor = normal.ForeColor;
+            if (normal.Options.UseFont) Font = normal.Font;
+        }
 
         public BarOptions OptionsBar
         {

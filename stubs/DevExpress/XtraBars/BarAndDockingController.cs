@@ -15,6 +15,8 @@ namespace DevExpress.XtraBars
             if (container != null) container.Add(this);
         }
 
+        public BarManagerProperties PropertiesBar { get; } = new BarManagerProperties();
+
         public void BeginInit()
         {
         }

@@ -10,6 +10,17 @@ namespace DevExpress.XtraBars
 
         public int GroupIndex { get; set; }
 
+        // Whether choosing the item closes its menu (menus close on every click here).
+        public bool CloseSubMenuOnClick { get; set; } = true;
+        public DevExpress.Utils.DefaultBoolean CloseSubMenuOnClickMode { get; set; } = DevExpress.Utils.DefaultBoolean.Default;
+
+        // The pressed state of a check-style button.
+        public bool Down
+        {
+            get { return IsDown; }
+            set { IsDown = value; }
+        }
+
         // The pressed state; entries show it as their check mark.
         internal bool IsDown
         {

@@ -29,12 +29,6 @@ namespace DevExpress.XtraBars
             set { buttonStyle = value; UpdateUI(); }
         }
 
-        public bool Down
-        {
-            get { return IsDown; }
-            set { IsDown = value; }
-        }
-
         public object DropDownControl { get; set; }
         public bool ActAsDropDown { get; set; }
 

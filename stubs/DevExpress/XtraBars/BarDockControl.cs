@@ -8,6 +8,21 @@ namespace DevExpress.XtraBars
     public class BarDockControl : Panel
     {
         private BarManager manager;
+        private DevExpress.Utils.AppearanceObject appearance;
+
+        // The control's background look.
+        public DevExpress.Utils.AppearanceObject Appearance
+        {
+            get
+            {
+                if (appearance == null)
+                {
+                    appearance = new DevExpress.Utils.AppearanceObject();
+                    appearance.Changed += delegate { if (appearance.Options.UseBackColor) BackColor = appearance.BackColor; };
+                }
+                return appearance;
+            }
+        }
 
         public BarManager Manager
         {
@@ -30,7 +45,8 @@ namespace DevExpress.XtraBars
             foreach (Bar bar in bars.OrderByDescending(b => b.DockRow).ThenByDescending(b => b.DockCol))
             {
                 bar.Dock = edge;
-                if (vertical) bar.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow;
+                StandaloneBarDockControl standalone = this as StandaloneBarDockControl;
+                if (vertical || (standalone != null && standalone.IsVertical)) bar.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow;
                 if (bar.Parent != this) Controls.Add(bar);
                 bar.BringToFront();
             }

@@ -24,6 +24,7 @@ namespace DevExpress.XtraBars
         private Ribbon.RibbonItemStyles ribbonStyle = Ribbon.RibbonItemStyles.All;
         private BarManager manager;
         private BarItemImageOptions imageOptions;
+        private BarItemAppearances itemAppearance;
 
         public BarItem()
         {
@@ -101,6 +102,25 @@ namespace DevExpress.XtraBars
         {
             get { return width; }
             set { width = value; UpdateUI(); }
+        }
+
+        // Remembered: entries keep the look of the menus and toolbars they stand in.
+        public DevExpress.XtraEditors.Controls.BorderStyles Border { get; set; }
+        public bool CausesValidation { get; set; }
+        public DevExpress.Utils.DefaultBoolean ShowItemShortcut { get; set; } = DevExpress.Utils.DefaultBoolean.Default;
+
+        // Colours and font of the item's entries (the normal look is shown).
+        public BarItemAppearances ItemAppearance
+        {
+            get
+            {
+                if (itemAppearance == null)
+                {
+                    itemAppearance = new BarItemAppearances();
+                    itemAppearance.Normal.Changed += delegate { UpdateUI(); };
+                }
+                return itemAppearance;
+            }
         }
 
         public BarItemImageOptions ImageOptions
@@ -241,6 +261,13 @@ namespace DevExpress.XtraBars
             item.DisplayStyle = DisplayStyleOf(entry, image, text);
             if (IsLarge(entry.Place) && image != null && item.DisplayStyle == ToolStripItemDisplayStyle.ImageAndText)
                 item.TextImageRelation = TextImageRelation.ImageAboveText;
+            if (itemAppearance != null)
+            {
+                DevExpress.Utils.AppearanceObject normal = itemAppearance.Normal;
+                if (normal.Options.UseFont) item.Font = normal.Font;
+                if (normal.Options.UseForeColor) item.ForeColor = normal.ForeColor;
+                if (normal.Options.UseBackColor) item.BackColor = normal.BackColor;
+            }
             if (link.Width > 0 && entry.Place != BarPlace.Menu)
             {
                 item.AutoSize = false;

@@ -71,6 +71,26 @@ namespace DevExpress.XtraBars
         }
 
         public object Images { get; set; }
+
+        // The editors of the manager's edit items.
+        public DevExpress.XtraEditors.Repository.RepositoryItemCollection RepositoryItems { get; } = new DevExpress.XtraEditors.Repository.RepositoryItemCollection();
+
+        public Docking.DockManager DockManager { get; set; }
+
+        // The editor of an edit item that has the focus, or null.
+        public DevExpress.XtraEditors.BaseEdit ActiveEditor
+        {
+            get
+            {
+                foreach (BarItem item in items.ToArray())
+                {
+                    BarEditItem edit = item as BarEditItem;
+                    DevExpress.XtraEditors.BaseEdit editor = edit == null ? null : edit.FocusedEditor();
+                    if (editor != null) return editor;
+                }
+                return null;
+            }
+        }
         public object LargeImages { get; set; }
         public BarAndDockingController Controller { get; set; }
         public int MaxItemId { get; set; }

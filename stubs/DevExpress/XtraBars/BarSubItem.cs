@@ -20,6 +20,16 @@ namespace DevExpress.XtraBars
         public event EventHandler Popup;
         public event EventHandler CloseUp;
 
+        // A caption shown as a heading at the top of the submenu.
+        public string MenuCaption { get; set; }
+        public bool ShowMenuCaption { get; set; }
+
+        private void FillDropDown(ToolStripDropDownItem entry)
+        {
+            BarUI.Fill(entry.DropDownItems, ItemLinks, BarPlace.Menu);
+            if (ShowMenuCaption && !string.IsNullOrEmpty(MenuCaption)) entry.DropDownItems.Insert(0, BarUI.Heading(MenuCaption));
+        }
+
         internal override bool ExpandsInline
         {
             get { return false; }
@@ -32,7 +42,7 @@ namespace DevExpress.XtraBars
                 foreach (ToolStripItem shown in link.Shown.ToArray())
                 {
                     ToolStripDropDownItem dropDown = shown as ToolStripDropDownItem;
-                    if (dropDown != null) BarUI.Fill(dropDown.DropDownItems, ItemLinks, BarPlace.Menu);
+                    if (dropDown != null) FillDropDown(dropDown);
                 }
             }
         }
@@ -42,11 +52,11 @@ namespace DevExpress.XtraBars
             ToolStripDropDownItem entry;
             if (place == BarPlace.Menu || place == BarPlace.MainMenu) entry = new ToolStripMenuItem();
             else entry = new ToolStripDropDownButton();
-            BarUI.Fill(entry.DropDownItems, ItemLinks, BarPlace.Menu);
+            FillDropDown(entry);
             entry.DropDownOpening += delegate
             {
                 Popup?.Invoke(this, EventArgs.Empty);
-                BarUI.Fill(entry.DropDownItems, ItemLinks, BarPlace.Menu);
+                FillDropDown(entry);
             };
             entry.DropDownClosed += delegate { CloseUp?.Invoke(this, EventArgs.Empty); };
             entry.Click += delegate
@@ -54,7 +64,7 @@ namespace DevExpress.XtraBars
                 // An empty submenu gets its links from its Popup handler.
                 if (entry.DropDownItems.Count > 0) return;
                 Popup?.Invoke(this, EventArgs.Empty);
-                BarUI.Fill(entry.DropDownItems, ItemLinks, BarPlace.Menu);
+                FillDropDown(entry);
                 if (entry.DropDownItems.Count > 0) entry.ShowDropDown();
             };
             entry.Disposed += delegate { BarUI.Clear(entry.DropDownItems); };

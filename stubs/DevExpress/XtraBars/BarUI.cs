@@ -47,6 +47,14 @@ namespace DevExpress.XtraBars
             foreach (ToolStripItem item in old) item.Dispose();
         }
 
+        // A bold, inactive heading line of a menu.
+        public static ToolStripItem Heading(string text)
+        {
+            ToolStripLabel heading = new ToolStripLabel(text);
+            heading.Font = new Font(heading.Font, FontStyle.Bold);
+            return heading;
+        }
+
         // The image a list (ImageList or image collection) holds at an index, or null.
         public static Image ImageAt(object images, int index)
         {

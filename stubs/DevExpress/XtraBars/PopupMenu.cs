@@ -36,6 +36,10 @@ namespace DevExpress.XtraBars
 
         public BarManager Manager { get; set; }
 
+        // A caption shown as a heading at the top of the menu.
+        public string MenuCaption { get; set; }
+        public bool ShowCaption { get; set; }
+
         // A ribbon's popup menu uses the ribbon's items.
         public Ribbon.RibbonControl Ribbon
         {
@@ -114,6 +118,7 @@ namespace DevExpress.XtraBars
             if (cancel.Cancel) return false;
             Popup?.Invoke(this, EventArgs.Empty);
             BarUI.Fill(Items, itemLinks, BarPlace.Menu);
+            if (ShowCaption && !string.IsNullOrEmpty(MenuCaption)) Items.Insert(0, BarUI.Heading(MenuCaption));
             return true;
         }
 

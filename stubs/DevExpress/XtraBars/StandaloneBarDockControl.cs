@@ -4,5 +4,7 @@ namespace DevExpress.XtraBars
 {
     public class StandaloneBarDockControl : BarDockControl
     {
+        // A vertical standalone control stacks its bars' items top to bottom.
+        public bool IsVertical { get; set; }
     }
 }

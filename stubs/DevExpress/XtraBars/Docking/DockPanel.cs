@@ -19,6 +19,7 @@ namespace DevExpress.XtraBars.Docking
         private readonly DockPanelImageOptions imageOptions = new DockPanelImageOptions();
         private DockVisibility visibility = DockVisibility.Visible;
         private DockingStyle dock = DockingStyle.Float;
+        private DevExpress.Utils.AppearanceObject appearance;
 
         public DockPanel()
         {
@@ -45,6 +46,40 @@ namespace DevExpress.XtraBars.Docking
         public bool FloatVertical { get; set; }
         public int SavedIndex { get; set; }
         public DockingStyle SavedDock { get; set; }
+
+        // The panel's look; its background colour shows.
+        public DevExpress.Utils.AppearanceObject Appearance
+        {
+            get
+            {
+                if (appearance == null)
+                {
+                    appearance = new DevExpress.Utils.AppearanceObject();
+                    appearance.Changed += delegate { if (appearance.Options.UseBackColor) BackColor = appearance.BackColor; };
+                }
+                return appearance;
+            }
+        }
+
+        // The control inside the panel that has the focus, or null.
+        public Control ActiveControl
+        {
+            get
+            {
+                Control current = this;
+                while (current != null)
+                {
+                    Control next = null;
+                    foreach (Control child in current.Controls)
+                    {
+                        if (child.ContainsFocus && child != caption) { next = child; break; }
+                    }
+                    if (next == null) break;
+                    current = next;
+                }
+                return current == this ? null : current;
+            }
+        }
 
         public DockPanelOptions Options
         {

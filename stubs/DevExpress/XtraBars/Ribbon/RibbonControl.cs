@@ -35,6 +35,11 @@ namespace DevExpress.XtraBars.Ribbon
             get { return manager.Items; }
         }
 
+        public DevExpress.XtraEditors.Repository.RepositoryItemCollection RepositoryItems
+        {
+            get { return manager.RepositoryItems; }
+        }
+
         public RibbonPageCollection Pages
         {
             get { return pages; }

@@ -1,0 +1,253 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraGrid.GridControl, the grid control. It is a real
+// DataGridView showing its data source through its main view: the view's columns are the DataGridView's columns, and
+// the view reads and writes the same rows the DataGridView shows.
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Drawing;
+using System.Linq;
+using System.Windows.Forms;
+using DevExpress.Data;
+using DevExpress.XtraEditors.Repository;
+using DevExpress.XtraGrid.Columns;
+using DevExpress.XtraGrid.Views.Base;
+using DevExpress.XtraGrid.Views.Grid;
+
+namespace DevExpress.XtraGrid
+{
+    public class GridControl : DataGridView, ISupportInitialize
+    {
+        public const int InvalidRowHandle = -2147483648;
+        public const int NewItemRowHandle = -2147483647;
+        public const int AutoFilterRowHandle = -2147483646;
+
+        private readonly ViewRepositoryCollection viewCollection;
+        private readonly RepositoryItemCollection repositoryItems = new RepositoryItemCollection();
+        private readonly GridLevelTree levelTree = new GridLevelTree();
+        private readonly GridControlNavigator embeddedNavigator = new GridControlNavigator();
+        private readonly TextBox findBox = new TextBox { Dock = DockStyle.Top, Visible = false };
+        private BaseView mainView;
+        private object dataSource;
+        private string dataMember = string.Empty;
+        private int initializing;
+
+        public GridControl()
+        {
+            viewCollection = new ViewRepositoryCollection(this);
+            AutoGenerateColumns = false;
+            AllowUserToAddRows = false;
+            AllowUserToDeleteRows = false;
+            AllowUserToResizeRows = false;
+            SelectionMode = DataGridViewSelectionMode.FullRowSelect;
+            MultiSelect = false;
+            BackgroundColor = SystemColors.Window;
+            RowHeadersWidth = 24;
+            EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2;
+            findBox.TextChanged += delegate
+            {
+                ColumnView view = mainView as ColumnView;
+                if (view != null) view.FindText(findBox.Text);
+            };
+            Controls.Add(findBox);
+        }
+
+        // The view the grid shows; the first view it is given when none is set.
+        public BaseView MainView
+        {
+            get { return mainView; }
+            set
+            {
+                if (mainView == value) return;
+                if (mainView != null) mainView.Detach(this);
+                mainView = value;
+                if (mainView == null) return;
+                viewCollection.Add(mainView);
+                mainView.Attach(this);
+                Bind();
+            }
+        }
+
+        public BaseView DefaultView
+        {
+            get { return mainView; }
+        }
+
+        public BaseView FocusedView
+        {
+            get { return mainView; }
+            set { MainView = value; }
+        }
+
+        public ViewRepositoryCollection ViewCollection
+        {
+            get { return viewCollection; }
+        }
+
+        public ViewRepositoryCollection Views
+        {
+            get { return viewCollection; }
+        }
+
+        public RepositoryItemCollection RepositoryItems
+        {
+            get { return repositoryItems; }
+        }
+
+        public GridLevelTree LevelTree
+        {
+            get { return levelTree; }
+        }
+
+        public GridControlNavigator EmbeddedNavigator
+        {
+            get { return embeddedNavigator; }
+        }
+
+        public bool UseEmbeddedNavigator { get; set; }
+        public bool ShowOnlyPredefinedDetails { get; set; }
+        public object MenuManager { get; set; }
+        public DevExpress.Utils.ToolTipController ToolTipController { get; set; }
+
+        public DevExpress.LookAndFeel.UserLookAndFeel LookAndFeel
+        {
+            get
+            {
+                if (lookAndFeel == null) lookAndFeel = new DevExpress.LookAndFeel.UserLookAndFeel(this);
+                return lookAndFeel;
+            }
+        }
+
+        private DevExpress.LookAndFeel.UserLookAndFeel lookAndFeel;
+
+        // The data shown: a DataTable, DataView, DataSet (with DataMember) or any list.
+        public new object DataSource
+        {
+            get { return dataSource; }
+            set
+            {
+                dataSource = value;
+                Bind();
+            }
+        }
+
+        public new string DataMember
+        {
+            get { return dataMember; }
+            set
+            {
+                dataMember = value ?? string.Empty;
+                Bind();
+            }
+        }
+
+        public void BeginInit()
+        {
+            initializing++;
+        }
+
+        public void EndInit()
+        {
+            if (initializing > 0) initializing--;
+            if (initializing == 0) Bind();
+        }
+
+        public void BeginUpdate()
+        {
+            if (mainView != null) mainView.BeginUpdate();
+        }
+
+        public void EndUpdate()
+        {
+            if (mainView != null) mainView.EndUpdate();
+        }
+
+        public void RefreshDataSource()
+        {
+            ColumnView view = mainView as ColumnView;
+            if (view != null) view.RefreshData();
+        }
+
+        // The view shown at a point of the grid (its main view, the only one shown).
+        public BaseView GetViewAt(Point point)
+        {
+            return ClientRectangle.Contains(point) ? mainView : null;
+        }
+
+        public void ForceInitialize()
+        {
+            Bind();
+        }
+
+        private void Bind()
+        {
+            if (initializing > 0) return;
+            base.DataMember = string.Empty;
+            base.DataSource = null;
+            if (mainView != null) mainView.OnDataSourceChanged();
+            ColumnView view = mainView as ColumnView;
+            if (view != null && view.BindingList != null) base.DataSource = view.BindingList;
+            else if (dataSource != null)
+            {
+                base.DataSource = dataSource;
+                base.DataMember = dataMember;
+            }
+            ShowSortGlyphs();
+        }
+
+        // The list of rows the data source stands for (a DataTable gives its default view).
+        internal IList ResolveList()
+        {
+            if (dataSource == null) return null;
+            return ListBindingHelper.GetList(dataSource, dataMember) as IList;
+        }
+
+        // Makes the DataGridView read its list again.
+        internal void RefreshList()
+        {
+            if (base.DataSource == null || BindingContext == null) return;
+            CurrencyManager manager = BindingContext[base.DataSource, base.DataMember] as CurrencyManager;
+            if (manager != null) manager.Refresh();
+        }
+
+        // Shows a view's columns as this DataGridView's columns, in their visible order.
+        internal void ShowColumns(ColumnView view)
+        {
+            if (view != mainView) return;
+            GridColumn[] wanted = view.Columns.Cast<GridColumn>().ToArray();
+            foreach (DataGridViewColumn column in Columns.Cast<DataGridViewColumn>().ToArray())
+            {
+                if (!wanted.Contains(column)) Columns.Remove(column);
+            }
+            bool allowSort = !(view is GridView) || ((GridView)view).OptionsCustomization.AllowSort;
+            foreach (GridColumn column in wanted)
+            {
+                if (column.DataGridView == this) Columns.Remove(column);
+                column.Prepare(view.IsBound(column), view.FieldType(column.FieldName), view.OptionsBehavior.Editable && !view.OptionsBehavior.ReadOnly, allowSort);
+                Columns.Add(column);
+            }
+            foreach (GridColumn column in wanted.Where(c => c.VisibleIndex >= 0).OrderBy(c => c.VisibleIndex))
+            {
+                column.DisplayIndex = Math.Min(column.VisibleIndex, Columns.Count - 1);
+            }
+            ShowSortGlyphs();
+        }
+
+        internal void ShowSortGlyphs()
+        {
+            foreach (DataGridViewColumn column in Columns)
+            {
+                GridColumn gridColumn = column as GridColumn;
+                if (gridColumn == null) continue;
+                column.HeaderCell.SortGlyphDirection = gridColumn.SortOrder == ColumnSortOrder.Ascending ? SortOrder.Ascending
+                    : gridColumn.SortOrder == ColumnSortOrder.Descending ? SortOrder.Descending : SortOrder.None;
+            }
+        }
+
+        internal void ShowFindBox(bool show)
+        {
+            findBox.Visible = show;
+            if (show) findBox.Focus();
+            else findBox.Text = string.Empty;
+        }
+    }
+}

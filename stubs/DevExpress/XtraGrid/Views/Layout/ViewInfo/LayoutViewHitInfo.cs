@@ -1,0 +1,40 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraGrid.Views.Layout.ViewInfo.LayoutViewHitInfo, what a point
+// of a layout view lies over.
+using DevExpress.XtraGrid.Columns;
+
+namespace DevExpress.XtraGrid.Views.Layout.ViewInfo
+{
+    public class LayoutViewHitInfo
+    {
+        public LayoutViewHitInfo()
+        {
+            RowHandle = GridControl.InvalidRowHandle;
+        }
+
+        public int RowHandle { get; private set; }
+        public GridColumn Column { get; private set; }
+        public bool InCard { get; private set; }
+
+        public bool InField
+        {
+            get { return Column != null; }
+        }
+
+        public bool InFieldValue
+        {
+            get { return Column != null; }
+        }
+
+        public bool IsValid
+        {
+            get { return InCard; }
+        }
+
+        internal void Set(int rowHandle, GridColumn column, bool inCard)
+        {
+            RowHandle = rowHandle;
+            Column = column;
+            InCard = inCard;
+        }
+    }
+}

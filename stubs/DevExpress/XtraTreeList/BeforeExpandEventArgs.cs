@@ -1,0 +1,16 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.BeforeExpandEventArgs.
+using System;
+using DevExpress.XtraTreeList.Nodes;
+
+namespace DevExpress.XtraTreeList
+{
+    public class BeforeExpandEventArgs : NodeEventArgs
+    {
+        internal BeforeExpandEventArgs(TreeListNode node) : base(node)
+        {
+
+        }
+
+        public bool CanExpand { get; set; }
+    }
+}

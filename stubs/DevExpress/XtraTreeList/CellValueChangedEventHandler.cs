@@ -1,0 +1,5 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.CellValueChangedEventHandler.
+namespace DevExpress.XtraTreeList
+{
+    public delegate void CellValueChangedEventHandler(object sender, CellValueChangedEventArgs e);
+}

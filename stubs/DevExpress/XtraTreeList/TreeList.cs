@@ -1,0 +1,675 @@
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.TreeList, a tree of nodes with column values. It
+// is a real TreeView: its nodes (added by code, or built from a bound table by key and parent fields) hold values per
+// column and show the visible columns' text, images and check boxes; focusing, expanding, collapsing, checking and
+// editing a node in the tree raise the tree list's events.
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Data;
+using System.Drawing;
+using System.Linq;
+using System.Windows.Forms;
+using DevExpress.Utils;
+using DevExpress.XtraTreeList.Columns;
+using DevExpress.XtraTreeList.Nodes;
+using DevExpress.XtraTreeList.ViewInfo;
+
+namespace DevExpress.XtraTreeList
+{
+    public class TreeList : TreeView, ISupportInitialize
+    {
+        private readonly TreeListNodes nodes;
+        private readonly TreeListColumnCollection columns;
+        private readonly TreeListOptionsView optionsView;
+        private readonly TreeListOptionsBehavior optionsBehavior;
+        private readonly TreeListOptionsSelection optionsSelection = new TreeListOptionsSelection();
+        private readonly TreeListOptionsMenu optionsMenu = new TreeListOptionsMenu();
+        private readonly TreeListOptionsFind optionsFind = new TreeListOptionsFind();
+        private readonly TreeListOptionsDragAndDrop optionsDragAndDrop = new TreeListOptionsDragAndDrop();
+        private readonly TreeListAppearanceCollection appearance;
+        private readonly TreeListMultiSelection selection;
+        private TreeListViewInfo viewInfo;
+        private object dataSource;
+        private object selectImageList;
+        private object stateImageList;
+        private TreeListColumn focusedColumn;
+        private int nextId;
+        private int loading;
+        private bool findPanelVisible;
+        private TreeListNode lastFocused;
+
+        public TreeList()
+        {
+            nodes = new TreeListNodes(this, null);
+            columns = new TreeListColumnCollection(this);
+            optionsView = new TreeListOptionsView(ApplyOptions);
+            optionsBehavior = new TreeListOptionsBehavior(ApplyOptions);
+            appearance = new TreeListAppearanceCollection(ApplyOptions);
+            selection = new TreeListMultiSelection(this);
+            HideSelection = false;
+            FullRowSelect = true;
+            KeyFieldName = "ID";
+            ParentFieldName = "ParentID";
+            ApplyOptions();
+        }
+
+        public new event BeforeExpandEventHandler BeforeExpand;
+        public new event NodeEventHandler AfterExpand;
+        public new event BeforeCollapseEventHandler BeforeCollapse;
+        public new event NodeEventHandler AfterCollapse;
+        public event FocusedNodeChangedEventHandler FocusedNodeChanged;
+        public event BeforeFocusNodeEventHandler BeforeFocusNode;
+        public event CellValueChangedEventHandler CellValueChanged;
+        public event CellValueChangedEventHandler CellValueChanging;
+        public event FilterNodeEventHandler FilterNode;
+        private CustomDrawNodeCellEventHandler customDrawNodeCell;
+
+        // While a handler draws node cells, the tree lets it draw each node's text.
+        public event CustomDrawNodeCellEventHandler CustomDrawNodeCell
+        {
+            add
+            {
+                customDrawNodeCell += value;
+                DrawMode = TreeViewDrawMode.OwnerDrawText;
+            }
+            remove
+            {
+                customDrawNodeCell -= value;
+                if (customDrawNodeCell == null) DrawMode = TreeViewDrawMode.Normal;
+            }
+        }
+        public event NodeEventHandler AfterCheckNode;
+
+        // ---- nodes ----
+
+        public new TreeListNodes Nodes
+        {
+            get { return nodes; }
+        }
+
+        internal TreeNodeCollection BaseNodes
+        {
+            get { return base.Nodes; }
+        }
+
+        internal TreeListNode CreateNodeFor()
+        {
+            return new TreeListNode(this, nextId++);
+        }
+
+        // Adds a node holding the given column values (an array in column order) under a parent (null for a root).
+        public TreeListNode AppendNode(object nodeData, TreeListNode parentNode)
+        {
+            return AppendNode(nodeData, parentNode, null);
+        }
+
+        public TreeListNode AppendNode(object nodeData, TreeListNode parentNode, object tag)
+        {
+            TreeListNode node = CreateNodeFor();
+            node.Tag = tag;
+            object[] values = nodeData as object[];
+            if (values != null) node.SetValues(values);
+            else if (nodeData is DataRow || nodeData is DataRowView) node.DataItem = nodeData;
+            (parentNode == null ? nodes : parentNode.Nodes).Add(node);
+            return node;
+        }
+
+        public TreeListNode AppendNode(object nodeData, int parentNodeId)
+        {
+            return AppendNode(nodeData, FindNodeByID(parentNodeId));
+        }
+
+        public void DeleteNode(TreeListNode node)
+        {
+            if (node == null) return;
+            TreeListNodes owner = node.Owner;
+            selection.Remove(node);
+            if (owner != null) owner.Remove(node);
+        }
+
+        public void ClearNodes()
+        {
+            selection.Clear();
+            nodes.Clear();
+        }
+
+        public TreeListNode FindNodeByFieldValue(string fieldName, object value)
+        {
+            foreach (TreeListNode node in nodes.All())
+            {
+                if (SameValue(node.GetValue(fieldName), value)) return node;
+            }
+            return null;
+        }
+
+        public TreeListNode FindNodeByKeyID(object keyId)
+        {
+            return FindNodeByFieldValue(KeyFieldName, keyId);
+        }
+
+        public TreeListNode FindNodeByID(int id)
+        {
+            return nodes.All().FirstOrDefault(n => n.Id == id);
+        }
+
+        private static bool SameValue(object a, object b)
+        {
+            if (a == null || a is DBNull) return b == null || b is DBNull;
+            if (b == null || b is DBNull) return false;
+            if (a.Equals(b)) return true;
+            try
+            {
+                return a.Equals(Convert.ChangeType(b, a.GetType()));
+            }
+            catch (Exception)
+            {
+                return string.Equals(a.ToString(), b.ToString());
+            }
+        }
+
+        public int GetVisibleIndexByNode(TreeListNode node)
+        {
+            int index = 0;
+            for (TreeNode shown = base.Nodes.Count > 0 ? base.Nodes[0] : null; shown != null; shown = shown.NextVisibleNode, index++)
+            {
+                if (shown == node) return index;
+            }
+            return -1;
+        }
+
+        public TreeListNode GetNodeByVisibleIndex(int visibleIndex)
+        {
+            int index = 0;
+            for (TreeNode shown = base.Nodes.Count > 0 ? base.Nodes[0] : null; shown != null; shown = shown.NextVisibleNode, index++)
+            {
+                if (index == visibleIndex) return shown as TreeListNode;
+            }
+            return null;
+        }
+
+        public void BeginUnboundLoad()
+        {
+            loading++;
+            BeginUpdate();
+        }
+
+        public void EndUnboundLoad()
+        {
+            if (loading > 0) loading--;
+            EndUpdate();
+        }
+
+        public void ExpandAll(bool recursive)
+        {
+            ExpandAll();
+        }
+
+        // Runs FilterNode for every node; a handler that handles a node decides its visibility.
+        public void FilterNodes()
+        {
+            if (FilterNode == null) return;
+            BeginUpdate();
+            try
+            {
+                foreach (TreeListNode node in nodes.All())
+                {
+                    FilterNodeEventArgs e = new FilterNodeEventArgs(node);
+                    FilterNode(this, e);
+                    if (!e.Handled) node.Visible = true;
+                }
+            }
+            finally
+            {
+                EndUpdate();
+            }
+        }
+
+        // ---- focus and selection ----
+
+        public TreeListNode FocusedNode
+        {
+            get { return SelectedNode as TreeListNode; }
+            set { SetFocusedNode(value); }
+        }
+
+        public void SetFocusedNode(TreeListNode node)
+        {
+            if (node != null)
+            {
+                for (TreeListNode parent = node.ParentNode; parent != null; parent = parent.ParentNode) if (!parent.IsExpanded) parent.Expand();
+            }
+            SelectedNode = node;
+            if (node == null) ShowFocusChange(null);
+        }
+
+        public TreeListColumn FocusedColumn
+        {
+            get { return focusedColumn ?? columns.VisibleColumns().FirstOrDefault(); }
+            set { focusedColumn = value; }
+        }
+
+        public object FocusedValue
+        {
+            get { return FocusedNode == null ? null : FocusedNode.GetValue(FocusedColumn); }
+        }
+
+        public object GetFocusedRowCellValue(object columnId)
+        {
+            return FocusedNode == null ? null : FocusedNode.GetValue(columnId);
+        }
+
+        public TreeListMultiSelection Selection
+        {
+            get { return selection; }
+        }
+
+        public void SelectNode(TreeListNode node)
+        {
+            selection.Add(node);
+        }
+
+        public void UnselectNode(TreeListNode node)
+        {
+            selection.Remove(node);
+        }
+
+        // Focuses the next visible node.
+        public bool MoveNext()
+        {
+            TreeNode next = SelectedNode == null ? (base.Nodes.Count > 0 ? base.Nodes[0] : null) : SelectedNode.NextVisibleNode;
+            if (next == null) return false;
+            SelectedNode = next;
+            return true;
+        }
+
+        public bool MovePrev()
+        {
+            TreeNode previous = SelectedNode == null ? null : SelectedNode.PrevVisibleNode;
+            if (previous == null) return false;
+            SelectedNode = previous;
+            return true;
+        }
+
+        public void InvalidateNode(TreeListNode node)
+        {
+            if (node == null) return;
+            node.ShowText();
+            if (IsHandleCreated) Invalidate(node.Bounds);
+        }
+
+        // ---- columns and data ----
+
+        public TreeListColumnCollection Columns
+        {
+            get { return columns; }
+        }
+
+        internal void OnColumnsChanged()
+        {
+            foreach (TreeListNode node in nodes.All()) node.ShowText();
+        }
+
+        public void PopulateColumns()
+        {
+            columns.Clear();
+            IList list = dataSource == null ? null : ListBindingHelper.GetList(dataSource) as IList;
+            if (list == null) return;
+            foreach (PropertyDescriptor property in ListBindingHelper.GetListItemProperties(list))
+            {
+                if (property.Name == KeyFieldName || property.Name == ParentFieldName) continue;
+                columns.AddVisible(property.Name);
+            }
+        }
+
+        public string KeyFieldName { get; set; }
+        public string ParentFieldName { get; set; }
+        public string ImageIndexFieldName { get; set; }
+        public object RootValue { get; set; }
+
+        // A table (or list of rows) whose rows become nodes: a row is the child of the row whose key is its parent value.
+        public object DataSource
+        {
+            get { return dataSource; }
+            set
+            {
+                dataSource = value;
+                if (loading == 0) BuildFromData();
+            }
+        }
+
+        public void RefreshDataSource()
+        {
+            BuildFromData();
+        }
+
+        private void BuildFromData()
+        {
+            IList list = dataSource == null ? null : ListBindingHelper.GetList(dataSource) as IList;
+            BeginUpdate();
+            try
+            {
+                selection.Clear();
+                nodes.Clear();
+                if (list == null) return;
+                if (columns.Count == 0) PopulateColumns();
+                PropertyDescriptorCollection properties = ListBindingHelper.GetListItemProperties(list);
+                PropertyDescriptor key = properties.Find(KeyFieldName ?? string.Empty, true);
+                PropertyDescriptor parent = properties.Find(ParentFieldName ?? string.Empty, true);
+                PropertyDescriptor image = properties.Find(ImageIndexFieldName ?? string.Empty, true);
+                var made = new System.Collections.Generic.List<Tuple<TreeListNode, object, object>>();
+                var byKey = new System.Collections.Generic.Dictionary<object, TreeListNode>();
+                foreach (object item in list)
+                {
+                    TreeListNode node = CreateNodeFor();
+                    node.DataItem = item;
+                    if (image != null)
+                    {
+                        object index = image.GetValue(item);
+                        if (index != null && !(index is DBNull)) node.ImageIndex = node.SelectedImageIndex = Convert.ToInt32(index);
+                    }
+                    object keyValue = key == null ? null : key.GetValue(item);
+                    object parentValue = parent == null ? null : parent.GetValue(item);
+                    if (keyValue != null && !(keyValue is DBNull) && !byKey.ContainsKey(keyValue)) byKey[keyValue] = node;
+                    made.Add(Tuple.Create(node, keyValue, parentValue));
+                }
+                foreach (var entry in made)
+                {
+                    TreeListNode parentNode;
+                    if (entry.Item3 != null && !(entry.Item3 is DBNull) && byKey.TryGetValue(entry.Item3, out parentNode) && parentNode != entry.Item1)
+                        parentNode.Nodes.Add(entry.Item1);
+                    else nodes.Add(entry.Item1);
+                }
+            }
+            finally
+            {
+                EndUpdate();
+            }
+            if (base.Nodes.Count > 0) SelectedNode = base.Nodes[0];
+        }
+
+        // ---- options and looks ----
+
+        public TreeListOptionsView OptionsView
+        {
+            get { return optionsView; }
+        }
+
+        public TreeListOptionsBehavior OptionsBehavior
+        {
+            get { return optionsBehavior; }
+        }
+
+        public TreeListOptionsSelection OptionsSelection
+        {
+            get { return optionsSelection; }
+        }
+
+        public TreeListOptionsMenu OptionsMenu
+        {
+            get { return optionsMenu; }
+        }
+
+        public TreeListOptionsFind OptionsFind
+        {
+            get { return optionsFind; }
+        }
+
+        public TreeListOptionsDragAndDrop OptionsDragAndDrop
+        {
+            get { return optionsDragAndDrop; }
+        }
+
+        public TreeListAppearanceCollection Appearance
+        {
+            get { return appearance; }
+        }
+
+        public bool BestFitVisibleOnly { get; set; }
+        public Rectangle CustomizationFormBounds { get; set; }
+        public DevExpress.XtraEditors.Controls.BorderStyles BorderStyle { get; set; }
+        public ToolTipController ToolTipController { get; set; }
+
+        // The node images: an ImageList, or an image collection whose images are put in one.
+        public object SelectImageList
+        {
+            get { return selectImageList; }
+            set
+            {
+                selectImageList = value;
+                ImageList = AsImageList(value);
+            }
+        }
+
+        public new object StateImageList
+        {
+            get { return stateImageList; }
+            set
+            {
+                stateImageList = value;
+                base.StateImageList = AsImageList(value);
+            }
+        }
+
+        internal ImageList StateImageListCore
+        {
+            get { return base.StateImageList; }
+        }
+
+        private static ImageList AsImageList(object images)
+        {
+            ImageList list = images as ImageList;
+            if (list != null || images == null) return list;
+            ImageCollection collection = images as ImageCollection;
+            if (collection == null) return null;
+            ImageList copy = new ImageList { ColorDepth = ColorDepth.Depth32Bit, ImageSize = collection.ImageSize };
+            foreach (Image image in collection.Images) copy.Images.Add(image);
+            return copy;
+        }
+
+        // Columns are shown in each node's text, so there is nothing to size.
+        public void BestFitColumns()
+        {
+        }
+
+        public TreeListViewInfo ViewInfo
+        {
+            get
+            {
+                if (viewInfo == null) viewInfo = CreateViewInfo();
+                return viewInfo;
+            }
+        }
+
+        protected virtual TreeListViewInfo CreateViewInfo()
+        {
+            return new TreeListViewInfo(this);
+        }
+
+        private void ApplyOptions()
+        {
+            ShowPlusMinus = optionsView.ShowButtons;
+            ShowRootLines = optionsView.ShowRoot;
+            ShowLines = optionsView.TreeLineStyle != LineStyle.None;
+            CheckBoxes = optionsView.ShowCheckBoxes;
+            LabelEdit = optionsBehavior.Editable && columns.VisibleColumns().Count() == 1;
+            if (appearance.Row.Options.UseBackColor) BackColor = appearance.Row.BackColor;
+            if (appearance.Empty.Options.UseBackColor) BackColor = appearance.Empty.BackColor;
+            if (appearance.Row.Options.UseForeColor) ForeColor = appearance.Row.ForeColor;
+            if (appearance.Row.Options.UseFont) Font = appearance.Row.Font;
+        }
+
+        public void BeginInit()
+        {
+            loading++;
+        }
+
+        public void EndInit()
+        {
+            if (loading > 0) loading--;
+            ApplyOptions();
+            if (loading == 0 && dataSource != null) BuildFromData();
+        }
+
+        // ---- find panel ----
+
+        public bool IsFindPanelVisible
+        {
+            get { return findPanelVisible || optionsFind.AlwaysVisible; }
+        }
+
+        public void ShowFindPanel()
+        {
+            findPanelVisible = true;
+        }
+
+        public void HideFindPanel()
+        {
+            findPanelVisible = false;
+        }
+
+        // ---- hit testing ----
+
+        public TreeListHitInfo CalcHitInfo(Point point)
+        {
+            TreeListHitInfo info = new TreeListHitInfo { HitInfoType = HitInfoType.Empty };
+            TreeViewHitTestInfo hit = HitTest(point);
+            info.Node = hit.Node as TreeListNode;
+            if (info.Node == null) return info;
+            info.Column = FocusedColumn;
+            switch (hit.Location)
+            {
+                case TreeViewHitTestLocations.PlusMinus: info.HitInfoType = HitInfoType.Button; break;
+                case TreeViewHitTestLocations.Image: info.HitInfoType = HitInfoType.SelectImage; break;
+                case TreeViewHitTestLocations.StateImage: info.HitInfoType = HitInfoType.StateImage; break;
+                case TreeViewHitTestLocations.Indent: info.HitInfoType = HitInfoType.RowIndent; break;
+                case TreeViewHitTestLocations.Label: info.HitInfoType = HitInfoType.Cell; break;
+                default: info.HitInfoType = HitInfoType.Row; break;
+            }
+            return info;
+        }
+
+        // ---- TreeView events raised as the tree list's ----
+
+        internal void RaiseCellValueChanged(TreeListNode node, TreeListColumn column, object value)
+        {
+            CellValueChanged?.Invoke(this, new CellValueChangedEventArgs(node, column, value));
+        }
+
+        protected override void OnBeforeExpand(TreeViewCancelEventArgs e)
+        {
+            base.OnBeforeExpand(e);
+            TreeListNode node = e.Node as TreeListNode;
+            if (node == null || BeforeExpand == null) return;
+            BeforeExpandEventArgs args = new BeforeExpandEventArgs(node) { CanExpand = true };
+            BeforeExpand(this, args);
+            // A node promising children that its handler did not add stays closed.
+            e.Cancel = !args.CanExpand || node.Nodes.Count == 0;
+        }
+
+        protected override void OnAfterExpand(TreeViewEventArgs e)
+        {
+            base.OnAfterExpand(e);
+            TreeListNode node = e.Node as TreeListNode;
+            if (node != null) AfterExpand?.Invoke(this, new NodeEventArgs(node));
+        }
+
+        protected override void OnBeforeCollapse(TreeViewCancelEventArgs e)
+        {
+            base.OnBeforeCollapse(e);
+            TreeListNode node = e.Node as TreeListNode;
+            if (node == null || BeforeCollapse == null) return;
+            BeforeCollapseEventArgs args = new BeforeCollapseEventArgs(node) { CanCollapse = true };
+            BeforeCollapse(this, args);
+            e.Cancel = !args.CanCollapse;
+        }
+
+        protected override void OnAfterCollapse(TreeViewEventArgs e)
+        {
+            base.OnAfterCollapse(e);
+            TreeListNode node = e.Node as TreeListNode;
+            if (node != null) AfterCollapse?.Invoke(this, new NodeEventArgs(node));
+        }
+
+        protected override void OnBeforeSelect(TreeViewCancelEventArgs e)
+        {
+            base.OnBeforeSelect(e);
+            if (BeforeFocusNode == null) return;
+            BeforeFocusNodeEventArgs args = new BeforeFocusNodeEventArgs(SelectedNode as TreeListNode, e.Node as TreeListNode) { CanFocus = true };
+            BeforeFocusNode(this, args);
+            e.Cancel = !args.CanFocus;
+        }
+
+        protected override void OnAfterSelect(TreeViewEventArgs e)
+        {
+            base.OnAfterSelect(e);
+            ShowFocusChange(e.Node as TreeListNode);
+        }
+
+        private void ShowFocusChange(TreeListNode node)
+        {
+            if (node == lastFocused) return;
+            TreeListNode old = lastFocused;
+            lastFocused = node;
+            if (node != null && !(optionsSelection.MultiSelect && (ModifierKeys & Keys.Control) != 0)) selection.Clear();
+            if (node != null) selection.Add(node);
+            FocusedNodeChanged?.Invoke(this, new FocusedNodeChangedEventArgs(old, node));
+        }
+
+        protected override void OnAfterCheck(TreeViewEventArgs e)
+        {
+            base.OnAfterCheck(e);
+            TreeListNode node = e.Node as TreeListNode;
+            if (node == null) return;
+            node.SetCheckStateFromTree(node.TreeNodeChecked);
+            AfterCheckNode?.Invoke(this, new NodeEventArgs(node));
+        }
+
+        protected override void OnBeforeLabelEdit(NodeLabelEditEventArgs e)
+        {
+            base.OnBeforeLabelEdit(e);
+            if (!optionsBehavior.Editable) e.CancelEdit = true;
+        }
+
+        protected override void OnAfterLabelEdit(NodeLabelEditEventArgs e)
+        {
+            base.OnAfterLabelEdit(e);
+            TreeListNode node = e.Node as TreeListNode;
+            TreeListColumn column = columns.VisibleColumns().FirstOrDefault();
+            if (node == null || column == null || e.Label == null || e.CancelEdit) return;
+            CellValueChanging?.Invoke(this, new CellValueChangedEventArgs(node, column, e.Label));
+            node.SetValue(column, e.Label);
+        }
+
+        protected override void OnDrawNode(DrawTreeNodeEventArgs e)
+        {
+            TreeListNode node = e.Node as TreeListNode;
+            if (node == null || customDrawNodeCell == null)
+            {
+                e.DrawDefault = true;
+                base.OnDrawNode(e);
+                return;
+            }
+            AppearanceObject look = new AppearanceObject();
+            CustomDrawNodeCellEventArgs args = new CustomDrawNodeCellEventArgs(e.Graphics, e.Bounds, look, node, FocusedColumn) { CellText = node.Text };
+            customDrawNodeCell(this, args);
+            if (args.Handled) return;
+            bool selected = (e.State & TreeNodeStates.Selected) != 0;
+            Color back = selected ? SystemColors.Highlight : look.Options.UseBackColor ? look.BackColor : node.BackColor.IsEmpty ? BackColor : node.BackColor;
+            Color fore = selected ? SystemColors.HighlightText : look.Options.UseForeColor ? look.ForeColor : node.ForeColor.IsEmpty ? ForeColor : node.ForeColor;
+            using (SolidBrush brush = new SolidBrush(back)) e.Graphics.FillRectangle(brush, e.Bounds);
+            TextRenderer.DrawText(e.Graphics, args.CellText, look.Options.UseFont ? look.Font : node.NodeFont ?? Font, e.Bounds, fore, TextFormatFlags.VerticalCenter | TextFormatFlags.Left);
+        }
+
+        // Ctrl+clicking the focused node again takes it out of a multiple selection.
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            TreeNode hit = GetNodeAt(e.Location);
+            if (hit != null && optionsSelection.MultiSelect && (ModifierKeys & Keys.Control) != 0 && hit == SelectedNode)
+            {
+                TreeListNode node = hit as TreeListNode;
+                if (node != null && selection.Contains(node)) selection.Remove(node);
+            }
+            base.OnMouseDown(e);
+        }
+    }
+}
