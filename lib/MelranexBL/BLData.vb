@@ -1,5 +1,22 @@
 Imports System.Collections
 
+''' <summary>DBOperation's SQL Server class with a parameterised query, which the business layer
+''' needs to read by values it is given.</summary>
+Friend Class BLDatabase
+    Inherits DBOperation.clsSQLDBOperation
+
+    Friend Sub New(ByVal connectionString As String)
+        MyBase.New(connectionString)
+    End Sub
+
+    ''' <summary>The rows of a SELECT whose @names are bound from the lists.</summary>
+    Friend Overloads Function cmdDataTable(ByVal strSql As String, ByVal arrParam As ArrayList, ByVal arrValue As ArrayList, ByVal arrType As ArrayList, ByVal arrSize As ArrayList) As DataTable
+        Dim dt As New DataTable
+        Fill(TextCommand(strSql, arrParam, arrValue, arrType, arrSize), Nothing, Nothing, dt, False)
+        Return dt
+    End Function
+End Class
+
 ''' <summary>
 ''' The business layer's way to the database: every call opens DBOperation's SQL Server class on
 ''' <see cref="mainmodule.ConnectionString"/> and hands it the statement with its values as named
@@ -7,9 +24,8 @@ Imports System.Collections
 ''' </summary>
 Friend Module BLData
 
-    Private Function Open() As Object
-        Dim t As Type = Type.GetType("DBOperation.clsSQLDBOperation, DBOperation", True)
-        Return Activator.CreateInstance(t, New Object() {ConnectionString})
+    Private Function Open() As BLDatabase
+        Return New BLDatabase(ConnectionString)
     End Function
 
     Private Sub SplitArgs(ByVal args() As Object, ByRef names As ArrayList, ByRef values As ArrayList, ByRef types As ArrayList, ByRef sizes As ArrayList)
@@ -33,11 +49,11 @@ Friend Module BLData
 
     ''' <summary>Runs an INSERT/UPDATE/DELETE; args are name, value, name, value ...</summary>
     Friend Function Execute(ByVal sql As String, ByVal ParamArray args() As Object) As Integer
-        Dim db As Object = Open()
+        Dim db As BLDatabase = Open()
         Try
             Dim n, v, t, s As ArrayList
             SplitArgs(args, n, v, t, s)
-            Return CInt(db.cmdExecuteNonQuery(sql, n, v, t, s))
+            Return db.cmdExecuteNonQuery(sql, n, v, t, s)
         Finally
             db.Dispose()
         End Try
@@ -45,11 +61,11 @@ Friend Module BLData
 
     ''' <summary>Runs a SELECT and returns its rows; args are name, value, name, value ...</summary>
     Friend Function Table(ByVal sql As String, ByVal ParamArray args() As Object) As DataTable
-        Dim db As Object = Open()
+        Dim db As BLDatabase = Open()
         Try
             Dim n, v, t, s As ArrayList
             SplitArgs(args, n, v, t, s)
-            Return CType(db.cmdDataTable(sql, n, v, t, s), DataTable)
+            Return db.cmdDataTable(sql, n, v, t, s)
         Finally
             db.Dispose()
         End Try

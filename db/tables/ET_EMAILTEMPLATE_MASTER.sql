@@ -1,0 +1,14 @@
+-- E-mail templates: subject and HTML body with index placeholders; VISIBILITY 0 = everyone's.
+CREATE TABLE ET_EMAILTEMPLATE_MASTER (
+    ID         VARCHAR(10) NOT NULL PRIMARY KEY,
+    NAME       VARCHAR(255),
+    CATEGORYID VARCHAR(10),
+    FROMEMAIL  VARCHAR(200),
+    "TO"       VARCHAR(1000),
+    BCC        VARCHAR(1000),
+    SUBJECT    VARCHAR(500),
+    MESSAGE    BLOB SUB_TYPE TEXT,
+    FULLNAME   VARCHAR(200),
+    EMAIL      VARCHAR(200),
+    VISIBILITY BIT DEFAULT 0
+);

@@ -1,0 +1,21 @@
+-- Public links to download documents (DOCUMENTID: comma-separated file IDs), by token;
+-- RECIPIENTS: the e-mail addresses it was sent to.
+CREATE TABLE PUBLICSHARELINK (
+    TOKENID           VARCHAR(50) NOT NULL PRIMARY KEY,
+    USERID            CHAR(6),
+    REQUIRERECIPIENT  BIT DEFAULT 0,
+    REQUIREPASSWORD   BIT DEFAULT 0,
+    PASSWORD          VARCHAR(150),
+    DISABLEDOWNLOAD   BIT DEFAULT 0,
+    EXPIRY            BIT DEFAULT 0,
+    EXPIRYDATE        TIMESTAMP,
+    RECIPIENTS        VARCHAR(1000),
+    SUBJECT           VARCHAR(500),
+    COMMENTS          VARCHAR(1000),
+    CREATIONDATE      TIMESTAMP,
+    DOCUMENTID        VARCHAR(1000),
+    WATERMARKPDF      BIT DEFAULT 0,
+    WATERMARKIDS      VARCHAR(500),
+    SENDEMAIL         BIT DEFAULT 0,
+    TWOFA_ENABLE      BIT DEFAULT 0
+);

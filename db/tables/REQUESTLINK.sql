@@ -1,0 +1,26 @@
+-- Public links through which outsiders upload files into a folder (DESTFOLDERID), by token, with
+-- the limits on size (MB), count and extensions; NOTIFYUSERS: user IDs told of uploads.
+CREATE TABLE REQUESTLINK (
+    TOKENID           VARCHAR(50) NOT NULL PRIMARY KEY,
+    CREATEDBY         CHAR(6),
+    CREATIONDATE      TIMESTAMP,
+    LOCATIONPATH      VARCHAR(1000),
+    DESTFOLDERID      CHAR(10),
+    REQUIRESENDER     BIT DEFAULT 0,
+    REQUIREEXPIRY     BIT DEFAULT 0,
+    REQUIREPASSWORD   BIT DEFAULT 0,
+    PASSWORD          VARCHAR(150),
+    EXPIRYDATE        TIMESTAMP,
+    REQUIREFILESIZE   BIT DEFAULT 0,
+    REQUIREEXTENSION  BIT DEFAULT 0,
+    REQUIREFILECOUNT  BIT DEFAULT 0,
+    FILESIZE          INTEGER,
+    EXTENSIONS        VARCHAR(500),
+    FILECOUNT         INTEGER,
+    TITLE             VARCHAR(255),
+    NOTIFYUSERS       VARCHAR(1000),
+    SUBJECT           VARCHAR(500),
+    MESSAGE           VARCHAR(1000),
+    EMAILEDTO         VARCHAR(1000),
+    SENDEMAIL         BIT DEFAULT 0
+);

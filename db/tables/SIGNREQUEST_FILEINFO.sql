@@ -1,0 +1,6 @@
+-- The files of sign requests that are still open.
+CREATE TABLE SIGNREQUEST_FILEINFO (
+    TOKENID VARCHAR(50) NOT NULL,
+    FILEID  CHAR(10) NOT NULL,
+    PRIMARY KEY (TOKENID, FILEID)
+);
