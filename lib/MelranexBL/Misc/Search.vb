@@ -11,7 +11,6 @@ Imports System.Text
 Public Class Search
     ''' <summary>Where a search is started from.</summary>
     Public Enum eCalledFrom
-        Search = 0
         COI = 1
     End Enum
 

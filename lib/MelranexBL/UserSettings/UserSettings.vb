@@ -36,7 +36,6 @@ Namespace MelranexUserSettings
 
         ''' <summary>Where checked-out files go.</summary>
         Public Enum FileCheckoutMode
-            CheckoutToLocalFolder = 0
             CheckoutToServerLocation = 1
         End Enum
 
