@@ -20,12 +20,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property App_BuildingFileList_Data() As String
-            Get
-                Return FormsAMResourceManager.GetString("App_BuildingFileList_Data", Culture)
-            End Get
-        End Property
-
         Friend ReadOnly Property App_Checkin() As String
             Get
                 Return FormsAMResourceManager.GetString("App_Checkin", Culture)
@@ -44,21 +38,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property App_PleaseWait() As String
-            Get
-                Return FormsAMResourceManager.GetString("App_PleaseWait", Culture)
-            End Get
-        End Property
-
         Friend ReadOnly Property App_Preparing_Data() As String
             Get
                 Return FormsAMResourceManager.GetString("App_Preparing_Data", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property App_SeachTabText() As String
-            Get
-                Return FormsAMResourceManager.GetString("App_SeachTabText", Culture)
             End Get
         End Property
 
@@ -200,30 +182,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property ButtonCaptionAdd() As String
-            Get
-                Return FormsAMResourceManager.GetString("ButtonCaptionAdd", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property ButtonCaptionCancel() As String
-            Get
-                Return FormsAMResourceManager.GetString("ButtonCaptionCancel", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property ButtonCaptionClose() As String
-            Get
-                Return FormsAMResourceManager.GetString("ButtonCaptionClose", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property ButtonCaptionEdit() As String
-            Get
-                Return FormsAMResourceManager.GetString("ButtonCaptionEdit", Culture)
-            End Get
-        End Property
-
         Friend ReadOnly Property ButtonCaptionSave() As String
             Get
                 Return FormsAMResourceManager.GetString("ButtonCaptionSave", Culture)
@@ -233,108 +191,6 @@ Namespace My.Resources
         Friend ReadOnly Property Cap_Company() As String
             Get
                 Return FormsAMResourceManager.GetString("Cap_Company", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Cap_Name() As String
-            Get
-                Return FormsAMResourceManager.GetString("Cap_Name", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_AccessedDt() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_AccessedDt", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_CreatedDt() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_CreatedDt", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_DisplaySize() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_DisplaySize", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_DocID() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_DocID", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_DocID_custom() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_DocID_custom", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_DocStatus() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_DocStatus", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_FDesc() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_FDesc", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_FName() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_FName", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_Location() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_Location", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_ModifiedDt() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_ModifiedDt", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_OutBy() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_OutBy", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_Owner() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_Owner", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_PageCount() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_PageCount", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_Path() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_Path", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property clsGrid_Cap_Version() As String
-            Get
-                Return FormsAMResourceManager.GetString("clsGrid_Cap_Version", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Create_Indexes() As String
-            Get
-                Return FormsAMResourceManager.GetString("Create_Indexes", Culture)
             End Get
         End Property
 
@@ -350,27 +206,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property Default_Text() As String
-            Get
-                Return FormsAMResourceManager.GetString("Default_Text", Culture)
-            End Get
-        End Property
-
         Friend ReadOnly Property DefaultValue() As String
             Get
                 Return FormsAMResourceManager.GetString("DefaultValue", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Edit_Indexes() As String
-            Get
-                Return FormsAMResourceManager.GetString("Edit_Indexes", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property editProfile() As System.Drawing.Bitmap
-            Get
-                Return CType(FormsAMResourceManager.GetObject("editProfile", Culture), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -389,12 +227,6 @@ Namespace My.Resources
         Friend ReadOnly Property File() As String
             Get
                 Return FormsAMResourceManager.GetString("File", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property File_Name() As String
-            Get
-                Return FormsAMResourceManager.GetString("File_Name", Culture)
             End Get
         End Property
 
@@ -482,18 +314,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property General_Profile() As String
-            Get
-                Return FormsAMResourceManager.GetString("General_Profile", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Grid_Cap_Add() As String
-            Get
-                Return FormsAMResourceManager.GetString("Grid_Cap_Add", Culture)
-            End Get
-        End Property
-
         Friend ReadOnly Property Grid_Cap_CreatedBy() As String
             Get
                 Return FormsAMResourceManager.GetString("Grid_Cap_CreatedBy", Culture)
@@ -527,12 +347,6 @@ Namespace My.Resources
         Friend ReadOnly Property highlight_yellow() As System.Drawing.Bitmap
             Get
                 Return CType(FormsAMResourceManager.GetObject("highlight_yellow", Culture), System.Drawing.Bitmap)
-            End Get
-        End Property
-
-        Friend ReadOnly Property icon_cross() As System.Drawing.Bitmap
-            Get
-                Return CType(FormsAMResourceManager.GetObject("icon_cross", Culture), System.Drawing.Bitmap)
             End Get
         End Property
 
@@ -590,12 +404,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property OCR_cursor2() As System.Drawing.Icon
-            Get
-                Return CType(FormsAMResourceManager.GetObject("OCR_cursor2", Culture), System.Drawing.Icon)
-            End Get
-        End Property
-
         Friend ReadOnly Property option_Share_Grid_Column2() As String
             Get
                 Return FormsAMResourceManager.GetString("option_Share_Grid_Column2", Culture)
@@ -620,63 +428,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property Profile_Email() As String
-            Get
-                Return FormsAMResourceManager.GetString("Profile_Email", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Profile_Hint() As String
-            Get
-                Return FormsAMResourceManager.GetString("Profile_Hint", Culture)
-            End Get
-        End Property
-
         Friend ReadOnly Property Profile_Template() As String
             Get
                 Return FormsAMResourceManager.GetString("Profile_Template", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Profile_Text() As String
-            Get
-                Return FormsAMResourceManager.GetString("Profile_Text", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Prop_CC() As String
-            Get
-                Return FormsAMResourceManager.GetString("Prop_CC", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Prop_FromEmail() As String
-            Get
-                Return FormsAMResourceManager.GetString("Prop_FromEmail", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Prop_FromName() As String
-            Get
-                Return FormsAMResourceManager.GetString("Prop_FromName", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Prop_Received() As String
-            Get
-                Return FormsAMResourceManager.GetString("Prop_Received", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Prop_Subject() As String
-            Get
-                Return FormsAMResourceManager.GetString("Prop_Subject", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Prop_to() As String
-            Get
-                Return FormsAMResourceManager.GetString("Prop_to", Culture)
             End Get
         End Property
 
@@ -962,66 +716,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property Scanner_PaperSize_A3() As String
-            Get
-                Return FormsAMResourceManager.GetString("Scanner_PaperSize_A3", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Scanner_PaperSize_A4() As String
-            Get
-                Return FormsAMResourceManager.GetString("Scanner_PaperSize_A4", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Scanner_PaperSize_A5() As String
-            Get
-                Return FormsAMResourceManager.GetString("Scanner_PaperSize_A5", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Scanner_PaperSize_B4() As String
-            Get
-                Return FormsAMResourceManager.GetString("Scanner_PaperSize_B4", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Scanner_PaperSize_B5() As String
-            Get
-                Return FormsAMResourceManager.GetString("Scanner_PaperSize_B5", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Scanner_PaperSize_B6() As String
-            Get
-                Return FormsAMResourceManager.GetString("Scanner_PaperSize_B6", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Scanner_PaperSize_US_Exec() As String
-            Get
-                Return FormsAMResourceManager.GetString("Scanner_PaperSize_US_Exec", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Scanner_PaperSize_US_Ledger() As String
-            Get
-                Return FormsAMResourceManager.GetString("Scanner_PaperSize_US_Ledger", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Scanner_PaperSize_US_legal() As String
-            Get
-                Return FormsAMResourceManager.GetString("Scanner_PaperSize_US_legal", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Scanner_PaperSize_US_ltr() As String
-            Get
-                Return FormsAMResourceManager.GetString("Scanner_PaperSize_US_ltr", Culture)
-            End Get
-        End Property
-
         Friend ReadOnly Property Scanner_Paste() As String
             Get
                 Return FormsAMResourceManager.GetString("Scanner_Paste", Culture)
@@ -1130,12 +824,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property Search_Any() As String
-            Get
-                Return FormsAMResourceManager.GetString("Search_Any", Culture)
-            End Get
-        End Property
-
         Friend ReadOnly Property Section_Cap_color() As String
             Get
                 Return FormsAMResourceManager.GetString("Section_Cap_color", Culture)
@@ -1145,18 +833,6 @@ Namespace My.Resources
         Friend ReadOnly Property Section_Cap_Desc() As String
             Get
                 Return FormsAMResourceManager.GetString("Section_Cap_Desc", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Section_Cap_ID() As String
-            Get
-                Return FormsAMResourceManager.GetString("Section_Cap_ID", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Section_Cap_Name() As String
-            Get
-                Return FormsAMResourceManager.GetString("Section_Cap_Name", Culture)
             End Get
         End Property
 
@@ -1181,12 +857,6 @@ Namespace My.Resources
         Friend ReadOnly Property Type() As String
             Get
                 Return FormsAMResourceManager.GetString("Type", Culture)
-            End Get
-        End Property
-
-        Friend ReadOnly Property Version_Original_File() As String
-            Get
-                Return FormsAMResourceManager.GetString("Version_Original_File", Culture)
             End Get
         End Property
 

@@ -23,6 +23,7 @@ namespace DevExpress.Utils.Drawing
         public void DrawRectangle(Pen pen, Rectangle r) => Graphics.DrawRectangle(pen, r);
         public void DrawString(string s, Font font, Brush brush, Rectangle r, StringFormat format) => Graphics.DrawString(s, font, brush, r, format);
         public void DrawString(string s, Font font, Brush brush, Rectangle r, StringFormatInfo format) => Graphics.DrawString(s, font, brush, r, format?.Value);
+        public void DrawString(string s, Font font, Brush brush, RectangleF r, StringFormatInfo format) => Graphics.DrawString(s, font, brush, r, format?.Value);
 
         public void Dispose()
         {
