@@ -41,8 +41,8 @@ namespace DevExpress.XtraBars
             foreach (Bar bar in Controls.OfType<Bar>().Except(bars).ToArray()) Controls.Remove(bar);
             bool vertical = Dock == DockStyle.Left || Dock == DockStyle.Right;
             DockStyle edge = Dock == DockStyle.Bottom ? DockStyle.Bottom : Dock == DockStyle.Right ? DockStyle.Right : vertical ? DockStyle.Left : DockStyle.Top;
-            // A docked control added later is laid out nearer the edge, so the first row goes in last.
-            foreach (Bar bar in bars.OrderByDescending(b => b.DockRow).ThenByDescending(b => b.DockCol))
+            // The control brought to the front last is laid out innermost, so the first row ends up at the edge.
+            foreach (Bar bar in bars.OrderBy(b => b.DockRow).ThenBy(b => b.DockCol))
             {
                 bar.Dock = edge;
                 StandaloneBarDockControl standalone = this as StandaloneBarDockControl;

@@ -259,8 +259,6 @@ namespace DevExpress.XtraBars
             item.Text = text;
             item.Image = image;
             item.DisplayStyle = DisplayStyleOf(entry, image, text);
-            if (IsLarge(entry.Place) && image != null && item.DisplayStyle == ToolStripItemDisplayStyle.ImageAndText)
-                item.TextImageRelation = TextImageRelation.ImageAboveText;
             if (itemAppearance != null)
             {
                 DevExpress.Utils.AppearanceObject normal = itemAppearance.Normal;
@@ -273,18 +271,9 @@ namespace DevExpress.XtraBars
                 item.AutoSize = false;
                 item.Width = link.Width;
             }
+            // The manager runs shortcuts itself (see BarManager); menu entries only show them.
             ToolStripMenuItem menuItem = item as ToolStripMenuItem;
-            if (menuItem != null && entry.Place == BarPlace.Menu)
-            {
-                try
-                {
-                    menuItem.ShortcutKeys = itemShortcut.Key;
-                }
-                catch (InvalidEnumArgumentException)
-                {
-                    menuItem.ShortcutKeyDisplayString = itemShortcut.ToString();
-                }
-            }
+            if (menuItem != null && entry.Place == BarPlace.Menu) menuItem.ShortcutKeyDisplayString = itemShortcut.ToString();
         }
 
         internal virtual bool IsLarge(BarPlace place)

@@ -32,6 +32,8 @@ namespace DevExpress.XtraBars
 
         public event ItemClickEventHandler ItemClick;
 
+        private ShortcutFilter shortcutFilter;
+
         public Bars Bars
         {
             get { return bars; }
@@ -54,6 +56,11 @@ namespace DevExpress.XtraBars
             set
             {
                 form = value;
+                if (form != null && shortcutFilter == null)
+                {
+                    shortcutFilter = new ShortcutFilter(this);
+                    Application.AddMessageFilter(shortcutFilter);
+                }
                 if (initializing == 0) LayoutBars();
             }
         }
@@ -122,6 +129,31 @@ namespace DevExpress.XtraBars
         public void EndUpdate()
         {
             EndInit();
+        }
+
+        // Runs the item whose shortcut the keys are, when the manager's form has the focus.
+        internal bool ProcessShortcut(Control target, Keys keys)
+        {
+            if (form == null || target == null || keys == Keys.None) return false;
+            Form owner = form as Form ?? form.FindForm();
+            if (owner == null || target.FindForm() != owner) return false;
+            foreach (BarItem item in items.ToArray())
+            {
+                if (item.ItemShortcut.Key != keys || !item.Enabled || !item.IsShown) continue;
+                item.PerformClick();
+                return true;
+            }
+            return false;
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && shortcutFilter != null)
+            {
+                Application.RemoveMessageFilter(shortcutFilter);
+                shortcutFilter = null;
+            }
+            base.Dispose(disposing);
         }
 
         internal void RaiseItemClick(ItemClickEventArgs e)

@@ -1,11 +1,12 @@
 // Stands in for the DevExpress WinForms suite: DevExpress.XtraBars.PopupControlContainer, a panel of controls shown
 // as a drop-down at a screen point.
+using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 
 namespace DevExpress.XtraBars
 {
-    public class PopupControlContainer : Panel
+    public class PopupControlContainer : Panel, ISupportInitialize
     {
         private ToolStripDropDown dropDown;
         private Ribbon.RibbonControl ribbon;
@@ -33,6 +34,14 @@ namespace DevExpress.XtraBars
             }
             Visible = true;
             dropDown.Show(point);
+        }
+
+        public void BeginInit()
+        {
+        }
+
+        public void EndInit()
+        {
         }
 
         public void HidePopup()

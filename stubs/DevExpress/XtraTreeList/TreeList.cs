@@ -119,6 +119,16 @@ namespace DevExpress.XtraTreeList
             return AppendNode(nodeData, FindNodeByID(parentNodeId));
         }
 
+        // Adds a node under the node with the given id (-1 for a root), with its images.
+        public TreeListNode AppendNode(object nodeData, int parentNodeId, int imageIndex, int selectImageIndex, int stateImageIndex)
+        {
+            TreeListNode node = AppendNode(nodeData, parentNodeId);
+            node.ImageIndex = imageIndex;
+            node.SelectImageIndex = selectImageIndex;
+            node.StateImageIndex = stateImageIndex;
+            return node;
+        }
+
         public void DeleteNode(TreeListNode node)
         {
             if (node == null) return;

@@ -622,10 +622,17 @@ namespace DevExpress.XtraGrid.Views.Base
         // Makes one visible column per field of the data source.
         public void PopulateColumns()
         {
+            PopulateColumns(null);
+        }
+
+        // Makes one visible column per field of the given data (a table or list), before it is shown.
+        public void PopulateColumns(object dataSource)
+        {
+            PropertyDescriptorCollection properties = dataSource == null ? itemProperties : ListBindingHelper.GetListItemProperties(dataSource);
             BeginSort();
             columns.Clear();
             int index = 0;
-            foreach (PropertyDescriptor property in itemProperties)
+            foreach (PropertyDescriptor property in properties)
             {
                 if (!property.IsBrowsable) continue;
                 GridColumn column = new GridColumn { FieldName = property.Name, Name = "col" + property.Name };
