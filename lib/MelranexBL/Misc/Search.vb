@@ -11,7 +11,6 @@ Imports System.Text
 Public Class Search
     ''' <summary>Where a search is started from.</summary>
     Public Enum eCalledFrom
-        Search = 0
         COI = 1
     End Enum
 
@@ -77,7 +76,7 @@ Public Class Search
         End If
         words.RemoveAll(Function(w) w = "")
 
-        Dim sql As New StringBuilder("SELECT C.FILEID AS FFID, C.FILENAME AS FNAME, C.FILEDESC AS FDESC, C.OWNERID, C.SECURITYID AS SEID, C.VERSIONS, C.MDDATE, F.FOLDERNAME FROM CONTAINER C LEFT JOIN FOLDERSTRUCTURE F ON F.FOLDERID=C.FOLDERID")
+        Dim sql As New StringBuilder("SELECT C.FILEID AS FFID, C.FILENAME AS FNAME, C.FILEDESC AS FDESC, C.OWNERID, C.SECURITYID AS SEID, C.VERSIONS, C.FILEMODIFIEDDATE AS MDDATE, F.FOLDERNAME FROM CONTAINER C LEFT JOIN FOLDERSTRUCTURE F ON F.FOLDERID=C.FOLDERID")
         Dim args As New List(Of Object)
         If fields.Count = 0 OrElse words.Count = 0 Then
             sql.Append(" WHERE 1=0")
