@@ -27,6 +27,7 @@ namespace DevExpress.XtraGrid.Columns
         private RepositoryItem columnEdit;
         private ColumnSortMode sortMode = ColumnSortMode.Default;
         private GridColumnSummaryItem summaryItem;
+        private DevExpress.XtraGrid.Views.Layout.LayoutViewField layoutViewField;
 
         public GridColumn() : base(new DataGridViewTextBoxCell())
         {
@@ -172,6 +173,16 @@ namespace DevExpress.XtraGrid.Columns
         }
 
         public UnboundColumnType UnboundType { get; set; }
+
+        // The column's field in the cards of a layout view.
+        public DevExpress.XtraGrid.Views.Layout.LayoutViewField LayoutViewField
+        {
+            get
+            {
+                if (layoutViewField == null) layoutViewField = new DevExpress.XtraGrid.Views.Layout.LayoutViewField(this);
+                return layoutViewField;
+            }
+        }
 
         public GridColumnSummaryItem SummaryItem
         {

@@ -61,6 +61,19 @@ namespace DevExpress.XtraGrid.Views.Layout
         }
 
         public Size CardMinSize { get; set; }
+
+        // The layout every card follows.
+        public LayoutViewCard TemplateCard
+        {
+            get
+            {
+                if (templateCard == null) templateCard = new LayoutViewCard();
+                return templateCard;
+            }
+            set { templateCard = value; }
+        }
+
+        private LayoutViewCard templateCard;
         public int CardHorzInterval { get; set; } = 2;
         public int CardVertInterval { get; set; } = 2;
         public string CardCaptionFormat { get; set; }
@@ -84,7 +97,7 @@ namespace DevExpress.XtraGrid.Views.Layout
 
         public LayoutViewInfo GetViewInfo()
         {
-            return new LayoutViewInfo(this);
+            return new LayoutViewInfo(this, IsShown ? GridControl : null);
         }
 
         internal override void ApplyOptions()
