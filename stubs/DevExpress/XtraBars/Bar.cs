@@ -114,11 +114,6 @@ namespace DevExpress.XtraBars
             itemLinks.AddRange(items);
         }
 
-        public void ClearLinks()
-        {
-            itemLinks.Clear();
-        }
-
         // Fills the ToolStrip from the links, as a menu bar, status bar or toolbar.
         internal void Build(BarPlace place)
         {

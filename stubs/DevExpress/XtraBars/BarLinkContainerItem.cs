@@ -35,11 +35,6 @@ namespace DevExpress.XtraBars
             itemLinks.AddRange(items);
         }
 
-        public void ClearLinks()
-        {
-            itemLinks.Clear();
-        }
-
         // A plain container stands inline; a submenu opens its own drop-down.
         internal virtual bool ExpandsInline
         {

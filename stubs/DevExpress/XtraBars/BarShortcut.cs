@@ -18,7 +18,7 @@ namespace DevExpress.XtraBars
 
         public Keys Key { get; private set; }
 
-        public bool IsExist
+        internal bool IsExist
         {
             get { return Key != Keys.None; }
         }

@@ -18,7 +18,6 @@ namespace DevExpress.XtraBars
         }
 
         public event EventHandler Popup;
-        public event EventHandler CloseUp;
 
         // A caption shown as a heading at the top of the submenu.
         public string MenuCaption { get; set; }
@@ -58,7 +57,6 @@ namespace DevExpress.XtraBars
                 Popup?.Invoke(this, EventArgs.Empty);
                 FillDropDown(entry);
             };
-            entry.DropDownClosed += delegate { CloseUp?.Invoke(this, EventArgs.Empty); };
             entry.Click += delegate
             {
                 // An empty submenu gets its links from its Popup handler.

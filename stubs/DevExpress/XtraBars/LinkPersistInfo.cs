@@ -56,15 +56,15 @@ namespace DevExpress.XtraBars
 
         public BarItem Item { get; set; }
         public bool BeginGroup { get; set; }
-        public BarLinkUserDefines UserDefine { get; set; }
+        internal BarLinkUserDefines UserDefine { get; set; }
         public BarItemPaintStyle PaintStyle { get; set; }
         public string Caption { get; set; }
-        public bool MostRecentlyUsed { get; set; }
+        internal bool MostRecentlyUsed { get; set; }
         public bool Visible { get; set; }
         public int Width { get; set; }
         public object Glyph { get; set; }
         public string KeyTip { get; set; }
-        public string DropDownKeyTip { get; set; }
+        internal string DropDownKeyTip { get; set; }
 
         // Makes the link this entry describes in the given owner.
         internal BarItemLink CreateLink(BarItemLinkCollection links)

@@ -44,9 +44,5 @@ namespace DevExpress.XtraBars
         {
         }
 
-        public void HidePopup()
-        {
-            if (dropDown != null) dropDown.Close();
-        }
     }
 }

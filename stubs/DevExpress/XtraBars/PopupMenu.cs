@@ -32,7 +32,6 @@ namespace DevExpress.XtraBars
 
         public event CancelEventHandler BeforePopup;
         public event EventHandler Popup;
-        public event EventHandler CloseUp;
 
         public BarManager Manager { get; set; }
 
@@ -71,11 +70,6 @@ namespace DevExpress.XtraBars
             itemLinks.AddRange(items);
         }
 
-        public void ClearLinks()
-        {
-            itemLinks.Clear();
-        }
-
         // Opens the menu at a point in screen coordinates.
         public void ShowPopup(Point point)
         {
@@ -95,11 +89,6 @@ namespace DevExpress.XtraBars
         {
             if (manager != null) Manager = manager;
             ShowPopup(point);
-        }
-
-        public void HidePopup()
-        {
-            Close();
         }
 
         public void BeginInit()
@@ -130,12 +119,6 @@ namespace DevExpress.XtraBars
             base.OnOpening(e);
         }
 
-        protected override void OnClosed(ToolStripDropDownClosedEventArgs e)
-        {
-            base.OnClosed(e);
-            CloseUp?.Invoke(this, EventArgs.Empty);
-        }
-
         private void OnLinksChanged()
         {
             if (Visible) BarUI.Fill(Items, itemLinks, BarPlace.Menu);
@@ -155,7 +138,6 @@ namespace DevExpress.XtraBars
                     menu.Popup?.Invoke(menu, EventArgs.Empty);
                     BarUI.Fill(entry.DropDownItems, menu.itemLinks, BarPlace.Menu);
                 };
-                entry.DropDownClosed += delegate { menu.CloseUp?.Invoke(menu, EventArgs.Empty); };
                 entry.Disposed += delegate { BarUI.Clear(entry.DropDownItems); };
                 return;
             }

@@ -18,8 +18,6 @@ namespace DevExpress.XtraGrid
     public class GridControl : DataGridView, ISupportInitialize
     {
         public const int InvalidRowHandle = -2147483648;
-        public const int NewItemRowHandle = -2147483647;
-        public const int AutoFilterRowHandle = -2147483646;
 
         private readonly ViewRepositoryCollection viewCollection;
         private readonly RepositoryItemCollection repositoryItems = new RepositoryItemCollection();
@@ -72,12 +70,6 @@ namespace DevExpress.XtraGrid
             get { return mainView; }
         }
 
-        public BaseView FocusedView
-        {
-            get { return mainView; }
-            set { MainView = value; }
-        }
-
         public ViewRepositoryCollection ViewCollection
         {
             get { return viewCollection; }
@@ -103,8 +95,6 @@ namespace DevExpress.XtraGrid
             get { return embeddedNavigator; }
         }
 
-        public bool UseEmbeddedNavigator { get; set; }
-        public bool ShowOnlyPredefinedDetails { get; set; }
         public object MenuManager { get; set; }
         public DevExpress.Utils.ToolTipController ToolTipController { get; set; }
 
@@ -171,11 +161,6 @@ namespace DevExpress.XtraGrid
         public BaseView GetViewAt(Point point)
         {
             return ClientRectangle.Contains(point) ? mainView : null;
-        }
-
-        public void ForceInitialize()
-        {
-            Bind();
         }
 
         private void Bind()

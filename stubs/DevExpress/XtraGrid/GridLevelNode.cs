@@ -8,7 +8,6 @@ namespace DevExpress.XtraGrid
     {
         private readonly GridLevelNodeCollection nodes = new GridLevelNodeCollection();
 
-        public BaseView LevelTemplate { get; set; }
         public string RelationName { get; set; }
 
         public GridLevelNodeCollection Nodes

@@ -11,6 +11,6 @@ namespace DevExpress.XtraTreeList
 
         }
 
-        public bool CanExpand { get; set; }
+        internal bool CanExpand { get; set; }
     }
 }

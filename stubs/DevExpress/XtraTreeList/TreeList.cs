@@ -1,6 +1,6 @@
 // Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.TreeList, a tree of nodes with column values. It
 // is a real TreeView: its nodes (added by code, or built from a bound table by key and parent fields) hold values per
-// column and show the visible columns' text, images and check boxes; focusing, expanding, collapsing, checking and
+// column and show the visible columns' text, images; focusing, expanding, collapsing and
 // editing a node in the tree raise the tree list's events.
 using System;
 using System.Collections;
@@ -78,7 +78,6 @@ namespace DevExpress.XtraTreeList
                 if (customDrawNodeCell == null) DrawMode = TreeViewDrawMode.Normal;
             }
         }
-        public event NodeEventHandler AfterCheckNode;
 
         // ---- nodes ----
 
@@ -137,12 +136,6 @@ namespace DevExpress.XtraTreeList
             if (owner != null) owner.Remove(node);
         }
 
-        public void ClearNodes()
-        {
-            selection.Clear();
-            nodes.Clear();
-        }
-
         public TreeListNode FindNodeByFieldValue(string fieldName, object value)
         {
             foreach (TreeListNode node in nodes.All())
@@ -152,12 +145,7 @@ namespace DevExpress.XtraTreeList
             return null;
         }
 
-        public TreeListNode FindNodeByKeyID(object keyId)
-        {
-            return FindNodeByFieldValue(KeyFieldName, keyId);
-        }
-
-        public TreeListNode FindNodeByID(int id)
+        internal TreeListNode FindNodeByID(int id)
         {
             return nodes.All().FirstOrDefault(n => n.Id == id);
         }
@@ -187,16 +175,6 @@ namespace DevExpress.XtraTreeList
             return -1;
         }
 
-        public TreeListNode GetNodeByVisibleIndex(int visibleIndex)
-        {
-            int index = 0;
-            for (TreeNode shown = base.Nodes.Count > 0 ? base.Nodes[0] : null; shown != null; shown = shown.NextVisibleNode, index++)
-            {
-                if (index == visibleIndex) return shown as TreeListNode;
-            }
-            return null;
-        }
-
         public void BeginUnboundLoad()
         {
             loading++;
@@ -214,24 +192,10 @@ namespace DevExpress.XtraTreeList
             ExpandAll();
         }
 
-        // Runs FilterNode for every node; a handler that handles a node decides its visibility.
-        public void FilterNodes()
+        // The tree filters its nodes as they come: FilterNode lets a handler decide a new node's visibility.
+        internal void OnNodeAdded(TreeListNode node)
         {
-            if (FilterNode == null) return;
-            BeginUpdate();
-            try
-            {
-                foreach (TreeListNode node in nodes.All())
-                {
-                    FilterNodeEventArgs e = new FilterNodeEventArgs(node);
-                    FilterNode(this, e);
-                    if (!e.Handled) node.Visible = true;
-                }
-            }
-            finally
-            {
-                EndUpdate();
-            }
+            FilterNode?.Invoke(this, new FilterNodeEventArgs(node));
         }
 
         // ---- focus and selection ----
@@ -278,25 +242,12 @@ namespace DevExpress.XtraTreeList
             selection.Add(node);
         }
 
-        public void UnselectNode(TreeListNode node)
-        {
-            selection.Remove(node);
-        }
-
         // Focuses the next visible node.
         public bool MoveNext()
         {
             TreeNode next = SelectedNode == null ? (base.Nodes.Count > 0 ? base.Nodes[0] : null) : SelectedNode.NextVisibleNode;
             if (next == null) return false;
             SelectedNode = next;
-            return true;
-        }
-
-        public bool MovePrev()
-        {
-            TreeNode previous = SelectedNode == null ? null : SelectedNode.PrevVisibleNode;
-            if (previous == null) return false;
-            SelectedNode = previous;
             return true;
         }
 
@@ -327,14 +278,13 @@ namespace DevExpress.XtraTreeList
             foreach (PropertyDescriptor property in ListBindingHelper.GetListItemProperties(list))
             {
                 if (property.Name == KeyFieldName || property.Name == ParentFieldName) continue;
-                columns.AddVisible(property.Name);
+                columns.Add(new TreeListColumn { FieldName = property.Name, VisibleIndex = int.MaxValue });
             }
         }
 
         public string KeyFieldName { get; set; }
         public string ParentFieldName { get; set; }
         public string ImageIndexFieldName { get; set; }
-        public object RootValue { get; set; }
 
         // A table (or list of rows) whose rows become nodes: a row is the child of the row whose key is its parent value.
         public object DataSource
@@ -500,7 +450,6 @@ namespace DevExpress.XtraTreeList
             ShowPlusMinus = optionsView.ShowButtons;
             ShowRootLines = optionsView.ShowRoot;
             ShowLines = optionsView.TreeLineStyle != LineStyle.None;
-            CheckBoxes = optionsView.ShowCheckBoxes;
             LabelEdit = optionsBehavior.Editable && columns.VisibleColumns().Count() == 1;
             if (appearance.Row.Options.UseBackColor) BackColor = appearance.Row.BackColor;
             if (appearance.Empty.Options.UseBackColor) BackColor = appearance.Empty.BackColor;
@@ -623,15 +572,6 @@ namespace DevExpress.XtraTreeList
             if (node != null && !(optionsSelection.MultiSelect && (ModifierKeys & Keys.Control) != 0)) selection.Clear();
             if (node != null) selection.Add(node);
             FocusedNodeChanged?.Invoke(this, new FocusedNodeChangedEventArgs(old, node));
-        }
-
-        protected override void OnAfterCheck(TreeViewEventArgs e)
-        {
-            base.OnAfterCheck(e);
-            TreeListNode node = e.Node as TreeListNode;
-            if (node == null) return;
-            node.SetCheckStateFromTree(node.TreeNodeChecked);
-            AfterCheckNode?.Invoke(this, new NodeEventArgs(node));
         }
 
         protected override void OnBeforeLabelEdit(NodeLabelEditEventArgs e)

@@ -1,5 +1,5 @@
 // Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.TreeListOptionsView. Expand buttons, root lines,
-// tree lines and check boxes show in the TreeView; the rest is remembered.
+// and tree lines show in the TreeView; the rest is remembered.
 using System;
 
 namespace DevExpress.XtraTreeList
@@ -9,7 +9,6 @@ namespace DevExpress.XtraTreeList
         private readonly Action changed;
         private bool showButtons = true;
         private bool showRoot = true;
-        private bool showCheckBoxes;
         private LineStyle treeLineStyle = LineStyle.Percent50;
 
         internal TreeListOptionsView(Action changed)
@@ -27,12 +26,6 @@ namespace DevExpress.XtraTreeList
         {
             get { return showRoot; }
             set { showRoot = value; changed(); }
-        }
-
-        public bool ShowCheckBoxes
-        {
-            get { return showCheckBoxes; }
-            set { showCheckBoxes = value; changed(); }
         }
 
         public LineStyle TreeLineStyle

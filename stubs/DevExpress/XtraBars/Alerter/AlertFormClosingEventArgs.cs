@@ -5,11 +5,8 @@ namespace DevExpress.XtraBars.Alerter
 {
     public class AlertFormClosingEventArgs : FormClosingEventArgs
     {
-        public AlertFormClosingEventArgs(Form alertForm, CloseReason reason) : base(reason, false)
+        internal AlertFormClosingEventArgs(CloseReason reason) : base(reason, false)
         {
-            AlertForm = alertForm;
         }
-
-        public Form AlertForm { get; private set; }
     }
 }

@@ -3,11 +3,8 @@ namespace DevExpress.XtraBars.Docking
 {
     public class ActivePanelChangedEventArgs : DockPanelEventArgs
     {
-        internal ActivePanelChangedEventArgs(DockPanel panel, DockPanel oldPanel) : base(panel)
+        internal ActivePanelChangedEventArgs(DockPanel panel) : base(panel)
         {
-            OldPanel = oldPanel;
         }
-
-        public DockPanel OldPanel { get; private set; }
     }
 }

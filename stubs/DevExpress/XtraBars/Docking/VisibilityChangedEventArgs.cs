@@ -3,13 +3,11 @@ namespace DevExpress.XtraBars.Docking
 {
     public class VisibilityChangedEventArgs : DockPanelEventArgs
     {
-        internal VisibilityChangedEventArgs(DockPanel panel, DockVisibility visibility, DockVisibility oldVisibility) : base(panel)
+        internal VisibilityChangedEventArgs(DockPanel panel, DockVisibility visibility) : base(panel)
         {
             Visibility = visibility;
-            OldVisibility = oldVisibility;
         }
 
         public DockVisibility Visibility { get; private set; }
-        public DockVisibility OldVisibility { get; private set; }
     }
 }

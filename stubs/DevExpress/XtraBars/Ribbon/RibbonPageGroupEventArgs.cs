@@ -5,11 +5,8 @@ namespace DevExpress.XtraBars.Ribbon
 {
     public class RibbonPageGroupEventArgs : EventArgs
     {
-        internal RibbonPageGroupEventArgs(RibbonPageGroup pageGroup)
+        internal RibbonPageGroupEventArgs()
         {
-            PageGroup = pageGroup;
         }
-
-        public RibbonPageGroup PageGroup { get; private set; }
     }
 }

@@ -63,7 +63,7 @@ namespace DevExpress.XtraGrid.Columns
         }
 
         // The caption shown: the one set, else the field name.
-        public string GetCaption()
+        internal string GetCaption()
         {
             return string.IsNullOrEmpty(caption) ? fieldName : caption;
         }
@@ -118,7 +118,7 @@ namespace DevExpress.XtraGrid.Columns
             }
         }
 
-        public int SortIndex
+        internal int SortIndex
         {
             get { return sortIndex; }
             set
@@ -165,11 +165,6 @@ namespace DevExpress.XtraGrid.Columns
         {
             if (groupIndex >= 0 || View == null) return;
             GroupIndex = View.Columns.Cast<GridColumn>().Count(c => c.GroupIndex >= 0);
-        }
-
-        public void UnGroup()
-        {
-            GroupIndex = -1;
         }
 
         public UnboundColumnType UnboundType { get; set; }
@@ -244,11 +239,6 @@ namespace DevExpress.XtraGrid.Columns
         public Type ColumnType
         {
             get { return View == null ? typeof(object) : View.FieldType(fieldName); }
-        }
-
-        public int AbsoluteIndex
-        {
-            get { return View == null ? -1 : View.Columns.IndexOf(this); }
         }
 
         // Sizes the column to its header and the cells shown.

@@ -59,27 +59,6 @@ namespace DevExpress.XtraGrid.Columns
             view.OnColumnAdded(column);
         }
 
-        public GridColumn AddField(string fieldName)
-        {
-            GridColumn column = new GridColumn { FieldName = fieldName };
-            Add(column);
-            return column;
-        }
-
-        public GridColumn AddVisible(string fieldName)
-        {
-            GridColumn column = new GridColumn { FieldName = fieldName, VisibleIndex = int.MaxValue };
-            Add(column);
-            return column;
-        }
-
-        public GridColumn AddVisible(string fieldName, string caption)
-        {
-            GridColumn column = AddVisible(fieldName);
-            column.Caption = caption;
-            return column;
-        }
-
         public void AddRange(GridColumn[] columns)
         {
             view.BeginUpdate();

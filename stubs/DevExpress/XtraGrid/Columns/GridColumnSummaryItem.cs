@@ -27,7 +27,7 @@ namespace DevExpress.XtraGrid.Columns
         }
 
         // The total over the view's rows now.
-        public object SummaryValue
+        internal object SummaryValue
         {
             get
             {

@@ -6,7 +6,6 @@ namespace DevExpress.XtraTreeList.Blending
 {
     public class XtraTreeListBlending : Component
     {
-        public TreeList TreeListControl { get; set; }
         public bool Enabled { get; set; } = true;
     }
 }

@@ -39,7 +39,7 @@ namespace DevExpress.XtraTreeList.Columns
             }
         }
 
-        public string GetCaption()
+        internal string GetCaption()
         {
             return string.IsNullOrEmpty(caption) ? fieldName : caption;
         }
@@ -92,12 +92,6 @@ namespace DevExpress.XtraTreeList.Columns
         }
 
         public SortOrder SortOrder { get; set; }
-        public int MinWidth { get; set; }
-
-        public int AbsoluteIndex
-        {
-            get { return TreeList == null ? -1 : TreeList.Columns.IndexOf(this); }
-        }
 
         // Nodes show their columns' texts in one line, so a column has no width of its own to fit.
         public void BestFit()

@@ -63,20 +63,6 @@ namespace DevExpress.XtraTreeList.Columns
             foreach (TreeListColumn column in columns) Add(column);
         }
 
-        public TreeListColumn AddField(string fieldName)
-        {
-            TreeListColumn column = new TreeListColumn { FieldName = fieldName };
-            Add(column);
-            return column;
-        }
-
-        public TreeListColumn AddVisible(string fieldName)
-        {
-            TreeListColumn column = new TreeListColumn { FieldName = fieldName, VisibleIndex = int.MaxValue };
-            Add(column);
-            return column;
-        }
-
         public void Remove(TreeListColumn column)
         {
             if (!list.Remove(column)) return;

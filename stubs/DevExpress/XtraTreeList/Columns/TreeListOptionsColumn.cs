@@ -10,7 +10,6 @@ namespace DevExpress.XtraTreeList.Columns
         public bool AllowMove { get; set; } = true;
         public bool AllowFocus { get; set; } = true;
         public bool AllowSize { get; set; } = true;
-        public bool ShowInCustomizationForm { get; set; } = true;
         public bool AllowMoveToCustomizationForm { get; set; } = true;
         public bool FixedWidth { get; set; }
     }

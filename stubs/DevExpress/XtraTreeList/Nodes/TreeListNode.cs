@@ -1,6 +1,6 @@
 // Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.Nodes.TreeListNode, a node of a tree list. It is
 // a real TreeNode of the tree list's TreeView: it holds one value per column (or reads its data row's fields), shows the
-// visible columns' text, and its tag, images, check state, expansion and visibility show in the tree.
+// visible columns' text, and its tag, images, expansion and visibility show in the tree.
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -16,7 +16,6 @@ namespace DevExpress.XtraTreeList.Nodes
         private readonly Dictionary<object, object> values = new Dictionary<object, object>();
         private bool visible = true;
         private bool hasChildren;
-        private CheckState checkState = CheckState.Unchecked;
         private TreeNode placeholder;
 
         public TreeListNode()
@@ -101,16 +100,6 @@ namespace DevExpress.XtraTreeList.Nodes
             }
         }
 
-        public new TreeListNode NextNode
-        {
-            get
-            {
-                TreeListNodes owner = Owner;
-                int index = owner == null ? -1 : owner.IndexOf(this);
-                return index >= 0 && index + 1 < owner.Count ? owner[index + 1] : null;
-            }
-        }
-
         // True when the node shows an expand button (set it to load children when the node expands).
         public bool HasChildren
         {
@@ -155,33 +144,7 @@ namespace DevExpress.XtraTreeList.Nodes
             }
         }
 
-        public new bool Checked
-        {
-            get { return checkState == CheckState.Checked; }
-            set { CheckState = value ? CheckState.Checked : CheckState.Unchecked; }
-        }
-
-        public CheckState CheckState
-        {
-            get { return checkState; }
-            set
-            {
-                checkState = value;
-                if (base.Checked != (value == CheckState.Checked)) base.Checked = value == CheckState.Checked;
-            }
-        }
-
-        internal bool TreeNodeChecked
-        {
-            get { return base.Checked; }
-        }
-
-        internal void SetCheckStateFromTree(bool isChecked)
-        {
-            checkState = isChecked ? CheckState.Checked : CheckState.Unchecked;
-        }
-
-        public int SelectImageIndex
+        internal int SelectImageIndex
         {
             get { return SelectedImageIndex; }
             set { SelectedImageIndex = value; }

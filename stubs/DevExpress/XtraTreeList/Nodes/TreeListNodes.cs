@@ -78,6 +78,7 @@ namespace DevExpress.XtraTreeList.Nodes
             if (node.Visible) Mirror.Add(node);
             node.ShowText();
             if (parent != null) parent.UpdatePlaceholder();
+            if (node.OwnerTreeList != null) node.OwnerTreeList.OnNodeAdded(node);
         }
 
         public void Remove(TreeListNode node)

@@ -95,7 +95,7 @@ namespace DevExpress.XtraGrid.Views.Base
             get { return RowCount; }
         }
 
-        public bool IsValidRowHandle(int rowHandle)
+        internal bool IsValidRowHandle(int rowHandle)
         {
             return rowHandle >= 0 && rowHandle < RowCount;
         }
@@ -352,11 +352,6 @@ namespace DevExpress.XtraGrid.Views.Base
             if (RowCount > 0) FocusedRowHandle = 0;
         }
 
-        public void MoveLast()
-        {
-            if (RowCount > 0) FocusedRowHandle = RowCount - 1;
-        }
-
         // Moves the focus; a focus set by code also makes the focused row the only selected one.
         private void SetFocusedRow(int rowHandle, bool byCode)
         {
@@ -465,10 +460,6 @@ namespace DevExpress.XtraGrid.Views.Base
         {
         }
 
-        public void CollapseAllGroups()
-        {
-        }
-
         internal int NextSortIndex(GridColumn column)
         {
             return columns.Cast<GridColumn>().Where(c => c != column && c.SortIndex >= 0).Select(c => c.SortIndex + 1).DefaultIfEmpty(0).Max();
@@ -505,7 +496,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 if (key.Key.SortMode == ColumnSortMode.Custom && CustomColumnSort != null)
                 {
                     e = new CustomColumnSortEventArgs(key.Key, value1, value2, key.Value == ListSortDirection.Descending ? ColumnSortOrder.Descending : ColumnSortOrder.Ascending,
-                        a, b, list.SourceIndexOf(a), list.SourceIndexOf(b));
+                        a, b);
                     CustomColumnSort(this, e);
                 }
                 result = e != null && e.Handled ? e.Result : CompareValues(value1, value2);

@@ -28,7 +28,7 @@ namespace DevExpress.XtraGrid.Views.Base
             set { readOnly = value; changed(); }
         }
 
-        public bool AutoPopulateColumns { get; set; } = true;
+        internal bool AutoPopulateColumns { get; set; } = true;
         public bool AllowIncrementalSearch { get; set; }
         public DefaultBoolean AllowAddRows { get; set; } = DefaultBoolean.Default;
         public DefaultBoolean AllowDeleteRows { get; set; } = DefaultBoolean.Default;

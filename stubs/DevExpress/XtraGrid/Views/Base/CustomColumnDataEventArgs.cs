@@ -21,9 +21,5 @@ namespace DevExpress.XtraGrid.Views.Base
         public object Value { get; set; }
         public bool IsGetData { get; private set; }
 
-        public bool IsSetData
-        {
-            get { return !IsGetData; }
-        }
     }
 }

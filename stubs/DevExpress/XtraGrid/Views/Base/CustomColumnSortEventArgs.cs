@@ -7,12 +7,10 @@ namespace DevExpress.XtraGrid.Views.Base
 {
     public class CustomColumnSortEventArgs : EventArgs
     {
-        public CustomColumnSortEventArgs(GridColumn column, object value1, object value2, ColumnSortOrder sortOrder, object rowObject1, object rowObject2, int listSourceRowIndex1, int listSourceRowIndex2)
+        public CustomColumnSortEventArgs(GridColumn column, object value1, object value2, ColumnSortOrder sortOrder, object rowObject1, object rowObject2)
         {
             RowObject1 = rowObject1;
             RowObject2 = rowObject2;
-            ListSourceRowIndex1 = listSourceRowIndex1;
-            ListSourceRowIndex2 = listSourceRowIndex2;
             Column = column;
             Value1 = value1;
             Value2 = value2;
@@ -25,8 +23,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public ColumnSortOrder SortOrder { get; private set; }
         public object RowObject1 { get; private set; }
         public object RowObject2 { get; private set; }
-        public int ListSourceRowIndex1 { get; private set; }
-        public int ListSourceRowIndex2 { get; private set; }
         public int Result { get; set; }
         public bool Handled { get; set; }
     }

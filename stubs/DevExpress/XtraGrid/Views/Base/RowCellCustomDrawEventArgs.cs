@@ -16,7 +16,6 @@ namespace DevExpress.XtraGrid.Views.Base
             Appearance = appearance;
             RowHandle = rowHandle;
             Column = column;
-            CellValue = cellValue;
             DisplayText = displayText;
         }
 
@@ -25,7 +24,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public AppearanceObject Appearance { get; private set; }
         public int RowHandle { get; private set; }
         public GridColumn Column { get; private set; }
-        public object CellValue { get; private set; }
         public string DisplayText { get; set; }
         public bool Handled { get; set; }
 

@@ -179,12 +179,6 @@ namespace DevExpress.XtraGrid.Views.Grid
             if (column != null) FocusedColumn = column;
         }
 
-        // A grid view shows no group rows (grouped columns only order the rows).
-        public bool IsGroupRow(int rowHandle)
-        {
-            return false;
-        }
-
         internal override void Attach(GridControl grid)
         {
             base.Attach(grid);
@@ -221,7 +215,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             GridStyle.Apply(appearance.Row, rows);
             if (appearance.Row.Options.UseBackColor) grid.BackgroundColor = appearance.Row.BackColor;
             if (appearance.Empty.Options.UseBackColor) grid.BackgroundColor = appearance.Empty.BackColor;
-            AppearanceObject selectedLook = appearance.SelectedRow.Options.UseBackColor ? appearance.SelectedRow : appearance.FocusedRow;
+            AppearanceObject selectedLook = appearance.SelectedRow;
             if (selectedLook.Options.UseBackColor) rows.SelectionBackColor = selectedLook.BackColor;
             if (selectedLook.Options.UseForeColor) rows.SelectionForeColor = selectedLook.ForeColor;
             grid.DefaultCellStyle = MergeOnto(grid.DefaultCellStyle, rows);

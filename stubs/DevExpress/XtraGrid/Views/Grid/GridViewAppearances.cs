@@ -13,17 +13,14 @@ namespace DevExpress.XtraGrid.Views.Grid
 
         internal GridViewAppearances(Action changed)
         {
-            foreach (AppearanceObject appearance in new[] { Row, EvenRow, OddRow, FocusedRow, SelectedRow, HeaderPanel, Empty })
+            foreach (AppearanceObject appearance in new[] { Row, EvenRow, OddRow, SelectedRow, HeaderPanel, Empty })
                 appearance.Changed += delegate { changed(); };
         }
 
         public AppearanceObject Row { get; } = new AppearanceObject();
         public AppearanceObject EvenRow { get; } = new AppearanceObject();
         public AppearanceObject OddRow { get; } = new AppearanceObject();
-        public AppearanceObject FocusedRow { get; } = new AppearanceObject();
-        public AppearanceObject FocusedCell { get; } = new AppearanceObject();
         public AppearanceObject SelectedRow { get; } = new AppearanceObject();
-        public AppearanceObject HideSelectionRow { get; } = new AppearanceObject();
         public AppearanceObject HeaderPanel { get; } = new AppearanceObject();
         public AppearanceObject FooterPanel { get; } = new AppearanceObject();
         public AppearanceObject GroupPanel { get; } = new AppearanceObject();

@@ -33,21 +33,6 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
             get { return HitTest == GridHitTest.Column; }
         }
 
-        public bool InColumnPanel
-        {
-            get { return HitTest == GridHitTest.Column || HitTest == GridHitTest.ColumnPanel; }
-        }
-
-        public bool InGroupRow
-        {
-            get { return false; }
-        }
-
-        public bool InGroupPanel
-        {
-            get { return HitTest == GridHitTest.GroupPanel; }
-        }
-
         public bool IsValid
         {
             get { return HitTest != GridHitTest.None; }

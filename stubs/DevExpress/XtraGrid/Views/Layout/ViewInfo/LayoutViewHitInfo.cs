@@ -13,17 +13,7 @@ namespace DevExpress.XtraGrid.Views.Layout.ViewInfo
 
         public int RowHandle { get; private set; }
         public GridColumn Column { get; private set; }
-        public bool InCard { get; private set; }
-
-        public bool InField
-        {
-            get { return Column != null; }
-        }
-
-        public bool InFieldValue
-        {
-            get { return Column != null; }
-        }
+        internal bool InCard { get; private set; }
 
         public bool IsValid
         {
