@@ -46,9 +46,10 @@ namespace DevExpress.XtraEditors
             if (inner != null) { Controls.Remove(inner); }
             inner = control;
             if (control == null) return;
-            control.Dock = DockStyle.Fill;
+            control.Dock = DockStyle.None;
             Controls.Add(control);
             control.BringToFront();
+            PerformLayout();
             control.KeyDown += (s, e) => OnKeyDown(e);
             control.KeyUp += (s, e) => OnKeyUp(e);
             control.KeyPress += (s, e) => OnKeyPress(e);
@@ -64,6 +65,23 @@ namespace DevExpress.XtraEditors
             control.LostFocus += (s, e) => OnLostFocus(e);
             control.PreviewKeyDown += (s, e) => OnPreviewKeyDown(e);
             ApplyAppearance();
+        }
+
+        /// <summary>Puts the inner control into the space the side buttons leave (done here rather than by docking: Mono's
+        /// docking leaves a multi-line text box at its single-line height inside a plain control).</summary>
+        protected override void OnLayout(LayoutEventArgs levent)
+        {
+            base.OnLayout(levent);
+            if (inner == null) return;
+            var r = ClientRectangle;
+            foreach (Control c in Controls)
+            {
+                if (c == inner || !c.Visible) continue;
+                if (c.Dock == DockStyle.Left) { r.X += c.Width; r.Width -= c.Width; }
+                else if (c.Dock == DockStyle.Right) r.Width -= c.Width;
+            }
+            if (r.Width < 0) r.Width = 0;
+            if (inner.Bounds != r) inner.Bounds = r;
         }
 
         MouseEventArgs Translate(Control from, MouseEventArgs e)

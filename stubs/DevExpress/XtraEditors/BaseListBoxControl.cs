@@ -25,6 +25,7 @@ namespace DevExpress.XtraEditors
             tips = new ControlToolTips(this);
             DrawMode = DrawMode.OwnerDrawFixed;
             IntegralHeight = false;
+            BackColor = SystemColors.Window;
             appearance.Changed += (s, e) =>
             {
                 if (appearance.Options.UseFont && appearance.FontOrNull != null) Font = appearance.GetFont(Font);
@@ -48,7 +49,7 @@ namespace DevExpress.XtraEditors
         }
         public bool HotTrackItems { get; set; }
         public bool ItemAutoHeight { get; set; }
-        public int ItemPadding { get; set; }
+        public Padding ItemPadding { get; set; }
         public bool ShowFocusRect { get; set; } = true;
         public bool HighlightedItemStyle { get; set; }
         public bool IncrementalSearch { get; set; }

@@ -71,12 +71,12 @@ namespace DevExpress.XtraEditors
             foreach (var eb in list)
             {
                 if (!eb.Visible) continue;
-                if (HasOwnDropDownButton && (eb.Kind == ButtonPredefines.Combo || eb.Kind == ButtonPredefines.DropDown)) continue;
-                var btn = new Button
+                if (HasOwnDropDownButton && (eb.Kind == ButtonPredefines.Combo || eb.Kind == ButtonPredefines.DropDown || eb.Kind == ButtonPredefines.SpinUp || eb.Kind == ButtonPredefines.SpinDown)) continue;
+                var btn = new GlyphButton
                 {
                     Dock = eb.IsLeft ? DockStyle.Left : DockStyle.Right,
                     Width = eb.Width > 0 ? eb.Width : Math.Max(18, Math.Min(24, Height)),
-                    Text = eb.ImageOptions.ResolvedImage != null ? "" : eb.DisplayText,
+                    Glyph = eb.ImageOptions.ResolvedImage != null ? "" : eb.DisplayText,
                     Image = eb.ImageOptions.ResolvedImage,
                     Enabled = eb.Enabled && Enabled,
                     TabStop = false,

@@ -107,7 +107,6 @@ namespace DevExpress.XtraEditors
         protected override void UpdateInnerControl()
         {
             var st = CheckState;
-            shownState = st;
             if (InnerControl is CheckBox cb) { cb.ThreeState = Properties.AllowGrayed; cb.CheckState = st; }
             else if (InnerControl is RadioButton rb) rb.Checked = st == CheckState.Checked;
         }

@@ -25,7 +25,7 @@ namespace DevExpress.XtraEditors
                 if (Properties.SingleClick || !editable || (ModifierKeys & Keys.Control) != 0) ShowBrowser();
             };
             tb.DoubleClick += (s, e) => ShowBrowser();
-            tb.KeyDown += (s, e) => { if (e.KeyData == Properties.StartKey || (e.KeyCode == Keys.Enter && e.Control)) ShowBrowser(); };
+            tb.KeyDown += (s, e) => { if ((Properties.StartKey != null && e.KeyData == Properties.StartKey.Key) || (e.KeyCode == Keys.Enter && e.Control)) ShowBrowser(); };
         }
 
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemHyperLinkEdit();

@@ -41,7 +41,7 @@ namespace DevExpress.XtraEditors
             set { autoSizeMode = value; AutoSize = value != LabelAutoSizeMode.None && value != LabelAutoSizeMode.Vertical; ApplyAppearance(); }
         }
 
-        public bool AllowHtmlString { get => allowHtmlString; set { allowHtmlString = value; base.Text = Shown(rawText); } }
+        public bool AllowHtmlString { get => allowHtmlString; set { allowHtmlString = value; Invalidate(); if (AutoSize) Size = GetPreferredSize(Size.Empty); } }
         public new BorderStyles BorderStyle
         {
             get => base.BorderStyle == System.Windows.Forms.BorderStyle.None ? BorderStyles.NoBorder : BorderStyles.Simple;
@@ -67,10 +67,33 @@ namespace DevExpress.XtraEditors
         public override string Text
         {
             get => rawText;
-            set { rawText = value ?? ""; base.Text = Shown(rawText); }
+            set { rawText = value ?? ""; base.Text = rawText; }
         }
 
-        string Shown(string text) => allowHtmlString ? HtmlText.ToPlain(text) : text;
+        /// <summary>The text shown: with AllowHtmlString the markup tags are left out.</summary>
+        string Shown => allowHtmlString ? HtmlText.ToPlain(rawText) : rawText;
+
+        public override Size GetPreferredSize(Size proposedSize)
+        {
+            if (!allowHtmlString) return base.GetPreferredSize(proposedSize);
+            var s = TextRenderer.MeasureText(Shown, Font);
+            return new Size(s.Width + Padding.Horizontal, s.Height + Padding.Vertical);
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            if (!allowHtmlString) { base.OnPaint(e); return; }
+            var r = ClientRectangle;
+            r = new Rectangle(r.X + Padding.Left, r.Y + Padding.Top, r.Width - Padding.Horizontal, r.Height - Padding.Vertical);
+            if (Image != null) e.Graphics.DrawImage(Image, r.X, r.Y + (r.Height - Image.Height) / 2);
+            var flags = TextFormatFlags.NoPrefix | (AutoEllipsis ? TextFormatFlags.EndEllipsis : 0) | (AutoSize ? 0 : TextFormatFlags.WordBreak);
+            var a = TextAlign;
+            flags |= a == ContentAlignment.TopCenter || a == ContentAlignment.MiddleCenter || a == ContentAlignment.BottomCenter ? TextFormatFlags.HorizontalCenter
+                : a == ContentAlignment.TopRight || a == ContentAlignment.MiddleRight || a == ContentAlignment.BottomRight ? TextFormatFlags.Right : TextFormatFlags.Left;
+            flags |= a == ContentAlignment.TopLeft || a == ContentAlignment.TopCenter || a == ContentAlignment.TopRight ? TextFormatFlags.Top
+                : a == ContentAlignment.BottomLeft || a == ContentAlignment.BottomCenter || a == ContentAlignment.BottomRight ? TextFormatFlags.Bottom : TextFormatFlags.VerticalCenter;
+            TextRenderer.DrawText(e.Graphics, Shown, Font, r, Enabled ? ForeColor : SystemColors.GrayText, flags);
+        }
 
         void ApplyAppearance()
         {
@@ -87,7 +110,7 @@ namespace DevExpress.XtraEditors
         void FitHeight()
         {
             if (Width <= 0) return;
-            var size = TextRenderer.MeasureText(base.Text, Font, new Size(Width - Padding.Horizontal, int.MaxValue), TextFormatFlags.WordBreak);
+            var size = TextRenderer.MeasureText(Shown, Font, new Size(Width - Padding.Horizontal, int.MaxValue), TextFormatFlags.WordBreak);
             Height = size.Height + Padding.Vertical;
         }
 

@@ -24,6 +24,15 @@ namespace DevExpress.XtraEditors
         public new RepositoryItemSpinEdit Properties => (RepositoryItemSpinEdit)base.Properties;
         public override string EditorTypeName => "SpinEdit";
 
+        /// <summary>Raised after the value changed.</summary>
+        public event EventHandler ValueChanged;
+
+        protected override void OnEditValueChanged()
+        {
+            base.OnEditValueChanged();
+            ValueChanged?.Invoke(this, EventArgs.Empty);
+        }
+
         public decimal Value
         {
             get => EditValue == null || EditValue is DBNull ? 0m : Convert.ToDecimal(EditValue);

@@ -131,6 +131,7 @@ namespace DevExpress.XtraTab
                     ResumeLayout();
                     if (sel != null && real.Contains(sel) && base.SelectedTab != sel) base.SelectedTab = sel;
                 }
+                if (base.SelectedTab == null && real.Count > 0) base.SelectedIndex = 0;
             }
             finally { syncing--; }
             RaiseIfChanged();
@@ -176,8 +177,11 @@ namespace DevExpress.XtraTab
             RaiseIfChanged();
         }
 
+        int initCount;
+
         void RaiseIfChanged()
         {
+            if (initCount > 0) return;
             var now = SelectedTabPage;
             if (now == lastSelected) return;
             var prev = lastSelected;
@@ -193,8 +197,15 @@ namespace DevExpress.XtraTab
                     if (GetTabRect(i).Contains(e.Location)) CloseButtonClick?.Invoke(this, new ClosePageButtonEventArgs((XtraTabPage)base.TabPages[i], SelectedTabPage));
         }
 
-        public void BeginInit() { }
-        public void EndInit() { SyncPages(); }
+        /// <summary>While the designer code sets the control up, page changes raise no events.</summary>
+        public void BeginInit() { initCount++; }
+        public void EndInit()
+        {
+            if (initCount > 0 && --initCount > 0) return;
+            initCount++;
+            try { SyncPages(); } finally { initCount--; }
+            lastSelected = SelectedTabPage ?? (base.TabPages.Count > 0 ? base.TabPages[0] as XtraTabPage : null);
+        }
 
         public int PageCount => pages.Count;
         public IXtraTabPage GetTabPage(int index) => pages[index];

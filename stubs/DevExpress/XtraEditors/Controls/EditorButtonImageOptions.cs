@@ -8,12 +8,13 @@ namespace DevExpress.XtraEditors.Controls
     {
         public EditorButtonImageOptions() { }
         public Image Image { get; set; }
-        public object Images { get; set; }
+        /// <summary>An ImageList or ImageCollection ImageIndex points into.</summary>
+        public object ImageList { get; set; }
         public int ImageIndex { get; set; } = -1;
         public object SvgImage { get; set; }
         public Size SvgImageSize { get; set; }
         public ImageLocation Location { get; set; }
         public bool EnableTransparency { get; set; }
-        internal Image ResolvedImage => Image ?? DevExpress.Utils.ImageCollection.GetImageListImage(Images, ImageIndex);
+        internal Image ResolvedImage => Image ?? DevExpress.Utils.ImageCollection.GetImageListImage(ImageList, ImageIndex);
     }
 }

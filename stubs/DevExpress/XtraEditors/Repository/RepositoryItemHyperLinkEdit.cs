@@ -14,7 +14,7 @@ namespace DevExpress.XtraEditors.Repository
         public string LinkPrefix { get; set; } = "";
         public bool SingleClick { get; set; }
         /// <summary>Key combination that opens the link from the keyboard (Ctrl+Enter always does).</summary>
-        public System.Windows.Forms.Keys StartKey { get; set; } = System.Windows.Forms.Keys.Control | System.Windows.Forms.Keys.Enter;
+        public DevExpress.Utils.KeyShortcut StartKey { get; set; } = new DevExpress.Utils.KeyShortcut(System.Windows.Forms.Keys.Control | System.Windows.Forms.Keys.Enter);
         public Color LinkColor { get; set; } = Color.Empty;
         public Image Image { get; set; }
         public DevExpress.Utils.HorzAlignment ImageAlignment { get; set; }

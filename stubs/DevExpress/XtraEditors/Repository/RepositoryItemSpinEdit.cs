@@ -6,6 +6,7 @@ namespace DevExpress.XtraEditors.Repository
         decimal minValue, maxValue, increment = 1; bool isFloatValue = true;
 
         public override string EditorTypeName => "SpinEdit";
+        protected internal override DevExpress.XtraEditors.Controls.EditorButton CreateDefaultButton() => null;
         /// <summary>Lowest value; MinValue = MaxValue = 0 means no limits.</summary>
         public decimal MinValue { get => minValue; set { minValue = value; OnPropertiesChanged(); } }
         public decimal MaxValue { get => maxValue; set { maxValue = value; OnPropertiesChanged(); } }

@@ -4,6 +4,7 @@ namespace DevExpress.XtraEditors.Repository
     public class RepositoryItemTimeEdit : RepositoryItemButtonEdit
     {
         public override string EditorTypeName => "TimeEdit";
+        protected internal override DevExpress.XtraEditors.Controls.EditorButton CreateDefaultButton() => null;
         public DevExpress.XtraEditors.Repository.TimeFormat TimeFormat { get; set; }
         public DevExpress.XtraEditors.Repository.TimeEditStyle TimeEditStyle { get; set; }
         public bool ShowMeridian { get; set; }
