@@ -10,6 +10,5 @@ namespace DevExpress.LookAndFeel
         public DefaultLookAndFeel(IContainer container) : this() { container?.Add(this); }
 
         public UserLookAndFeel LookAndFeel => UserLookAndFeel.Default;
-        public bool EnableBonusSkins { get; set; }
     }
 }

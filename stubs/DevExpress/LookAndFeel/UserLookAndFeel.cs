@@ -27,15 +27,6 @@ namespace DevExpress.LookAndFeel
         /// <summary>The settings in force: these, or the application default ones.</summary>
         public UserLookAndFeel ActiveLookAndFeel => useDefaultLookAndFeel && this != Default ? Default : this;
         public string ActiveSkinName => ActiveLookAndFeel.SkinName;
-        public ActiveLookAndFeelStyle ActiveStyle
-        {
-            get
-            {
-                var a = ActiveLookAndFeel;
-                if (a.useWindowsXPTheme) return ActiveLookAndFeelStyle.WindowsXP;
-                return (ActiveLookAndFeelStyle)Enum.Parse(typeof(ActiveLookAndFeelStyle), a.style.ToString());
-            }
-        }
 
         public void SetSkinStyle(string skinName)
         {
@@ -45,23 +36,11 @@ namespace DevExpress.LookAndFeel
 
         public void SetSkinStyle(string skinName, string paletteName) { SetSkinStyle(skinName); }
 
-        public void SetDefaultStyle()
-        {
-            skinName = "DevExpress Style"; style = LookAndFeelStyle.Skin; useWindowsXPTheme = false;
-            OnStyleChanged();
-        }
-
         public void SetStyle(LookAndFeelStyle style, bool useWindowsXPTheme, bool useDefaultLookAndFeel)
         {
             this.style = style; this.useWindowsXPTheme = useWindowsXPTheme; this.useDefaultLookAndFeel = useDefaultLookAndFeel;
             OnStyleChanged();
         }
-
-        public void SetFlatStyle() { SetStyle(LookAndFeelStyle.Flat, false, false); }
-        public void SetUltraFlatStyle() { SetStyle(LookAndFeelStyle.UltraFlat, false, false); }
-        public void SetStyle3D() { SetStyle(LookAndFeelStyle.Style3D, false, false); }
-        public void SetOffice2003Style() { SetStyle(LookAndFeelStyle.Office2003, false, false); }
-        public void SetWindowsXPStyle() { SetStyle(LookAndFeelStyle.Flat, true, false); }
 
         public void Assign(UserLookAndFeel source)
         {

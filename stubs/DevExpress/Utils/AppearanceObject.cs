@@ -32,7 +32,6 @@ namespace DevExpress.Utils
         public Color ForeColor { get => foreColor; set { foreColor = value; options.UseForeColor = !value.IsEmpty; } }
         public Color BorderColor { get => borderColor; set { borderColor = value; options.UseBorderColor = !value.IsEmpty; } }
         public Font Font { get => font ?? System.Windows.Forms.Control.DefaultFont; set { font = value; options.UseFont = value != null; } }
-        public int FontSizeDelta { get => fontSizeDelta; set { fontSizeDelta = value; OnChanged(); } }
         public FontStyle FontStyleDelta { get => fontStyleDelta; set { fontStyleDelta = value; OnChanged(); } }
         public LinearGradientMode GradientMode { get => gradientMode; set { gradientMode = value; OnChanged(); } }
         public Image Image { get => image; set { image = value; options.UseImage = value != null; } }

@@ -7,7 +7,6 @@ namespace DevExpress.Utils
     public abstract class BaseToolTipItem
     {
         public AppearanceObject Appearance { get; } = new AppearanceObject();
-        public int LeftIndent { get; set; }
         public object Tag { get; set; }
         internal abstract string PlainText { get; }
     }

@@ -7,6 +7,5 @@ namespace DevExpress.Utils
     {
         public string Link { get; set; }
         public string Text { get; set; }
-        public System.Windows.Forms.MouseEventArgs MouseArgs { get; set; }
     }
 }

@@ -32,7 +32,6 @@ namespace DevExpress.Utils
         }
 
         public string[] Keys => keys.ToArray();
-        public List<Image> InnerImages { get { var l = new List<Image>(); foreach (Image i in List) l.Add(i); return l; } }
 
         protected override void OnClearComplete() { keys.Clear(); Changed?.Invoke(); }
         protected override void OnRemoveComplete(int index, object value) { if (index < keys.Count) keys.RemoveAt(index); Changed?.Invoke(); }

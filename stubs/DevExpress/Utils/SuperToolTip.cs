@@ -8,8 +8,6 @@ namespace DevExpress.Utils
     {
         public SuperToolTip() { }
         public ToolTipItemCollection Items { get; } = new ToolTipItemCollection();
-        public int MaxWidth { get; set; }
-        public bool FixedTooltipWidth { get; set; }
         public DefaultBoolean AllowHtmlText { get; set; }
         public object Padding { get; set; }
         public bool IsEmpty => Items.Count == 0;

@@ -16,9 +16,7 @@ namespace DevExpress.Utils
         public SuperToolTip SuperTip { get; set; }
         public ToolTipType ToolTipType { get; set; }
         public ToolTipLocation ToolTipLocation { get; set; }
-        public System.Drawing.Point ToolTipPosition { get; set; }
         public bool AllowHtmlText { get; set; }
         public bool Interval { get; set; }
-        public bool ImmediateToolTip { get; set; }
     }
 }

@@ -37,9 +37,7 @@ namespace DevExpress.Utils
         public bool CloseOnClick { get; set; }
         public bool KeepWhileHovered { get; set; }
         public bool Rounded { get; set; }
-        public int RoundRadius { get; set; }
         public bool ShowBeak { get; set; }
-        public bool ShowShadow { get; set; }
         public ToolTipStyle ToolTipStyle { get; set; }
         public ToolTipType ToolTipType { get; set; }
         public ToolTipLocation ToolTipLocation { get; set; }
@@ -48,7 +46,6 @@ namespace DevExpress.Utils
         public object ImageList { get; set; }
         public int ImageIndex { get; set; } = -1;
         public AppearanceObject Appearance => appearance;
-        public AppearanceObject AppearanceTitle => appearanceTitle;
 
         /// <summary>Shows <paramref name="toolTip"/> whenever the mouse rests on the control.</summary>
         public void SetToolTip(Control control, string toolTip)
@@ -57,8 +54,6 @@ namespace DevExpress.Utils
             texts[control] = toolTip;
             tip.SetToolTip(control, Compose(control));
         }
-
-        public string GetToolTip(Control control) => control != null && texts.TryGetValue(control, out var t) ? t : null;
 
         public void SetTitle(Control control, string title)
         {
@@ -76,11 +71,8 @@ namespace DevExpress.Utils
             tip.SetToolTip(control, Compose(control));
         }
 
-        public SuperToolTip GetSuperTip(Control control) => control != null && superTips.TryGetValue(control, out var t) ? t : null;
-
         public void SetToolTipIconType(Control control, ToolTipIconType type) { }
         public void SetAllowHtmlText(Control control, DefaultBoolean allow) { }
-        public void SetShowBeak(Control control, bool value) { }
 
         string Compose(Control c)
         {
@@ -147,8 +139,6 @@ namespace DevExpress.Utils
             if (f != null) tip.Hide(f);
             lastObject = null;
         }
-
-        public ToolTipControllerShowEventArgs CreateShowArgs() => new ToolTipControllerShowEventArgs();
 
         protected override void Dispose(bool disposing) { if (disposing) tip.Dispose(); base.Dispose(disposing); }
     }

@@ -22,6 +22,5 @@ namespace DevExpress.Utils
         public bool Rounded { get; set; }
         public bool ShowBeak { get; set; }
         public int AutoHide { get; set; }
-        public Image ToolTipImage { get; set; }
     }
 }

@@ -8,8 +8,6 @@ namespace DevExpress.Utils
         public BaseToolTipItem this[int index] => (BaseToolTipItem)List[index];
         public int Add(BaseToolTipItem item) => List.Add(item);
         public ToolTipItem Add(string text) { var i = new ToolTipItem { Text = text }; List.Add(i); return i; }
-        public ToolTipTitleItem AddTitle(string text) { var i = new ToolTipTitleItem { Text = text }; List.Add(i); return i; }
-        public ToolTipSeparatorItem AddSeparator() { var i = new ToolTipSeparatorItem(); List.Add(i); return i; }
         public void Insert(int index, BaseToolTipItem item) => List.Insert(index, item);
         public void Remove(BaseToolTipItem item) => List.Remove(item);
         public bool Contains(BaseToolTipItem item) => List.Contains(item);

@@ -40,8 +40,6 @@ namespace DevExpress.Utils
         public string Caption { get => caption; set { caption = value ?? ""; UpdateText(); } }
         public new string Text { get => title; set { title = value ?? ""; UpdateText(); } }
 
-        public void SetCaption(string newCaption) { Caption = newCaption; }
-
         void UpdateText()
         {
             base.Text = title;

@@ -25,7 +25,6 @@ namespace DevExpress.XtraEditors
 
         public new CheckedListBoxItemCollection Items => items;
         public bool CheckOnClick { get; set; }
-        public string CheckMember { get; set; } = "";
         public bool AllowGrayed { get; set; }
 
         protected override void OnDataSourceChanged(EventArgs e) { boundStates.Clear(); base.OnDataSourceChanged(e); }
@@ -60,18 +59,11 @@ namespace DevExpress.XtraEditors
         public void SetItemChecked(int index, bool value) => SetItemCheckState(index, value ? CheckState.Checked : CheckState.Unchecked);
         public void CheckAll() { for (int i = 0; i < base.Items.Count; i++) if (GetItemEnabled(i)) SetItemChecked(i, true); }
         public void UnCheckAll() { for (int i = 0; i < base.Items.Count; i++) if (GetItemEnabled(i)) SetItemChecked(i, false); }
-        public void CheckSelectedItems() { foreach (int i in SelectedIndices) SetItemChecked(i, true); }
-        public void UnCheckSelectedItems() { foreach (int i in SelectedIndices) SetItemChecked(i, false); }
 
         /// <summary>The values of the checked items.</summary>
         public CheckedItemCollection CheckedItems
         {
             get { var l = new CheckedItemCollection(); for (int i = 0; i < base.Items.Count; i++) if (GetItemChecked(i)) l.Add(GetItemValue(i)); return l; }
-        }
-
-        public CheckedIndexCollection CheckedIndices
-        {
-            get { var l = new CheckedIndexCollection(); for (int i = 0; i < base.Items.Count; i++) if (GetItemChecked(i)) l.Add(i); return l; }
         }
 
         /// <summary>The checked items' values.</summary>
@@ -81,13 +73,6 @@ namespace DevExpress.XtraEditors
             public object this[int index] => InnerList[index];
             public bool Contains(object value) => InnerList.Contains(value);
             public int IndexOf(object value) => InnerList.IndexOf(value);
-        }
-
-        public class CheckedIndexCollection : ReadOnlyCollectionBase
-        {
-            internal void Add(int index) => InnerList.Add(index);
-            public int this[int index] => (int)InnerList[index];
-            public bool Contains(int index) => InnerList.Contains(index);
         }
 
         int GlyphSize => Math.Min(ItemHeight - 2, 14);

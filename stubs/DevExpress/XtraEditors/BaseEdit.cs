@@ -19,7 +19,6 @@ namespace DevExpress.XtraEditors
         Control inner;
         object editValue, oldEditValue;
         int innerUpdate;
-        ErrorProvider errorProvider;
         string errorText = "", toolTip = "", toolTipTitle = "";
         ToolTipController toolTipController;
         SuperToolTip superTip;
@@ -98,7 +97,6 @@ namespace DevExpress.XtraEditors
             set => SetEditValue(value, true);
         }
 
-        public object OldEditValue => oldEditValue;
         public bool IsModified { get; set; }
 
         /// <summary>Changes the value (raising EditValueChanging, which may cancel it, then EditValueChanged);
@@ -163,15 +161,6 @@ namespace DevExpress.XtraEditors
         public virtual void SelectAll() { }
         public virtual void DeselectAll() { }
 
-        public virtual bool DoValidate()
-        {
-            var e = new CancelEventArgs();
-            OnValidating(e);
-            if (e.Cancel) return false;
-            OnValidated(EventArgs.Empty);
-            return true;
-        }
-
         /// <summary>Enter moves the focus to the next control.</summary>
         public bool EnterMoveNextControl { get; set; }
 
@@ -181,21 +170,6 @@ namespace DevExpress.XtraEditors
         public bool ReadOnly { get => properties.ReadOnly; set => properties.ReadOnly = value; }
 
         // ---- error text / tooltips ----
-
-        /// <summary>An error shown by an error icon beside the editor (empty: none).</summary>
-        public string ErrorText
-        {
-            get => errorText;
-            set
-            {
-                errorText = value ?? "";
-                if (errorProvider == null && errorText.Length == 0) return;
-                if (errorProvider == null) errorProvider = new ErrorProvider { BlinkStyle = ErrorBlinkStyle.NeverBlink };
-                errorProvider.SetError(this, errorText);
-            }
-        }
-
-        public Image ErrorIcon { get => errorProvider?.Icon?.ToBitmap(); set { } }
 
         public string ToolTip { get => toolTip; set { toolTip = value ?? ""; UpdateToolTip(); } }
         public string ToolTipTitle { get => toolTipTitle; set { toolTipTitle = value ?? ""; UpdateToolTip(); } }
@@ -257,7 +231,6 @@ namespace DevExpress.XtraEditors
         // ---- focus ----
 
         public override bool Focused => inner != null ? inner.Focused || base.Focused : base.Focused;
-        public bool EditorContainsFocus => ContainsFocus;
 
         public new bool Focus()
         {
@@ -311,7 +284,7 @@ namespace DevExpress.XtraEditors
 
         protected override void Dispose(bool disposing)
         {
-            if (disposing) { errorProvider?.Dispose(); properties.Dispose(); }
+            if (disposing) { properties.Dispose(); }
             base.Dispose(disposing);
         }
     }

@@ -52,7 +52,6 @@ namespace DevExpress.XtraEditors
         public Padding ItemPadding { get; set; }
         public bool ShowFocusRect { get; set; } = true;
         public bool HighlightedItemStyle { get; set; }
-        public bool IncrementalSearch { get; set; }
         public SortOrder SortOrder { get => Sorted ? SortOrder.Ascending : SortOrder.None; set => Sorted = value != SortOrder.None; }
         public string ToolTip { get => tips.Text; set => tips.Text = value; }
         public ToolTipController ToolTipController { get => tips.Controller; set => tips.Controller = value; }

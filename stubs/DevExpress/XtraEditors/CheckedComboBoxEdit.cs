@@ -33,7 +33,6 @@ namespace DevExpress.XtraEditors
 
         public void CheckAll() { foreach (CheckedListBoxItem i in Properties.Items) i.CheckState = CheckState.Checked; EditValue = Properties.CheckedValues(); }
         public void SetEditValue(object value) { EditValue = value; }
-        public void RefreshEditValue() { EditValue = Properties.CheckedValues(); }
 
         protected override void OpenPopupWindow()
         {

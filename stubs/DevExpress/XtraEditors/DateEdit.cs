@@ -41,8 +41,6 @@ namespace DevExpress.XtraEditors
             set => EditValue = value;
         }
 
-        public DateTime DateTimeOffset => DateTime;
-
         protected override void OnInnerTextChanged() { }
 
         public override object EditValue

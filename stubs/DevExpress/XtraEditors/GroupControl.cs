@@ -22,9 +22,7 @@ namespace DevExpress.XtraEditors
 
         public AppearanceObject AppearanceCaption => appearanceCaption;
         public new bool ShowCaption { get => showCaption; set { showCaption = value; PerformLayout(); Invalidate(); } }
-        public Locations CaptionLocation { get => captionLocation; set { captionLocation = value; PerformLayout(); Invalidate(); } }
         public Image CaptionImage { get; set; }
-        public GroupElementLocation CaptionImageLocation { get; set; }
         public DevExpress.XtraEditors.ButtonsPanelControl.ButtonCollection CustomHeaderButtons { get; } = new DevExpress.XtraEditors.ButtonsPanelControl.ButtonCollection();
         public DefaultBoolean AllowHtmlText { get; set; }
 

@@ -51,7 +51,6 @@ namespace DevExpress.XtraEditors
         public LineLocation LineLocation { get; set; }
         public LabelLineOrientation LineOrientation { get; set; }
         public DashStyle LineStyle { get; set; }
-        public bool ShowLineShadow { get; set; }
         public LabelImageOptions ImageOptions { get; } = new LabelImageOptions();
         public ImageAlignToText ImageAlignToText { get; set; }
 

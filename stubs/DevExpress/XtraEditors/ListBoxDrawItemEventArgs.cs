@@ -23,6 +23,5 @@ namespace DevExpress.XtraEditors
         public int Index { get; }
         public DrawItemState State { get; }
         public bool Handled { get; set; }
-        public bool AllowDrawSkinBackground { get; set; } = true;
     }
 }

@@ -121,12 +121,6 @@ namespace DevExpress.XtraEditors
 
         public override string DisplayText => Properties.GetDisplayText(EditValue);
 
-        /// <summary>The data-source row of the current value (e.g. a DataRowView), or null.</summary>
-        public object GetSelectedDataRow() => Properties.GetDataSourceRowByKeyValue(EditValue);
-
-        /// <summary>A field of the current value's row.</summary>
-        public object GetColumnValue(string fieldName) => RepositoryItemLookUpEditBase.FieldValue(GetSelectedDataRow(), fieldName);
-
         public int ItemIndex
         {
             get => IndexOfValue(EditValue);

@@ -45,7 +45,6 @@ namespace DevExpress.XtraEditors
         public Image ContentImage { get => contentImage; set { contentImage = value; Invalidate(); } }
         public ContentAlignment ContentImageAlignment { get => contentImageAlignment; set { contentImageAlignment = value; Invalidate(); } }
         public bool ShowCaption { get; set; }
-        public bool UseCompatibleStatusBarFrameStyle { get; set; }
         public bool AllowTouchScroll { get; set; }
         public ToolTipController ToolTipController { get => tips.Controller; set => tips.Controller = value; }
         public bool FireScrollEventOnMouseWheel { get; set; }

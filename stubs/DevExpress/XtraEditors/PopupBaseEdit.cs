@@ -75,8 +75,6 @@ namespace DevExpress.XtraEditors
             else if (popupOpen) ClosePopupWindow(PopupCloseMode.Normal);
         }
 
-        public void CancelPopup() { ClosePopup(); }
-
         protected virtual void ClosePopupWindow(PopupCloseMode mode) { OnPopupWindowClosed(mode, true); }
 
         /// <summary>Own popups call this when they close.</summary>

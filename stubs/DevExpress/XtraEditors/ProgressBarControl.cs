@@ -41,8 +41,6 @@ namespace DevExpress.XtraEditors
         }
 
         public void Increment(int value) { Position = Position + value; }
-        public void PerformStep() { Position = Position + Properties.Step; }
-        public void Decrement(int value) { Position = Position - value; }
 
         protected internal override void OnPropertiesChanged()
         {

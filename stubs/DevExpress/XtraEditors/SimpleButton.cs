@@ -48,10 +48,8 @@ namespace DevExpress.XtraEditors
             set => imageOptions.Location = value == HorzAlignment.Far ? ImageLocation.MiddleRight : value == HorzAlignment.Center ? ImageLocation.MiddleCenter : ImageLocation.MiddleLeft;
         }
         public PaintStyles PaintStyle { get; set; }
-        public DefaultBoolean ShowFocusRectangle { get; set; }
         public DefaultBoolean AllowHtmlDraw { get; set; }
         public DefaultBoolean AllowGlyphSkinning { get; set; }
-        public bool AutoWidthInLayoutControl { get; set; }
         public bool AllowFocus { get => allowFocus; set { allowFocus = value; SetStyle(ControlStyles.Selectable, value); TabStop = value; } }
 
         public new Image Image { get => imageOptions.Image; set => imageOptions.Image = value; }

@@ -15,7 +15,6 @@ namespace DevExpress.XtraEditors
         public object SvgImage { get; set; }
         public Size SvgImageSize { get; set; }
         public DevExpress.Utils.DefaultBoolean AllowGlyphSkinning { get; set; }
-        public int ImageToTextIndent { get; set; } = -1;
         public ImageAlignToText ImageToTextAlignment { get; set; }
         internal Image Resolved => image ?? DevExpress.Utils.ImageCollection.GetImageListImage(imageList, imageIndex);
     }

@@ -10,6 +10,5 @@ namespace DevExpress.XtraEditors
         readonly UserLookAndFeel lookAndFeel;
         public UserLookAndFeel LookAndFeel => lookAndFeel;
         public DevExpress.Utils.AppearanceObject Appearance { get; } = new DevExpress.Utils.AppearanceObject();
-        public bool ShowSplitGlyph { get; set; }
     }
 }

@@ -28,8 +28,6 @@ namespace DevExpress.XtraEditors
         /// <summary>The real control that holds the text (a TextBoxMaskBox for text editors).</summary>
         protected virtual Control CreateInner() => new TextBoxMaskBox();
 
-        /// <summary>The inner text box, or null when the editor edits through another control.</summary>
-        public TextBoxMaskBox MaskBox => InnerControl as TextBoxMaskBox;
 
         /// <summary>The user typed: the text becomes the value.</summary>
         public event TextEditCustomHighlightTextEventHandler CustomHighlightText;

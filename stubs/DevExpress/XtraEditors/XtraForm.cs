@@ -25,15 +25,7 @@ namespace DevExpress.XtraEditors
         public UserLookAndFeel LookAndFeel => lookAndFeel;
         public FormIconOptions IconOptions => iconOptions ?? (iconOptions = new FormIconOptions(this));
         public FormBorderEffect FormBorderEffect { get; set; }
-        public bool AllowFormSkin { get; set; } = true;
-        public bool AllowMdiBar { get; set; }
-        public DefaultBoolean ShowMdiChildCaptionInParentTitle { get; set; }
-        public string MdiChildCaptionFormatString { get; set; } = "{1} - {0}";
-        public Color InactiveGlowColor { get; set; }
-        public Color ActiveGlowColor { get; set; }
         public string HtmlText { get => Text; set => Text = HtmlTextPlain(value); }
-        public FormShowMode ShowMode { get; set; }
-        public bool AllowDisplaySuperTips { get; set; }
 
         static string HtmlTextPlain(string s) => DevExpress.Utils.HtmlText.ToPlain(s);
 

@@ -8,9 +8,7 @@ namespace DevExpress.XtraEditors
     /// <summary>Message boxes: shown as real WinForms message boxes; the button pressed is returned.</summary>
     public static class XtraMessageBox
     {
-        public static bool AllowCustomLookAndFeel { get; set; }
         public static DefaultBoolean AllowHtmlText { get; set; }
-        public static bool SmartTextWrap { get; set; }
 
         static string Plain(string text) => HtmlText.ToPlain(text ?? "");
 

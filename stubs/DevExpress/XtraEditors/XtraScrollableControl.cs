@@ -24,7 +24,6 @@ namespace DevExpress.XtraEditors
 
         public AppearanceObject Appearance => appearance;
         public UserLookAndFeel LookAndFeel => lookAndFeel;
-        public bool AlwaysScrollActiveControlIntoView { get; set; } = true;
         public bool FireScrollEventOnMouseWheel { get; set; }
     }
 }

@@ -7,7 +7,6 @@ namespace DevExpress.XtraNavBar
         int smallImageIndex = -1, largeImageIndex = -1;
         public int SmallImageIndex { get => smallImageIndex; set { smallImageIndex = value; Changed?.Invoke(); } }
         public int LargeImageIndex { get => largeImageIndex; set { largeImageIndex = value; Changed?.Invoke(); } }
-        public System.Drawing.Image SmallImage { get; set; }
         public System.Drawing.Image LargeImage { get; set; }
     }
 }

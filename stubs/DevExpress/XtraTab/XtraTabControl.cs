@@ -21,9 +21,6 @@ namespace DevExpress.XtraTab
         XtraTabPage lastSelected;
         int syncing;
         object images;
-        DefaultBoolean showTabHeader = DefaultBoolean.Default;
-        TabHeaderLocation headerLocation;
-        readonly Dictionary<XtraTabPage, string> imageKeys = new Dictionary<XtraTabPage, string>();
         ImageList pageImages;
 
         public event TabPageChangedEventHandler SelectedPageChanged;
@@ -50,11 +47,8 @@ namespace DevExpress.XtraTab
         public DefaultBoolean MultiLine { get => Multiline ? DefaultBoolean.True : DefaultBoolean.Default; set => Multiline = value == DefaultBoolean.True; }
         public ClosePageButtonShowMode ClosePageButtonShowMode { get; set; }
         public TabButtons HeaderButtons { get; set; }
-        public TabButtonShowMode HeaderButtonsShowMode { get; set; }
-        public TabOrientation HeaderOrientation { get; set; }
         public HorzAlignment HeaderAutoFill { get; set; }
         public DevExpress.XtraEditors.Controls.BorderStyles BorderStyle { get; set; }
-        public DevExpress.XtraEditors.Controls.BorderStyles BorderStylePage { get; set; }
         public int TabPageWidth { get; set; }
         public bool AllowDrag { get; set; }
         public ToolTipController ToolTipController { get; set; }
@@ -62,29 +56,6 @@ namespace DevExpress.XtraTab
         public void EndUpdate() { ResumeLayout(); SyncPages(); }
         public DefaultBoolean AllowHotTrack { get; set; }
         public DevExpress.XtraTab.Buttons.CustomHeaderButtonCollection CustomHeaderButtons { get; } = new DevExpress.XtraTab.Buttons.CustomHeaderButtonCollection();
-
-        public TabHeaderLocation HeaderLocation
-        {
-            get => headerLocation;
-            set
-            {
-                headerLocation = value;
-                Alignment = value == TabHeaderLocation.Bottom ? TabAlignment.Bottom : value == TabHeaderLocation.Left ? TabAlignment.Left
-                    : value == TabHeaderLocation.Right ? TabAlignment.Right : TabAlignment.Top;
-            }
-        }
-
-        /// <summary>False hides the page headers (the pages stay, switched from code).</summary>
-        public DefaultBoolean ShowTabHeader
-        {
-            get => showTabHeader;
-            set
-            {
-                showTabHeader = value;
-                if (value == DefaultBoolean.False) { base.Appearance = TabAppearance.FlatButtons; SizeMode = TabSizeMode.Fixed; ItemSize = new Size(0, 1); }
-                else { base.Appearance = TabAppearance.Normal; SizeMode = TabSizeMode.Normal; }
-            }
-        }
 
         /// <summary>An ImageList or ImageCollection the pages' ImageIndex points into.</summary>
         public object Images

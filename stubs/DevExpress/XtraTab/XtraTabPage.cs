@@ -39,7 +39,6 @@ namespace DevExpress.XtraTab
         public DefaultBoolean ShowCloseButton { get; set; }
         public int TabPageWidth { get; set; }
         public new string Tooltip { get => tips.Text; set => tips.Text = value; }
-        public string TooltipTitle { get => tips.Title; set => tips.Title = value; }
         public SuperToolTip SuperTip { get => tips.SuperTip; set => tips.SuperTip = value; }
         public XtraTabPageImageOptions ImageOptions { get; } = new XtraTabPageImageOptions();
         public bool AllowTouchScroll { get; set; }

@@ -1,9 +1,8 @@
 // Stand-in for the DevExpress WinForms suite (not served by any registry): XPaint.
 namespace DevExpress.Utils.Paint
 {
-    /// <summary>The suite's paint helper; the stand-in paints through System.Drawing directly.</summary>
+    /// <summary>The suite's paint helper. The parts import this namespace but call nothing of it.</summary>
     public class XPaint
     {
-        public static XPaint Graphics { get; } = new XPaint();
     }
 }

@@ -14,11 +14,5 @@ namespace DevExpress.XtraEditors.Controls
             return null;
         }
 
-        public void AddEnum(System.Type enumType)
-        {
-            BeginUpdate();
-            try { foreach (var v in System.Enum.GetValues(enumType)) List.Add(new ImageComboBoxItem(v.ToString(), v, -1)); }
-            finally { EndUpdate(); }
-        }
     }
 }

@@ -19,7 +19,6 @@ namespace DevExpress.XtraEditors.Controls
         public void Remove(LookUpColumnInfo column) => List.Remove(column);
         public int IndexOf(LookUpColumnInfo column) => List.IndexOf(column);
         public bool Contains(LookUpColumnInfo column) => List.Contains(column);
-        public int VisibleCount { get { int n = 0; foreach (LookUpColumnInfo c in List) if (c.Visible) n++; return n; } }
 
         protected override void OnInsertComplete(int index, object value) => Changed?.Invoke();
         protected override void OnRemoveComplete(int index, object value) => Changed?.Invoke();

@@ -24,9 +24,6 @@ namespace DevExpress.XtraEditors.DXErrorProvider
         }
 
         public string GetError(Control control) => provider.GetError(control);
-        public ErrorType GetErrorType(Control control) => types.TryGetValue(control, out var t) ? t : ErrorType.None;
-        public bool HasErrors => types.Count > 0;
-        public void ClearErrors() { foreach (var c in new System.Collections.Generic.List<Control>(types.Keys)) provider.SetError(c, ""); types.Clear(); }
 
         protected override void Dispose(bool disposing) { if (disposing) provider.Dispose(); base.Dispose(disposing); }
     }

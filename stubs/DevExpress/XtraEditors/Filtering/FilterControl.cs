@@ -1,10 +1,8 @@
 // Stand-in for the DevExpress WinForms suite (not served by any registry): FilterControl.
-using System.Windows.Forms;
-
 namespace DevExpress.XtraEditors.Filtering
 {
-    /// <summary>Filter editor control of the suite (a plain container here: no caller builds filters with it).</summary>
-    public class FilterControl : Control
+    /// <summary>The filter editor control. The parts import this namespace but call nothing of it.</summary>
+    public class FilterControl : System.Windows.Forms.Control
     {
     }
 }

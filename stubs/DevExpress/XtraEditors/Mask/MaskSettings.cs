@@ -16,6 +16,5 @@ namespace DevExpress.XtraEditors.Mask
         }
 
         public object Get(string name) => values.TryGetValue(name, out var v) ? v : null;
-        public string MaskExpression { get => Get("mask") as string; set => Set("mask", value); }
     }
 }

@@ -53,7 +53,6 @@ namespace DevExpress.XtraEditors.Repository
         public string Name { get; set; } = "";
         public object Tag { get; set; }
         public bool IsLoading => initCount > 0;
-        public bool IsLockUpdate => initCount > 0;
 
         public bool ReadOnly { get => readOnly; set { readOnly = value; OnPropertiesChanged(); } }
         public bool Enabled { get => enabled; set { enabled = value; OnPropertiesChanged(); } }
@@ -63,13 +62,10 @@ namespace DevExpress.XtraEditors.Repository
         public AppearanceObject Appearance => appearance;
         public AppearanceObject AppearanceDisabled => appearanceDisabled;
         public AppearanceObject AppearanceFocused => appearanceFocused;
-        public AppearanceObject AppearanceReadOnly => appearanceReadOnly;
         public UserLookAndFeel LookAndFeel => lookAndFeel;
         public DefaultBoolean AllowHtmlDraw { get; set; } = DefaultBoolean.Default;
         public FormatInfo DisplayFormat { get; } = new FormatInfo();
         public FormatInfo EditFormat { get; } = new FormatInfo();
-        public string AccessibleName { get; set; }
-        public string AccessibleDescription { get; set; }
         public AccessibleRole AccessibleRole { get; set; } = AccessibleRole.Default;
 
         /// <summary>Tells the owning editor to show the settings again.</summary>
@@ -85,7 +81,6 @@ namespace DevExpress.XtraEditors.Repository
         protected virtual void OnEndInit() { }
         public void BeginUpdate() { initCount++; }
         public void EndUpdate() { EndInit(); }
-        public void CancelUpdate() { if (initCount > 0) initCount--; }
 
         /// <summary>Stops raising events until UnLockEvents.</summary>
         public void LockEvents() { lockEvents++; }

@@ -17,7 +17,6 @@ namespace DevExpress.XtraEditors.Repository
         public override string EditorTypeName => "ButtonEdit";
         public EditorButtonCollection Buttons => buttons;
         public TextEditStyles TextEditStyle { get => textEditStyle; set { textEditStyle = value; OnPropertiesChanged(); } }
-        public BorderStyles ButtonsBorderStyle { get; set; }
         public BorderStyles ButtonsStyle { get; set; }
 
         /// <summary>The button a new editor gets when none was added.</summary>

@@ -29,15 +29,9 @@ namespace DevExpress.XtraEditors.Repository
         public HorzAlignment GlyphAlignment { get => glyphAlignment; set { glyphAlignment = value; OnPropertiesChanged(); } }
         public VertAlignment GlyphVAlignment { get => glyphVAlignment; set { glyphVAlignment = value; OnPropertiesChanged(); } }
         public bool AutoWidth { get; set; }
-        public bool FullFocusRect { get; set; }
         public StyleIndeterminate NullStyle { get; set; }
         public int ImageIndexChecked { get; set; } = -1;
-        public int ImageIndexUnchecked { get; set; } = -1;
-        public int ImageIndexGrayed { get; set; } = -1;
         public object Images { get; set; }
-        public System.Drawing.Image PictureChecked { get; set; }
-        public System.Drawing.Image PictureUnchecked { get; set; }
-        public System.Drawing.Image PictureGrayed { get; set; }
 
         /// <summary>The check state a value stands for.</summary>
         public CheckState GetStateByValue(object value)

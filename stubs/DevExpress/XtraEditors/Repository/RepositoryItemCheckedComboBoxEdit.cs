@@ -18,11 +18,8 @@ namespace DevExpress.XtraEditors.Repository
         public object DataSource { get => dataSource; set { dataSource = value; OnPropertiesChanged(); } }
         public string DisplayMember { get => displayMember; set { displayMember = value ?? ""; OnPropertiesChanged(); } }
         public string ValueMember { get => valueMember; set { valueMember = value ?? ""; OnPropertiesChanged(); } }
-        public bool SelectAllItemVisible { get; set; } = true;
-        public string SelectAllItemCaption { get; set; } = "(Select All)";
         public int DropDownRows { get; set; } = 7;
         public bool ShowButtons { get; set; } = true;
-        public bool AllowMultiSelect { get; set; }
 
         /// <summary>The checked items' values joined by SeparatorChar (the editor's value).</summary>
         internal string CheckedValues()

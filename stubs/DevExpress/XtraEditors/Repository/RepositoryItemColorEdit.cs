@@ -12,8 +12,6 @@ namespace DevExpress.XtraEditors.Repository
         public bool StoreColorAsInteger { get; set; }
         public bool ShowColorDialog { get; set; } = true;
         public bool ShowCustomColors { get; set; } = true;
-        public bool ShowSystemColors { get; set; } = true;
-        public bool ShowWebColors { get; set; } = true;
         public HorzAlignment ColorAlignment { get; set; }
         public ColorText ColorText { get; set; }
 

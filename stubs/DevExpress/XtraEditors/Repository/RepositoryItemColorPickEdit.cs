@@ -8,7 +8,5 @@ namespace DevExpress.XtraEditors.Repository
         public override string EditorTypeName => "ColorPickEdit";
         public Color AutomaticColor { get; set; } = Color.Black;
         public Color NullColor { get; set; } = Color.Empty;
-        public bool ShowMoreColorsButton { get; set; } = true;
-        public bool ShowAutomaticColor { get; set; } = true;
     }
 }

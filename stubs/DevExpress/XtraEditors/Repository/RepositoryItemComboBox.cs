@@ -28,10 +28,7 @@ namespace DevExpress.XtraEditors.Repository
         public bool Sorted { get => sorted; set { sorted = value; OnPropertiesChanged(); } }
         public bool AutoComplete { get; set; } = true;
         public bool CaseSensitiveSearch { get; set; }
-        public bool CycleOnDblClick { get; set; } = true;
-        public bool UseCtrlScroll { get; set; }
         public bool HighlightedItemStyle { get; set; }
-        public int DropDownItemHeight { get; set; }
         public bool ImmediatePopup { get; set; }
 
         internal void RaiseSelectedIndexChanged(object sender)

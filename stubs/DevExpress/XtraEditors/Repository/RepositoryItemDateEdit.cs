@@ -10,12 +10,6 @@ namespace DevExpress.XtraEditors.Repository
         public override string EditorTypeName => "DateEdit";
         public DateTime MinValue { get => minValue; set { minValue = value; OnPropertiesChanged(); } }
         public DateTime MaxValue { get => maxValue; set { maxValue = value; OnPropertiesChanged(); } }
-        public DevExpress.Utils.DefaultBoolean CalendarTimeEditing { get; set; }
-        public DevExpress.Utils.DefaultBoolean VistaDisplayMode { get; set; }
-        public DevExpress.Utils.DefaultBoolean VistaEditTime { get; set; }
-        public bool ShowClear { get; set; } = true;
-        public bool ShowToday { get; set; } = true;
-        public bool ShowWeekNumbers { get; set; }
         public bool AllowClickInactiveDays { get; set; } = true;
         public DateTime NullDate { get; set; } = DateTime.MinValue;
         public RepositoryItemTimeEdit CalendarTimeProperties { get; } = new RepositoryItemTimeEdit();

@@ -24,10 +24,6 @@ namespace DevExpress.XtraEditors.Repository
         public bool ShowFooter { get; set; } = true;
         public bool ShowLines { get; set; } = true;
         public int SortColumnIndex { get; set; }
-        public bool HeaderClickMode { get; set; }
-        public bool AutoSearchColumnIndexEnabled { get; set; }
-        public bool ThrowExceptionOnInvalidLookUpEditValueType { get; set; }
-        public DevExpress.Utils.AppearanceObject AppearanceDropDownHeader { get; } = new DevExpress.Utils.AppearanceObject();
 
         /// <summary>One column per field of the data source.</summary>
         public void PopulateColumns()

@@ -22,8 +22,6 @@ namespace DevExpress.XtraEditors.Repository
         public BestFitMode BestFitMode { get; set; }
         public SearchMode SearchMode { get; set; }
         public bool ImmediatePopup { get; set; }
-        public int PopupWidth { get; set; }
-        public bool AutoSearchColumnIndex { get; set; }
         public bool HotTrackItems { get; set; } = true;
 
         /// <summary>The rows of DataSource as a list (a DataTable gives its default view).</summary>
@@ -73,19 +71,6 @@ namespace DevExpress.XtraEditors.Repository
             foreach (var r in rows) if (SameValue(FieldValue(r, displayMember), displayValue)) return r;
             return null;
         }
-
-        public object GetDataSourceValue(string fieldName, int rowIndex)
-        {
-            var rows = Rows;
-            if (rows == null || rowIndex < 0 || rowIndex >= rows.Count) return null;
-            return FieldValue(rows[rowIndex], fieldName);
-        }
-
-        public object GetKeyValue(int rowIndex) => GetDataSourceValue(valueMember, rowIndex);
-
-        public object GetKeyValueByDisplayValue(object displayValue) => FieldValue(GetDataSourceRowByDisplayValue(displayValue), valueMember);
-        public object GetKeyValueByDisplayText(string displayText) => GetKeyValueByDisplayValue(displayText);
-        public object GetDisplayValueByKeyValue(object keyValue) => FieldValue(GetDataSourceRowByKeyValue(keyValue), displayMember);
 
         public override string GetDisplayText(DevExpress.Utils.FormatInfo format, object editValue)
         {

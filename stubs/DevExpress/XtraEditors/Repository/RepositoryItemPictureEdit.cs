@@ -16,13 +16,7 @@ namespace DevExpress.XtraEditors.Repository
         public bool ShowMenu { get; set; } = true;
         public CameraMenuItemVisibility ShowCameraMenuItem { get; set; }
         public string NullText { get; set; } = "";
-        public ContentAlignment PictureAlignment { get; set; } = ContentAlignment.MiddleCenter;
-        public int ZoomPercent { get; set; } = 100;
         public System.Drawing.Size SvgImageSize { get; set; }
-        public bool ShowZoomSubMenu { get; set; }
-        public bool ShowScrollBars { get; set; }
-        public System.Drawing.Imaging.ImageFormat PictureStoreFormat { get; set; }
-        public DevExpress.Utils.DefaultBoolean ShowEditMenuItem { get; set; }
 
         /// <summary>The value as an image (an Image, or image bytes).</summary>
         internal static Image ToImage(object value)

@@ -18,12 +18,7 @@ namespace DevExpress.XtraEditors.Repository
         public Size PopupFormMinSize { get; set; }
         public Size PopupFormSize { get; set; }
         public bool PopupSizeable { get; set; } = true;
-        public bool ShowPopupCloseButton { get; set; } = true;
-        public bool CloseOnLostFocus { get; set; } = true;
-        public bool CloseOnOuterMouseClick { get; set; } = true;
         public ShowDropDown ShowDropDown { get; set; }
-        public bool ShowPopupShadow { get; set; } = true;
-        public DevExpress.Utils.AppearanceObject AppearanceDropDown { get; } = new DevExpress.Utils.AppearanceObject();
 
         protected internal override EditorButton CreateDefaultButton() => new EditorButton(ButtonPredefines.Combo);
 

@@ -21,7 +21,6 @@ namespace DevExpress.XtraEditors.Repository
         public RadioGroupItemsLayout ItemsLayout { get; set; }
         public HorzAlignment GlyphAlignment { get; set; }
         public RadioItemHorzAlignment ItemHorzAlignment { get; set; }
-        public bool EnableFocusRect { get; set; }
 
         public override string GetDisplayText(FormatInfo format, object editValue)
         {

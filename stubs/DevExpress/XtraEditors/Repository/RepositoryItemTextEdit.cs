@@ -23,8 +23,6 @@ namespace DevExpress.XtraEditors.Repository
         public bool HideSelection { get => hideSelection; set { hideSelection = value; OnPropertiesChanged(); } }
         public string NullText { get => nullText; set { nullText = value ?? ""; OnPropertiesChanged(); } }
         public string NullValuePrompt { get => nullValuePrompt; set { nullValuePrompt = value ?? ""; OnPropertiesChanged(); } }
-        public bool NullValuePromptShowForEmptyValue { get; set; }
-        public bool ShowNullValuePromptWhenFocused { get; set; }
         public DevExpress.Utils.DefaultBoolean AllowNullInput { get; set; } = DevExpress.Utils.DefaultBoolean.Default;
         public bool ValidateOnEnterKey { get => validateOnEnterKey; set => validateOnEnterKey = value; }
         public MaskProperties Mask => mask;

@@ -7,7 +7,6 @@ namespace DevExpress.XtraEditors.Repository
         protected internal override DevExpress.XtraEditors.Controls.EditorButton CreateDefaultButton() => null;
         public DevExpress.XtraEditors.Repository.TimeFormat TimeFormat { get; set; }
         public DevExpress.XtraEditors.Repository.TimeEditStyle TimeEditStyle { get; set; }
-        public bool ShowMeridian { get; set; }
 
         /// <summary>The .NET time format to show: the edit mask or display format string, else the long time.</summary>
         internal string TimeFormatString

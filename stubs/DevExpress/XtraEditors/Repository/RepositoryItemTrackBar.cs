@@ -19,8 +19,6 @@ namespace DevExpress.XtraEditors.Repository
         public TickStyle TickStyle { get => tickStyle; set { tickStyle = value; OnPropertiesChanged(); } }
         public Orientation Orientation { get => orientation; set { orientation = value; OnPropertiesChanged(); } }
         public bool ShowValueToolTip { get; set; }
-        public bool ShowLabels { get; set; }
         public AppearanceObject LabelAppearance { get; } = new AppearanceObject();
-        public bool HighlightSelectedRange { get; set; }
     }
 }

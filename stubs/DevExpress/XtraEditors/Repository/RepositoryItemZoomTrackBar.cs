@@ -6,7 +6,5 @@ namespace DevExpress.XtraEditors.Repository
         public override string EditorTypeName => "ZoomTrackBarControl";
         public int Middle { get; set; }
         public ScrollThumbStyle ScrollThumbStyle { get; set; }
-        public bool AllowUseMiddleValue { get; set; }
-        public bool SnapToMiddle { get; set; }
     }
 }

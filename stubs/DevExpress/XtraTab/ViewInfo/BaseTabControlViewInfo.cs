@@ -12,6 +12,5 @@ namespace DevExpress.XtraTab.ViewInfo
         /// <summary>The area the selected page fills.</summary>
         protected virtual Rectangle CalcClientBounds(Graphics g, Rectangle bounds) => bounds;
 
-        public Rectangle ClientBounds(Graphics g, Rectangle bounds) => CalcClientBounds(g, bounds);
     }
 }
