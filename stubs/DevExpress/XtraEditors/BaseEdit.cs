@@ -19,7 +19,6 @@ namespace DevExpress.XtraEditors
         Control inner;
         object editValue, oldEditValue;
         int innerUpdate;
-        ErrorProvider errorProvider;
         string errorText = "", toolTip = "", toolTipTitle = "";
         ToolTipController toolTipController;
         SuperToolTip superTip;
@@ -46,9 +45,10 @@ namespace DevExpress.XtraEditors
             if (inner != null) { Controls.Remove(inner); }
             inner = control;
             if (control == null) return;
-            control.Dock = DockStyle.Fill;
+            control.Dock = DockStyle.None;
             Controls.Add(control);
             control.BringToFront();
+            PerformLayout();
             control.KeyDown += (s, e) => OnKeyDown(e);
             control.KeyUp += (s, e) => OnKeyUp(e);
             control.KeyPress += (s, e) => OnKeyPress(e);
@@ -66,6 +66,23 @@ namespace DevExpress.XtraEditors
             ApplyAppearance();
         }
 
+        /// <summary>Puts the inner control into the space the side buttons leave (done here rather than by docking: Mono's
+        /// docking leaves a multi-line text box at its single-line height inside a plain control).</summary>
+        protected override void OnLayout(LayoutEventArgs levent)
+        {
+            base.OnLayout(levent);
+            if (inner == null) return;
+            var r = ClientRectangle;
+            foreach (Control c in Controls)
+            {
+                if (c == inner || !c.Visible) continue;
+                if (c.Dock == DockStyle.Left) { r.X += c.Width; r.Width -= c.Width; }
+                else if (c.Dock == DockStyle.Right) r.Width -= c.Width;
+            }
+            if (r.Width < 0) r.Width = 0;
+            if (inner.Bounds != r) inner.Bounds = r;
+        }
+
         MouseEventArgs Translate(Control from, MouseEventArgs e)
         {
             return new MouseEventArgs(e.Button, e.Clicks, e.X + from.Left, e.Y + from.Top, e.Delta);
@@ -80,7 +97,6 @@ namespace DevExpress.XtraEditors
             set => SetEditValue(value, true);
         }
 
-        public object OldEditValue => oldEditValue;
         public bool IsModified { get; set; }
 
         /// <summary>Changes the value (raising EditValueChanging, which may cancel it, then EditValueChanged);
@@ -145,15 +161,6 @@ namespace DevExpress.XtraEditors
         public virtual void SelectAll() { }
         public virtual void DeselectAll() { }
 
-        public virtual bool DoValidate()
-        {
-            var e = new CancelEventArgs();
-            OnValidating(e);
-            if (e.Cancel) return false;
-            OnValidated(EventArgs.Empty);
-            return true;
-        }
-
         /// <summary>Enter moves the focus to the next control.</summary>
         public bool EnterMoveNextControl { get; set; }
 
@@ -163,21 +170,6 @@ namespace DevExpress.XtraEditors
         public bool ReadOnly { get => properties.ReadOnly; set => properties.ReadOnly = value; }
 
         // ---- error text / tooltips ----
-
-        /// <summary>An error shown by an error icon beside the editor (empty: none).</summary>
-        public string ErrorText
-        {
-            get => errorText;
-            set
-            {
-                errorText = value ?? "";
-                if (errorProvider == null && errorText.Length == 0) return;
-                if (errorProvider == null) errorProvider = new ErrorProvider { BlinkStyle = ErrorBlinkStyle.NeverBlink };
-                errorProvider.SetError(this, errorText);
-            }
-        }
-
-        public Image ErrorIcon { get => errorProvider?.Icon?.ToBitmap(); set { } }
 
         public string ToolTip { get => toolTip; set { toolTip = value ?? ""; UpdateToolTip(); } }
         public string ToolTipTitle { get => toolTipTitle; set { toolTipTitle = value ?? ""; UpdateToolTip(); } }
@@ -239,7 +231,6 @@ namespace DevExpress.XtraEditors
         // ---- focus ----
 
         public override bool Focused => inner != null ? inner.Focused || base.Focused : base.Focused;
-        public bool EditorContainsFocus => ContainsFocus;
 
         public new bool Focus()
         {
@@ -293,7 +284,7 @@ namespace DevExpress.XtraEditors
 
         protected override void Dispose(bool disposing)
         {
-            if (disposing) { errorProvider?.Dispose(); properties.Dispose(); }
+            if (disposing) { properties.Dispose(); }
             base.Dispose(disposing);
         }
     }
