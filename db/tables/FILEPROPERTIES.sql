@@ -1,7 +1,7 @@
--- The index property values of files.
+-- The index property values of files (a property may hold several values).
 CREATE TABLE FILEPROPERTIES (
     FILEID        CHAR(10) NOT NULL,
     PROPERTYID    VARCHAR(10) NOT NULL,
-    PROPERTYVALUE VARCHAR(1000),
-    PRIMARY KEY (FILEID, PROPERTYID)
+    PROPERTYVALUE VARCHAR(1000)
 );
+CREATE INDEX FILEPROPERTIES_FILEID ON FILEPROPERTIES (FILEID, PROPERTYID);

@@ -1,0 +1,10 @@
+-- Lookups of a profile's properties in an outside data source.
+CREATE TABLE EXT_PROFILE_DETAIL (
+    ID          INTEGER NOT NULL PRIMARY KEY,
+    PROFILEID   VARCHAR(10) NOT NULL,
+    PROPERTYIDS VARCHAR(1000),
+    DEPENDENTON VARCHAR(1000),
+    QUERY       VARCHAR(4000),
+    LOOKUP      VARCHAR(1000),
+    DSNNAME     VARCHAR(255)
+);

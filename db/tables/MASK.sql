@@ -1,0 +1,8 @@
+-- Input masks a property's values follow.
+CREATE TABLE MASK (
+    MASKID   VARCHAR(10) NOT NULL PRIMARY KEY,
+    MASKNAME VARCHAR(100),
+    MASKTYPE VARCHAR(50),
+    EDITMASK VARCHAR(255),
+    SAMPLE   VARCHAR(255)
+);

@@ -1,0 +1,9 @@
+-- The values a user filed with lately, offered again when a text value is entered (last ten per property).
+CREATE TABLE RECENTPROPVALUES (
+    USERID        CHAR(6) NOT NULL,
+    PROFILEID     VARCHAR(10),
+    PROPERTYID    VARCHAR(10) NOT NULL,
+    PROPERTYVALUE VARCHAR(1000),
+    USEDDATE      TIMESTAMP
+);
+CREATE INDEX RECENTPROPVALUES_USER ON RECENTPROPVALUES (USERID, PROPERTYID);
