@@ -88,7 +88,7 @@ Partial Public Class ProfileProperty
 
 #Region " Fields "
 
-    Private _objDB As ProfileDatabase
+    Private _objDB As ParamDatabase
     Private strConString As String = ""
     Private strFlFldrId As String = ""
     Private blnFillpropVal As Boolean = False
@@ -290,10 +290,10 @@ Partial Public Class ProfileProperty
     End Sub
 
     ''' <summary>The control's connection, opened on ConString (or the suite's connection string).</summary>
-    Friend Function DB() As ProfileDatabase
+    Friend Function DB() As ParamDatabase
         If _objDB Is Nothing Then
             Dim strCon As String = If(strConString <> "", strConString, connectionString)
-            _objDB = New ProfileDatabase(strCon)
+            _objDB = New ParamDatabase(strCon)
         End If
         Return _objDB
     End Function

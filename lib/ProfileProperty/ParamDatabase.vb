@@ -1,8 +1,8 @@
 ''' <summary>
-''' DBOperation's SQL Server class with parameterised reads, which the control needs to read by
-''' the ids and values it is given (@NAME in the text, one name/value pair per parameter).
+''' DBOperation's SQL Server class with parameterised reads, which the controls need to read by
+''' the ids and values they are given (@NAME in the text, one name/value pair per parameter).
 ''' </summary>
-Friend Class ProfileDatabase
+Friend Class ParamDatabase
     Inherits DBOperation.clsSQLDBOperation
 
     Friend Sub New(ByVal connectionString As String)
