@@ -37,6 +37,8 @@ namespace dvDocViewer
         private string caption = "";
         private bool showCaption = true;
         private bool disableCheckOut;
+        private bool hidePrint;
+        private bool hideExportAs;
         private double scaleFactor = 1.0;
         private byte[] content;
         private string fileName;
@@ -91,6 +93,28 @@ namespace dvDocViewer
             set
             {
                 disableCheckOut = value;
+                UpdateCommands();
+            }
+        }
+
+        /// <summary>Hides the print command.</summary>
+        public bool DisablePrint
+        {
+            get { return hidePrint; }
+            set
+            {
+                hidePrint = value;
+                UpdateCommands();
+            }
+        }
+
+        /// <summary>Hides the export (save as) command.</summary>
+        public bool DisableExportAs
+        {
+            get { return hideExportAs; }
+            set
+            {
+                hideExportAs = value;
                 UpdateCommands();
             }
         }
@@ -367,6 +391,8 @@ namespace dvDocViewer
             btnSaveToDv.Enabled = shown;
             btnCheckOut.Visibility = disableCheckOut || filePath != null ? BarItemVisibility.Never : BarItemVisibility.Always;
             btnCheckOut.Enabled = shown;
+            btnPrint.Visibility = hidePrint ? BarItemVisibility.Never : BarItemVisibility.Always;
+            btnExportAs.Visibility = hideExportAs ? BarItemVisibility.Never : BarItemVisibility.Always;
         }
 
         private void RaiseAudit(AuditEvent type, string exportLocation)
