@@ -1,0 +1,7 @@
+// Stand-in for the VSPDFEditorX ActiveX's IVSPDFStampAnnotationObj: a stamp annotation.
+namespace VSPDFEditorX
+{
+    public interface IVSPDFStampAnnotationObj : IVSPDFAnnotationObj
+    {
+    }
+}

@@ -1,0 +1,8 @@
+// Stand-in for the VSPDFEditorX ActiveX's IVSPDFTextAnnotationObj: a text (note) annotation.
+namespace VSPDFEditorX
+{
+    public interface IVSPDFTextAnnotationObj : IVSPDFAnnotationObj
+    {
+        string IconType { get; set; }
+    }
+}
