@@ -95,7 +95,7 @@ namespace DevExpress.XtraGrid.Views.Base
             get { return RowCount; }
         }
 
-        internal bool IsValidRowHandle(int rowHandle)
+        public bool IsValidRowHandle(int rowHandle)
         {
             return rowHandle >= 0 && rowHandle < RowCount;
         }
