@@ -342,7 +342,7 @@ Partial Public Class frmAddFileFolder
         ' In single filing with DynamicFillingMode 2, the target is strFolderHeader itself.
         ' NEWFILE rights and the cabinet restriction are checked before anything else.
         If Me.rdgFiling.SelectedIndex = 0 AndAlso Me.PropProf.DynamicFillingMode = 2 Then
-            If FileFolderRight(strFolderHeader, RIGHT.NEWFILE, Nothing) = True Then
+            If FileFolderRight(strFolderHeader, MainModule.RIGHT.NEWFILE, Nothing) = True Then
                 If IsCabinetRestricted(strFolderHeader) = False Then
                     ' The duplicate check compares names upper-cased, counts only files whose
                     ' delete flag is N, and runs only for a new document.

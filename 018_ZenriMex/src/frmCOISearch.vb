@@ -160,7 +160,7 @@ Public Class frmCOISearch
                 ' remembered, so its PREVIEW check runs once per result set.
                 If strUserId <> dstemp.Tables("FILE").Rows(i)("OWNERID") AndAlso Not arlSeluserList.Contains(dstemp.Tables("FILE").Rows(i)("SEID")) Then
                     Dim dtrIdRows() As DataRow = dtSecurity.Select("SECURITYID='" & dstemp.Tables("FILE").Rows(i)("SEID") & "'")
-                    If Not FileFolderRight(dstemp.Tables("FILE").Rows(i)("SEID"), dstemp.Tables("FILE").Rows(i)("OWNERID"), RIGHT.PREVIEW, Nothing, dtrIdRows) Then
+                    If Not FileFolderRight(dstemp.Tables("FILE").Rows(i)("SEID"), dstemp.Tables("FILE").Rows(i)("OWNERID"), MainModule.RIGHT.PREVIEW, Nothing, dtrIdRows) Then
                         ' Files without PREVIEW right get no report row.
                         Continue For
                     End If

@@ -197,7 +197,7 @@ Public Class frmCheckin_new
                 End If
                 chkCheckout.Checked = objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.KeepCheckoutSelect)
 
-                If FileFolderRight(StrFileid, RIGHT.CREATEVERSION) = True Then
+                If FileFolderRight(StrFileid, MainModule.RIGHT.CREATEVERSION) = True Then
                     chkNewVersion.Enabled = True
                 Else
                     chkNewVersion.Checked = False
@@ -302,7 +302,7 @@ Public Class frmCheckin_new
                     ' In self-confirming modes the create-version right decides between new
                     ' version and overwrite. This check uses the security and owner IDs passed to
                     ' the constructor.
-                    If FileFolderRight(strSecurityID, strOwnerId, RIGHT.CREATEVERSION, StrFileid) = True Then
+                    If FileFolderRight(strSecurityID, strOwnerId, MainModule.RIGHT.CREATEVERSION, StrFileid) = True Then
                         chkNewVersion.Checked = True
                         pnlOverwrite.Visible = False
                     Else
@@ -322,7 +322,7 @@ Public Class frmCheckin_new
                 Else
                     ' Without the create-version right, notes are disabled as well, since they are
                     ' only editable with a new version.
-                    If FileFolderRight(StrFileid, RIGHT.CREATEVERSION) = True Then
+                    If FileFolderRight(StrFileid, MainModule.RIGHT.CREATEVERSION) = True Then
                         chkNewVersion.Enabled = True
                     Else
                         chkNewVersion.Checked = False
@@ -718,8 +718,8 @@ Public Class frmCheckin_new
                                 ' Rights rule: the user needs either overwrite-and-delete or
                                 ' create-version. Holding only create-version while overwriting is
                                 ' refused in the same way.
-                                If FileFolderRight("", "", RIGHT.OVERWRITEANDDELETE, Name.ToString) = True OrElse FileFolderRight("", "", RIGHT.CREATEVERSION, Name.ToString) = True Then
-                                    If FileFolderRight("", "", RIGHT.OVERWRITEANDDELETE, Name.ToString) = False And blnCreateVersion = False Then
+                                If FileFolderRight("", "", MainModule.RIGHT.OVERWRITEANDDELETE, Name.ToString) = True OrElse FileFolderRight("", "", MainModule.RIGHT.CREATEVERSION, Name.ToString) = True Then
+                                    If FileFolderRight("", "", MainModule.RIGHT.OVERWRITEANDDELETE, Name.ToString) = False And blnCreateVersion = False Then
                                         blnCheckOWRights = False
                                         blnShowMessage = True
                                     Else
@@ -896,8 +896,8 @@ Public Class frmCheckin_new
                     If Name <> "" Then
                         If IsFileFolderExist(Name.ToString) = True Then
                             If IsCheckOut(Name) = True Then
-                                If FileFolderRight(strSEID, strOWNERID, RIGHT.OVERWRITEANDDELETE, Name.ToString) = True OrElse FileFolderRight(strSEID, strOWNERID, RIGHT.CREATEVERSION, Name.ToString) = True Then
-                                    If FileFolderRight(strSEID, strOWNERID, RIGHT.OVERWRITEANDDELETE, Name.ToString) = False AndAlso blnCreateVersion = False Then
+                                If FileFolderRight(strSEID, strOWNERID, MainModule.RIGHT.OVERWRITEANDDELETE, Name.ToString) = True OrElse FileFolderRight(strSEID, strOWNERID, MainModule.RIGHT.CREATEVERSION, Name.ToString) = True Then
+                                    If FileFolderRight(strSEID, strOWNERID, MainModule.RIGHT.OVERWRITEANDDELETE, Name.ToString) = False AndAlso blnCreateVersion = False Then
                                         blnCheckOWRights = False
                                         blnShowMessage = True
                                     Else
@@ -1386,7 +1386,7 @@ Public Class frmCheckin_new
 
             Dim Obj As New CLSCHECKINCHECKOUT(False, "", "")
             If IsFileFolderExist(StrFileid.ToString) = True Then
-                If IsCheckoutByMe(StrFileid.ToString) = True OrElse FileFolderRight(StrFileid, RIGHT.UNDOCHECKOUT) = True Then
+                If IsCheckoutByMe(StrFileid.ToString) = True OrElse FileFolderRight(StrFileid, MainModule.RIGHT.UNDOCHECKOUT) = True Then
                     Dim dtb As New DataTable()
                     dtb.Columns.Add("ID")
                     dtb.Columns.Add("PATH")

@@ -156,7 +156,7 @@ Public Class frmFindDuplicates
                     ' is not cached, so it is checked again on each row and the row is skipped.
                     If Not arrCGUID.Contains(ds.Tables(0).Rows(iRow)("SECURITYID")) Then
                         Dim drSecurityTemp As DataRow() = dtSecurity.Select("SECURITYID='" & ds.Tables(0).Rows(iRow)("SECURITYID") & "'")
-                        If Not (FileFolderRight(ds.Tables(0).Rows(iRow)("SECURITYID"), strFileOwnerid, RIGHT.LIST, Nothing, drSecurityTemp)) Then Continue For
+                        If Not (FileFolderRight(ds.Tables(0).Rows(iRow)("SECURITYID"), strFileOwnerid, MainModule.RIGHT.LIST, Nothing, drSecurityTemp)) Then Continue For
                         arrCGUID.Add(ds.Tables(0).Rows(iRow)("SECURITYID"))
                     End If
                 End If

@@ -141,7 +141,7 @@ Partial Public Class frmgdpict_scanner
             ' Focus changes made by setTreeFocusOnDV or setTreeFocusNode set this flag, so they
             ' skip the rights check and the reload.
             If blntrvfilling = True Then Exit Sub
-            If FileFolderRight(DirectCast(e, DevExpress.XtraTreeList.NodeEventArgs).Node("SEID"), DirectCast(e, DevExpress.XtraTreeList.NodeEventArgs).Node("OWNERID"), RIGHT.NEWFILE, Nothing, Nothing) = True Then
+            If FileFolderRight(DirectCast(e, DevExpress.XtraTreeList.NodeEventArgs).Node("SEID"), DirectCast(e, DevExpress.XtraTreeList.NodeEventArgs).Node("OWNERID"), MainModule.RIGHT.NEWFILE, Nothing, Nothing) = True Then
 
                 If DirectCast(e, DevExpress.XtraTreeList.NodeEventArgs).Node("PATH").ToString <> "" Then
 
@@ -343,7 +343,7 @@ Partial Public Class frmgdpict_scanner
                 ' before the rights check.
                 strFolName = strFolName.Substring(strFolName.LastIndexOf("\") + 1)
                 If IsFileFolderExist(strFolName) Then
-                    If FileFolderRight(frmOpVault.SecurityID, frmOpVault.OwnerID, RIGHT.NEWFILE, Nothing, Nothing) = True Then
+                    If FileFolderRight(frmOpVault.SecurityID, frmOpVault.OwnerID, MainModule.RIGHT.NEWFILE, Nothing, Nothing) = True Then
                         ' Drops the first segment of the display path: "Root\A\B" becomes "A\B".
                         strsaveto = frmOpVault.arrNamePath(0).ToString.Substring(frmOpVault.arrNamePath(0).ToString.IndexOf("\") + 1)
                         strfolderid = frmOpVault.arrIDPath(0).ToString

@@ -293,7 +293,7 @@ Partial Public Class frmgdpict_scanner
         Try
             ' Without READ right on the parent, nothing is loaded and message A49 is shown
             ' instead.
-            Dim rightFindView As Boolean = MainModule.FileFolderRight(CStr(parNode.GetValue("SEID")), CStr(parNode.GetValue("OWNERID")), RIGHT.READ, Nothing, Nothing)
+            Dim rightFindView As Boolean = MainModule.FileFolderRight(CStr(parNode.GetValue("SEID")), CStr(parNode.GetValue("OWNERID")), MainModule.RIGHT.READ, Nothing, Nothing)
             If rightFindView Then
                 arrparams = New ArrayList
                 arrparams.Add("INTID")
@@ -339,7 +339,7 @@ Partial Public Class frmgdpict_scanner
                     ' is not remembered and is checked again if it repeats.
                     If Not (arrFolderId.Contains(dsfolderdata.Tables(0).Rows(ik).Item("SEID"))) Then
                         Dim dtrights() As DataRow = dtsec.Select("SECURITYID='" & dsfolderdata.Tables(0).Rows(ik).Item("SEID") & "'")
-                        Dim rightFindList As Boolean = MainModule.FileFolderRight(CStr(dsfolderdata.Tables(0).Rows(ik).Item("SEID")), CStr(dsfolderdata.Tables(0).Rows(ik).Item("OWNERID")), RIGHT.LIST, Nothing, dtrights)
+                        Dim rightFindList As Boolean = MainModule.FileFolderRight(CStr(dsfolderdata.Tables(0).Rows(ik).Item("SEID")), CStr(dsfolderdata.Tables(0).Rows(ik).Item("OWNERID")), MainModule.RIGHT.LIST, Nothing, dtrights)
                         If rightFindList = False Then
                             Continue For
                         End If

@@ -26,6 +26,9 @@ namespace DevExpress.XtraEditors
         public FormIconOptions IconOptions => iconOptions ?? (iconOptions = new FormIconOptions(this));
         public FormBorderEffect FormBorderEffect { get; set; }
         public string HtmlText { get => Text; set => Text = HtmlTextPlain(value); }
+        /// <summary>The designer's stored background image and its layout: the form's own BackgroundImage(Layout).</summary>
+        public Image BackgroundImageStore { get => BackgroundImage; set => BackgroundImage = value; }
+        public ImageLayout BackgroundImageLayoutStore { get => BackgroundImageLayout; set => BackgroundImageLayout = value; }
 
         static string HtmlTextPlain(string s) => DevExpress.Utils.HtmlText.ToPlain(s);
 
