@@ -57,7 +57,7 @@ Partial Public Class frmAddFileFolder
                 ' listed and the method returns.
                 If drs.Count > 0 Then
                     Dim dsNotDone As DataSet = Nothing
-                    Call NotDoneFileFolderTable(dsNotDone)
+                    Call frmWatchFolderFiling.NotDoneFileFolderTable(dsNotDone)
 
                     For Each r In drs
                         Dim rowval = dsNotDone.Tables(0).NewRow

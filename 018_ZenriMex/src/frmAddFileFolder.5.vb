@@ -61,7 +61,7 @@ Partial Public Class frmAddFileFolder
                                     Dim strSplitDynPath As String() = New String(1) {}
                                     ' Only segment 0 of the ">"-split GetPath result is used. Its
                                     ' input is the last segment of the matched row's FOLDERPATH.
-                                    strSplitDynPath = GetPath(Path.GetFileName(objFilteredTable(0)("FOLDERPATH")), "N").Split(">")
+                                    strSplitDynPath = GetPath(IO.Path.GetFileName(objFilteredTable(0)("FOLDERPATH")), "N").Split(">")
                                     Dim bytCreateFolderId As Boolean = True
                                     ' When the first GetPath segment contains "FALSE", the dynamic
                                     ' path goes under the BASLOC mapping's FORMATNAME and FOLDERID
@@ -98,7 +98,7 @@ Partial Public Class frmAddFileFolder
                                         ColName.Add("FOLDERID")
                                         ' FOLDERID is the last segment of FOLDERPATH plus a
                                         ' backslash; for example, FOLDERPATH "\A1\B2" gives "B2\".
-                                        ColValue.Add(Path.GetFileName(objFilteredTable(0)("FOLDERPATH")) + "\")
+                                        ColValue.Add(IO.Path.GetFileName(objFilteredTable(0)("FOLDERPATH")) + "\")
                                         paramPosition.Add(1)
                                         paramDbType.Add(SqlDbType.Char)
                                         paramSize.Add(10)
@@ -216,7 +216,7 @@ Partial Public Class frmAddFileFolder
                                     Dim paramSize As New ArrayList
                                     Dim NewFolderPath As String = ""
                                     Dim strSplitDynPath As String() = New String(1) {}
-                                    strSplitDynPath = GetPath(Path.GetFileName(objFilteredTable(0)("FOLDERPATH")), "N").Split(">")
+                                    strSplitDynPath = GetPath(IO.Path.GetFileName(objFilteredTable(0)("FOLDERPATH")), "N").Split(">")
                                     Dim bytCreateFolderId As Boolean = True
                                     If strSplitDynPath(0).Contains("FALSE") Then
                                         bytCreateFolderId = False
@@ -239,7 +239,7 @@ Partial Public Class frmAddFileFolder
                                     paramSize.Add(255)
                                     If bytCreateFolderId Then
                                         ColName.Add("FOLDERID")
-                                        ColValue.Add(Path.GetFileName(objFilteredTable(0)("FOLDERPATH")) + "\")
+                                        ColValue.Add(IO.Path.GetFileName(objFilteredTable(0)("FOLDERPATH")) + "\")
                                         paramPosition.Add(1)
                                         paramDbType.Add(SqlDbType.Char)
                                         paramSize.Add(10)
@@ -420,8 +420,8 @@ Partial Public Class frmAddFileFolder
                                 Else
                                     ' Later copies take mapped notes and description, with the
                                     ' matched row's values passed in as the base.
-                                    drFile("NOTES") = PropProf.GetMappedDocNotes_multi(drw("PATH"), iCount, Path.GetFileName(drw("PATH")), objFilteredTabledf(0)("DOCNOTES"))
-                                    drFile("FILEDESC") = PropProf.GetMappedFileDesc_multi(drw("PATH"), iCount, Path.GetFileName(drw("PATH")), objFilteredTabledf(0)("DESC"))
+                                    drFile("NOTES") = PropProf.GetMappedDocNotes_multi(drw("PATH"), iCount, IO.Path.GetFileName(drw("PATH")), objFilteredTabledf(0)("DOCNOTES"))
+                                    drFile("FILEDESC") = PropProf.GetMappedFileDesc_multi(drw("PATH"), iCount, IO.Path.GetFileName(drw("PATH")), objFilteredTabledf(0)("DESC"))
                                 End If
 
 
@@ -444,7 +444,7 @@ Partial Public Class frmAddFileFolder
                                     Dim paramSize As New ArrayList
                                     Dim NewFolderPath As String = ""
                                     Dim strSplitDynPath As String() = New String(1) {}
-                                    strSplitDynPath = GetPath(Path.GetFileName(objFilteredTabledf(0)("FOLDERPATH")), "N").Split(">")
+                                    strSplitDynPath = GetPath(IO.Path.GetFileName(objFilteredTabledf(0)("FOLDERPATH")), "N").Split(">")
                                     Dim bytCreateFolderId As Boolean = True
                                     ' Copy 0 uses the DYNPATH stored on the matched row. Later
                                     ' copies take their own location from
@@ -462,7 +462,7 @@ Partial Public Class frmAddFileFolder
                                             bytCreateFolderId = True
                                         End If
                                     Else
-                                        Dim folderstructureFCurr As String = PropProf.GetMappedDynamicLocation_multi(drw("PATH"), iCount, Path.GetFileName(drw("PATH")))
+                                        Dim folderstructureFCurr As String = PropProf.GetMappedDynamicLocation_multi(drw("PATH"), iCount, IO.Path.GetFileName(drw("PATH")))
                                         If strSplitDynPath(0).Contains("FALSE") Then
                                             bytCreateFolderId = False
                                             Dim drpropformat = PropProf.dtProfPropMap.[Select]("MAPPEDTO='BASLOC'")
@@ -488,7 +488,7 @@ Partial Public Class frmAddFileFolder
                                     paramSize.Add(255)
                                     If bytCreateFolderId Then
                                         ColName.Add("FOLDERID")
-                                        ColValue.Add(Path.GetFileName(objFilteredTabledf(0)("FOLDERPATH")) + "\")
+                                        ColValue.Add(IO.Path.GetFileName(objFilteredTabledf(0)("FOLDERPATH")) + "\")
                                         paramPosition.Add(1)
                                         paramDbType.Add(SqlDbType.Char)
                                         paramSize.Add(10)
@@ -565,7 +565,7 @@ Partial Public Class frmAddFileFolder
                             ' .MSG and .EML files always take the original-date path, even with
                             ' chkOriSystem unchecked. The extension is read from FILENAME, which
                             ' for copies after the first is the mapped name, not the source path.
-                            If chkOriSystem.Checked = True Or Path.GetExtension(drFile("FILENAME")).ToString.ToUpper = ".MSG" Or Path.GetExtension(drFile("FILENAME")).ToString.ToUpper = ".EML" Then
+                            If chkOriSystem.Checked = True Or IO.Path.GetExtension(drFile("FILENAME")).ToString.ToUpper = ".MSG" Or IO.Path.GetExtension(drFile("FILENAME")).ToString.ToUpper = ".EML" Then
                                 Try
                                     If Not drw("CREATEDDATE") Is DBNull.Value Then
                                         drFile("FILECREATEDDATE") = drw("CREATEDDATE")
@@ -653,7 +653,7 @@ Partial Public Class frmAddFileFolder
                                     Dim paramSize As New ArrayList
                                     Dim NewFolderPath As String = ""
                                     Dim strSplitDynPath As String() = New String(1) {}
-                                    strSplitDynPath = GetPath(Path.GetFileName(drFolder1(0)("FOLDERPATH")), "N").Split(">")
+                                    strSplitDynPath = GetPath(IO.Path.GetFileName(drFolder1(0)("FOLDERPATH")), "N").Split(">")
                                     Dim bytCreateFolderId As Boolean = True
                                     If strSplitDynPath(0).Contains("FALSE") Then
                                         bytCreateFolderId = False
@@ -676,7 +676,7 @@ Partial Public Class frmAddFileFolder
                                     paramSize.Add(255)
                                     If bytCreateFolderId Then
                                         ColName.Add("FOLDERID")
-                                        ColValue.Add(Path.GetFileName(drFolder1(0)("FOLDERPATH")) + "\")
+                                        ColValue.Add(IO.Path.GetFileName(drFolder1(0)("FOLDERPATH")) + "\")
                                         paramPosition.Add(1)
                                         paramDbType.Add(SqlDbType.Char)
                                         paramSize.Add(10)
