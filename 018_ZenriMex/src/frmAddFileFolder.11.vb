@@ -21,6 +21,7 @@ Partial Public Class frmAddFileFolder
         ShowPanel = AddressOf ShowPanelVisible
         rpilookupedit = New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
         repbtn_Add_Sim = New DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
+        oGdPictureImaging = New GdPicture10.GdPictureImaging
         dsTree = NewSourceSet()
         strFullParentIDPath = ""
         strFolderHeader = ""

@@ -7,7 +7,7 @@ using System.Windows.Forms;
 
 namespace DevExpress.XtraBars
 {
-    public class PopupMenu : ContextMenuStrip, ISupportInitialize
+    public class PopupMenu : ContextMenuStrip, ISupportInitialize, DevExpress.Utils.Menu.IDXDropDownControl
     {
         private readonly BarItemLinkCollection itemLinks;
         private readonly LinksInfo linksPersistInfo;
@@ -83,6 +83,12 @@ namespace DevExpress.XtraBars
             {
                 prepared = false;
             }
+        }
+
+        // As a drop-down button's menu: opens under the button.
+        void DevExpress.Utils.Menu.IDXDropDownControl.Show(DevExpress.Utils.Menu.IDXMenuManager manager, Control control, Point pos)
+        {
+            ShowPopup(control.PointToScreen(pos));
         }
 
         public void ShowPopup(BarManager manager, Point point)

@@ -6,7 +6,7 @@ using System.Windows.Forms;
 
 namespace DevExpress.XtraBars.Ribbon
 {
-    public class RibbonControl : TabControl, ISupportInitialize
+    public class RibbonControl : TabControl, ISupportInitialize, DevExpress.Utils.Menu.IDXMenuManager
     {
         private readonly BarManager manager = new BarManager();
         private readonly RibbonPageCollection pages;
