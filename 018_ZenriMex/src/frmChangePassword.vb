@@ -50,7 +50,7 @@ Public Class frmChangePassword
                 Exit Sub
             Else
                 If Not CheckPasswordStrength(txtNew.Text.Trim) Then
-                    XtraMessageBox.Show(String.Format(Message("GU49"), vbNewLine & vbNewLine, vbNewLine), strDVTitleServer, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    XtraMessageBox.Show(String.Format(Message("GU49"), vbNewLine & vbNewLine, vbNewLine), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     txtNew.Focus()
                     Exit Sub
                 End If

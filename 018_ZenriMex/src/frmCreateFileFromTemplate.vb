@@ -53,7 +53,7 @@ Public Class frmCreateFileFromTemplate
             PropProf.AllowEdit = False
             FillFILETEMPLATElookup()
             FillGrid("")
-            Me.Text = strDVTitleServer & " - " & Me.Text
+            Me.Text = strDVTitleClient & " - " & Me.Text
             ' Save stays disabled until a template is picked, even if the calls above enabled it.
             Me.btnSave.Enabled = False
 

@@ -93,7 +93,7 @@ Public Class frmDownloadOCR
             Catch ex As Exception
                 Return False
             End Try
-            Dim fileout As New System.IO.FileStream(srcFolder, IO.FileMode.OpenOrCreate)
+            Dim fileout As New System.IO.FileStream(srcFolder, IO.FileMode.Create)
             LNGSIZEOCR = webresponce.ContentLength
             Do While (True)
                 Dim outBuffer(4095) As Byte

@@ -285,9 +285,9 @@ Public Class frmDropFolder
                     ' top-left corner.
                     Me.Location = New Point(0, 0)
                 End If
-                ' The stored point is the cursor's screen position at release. Load later uses it
-                ' as the form location if it lies on the virtual screen.
-                dvFolder.FolderLocation = screenPoint
+                ' The form's own position is stored (after any snap above). Load later uses it as
+                ' the form location if it lies on the virtual screen.
+                dvFolder.FolderLocation = Me.Location
                 SetRegistryDropFolder(dvFolder)
             End If
             dragging = False

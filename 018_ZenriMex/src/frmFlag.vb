@@ -360,11 +360,11 @@ Public Class frmFlag
                     Exit Sub
                 Else
                     objDB.cmdExecuteNonQuery("UPDATE FLAGMASTER SET FLGNAME ='" & Replace(txtFlgName.Text.Trim(), "'", "''") & "',FLAGIMAGEID =" & cmbIcon.Tag & " WHERE FLAGID ='" & gvFlg.GetRowCellValue(gvFlg.FocusedRowHandle, ("FLAGID")).ToString & "'", Nothing, Nothing, Nothing, Nothing)
-                    gvFlg.SetRowCellValue(gvFlg.FocusedRowHandle, "FLGNAME", Replace(txtFlgName.Text.Trim(), "'", "''"))
+                    gvFlg.SetRowCellValue(gvFlg.FocusedRowHandle, "FLGNAME", txtFlgName.Text.Trim())
                     gvFlg.SetRowCellValue(gvFlg.FocusedRowHandle, "FLAGIMAGEID", cmbIcon.Tag)
                     drwFlg = dsFlg.Tables(0).Rows.Find(gvFlg.GetRowCellValue(gvFlg.FocusedRowHandle, ("FLAGID")).ToString)
                     drwFlg(0) = gvFlg.GetRowCellValue(gvFlg.FocusedRowHandle, ("FLAGID")).ToString
-                    drwFlg(1) = Replace(txtFlgName.Text.Trim(), "'", "''")
+                    drwFlg(1) = txtFlgName.Text.Trim()
                     drwFlg(2) = cmbIcon.Tag
                     drwFlg("FLAG") = objMain.ImgFlag.Images.Item(cmbIcon.Tag)
                     gvFlg.RefreshData()

@@ -35,9 +35,7 @@ Public Class frmLinkFiles
                 ' GetPath's result must contain ">", since only the part after the first ">" is
                 ' shown.
                 strvalues = GetPath(dsinfo.Tables(0).Rows(i).Item("FILEID"), "N").Split(">")
-                ' This literal must match the Grid_Cap_Location text used as the column name, or
-                ' the write throws.
-                dsinfo.Tables(0).Rows(i).Item("LOCATION PATH") = openVaultMainNodeName & "\" & strvalues(1)
+                dsinfo.Tables(0).Rows(i).Item(dccolumn.ColumnName) = openVaultMainNodeName & "\" & strvalues(1)
             Next
             gdLinkTo.DataSource = dsinfo.Tables(0)
 			gvLinkTo.Columns("FILENAME").Width = 50
