@@ -104,6 +104,26 @@ Public Class clsDBOperation
         Return value
     End Function
 
+    ''' <summary>The first column of the first row of a statement whose @names the names/values bind (see the other overload).</summary>
+    Public Function cmdExecuteScalar(ByVal strSql As String, ByVal arrParam As ArrayList, ByVal arrValue As ArrayList, Optional ByVal blnNothing As Boolean = False) As Object
+        Dim value As Object
+        Using cmd As FbCommand = TextCommand(strSql, arrParam, arrValue, Nothing, Nothing)
+            value = Scalar(cmd)
+        End Using
+        If value Is Nothing OrElse value Is DBNull.Value Then
+            If blnNothing Then Return Nothing
+            Return "-1"
+        End If
+        Return value
+    End Function
+
+    ''' <summary>The rows of a statement whose @names the names/values bind.</summary>
+    Public Function cmdDataTable(ByVal strSql As String, ByVal arrParam As ArrayList, ByVal arrValue As ArrayList) As DataTable
+        Dim dt As New DataTable
+        Fill(TextCommand(strSql, arrParam, arrValue, Nothing, Nothing), Nothing, Nothing, dt, False)
+        Return dt
+    End Function
+
     ''' <summary>Runs the statement; names/values bind its @names, types (SqlDbType) and sizes describe them.</summary>
     Public Function cmdExecuteNonQuery(ByVal strSql As String, Optional ByVal arrParam As ArrayList = Nothing, Optional ByVal arrValue As ArrayList = Nothing, Optional ByVal arrType As ArrayList = Nothing, Optional ByVal arrSize As ArrayList = Nothing) As Integer
         Using cmd As FbCommand = TextCommand(strSql, arrParam, arrValue, arrType, arrSize)
