@@ -133,11 +133,12 @@ Partial Module MainModule
     Private Function Thumbnail(ByVal stream As Stream, ByVal ext As String, ByVal W As Integer, ByVal H As Integer, ByRef intPageCount As Integer, ByVal intPage As Integer) As Byte()
         Dim img As Image
         If String.Equals(ext, ".pdf", StringComparison.OrdinalIgnoreCase) Then
+            ' The page count is read; no renderer draws the page here, so the PDF's icon stands for it.
             Using pdf As New DevExpress.Pdf.PdfDocumentProcessor
                 pdf.LoadDocument(stream)
                 intPageCount = pdf.Document.Pages.Count
-                img = pdf.CreateBitmap(Math.Max(1, Math.Min(intPage, intPageCount)), Math.Max(W, H))
             End Using
+            img = getLargeIcon(ext)
         ElseIf CanOpenbyDevExpress(ext) = ViewerType.OtherImages Then
             img = Image.FromStream(stream)
             intPageCount = 1
@@ -267,6 +268,43 @@ Partial Module MainModule
         Next
         Return sb.ToString
     End Function
+
+    ''' <summary>A date index value (text in the user's or the stored MM/dd/yyyy form) as a date.</summary>
+    Public Function formatdate(ByVal value As Object) As Date
+        Dim dt As Date
+        If Date.TryParse(CStr(value), dt) Then Return dt
+        If Date.TryParseExact(CStr(value), "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then Return dt
+        Return CDate(value)
+    End Function
+
+    ''' <summary>True when an index's default value is longer than the 150 characters it may have.</summary>
+    Public Function CheckPropertyValue(ByVal strValue As String) As Boolean
+        Return strValue IsNot Nothing AndAlso strValue.Length > 150
+    End Function
+
+    ''' <summary>Escapes the wildcards and brackets of a text for a DataTable LIKE filter.</summary>
+    Public Function insertEscChar(ByVal strText As String) As String
+        Dim sb As New StringBuilder
+        For Each ch As Char In strText
+            If ch = "["c OrElse ch = "]"c OrElse ch = "*"c OrElse ch = "%"c Then sb.Append("[").Append(ch).Append("]") Else sb.Append(ch)
+        Next
+        Return sb.ToString
+    End Function
+
+    ''' <summary>The Message-ID of an e-mail file's content (.eml text, or the transport headers a .msg keeps in UTF-16); Nothing without one.</summary>
+    Public Function GetMsgId(ByVal content As Byte(), ByVal strFileName As String) As String
+        If content Is Nothing Then Return Nothing
+        For Each strText As String In New String() {Encoding.UTF8.GetString(content), Encoding.Unicode.GetString(content)}
+            Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(strText, "Message-ID:\s*(<[^>\r\n]+>)", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            If m.Success Then Return m.Groups(1).Value
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Writes a line of the OCR and PDF tools' log (the client log).</summary>
+    Public Sub WriteLogOCR(ByVal strText As String)
+        WriteLog("[OCR] " & strText)
+    End Sub
 
     ''' <summary>Doubles the quotes and escapes the LIKE wildcards of a search text in place.</summary>
     Public Sub ReplaceSpecialSQLCharacters(ByRef strText As String)

@@ -31,7 +31,7 @@ Partial Module MainModule
     ''' <summary>The status bar: the number of items in the grid and the folder shown.</summary>
     Public Sub StatusbarDisplay()
         If objMain Is Nothing OrElse objMain.gvActiveView Is Nothing Then Exit Sub
-        objMain.barStaticTotal.Caption = objMain.gvActiveView.RowCount & " " & My.Resources.Resources.StatusBar_Items
+        objMain.barStaticTotal.Caption = My.Resources.App_Total_Objects & " " & objMain.gvActiveView.DataRowCount
         If objMain.trvExplorer.FocusedNode IsNot Nothing Then
             objMain.BarStaticItemPath.Caption = CStr(objMain.trvExplorer.FocusedNode.GetDisplayText(0))
         End If
@@ -99,7 +99,7 @@ Partial Module MainModule
             g.Clear(Color.White)
             g.DrawRectangle(Pens.LightGray, 0, 0, WT - 1, HT - 1)
             Using f As New Font(FontFamily.GenericSansSerif, 8)
-                g.DrawString(My.Resources.Resources.NoPreview, f, Brushes.Gray, New RectangleF(0, 0, WT, HT), New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center})
+                g.DrawString(My.Resources.NoPreview, f, Brushes.Gray, New RectangleF(0, 0, WT, HT), New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center})
             End Using
         End Using
         Return bmp
@@ -147,7 +147,7 @@ Partial Module MainModule
             Dim strIdPath As String = CStr(strItem)
             If Not strIdPath.Contains("\") Then strIdPath = GetPath(strIdPath, "N").Split(">"c)(0)
             If strIdPath = "False" Then
-                XtraEditors.XtraMessageBox.Show(Message("A44"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                DevExpress.XtraEditors.XtraMessageBox.Show(Message("A44"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             Dim strId As String = Path.GetFileName(strIdPath)
@@ -225,7 +225,7 @@ Partial Module MainModule
             Next
             If sbFailed.Length > 0 Then
                 blnDeleteFailed = True
-                XtraEditors.XtraMessageBox.Show(Message("A14") & vbNewLine & sbFailed.ToString, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                DevExpress.XtraEditors.XtraMessageBox.Show(Message("A14") & vbNewLine & sbFailed.ToString, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         Catch ex As Exception
             blnDeleteFailed = True
@@ -295,19 +295,10 @@ Partial Module MainModule
                     End Using
                 Case ViewerType.Spreadsheet
                     Using book As New DevExpress.Spreadsheet.Workbook
-                        book.LoadDocument(ms, If(strExtension.ToUpper(Cl_En) = ".XLS", DevExpress.Spreadsheet.DocumentFormat.Xls, If(strExtension.ToUpper(Cl_En) = ".CSV", DevExpress.Spreadsheet.DocumentFormat.Csv, DevExpress.Spreadsheet.DocumentFormat.Xlsx)))
+                        book.LoadDocument(ms, If(strExtension.ToUpper(Cl_En) = ".XLS", DevExpress.Spreadsheet.DocumentFormat.Xls, If(strExtension.ToUpper(Cl_En) = ".CSV", DevExpress.Spreadsheet.DocumentFormat.Csv, DevExpress.Spreadsheet.DocumentFormat.OpenXml)))
                         Using fs As New FileStream(strPDFPath, FileMode.Create)
                             book.ExportToPdf(fs)
                         End Using
-                    End Using
-                Case ViewerType.OtherImages
-                    Using img As Image = Image.FromStream(ms), pdf As New DevExpress.Pdf.PdfDocumentProcessor
-                        pdf.CreateEmptyDocument()
-                        Using g As DevExpress.Pdf.PdfGraphics = pdf.CreateGraphics()
-                            g.DrawImage(img, New PointF(0, 0))
-                            pdf.RenderNewPage(New DevExpress.Pdf.PdfRectangle(0, 0, img.Width * 0.75, img.Height * 0.75), g)
-                        End Using
-                        pdf.SaveDocument(strPDFPath)
                     End Using
                 Case Else
                     Return False
@@ -352,7 +343,8 @@ Partial Module MainModule
     ''' <summary>The text colour of the current skin.</summary>
     Public Function setskincolor(ByVal objSkin As DevExpress.Skins.Skin) As Color
         Try
-            Return objSkin.Colors.GetColor("ControlText")
+            Dim clr As Color = objSkin("Label").Color
+            Return If(clr.IsEmpty, SystemColors.ControlText, clr)
         Catch ex As Exception
             Return SystemColors.ControlText
         End Try
@@ -411,16 +403,13 @@ Partial Module MainModule
     End Sub
 
     ''' <summary>Shares a value with the client's helper programs (DVCommon's shared settings).</summary>
-    Public Sub WriteTagToMMFClient(ByVal tag As Object, ByVal strValue As String)
-        Dim vars As DVCommon.MMFVariables = DVCommon.SharedMMF.ReadWriteMMF(False)
-        Dim prop As Reflection.PropertyInfo = vars.GetType().GetProperty(tag.ToString)
-        If prop IsNot Nothing Then
-            prop.SetValue(vars, Convert.ChangeType(strValue, prop.PropertyType))
-        Else
-            Dim fld As Reflection.FieldInfo = vars.GetType().GetField(tag.ToString)
-            If fld IsNot Nothing Then fld.SetValue(vars, Convert.ChangeType(strValue, fld.FieldType))
-        End If
-        DVCommon.SharedMMF.ReadWriteMMF(True)
+    Public Sub WriteTagToMMFClient(ByVal tag As DVCommon.SharedMMF.constMMF, ByVal strValue As String)
+        Dim vars As DVCommon.MMFVariables = CType(DVCommon.SharedMMF.ReadObjectFromMMF(DVCommon.SharedMMF.MapMode.Read), DVCommon.MMFVariables)
+        Select Case tag
+            Case DVCommon.SharedMMF.constMMF.PrintOption
+                vars.PRINTOPTIONS = strValue
+        End Select
+        DVCommon.SharedMMF.ReadObjectFromMMF(DVCommon.SharedMMF.MapMode.Write)
     End Sub
 
     Public Function ObjectToJson(Of T)(ByVal obj As T) As String
