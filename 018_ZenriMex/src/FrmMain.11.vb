@@ -64,7 +64,7 @@ Partial Public Class frmMain
                         popmnuImportNewVersion.Visibility = BarItemVisibility.Never
                         mnuCheckin.Enabled = False
                         mnuCheckout.Enabled = False
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = False
                         mnuImportDocs.Enabled = False
                         mnuScanDocs.Enabled = False
@@ -122,7 +122,7 @@ Partial Public Class frmMain
                         popmnuImportNewVersion.Visibility = BarItemVisibility.Never
                         mnuCheckin.Enabled = False
                         mnuCheckout.Enabled = False
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = False
                         mnuImportDocs.Enabled = False
                         mnuScanDocs.Enabled = False
@@ -188,7 +188,7 @@ Partial Public Class frmMain
                     popmnuImportNewVersion.Visibility = BarItemVisibility.Never
                     mnuCheckin.Enabled = False
                     mnuCheckout.Enabled = False
-                    mnuEditInDocsvault.Enabled = False
+                    mnuEditInMelranex.Enabled = False
                     mnuUndoCheckout.Enabled = False
                     mnuImportDocs.Enabled = False
                     mnuScanDocs.Enabled = False
@@ -237,7 +237,7 @@ Partial Public Class frmMain
                     mnuNewCabFol.Enabled = False
                     mnuCheckin.Enabled = False
                     mnuCheckout.Enabled = False
-                    mnuEditInDocsvault.Enabled = False
+                    mnuEditInMelranex.Enabled = False
                     mnuUndoCheckout.Enabled = False
                     mnuImportDocs.Enabled = False
                     mnuScanDocs.Enabled = False
@@ -304,7 +304,7 @@ Partial Public Class frmMain
                     popFoldersFromCSVGrid.Visibility = BarItemVisibility.Never
                     mnuCheckin.Enabled = False
                     mnuCheckout.Enabled = False
-                    mnuEditInDocsvault.Enabled = False
+                    mnuEditInMelranex.Enabled = False
                     mnuUndoCheckout.Enabled = False
                     mnuImportDocs.Enabled = False
                     mnuScanDocs.Enabled = False
@@ -368,7 +368,7 @@ Partial Public Class frmMain
                     mnuCheckout.Enabled = False
 
                     popmnuImportNewVersion.Visibility = BarItemVisibility.Never
-                    mnuEditInDocsvault.Enabled = False
+                    mnuEditInMelranex.Enabled = False
                     mnuUndoCheckout.Enabled = False
                     mnuImportDocs.Enabled = False
                     mnuScanDocs.Enabled = False
@@ -481,7 +481,7 @@ Partial Public Class frmMain
                     mnuCheckout.Enabled = False
 
                     popmnuImportNewVersion.Visibility = BarItemVisibility.Never
-                    mnuEditInDocsvault.Enabled = False
+                    mnuEditInMelranex.Enabled = False
                     mnuUndoCheckout.Enabled = False
                     mnuImportDocs.Enabled = True
                     mnuScanDocs.Enabled = True
@@ -596,7 +596,7 @@ Partial Public Class frmMain
                     ' ends the update at this point.
                     If strOptional = 0 Then
                         mnuCheckout.Enabled = True
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = False
                         mnuCheckin.Enabled = False
                         tbtnCut.Enabled = True
@@ -610,7 +610,7 @@ Partial Public Class frmMain
                     ElseIf strOptional = 1 Then
                         mnuCheckin.Enabled = True
                         mnuCheckout.Enabled = False
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = True
                         tbtnCut.Enabled = False
                         mnuCut.Enabled = False
@@ -627,13 +627,13 @@ Partial Public Class frmMain
                     ElseIf strOptional = 3 Then
                         mnuCheckin.Enabled = True
                         mnuCheckout.Enabled = False
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = True
                         mnuRename.Enabled = False
                         popShare.Visibility = BarItemVisibility.Never
                     ElseIf strOptional = 4 Then
                         mnuCheckout.Enabled = False
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = True
                         mnuCheckin.Enabled = True
                         tbtnCut.Enabled = False
@@ -643,7 +643,7 @@ Partial Public Class frmMain
                     End If
                     ' Set after the check-out block, so in a folder selection this item is always
                     ' disabled whatever the state.
-                    mnuEditInDocsvault.Enabled = False
+                    mnuEditInMelranex.Enabled = False
                     mnuImportDocs.Enabled = True
                     mnuScanDocs.Enabled = True
                     mnuRouteDocs.Enabled = False
@@ -937,7 +937,7 @@ Partial Public Class frmMain
                     ' DBNull LINKTO on the focused row.
                     If strOptional = 0 Then
                         mnuCheckout.Enabled = True
-                        mnuEditInDocsvault.Enabled = True
+                        mnuEditInMelranex.Enabled = True
                         mnuUndoCheckout.Enabled = False
                         mnuCheckin.Enabled = False
                         mnuCut.Enabled = True
@@ -954,7 +954,7 @@ Partial Public Class frmMain
                     ElseIf strOptional = 1 Then
                         mnuCheckin.Enabled = True
                         mnuCheckout.Enabled = False
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = True
                         mnuRename.Enabled = False
                         mnuCut.Enabled = False
@@ -962,7 +962,7 @@ Partial Public Class frmMain
                         popShare.Visibility = BarItemVisibility.Never
                     ElseIf strOptional = 2 Then
                         mnuCheckout.Enabled = False
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = True
                         mnuCheckin.Enabled = True
                         mnuRename.Enabled = False
@@ -972,7 +972,7 @@ Partial Public Class frmMain
                     ElseIf strOptional = 3 Then
                         mnuCheckin.Enabled = True
                         mnuCheckout.Enabled = False
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = True
                         mnuRename.Enabled = False
                         mnuCut.Enabled = False
@@ -980,7 +980,7 @@ Partial Public Class frmMain
                         popShare.Visibility = BarItemVisibility.Never
                     ElseIf strOptional = 4 Then
                         mnuCheckout.Enabled = False
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = True
                         mnuCheckin.Enabled = True
                         mnuRename.Enabled = False
@@ -1075,7 +1075,7 @@ Partial Public Class frmMain
                         mnuCheckin.Enabled = False
                         mnuCheckout.Enabled = False
                         popmnuImportNewVersion.Visibility = BarItemVisibility.Never
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = False
                         mnuImportDocs.Enabled = False
                         mnuScanDocs.Enabled = False
@@ -1119,7 +1119,7 @@ Partial Public Class frmMain
                         mnuCheckin.Enabled = False
                         mnuCheckout.Enabled = False
                         popmnuImportNewVersion.Visibility = BarItemVisibility.Never
-                        mnuEditInDocsvault.Enabled = False
+                        mnuEditInMelranex.Enabled = False
                         mnuUndoCheckout.Enabled = False
                         tbtnCopy.Enabled = False
                         tbtnDelete.Enabled = False
@@ -1162,7 +1162,7 @@ Partial Public Class frmMain
                     mnuPrint.Enabled = True
                     popmnuImportNewVersion.Visibility = BarItemVisibility.Never
                     mnuCheckout.Enabled = False
-                    mnuEditInDocsvault.Enabled = False
+                    mnuEditInMelranex.Enabled = False
                     mnuUndoCheckout.Enabled = False
                     mnuCheckin.Enabled = False
                     mnuImportDocs.Enabled = True
@@ -1241,7 +1241,7 @@ Partial Public Class frmMain
                         mnuUndoCheckout.Enabled = True
                         mnuCheckin.Enabled = True
                     End If
-                    mnuEditInDocsvault.Enabled = False
+                    mnuEditInMelranex.Enabled = False
                     mnuRouteDocs.Enabled = False
                     mnuCreateLink.Enabled = False
 
@@ -1377,13 +1377,13 @@ Partial Public Class frmMain
             ' This check can only narrow an already enabled edit command, and only after a grid
             ' click. For example, "Report.pdf" gives ".PDF" and keeps it enabled whatever
             ' CanOpenbyDevExpress returns.
-            If mnuEditInDocsvault.Enabled = True And blnClickOnGrid = True Then
+            If mnuEditInMelranex.Enabled = True And blnClickOnGrid = True Then
                 Dim en As ViewerType
                 en = CanOpenbyDevExpress(Path.GetExtension(CStr(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, gvActiveView.Columns("NAME")))).ToUpper(Cl_En))
                 If en = ViewerType.EditRTF Or en = ViewerType.EditSpreadSheet Or Path.GetExtension(CStr(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, gvActiveView.Columns("NAME")))).ToUpper(Cl_En) = ".PDF" Then
-                    mnuEditInDocsvault.Enabled = True
+                    mnuEditInMelranex.Enabled = True
                 Else
-                    mnuEditInDocsvault.Enabled = False
+                    mnuEditInMelranex.Enabled = False
                 End If
             End If
             ' These feature checks only ever hide items. Nothing in this method sets them back to
@@ -1400,7 +1400,7 @@ Partial Public Class frmMain
             If blnEnterpriseEdition = False Then
                 popupNewExcel.Visibility = BarItemVisibility.Never
                 popupNewRtf.Visibility = BarItemVisibility.Never
-                mnuEditInDocsvault.Visibility = BarItemVisibility.Never
+                mnuEditInMelranex.Visibility = BarItemVisibility.Never
                 popNewPDF.Visibility = BarItemVisibility.Never
                 popupRetentionBlankGrid.Visibility = BarItemVisibility.Never
             End If

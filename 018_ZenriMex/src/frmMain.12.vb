@@ -17,7 +17,6 @@ Imports DVCommon
 Partial Public Class frmMain
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Friend WithEvents mnuEditInDocsvault As DevExpress.XtraBars.BarButtonItem
 
     ''' <summary>
     ''' Unlike cases 4 and 5 of LCMenuEnableDisable, this ignores arrCutCopyList. Paste depends only
@@ -151,7 +150,7 @@ Partial Public Class frmMain
             mnuNewCabFol.Enabled = False
             mnuCheckin.Enabled = False
             mnuCheckout.Enabled = False
-            mnuEditInDocsvault.Enabled = False
+            mnuEditInMelranex.Enabled = False
             mnuUndoCheckout.Enabled = False
             mnuImportDocs.Enabled = False
             mnuScanDocs.Enabled = False
@@ -256,7 +255,7 @@ Partial Public Class frmMain
             mnuNewCabFol.Enabled = False
             mnuCheckin.Enabled = False
             mnuCheckout.Enabled = False
-            mnuEditInDocsvault.Enabled = False
+            mnuEditInMelranex.Enabled = False
             mnuUndoCheckout.Enabled = False
             mnuImportDocs.Enabled = False
             mnuScanDocs.Enabled = False

@@ -3,7 +3,6 @@ Partial Class frmMain
 
     Friend WithEvents miOpenwith As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents miSignDoc As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents miEditInDocsvault As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents miCheckInWF As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents miCheckOutWF As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents miUndoCheckOutWF As DevExpress.XtraBars.BarButtonItem

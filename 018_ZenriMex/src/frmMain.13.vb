@@ -74,7 +74,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                 popCreatePDFVersionGrid.Enabled = False
                 popCnvrtPDFPswdprotect.Enabled = False
                 popCnvrtPDFWatermark.Enabled = False
-                popEditInDocsvault.Visibility = BarItemVisibility.Never
+                popEditInMelranex.Visibility = BarItemVisibility.Never
                 popUndoCheckOutGrid.Visibility = BarItemVisibility.Never
                 popRequestCheckIn.Visibility = BarItemVisibility.Never
                 popCreateLinkGrid.Visibility = BarItemVisibility.Never
@@ -253,7 +253,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                 ' Cut is visible here, but whether it is enabled depends on the check-out code
                 ' below: only code 0 enables it.
                 popCutGrid.Visibility = BarItemVisibility.Always
-                popEditInDocsvault.Visibility = BarItemVisibility.Never
+                popEditInMelranex.Visibility = BarItemVisibility.Never
                 popmnuImportNewVersion.Visibility = BarItemVisibility.Never
                 popCreatePDFVersionGrid.Enabled = False
                 popCnvrtPDFPswdprotect.Enabled = False
@@ -505,7 +505,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                             popArchiveGrid.Visibility = BarItemVisibility.Always
                         End If
 
-                        popEditInDocsvault.Visibility = BarItemVisibility.Always
+                        popEditInMelranex.Visibility = BarItemVisibility.Always
 
                         popUndoCheckOutGrid.Visibility = BarItemVisibility.Never
                         popRequestCheckIn.Visibility = BarItemVisibility.Never
@@ -556,7 +556,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                         popCnvrtPDFWatermark.Enabled = False
 
 
-                        popEditInDocsvault.Visibility = BarItemVisibility.Never
+                        popEditInMelranex.Visibility = BarItemVisibility.Never
                         popUndoCheckOutGrid.Visibility = BarItemVisibility.Always
                         popRequestCheckIn.Visibility = BarItemVisibility.Never
                         popCutGrid.Enabled = False
@@ -577,7 +577,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                         popCreatePDFVersionGrid.Enabled = False
                         popCnvrtPDFPswdprotect.Enabled = False
                         popCnvrtPDFWatermark.Enabled = False
-                        popEditInDocsvault.Visibility = BarItemVisibility.Never
+                        popEditInMelranex.Visibility = BarItemVisibility.Never
                         popUndoCheckOutGrid.Visibility = BarItemVisibility.Always
                         popRequestCheckIn.Visibility = BarItemVisibility.Always
                         popCutGrid.Enabled = False
@@ -598,7 +598,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                         popCreatePDFVersionGrid.Enabled = False
                         popCnvrtPDFPswdprotect.Enabled = False
                         popCnvrtPDFWatermark.Enabled = False
-                        popEditInDocsvault.Visibility = BarItemVisibility.Never
+                        popEditInMelranex.Visibility = BarItemVisibility.Never
                         popUndoCheckOutGrid.Visibility = BarItemVisibility.Always
                         popRequestCheckIn.Visibility = BarItemVisibility.Never
                         popCutGrid.Enabled = False
@@ -621,7 +621,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                         popCnvrtPDFPswdprotect.Enabled = False
                         popCnvrtPDFWatermark.Enabled = False
 
-                        popEditInDocsvault.Visibility = BarItemVisibility.Never
+                        popEditInMelranex.Visibility = BarItemVisibility.Never
                         popUndoCheckOutGrid.Visibility = BarItemVisibility.Always
                         popRequestCheckIn.Visibility = BarItemVisibility.Never
                         popCutGrid.Enabled = False
@@ -737,7 +737,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                     popRelationGrid.Visibility = BarItemVisibility.Always
                     popShare.Visibility = BarItemVisibility.Never
                     tbtnesign.Visibility = BarItemVisibility.Never
-                    popEditInDocsvault.Visibility = BarItemVisibility.Never
+                    popEditInMelranex.Visibility = BarItemVisibility.Never
                     submnuEmailInternalLnk.Enabled = True
                     submnuCopyInternalLnk.Enabled = True
                     ' When every selected file is a PDF, the PDF menu shows with only Merge
@@ -901,7 +901,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                         popCreatePDFVersionGrid.Enabled = False
                         popCnvrtPDFPswdprotect.Enabled = False
                         popCnvrtPDFWatermark.Enabled = False
-                        popEditInDocsvault.Visibility = BarItemVisibility.Never
+                        popEditInMelranex.Visibility = BarItemVisibility.Never
                         popUndoCheckOutGrid.Visibility = BarItemVisibility.Never
                         popCopyGrid.Visibility = BarItemVisibility.Never
                         popDeleteGrid.Visibility = BarItemVisibility.Never
@@ -977,7 +977,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
 
                 popCnvrtPDFPswdprotect.Enabled = False
                 popCnvrtPDFWatermark.Enabled = False
-                popEditInDocsvault.Visibility = BarItemVisibility.Never
+                popEditInMelranex.Visibility = BarItemVisibility.Never
                 popUndoCheckOutGrid.Visibility = BarItemVisibility.Never
                 popgridOpenFileLoc.Visibility = BarItemVisibility.Never
 
@@ -1105,7 +1105,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                 popCreatePDFVersionGrid.Enabled = False
                 popCnvrtPDFPswdprotect.Enabled = False
                 popCnvrtPDFWatermark.Enabled = False
-                popEditInDocsvault.Visibility = BarItemVisibility.Never
+                popEditInMelranex.Visibility = BarItemVisibility.Never
                 popUndoCheckOutGrid.Visibility = BarItemVisibility.Never
 
                 popCreateLinkGrid.Visibility = BarItemVisibility.Never
@@ -1166,12 +1166,12 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
         ' This only narrows an item some branch already made visible, and only FL with check-out
         ' code 0 does so. Edit stays visible when the viewer type is Word or Excel or the
         ' extension is .PDF. strExtension must be set whenever this item is visible.
-        If popEditInDocsvault.Visibility = BarItemVisibility.Always Then
+        If popEditInMelranex.Visibility = BarItemVisibility.Always Then
             Dim viewer As ViewerType = CanOpenbyDevExpress(strExtension.ToUpper(Cl_En))
             If viewer = ViewerType.WordViewer Or viewer = ViewerType.ExcelViewer Or strExtension.ToUpper(Cl_En) = ".PDF" Then
-                popEditInDocsvault.Visibility = BarItemVisibility.Always
+                popEditInMelranex.Visibility = BarItemVisibility.Always
             Else
-                popEditInDocsvault.Visibility = BarItemVisibility.Never
+                popEditInMelranex.Visibility = BarItemVisibility.Never
             End If
         End If
 
@@ -1214,7 +1214,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
         ' Outside the enterprise edition, edit, archive, reinstate and compare are hidden whatever
         ' any branch decided.
         If blnEnterpriseEdition = False Then
-            popEditInDocsvault.Visibility = BarItemVisibility.Never
+            popEditInMelranex.Visibility = BarItemVisibility.Never
             popArchiveGrid.Visibility = BarItemVisibility.Never
             popUnachiveGrid.Visibility = BarItemVisibility.Never
             popCompareGrid.Visibility = BarItemVisibility.Never

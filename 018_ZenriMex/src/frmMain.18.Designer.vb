@@ -40,5 +40,4 @@ Partial Class frmMain
     Friend WithEvents mnuTask As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents mnuSearch As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents mnuHelp As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents mnuDocsvaultonWeb As DevExpress.XtraBars.BarButtonItem
 End Class

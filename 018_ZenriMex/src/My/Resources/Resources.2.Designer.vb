@@ -1,0 +1,2704 @@
+Option Strict On
+Option Explicit On
+
+Namespace My.Resources
+
+    ''' <summary>The client's resources (My/Resources/Resources.resx): texts, and pictures and fonts kept as blank placeholders.</summary>
+    Partial Friend Module Resources
+        Friend ReadOnly Property clsFile_Privileges() As String
+            Get
+                Return ResourceManager.GetString("clsFile_Privileges", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsFile_FLNoMove() As String
+            Get
+                Return ResourceManager.GetString("clsFile_FLNoMove", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DawningofaNewDay() As Byte()
+            Get
+                Return CType(ResourceManager.GetObject("DawningofaNewDay", resourceCulture), Byte())
+            End Get
+        End Property
+        Friend ReadOnly Property always_forever() As Byte()
+            Get
+                Return CType(ResourceManager.GetObject("always_forever", resourceCulture), Byte())
+            End Get
+        End Property
+        Friend ReadOnly Property daniel() As Byte()
+            Get
+                Return CType(ResourceManager.GetObject("daniel", resourceCulture), Byte())
+            End Get
+        End Property
+        Friend ReadOnly Property dark_roast() As Byte()
+            Get
+                Return CType(ResourceManager.GetObject("dark_roast", resourceCulture), Byte())
+            End Get
+        End Property
+        Friend ReadOnly Property Jennifer_Lynne() As Byte()
+            Get
+                Return CType(ResourceManager.GetObject("Jennifer_Lynne", resourceCulture), Byte())
+            End Get
+        End Property
+        Friend ReadOnly Property Jey() As Byte()
+            Get
+                Return CType(ResourceManager.GetObject("Jey", resourceCulture), Byte())
+            End Get
+        End Property
+        Friend ReadOnly Property McKenna() As Byte()
+            Get
+                Return CType(ResourceManager.GetObject("McKenna", resourceCulture), Byte())
+            End Get
+        End Property
+        Friend ReadOnly Property PWSignaturetwo() As Byte()
+            Get
+                Return CType(ResourceManager.GetObject("PWSignaturetwo", resourceCulture), Byte())
+            End Get
+        End Property
+        Friend ReadOnly Property Simply_Glamorous() As Byte()
+            Get
+                Return CType(ResourceManager.GetObject("Simply_Glamorous", resourceCulture), Byte())
+            End Get
+        End Property
+        Friend ReadOnly Property Sweetly_Broken() As Byte()
+            Get
+                Return CType(ResourceManager.GetObject("Sweetly_Broken", resourceCulture), Byte())
+            End Get
+        End Property
+        Friend ReadOnly Property App_SeachTabText() As String
+            Get
+                Return ResourceManager.GetString("App_SeachTabText", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Any() As String
+            Get
+                Return ResourceManager.GetString("Search_Any", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property editProfile() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("editProfile", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Profile_Hint() As String
+            Get
+                Return ResourceManager.GetString("Profile_Hint", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmIcon_ImageFile() As String
+            Get
+                Return ResourceManager.GetString("frmIcon_ImageFile", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmIcon_DialogTitle() As String
+            Get
+                Return ResourceManager.GetString("frmIcon_DialogTitle", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property FileMenu_NewCabinet() As String
+            Get
+                Return ResourceManager.GetString("FileMenu_NewCabinet", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property FileMenu_NewFolder() As String
+            Get
+                Return ResourceManager.GetString("FileMenu_NewFolder", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_Priority_High2Normal() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_Priority_High2Normal", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Mod_by() As String
+            Get
+                Return ResourceManager.GetString("Mod_by", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_Priority_Normal2High() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_Priority_Normal2High", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_MarkDoneBy() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_MarkDoneBy", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_MarkPendingBy() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_MarkPendingBy", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OwnershipOverride() As String
+            Get
+                Return ResourceManager.GetString("OwnershipOverride", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFEditor_DocProfile() As String
+            Get
+                Return ResourceManager.GetString("PDFEditor_DocProfile", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Name() As String
+            Get
+                Return ResourceManager.GetString("Name", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_Right_Profile_Tip() As String
+            Get
+                Return ResourceManager.GetString("Viewer_Right_Profile_Tip", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFEditor_DocDesc() As String
+            Get
+                Return ResourceManager.GetString("PDFEditor_DocDesc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_Right_Discription_Tip() As String
+            Get
+                Return ResourceManager.GetString("Viewer_Right_Discription_Tip", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_WFCap_DocNote() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_WFCap_DocNote", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_Right_Note_Tip() As String
+            Get
+                Return ResourceManager.GetString("Viewer_Right_Note_Tip", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Thumbnail_Text() As String
+            Get
+                Return ResourceManager.GetString("Thumbnail_Text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_Right_Thumb_Tip() As String
+            Get
+                Return ResourceManager.GetString("Viewer_Right_Thumb_Tip", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_Signatures() As String
+            Get
+                Return ResourceManager.GetString("Viewer_Signatures", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_Right_Sign_Tip() As String
+            Get
+                Return ResourceManager.GetString("Viewer_Right_Sign_Tip", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_SaveCopyToMelranex() As String
+            Get
+                Return ResourceManager.GetString("Viewer_SaveCopyToMelranex", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_SaveCopyToMelranex_Tip() As String
+            Get
+                Return ResourceManager.GetString("Viewer_SaveCopyToMelranex_Tip", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_SaveCopyToLocalComputer() As String
+            Get
+                Return ResourceManager.GetString("Viewer_SaveCopyToLocalComputer", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_SaveCopyToLocalComputer_Tip() As String
+            Get
+                Return ResourceManager.GetString("Viewer_SaveCopyToLocalComputer_Tip", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFviewer_SaveAs() As String
+            Get
+                Return ResourceManager.GetString("PDFviewer_SaveAs", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_SaveAs_Tip() As String
+            Get
+                Return ResourceManager.GetString("Viewer_SaveAs_Tip", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_RightPanel() As String
+            Get
+                Return ResourceManager.GetString("Viewer_RightPanel", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_RightPanel_Tip() As String
+            Get
+                Return ResourceManager.GetString("Viewer_RightPanel_Tip", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_EditDV() As String
+            Get
+                Return ResourceManager.GetString("Viewer_EditDV", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Viewer_EditDV_Tip() As String
+            Get
+                Return ResourceManager.GetString("Viewer_EditDV_Tip", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property AuditRemarks_Export() As String
+            Get
+                Return ResourceManager.GetString("AuditRemarks_Export", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ExportFromClient() As String
+            Get
+                Return ResourceManager.GetString("ExportFromClient", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property SAVE() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("SAVE", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property File_Name() As String
+            Get
+                Return ResourceManager.GetString("File_Name", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property AuditRemarks_FromTo() As String
+            Get
+                Return ResourceManager.GetString("AuditRemarks_FromTo", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmPDFViewerTitle() As String
+            Get
+                Return ResourceManager.GetString("frmPDFViewerTitle", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Today() As String
+            Get
+                Return ResourceManager.GetString("Search_Today", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Tomorrow() As String
+            Get
+                Return ResourceManager.GetString("Search_Tomorrow", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Yesterday() As String
+            Get
+                Return ResourceManager.GetString("Search_Yesterday", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Thisweek() As String
+            Get
+                Return ResourceManager.GetString("Search_Thisweek", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Lastweek() As String
+            Get
+                Return ResourceManager.GetString("Search_Lastweek", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Nextweek() As String
+            Get
+                Return ResourceManager.GetString("Search_Nextweek", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Thismonth() As String
+            Get
+                Return ResourceManager.GetString("Search_Thismonth", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Nextmonth() As String
+            Get
+                Return ResourceManager.GetString("Search_Nextmonth", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Lastmonth() As String
+            Get
+                Return ResourceManager.GetString("Search_Lastmonth", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Thisyear() As String
+            Get
+                Return ResourceManager.GetString("Search_Thisyear", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Nextyear() As String
+            Get
+                Return ResourceManager.GetString("Search_Nextyear", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Lastyear() As String
+            Get
+                Return ResourceManager.GetString("Search_Lastyear", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property strEmpty() As String
+            Get
+                Return ResourceManager.GetString("strEmpty", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property icon_cross() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("icon_cross", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Total_Objects() As String
+            Get
+                Return ResourceManager.GetString("App_Total_Objects", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property NoPreview() As String
+            Get
+                Return ResourceManager.GetString("NoPreview", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property app_checkin1() As String
+            Get
+                Return ResourceManager.GetString("app_checkin1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property pdfeditor_SavebuttonCap() As String
+            Get
+                Return ResourceManager.GetString("pdfeditor_SavebuttonCap", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmAudit_Events_Items22() As String
+            Get
+                Return ResourceManager.GetString("frmAudit_Events_Items22", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Editor_SaveCopyToMelranex_Title() As String
+            Get
+                Return ResourceManager.GetString("Editor_SaveCopyToMelranex_Title", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Melranex_copying() As String
+            Get
+                Return ResourceManager.GetString("App_Melranex_copying", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Melranex_moving() As String
+            Get
+                Return ResourceManager.GetString("App_Melranex_moving", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Melranex_deleting() As String
+            Get
+                Return ResourceManager.GetString("App_Melranex_deleting", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Err_ConnectionForciblyClosed() As String
+            Get
+                Return ResourceManager.GetString("Err_ConnectionForciblyClosed", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Err_ConnectionAborted() As String
+            Get
+                Return ResourceManager.GetString("Err_ConnectionAborted", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Windows_EntireNetwork() As String
+            Get
+                Return ResourceManager.GetString("Windows_EntireNetwork", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Windows_MWN() As String
+            Get
+                Return ResourceManager.GetString("Windows_MWN", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_BuildingFileList_Data() As String
+            Get
+                Return ResourceManager.GetString("App_BuildingFileList_Data", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ExportFromCDBurning() As String
+            Get
+                Return ResourceManager.GetString("ExportFromCDBurning", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ExportFromDefaultEmailClient() As String
+            Get
+                Return ResourceManager.GetString("ExportFromDefaultEmailClient", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ExportFromLC() As String
+            Get
+                Return ResourceManager.GetString("ExportFromLC", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ExportFromQuickMail() As String
+            Get
+                Return ResourceManager.GetString("ExportFromQuickMail", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Exporting_files() As String
+            Get
+                Return ResourceManager.GetString("Exporting_files", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Importing_files() As String
+            Get
+                Return ResourceManager.GetString("Importing_files", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsFile_FDNotExist() As String
+            Get
+                Return ResourceManager.GetString("clsFile_FDNotExist", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsFile_FDNoMove() As String
+            Get
+                Return ResourceManager.GetString("clsFile_FDNoMove", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsFile_FDNoOverrite() As String
+            Get
+                Return ResourceManager.GetString("clsFile_FDNoOverrite", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsFile_FLNoOverrite() As String
+            Get
+                Return ResourceManager.GetString("clsFile_FLNoOverrite", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsFile_FLUnderRetention() As String
+            Get
+                Return ResourceManager.GetString("clsFile_FLUnderRetention", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsFile_DuplicateLink() As String
+            Get
+                Return ResourceManager.GetString("clsFile_DuplicateLink", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsFile_FLCheckedOut() As String
+            Get
+                Return ResourceManager.GetString("clsFile_FLCheckedOut", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_DocID() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_DocID", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_FName() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_FName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_FDesc() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_FDesc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_DisplaySize() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_DisplaySize", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_Version() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_Version", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_OutBy() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_OutBy", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_AccessedDt() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_AccessedDt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_ModifiedDt() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_ModifiedDt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_CreatedDt() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_CreatedDt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_DocID_custom() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_DocID_custom", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_DocStatus() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_DocStatus", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_Owner() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_Owner", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Section() As String
+            Get
+                Return ResourceManager.GetString("Section", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_Path() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_Path", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_PageCount() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_PageCount", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_Location() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_Location", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Details_Text() As String
+            Get
+                Return ResourceManager.GetString("Details_Text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Details_Hint() As String
+            Get
+                Return ResourceManager.GetString("Details_Hint", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Thumbnail_Hint() As String
+            Get
+                Return ResourceManager.GetString("Thumbnail_Hint", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Section_All() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Section_All", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property SeriesID() As String
+            Get
+                Return ResourceManager.GetString("SeriesID", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property SeriesName() As String
+            Get
+                Return ResourceManager.GetString("SeriesName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_Flag() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_Flag", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property prevGrey() As String
+            Get
+                Return ResourceManager.GetString("prevGrey", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Page_cap() As String
+            Get
+                Return ResourceManager.GetString("Page_cap", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_DVRootNodeWorkflow1() As String
+            Get
+                Return ResourceManager.GetString("clsTree_DVRootNodeWorkflow1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property MWWFDesc1() As String
+            Get
+                Return ResourceManager.GetString("MWWFDesc1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_DVRootNodeWorkflow3() As String
+            Get
+                Return ResourceManager.GetString("clsTree_DVRootNodeWorkflow3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property MWWFDesc3() As String
+            Get
+                Return ResourceManager.GetString("MWWFDesc3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_DVRootNodeWorkflow4() As String
+            Get
+                Return ResourceManager.GetString("clsTree_DVRootNodeWorkflow4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property MWWFDesc4() As String
+            Get
+                Return ResourceManager.GetString("MWWFDesc4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmNewTask_Favorites() As String
+            Get
+                Return ResourceManager.GetString("frmNewTask_Favorites", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Clstree_PublicShare() As String
+            Get
+                Return ResourceManager.GetString("Clstree_PublicShare", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property MWPSDESC() As String
+            Get
+                Return ResourceManager.GetString("MWPSDESC", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property txtCalendar() As String
+            Get
+                Return ResourceManager.GetString("txtCalendar", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property CALDESC() As String
+            Get
+                Return ResourceManager.GetString("CALDESC", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_DVRootNode4() As String
+            Get
+                Return ResourceManager.GetString("clsTree_DVRootNode4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property MWRADesc() As String
+            Get
+                Return ResourceManager.GetString("MWRADesc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_DVRootNode1() As String
+            Get
+                Return ResourceManager.GetString("clsTree_DVRootNode1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property MWCODesc() As String
+            Get
+                Return ResourceManager.GetString("MWCODesc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_DVRootNode5() As String
+            Get
+                Return ResourceManager.GetString("clsTree_DVRootNode5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property MWRACDesc() As String
+            Get
+                Return ResourceManager.GetString("MWRACDesc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_DVRootNode7() As String
+            Get
+                Return ResourceManager.GetString("clsTree_DVRootNode7", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property MWRANDesc() As String
+            Get
+                Return ResourceManager.GetString("MWRANDesc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_DVRootNode6() As String
+            Get
+                Return ResourceManager.GetString("clsTree_DVRootNode6", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property MWRAADesc() As String
+            Get
+                Return ResourceManager.GetString("MWRAADesc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Windows_ComputerNearMe() As String
+            Get
+                Return ResourceManager.GetString("Windows_ComputerNearMe", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property nextGrey() As String
+            Get
+                Return ResourceManager.GetString("nextGrey", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Total_ObjSelected() As String
+            Get
+                Return ResourceManager.GetString("App_Total_ObjSelected", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property lblAbout_Text1() As String
+            Get
+                Return ResourceManager.GetString("lblAbout_Text1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property lblAbout_Text2() As String
+            Get
+                Return ResourceManager.GetString("lblAbout_Text2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property lblAbout_Text3() As String
+            Get
+                Return ResourceManager.GetString("lblAbout_Text3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property lblAbout_Text4() As String
+            Get
+                Return ResourceManager.GetString("lblAbout_Text4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property lblAbout_Text5() As String
+            Get
+                Return ResourceManager.GetString("lblAbout_Text5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property lblAbout_Text6() As String
+            Get
+                Return ResourceManager.GetString("lblAbout_Text6", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property lblAbout_Text7() As String
+            Get
+                Return ResourceManager.GetString("lblAbout_Text7", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property lblAbout_Text8() As String
+            Get
+                Return ResourceManager.GetString("lblAbout_Text8", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Validate_Data() As String
+            Get
+                Return ResourceManager.GetString("App_Validate_Data", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Files() As String
+            Get
+                Return ResourceManager.GetString("Files", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Folders() As String
+            Get
+                Return ResourceManager.GetString("Folders", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PropertyName() As String
+            Get
+                Return ResourceManager.GetString("PropertyName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Type() As String
+            Get
+                Return ResourceManager.GetString("Type", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Field_Required() As String
+            Get
+                Return ResourceManager.GetString("Field_Required", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DefaultValue() As String
+            Get
+                Return ResourceManager.GetString("DefaultValue", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Field_inherited() As String
+            Get
+                Return ResourceManager.GetString("Field_inherited", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Index() As String
+            Get
+                Return ResourceManager.GetString("Index", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Profile_Email() As String
+            Get
+                Return ResourceManager.GetString("Profile_Email", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Prop_CC() As String
+            Get
+                Return ResourceManager.GetString("Prop_CC", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Prop_FromEmail() As String
+            Get
+                Return ResourceManager.GetString("Prop_FromEmail", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Prop_FromName() As String
+            Get
+                Return ResourceManager.GetString("Prop_FromName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Prop_Received() As String
+            Get
+                Return ResourceManager.GetString("Prop_Received", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Prop_Subject() As String
+            Get
+                Return ResourceManager.GetString("Prop_Subject", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Prop_to() As String
+            Get
+                Return ResourceManager.GetString("Prop_to", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Create_Indexes() As String
+            Get
+                Return ResourceManager.GetString("Create_Indexes", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Edit_Indexes() As String
+            Get
+                Return ResourceManager.GetString("Edit_Indexes", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmaddSign_title() As String
+            Get
+                Return ResourceManager.GetString("frmaddSign_title", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmaddSign_title2() As String
+            Get
+                Return ResourceManager.GetString("frmaddSign_title2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DC_Style() As String
+            Get
+                Return ResourceManager.GetString("DC_Style", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionCancel() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionCancel", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_Cancelling() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_Cancelling", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_cancelled() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_cancelled", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionClose() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionClose", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_PrepareWrite() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_PrepareWrite", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_Importing() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_Importing", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_BurningAt() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_BurningAt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_BurningFail() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_BurningFail", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_media_used() As String
+            Get
+                Return ResourceManager.GetString("Burn_media_used", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_media_selected() As String
+            Get
+                Return ResourceManager.GetString("Burn_media_selected", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_media_totalsize() As String
+            Get
+                Return ResourceManager.GetString("Burn_media_totalsize", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg5() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg2() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg3() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg1() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg4() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_FileBurnt() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_FileBurnt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_BurningSuccess() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_BurningSuccess", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_verifying() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_verifying", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_verifyFail() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_verifyFail", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Burn_msg_verifySuccess() As String
+            Get
+                Return ResourceManager.GetString("Burn_msg_verifySuccess", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Section_Cap_Name() As String
+            Get
+                Return ResourceManager.GetString("Section_Cap_Name", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Section_Cap_Desc() As String
+            Get
+                Return ResourceManager.GetString("Section_Cap_Desc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Section_Cap_color() As String
+            Get
+                Return ResourceManager.GetString("Section_Cap_color", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Default_Text() As String
+            Get
+                Return ResourceManager.GetString("Default_Text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Profile_Template() As String
+            Get
+                Return ResourceManager.GetString("Profile_Template", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Security_Template() As String
+            Get
+                Return ResourceManager.GetString("Security_Template", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Audit_Template() As String
+            Get
+                Return ResourceManager.GetString("Audit_Template", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Alert_Name() As String
+            Get
+                Return ResourceManager.GetString("Alert_Name", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Create_Profile() As String
+            Get
+                Return ResourceManager.GetString("Create_Profile", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PP1() As String
+            Get
+                Return ResourceManager.GetString("PP1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PP5() As String
+            Get
+                Return ResourceManager.GetString("PP5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PP2() As String
+            Get
+                Return ResourceManager.GetString("PP2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmCheckIn_grpoptionsText2() As String
+            Get
+                Return ResourceManager.GetString("frmCheckIn_grpoptionsText2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmCheckIn_grpoptionsText3() As String
+            Get
+                Return ResourceManager.GetString("frmCheckIn_grpoptionsText3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmCheckIn_grpoptionsText4() As String
+            Get
+                Return ResourceManager.GetString("frmCheckIn_grpoptionsText4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmCheckIn_grpoptionsText1() As String
+            Get
+                Return ResourceManager.GetString("frmCheckIn_grpoptionsText1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Section_Cap_ID() As String
+            Get
+                Return ResourceManager.GetString("Section_Cap_ID", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Checkin() As String
+            Get
+                Return ResourceManager.GetString("App_Checkin", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_PleaseWait() As String
+            Get
+                Return ResourceManager.GetString("App_PleaseWait", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property File_Template() As String
+            Get
+                Return ResourceManager.GetString("File_Template", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property File() As String
+            Get
+                Return ResourceManager.GetString("File", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Version_Original_File() As String
+            Get
+                Return ResourceManager.GetString("Version_Original_File", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionSave() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionSave", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property AuditRemarks_ShareCreated() As String
+            Get
+                Return ResourceManager.GetString("AuditRemarks_ShareCreated", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property AuditRemarks_ShareEdited() As String
+            Get
+                Return ResourceManager.GetString("AuditRemarks_ShareEdited", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmDownloadOCR_text() As String
+            Get
+                Return ResourceManager.GetString("frmDownloadOCR_text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_Add() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_Add", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Profile_Text() As String
+            Get
+                Return ResourceManager.GetString("Profile_Text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property General_Profile() As String
+            Get
+                Return ResourceManager.GetString("General_Profile", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_flagname() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_flagname", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_flagicon() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_flagicon", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionAdd() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionAdd", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionEdit() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionEdit", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Cap_Name() As String
+            Get
+                Return ResourceManager.GetString("Cap_Name", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_rescanIns() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_rescanIns", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_btnApplyToAll_Text() As String
+            Get
+                Return ResourceManager.GetString("Scanner_btnApplyToAll_Text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_btnApplyToAll_Text1() As String
+            Get
+                Return ResourceManager.GetString("Scanner_btnApplyToAll_Text1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Page() As String
+            Get
+                Return ResourceManager.GetString("App_Page", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property highlight_yellow() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("highlight_yellow", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtChanges_act_crop_all() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtChanges_act_crop_all", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_Location() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_Location", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmLink_Filename() As String
+            Get
+                Return ResourceManager.GetString("frmLink_Filename", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmServer_gvUsers_Col_EMAIL_Cap() As String
+            Get
+                Return ResourceManager.GetString("frmServer_gvUsers_Col_EMAIL_Cap", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property option_Share_Grid_Column2() As String
+            Get
+                Return ResourceManager.GetString("option_Share_Grid_Column2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Cap_Company() As String
+            Get
+                Return ResourceManager.GetString("Cap_Company", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property strPrivate() As String
+            Get
+                Return ResourceManager.GetString("strPrivate", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_CreatedBy() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_CreatedBy", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_CreatedDt() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_CreatedDt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionOpen() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionOpen", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionView() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionView", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmMain_FolderSearch() As String
+            Get
+                Return ResourceManager.GetString("frmMain_FolderSearch", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTask_Type_In() As String
+            Get
+                Return ResourceManager.GetString("clsTask_Type_In", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTask_Type_Out() As String
+            Get
+                Return ResourceManager.GetString("clsTask_Type_Out", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTask_Type_Personal() As String
+            Get
+                Return ResourceManager.GetString("clsTask_Type_Personal", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Saved_Search() As String
+            Get
+                Return ResourceManager.GetString("Saved_Search", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DigitalSignStatus1() As String
+            Get
+                Return ResourceManager.GetString("DigitalSignStatus1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DigitalSignStatus2() As String
+            Get
+                Return ResourceManager.GetString("DigitalSignStatus2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DigitalSignStatus3() As String
+            Get
+                Return ResourceManager.GetString("DigitalSignStatus3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DigitalSignStatus4() As String
+            Get
+                Return ResourceManager.GetString("DigitalSignStatus4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_status8() As String
+            Get
+                Return ResourceManager.GetString("OCR_status8", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_Trial_expired() As String
+            Get
+                Return ResourceManager.GetString("OCR_Trial_expired", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_Not_Activate() As String
+            Get
+                Return ResourceManager.GetString("OCR_Not_Activate", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_status1() As String
+            Get
+                Return ResourceManager.GetString("OCR_status1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_status2() As String
+            Get
+                Return ResourceManager.GetString("OCR_status2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_status3() As String
+            Get
+                Return ResourceManager.GetString("OCR_status3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_status4() As String
+            Get
+                Return ResourceManager.GetString("OCR_status4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_status5() As String
+            Get
+                Return ResourceManager.GetString("OCR_status5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_status6() As String
+            Get
+                Return ResourceManager.GetString("OCR_status6", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_status7() As String
+            Get
+                Return ResourceManager.GetString("OCR_status7", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_status9() As String
+            Get
+                Return ResourceManager.GetString("OCR_status9", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_status10() As String
+            Get
+                Return ResourceManager.GetString("OCR_status10", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Previous_Page() As String
+            Get
+                Return ResourceManager.GetString("Previous_Page", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property autoemaiSetup_02() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("autoemaiSetup_02", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property WF_WFNotAvail() As String
+            Get
+                Return ResourceManager.GetString("WF_WFNotAvail", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WF_cancelWf() As String
+            Get
+                Return ResourceManager.GetString("WF_cancelWf", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WF_CurWorkflow() As String
+            Get
+                Return ResourceManager.GetString("WF_CurWorkflow", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WF_CurStep() As String
+            Get
+                Return ResourceManager.GetString("WF_CurStep", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WF_TakeAction() As String
+            Get
+                Return ResourceManager.GetString("WF_TakeAction", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WF_Takeownership() As String
+            Get
+                Return ResourceManager.GetString("WF_Takeownership", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WF_SurrenderOwnership() As String
+            Get
+                Return ResourceManager.GetString("WF_SurrenderOwnership", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WF_Delegate() As String
+            Get
+                Return ResourceManager.GetString("WF_Delegate", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_No() As String
+            Get
+                Return ResourceManager.GetString("App_No", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Yes() As String
+            Get
+                Return ResourceManager.GetString("App_Yes", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property SS_Remove() As String
+            Get
+                Return ResourceManager.GetString("SS_Remove", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DELETEATTACHMENTS() As String
+            Get
+                Return ResourceManager.GetString("DELETEATTACHMENTS", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property SLAndOther() As String
+            Get
+                Return ResourceManager.GetString("SLAndOther", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PS_Subject() As String
+            Get
+                Return ResourceManager.GetString("PS_Subject", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property RL_DocumentRequestFor() As String
+            Get
+                Return ResourceManager.GetString("RL_DocumentRequestFor", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property tbtnShowExpiredlinksCaption1() As String
+            Get
+                Return ResourceManager.GetString("tbtnShowExpiredlinksCaption1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property tbtnSearchIn_text() As String
+            Get
+                Return ResourceManager.GetString("tbtnSearchIn_text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTask_TaskCount0() As String
+            Get
+                Return ResourceManager.GetString("clsTask_TaskCount0", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTask_TaskCount() As String
+            Get
+                Return ResourceManager.GetString("clsTask_TaskCount", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmMain_ZereTotObjects() As String
+            Get
+                Return ResourceManager.GetString("frmMain_ZereTotObjects", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmMain_ZeroObjSelected() As String
+            Get
+                Return ResourceManager.GetString("frmMain_ZeroObjSelected", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property CreateFolders() As String
+            Get
+                Return ResourceManager.GetString("CreateFolders", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property FileFolder() As String
+            Get
+                Return ResourceManager.GetString("FileFolder", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Folder_Template() As String
+            Get
+                Return ResourceManager.GetString("Folder_Template", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Processing() As String
+            Get
+                Return ResourceManager.GetString("App_Processing", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_Foldername() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_Foldername", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Security_Text() As String
+            Get
+                Return ResourceManager.GetString("Security_Text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Audit_Text() As String
+            Get
+                Return ResourceManager.GetString("Audit_Text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_Version() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_Version", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property FileAttrib() As String
+            Get
+                Return ResourceManager.GetString("FileAttrib", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_OtherFileIndex() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_OtherFileIndex", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_ApplyChanges() As String
+            Get
+                Return ResourceManager.GetString("App_ApplyChanges", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTask_HighPrority() As String
+            Get
+                Return ResourceManager.GetString("clsTask_HighPrority", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_DueDtChangedTOBY() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_DueDtChangedTOBY", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property AuditRemarks_Route() As String
+            Get
+                Return ResourceManager.GetString("AuditRemarks_Route", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_AttachDoc() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_AttachDoc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_AssDocument() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_AssDocument", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_attached() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_attached", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_removed() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_removed", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_TitleChangedBy() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_TitleChangedBy", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_TitleChanged() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_TitleChanged", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_MarkDone() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_MarkDone", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_MarkPending() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_MarkPending", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTask_NormalPrority() As String
+            Get
+                Return ResourceManager.GetString("clsTask_NormalPrority", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_ForwardedTo() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_ForwardedTo", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_WithoutNote() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_WithoutNote", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TaskEvent_WithNote() As String
+            Get
+                Return ResourceManager.GetString("TaskEvent_WithNote", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmNewTask_Cap5() As String
+            Get
+                Return ResourceManager.GetString("frmNewTask_Cap5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property BatchFolder() As String
+            Get
+                Return ResourceManager.GetString("BatchFolder", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Profile_Cap_Name() As String
+            Get
+                Return ResourceManager.GetString("Profile_Cap_Name", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Profile_Cap_ID() As String
+            Get
+                Return ResourceManager.GetString("Profile_Cap_ID", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property NewFolder() As String
+            Get
+                Return ResourceManager.GetString("NewFolder", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Dynamic_username() As String
+            Get
+                Return ResourceManager.GetString("Dynamic_username", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Dynamic_Emaild() As String
+            Get
+                Return ResourceManager.GetString("Dynamic_Emaild", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_DD() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_DD", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_YY() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_YY", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_DDD() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_DDD", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_DDMMYYYY() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_DDMMYYYY", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_MMDDYYYY() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_MMDDYYYY", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_YYYYMMDD() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_YYYYMMDD", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_MM() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_MM", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_MMM() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_MMM", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_YYYY() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_YYYY", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_HHmmss() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_HHmmss", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_hhmmsstt() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_hhmmsstt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_HH() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_HH", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_hh1() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_hh1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_ss() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_ss", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property DateFormat_tt() As String
+            Get
+                Return ResourceManager.GetString("DateFormat_tt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode1() As String
+            Get
+                Return ResourceManager.GetString("OptionNode1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode2() As String
+            Get
+                Return ResourceManager.GetString("OptionNode2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode3() As String
+            Get
+                Return ResourceManager.GetString("OptionNode3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode4() As String
+            Get
+                Return ResourceManager.GetString("OptionNode4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode5() As String
+            Get
+                Return ResourceManager.GetString("OptionNode5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode6() As String
+            Get
+                Return ResourceManager.GetString("OptionNode6", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode7() As String
+            Get
+                Return ResourceManager.GetString("OptionNode7", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode8() As String
+            Get
+                Return ResourceManager.GetString("OptionNode8", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode9() As String
+            Get
+                Return ResourceManager.GetString("OptionNode9", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode10() As String
+            Get
+                Return ResourceManager.GetString("OptionNode10", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Option_CheckInCheckOut() As String
+            Get
+                Return ResourceManager.GetString("Option_CheckInCheckOut", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ExplorerOnXP() As String
+            Get
+                Return ResourceManager.GetString("ExplorerOnXP", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OptionNode7A() As String
+            Get
+                Return ResourceManager.GetString("OptionNode7A", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionDelete() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionDelete", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_OriginalDt() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_OriginalDt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_IncSubFolder() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_IncSubFolder", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_PresStructure() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_PresStructure", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_DelFromSource() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_DelFromSource", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFEditor_Changes() As String
+            Get
+                Return ResourceManager.GetString("PDFEditor_Changes", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFEditor_NoChanges() As String
+            Get
+                Return ResourceManager.GetString("PDFEditor_NoChanges", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_FolderBrowserDesc() As String
+            Get
+                Return ResourceManager.GetString("App_FolderBrowserDesc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFEditor_page() As String
+            Get
+                Return ResourceManager.GetString("PDFEditor_page", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFEditor_ObjProp() As String
+            Get
+                Return ResourceManager.GetString("PDFEditor_ObjProp", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_WaitDialogMsg() As String
+            Get
+                Return ResourceManager.GetString("App_WaitDialogMsg", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFEditor_Customize() As String
+            Get
+                Return ResourceManager.GetString("PDFEditor_Customize", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFEditor_Static() As String
+            Get
+                Return ResourceManager.GetString("PDFEditor_Static", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFEditor_Dyanamic() As String
+            Get
+                Return ResourceManager.GetString("PDFEditor_Dyanamic", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property CustomStamp1() As String
+            Get
+                Return ResourceManager.GetString("CustomStamp1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property CustomStamp2() As String
+            Get
+                Return ResourceManager.GetString("CustomStamp2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property CustomStamp3() As String
+            Get
+                Return ResourceManager.GetString("CustomStamp3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property CustomStamp7() As String
+            Get
+                Return ResourceManager.GetString("CustomStamp7", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property CustomStamp4() As String
+            Get
+                Return ResourceManager.GetString("CustomStamp4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property CustomStamp5() As String
+            Get
+                Return ResourceManager.GetString("CustomStamp5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property CustomStamp6() As String
+            Get
+                Return ResourceManager.GetString("CustomStamp6", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFEditor_FileProp() As String
+            Get
+                Return ResourceManager.GetString("PDFEditor_FileProp", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ExportDocumentPreview() As String
+            Get
+                Return ResourceManager.GetString("ExportDocumentPreview", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property plusgreen() As String
+            Get
+                Return ResourceManager.GetString("plusgreen", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property txtFileReport1() As String
+            Get
+                Return ResourceManager.GetString("txtFileReport1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_SrNo() As String
+            Get
+                Return ResourceManager.GetString("Title_SrNo", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_DocumentExtension() As String
+            Get
+                Return ResourceManager.GetString("Title_DocumentExtension", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_Report_Count() As String
+            Get
+                Return ResourceManager.GetString("Title_Report_Count", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TotalFiles() As String
+            Get
+                Return ResourceManager.GetString("TotalFiles", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property txtFileReport2() As String
+            Get
+                Return ResourceManager.GetString("txtFileReport2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Cabinet() As String
+            Get
+                Return ResourceManager.GetString("Cabinet", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property txtFileReport3() As String
+            Get
+                Return ResourceManager.GetString("txtFileReport3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_UserName() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_UserName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property txtFileReport4() As String
+            Get
+                Return ResourceManager.GetString("txtFileReport4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property CheckedOutBy() As String
+            Get
+                Return ResourceManager.GetString("CheckedOutBy", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_OCRSummary() As String
+            Get
+                Return ResourceManager.GetString("Title_OCRSummary", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_TotalOCRed() As String
+            Get
+                Return ResourceManager.GetString("Title_TotalOCRed", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_TotalPendingOCR() As String
+            Get
+                Return ResourceManager.GetString("Title_TotalPendingOCR", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_TotalSkipped() As String
+            Get
+                Return ResourceManager.GetString("Title_TotalSkipped", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_TotalNotMarkedOCT() As String
+            Get
+                Return ResourceManager.GetString("Title_TotalNotMarkedOCT", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property FileRpt_CheckOutFiles() As String
+            Get
+                Return ResourceManager.GetString("FileRpt_CheckOutFiles", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property FileRpt_AssignedProfile() As String
+            Get
+                Return ResourceManager.GetString("FileRpt_AssignedProfile", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_Report_FileName() As String
+            Get
+                Return ResourceManager.GetString("Title_Report_FileName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property gridCol1() As String
+            Get
+                Return ResourceManager.GetString("gridCol1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Cap_Desc() As String
+            Get
+                Return ResourceManager.GetString("Cap_Desc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property FileRpt_FileOwner() As String
+            Get
+                Return ResourceManager.GetString("FileRpt_FileOwner", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_FileOwner() As String
+            Get
+                Return ResourceManager.GetString("Title_FileOwner", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property FileRpt_UserByGroup() As String
+            Get
+                Return ResourceManager.GetString("FileRpt_UserByGroup", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_GroupName() As String
+            Get
+                Return ResourceManager.GetString("Title_GroupName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_UserName() As String
+            Get
+                Return ResourceManager.GetString("Title_UserName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_FullName() As String
+            Get
+                Return ResourceManager.GetString("Title_FullName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_UserDesc() As String
+            Get
+                Return ResourceManager.GetString("Title_UserDesc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property FileRpt_Ver() As String
+            Get
+                Return ResourceManager.GetString("FileRpt_Ver", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Title_VersionReport() As String
+            Get
+                Return ResourceManager.GetString("Title_VersionReport", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property NewFilesAddedbyCabinet() As String
+            Get
+                Return ResourceManager.GetString("NewFilesAddedbyCabinet", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property FilesAdded() As String
+            Get
+                Return ResourceManager.GetString("FilesAdded", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property NewFilesaddedbyUser() As String
+            Get
+                Return ResourceManager.GetString("NewFilesaddedbyUser", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property UserName() As String
+            Get
+                Return ResourceManager.GetString("UserName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property SubTotal() As String
+            Get
+                Return ResourceManager.GetString("SubTotal", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property TotalFilesbyProfile() As String
+            Get
+                Return ResourceManager.GetString("TotalFilesbyProfile", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_A4() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_A4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_B5() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_B5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_US_ltr() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_US_ltr", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_US_legal() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_US_legal", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_A5() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_A5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_B4() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_B4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_B6() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_B6", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_US_Ledger() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_US_Ledger", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_US_Exec() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_US_Exec", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_A3() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_A3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_PaperSize_A2() As String
+            Get
+                Return ResourceManager.GetString("Scanner_PaperSize_A2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Frmreport_cap1() As String
+            Get
+                Return ResourceManager.GetString("Frmreport_cap1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Frmreport_cap2() As String
+            Get
+                Return ResourceManager.GetString("Frmreport_cap2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property rep_width() As String
+            Get
+                Return ResourceManager.GetString("rep_width", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_AtLeast() As String
+            Get
+                Return ResourceManager.GetString("Search_AtLeast", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property plus_circle() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("plus_circle", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Cond_AND() As String
+            Get
+                Return ResourceManager.GetString("Search_Cond_AND", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Cond_OR() As String
+            Get
+                Return ResourceManager.GetString("Search_Cond_OR", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Property_Value() As String
+            Get
+                Return ResourceManager.GetString("Property_Value", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_CheckOut_All() As String
+            Get
+                Return ResourceManager.GetString("Search_CheckOut_All", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_ModifiedDt() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_ModifiedDt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_GVProf_CONDITION_Cap() As String
+            Get
+                Return ResourceManager.GetString("Search_GVProf_CONDITION_Cap", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_GVProf_INDEXNAME_Cap() As String
+            Get
+                Return ResourceManager.GetString("Search_GVProf_INDEXNAME_Cap", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_GVProf_CRITERIA_Cap() As String
+            Get
+                Return ResourceManager.GetString("Search_GVProf_CRITERIA_Cap", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_GVProf_INDEXVAL_Cap() As String
+            Get
+                Return ResourceManager.GetString("Search_GVProf_INDEXVAL_Cap", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Crit_IS() As String
+            Get
+                Return ResourceManager.GetString("Search_Crit_IS", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Crit_CONTAINS() As String
+            Get
+                Return ResourceManager.GetString("Search_Crit_CONTAINS", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Crit_Eq() As String
+            Get
+                Return ResourceManager.GetString("Search_Crit_Eq", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Crit_GT() As String
+            Get
+                Return ResourceManager.GetString("Search_Crit_GT", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_Crit_LT() As String
+            Get
+                Return ResourceManager.GetString("Search_Crit_LT", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Search_IN() As String
+            Get
+                Return ResourceManager.GetString("Search_IN", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property frmAudit_Events_Items40() As String
+            Get
+                Return ResourceManager.GetString("frmAudit_Events_Items40", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property EFORMLISTING() As String
+            Get
+                Return ResourceManager.GetString("EFORMLISTING", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property EFormActive() As String
+            Get
+                Return ResourceManager.GetString("EFormActive", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFViewer_strstatus2() As String
+            Get
+                Return ResourceManager.GetString("PDFViewer_strstatus2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFViewer_strstatus4() As String
+            Get
+                Return ResourceManager.GetString("PDFViewer_strstatus4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFViewer_strstatus1() As String
+            Get
+                Return ResourceManager.GetString("PDFViewer_strstatus1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFViewer_strstatus5() As String
+            Get
+                Return ResourceManager.GetString("PDFViewer_strstatus5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property PDFViewer_strstatus3() As String
+            Get
+                Return ResourceManager.GetString("PDFViewer_strstatus3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property AppVerDigiSignature() As String
+            Get
+                Return ResourceManager.GetString("AppVerDigiSignature", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property AppVerDigiCertification() As String
+            Get
+                Return ResourceManager.GetString("AppVerDigiCertification", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Rights_UndoCheckout() As String
+            Get
+                Return ResourceManager.GetString("Rights_UndoCheckout", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Confirmation() As String
+            Get
+                Return ResourceManager.GetString("App_Confirmation", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_User() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_User", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Grid_Cap_Documents() As String
+            Get
+                Return ResourceManager.GetString("Grid_Cap_Documents", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Select_Template() As String
+            Get
+                Return ResourceManager.GetString("Select_Template", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ChkCreate_PublicLink() As String
+            Get
+                Return ResourceManager.GetString("ChkCreate_PublicLink", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_WFCap_ActionBy() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_WFCap_ActionBy", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_WFCap_ActionDt() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_WFCap_ActionDt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_WFCap_Transition() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_WFCap_Transition", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_WFCap_Comment() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_WFCap_Comment", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_WFCap_WFDocName() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_WFCap_WFDocName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_WFCapDet_StepName() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_WFCapDet_StepName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionSubmit() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionSubmit", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property AppEdit() As String
+            Get
+                Return ResourceManager.GetString("AppEdit", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WFLockmsg() As String
+            Get
+                Return ResourceManager.GetString("WFLockmsg", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WFTakeOSmsg() As String
+            Get
+                Return ResourceManager.GetString("WFTakeOSmsg", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WFTakeOSmsgSurrender() As String
+            Get
+                Return ResourceManager.GetString("WFTakeOSmsgSurrender", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property WFViewmsg() As String
+            Get
+                Return ResourceManager.GetString("WFViewmsg", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionOK() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionOK", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property ButtonCaptionNext() As String
+            Get
+                Return ResourceManager.GetString("ButtonCaptionNext", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property OCR_cursor2() As System.Drawing.Icon
+            Get
+                Return CType(ResourceManager.GetObject("OCR_cursor2", resourceCulture), System.Drawing.Icon)
+            End Get
+        End Property
+        Friend ReadOnly Property Windows_SVI() As String
+            Get
+                Return ResourceManager.GetString("Windows_SVI", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Watch_LCF() As String
+            Get
+                Return ResourceManager.GetString("Watch_LCF", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Watch_SWF() As String
+            Get
+                Return ResourceManager.GetString("Watch_SWF", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property search() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("search", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Deleting_FilesFolders() As String
+            Get
+                Return ResourceManager.GetString("Deleting_FilesFolders", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Option_ClearTem_Msg() As String
+            Get
+                Return ResourceManager.GetString("Option_ClearTem_Msg", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_ScanMode_BW() As String
+            Get
+                Return ResourceManager.GetString("Scanner_ScanMode_BW", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_ScanMode_Gray() As String
+            Get
+                Return ResourceManager.GetString("Scanner_ScanMode_Gray", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_ScanMode_Color() As String
+            Get
+                Return ResourceManager.GetString("Scanner_ScanMode_Color", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_Quality_Fast() As String
+            Get
+                Return ResourceManager.GetString("Scanner_Quality_Fast", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_Quality_Normal() As String
+            Get
+                Return ResourceManager.GetString("Scanner_Quality_Normal", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_Quality_Good() As String
+            Get
+                Return ResourceManager.GetString("Scanner_Quality_Good", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_Quality_Better() As String
+            Get
+                Return ResourceManager.GetString("Scanner_Quality_Better", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_Quality_Best() As String
+            Get
+                Return ResourceManager.GetString("Scanner_Quality_Best", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_bstDoc_Caption() As String
+            Get
+                Return ResourceManager.GetString("Scanner_bstDoc_Caption", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Preparing_Data() As String
+            Get
+                Return ResourceManager.GetString("App_Preparing_Data", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_btnScan_Text1() As String
+            Get
+                Return ResourceManager.GetString("Scanner_btnScan_Text1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_btnClose_Text1() As String
+            Get
+                Return ResourceManager.GetString("Scanner_btnClose_Text1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_btnoptBatch_text1() As String
+            Get
+                Return ResourceManager.GetString("Scanner_btnoptBatch_text1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_btnOptBatch_Text() As String
+            Get
+                Return ResourceManager.GetString("Scanner_btnOptBatch_Text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_RibbonPagePg_Text() As String
+            Get
+                Return ResourceManager.GetString("Scanner_RibbonPagePg_Text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_highlight() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_highlight", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_erase() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_erase", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_txtBatFlSep_Text1() As String
+            Get
+                Return ResourceManager.GetString("Scanner_txtBatFlSep_Text1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_txtBatFlSep_Text2() As String
+            Get
+                Return ResourceManager.GetString("Scanner_txtBatFlSep_Text2", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_txtBatFlSep_Text3() As String
+            Get
+                Return ResourceManager.GetString("Scanner_txtBatFlSep_Text3", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_txtBatFlSep_Text4() As String
+            Get
+                Return ResourceManager.GetString("Scanner_txtBatFlSep_Text4", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_txtBatFlSep_Text5() As String
+            Get
+                Return ResourceManager.GetString("Scanner_txtBatFlSep_Text5", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_strDefFileNm() As String
+            Get
+                Return ResourceManager.GetString("Scanner_strDefFileNm", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_txtBatAutoName_Text1() As String
+            Get
+                Return ResourceManager.GetString("Scanner_txtBatAutoName_Text1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_txtSimFlNm_Text1() As String
+            Get
+                Return ResourceManager.GetString("Scanner_txtSimFlNm_Text1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property highlight_green() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("highlight_green", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_rotateleft() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_rotateleft", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scan_PageSkipMsg() As String
+            Get
+                Return ResourceManager.GetString("Scan_PageSkipMsg", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_rotateright() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_rotateright", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_delpg() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_delpg", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_despeck() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_despeck", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_deskew() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_deskew", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_rmvbrdr() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_rmvbrdr", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_erode() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_erode", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_dilate() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_dilate", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_BW() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_BW", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_gray() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_gray", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_clr() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_clr", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_Gamma() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_Gamma", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_Bright() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_Bright", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_contra() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_contra", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_green() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_green", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_blue() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_blue", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_red() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_red", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_Cut() As String
+            Get
+                Return ResourceManager.GetString("Scanner_Cut", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_Paste() As String
+            Get
+                Return ResourceManager.GetString("Scanner_Paste", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_delEnd() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_delEnd", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_deldoc() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_deldoc", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_MrgPrev() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_MrgPrev", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_mrgnxt() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_mrgnxt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_split() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_split", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_rescanreplacefst() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_rescanreplacefst", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_rescanreplace() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_rescanreplace", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_delblnkpg() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_delblnkpg", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtChanges_act_negate() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtChanges_act_negate", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtChanges_act_crop() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtChanges_act_crop", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_form_cap() As String
+            Get
+                Return ResourceManager.GetString("Scanner_form_cap", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_Folders() As String
+            Get
+                Return ResourceManager.GetString("App_Folders", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_btnSimImport_Text1() As String
+            Get
+                Return ResourceManager.GetString("Scanner_btnSimImport_Text1", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_btnScan_text() As String
+            Get
+                Return ResourceManager.GetString("Scanner_btnScan_text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_btnClose_Text() As String
+            Get
+                Return ResourceManager.GetString("Scanner_btnClose_Text", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_dtchanges_act_scanmore() As String
+            Get
+                Return ResourceManager.GetString("Scanner_dtchanges_act_scanmore", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Scanner_ErrMsg() As String
+            Get
+                Return ResourceManager.GetString("Scanner_ErrMsg", resourceCulture)
+            End Get
+        End Property
+    End Module
+End Namespace
