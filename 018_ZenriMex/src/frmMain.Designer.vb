@@ -8,10 +8,8 @@ Imports DevExpress.Utils.Svg
 Partial Class frmMain
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private WithEvents fieldprev As DevExpress.XtraGrid.Views.Layout.LayoutViewField
     Private WithEvents FavItem As DevExpress.XtraBars.BarButtonItem
     Private WithEvents WFItem As DevExpress.XtraBars.BarButtonItem
-    Private WithEvents picPrev As RepositoryItemPictureEdit
     Friend WithEvents repLkpupEdit As RepositoryItemLookUpEdit
     Friend WithEvents repPicAdd As RepositoryItemPictureEdit
     Friend WithEvents popEditpdfgrid As DevExpress.XtraBars.BarButtonItem
