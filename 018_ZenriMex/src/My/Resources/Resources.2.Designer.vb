@@ -350,6 +350,16 @@ Namespace My.Resources
                 Return ResourceManager.GetString("NoPreview", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property Login_NoServer() As String
+            Get
+                Return ResourceManager.GetString("Login_NoServer", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Login_NoDatabase() As String
+            Get
+                Return ResourceManager.GetString("Login_NoDatabase", resourceCulture)
+            End Get
+        End Property
         Friend ReadOnly Property app_checkin1() As String
             Get
                 Return ResourceManager.GetString("app_checkin1", resourceCulture)
@@ -1203,6 +1213,46 @@ Namespace My.Resources
         Friend ReadOnly Property Grid_Cap_CreatedBy() As String
             Get
                 Return ResourceManager.GetString("Grid_Cap_CreatedBy", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Login_Title() As String
+            Get
+                Return ResourceManager.GetString("Login_Title", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Login_UserName() As String
+            Get
+                Return ResourceManager.GetString("Login_UserName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Login_Password() As String
+            Get
+                Return ResourceManager.GetString("Login_Password", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Login_OK() As String
+            Get
+                Return ResourceManager.GetString("Login_OK", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Login_EnterUserName() As String
+            Get
+                Return ResourceManager.GetString("Login_EnterUserName", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Login_Wrong() As String
+            Get
+                Return ResourceManager.GetString("Login_Wrong", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Login_Inactive() As String
+            Get
+                Return ResourceManager.GetString("Login_Inactive", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Login_TwoFAFailed() As String
+            Get
+                Return ResourceManager.GetString("Login_TwoFAFailed", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property Grid_Cap_CreatedDt() As String
