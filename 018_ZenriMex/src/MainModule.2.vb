@@ -201,7 +201,7 @@ Partial Module MainModule
     ''' <summary>True when a signature request on the document is still open.</summary>
     Public Function IsSignRequest(ByVal strFileID As String) As Boolean
         Try
-            Return CInt(DbScalar("SELECT COUNT(*) FROM SIGNREQUEST_FILEINFO WHERE FILEID=@P0 AND COMPLETED=0", Path.GetFileName(strFileID))) > 0
+            Return CInt(DbScalar("SELECT COUNT(*) FROM SIGNREQUEST_FILEINFO WHERE FILEID=@P0", Path.GetFileName(strFileID))) > 0
         Catch ex As Exception
             WriteLog(ex.ToString)
             Return False

@@ -8,13 +8,13 @@ Imports DevExpress.XtraTreeList.Nodes
 Partial Module MainModule
 
 #Region " The main window "
-    ''' <summary>The part of the client in front: Explorer, Calendar, Dashboard, PUBLICSHARE, REQUESTLINK, SHAREREQUEST, SHAREDSPACE, SIGNREQUEST.</summary>
-    Public strModuleContext As String = "Explorer"
-
-    ''' <summary>Switches the client to a part: the calendar's tool bar shows only in the calendar.</summary>
+    ''' <summary>
+    ''' Switches the main window to a part (its strModule): Explorer, Calendar, Dashboard, PUBLICSHARE,
+    ''' REQUESTLINK, SHAREREQUEST, SHAREDSPACE, SIGNREQUEST; the calendar's tool bar shows only in the calendar.
+    ''' </summary>
     Public Sub setModuleContext(ByVal strContext As String)
-        strModuleContext = strContext
         If objMain Is Nothing Then Exit Sub
+        objMain.strModule = strContext
         objMain.Bar2.Visible = String.Equals(strContext, "Calendar", StringComparison.OrdinalIgnoreCase)
     End Sub
 

@@ -1,9 +1,10 @@
--- Sections of a cabinet (SECTYPE 0) or of its files (SECTYPE 1), in ORDERID order.
+-- Sections of a cabinet (SECTYPE 0) or of its files (SECTYPE 1), in ORDERID order; SECCOLOR is the tab colour (ARGB).
 CREATE TABLE SECTION (
     SECTIONID      CHAR(10) NOT NULL PRIMARY KEY,
     SECTIONNAME    VARCHAR(100),
     FOLDERID       CHAR(10),
     DEFAULTSECTION BIT      DEFAULT 0,
     ORDERID        INTEGER,
-    SECTYPE        SMALLINT DEFAULT 0
+    SECTYPE        SMALLINT DEFAULT 0,
+    SECCOLOR       INTEGER DEFAULT -2894893
 );

@@ -62,6 +62,10 @@ namespace SqlServerStandIn
             }
         }
 
+        /// <summary>Whether the command calls a stored procedure, and the procedure's name as Firebird keeps it.</summary>
+        internal bool IsProcedure => CommandType == CommandType.StoredProcedure || BareName.IsMatch(CommandText);
+        internal string ProcedureName => Regex.Replace(CommandText.Trim().TrimEnd(';').Trim(), @"^(\[?dbo\]?)\.", "", RegexOptions.IgnoreCase).Trim('[', ']').ToUpperInvariant();
+
         /// <summary>The Firebird command last made for this command, made now if there is none.</summary>
         internal FbCommand Prepared() { return firebird ?? ToFirebird(); }
 

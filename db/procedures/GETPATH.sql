@@ -1,0 +1,41 @@
+-- GETPATH(FID, STATE): where a file or folder is, as "idpath>namepath": the ids from its cabinet
+-- down to it joined by "\" (FD0000001\FD0000002\FL0000003), and their names the same way. NULL
+-- when there is no such item. STATE is accepted for the callers ("N") and has no other use.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE GETPATH (
+    FID   VARCHAR(20),
+    STATE VARCHAR(5))
+RETURNS (
+    PATH VARCHAR(8000))
+AS
+DECLARE VARIABLE ID CHAR(10);
+DECLARE VARIABLE IDS VARCHAR(4000) = '';
+DECLARE VARIABLE NAMES VARCHAR(4000) = '';
+DECLARE VARIABLE NM VARCHAR(255);
+DECLARE VARIABLE HEADER CHAR(10);
+BEGIN
+    PATH = NULL;
+    ID = SUBSTRING(FID FROM 1 FOR 10);
+    IF (ID STARTING WITH 'FL') THEN
+    BEGIN
+        SELECT FILENAME, FOLDERID FROM CONTAINER WHERE FILEID = :ID INTO :NM, :HEADER;
+        IF (ROW_COUNT = 0) THEN BEGIN SUSPEND; EXIT; END
+        IDS = TRIM(ID);
+        NAMES = NM;
+        ID = HEADER;
+    END
+    WHILE (ID IS NOT NULL) DO
+    BEGIN
+        NM = NULL;
+        HEADER = NULL;
+        SELECT FOLDERNAME, FOLDERHEADER FROM FOLDERSTRUCTURE WHERE FOLDERID = :ID INTO :NM, :HEADER;
+        IF (ROW_COUNT = 0) THEN BEGIN SUSPEND; EXIT; END
+        IDS = TRIM(ID) || IIF(IDS = '', '', '\' || IDS);
+        NAMES = NM || IIF(NAMES = '', '', '\' || NAMES);
+        ID = HEADER;
+    END
+    PATH = IDS || '>' || NAMES;
+    SUSPEND;
+END^
+SET TERM ; ^
+COMMIT;
