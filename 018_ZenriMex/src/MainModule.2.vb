@@ -151,6 +151,7 @@ Partial Module MainModule
         Try
             Dim strIdCol As String = "", strDelCol As String = ""
             strFileID = Path.GetFileName(strFileID.Trim)
+            If strFileID = "DV" Then Return True
             Dim strTable As String = ItemTable(strFileID, strIdCol, strDelCol)
             Return CInt(DbScalar("SELECT COUNT(*) FROM " & strTable & " WHERE " & strIdCol & "=@P0 AND " & strDelCol & "='N'", strFileID)) > 0
         Catch ex As Exception

@@ -485,11 +485,6 @@ Namespace My.Resources
                 Return ResourceManager.GetString("clsFile_FLCheckedOut", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property clsGrid_Cap_DocID() As String
-            Get
-                Return ResourceManager.GetString("clsGrid_Cap_DocID", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property clsGrid_Cap_FName() As String
             Get
                 Return ResourceManager.GetString("clsGrid_Cap_FName", resourceCulture)
@@ -505,6 +500,21 @@ Namespace My.Resources
                 Return ResourceManager.GetString("clsGrid_Cap_DisplaySize", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property clsGrid_Cap_CreatedDt() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_CreatedDt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_ModifiedDt() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_ModifiedDt", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_AccessedDt() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_AccessedDt", resourceCulture)
+            End Get
+        End Property
         Friend ReadOnly Property clsGrid_Cap_Version() As String
             Get
                 Return ResourceManager.GetString("clsGrid_Cap_Version", resourceCulture)
@@ -515,19 +525,24 @@ Namespace My.Resources
                 Return ResourceManager.GetString("clsGrid_Cap_OutBy", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property clsGrid_Cap_AccessedDt() As String
+        Friend ReadOnly Property clsGrid_Cap_Owner() As String
             Get
-                Return ResourceManager.GetString("clsGrid_Cap_AccessedDt", resourceCulture)
+                Return ResourceManager.GetString("clsGrid_Cap_Owner", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property clsGrid_Cap_ModifiedDt() As String
+        Friend ReadOnly Property clsGrid_Cap_Location() As String
             Get
-                Return ResourceManager.GetString("clsGrid_Cap_ModifiedDt", resourceCulture)
+                Return ResourceManager.GetString("clsGrid_Cap_Location", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property clsGrid_Cap_CreatedDt() As String
+        Friend ReadOnly Property clsGrid_Cap_PageCount() As String
             Get
-                Return ResourceManager.GetString("clsGrid_Cap_CreatedDt", resourceCulture)
+                Return ResourceManager.GetString("clsGrid_Cap_PageCount", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_DocID() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_DocID", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property clsGrid_Cap_DocID_custom() As String
@@ -540,11 +555,6 @@ Namespace My.Resources
                 Return ResourceManager.GetString("clsGrid_Cap_DocStatus", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property clsGrid_Cap_Owner() As String
-            Get
-                Return ResourceManager.GetString("clsGrid_Cap_Owner", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property Section() As String
             Get
                 Return ResourceManager.GetString("Section", resourceCulture)
@@ -553,16 +563,6 @@ Namespace My.Resources
         Friend ReadOnly Property clsGrid_Cap_Path() As String
             Get
                 Return ResourceManager.GetString("clsGrid_Cap_Path", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property clsGrid_Cap_PageCount() As String
-            Get
-                Return ResourceManager.GetString("clsGrid_Cap_PageCount", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property clsGrid_Cap_Location() As String
-            Get
-                Return ResourceManager.GetString("clsGrid_Cap_Location", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property Details_Text() As String
@@ -728,6 +728,51 @@ Namespace My.Resources
         Friend ReadOnly Property App_Total_ObjSelected() As String
             Get
                 Return ResourceManager.GetString("App_Total_ObjSelected", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_Documents() As String
+            Get
+                Return ResourceManager.GetString("clsTree_Documents", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_Workflow() As String
+            Get
+                Return ResourceManager.GetString("clsTree_Workflow", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_MyWorkspace() As String
+            Get
+                Return ResourceManager.GetString("clsTree_MyWorkspace", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_FavoriteFiles() As String
+            Get
+                Return ResourceManager.GetString("clsTree_FavoriteFiles", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_FavoriteFolders() As String
+            Get
+                Return ResourceManager.GetString("clsTree_FavoriteFolders", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_PublicShareLinks() As String
+            Get
+                Return ResourceManager.GetString("clsTree_PublicShareLinks", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_RequestLinks() As String
+            Get
+                Return ResourceManager.GetString("clsTree_RequestLinks", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_SignRequests() As String
+            Get
+                Return ResourceManager.GetString("clsTree_SignRequests", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsTree_SharedSpace() As String
+            Get
+                Return ResourceManager.GetString("clsTree_SharedSpace", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property lblAbout_Text1() As String
@@ -1458,6 +1503,11 @@ Namespace My.Resources
         Friend ReadOnly Property RL_DocumentRequestFor() As String
             Get
                 Return ResourceManager.GetString("RL_DocumentRequestFor", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_NewTab() As String
+            Get
+                Return ResourceManager.GetString("App_NewTab", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property tbtnShowExpiredlinksCaption1() As String
