@@ -14,7 +14,7 @@ namespace GdPictureStandIn
             for (int i = 0; i < data.Length; i++)
                 data[i] = pixel(data[i]);
             var result = new Bitmap(source.Width, source.Height, PixelFormat.Format32bppArgb);
-            result.SetResolution(source.HorizontalResolution, source.VerticalResolution);
+            Pixels.SameResolution(source, result);
             Pixels.Write(result, data);
             return result;
         }
@@ -80,7 +80,7 @@ namespace GdPictureStandIn
             if (area.Width <= 0 || area.Height <= 0)
                 throw new ArgumentException("The area lies outside the image.");
             var result = new Bitmap(area.Width, area.Height, PixelFormat.Format32bppArgb);
-            result.SetResolution(source.HorizontalResolution, source.VerticalResolution);
+            Pixels.SameResolution(source, result);
             using (Graphics g = Graphics.FromImage(result))
                 g.DrawImage(source, new Rectangle(0, 0, area.Width, area.Height), area, GraphicsUnit.Pixel);
             return result;
@@ -121,7 +121,7 @@ namespace GdPictureStandIn
             double c = Math.Abs(Math.Cos(rad)), s = Math.Abs(Math.Sin(rad));
             int w = (int)Math.Ceiling(source.Width * c + source.Height * s), h = (int)Math.Ceiling(source.Width * s + source.Height * c);
             var result = new Bitmap(w, h, PixelFormat.Format32bppArgb);
-            result.SetResolution(source.HorizontalResolution, source.VerticalResolution);
+            Pixels.SameResolution(source, result);
             using (Graphics g = Graphics.FromImage(result))
             {
                 g.Clear(Color.White);
@@ -195,7 +195,7 @@ namespace GdPictureStandIn
                     result[y * w + x] = Argb(255, l, l, l);
                 }
             var bitmap = new Bitmap(w, h, PixelFormat.Format32bppArgb);
-            bitmap.SetResolution(source.HorizontalResolution, source.VerticalResolution);
+            Pixels.SameResolution(source, bitmap);
             Pixels.Write(bitmap, result);
             return bitmap;
         }

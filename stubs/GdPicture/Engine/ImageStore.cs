@@ -83,7 +83,9 @@ namespace GdPictureStandIn
                 using (var read = Image.FromStream(stream))
                 {
                     image.Format = FormatName(read.RawFormat);
-                    image.Pages.Add(new Bitmap(read));
+                    var page = new Bitmap(read);
+                    Pixels.SameResolution(read, page);
+                    image.Pages.Add(page);
                 }
             }
             if (image.Pages.Count == 0)

@@ -11,10 +11,16 @@ namespace GdPictureStandIn
         public static Bitmap ToArgb(Image image)
         {
             var copy = new Bitmap(image.Width, image.Height, PixelFormat.Format32bppArgb);
-            copy.SetResolution(image.HorizontalResolution > 0 ? image.HorizontalResolution : 96, image.VerticalResolution > 0 ? image.VerticalResolution : 96);
+            SameResolution(image, copy);
             using (Graphics g = Graphics.FromImage(copy))
                 g.DrawImage(image, 0, 0, image.Width, image.Height);
             return copy;
+        }
+
+        /// <summary>Gives target the resolution of source (96 dpi where source has none).</summary>
+        public static void SameResolution(Image source, Bitmap target)
+        {
+            target.SetResolution(source.HorizontalResolution > 0 ? source.HorizontalResolution : 96, source.VerticalResolution > 0 ? source.VerticalResolution : 96);
         }
 
         public static int[] Read(Bitmap bitmap)

@@ -92,8 +92,8 @@ namespace GdPictureStandIn
             tiff.SetField(TiffTag.IMAGEWIDTH, width);
             tiff.SetField(TiffTag.IMAGELENGTH, height);
             tiff.SetField(TiffTag.PLANARCONFIG, PlanarConfig.CONTIG);
-            tiff.SetField(TiffTag.XRESOLUTION, (double)page.HorizontalResolution);
-            tiff.SetField(TiffTag.YRESOLUTION, (double)page.VerticalResolution);
+            tiff.SetField(TiffTag.XRESOLUTION, page.HorizontalResolution > 0 ? (double)page.HorizontalResolution : 96.0);
+            tiff.SetField(TiffTag.YRESOLUTION, page.VerticalResolution > 0 ? (double)page.VerticalResolution : 96.0);
             tiff.SetField(TiffTag.RESOLUTIONUNIT, ResUnit.INCH);
             if (count > 1)
             {

@@ -134,7 +134,7 @@ namespace GdPicture10
                 return GdPictureStatus.InvalidParameter;
             AnnotationManager manager = GetAnnotationManager();
             var burned = new Bitmap(ShownPage);
-            burned.SetResolution(ShownPage.HorizontalResolution, ShownPage.VerticalResolution);
+            Pixels.SameResolution(ShownPage, burned);
             using (Graphics g = Graphics.FromImage(burned))
                 foreach (Annotation a in manager.Items)
                     a.Draw(g, burned.VerticalResolution);
