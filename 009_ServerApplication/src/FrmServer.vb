@@ -145,7 +145,7 @@ Partial Public Class frmServer
 
     End Sub
 
-    Private Sub frmServer_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmServer_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         Try
             ' Reset on every activation, so closing the window after it has been shown hides it to
             ' the tray again.
@@ -176,7 +176,7 @@ Partial Public Class frmServer
             If Show_Error = True Then MessageBox.Show(ex.ToString)
         End Try
     End Sub
-    Private Sub popOpen_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub popOpen_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popOpen.ItemClick
         Try
 
             ' Restores from the tray or from minimized. A window that is already visible is only
@@ -198,7 +198,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub popStartSer_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub popStartSer_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popStartSer.ItemClick
         Try
 
             StartAllServices()
@@ -209,7 +209,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub popStopSer_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub popStopSer_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popStopSer.ItemClick
         Try
 
             StopAllServices()
@@ -220,7 +220,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub popRestartSer_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub popRestartSer_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popRestartSer.ItemClick
         Try
 
             RestartAllServices()
@@ -231,7 +231,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub popExit_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub popExit_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popExit.ItemClick
 
         Try
             dvpNotifyIcon.Icon = Nothing
@@ -247,7 +247,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub frmServiceGuard_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub frmServiceGuard_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Try
             ' The window only really closes when blnExit is already True and Windows is shutting
             ' down; every other close is cancelled and the form hides to the tray.
@@ -278,7 +278,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub tcServer_SelectedPageChanged(ByVal sender As Object, ByVal e As DevExpress.XtraTab.TabPageChangedEventArgs)
+    Private Sub tcServer_SelectedPageChanged(ByVal sender As Object, ByVal e As DevExpress.XtraTab.TabPageChangedEventArgs) Handles tcServer.SelectedPageChanged
         Try
 
             ' Most pages reload their data every time they are selected, so changes made elsewhere

@@ -55,7 +55,7 @@ Partial Public Class frmServer
     Private WithEvents repRunAt As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
     Private WithEvents repStatus As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
 
-    Private Sub spSchBackUp_EditValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub spSchBackUp_EditValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles spSchBackUp.EditValueChanged
         Try
             ' The registry is written only while blnBkSets is True. While it is False, spin
             ' changes are not stored. Writing under LocalMachine needs write access to that key,
@@ -75,7 +75,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub chkExportFileName_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkExportFileName_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkExportFileName.CheckedChanged
         Try
             ' This is a one-shot guard. The flag is cleared here, so only the next change is
             ' skipped and every later toggle is stored. The Office save handlers check the same
@@ -113,7 +113,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub gvConcUser_CustomDrawCell(ByVal sender As Object, ByVal e As RowCellCustomDrawEventArgs)
+    Private Sub gvConcUser_CustomDrawCell(ByVal sender As Object, ByVal e As RowCellCustomDrawEventArgs) Handles gvConcUser.CustomDrawCell
         Try
 
             Dim bool As Boolean = False
@@ -135,7 +135,7 @@ Partial Public Class frmServer
     End Sub
 
 
-    Private Sub btnUserGroupListing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnUserGroupListing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUserGroupListing.Click
         Try
             Dim DtReportListing As New DataTable
             Dim ArrParam As New ArrayList
@@ -232,14 +232,14 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnOCRrefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOCRrefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOCRrefresh.Click
         Try
             Display_OCR()
         Catch ex As Exception
             WriteLogError(LogLocation.LogFile, ex)
         End Try
     End Sub
-    Private Sub grpAbout_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub grpAbout_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles grpAbout.Paint
         Try
             Dim originalImage As New Bitmap(My.Resources.DVBackground)
             ' Calculate the position to place the image to center it
@@ -262,7 +262,7 @@ Partial Public Class frmServer
     ''' The enable/disable step runs before the LockCheckBoxEvent check, so the local-save box
     ''' follows the override box even while storing is suppressed.
     ''' </summary>
-    Private Sub chkMsofficeSaveOverride_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkMsofficeSaveOverride_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkMsofficeSaveOverride.CheckedChanged
         If chkMsofficeSaveOverride.Checked Then
             chkMsOfficeSaveLocal.Enabled = True
         Else
@@ -315,7 +315,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub chkMsOfficeSaveLocal_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkMsOfficeSaveLocal_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkMsOfficeSaveLocal.CheckedChanged
         Try
             If LockCheckBoxEvent = True Then
                 Exit Sub
@@ -344,7 +344,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub RdgSigningInterface_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RdgSigningInterface_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rdgSigningInterface.SelectedIndexChanged
         Try
             arrParam = New ArrayList
             arrValue = New ArrayList
@@ -374,7 +374,7 @@ Partial Public Class frmServer
 #End Region
 
 
-    Private Sub txtBackupSchLoc_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtBackupSchLoc_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtBackupSchLoc.Validating
         Try
             ' A blank or whitespace-only path is not saved. e.Cancel is never set, so focus can
             ' leave the box even if saving fails.
@@ -389,7 +389,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnNewDataExport_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnNewDataExport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNewDataExport.Click
         Try
             Dim frmNew As New frmDataExportEntry(frmDataExportEntry.OpenMode.NewEntry, 0)
             ' The list is reloaded only when the dialog returns OK. A form shown with ShowDialog
@@ -403,7 +403,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnEditDataExport_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnEditDataExport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEditDataExport.Click
         Try
             If gvDataExport.SelectedRowsCount > 0 Then
                 ' The job is taken from the focused row's JOBID. This still works when that column
@@ -419,7 +419,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub gdDataExport_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub gdDataExport_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles gdDataExport.DoubleClick
         Dim info As GridHitInfo = New GridHitInfo
         Try
             ' The cast expects the double-click args to be MouseEventArgs. Otherwise the

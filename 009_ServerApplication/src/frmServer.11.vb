@@ -15,7 +15,7 @@ Partial Public Class frmServer
     Inherits DevExpress.XtraEditors.XtraForm
 
 #Region "Documents reports"
-    Private Sub gvDataExport_CustomRowCellEdit(sender As Object, e As DevExpress.XtraGrid.Views.Grid.CustomRowCellEditEventArgs)
+    Private Sub gvDataExport_CustomRowCellEdit(sender As Object, e As DevExpress.XtraGrid.Views.Grid.CustomRowCellEditEventArgs) Handles gvDataExport.CustomRowCellEdit
         Try
             If e.Column Is CType(sender, GridView).Columns("RUNAT") Then
 
@@ -44,7 +44,7 @@ Partial Public Class frmServer
 
     End Sub
 
-    Private Sub btnOpenTaskSchd_Click(sender As Object, e As EventArgs)
+    Private Sub btnOpenTaskSchd_Click(sender As Object, e As EventArgs) Handles btnOpenTaskSchd.Click
         Try
             Dim psi As New ProcessStartInfo("taskschd.msc")
             ' The runas verb asks for elevation. If the prompt is declined, Process.Start throws
@@ -56,7 +56,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub rephypSetTask_Click(sender As Object, e As EventArgs)
+    Private Sub rephypSetTask_Click(sender As Object, e As EventArgs) Handles rephypSetTask.Click
         Try
             Dim hpEdit As DevExpress.XtraEditors.HyperLinkEdit = sender
             ' The in-place editor is hosted by the grid control, and clicking it focuses that row,
@@ -72,11 +72,11 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub GroupControl2_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub GroupControl2_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles GroupControl2.Paint
 
     End Sub
 
-    Private Sub gvDataExport_CustomColumnDisplayText(sender As Object, e As DevExpress.XtraGrid.Views.Base.CustomColumnDisplayTextEventArgs)
+    Private Sub gvDataExport_CustomColumnDisplayText(sender As Object, e As DevExpress.XtraGrid.Views.Base.CustomColumnDisplayTextEventArgs) Handles gvDataExport.CustomColumnDisplayText
         Try
             If e.Column.FieldName = "STATUS" Then
                 ' DBNull is tested first because comparing it with True would throw.

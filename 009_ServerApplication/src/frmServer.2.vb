@@ -25,7 +25,7 @@ Partial Public Class frmServer
     Friend WithEvents gvProperty As DevExpress.XtraGrid.Views.Grid.GridView
 
 #Region "Profile Property"
-    Private Sub cmdDeleteProf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDeleteProf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeleteProf.Click
         Try
             If gvProfile.SelectedRowsCount > 0 Then
                 strProfID = gvProfile.GetRowCellValue(gvProfile.FocusedRowHandle, gvProfile.Columns(0))
@@ -121,7 +121,7 @@ Partial Public Class frmServer
     End Sub
 #End Region
 
-    Private Sub popLogOutIn_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub popLogOutIn_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popLogOutIn.ItemClick
         Try
             ' The menu caption decides the direction. If it equals the log-out text, this logs
             ' out; any other caption runs the login path.
@@ -164,7 +164,7 @@ Partial Public Class frmServer
     End Sub
 
 #Region "Profile Property"
-    Private Sub cmdAddProp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdAddProp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddProp.Click
         Dim strPropFinal As String = ""
         Try
             frmobjProperties = New frmAddProperties
@@ -197,7 +197,7 @@ Partial Public Class frmServer
     End Sub
 #End Region
 
-    Private Sub cmdDelProp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDelProp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelProp.Click
 
         Try
             If gvProperty.SelectedRowsCount > 0 Then
@@ -255,7 +255,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub cmdEditProp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdEditProp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEditProp.Click
 
         Try
             If gvProperty.SelectedRowsCount > 0 Then
@@ -343,7 +343,7 @@ Partial Public Class frmServer
     ''' <summary>
     ''' Unlike the tray menu log-out, this does not change strConnectMode.
     ''' </summary>
-    Private Sub hlnkLogOut_OpenLink(ByVal sender As System.Object, ByVal e As OpenLinkEventArgs)
+    Private Sub hlnkLogOut_OpenLink(ByVal sender As System.Object, ByVal e As OpenLinkEventArgs) Handles hlnkLogOut.OpenLink
         Try
             Me.Visible = False
             Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True).SetValue("RemPass", "False")
@@ -438,7 +438,7 @@ Partial Public Class frmServer
 
 #Region "Profile Grid Events"
 
-    Private Sub gdProfile_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub gdProfile_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gdProfile.DoubleClick
         Dim hiProf As GridHitInfo
         hiProf = New GridHitInfo()
         ' pt is the last MouseUp position, which both grids share. Only a hit on a data cell opens
@@ -448,7 +448,7 @@ Partial Public Class frmServer
         End If
     End Sub
 
-    Private Sub gdProperty_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub gdProperty_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gdProperty.DoubleClick
         Dim hiProp As GridHitInfo
         hiProp = New GridHitInfo()
         If gvProperty.CalcHitInfo(pt).HitTest.ToString = "RowCell" Then
@@ -456,11 +456,11 @@ Partial Public Class frmServer
         End If
     End Sub
 
-    Private Sub gdProperty_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub gdProperty_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles gdProperty.MouseUp
         pt = New Point(e.X, e.Y)
     End Sub
 
-    Private Sub gdProfile_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub gdProfile_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles gdProfile.MouseUp
         pt = New Point(e.X, e.Y)
     End Sub
 

@@ -391,7 +391,7 @@ Partial Public Class frmServer
     ''' clickable picture editor. Each call stores a new item in the field and attaches its Click
     ''' handler, so the field holds only the latest item.
     ''' </summary>
-    Private Sub gvServices_CustomRowCellEdit(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.CustomRowCellEditEventArgs)
+    Private Sub gvServices_CustomRowCellEdit(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.CustomRowCellEditEventArgs) Handles gvServices.CustomRowCellEdit
         Try
             If e.Column.FieldName = "Start" Then
                 btnStart = New DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
@@ -425,7 +425,7 @@ Partial Public Class frmServer
     ''' Errors from the bulk service actions are logged and shown only when Show_Error is set. This
     ''' handler does not refresh the grid.
     ''' </summary>
-    Private Sub btnStopAll_Click(sender As Object, e As EventArgs)
+    Private Sub btnStopAll_Click(sender As Object, e As EventArgs) Handles btnStopAll.Click
         Try
             StopAllServices()
         Catch ex As Exception
@@ -436,7 +436,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnStartAll_Click(sender As Object, e As EventArgs)
+    Private Sub btnStartAll_Click(sender As Object, e As EventArgs) Handles btnStartAll.Click
         Try
             StartAllServices()
         Catch ex As Exception
@@ -447,7 +447,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnRestartAll_click(sender As Object, e As EventArgs)
+    Private Sub btnRestartAll_click(sender As Object, e As EventArgs) Handles btnRestartAll.Click
         Try
             RestartAllServices()
         Catch ex As Exception
@@ -652,7 +652,7 @@ Partial Public Class frmServer
     ''' Writing there needs registry write access, and a denial is logged like any other error. A
     ''' Nothing EditValue makes ToString throw, and that is caught too.
     ''' </summary>
-    Private Sub spnBackupSet_EditValueChanged(sender As Object, e As EventArgs)
+    Private Sub spnBackupSet_EditValueChanged(sender As Object, e As EventArgs) Handles spnBackupSet.EditValueChanged
         Try
             If blnBkSets = True Then
                 Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server").SetValue("bkSets", CType(spnBackupSet.EditValue, Object).ToString)

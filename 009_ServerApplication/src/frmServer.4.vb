@@ -196,7 +196,7 @@ Partial Public Class frmServer
 
 #Region "btnExportTo_Click"
 
-    Private Sub btnExportTo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnExportTo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportTo.Click
         Try
 
             If cmbProfile.Text = "" Or cmbExportType.Text = "" Then
@@ -221,7 +221,7 @@ Partial Public Class frmServer
     End Sub
 #End Region
 #Region "Page Changed Event"
-    Private Sub tcProfileProperty_SelectedPageChanging(ByVal sender As Object, ByVal e As DevExpress.XtraTab.TabPageChangingEventArgs)
+    Private Sub tcProfileProperty_SelectedPageChanging(ByVal sender As Object, ByVal e As DevExpress.XtraTab.TabPageChangingEventArgs) Handles tcProfileProperty.SelectedPageChanging
         Try
             ' The profile list is reloaded each time the export tab is about to be shown.
             If e.Page.Name = tcExportTo.Name Then
@@ -240,7 +240,7 @@ Partial Public Class frmServer
 #End Region
 
 #Region "Email Export Profile"
-    Private Sub cmbProfile_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbProfile_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbProfile.SelectedIndexChanged
         Try
             Dim dt As New DataTable
             ' This reuses the connWait field that GridExport also closes, so only one wait dialog
@@ -359,7 +359,7 @@ Partial Public Class frmServer
 #End Region
 
 #Region "Save Version Clean Up Setting"
-    Private Sub txtVersion_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtVersion_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtVersion.KeyUp
         Try
             ' This runs on every key release, so typing "12" saves 1 and then 12. Empty or
             ' non-numeric text throws FormatException and saves nothing. A negative value is
@@ -398,7 +398,7 @@ Partial Public Class frmServer
 #End Region
 
 #Region "Create New Extern user"
-    Private Sub btnNewExtUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNewExtUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewExtUser.Click
         Try
             If blnTrail = False Then
                 ' A missing registry key makes OpenSubKey return Nothing and throws, which is
@@ -435,7 +435,7 @@ Partial Public Class frmServer
 #End Region
 
 #Region "Edit extern user"
-    Private Sub btnExditExtUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnExditExtUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExditExtUser.Click
         Try
             ' A selection only enables the action; the focused row is the one edited.
             If gvExtUser.SelectedRowsCount > 0 Then
@@ -464,7 +464,7 @@ Partial Public Class frmServer
 
 #Region "Update disabled in db"
 
-    Private Sub btnDelExtUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDelExtUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelExtUser.Click
         Try
             If gvExtUser.SelectedRowsCount > 0 Then
                 ' No is the default button, so Enter does not confirm the delete.

@@ -240,7 +240,7 @@ Partial Public Class frmServer
     ''' Deletes log rows sent before the chosen day, then resets the detail fields and reloads the
     ''' log.
     ''' </summary>
-    Private Sub btnPurgeEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPurgeEmail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPurgeEmail.Click
         Dim dt As New DataTable
         Try
             ' Button2 makes No the default, so pressing Enter does not purge.
@@ -281,28 +281,28 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnCSV_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub btnCSV_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnCSV.ItemClick
         ' Every export handler exports the whole email-log grid control in the chosen format.
         GridExport(gdEmailLog, ExportType.CSV)
     End Sub
 
-    Private Sub btnPDF_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub btnPDF_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnPDF.ItemClick
         GridExport(gdEmailLog, ExportType.PDF)
     End Sub
 
-    Private Sub btnXLS_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub btnXLS_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnXLS.ItemClick
         GridExport(gdEmailLog, ExportType.XLS)
     End Sub
 
-    Private Sub btnxlsx_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub btnxlsx_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnxlsx.ItemClick
         GridExport(gdEmailLog, ExportType.XLSX)
     End Sub
 
-    Private Sub btnXML_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub btnXML_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnXML.ItemClick
         GridExport(gdEmailLog, ExportType.XML)
     End Sub
 
-    Private Sub btnReport_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+    Private Sub btnReport_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnReport.ItemClick
         GridExport(gdEmailLog, ExportType.Report)
     End Sub
 
@@ -340,7 +340,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub gdExtUser_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub gdExtUser_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles gdExtUser.DoubleClick
 
         Dim info As New GridHitInfo
         Try
@@ -374,7 +374,7 @@ Partial Public Class frmServer
 #Region "Email Capturing"
 
 
-    Private Sub btnEmailSave_Click(sender As Object, e As EventArgs)
+    Private Sub btnEmailSave_Click(sender As Object, e As EventArgs) Handles btnEmailSave.Click
         Try
             Dim temp As Integer = CInt(gvEmailCapture.GetFocusedRowCellValue("EMAILCAPTUREID"))
             ' A new rule opens in ADD mode with id 0.
@@ -392,7 +392,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnEmailEdit_Click(sender As Object, e As EventArgs)
+    Private Sub btnEmailEdit_Click(sender As Object, e As EventArgs) Handles btnEmailEdit.Click
         Try
             If gvEmailCapture.SelectedRowsCount > 0 Then
                 Dim captureid As Integer = CInt(gvEmailCapture.GetFocusedRowCellValue("EMAILCAPTUREID"))
@@ -413,7 +413,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnEmailDelete_Click(sender As Object, e As EventArgs)
+    Private Sub btnEmailDelete_Click(sender As Object, e As EventArgs) Handles btnEmailDelete.Click
         Try
             ' No is the default button.
             If XtraMessageBox.Show(Message("EM24"), strDVTitleServer, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
@@ -440,7 +440,7 @@ Partial Public Class frmServer
     ''' Each change to the ISENABLE checkbox is written to the database immediately, with no
     ''' separate save. e.Value holds the new value, and the edited row is the focused row.
     ''' </summary>
-    Private Sub gvEmailCapture_CellValueChanging(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs)
+    Private Sub gvEmailCapture_CellValueChanging(sender As Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles gvEmailCapture.CellValueChanging
         Try
             If e.Column Is gvEmailCapture.Columns("ISENABLE") Then
                 Dim captureid As Integer = CInt(gvEmailCapture.GetFocusedRowCellValue("EMAILCAPTUREID"))
@@ -457,7 +457,7 @@ Partial Public Class frmServer
 #End Region
 
 
-    Private Sub gdUsers_Click(sender As Object, e As EventArgs)
+    Private Sub gdUsers_Click(sender As Object, e As EventArgs) Handles gdUsers.Click
 
     End Sub
 

@@ -20,7 +20,7 @@ Partial Public Class frmServer
 #End Region
 
 #Region " Add/Edit/Delete auto email configuration "
-    Private Sub gvEmailCapture_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub gvEmailCapture_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles gvEmailCapture.DoubleClick
         Try
 
             Dim info As New GridHitInfo
@@ -37,7 +37,7 @@ Partial Public Class frmServer
             End If
         End Try
     End Sub
-    Private Sub btnNewRule_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnNewRule_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNewRule.Click
         Try
             Dim SMTPHOST As String = objDB.cmdExecuteScalar("SELECT TAGVAL FROM SERVERSETTINGS WHERE TAGNAME='SMTPHOST'", False).ToString
             ' "-1" here means no SMTP host is set, and the add dialog is not opened.
@@ -61,7 +61,7 @@ Partial Public Class frmServer
             End If
         End Try
     End Sub
-    Private Sub btnEditRule_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnEditRule_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEditRule.Click
         Try
             If gvAutoEmailConfig.SelectedRowsCount > 0 Then
                 Dim jobID As Integer = gvAutoEmailConfig.GetFocusedRowCellValue("JOBID")
@@ -80,7 +80,7 @@ Partial Public Class frmServer
             End If
         End Try
     End Sub
-    Private Sub btnDeleteRule_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnDeleteRule_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteRule.Click
         Try
             If DevExpress.XtraEditors.XtraMessageBox.Show(Message("EM24"), strDVTitleServer, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
 
@@ -109,7 +109,7 @@ Partial Public Class frmServer
             End If
         End Try
     End Sub
-    Private Sub gvAutoEmailConfig_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub gvAutoEmailConfig_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles gvAutoEmailConfig.DoubleClick
         Try
 
             Dim info As New GridHitInfo
@@ -124,7 +124,7 @@ Partial Public Class frmServer
             End If
         End Try
     End Sub
-    Private Sub gvAutoEmailConfig_CellValueChanging(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs)
+    Private Sub gvAutoEmailConfig_CellValueChanging(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles gvAutoEmailConfig.CellValueChanging
     End Sub
 #End Region
 
@@ -144,7 +144,7 @@ Partial Public Class frmServer
             End If
         End Try
     End Sub
-    Private Sub gvEmailLog_RowCellStyle(sender As Object, e As RowCellStyleEventArgs)
+    Private Sub gvEmailLog_RowCellStyle(sender As Object, e As RowCellStyleEventArgs) Handles gvEmailLog.RowCellStyle
         Try
             ' A false STATUS marks the log entry in red. A DBNull value cannot convert to Boolean,
             ' so it throws and is logged.
@@ -160,7 +160,7 @@ Partial Public Class frmServer
             End If
         End Try
     End Sub
-    Private Sub gvEmailLog_FocusedRowChanged(sender As Object, e As FocusedRowChangedEventArgs)
+    Private Sub gvEmailLog_FocusedRowChanged(sender As Object, e As FocusedRowChangedEventArgs) Handles gvEmailLog.FocusedRowChanged
         Try
             Dim attName As String = gvEmailLog.GetRowCellValue(e.FocusedRowHandle, "ATTACHMENTNAME")
 
@@ -197,7 +197,7 @@ Partial Public Class frmServer
             End If
         End Try
     End Sub
-    Private Sub dtPurgeEmail_EditValueChanged(sender As Object, e As EventArgs)
+    Private Sub dtPurgeEmail_EditValueChanged(sender As Object, e As EventArgs) Handles dtPurgeEmail.EditValueChanged
         Try
             ' Purging is allowed only when the log has rows and a date has been chosen.
             If dtEmailLog.Rows.Count = 0 Then
@@ -214,7 +214,7 @@ Partial Public Class frmServer
             End If
         End Try
     End Sub
-    Private Sub gvAutoEmailConfig_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub gvAutoEmailConfig_MouseUp(sender As Object, e As MouseEventArgs) Handles gvAutoEmailConfig.MouseUp
         Try
             ' The point is kept in grid client coordinates for CalcHitInfo in the DoubleClick
             ' handler.
@@ -226,7 +226,7 @@ Partial Public Class frmServer
             End If
         End Try
     End Sub
-    Private Sub gvEmailCapture_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub gvEmailCapture_MouseUp(sender As Object, e As MouseEventArgs) Handles gvEmailCapture.MouseUp
         Try
             pt = New Point(e.X, e.Y)
         Catch ex As Exception
@@ -403,7 +403,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub chkFileListOwner_Popup(sender As Object, e As EventArgs)
+    Private Sub chkFileListOwner_Popup(sender As Object, e As EventArgs) Handles chkFileListOwner.Popup
         Try
             Dim popupWindow As DevExpress.XtraEditors.Popup.PopupCheckedListBoxForm = TryCast(CType(TryCast(sender, DevExpress.XtraEditors.CheckedComboBoxEdit), IPopupControl).PopupWindow, DevExpress.XtraEditors.Popup.PopupCheckedListBoxForm)
             AddHandler CType(TryCast(TryCast(sender, IPopupControl).PopupWindow.Controls(3).Controls(0), DevExpress.XtraEditors.CheckedListBoxControl), BaseListBoxControl).DrawItem, New ListBoxDrawItemEventHandler(AddressOf listBox_DrawItem_chkFileListOwner)

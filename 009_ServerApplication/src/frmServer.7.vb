@@ -20,7 +20,7 @@ Partial Public Class frmServer
     Public ADEnable As Boolean
 
 
-    Private Sub cmdDeactlivateKey_Click(sender As Object, e As EventArgs)
+    Private Sub cmdDeactlivateKey_Click(sender As Object, e As EventArgs) Handles cmdDeactlivateKey.Click
 
 
         ' Nothing is changed if the user declines the confirmation.
@@ -122,7 +122,7 @@ Partial Public Class frmServer
 
     End Sub
 
-    Private Sub btnNewAdvImp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNewAdvImp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewAdvImp.Click
         Try
             Dim frmw As New frmWatchFolderWizard(True)
             If frmw.ShowDialog() = DialogResult.OK Then
@@ -135,7 +135,7 @@ Partial Public Class frmServer
 
     Friend WithEvents btnDelAdvImp As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents btnEditAdvImp As DevExpress.XtraEditors.SimpleButton
-    Private Sub btnEditAdvImp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnEditAdvImp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditAdvImp.Click
         Try
             If gvAdvancedImport.SelectedRowsCount > 0 Then
                 Dim frmw As New frmWatchFolderWizard(CStr(gvAdvancedImport.GetRowCellValue(gvAdvancedImport.FocusedRowHandle, "WFID")), True)
@@ -148,7 +148,7 @@ Partial Public Class frmServer
             WriteLogError(DVCommon.LogLocation.Server, ex)
         End Try
     End Sub
-    Private Sub btnDelAdvImp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDelAdvImp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelAdvImp.Click
         Dim wfid As String = gvAdvancedImport.GetRowCellValue(gvAdvancedImport.FocusedRowHandle, "WFID")
         Try
             ' Both Nothing and "-1" from the scalar mean no folder structure with a header exists
@@ -179,7 +179,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub gvAdvancedImport_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub gvAdvancedImport_DoubleClick(sender As Object, e As EventArgs) Handles gvAdvancedImport.DoubleClick
         Try
             Dim st = New DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo()
             ' This assumes the double-click arrives as MouseEventArgs. Any other EventArgs fails
@@ -197,7 +197,7 @@ Partial Public Class frmServer
 
     Friend WithEvents chkTifftoPdf As DevExpress.XtraEditors.CheckEdit
 
-    Private Sub chkTifftoPdf_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkTifftoPdf_CheckedChanged(sender As Object, e As EventArgs) Handles chkTifftoPdf.CheckedChanged
         Try
             ' RegistryKey.SetValue stores a Boolean as the string "True" or "False", not as a
             ' number.
@@ -206,7 +206,7 @@ Partial Public Class frmServer
             WriteLogError(DVCommon.LogLocation.Server, ex)
         End Try
     End Sub
-    Private Sub btnConcNew_Click(sender As Object, e As EventArgs)
+    Private Sub btnConcNew_Click(sender As Object, e As EventArgs) Handles btnConcNew.Click
         Dim frmNewUser As FrmDVnewuser
         Try
 
@@ -252,7 +252,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnConcEdit_Click(sender As Object, e As EventArgs)
+    Private Sub btnConcEdit_Click(sender As Object, e As EventArgs) Handles btnConcEdit.Click
         Try
 
             If gvConcUser.SelectedRowsCount > 0 Then
@@ -282,7 +282,7 @@ Partial Public Class frmServer
             Load_Users(UserType.ConcurrentUser)
         End Try
     End Sub
-    Private Sub btnConcDelete_Click(sender As Object, e As EventArgs)
+    Private Sub btnConcDelete_Click(sender As Object, e As EventArgs) Handles btnConcDelete.Click
         Try
 
             If gvConcUser.SelectedRowsCount > 0 Then
@@ -351,7 +351,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub tpConcAllUser_SelectedPageChanged(sender As Object, e As DevExpress.XtraTab.TabPageChangedEventArgs)
+    Private Sub tpConcAllUser_SelectedPageChanged(sender As Object, e As DevExpress.XtraTab.TabPageChangedEventArgs) Handles tpConcAllUser.SelectedPageChanged
         Try
 
             Select Case e.Page.Tag
@@ -386,7 +386,7 @@ Partial Public Class frmServer
     Friend WithEvents lblConcUserCntAns As DevExpress.XtraEditors.LabelControl
     Friend WithEvents lblConcADUserCntAns As DevExpress.XtraEditors.LabelControl
     Friend WithEvents lblConcADUserCnt As DevExpress.XtraEditors.LabelControl
-    Private Sub btnConcActAdd_Click(sender As Object, e As EventArgs)
+    Private Sub btnConcActAdd_Click(sender As Object, e As EventArgs) Handles btnConcActAdd.Click
         Try
             ' This applies the same trial and concurrent-key check as btnConcNew before any
             ' directory lookup.
@@ -420,7 +420,7 @@ Partial Public Class frmServer
 
     End Sub
 
-    Private Sub btnCopyJob_Click(sender As Object, e As EventArgs)
+    Private Sub btnCopyJob_Click(sender As Object, e As EventArgs) Handles btnCopyJob.Click
         Dim blnTran As Boolean
         Try
             If gvEmailCapture.SelectedRowsCount > 0 Then

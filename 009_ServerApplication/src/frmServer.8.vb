@@ -118,7 +118,7 @@ Partial Public Class frmServer
         End Try
     End Function
 
-    Private Sub btnnewcertificate_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnnewcertificate_Click(sender As System.Object, e As System.EventArgs) Handles btnnewcertificate.Click
 
         Try
             ' Trial mode skips the licensed-count check.
@@ -172,7 +172,7 @@ Partial Public Class frmServer
     End Sub
 
 
-    Private Sub rephypDigCert_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub rephypDigCert_Click(sender As System.Object, e As System.EventArgs) Handles rephypDigCert.Click
         Try
             ' The hyperlink editor must sit directly in a GridControl. The certificate is read
             ' from the focused row of that grid's main view.
@@ -184,7 +184,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnRevokeCert_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnRevokeCert_Click(sender As System.Object, e As System.EventArgs) Handles btnRevokeCert.Click
         Try
             If XtraMessageBox.Show(Message("CR01"), strDVCommonTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 Dim userID As String
@@ -269,7 +269,7 @@ Partial Public Class frmServer
     End Sub
 
 
-    Private Sub hypAddcompca_OpenLink(sender As System.Object, e As DevExpress.XtraEditors.Controls.OpenLinkEventArgs)
+    Private Sub hypAddcompca_OpenLink(sender As System.Object, e As DevExpress.XtraEditors.Controls.OpenLinkEventArgs) Handles hypAddcompca.OpenLink
         Try
             WaitCursor()
             Dim ofd As New OpenFileDialog

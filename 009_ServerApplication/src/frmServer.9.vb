@@ -301,7 +301,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub hypViewCert_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub hypViewCert_Click(sender As System.Object, e As System.EventArgs) Handles hypViewCert.Click
         Try
             Dim b As Byte()
             ' Tag must hold the raw certificate bytes. Anything else fails in the X509Certificate2
@@ -315,7 +315,7 @@ Partial Public Class frmServer
     End Sub
 
 
-    Private Sub btnAddUserCert_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnAddUserCert_Click(sender As System.Object, e As System.EventArgs) Handles btnAddUserCert.Click
         Try
             btnnewcertificate_Click(sender, e)
         Catch ex As Exception
@@ -332,7 +332,7 @@ Partial Public Class frmServer
     ''' every owner is checked, or none is, the condition is blank: the report covers all owners and
     ''' the title says All.
     ''' </summary>
-    Private Sub btnOwnerReport_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnOwnerReport_Click(sender As System.Object, e As System.EventArgs) Handles btnOwnerReport.Click
         Try
             Dim i As Integer
             Dim strCon As String = String.Empty : Dim blnCon As Boolean = True
@@ -444,7 +444,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub gdConcUser_DoubleClick(sender As System.Object, e As System.EventArgs)
+    Private Sub gdConcUser_DoubleClick(sender As System.Object, e As System.EventArgs) Handles gdConcUser.DoubleClick
         Dim info As New DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo
 
         Try
@@ -469,7 +469,7 @@ Partial Public Class frmServer
 
 #Region "EForm"
 
-    Private Sub btnAddEForm_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnAddEForm_Click(sender As System.Object, e As System.EventArgs) Handles btnAddEForm.Click
         Dim objForm As frmEForms
         Try
             ' The wait dialog covers only the construction of frmEForms. It is disposed before
@@ -491,7 +491,7 @@ Partial Public Class frmServer
 
 
 
-    Private Sub btnEditEForm_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnEditEForm_Click(sender As System.Object, e As System.EventArgs) Handles btnEditEForm.Click
         Dim objForm As frmEForms
         Dim strEFormID As String
         Dim intCurRowHandle As Integer
@@ -517,7 +517,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub btnDeleteEForm_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnDeleteEForm_Click(sender As System.Object, e As System.EventArgs) Handles btnDeleteEForm.Click
         Try
             If XtraMessageBox.Show(Message("EF1"), strDVTitleServer, MessageBoxButtons.YesNo, MessageBoxIcon.Question, _
                    MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
@@ -536,7 +536,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub gvEForms_CellValueChanging(sender As System.Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs)
+    Private Sub gvEForms_CellValueChanging(sender As System.Object, e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles gvEForms.CellValueChanging
         Dim sql As String
         Dim curFormID As String
         Try
@@ -559,7 +559,7 @@ Partial Public Class frmServer
 
 
 
-    Private Sub gvEForms_DoubleClick(sender As System.Object, e As System.EventArgs)
+    Private Sub gvEForms_DoubleClick(sender As System.Object, e As System.EventArgs) Handles gvEForms.DoubleClick
         Try
             Dim info As New DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo
             ' These event args carry no position, so the point recorded by the last MouseUp is
@@ -577,7 +577,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub gvEForms_MouseUp(sender As System.Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub gvEForms_MouseUp(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles gvEForms.MouseUp
         Try
             pt = New Point(CType(e, MouseEventArgs).X, CType(e, MouseEventArgs).Y)
         Catch ex As Exception
@@ -589,11 +589,11 @@ Partial Public Class frmServer
     End Sub
 
 
-    Private Sub tpEForm_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub tpEForm_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles tpEForm.Paint
 
     End Sub
 
-    Private Sub lblVersions_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub lblVersions_Click(sender As System.Object, e As System.EventArgs) Handles lblVersions.Click
 
     End Sub
 #End Region
@@ -601,7 +601,7 @@ Partial Public Class frmServer
 #Region "Central Document Backup Folder Options"
 #End Region
 
-    Private Sub spSplitCount_EditValueChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub spSplitCount_EditValueChanged(sender As System.Object, e As System.EventArgs) Handles spSplitCount.EditValueChanged
         Try
             ' The registry is written only while blnBkSets is True. Spinner changes made while it
             ' is False are not saved.
