@@ -28,4 +28,24 @@ Public Module MainModule
         Return DVCommon.ModMain.Message(tag)
     End Function
 
+    ''' <summary>The account a Windows service runs as (its ObjectName); LocalSystem when none is recorded.</summary>
+    Public Function getServiceLogon(ByVal strServiceName As String) As String
+        Try
+            Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Services\" & strServiceName, False)
+            If key IsNot Nothing AndAlso CStr(key.GetValue("ObjectName", "")) <> "" Then Return CStr(key.GetValue("ObjectName"))
+        Catch ex As Exception
+            WriteLogServer(ex.ToString)
+        End Try
+        Return "LocalSystem"
+    End Function
+
+    ''' <summary>
+    ''' Stops the file server and the indexer so nothing holds the database (before a repair or a
+    ''' restore); blnAsk asks first. A service that can't be reached is logged and left.
+    ''' </summary>
+    Public Sub Stop_Service(ByVal blnAsk As Boolean)
+        If blnAsk AndAlso MessageBox.Show(Message("SR12"), strDVTitleServer, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
+        RestoreOptimization_StopService()
+    End Sub
+
 End Module

@@ -129,7 +129,7 @@ Partial Public Class frmServer
                         wkey.SetValue("RemUser", If(frm.chkRemember.Checked, strUid, ""))
                         Exit Sub
                     End If
-                    XtraMessageBox.Show(Message("GU5"), strDVTitleServer, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    XtraMessageBox.Show(Message("LG1"), strDVTitleServer, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Loop
             End Using
         Catch ex As Exception
@@ -816,8 +816,9 @@ Partial Public Class frmServer
         Dim link As New DevExpress.XtraPrinting.PrintableComponentLink(ps)
         link.Component = gdPrint
         link.Landscape = True
-        Dim header As New DevExpress.XtraPrinting.PageHeaderFooter(New DevExpress.XtraPrinting.PageHeaderArea(New String() {"", strTitle & If(strSubTitle = "", "", vbCrLf & strSubTitle), ""}, New Font("Tahoma", 12, FontStyle.Bold), DevExpress.XtraPrinting.BrickAlignment.Center), Nothing)
-        link.PageHeaderFooter = header
+        link.PageHeaderFooter.Header.Content.AddRange(New String() {"", strTitle & If(strSubTitle = "", "", vbCrLf & strSubTitle), ""})
+        link.PageHeaderFooter.Header.Font = New Font("Tahoma", 12, FontStyle.Bold)
+        link.PageHeaderFooter.Header.LineAlignment = DevExpress.XtraPrinting.BrickAlignment.Center
         link.CreateDocument()
         link.ShowPreviewDialog()
     End Sub
