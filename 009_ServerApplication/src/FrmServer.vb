@@ -239,7 +239,7 @@ Partial Public Class frmServer
             blnExit = True
             ' The Server key must exist and be writable; if OpenSubKey returns Nothing, the
             ' exception is logged and End is not reached, so the application keeps running.
-            Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Docsvault\DVSB\Server", True).SetValue("skin", strskinname)
+            Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True).SetValue("skin", strskinname)
             End
         Catch ex As Exception
             WriteLogServer(ex.ToString)
@@ -343,7 +343,7 @@ Partial Public Class frmServer
                     ' Needs both the registry key and the LNCULTURE value; if either is missing,
                     ' the exception is logged. Only tr-TR shows the distributor panel; de-DE and
                     ' every other culture leave it hidden.
-                    Select Case Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Docsvault\DVSB\Server").GetValue("LNCULTURE").ToString
+                    Select Case Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("LNCULTURE").ToString
                         Case "tr-TR"
                             pnlDistributor.Visible = True
                         Case "de-DE"

@@ -26,8 +26,9 @@ Public Class frmAddProperties
         Controls.Add(New Label With {.Text = "Description:", .Location = New Point(12, 45), .Size = New Size(90, 20)})
         txtProperty.Location = New Point(105, 12) : txtProperty.Size = New Size(250, 22) : txtProperty.Name = "txtProperty"
         txtDesc.Location = New Point(105, 42) : txtDesc.Size = New Size(250, 22) : txtDesc.Name = "txtDesc"
-        For Each strItem As String In New String() {"Data type", "Static", "Dynamic list", "External"}
-            rdgprop.Properties.Items.Add(New DevExpress.XtraEditors.Controls.RadioGroupItem(Nothing, strItem))
+        Dim arrKinds() As String = {"Data type", "Static", "Dynamic list", "External"}
+        For i As Integer = 0 To arrKinds.Length - 1
+            rdgprop.Properties.Items.Add(New DevExpress.XtraEditors.Controls.RadioGroupItem(i, arrKinds(i)))
         Next
         rdgprop.Location = New Point(12, 75) : rdgprop.Size = New Size(343, 30)
         cmbData.Properties.Items.AddRange(New Object() {"Text", "Number", "Date", "Currency", "Yes/No"})
@@ -93,11 +94,8 @@ Public Class frmAddProperties
             End If
             Dim arrNames As New ArrayList From {"PROPERTYID", "PROPERTYNAME", "PROPERTYDESC", "DATATYPE"}
             Dim arrValues As New ArrayList From {If(strPropId, ""), strName, txtDesc.Text.Trim, DataType()}
-            Dim arrDirection As New ArrayList From {ParameterDirection.Input, ParameterDirection.Input, ParameterDirection.Input, ParameterDirection.Input, ParameterDirection.Output}
-            arrNames.Add("RESULT") : arrValues.Add(DBNull.Value)
-            Dim arrReturn As New ArrayList
-            objDB.storeProcedureNonQuery("SAVEPROPERTY", arrNames, arrValues, arrDirection, arrReturn, Nothing, Nothing)
-            If arrReturn.Count > 0 AndAlso CStr(arrReturn(0)) = "-1" Then
+            Dim dtResult As DataTable = objDB.storeProcedureDataTable("SAVEPROPERTY", arrNames, arrValues)
+            If dtResult.Rows.Count = 0 OrElse CStr(dtResult.Rows(0)("RESULT")) = "-1" Then
                 DevExpress.XtraEditors.XtraMessageBox.Show(Message("PP2"), strDVTitleServer, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 txtProperty.Focus()
                 Exit Sub

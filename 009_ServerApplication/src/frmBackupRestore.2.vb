@@ -329,7 +329,7 @@ Partial Public Class frmBackupRestore
                             ' mismatch prompt. Instead, FirstRunDB is set in the server's
                             ' registry key.
                             If (strRestoreDBVer = "3.0" OrElse strRestoreDBVer = "3.1") And strSoftVersion = "3.5" Then
-                                CType(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Docsvault\DVSB\Server", True), Microsoft.Win32.RegistryKey).SetValue("FirstRunDB", "True")
+                                CType(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True), Microsoft.Win32.RegistryKey).SetValue("FirstRunDB", "True")
                                 DevExpress.XtraEditors.XtraMessageBox.Show(Me, Message("BR36"), strDVTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Else
                                 ' Any other version difference needs the user's confirmation.
@@ -368,7 +368,7 @@ Partial Public Class frmBackupRestore
                             If DevExpress.XtraEditors.XtraMessageBox.Show(Me, Message("BR35"), strDVTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
                         Else
                             If (strRestoreDBVer = "3.0" OrElse strRestoreDBVer = "3.1") And strSoftVersion = "3.5" Then
-                                CType(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Docsvault\DVSB\Server", True), Microsoft.Win32.RegistryKey).SetValue("FirstRunDB", "True")
+                                CType(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True), Microsoft.Win32.RegistryKey).SetValue("FirstRunDB", "True")
                                 DevExpress.XtraEditors.XtraMessageBox.Show(Me, Message("BR36"), strDVTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Else
                                 If strRestoreDBVer <> strSoftVersion Then

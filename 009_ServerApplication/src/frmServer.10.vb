@@ -64,7 +64,7 @@ Partial Public Class frmServer
                 Dim regLM As Microsoft.Win32.RegistryKey
                 regLM = Microsoft.Win32.Registry.LocalMachine
                 Dim regKey As Microsoft.Win32.RegistryKey
-                regKey = regLM.OpenSubKey("Software\Docsvault\DVSB\Server", True)
+                regKey = regLM.OpenSubKey("Software\Melranex\DVSB\Server", True)
                 regKey.SetValue("SPLITSCHBACKUP", spSchBackUp.EditValue)
             End If
         Catch ex As Exception

@@ -389,8 +389,8 @@ Partial Public Class frmServer
     Private Sub Load_Users(ByVal type As Integer)
         Try
             dsUsers = New DataSet
-            Dim dtUsers As DataTable = ParamTable("SELECT U.USERID, U.USERNAME, U.FULLNAME, U.EMAIL, CASE WHEN U.AUTHENTICATION = 1 THEN 'Active Dir' ELSE 'Melranex' END AS AUTHENTICATION, " &
-                             "U.GROUPS, U.ACTIVE, U.READONLYUSER FROM USERMASTER U WHERE U.DELFLAG = '1' AND U.USERID <> 'UR0000' AND U.USERTYPE = @USERTYPE ORDER BY U.USERNAME", "USERTYPE", CInt(type))
+            Dim dtUsers As DataTable = ParamTable("SELECT U.USERID, U.USERNAME, U.FULLNAME, U.EMAIL, CASE WHEN UPPER(U.AUTHENTICATION) = 'MELRANEX' THEN 'Melranex' ELSE 'Active Dir' END AS AUTHENTICATION, " &
+                             "(SELECT LIST(G.GROUPNAME) FROM USERGROUP UG INNER JOIN GROUPMASTER G ON G.GROUPID = UG.GROUPID WHERE UG.USERID = U.USERID) AS GROUPS, U.ACTIVE, U.READONLYUSER FROM USERMASTER U WHERE U.DELFLAG = '1' AND U.USERID <> 'UR0000' AND U.USERTYPE = @USERTYPE ORDER BY U.USERNAME", "USERTYPE", CInt(type))
             dtUsers.TableName = "USER"
             dsUsers.Tables.Add(dtUsers)
             If type = 0 Then
@@ -417,7 +417,7 @@ Partial Public Class frmServer
     ''' <summary>The groups list of the GROUPS page; a double click opens the group.</summary>
     Private Sub Load_Groups()
         Try
-            dtGroups = objDB.cmdDataTable("SELECT GROUPID, GROUPNAME, GROUPDESC FROM GROUPMASTER WHERE DELFLAG = '1' ORDER BY GROUPNAME")
+            dtGroups = objDB.cmdDataTable("SELECT GROUPID, GROUPNAME FROM GROUPMASTER ORDER BY GROUPNAME")
             gdGroups.DataSource = dtGroups
             gvGroups.PopulateColumns()
             gvGroups.Columns("GROUPID").Visible = False
@@ -443,7 +443,7 @@ Partial Public Class frmServer
     ''' <summary>The profiles grid of the PROFILE page.</summary>
     Private Sub FillProfile()
         Try
-            gdProfile.DataSource = objDB.cmdDataTable("SELECT PROFID, PROFNAME, PROFDESC FROM PROFILEMASTER ORDER BY PROFNAME")
+            gdProfile.DataSource = objDB.cmdDataTable("SELECT PROFILEID, PROFILENAME, PROFILEDESC FROM PROFILE ORDER BY PROFILENAME")
             gvProfile.PopulateColumns()
             cmdEditProf.Enabled = gvProfile.RowCount > 0
             cmdDeleteProf.Enabled = gvProfile.RowCount > 0
@@ -457,8 +457,8 @@ Partial Public Class frmServer
     Private Sub FillProfile(ByVal cmb As DevExpress.XtraEditors.ComboBoxEdit)
         Try
             cmb.Properties.Items.Clear()
-            For Each row As DataRow In objDB.cmdDataTable("SELECT PROFID, PROFNAME FROM PROFILEMASTER ORDER BY PROFNAME").Rows
-                cmb.Properties.Items.Add(New ProfileItem(CStr(row("PROFID")), CStr(row("PROFNAME"))))
+            For Each row As DataRow In objDB.cmdDataTable("SELECT PROFILEID, PROFILENAME FROM PROFILE ORDER BY PROFILENAME").Rows
+                cmb.Properties.Items.Add(New ProfileItem(CStr(row("PROFILEID")), CStr(row("PROFILENAME"))))
             Next
         Catch ex As Exception
             WriteLogServer(ex.ToString)
@@ -497,10 +497,10 @@ Partial Public Class frmServer
     Private Sub cmdEditProf_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdEditProf.Click
         Try
             If gvProfile.FocusedRowHandle < 0 Then Exit Sub
-            Dim strName As String = XtraInputBox.Show(My.Resources.Profile, strDVTitleServer, CStr(gvProfile.GetFocusedRowCellValue("PROFNAME")))
+            Dim strName As String = XtraInputBox.Show(My.Resources.Profile, strDVTitleServer, CStr(gvProfile.GetFocusedRowCellValue("PROFILENAME")))
             If String.IsNullOrEmpty(strName) OrElse strName.Trim = "" Then Exit Sub
-            objDB.cmdExecuteNonQuery("UPDATE PROFILEMASTER SET PROFNAME = @NAME WHERE PROFID = @ID", New ArrayList From {"NAME", "ID"}, New ArrayList From {strName.Trim, gvProfile.GetFocusedRowCellValue("PROFID")})
-            gvProfile.SetFocusedRowCellValue("PROFNAME", strName.Trim)
+            objDB.cmdExecuteNonQuery("UPDATE PROFILE SET PROFILENAME = @NAME WHERE PROFILEID = @ID", New ArrayList From {"NAME", "ID"}, New ArrayList From {strName.Trim, gvProfile.GetFocusedRowCellValue("PROFILEID")})
+            gvProfile.SetFocusedRowCellValue("PROFILENAME", strName.Trim)
         Catch ex As Exception
             WriteLogServer(ex.ToString)
             If Show_Error = True Then MessageBox.Show(ex.ToString)
@@ -512,16 +512,16 @@ Partial Public Class frmServer
         Dim item As ProfileItem = TryCast(cmbProfile.SelectedItem, ProfileItem)
         Dim dt As New DataTable
         If item Is Nothing Then Return dt
-        dt = ParamTable("SELECT C.FILEID, C.FILENAME, C.DOC_LOCATION FROM CONTAINER C WHERE C.PROFID = @PROFID AND C.DELFLAG = '1' ORDER BY C.FILENAME", "PROFID", item.ID)
-        Dim props As DataTable = ParamTable("SELECT P.PROPERTYID, P.PROPERTYNAME FROM PROFILEPROPERTIES PP INNER JOIN PROPERTIES P ON P.PROPERTYID = PP.PROPERTYID WHERE PP.PROFID = @PROFID", "PROFID", item.ID)
+        dt = ParamTable("SELECT C.FILEID, C.FILENAME, CAST(C.FOLDERID AS VARCHAR(1000)) AS DOC_LOCATION FROM CONTAINER C WHERE C.PROFID = @PROFID AND C.FILEDELETEFLAG = 'N' ORDER BY C.FILENAME", "PROFID", item.ID)
+        Dim props As DataTable = ParamTable("SELECT P.PROPERTYID, P.PROPERTYNAME FROM PROFILEPROPERTIES PP INNER JOIN PROPERTIES P ON P.PROPERTYID = PP.PROPERTYID WHERE PP.PROFILEID = @PROFID", "PROFID", item.ID)
         For Each prop As DataRow In props.Rows
             Dim strCol As String = CStr(prop("PROPERTYNAME"))
             If dt.Columns.Contains(strCol) Then Continue For
             dt.Columns.Add(strCol, GetType(String))
-            Dim values As DataTable = ParamTable("SELECT FILEID, PROPVALUE FROM PROPERTYVALUE WHERE PROPERTYID = @PROPID", "PROPID", prop("PROPERTYID"))
+            Dim values As DataTable = ParamTable("SELECT FILEID, PROPERTYVALUE FROM FILEPROPERTIES WHERE PROPERTYID = @PROPID", "PROPID", prop("PROPERTYID"))
             For Each row As DataRow In dt.Rows
                 For Each value As DataRow In values.Select("FILEID = '" & CStr(row("FILEID")).Replace("'", "''") & "'")
-                    row(strCol) = value("PROPVALUE")
+                    row(strCol) = value("PROPERTYVALUE")
                 Next
             Next
         Next
@@ -588,7 +588,7 @@ Partial Public Class frmServer
     ''' <summary>Watch folders (WF page) or advanced imports (ADVANCEDIMPORT page).</summary>
     Private Sub GetServerWFdata(ByVal blnAdvanced As Boolean)
         Try
-            Dim dt As DataTable = ParamTable("SELECT WFID, WFNAME, WFPATH, PROFID FROM WATCHFOLDER WHERE ADVANCED = @ADVANCED ORDER BY WFNAME", "ADVANCED", If(blnAdvanced, 1, 0))
+            Dim dt As DataTable = ParamTable("SELECT WFID, FOLDERNAME, FOLDERPATH, INCLUDESUBFOL, DESCRIPTION FROM WATCHFOLDER WHERE ADVANCED = @ADVANCED ORDER BY FOLDERNAME", "ADVANCED", If(blnAdvanced, 1, 0))
             If blnAdvanced Then
                 gdAdvancedImport.DataSource = dt
                 gvAdvancedImport.PopulateColumns()
@@ -610,7 +610,7 @@ Partial Public Class frmServer
     Private Sub Display_OCR()
         Try
             lblOCRStatus.Text = If(chkServices("ocrservice"), My.Resources.ServiceStatus_Running, My.Resources.ServiceStatus_Stopped)
-            lblOCRPending.Text = CStr(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM CONTAINER WHERE OCRSTATUS = 0 AND DELFLAG = '1'", False))
+            lblOCRPending.Text = CStr(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM CONTAINER WHERE OCR_FLAG = 0 AND FILEDELETEFLAG = 'N'", False))
         Catch ex As Exception
             WriteLogServer(ex.ToString)
         End Try
@@ -684,7 +684,7 @@ Partial Public Class frmServer
     Private Sub FillGroupListing()
         Try
             chkUserGroupList.Properties.Items.Clear()
-            For Each row As DataRow In objDB.cmdDataTable("SELECT GROUPID, GROUPNAME FROM GROUPMASTER WHERE DELFLAG='1' ORDER BY GROUPNAME").Rows
+            For Each row As DataRow In objDB.cmdDataTable("SELECT GROUPID, GROUPNAME FROM GROUPMASTER ORDER BY GROUPNAME").Rows
                 chkUserGroupList.Properties.Items.Add(CStr(row("GROUPID")), CStr(row("GROUPNAME")), CheckState.Unchecked, True)
             Next
         Catch ex As Exception

@@ -404,7 +404,7 @@ Partial Public Class frmServer
                 ' A missing registry key makes OpenSubKey return Nothing and throws, which is
                 ' logged. A missing EKey# value converts to 0 and blocks creation. This check runs
                 ' only when blnTrail is False.
-                If Convert.ToInt16(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Docsvault\DVSB\Server").GetValue("EKey#")) <= 1 Then
+                If Convert.ToInt16(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("EKey#")) <= 1 Then
                     XtraMessageBox.Show(Me, Message("UL10"), strDVTitleServer, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
                 End If

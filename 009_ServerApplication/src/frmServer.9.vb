@@ -608,7 +608,7 @@ Partial Public Class frmServer
             If blnBkSets = True Then
                 ' HKLM needs administrative rights for writing. If the key does not exist,
                 ' OpenSubKey returns Nothing, SetValue throws, and the error is only logged.
-                Dim DVServerKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Docsvault\DVSB\Server", True)
+                Dim DVServerKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True)
                 ' The type of EditValue decides the registry kind: an Int32 is stored as a DWORD,
                 ' other types as a string.
                 DVServerKey.SetValue("SPLITBACKUP", spSplitCount.EditValue)

@@ -582,7 +582,7 @@ Partial Class frmServer
         Me.lblSigningInterface.Location = New System.Drawing.Point(10, 138)
         Me.lblSigningInterface.Size = New System.Drawing.Size(120, 24)
         Me.lblSigningInterface.Name = "lblSigningInterface"
-        Me.rdgSigningInterface.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(Nothing, "Web"), New DevExpress.XtraEditors.Controls.RadioGroupItem(Nothing, "Desktop")})
+        Me.rdgSigningInterface.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {New DevExpress.XtraEditors.Controls.RadioGroupItem(0, "Web"), New DevExpress.XtraEditors.Controls.RadioGroupItem(1, "Desktop")})
         Me.rdgSigningInterface.Location = New System.Drawing.Point(138, 138)
         Me.rdgSigningInterface.Size = New System.Drawing.Size(220, 26)
         Me.rdgSigningInterface.Name = "rdgSigningInterface"

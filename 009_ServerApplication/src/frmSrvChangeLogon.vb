@@ -18,8 +18,8 @@ Public Class frmSrvChangeLogon
     Public Sub New(ByVal serviceName As String, ByVal key As String)
         strService = serviceName
         strKey = key
-        rdgAccount.Properties.Items.Add(New DevExpress.XtraEditors.Controls.RadioGroupItem(Nothing, "Local System account"))
-        rdgAccount.Properties.Items.Add(New DevExpress.XtraEditors.Controls.RadioGroupItem(Nothing, "This account:"))
+        rdgAccount.Properties.Items.Add(New DevExpress.XtraEditors.Controls.RadioGroupItem(0, "Local System account"))
+        rdgAccount.Properties.Items.Add(New DevExpress.XtraEditors.Controls.RadioGroupItem(1, "This account:"))
         rdgAccount.Location = New Point(12, 12) : rdgAccount.Size = New Size(300, 50)
         txtAccount.Location = New Point(120, 70) : txtAccount.Size = New Size(190, 22)
         txtPassword.Location = New Point(120, 98) : txtPassword.Size = New Size(190, 22)

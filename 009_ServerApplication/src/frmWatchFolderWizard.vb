@@ -30,9 +30,9 @@ Public Class frmWatchFolderWizard
             y += 30
         Next
         cmbProfile.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
-        dtProfiles = objDB.cmdDataTable("SELECT PROFID, PROFNAME FROM PROFILEMASTER ORDER BY PROFNAME")
+        dtProfiles = objDB.cmdDataTable("SELECT PROFILEID, PROFILENAME FROM PROFILE ORDER BY PROFILENAME")
         For Each row As DataRow In dtProfiles.Rows
-            cmbProfile.Properties.Items.Add(CStr(row("PROFNAME")))
+            cmbProfile.Properties.Items.Add(CStr(row("PROFILENAME")))
         Next
         btnSave.Text = "Save" : btnSave.Location = New Point(239, y + 8) : btnSave.Size = New Size(75, 26)
         btnCancel.Text = "Cancel" : btnCancel.Location = New Point(320, y + 8) : btnCancel.Size = New Size(75, 26) : btnCancel.DialogResult = DialogResult.Cancel
@@ -44,10 +44,10 @@ Public Class frmWatchFolderWizard
         If strWFId IsNot Nothing Then
             Dim dt As DataTable = objDB.storeProcedureDataTable("GET_WATCHFOLDER", New ArrayList From {"WFID"}, New ArrayList From {strWFId})
             If dt.Rows.Count > 0 Then
-                txtName.Text = CStr(dt.Rows(0)("WFNAME"))
-                txtPath.Text = If(IsDBNull(dt.Rows(0)("WFPATH")), "", CStr(dt.Rows(0)("WFPATH")))
-                For Each row As DataRow In dtProfiles.Select("PROFID = '" & CStr(dt.Rows(0)("PROFID")).Replace("'", "''") & "'")
-                    cmbProfile.EditValue = row("PROFNAME")
+                txtName.Text = CStr(dt.Rows(0)("FOLDERNAME"))
+                txtPath.Text = If(IsDBNull(dt.Rows(0)("FOLDERPATH")), "", CStr(dt.Rows(0)("FOLDERPATH")))
+                For Each row As DataRow In dtProfiles.Select("PROFILEID = '" & CStr(dt.Rows(0)("PROFID")).Replace("'", "''") & "'")
+                    cmbProfile.EditValue = row("PROFILENAME")
                 Next
             End If
         End If
@@ -59,8 +59,8 @@ Public Class frmWatchFolderWizard
                 txtName.Focus()
                 Exit Sub
             End If
-            objDB.storeProcedureNonQuery("SAVE_WATCHFOLDER", New ArrayList From {"WFID", "WFNAME", "WFPATH", "PROFID", "ADVANCED"},
-                New ArrayList From {If(strWFId, ""), txtName.Text.Trim, txtPath.Text.Trim, dtProfiles.Rows(cmbProfile.SelectedIndex)("PROFID"), If(blnAdvanced, 1, 0)})
+            objDB.storeProcedureNonQuery("SAVE_WATCHFOLDER", New ArrayList From {"WFID", "FOLDERNAME", "FOLDERPATH", "PROFILEID", "ADVANCED"},
+                New ArrayList From {If(strWFId, ""), txtName.Text.Trim, txtPath.Text.Trim, dtProfiles.Rows(cmbProfile.SelectedIndex)("PROFILEID"), If(blnAdvanced, 1, 0)})
             DialogResult = DialogResult.OK
         Catch ex As Exception
             WriteLogServer(ex.ToString)

@@ -1,0 +1,18 @@
+-- SERVERLOGIN(USERNAME): the server manager's login: the active administrators (group GR0001)
+-- of that user name, with their stored password for the program to check.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE SERVERLOGIN (
+    USERNAME VARCHAR(100))
+RETURNS (
+    USERID   CHAR(6),
+    PASSWARD VARCHAR(500))
+AS
+BEGIN
+    FOR SELECT U.USERID, U.PASSWARD FROM USERMASTER U
+        INNER JOIN USERGROUP UG ON UG.USERID = U.USERID AND UG.GROUPID = 'GR0001'
+        WHERE U.USERNAME = :USERNAME AND U.DELFLAG = '1' AND U.ACTIVE = 1
+        INTO :USERID, :PASSWARD
+    DO SUSPEND;
+END^
+SET TERM ; ^
+COMMIT;
