@@ -220,6 +220,15 @@ Partial Public Class frmServer
             WriteLogServer(ex.ToString)
         End Try
     End Sub
+    ''' <summary>The e-mail log's export button opens its menu of formats under it.</summary>
+    Private Sub btnExportLog_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExportLog.Click
+        popExportLog.ShowPopup(btnExportLog.PointToScreen(New Point(0, btnExportLog.Height)))
+    End Sub
+
+    ''' <summary>A double click on the tray icon opens the console, as its Open item does.</summary>
+    Private Sub dvpNotifyIcon_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles dvpNotifyIcon.DoubleClick
+        popOpen.PerformClick()
+    End Sub
 #End Region
 
 #Region "Services"

@@ -425,6 +425,7 @@ Partial Class frmServer
         Me.trvleft.Dock = System.Windows.Forms.DockStyle.Left
         Me.trvleft.Size = New System.Drawing.Size(210, 600)
         Me.trvleft.Name = "trvleft"
+        Me.trvleft.Columns.AddVisible("Page").Caption = "Page"
         nodeGroup = Me.trvleft.AppendNode(New Object() {"Server"}, Nothing, "SERVER")
         Me.trvleft.AppendNode(New Object() {"Services"}, nodeGroup, "SERVICE")
         Me.trvleft.AppendNode(New Object() {"Repository"}, nodeGroup, "REPOSITORY")
@@ -1488,7 +1489,6 @@ Partial Class frmServer
         Me.tpDigitalCertCurrent.Controls.Add(Me.gdDigCert_Current)
         Me.tcServer.TabPages.Add(Me.tpDigitalCertExpired)
         Me.tpDigitalCertExpired.Controls.Add(Me.gdDigCert_Expired)
-        Me.btnExportLog.DropDownControl = Me.popExportLog
         Me.FBDRepLocation.Description = "Choose the folder to export to"
         '
         'frmServer
