@@ -16,8 +16,12 @@ namespace DevExpress.XtraEditors
 
         public LookUpEditBase()
         {
-            Combo.SelectedIndexChanged += (s, e) => OnComboSelected();
-            Combo.KeyDown += OnComboKeyDown;
+            if (InnerControl is EditorComboBox cb)
+            {
+                cb.SelectedIndexChanged += (s, e) => OnComboSelected();
+                cb.KeyDown += OnComboKeyDown;
+            }
+            else InnerControl.KeyDown += OnComboKeyDown;
         }
 
         protected override Control CreateInner() => new EditorComboBox { DropDownStyle = ComboBoxStyle.DropDownList };
@@ -75,7 +79,8 @@ namespace DevExpress.XtraEditors
 
         protected override void UpdateInnerControl()
         {
-            var cb = Combo;
+            var cb = InnerControl as EditorComboBox;
+            if (cb == null) { base.UpdateInnerControl(); return; }
             int index = IndexOfValue(EditValue);
             innerFill++;
             try { if (cb.SelectedIndex != index) cb.SelectedIndex = index; }
@@ -85,7 +90,8 @@ namespace DevExpress.XtraEditors
         protected int IndexOfValue(object value)
         {
             if (value == null || value is DBNull) return -1;
-            var cb = Combo;
+            var cb = InnerControl as EditorComboBox;
+            if (cb == null) return -1;
             for (int i = 0; i < cb.Items.Count; i++)
                 if (RepositoryItemLookUpEditBase.SameValue(RepositoryItemLookUpEditBase.FieldValue(cb.Items[i], Properties.ValueMember), value)) return i;
             return -1;
@@ -94,7 +100,7 @@ namespace DevExpress.XtraEditors
         void OnComboSelected()
         {
             if (UpdatingInner || innerFill > 0) return;
-            var row = Combo.SelectedItem;
+            var row = ((EditorComboBox)InnerControl).SelectedItem;
             SetEditValue(row == null ? null : RepositoryItemLookUpEditBase.FieldValue(row, Properties.ValueMember), false);
         }
 

@@ -1,0 +1,7 @@
+// Stand-in for the DevExpress WinForms suite (not served by any registry): RepositoryItemGridLookUpEdit.
+namespace DevExpress.XtraEditors.Repository
+{
+    public class RepositoryItemGridLookUpEdit : RepositoryItemGridLookUpEditBase
+    {
+    }
+}
