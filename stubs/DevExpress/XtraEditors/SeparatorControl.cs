@@ -6,7 +6,7 @@ using DevExpress.Utils;
 namespace DevExpress.XtraEditors
 {
     /// <summary>A line across the control (horizontal or vertical).</summary>
-    public class SeparatorControl : Control
+    public class SeparatorControl : Control, System.ComponentModel.ISupportInitialize
     {
         Color lineColor = Color.Empty; Orientation lineOrientation; int lineThickness = 1;
 
@@ -18,6 +18,8 @@ namespace DevExpress.XtraEditors
         public bool AutoSizeMode { get; set; }
         public DefaultBoolean AllowHtmlText { get; set; }
         protected override Size DefaultSize => new Size(75, 23);
+        public void BeginInit() { }
+        public void EndInit() { }
 
         protected override void OnPaint(PaintEventArgs e)
         {

@@ -15,6 +15,7 @@ namespace DevExpress.XtraEditors.Repository
         public GridView View { get; }
         public PopupWidthMode PopupWidthMode { get; set; }
         public bool ShowFooter { get; set; } = true;
+        public bool AutoComplete { get; set; } = true;
 
         /// <summary>The grid the drop-down shows: View over DataSource.</summary>
         internal GridControl PopupGrid
