@@ -27,6 +27,7 @@ namespace DevExpress.XtraGrid.Columns
         private RepositoryItem columnEdit;
         private ColumnSortMode sortMode = ColumnSortMode.Default;
         private GridColumnSummaryItem summaryItem;
+        private DevExpress.XtraGrid.Views.Layout.LayoutViewField layoutViewField;
 
         public GridColumn() : base(new DataGridViewTextBoxCell())
         {
@@ -62,7 +63,7 @@ namespace DevExpress.XtraGrid.Columns
         }
 
         // The caption shown: the one set, else the field name.
-        public string GetCaption()
+        internal string GetCaption()
         {
             return string.IsNullOrEmpty(caption) ? fieldName : caption;
         }
@@ -117,7 +118,7 @@ namespace DevExpress.XtraGrid.Columns
             }
         }
 
-        public int SortIndex
+        internal int SortIndex
         {
             get { return sortIndex; }
             set
@@ -166,12 +167,17 @@ namespace DevExpress.XtraGrid.Columns
             GroupIndex = View.Columns.Cast<GridColumn>().Count(c => c.GroupIndex >= 0);
         }
 
-        public void UnGroup()
-        {
-            GroupIndex = -1;
-        }
-
         public UnboundColumnType UnboundType { get; set; }
+
+        // The column's field in the cards of a layout view.
+        public DevExpress.XtraGrid.Views.Layout.LayoutViewField LayoutViewField
+        {
+            get
+            {
+                if (layoutViewField == null) layoutViewField = new DevExpress.XtraGrid.Views.Layout.LayoutViewField(this);
+                return layoutViewField;
+            }
+        }
 
         public GridColumnSummaryItem SummaryItem
         {
@@ -233,11 +239,6 @@ namespace DevExpress.XtraGrid.Columns
         public Type ColumnType
         {
             get { return View == null ? typeof(object) : View.FieldType(fieldName); }
-        }
-
-        public int AbsoluteIndex
-        {
-            get { return View == null ? -1 : View.Columns.IndexOf(this); }
         }
 
         // Sizes the column to its header and the cells shown.
