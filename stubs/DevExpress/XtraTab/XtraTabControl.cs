@@ -21,9 +21,6 @@ namespace DevExpress.XtraTab
         XtraTabPage lastSelected;
         int syncing;
         object images;
-        DefaultBoolean showTabHeader = DefaultBoolean.Default;
-        TabHeaderLocation headerLocation;
-        readonly Dictionary<XtraTabPage, string> imageKeys = new Dictionary<XtraTabPage, string>();
         ImageList pageImages;
 
         public event TabPageChangedEventHandler SelectedPageChanged;
@@ -50,11 +47,8 @@ namespace DevExpress.XtraTab
         public DefaultBoolean MultiLine { get => Multiline ? DefaultBoolean.True : DefaultBoolean.Default; set => Multiline = value == DefaultBoolean.True; }
         public ClosePageButtonShowMode ClosePageButtonShowMode { get; set; }
         public TabButtons HeaderButtons { get; set; }
-        public TabButtonShowMode HeaderButtonsShowMode { get; set; }
-        public TabOrientation HeaderOrientation { get; set; }
         public HorzAlignment HeaderAutoFill { get; set; }
         public DevExpress.XtraEditors.Controls.BorderStyles BorderStyle { get; set; }
-        public DevExpress.XtraEditors.Controls.BorderStyles BorderStylePage { get; set; }
         public int TabPageWidth { get; set; }
         public bool AllowDrag { get; set; }
         public ToolTipController ToolTipController { get; set; }
@@ -62,29 +56,6 @@ namespace DevExpress.XtraTab
         public void EndUpdate() { ResumeLayout(); SyncPages(); }
         public DefaultBoolean AllowHotTrack { get; set; }
         public DevExpress.XtraTab.Buttons.CustomHeaderButtonCollection CustomHeaderButtons { get; } = new DevExpress.XtraTab.Buttons.CustomHeaderButtonCollection();
-
-        public TabHeaderLocation HeaderLocation
-        {
-            get => headerLocation;
-            set
-            {
-                headerLocation = value;
-                Alignment = value == TabHeaderLocation.Bottom ? TabAlignment.Bottom : value == TabHeaderLocation.Left ? TabAlignment.Left
-                    : value == TabHeaderLocation.Right ? TabAlignment.Right : TabAlignment.Top;
-            }
-        }
-
-        /// <summary>False hides the page headers (the pages stay, switched from code).</summary>
-        public DefaultBoolean ShowTabHeader
-        {
-            get => showTabHeader;
-            set
-            {
-                showTabHeader = value;
-                if (value == DefaultBoolean.False) { base.Appearance = TabAppearance.FlatButtons; SizeMode = TabSizeMode.Fixed; ItemSize = new Size(0, 1); }
-                else { base.Appearance = TabAppearance.Normal; SizeMode = TabSizeMode.Normal; }
-            }
-        }
 
         /// <summary>An ImageList or ImageCollection the pages' ImageIndex points into.</summary>
         public object Images
@@ -131,6 +102,7 @@ namespace DevExpress.XtraTab
                     ResumeLayout();
                     if (sel != null && real.Contains(sel) && base.SelectedTab != sel) base.SelectedTab = sel;
                 }
+                if (base.SelectedTab == null && real.Count > 0) base.SelectedIndex = 0;
             }
             finally { syncing--; }
             RaiseIfChanged();
@@ -176,8 +148,11 @@ namespace DevExpress.XtraTab
             RaiseIfChanged();
         }
 
+        int initCount;
+
         void RaiseIfChanged()
         {
+            if (initCount > 0) return;
             var now = SelectedTabPage;
             if (now == lastSelected) return;
             var prev = lastSelected;
@@ -193,8 +168,15 @@ namespace DevExpress.XtraTab
                     if (GetTabRect(i).Contains(e.Location)) CloseButtonClick?.Invoke(this, new ClosePageButtonEventArgs((XtraTabPage)base.TabPages[i], SelectedTabPage));
         }
 
-        public void BeginInit() { }
-        public void EndInit() { SyncPages(); }
+        /// <summary>While the designer code sets the control up, page changes raise no events.</summary>
+        public void BeginInit() { initCount++; }
+        public void EndInit()
+        {
+            if (initCount > 0 && --initCount > 0) return;
+            initCount++;
+            try { SyncPages(); } finally { initCount--; }
+            lastSelected = SelectedTabPage ?? (base.TabPages.Count > 0 ? base.TabPages[0] as XtraTabPage : null);
+        }
 
         public int PageCount => pages.Count;
         public IXtraTabPage GetTabPage(int index) => pages[index];
