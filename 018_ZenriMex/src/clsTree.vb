@@ -24,7 +24,7 @@ Public Class clsTree
     Public Sub FillTree()
         trv.BeginUnboundLoad()
         Try
-            trv.ClearNodes()
+            trv.Nodes.Clear()
             If Shown("Documents") Then
                 Dim nodDV As TreeListNode = AddNode(Nothing, My.Resources.clsTree_Documents, "DV", "DV", 0)
                 FillChildren(nodDV)
@@ -76,7 +76,6 @@ Public Class clsTree
         Dim node As TreeListNode = trv.AppendNode(values, parent, strTag)
         node.Tag = strTag
         node.StateImageIndex = intImage
-        node.SelectImageIndex = intImage
         Return node
     End Function
 

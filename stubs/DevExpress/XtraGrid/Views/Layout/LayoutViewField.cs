@@ -7,6 +7,11 @@ namespace DevExpress.XtraGrid.Views.Layout
 {
     public class LayoutViewField : LayoutControlItem
     {
+        /// <summary>A field the designer makes before it is bound to a column.</summary>
+        public LayoutViewField()
+        {
+        }
+
         internal LayoutViewField(GridColumn column)
         {
             Column = column;
