@@ -431,7 +431,7 @@ Partial Public Class FrmPDFViewer_new
             Me.Close()
             Me.Dispose()
             pdfctrl.Dispose()
-            clsFile.EditInDcosvault(strFileId, strFileName, SEID, OWNERID, ParentID) ' Arrange version properly
+            clsFile.EditInMelranex(strFileId, strFileName, SEID, OWNERID, ParentID) ' Arrange version properly
         Catch ex As Exception
             WriteLogError(, ex)
         End Try

@@ -126,7 +126,7 @@ Partial Public Class clsFile
                                     ' unless check-outs go to a server location.
                                     If arrPathParts(1).ToUpper(Cl_En).EndsWith(".PDF") AndAlso CBool(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.lockpdfonFileOpen, Nothing)) = True And objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.FileCheckoutMode, Nothing) <> UserSettings.FileCheckoutMode.CheckoutToServerLocation Then
 
-                                        EditInDcosvault(strFileID, objMain.gvActiveView.GetFocusedRowCellValue(objMain.gvActiveView.Columns("NAME")).ToString, strSEID, strOwnerid, objMain.trvExplorer.FocusedNode("PATH").ToString)
+                                        EditInMelranex(strFileID, objMain.gvActiveView.GetFocusedRowCellValue(objMain.gvActiveView.Columns("NAME")).ToString, strSEID, strOwnerid, objMain.trvExplorer.FocusedNode("PATH").ToString)
                                         Continue For
                                     Else
                                         Dim strcheckoutpath = CStr(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.Checkoutpath, Nothing))

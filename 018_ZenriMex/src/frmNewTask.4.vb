@@ -99,7 +99,7 @@ Partial Public Class frmNewTask
                             ' CHECKOUTFILELIST. Otherwise it opens from the user's temp folder.
                             If IsCheckoutByMe(strFileID) Then
                                 If objDB.cmdExecuteScalar("SELECT COUNT(FILEID) FROM CHECKOUTFILELIST WHERE FILEID='" & strFileID.Replace("'", "''") & "'", False) > 0 Then
-                                    clsFile.EditInDcosvault(strFileID, Path.GetFileName(strFileName(1)), "", "", Path.GetFileName(Path.GetDirectoryName(strFileName(0))))
+                                    clsFile.EditInMelranex(strFileID, Path.GetFileName(strFileName(1)), "", "", Path.GetFileName(Path.GetDirectoryName(strFileName(0))))
                                 Else
                                     clsFile.FileOpen(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.TempFolderPath, Nothing) & "\" & strFile, blnOpenwith, False, strFilePath, False)
                                 End If

@@ -1,0 +1,250 @@
+Imports System.IO
+Imports DevExpress.XtraTreeList.Nodes
+
+''' <summary>
+''' The piece of clsFile the others share: the state of a cut, copy, paste, import or export in
+''' progress, the progress window's delegates, and the small operations the other pieces call
+''' (cut or copy from the tree, check-out and check-in of the grid's selection, adding one file of
+''' the paste table to the vault, the removable drives, removing moved sources).
+''' </summary>
+Partial Public Class clsFile
+
+    Public Delegate Sub Display(ByVal intMode As Integer, ByVal intValue As Integer)
+    Public Delegate Sub DisplayForm()
+
+    ''' <summary>Where an export goes.</summary>
+    Public Enum ExportFrom
+        Client
+        LocalComputer
+        CDBurning
+        QuickEmail
+        DefaultEmailClient
+    End Enum
+
+    ''' <summary>How a check-in was asked for: from the client, or from an add-in.</summary>
+    Public Enum OpenMode
+        other
+        Addins
+    End Enum
+
+    ''' <summary>The local paths of a drop from outside (files and folders).</summary>
+    Public Shared copyStr() As String
+    ''' <summary>"CUT" or "COPY" while the clipboard holds vault items (arrCutCopyList).</summary>
+    Public Shared strCutorCopy As String = ""
+    ''' <summary>The id path of the folder a paste or import goes to.</summary>
+    Public Shared strFolderHeaderIDPath As Object = ""
+    Public Shared strDupFileMsg As String = ""
+    Public Shared strDupFolderMsg As String = ""
+    ''' <summary>The local sources of a move that could not be deleted afterwards.</summary>
+    Public Shared arrNotDeleted As New ArrayList
+    Public Shared blnKeepBoth As Boolean = False
+    ''' <summary>A paste of local files (from outside into the vault).</summary>
+    Public Shared blnOuttoIn As Boolean = False
+    Public Shared blnCancelProg As Boolean = False
+    Public Shared blnFailExport As Boolean = False
+    Public Shared blnDragRight As Boolean = False
+    Public Shared blnPastOperation As Boolean = False
+    Public Shared blnImportDelete As Boolean = False
+    Public Shared blnAddinsCheckOut As Boolean = False
+    Private Shared dtUnExported As DataTable
+
+    ''' <summary>Puts a tree node's folder on the clipboard, to be moved (cut) or copied.</summary>
+    Public Shared Sub FileCutOrCopy(ByVal node As TreeListNode, ByVal blnCopy As Boolean)
+        arrCutCopyList.Clear()
+        arrCutCopyList.Add(CStr(node("PATH")))
+        strCutorCopy = If(blnCopy, "COPY", "CUT")
+        blnDragOrCopy = False
+        cutNode = If(blnCopy, Nothing, node.ParentNode)
+    End Sub
+
+    ''' <summary>
+    ''' Checks out the grid's selected files the user may change: each is fetched into the user's
+    ''' check-out folder, marked checked out by him (CHECKOUT_FILEFOLDER) and noted in the audit
+    ''' trail and the local list of checked-out files. blnAsk: say which could not be.
+    ''' </summary>
+    Public Shared Function CheckOut(ByVal blnAsk As Boolean) As Boolean
+        Dim sbRefused As New Text.StringBuilder
+        Dim blnAny As Boolean = False
+        For Each intRow As Integer In objMain.gvActiveView.GetSelectedRows()
+            Dim strId As String = CStr(objMain.gvActiveView.GetRowCellValue(intRow, "ID"))
+            Dim strName As String = CStr(objMain.gvActiveView.GetRowCellValue(intRow, "NAME"))
+            If strId Is Nothing OrElse Not strId.StartsWith("FL") Then Continue For
+            If IsCheckOut(strId) OrElse Not FileFolderRight(CStr(objMain.gvActiveView.GetRowCellValue(intRow, "SEID")), CStr(objMain.gvActiveView.GetRowCellValue(intRow, "OWNERID")), RIGHT.CREATEVERSION, strId, Nothing) Then
+                sbRefused.AppendLine(strName)
+                Continue For
+            End If
+            Dim strLocal As String = Path.Combine(GetCheckOutPathValue(), strName)
+            If Not DownloadFile(strLocal, strId, True, False, Nothing, True, True) Then
+                sbRefused.AppendLine(strName)
+                Continue For
+            End If
+            objDB.storeProcedureNonQuery("CHECKOUT_FILEFOLDER", New ArrayList From {"FLFDID", "USERID", "CHECKOUT"}, New ArrayList From {strId, strUserId, 1})
+            AddCheckOutXML(strId, strLocal)
+            AddEvent(strId, AuditEvent.CheckedOut, "", AuditAccess.Access)
+            objMain.gvActiveView.SetRowCellValue(intRow, "CHECK OUT", strUserId)
+            objMain.gvActiveView.SetRowCellValue(intRow, "OUT BY", strUserFullName)
+            blnAny = True
+        Next
+        If blnAsk AndAlso sbRefused.Length > 0 Then
+            DevExpress.XtraEditors.XtraMessageBox.Show(Message("A137") & vbNewLine & sbRefused.ToString, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+        Return blnAny
+    End Function
+
+    ''' <summary>
+    ''' Checks in the grid's selected files the user has checked out: the local copy becomes the
+    ''' document's new content, as a new version when blnNewVersion, with the version note of
+    ''' strVersionNote; the file stays checked out when blnKeepCheckout. dtrESID and strRemarks are
+    ''' the e-signature rows and audit remark a caller may give.
+    ''' </summary>
+    Public Shared Function CheckIn(ByVal blnNewVersion As Boolean, ByVal blnKeepCheckout As Boolean, ByVal dtrESID As Object, ByVal mode As OpenMode, ByVal strRemarks As String) As Boolean
+        Dim blnAny As Boolean = False
+        For Each intRow As Integer In objMain.gvActiveView.GetSelectedRows()
+            Dim strId As String = CStr(objMain.gvActiveView.GetRowCellValue(intRow, "ID"))
+            If strId Is Nothing OrElse Not IsCheckoutByMe(strId) Then Continue For
+            Dim strLocal As String = Path.Combine(GetCheckOutPathValue(), CStr(objMain.gvActiveView.GetRowCellValue(intRow, "NAME")))
+            Dim data() As Byte = GetBytesFromFile(strLocal)
+            If data Is Nothing Then Continue For
+            objDB.cmdExecuteNonQuery("UPDATE CONTAINER SET DOCUMENT=@DOCUMENT, FILESIZE=@FILESIZE, FILEMODIFIEDDATE=CURRENT_TIMESTAMP, VERSIONS=COALESCE(VERSIONS,1)+@STEP, VERSIONNOTE=@NOTE WHERE FILEID=@FILEID",
+                                     New ArrayList From {"DOCUMENT", "FILESIZE", "STEP", "NOTE", "FILEID"}, New ArrayList From {data, data.Length, If(blnNewVersion, 1, 0), strVersionNote, strId})
+            If Not blnKeepCheckout Then
+                objDB.storeProcedureNonQuery("CHECKOUT_FILEFOLDER", New ArrayList From {"FLFDID", "USERID", "CHECKOUT"}, New ArrayList From {strId, strUserId, 0})
+                RemoveCheckOutXML(strId)
+                objMain.gvActiveView.SetRowCellValue(intRow, "CHECK OUT", DBNull.Value)
+                objMain.gvActiveView.SetRowCellValue(intRow, "OUT BY", DBNull.Value)
+            End If
+            AddEvent(strId, AuditEvent.CheckedIn, If(strRemarks, ""), AuditAccess.Access)
+            blnAny = True
+        Next
+        Return blnAny
+    End Function
+
+    ''' <summary>Opens a vault document given by its id path ("FD..\FL..").</summary>
+    Public Shared Function FileOpen(ByVal strPath As String, ByVal blnOpenwith As Boolean, ByVal blnversion As Boolean, ByVal ViewAddins As String, ByVal blnLatestVersion As Boolean) As Boolean
+        Return FileOpen(blnOpenwith, ViewAddins, New String() {Path.GetFileName(strPath)}, blnversion, blnLatestVersion)
+    End Function
+
+    ''' <summary>Opens a checked-out document in the client's own editor window, or in its program.</summary>
+    Public Shared Sub EditInMelranex(ByVal strFileID As String, ByVal strName As String, ByVal strSEID As String, ByVal strOwnerid As String, ByVal strFolderPath As String)
+        Dim strLocal As String = Path.Combine(GetCheckOutPathValue(), strName)
+        If Not File.Exists(strLocal) AndAlso Not DownloadFile(strLocal, strFileID, True, False, Nothing, True, True) Then Exit Sub
+        Process.Start(strLocal)
+        UpdateRecentAccessed(strFileID)
+    End Sub
+
+    ''' <summary>
+    ''' Adds the row iIndex of the paste table (dsFile CONTAINER: a local file, SFILEPATH, going to
+    ''' strFolderHeaderIDPath) to the vault as a new file; its id is kept in strMaxFileID.
+    ''' </summary>
+    Private Shared Function InsertFile(ByVal iIndex As Integer) As Boolean
+        Try
+            Dim dr As DataRow = dsFile.Tables("CONTAINER").Rows(iIndex)
+            Dim data() As Byte = GetBytesFromFile(CStr(dr("SFILEPATH")))
+            If data Is Nothing Then Return False
+            strMaxFileID = GETMAXNO("CONTAINER", "FL", 10)
+            strMaxFileName = CStr(dr("FILENAME"))
+            Dim strFolder As String = Path.GetFileName(CStr(strFolderHeaderIDPath))
+            objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, FILEDESC, OWNERID, FILECREATEDDATE, FILEMODIFIEDDATE, FILEACCESSEDDATE, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, SECURITYID) " &
+                                     "SELECT @FILEID, @FILENAME, FOLDERID, @FILEDESC, @OWNERID, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, @FILESIZE, 1, @DOCUMENT, 0, SECURITYID FROM FOLDERSTRUCTURE WHERE FOLDERID=@FOLDERID",
+                                     New ArrayList From {"FILEID", "FILENAME", "FILEDESC", "OWNERID", "FILESIZE", "DOCUMENT", "FOLDERID"},
+                                     New ArrayList From {strMaxFileID, strMaxFileName, If(dr.Table.Columns.Contains("FILEDESC"), dr("FILEDESC"), DBNull.Value), strUserId, data.Length, data, strFolder})
+            AddEvent(strMaxFileID, AuditEvent.Import, "", AuditAccess.Access)
+            Return True
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>After a move from outside, the local source of the row iIndex is deleted (kept in arrNotDeleted when it cannot be).</summary>
+    Private Shared Sub DELETE_UPLOADFILE(ByVal iIndex As Integer)
+        If Not blnOuttoIn OrElse strCutorCopy.ToUpper(Cl_En) <> "CUT" Then Exit Sub
+        DeleteFile(CStr(dsFile.Tables("CONTAINER").Rows(iIndex)("SFILEPATH")))
+    End Sub
+
+    ''' <summary>Deletes a local file; one that cannot be is kept in arrNotDeleted.</summary>
+    Private Shared Sub DeleteFile(ByVal strFile As String)
+        Try
+            If File.Exists(strFile) Then
+                File.SetAttributes(strFile, FileAttributes.Normal)
+                File.Delete(strFile)
+            End If
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            If Not arrNotDeleted.Contains(strFile) Then arrNotDeleted.Add(strFile)
+        End Try
+    End Sub
+
+    ''' <summary>After a move of local folders into the vault, the emptied source folders are removed.</summary>
+    Private Shared Sub DeleteFolderFromSouce()
+        If copyStr Is Nothing Then Exit Sub
+        For Each strSource As String In copyStr
+            If strSource Is Nothing OrElse Not Directory.Exists(strSource) Then Continue For
+            If Directory.GetFiles(strSource, "*", SearchOption.AllDirectories).Length = 0 Then
+                DVCommon.ModMain.DeleteFolder(strSource)
+            ElseIf Not arrNotDeleted.Contains(strSource) Then
+                arrNotDeleted.Add(strSource)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>True when a path is a drive's root ("C:\"), which cannot be pasted as a folder.</summary>
+    Private Shared Function IsDrive1(ByVal strPath As String) As Boolean
+        Return Path.GetPathRoot(strPath) = strPath OrElse Path.GetPathRoot(strPath) = strPath & "\"
+    End Function
+
+    ''' <summary>The removable and CD drives, which an export may not name as its target folder (rmDrives).</summary>
+    Private Shared Sub CheckDrives()
+        rmDrives = (From d In DriveInfo.GetDrives() Where d.DriveType = DriveType.CDRom OrElse d.DriveType = DriveType.Removable Select d.Name).ToArray()
+    End Sub
+
+    ''' <summary>The tree's local-computer node is read again after local files moved.</summary>
+    Private Shared Sub RefreshLocalComputer(ByVal node As TreeListNode)
+        If node IsNot Nothing Then objMain.RefreshTree(node)
+    End Sub
+
+    ''' <summary>The progress window of an export: 1 sets it up for intValue items, 2 steps it, 3 closes it.</summary>
+    Private Shared Sub SetDeligate(ByVal intMode As Integer, ByVal intValue As Integer)
+        Select Case intMode
+            Case 1
+                objProg = New frmProgress(True)
+                objProg.Owner = objMain
+                objProg.pbcFile.Properties.Maximum = intValue
+                If blnShowProgresbar Then objProg.Show()
+            Case 2
+                If objProg IsNot Nothing Then objProg.pbcFile.PerformStep()
+            Case 3
+                If objProg IsNot Nothing Then
+                    objProg.Close()
+                    objProg = Nothing
+                End If
+        End Select
+    End Sub
+
+    ''' <summary>Lists the files an export left out (kept in dtUnExported by the export).</summary>
+    Private Shared Sub ShowUnExportedFileList()
+        If dtUnExported Is Nothing OrElse dtUnExported.Rows.Count = 0 Then Exit Sub
+        Using frm As New frmErrorFileList(dtUnExported, True)
+            frm.ShowDialog(objMain)
+        End Using
+    End Sub
+
+    ''' <summary>Shows the files and folders a paste or move could not take (arrNotDeleted, or the rows given).</summary>
+    Private Shared Sub NotDoneFileFolderTable(Optional ByVal dsNotDone As DataSet = Nothing)
+        Dim dt As DataTable
+        If dsNotDone IsNot Nothing AndAlso dsNotDone.Tables.Count > 0 Then
+            dt = dsNotDone.Tables(0)
+        Else
+            dt = New DataTable
+            dt.Columns.Add("NAME")
+            dt.Columns.Add("PATH")
+            For Each strItem As String In arrNotDeleted
+                dt.Rows.Add(Path.GetFileName(strItem), strItem)
+            Next
+        End If
+        If dt.Rows.Count = 0 Then Exit Sub
+        Using frm As New frmErrorFileList(dt, True)
+            frm.ShowDialog(objMain)
+        End Using
+    End Sub
+End Class
