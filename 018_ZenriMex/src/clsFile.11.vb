@@ -78,7 +78,7 @@ Partial Public Class clsFile
                 sbRefused.AppendLine(strName)
                 Continue For
             End If
-            objDB.storeProcedureNonQuery("CHECKOUT_FILEFOLDER", New ArrayList From {"FLFDID", "USERID", "CHECKOUT"}, New ArrayList From {strId, strUserId, 1})
+            objDB.storeProcedureNonQuery("CHECKOUT_FILEFOLDER", New ArrayList From {"INIT", "FFID", "USERID"}, New ArrayList From {1, strId, strUserId})
             AddCheckOutXML(strId, strLocal)
             AddEvent(strId, AuditEvent.CheckedOut, "", AuditAccess.Access)
             objMain.gvActiveView.SetRowCellValue(intRow, "CHECK OUT", strUserId)
@@ -108,7 +108,7 @@ Partial Public Class clsFile
             objDB.cmdExecuteNonQuery("UPDATE CONTAINER SET DOCUMENT=@DOCUMENT, FILESIZE=@FILESIZE, FILEMODIFIEDDATE=CURRENT_TIMESTAMP, VERSIONS=COALESCE(VERSIONS,1)+@STEP, VERSIONNOTE=@NOTE WHERE FILEID=@FILEID",
                                      New ArrayList From {"DOCUMENT", "FILESIZE", "STEP", "NOTE", "FILEID"}, New ArrayList From {data, data.Length, If(blnNewVersion, 1, 0), strVersionNote, strId})
             If Not blnKeepCheckout Then
-                objDB.storeProcedureNonQuery("CHECKOUT_FILEFOLDER", New ArrayList From {"FLFDID", "USERID", "CHECKOUT"}, New ArrayList From {strId, strUserId, 0})
+                objDB.storeProcedureNonQuery("CHECKOUT_FILEFOLDER", New ArrayList From {"INIT", "FFID", "USERID"}, New ArrayList From {0, strId, strUserId})
                 RemoveCheckOutXML(strId)
                 objMain.gvActiveView.SetRowCellValue(intRow, "CHECK OUT", DBNull.Value)
                 objMain.gvActiveView.SetRowCellValue(intRow, "OUT BY", DBNull.Value)
