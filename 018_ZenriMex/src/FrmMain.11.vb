@@ -845,7 +845,7 @@ Partial Public Class frmMain
                         mnuRename.Enabled = True
                         ' The extension is upper-cased before the compare, so "Scan.Pdf" and
                         ' "scan.PDF" both give ".PDF" and show the PDF options.
-                        If Path.GetExtension(CStr(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, gvActiveView.Columns("NAME")))).ToUpper(Cl_En) = ".PDF" Then
+                        If IO.Path.GetExtension(CStr(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, gvActiveView.Columns("NAME")))).ToUpper(Cl_En) = ".PDF" Then
                             tbtnPDFOptions.Enabled = True
                             tbtnesign.Visibility = BarItemVisibility.Always
                             If ShowShareLink Then
@@ -1379,8 +1379,8 @@ Partial Public Class frmMain
             ' CanOpenbyDevExpress returns.
             If mnuEditInMelranex.Enabled = True And blnClickOnGrid = True Then
                 Dim en As ViewerType
-                en = CanOpenbyDevExpress(Path.GetExtension(CStr(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, gvActiveView.Columns("NAME")))).ToUpper(Cl_En))
-                If en = ViewerType.EditRTF Or en = ViewerType.EditSpreadSheet Or Path.GetExtension(CStr(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, gvActiveView.Columns("NAME")))).ToUpper(Cl_En) = ".PDF" Then
+                en = CanOpenbyDevExpress(IO.Path.GetExtension(CStr(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, gvActiveView.Columns("NAME")))).ToUpper(Cl_En))
+                If en = ViewerType.EditRTF Or en = ViewerType.EditSpreadSheet Or IO.Path.GetExtension(CStr(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, gvActiveView.Columns("NAME")))).ToUpper(Cl_En) = ".PDF" Then
                     mnuEditInMelranex.Enabled = True
                 Else
                     mnuEditInMelranex.Enabled = False

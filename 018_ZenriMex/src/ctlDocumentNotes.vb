@@ -173,7 +173,7 @@ Public Class ctlDocumentNotes
             End If
 
             ' Editing needs the create-version right on the item.
-            If Not FileFolderRight(Me.SecurityID, Me.OWNERID, RIGHT.CREATEVERSION, Nothing, Nothing) Then
+            If Not FileFolderRight(Me.SecurityID, Me.OWNERID, MainModule.RIGHT.CREATEVERSION, Nothing, Nothing) Then
                 XtraMessageBox.Show(Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If

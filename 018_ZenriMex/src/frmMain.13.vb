@@ -669,13 +669,13 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                         ' The extension is looked up case-insensitively inside the wordExtension
                         ' and excelExtension strings. .PDF always qualifies for compare. .PPT
                         ' qualifies only when the user property Ppto reads 1.
-                        If wordExtension.IndexOf(Path.GetExtension(gvActiveView.GetFocusedRowCellValue("NAME").ToString()), StringComparison.OrdinalIgnoreCase) >= 0 Then
+                        If wordExtension.IndexOf(IO.Path.GetExtension(gvActiveView.GetFocusedRowCellValue("NAME").ToString()), StringComparison.OrdinalIgnoreCase) >= 0 Then
                             chkCompare = True
-                        ElseIf excelExtension.IndexOf(Path.GetExtension(gvActiveView.GetFocusedRowCellValue("NAME").ToString()), StringComparison.OrdinalIgnoreCase) >= 0 Then
+                        ElseIf excelExtension.IndexOf(IO.Path.GetExtension(gvActiveView.GetFocusedRowCellValue("NAME").ToString()), StringComparison.OrdinalIgnoreCase) >= 0 Then
                             chkCompare = True
-                        ElseIf Path.GetExtension(gvActiveView.GetFocusedRowCellValue("NAME").ToString().ToUpper()) = ".PDF" Then
+                        ElseIf IO.Path.GetExtension(gvActiveView.GetFocusedRowCellValue("NAME").ToString().ToUpper()) = ".PDF" Then
                             chkCompare = True
-                        ElseIf Path.GetExtension(gvActiveView.GetFocusedRowCellValue("NAME").ToString().ToUpper()) = ".PPT" And pptOpen = 1 Then
+                        ElseIf IO.Path.GetExtension(gvActiveView.GetFocusedRowCellValue("NAME").ToString().ToUpper()) = ".PPT" And pptOpen = 1 Then
                             chkCompare = True
                         End If
                         If chkCompare = True Then

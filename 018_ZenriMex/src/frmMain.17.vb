@@ -89,7 +89,7 @@ Partial Public Class frmMain
                             End If
                             ' PREVIEW shows the full detail set. LIST alone clears the tabs and
                             ' shows only the icon. Without either right the tabs are cleared.
-                            If FileFolderRight(_strId, _strOwnerId, RIGHT.PREVIEW) Then
+                            If FileFolderRight(_strId, _strOwnerId, MainModule.RIGHT.PREVIEW) Then
                                 If IsDBNull(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, "FLAGICON")) = False Then
                                     ' FLAGICON -1 is the same no-flag marker that the version rows
                                     ' use for a null FLAGIMAGEID. With a null or -1 flag, GETALL
@@ -319,7 +319,7 @@ Partial Public Class frmMain
                                 visibility_GnrlTb_Bottom()
 
                                 TabInformation_GridSetting(strTab)
-                            ElseIf FileFolderRight(_strId, _strOwnerId, RIGHT.LIST) Then
+                            ElseIf FileFolderRight(_strId, _strOwnerId, MainModule.RIGHT.LIST) Then
                                 ClearBottomTabs()
                                 If gvActiveView.GetFocusedRowCellValue("ID").ToString.StartsWith("FD") Or gvActiveView.GetFocusedRowCellValue("ID").ToString.StartsWith("DR") Then
                                     pictbtmpanel.EditValue = Me.imglstmain.Images(IconArrayMain.IndexOf(IconArrayMain(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, "ICON")).ToString.Replace("Me", "").Replace("Others", "")))
@@ -341,7 +341,7 @@ Partial Public Class frmMain
                             lblDigitalSign.Visible = False
                             lblDigitalSignStatus.Visible = False
 
-                            If FileFolderRight(_strId, _strOwnerId, RIGHT.LIST) Then
+                            If FileFolderRight(_strId, _strOwnerId, MainModule.RIGHT.LIST) Then
                                 arrParam = New ArrayList
                                 arrValue = New ArrayList
                                 arrParam.Add("INTID")
@@ -356,7 +356,7 @@ Partial Public Class frmMain
 
                                 ' With LIST the folder row is loaded, but the flags are listed
                                 ' only with PREVIEW.
-                                If FileFolderRight(_strId, _strOwnerId, RIGHT.PREVIEW) Then
+                                If FileFolderRight(_strId, _strOwnerId, MainModule.RIGHT.PREVIEW) Then
                                     Dim dcflgImagId As DataColumn
                                     dcflgImagId = New DataColumn("FLAGIMG", Type.GetType("System.Int32"))
                                     dsInfo.Tables("GENERAL").Columns.Add(dcflgImagId)
@@ -381,7 +381,7 @@ Partial Public Class frmMain
                                 ' Only the first returned row describes the folder.
                                 If dsInfo.Tables("GENERAL").Rows.Count > 0 Then
 
-                                    If FileFolderRight(_strId, _strOwnerId, RIGHT.PREVIEW) Then
+                                    If FileFolderRight(_strId, _strOwnerId, MainModule.RIGHT.PREVIEW) Then
                                         ' Folders have no version, link target, version notes,
                                         ' size or OCR status, so these fields are blanked or
                                         ' hidden.
@@ -422,7 +422,7 @@ Partial Public Class frmMain
                                             lbltxtDocumentID.Visible = False
                                         End If
 
-                                    ElseIf FileFolderRight(_strId, _strOwnerId, RIGHT.LIST) Then
+                                    ElseIf FileFolderRight(_strId, _strOwnerId, MainModule.RIGHT.LIST) Then
                                         ClearBottomTabs()
                                         pictbtmpanel.EditValue = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM" & dsInfo.Tables("GENERAL").Rows(0)("ICONID")))
                                     End If
@@ -436,7 +436,7 @@ Partial Public Class frmMain
                     End If
                 Case ("TPVERSION")
                     ' The version tab needs READ. Without it the grid is unbound.
-                    If FileFolderRight(_strId, _strOwnerId, RIGHT.READ) Then
+                    If FileFolderRight(_strId, _strOwnerId, MainModule.RIGHT.READ) Then
                         If Not dsInfo.Tables.Contains("VERSION") Then
 
                             If strfolder = "" Then
@@ -594,7 +594,7 @@ Partial Public Class frmMain
 
                     ' Without PREVIEW the rights grid is bound to an empty table instead of the
                     ' stored rights.
-                    If FileFolderRight(_strId, _strOwnerId, RIGHT.PREVIEW) Then
+                    If FileFolderRight(_strId, _strOwnerId, MainModule.RIGHT.PREVIEW) Then
                         If Not dsInfo.Tables.Contains("SECURITY") Then
                             arrParam = New ArrayList
                             arrValue = New ArrayList
@@ -637,7 +637,7 @@ Partial Public Class frmMain
 
                 Case ("TPAUDITTRAIL") 'audit trail
                     ' The audit trail needs READ. Without it the grid is unbound.
-                    If FileFolderRight(_strId, _strOwnerId, RIGHT.READ) Then
+                    If FileFolderRight(_strId, _strOwnerId, MainModule.RIGHT.READ) Then
                         If Not dsInfo.Tables.Contains("AUDITTRAIL") Then
                             arrParam = New ArrayList
                             arrValue = New ArrayList
@@ -717,7 +717,7 @@ Partial Public Class frmMain
                 Case ("TPRETENTION")
                     ' Retention data needs OVERWRITEANDDELETE. Without it every retention label
                     ' and custom field is cleared.
-                    If FileFolderRight(_strId, _strOwnerId, RIGHT.OVERWRITEANDDELETE) Then
+                    If FileFolderRight(_strId, _strOwnerId, MainModule.RIGHT.OVERWRITEANDDELETE) Then
                         If Not dsInfo.Tables.Contains("RETENTION") Then
                             If strfolder = "" Then
                                 strFldId = gvActiveView.GetFocusedRowCellValue("ID")

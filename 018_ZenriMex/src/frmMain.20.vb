@@ -255,7 +255,7 @@ Partial Public Class frmMain
                 strFFID = System.IO.Path.GetFileName(CStr(gvShortcuts.GetRowCellValue(gvShortcuts.FocusedRowHandle, gvShortcuts.Columns("COLUMN1"))).Split(">")(0))
                 If IsFileFolderExist(strFFID) = True Then
                     ' Deleting needs the overwrite-and-delete right and a Yes to the prompt.
-                    If FileFolderRight("", "", RIGHT.OVERWRITEANDDELETE, strFFID, Nothing) Then
+                    If FileFolderRight("", "", MainModule.RIGHT.OVERWRITEANDDELETE, strFFID, Nothing) Then
                         If XtraMessageBox.Show(Message("A265"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                             ' The database row is removed first, and only then the grid row, so a
                             ' failed delete leaves the grid unchanged.

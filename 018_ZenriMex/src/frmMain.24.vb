@@ -199,7 +199,7 @@ Partial Public Class frmMain
                     End If
                     ' The right is checked against the row's SEID and OWNERID. A file without READ
                     ' is left out, but the permitted files in the selection are still queued.
-                    If FileFolderRight(objMain.gvActiveView.GetRowCellValue(intRow, "SEID"), objMain.gvActiveView.GetRowCellValue(intRow, "OWNERID"), RIGHT.READ, Nothing, Nothing) = True Then
+                    If FileFolderRight(objMain.gvActiveView.GetRowCellValue(intRow, "SEID"), objMain.gvActiveView.GetRowCellValue(intRow, "OWNERID"), MainModule.RIGHT.READ, Nothing, Nothing) = True Then
                         taskOutdata = taskOutdata & fileId & ","
                     Else
                         blnHavingRight = False
@@ -257,7 +257,7 @@ Partial Public Class frmMain
                     End If
                     ' A personal list accepts READ, or PREVIEW when the file's extension can be
                     ' opened by the GDPicture viewer.
-                    If FileFolderRight(objMain.gvActiveView.GetRowCellValue(intRow, "SEID"), objMain.gvActiveView.GetRowCellValue(intRow, "OWNERID"), RIGHT.READ, Nothing, Nothing) = True Or (CanOpenbyGDPictureViewer(System.IO.Path.GetExtension(gvActiveView.GetRowCellValue(intRow, "NAME").ToString())) AndAlso FileFolderRight(objMain.gvActiveView.GetRowCellValue(intRow, "SEID"), objMain.gvActiveView.GetRowCellValue(intRow, "OWNERID"), RIGHT.PREVIEW, Nothing, Nothing) = True) Then
+                    If FileFolderRight(objMain.gvActiveView.GetRowCellValue(intRow, "SEID"), objMain.gvActiveView.GetRowCellValue(intRow, "OWNERID"), MainModule.RIGHT.READ, Nothing, Nothing) = True Or (CanOpenbyGDPictureViewer(System.IO.Path.GetExtension(gvActiveView.GetRowCellValue(intRow, "NAME").ToString())) AndAlso FileFolderRight(objMain.gvActiveView.GetRowCellValue(intRow, "SEID"), objMain.gvActiveView.GetRowCellValue(intRow, "OWNERID"), MainModule.RIGHT.PREVIEW, Nothing, Nothing) = True) Then
                         strPersonal = strPersonal & fileId & ","
                     Else
                         blnHavingRight = False

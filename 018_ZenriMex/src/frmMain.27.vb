@@ -167,7 +167,7 @@ Partial Public Class frmMain
             strFileFolderID = System.IO.Path.GetFileName(strFileFolderID)
 
             ' Single quotes are doubled because the id is placed inside a SQL string literal.
-            If ISADMIN = True OrElse FileFolderRight(strFileFolderID, RIGHT.CHANGESECURITY, strUserId) = True OrElse objDB.cmdExecuteScalar("SELECT DBO.GET_OWNER('" + strFileFolderID.Replace("'", "''") + "')", False) = strUserId Then
+            If ISADMIN = True OrElse FileFolderRight(strFileFolderID, MainModule.RIGHT.CHANGESECURITY, strUserId) = True OrElse objDB.cmdExecuteScalar("SELECT DBO.GET_OWNER('" + strFileFolderID.Replace("'", "''") + "')", False) = strUserId Then
                 Dim shsp As String = objDB.cmdExecuteScalar("SELECT SHAREDSPACEID FROM SHARED_SPACE WHERE FILEFOLDERID='" + strFileFolderID.Replace("'", "''") + "'", False).ToString
                 ' An id starting with "SS" opens the existing shared space for editing. Any other
                 ' result opens a new one for this id.
@@ -256,7 +256,7 @@ Partial Public Class frmMain
         Try
             If FileID.StartsWith("FL") Then
                 If IsFileFolderDeleted(FileID) Then
-                    If CallFrom = ConvertPDFModule.WorkflowListing Or CallFrom = ConvertPDFModule.WorkflowDigitallySign Or FileFolderRight(SEID, OWNERID, RIGHT.CREATEVERSION, FileID, Nothing) = True Then
+                    If CallFrom = ConvertPDFModule.WorkflowListing Or CallFrom = ConvertPDFModule.WorkflowDigitallySign Or FileFolderRight(SEID, OWNERID, MainModule.RIGHT.CREATEVERSION, FileID, Nothing) = True Then
                         ' The parameter lists are read by index, so every parameter must add one
                         ' entry to each list in the same order. intParamDirection gets no entries.
                         Dim strParamName As New ArrayList()

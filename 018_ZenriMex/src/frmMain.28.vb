@@ -422,7 +422,7 @@ ExistingLink:
             Else
                 If Applicationright(APPRIGHT.CREATEPUBLICLINKS) Then
                     'check new file right
-                    If Not (FileFolderRight(, , RIGHT.NEWFILE, DocID) = True) Then
+                    If Not (FileFolderRight(, , MainModule.RIGHT.NEWFILE, DocID) = True) Then
                         XtraMessageBox.Show((Message("A49")), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If

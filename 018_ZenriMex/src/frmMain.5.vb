@@ -181,9 +181,9 @@ Partial Public Class frmMain
                         ' blnFolderSearch forces the rebuild path instead.
                         If Not blnFolderSearch AndAlso selectTabPage(CType(trvExplorer.FocusedNode.Item("PATH"), String)) = True Then
                             If trvExplorer.FocusedNode.RootNode.Tag = "DV" Or trvExplorer.FocusedNode.RootNode.Tag = "MW" Then
-                                If htTabCollection.ContainsKey(Path.GetFileName(tcmain.SelectedTabPage.Tag)) Then
-                                    If htTabCollection(Path.GetFileName(tcmain.SelectedTabPage.Tag)) = True Then
-                                        htTabCollection(Path.GetFileName(tcmain.SelectedTabPage.Tag)) = "FALSE"
+                                If htTabCollection.ContainsKey(IO.Path.GetFileName(tcmain.SelectedTabPage.Tag)) Then
+                                    If htTabCollection(IO.Path.GetFileName(tcmain.SelectedTabPage.Tag)) = True Then
+                                        htTabCollection(IO.Path.GetFileName(tcmain.SelectedTabPage.Tag)) = "FALSE"
                                         DisposePicture(tcmain.SelectedTabPage)
                                         ' Exit Select leaves only the Select Case, not the method.
                                         ' Execution goes on to the control disposal below, so a
@@ -281,7 +281,7 @@ Partial Public Class frmMain
 
                             End If
                             preNode = trvExplorer.FocusedNode
-                            Dim strTemp As String = Path.GetFileName(CType(objNode.Item("PATH"), String))
+                            Dim strTemp As String = IO.Path.GetFileName(CType(objNode.Item("PATH"), String))
 
                             If trvExplorer.FocusedNode.Tag = "DV" Then
                                 ' The ORDERID of the user's 'TH0000' FOLDERSETTING row picks the
@@ -362,7 +362,7 @@ Partial Public Class frmMain
                             ' the rebuild still happens.
                             If Not tcmain.SelectedTabPage.Tag.ToString.StartsWith("<") Then
                                 Try
-                                    RemoveHashTable(Path.GetFileName(CType(tcmain.SelectedTabPage.Tag, String)))
+                                    RemoveHashTable(IO.Path.GetFileName(CType(tcmain.SelectedTabPage.Tag, String)))
                                     DisposePicture(tcmain.SelectedTabPage)
                                 Catch
                                 End Try
@@ -577,7 +577,7 @@ Partial Public Class frmMain
                         Dim zoomIndex As Integer
                         If objNode.RootNode.Tag.Substring(0, 2) <> "LC" AndAlso objNode.RootNode.Tag.Substring(0, 2) <> "WF" Then
 
-                            Dim strTemp As String = Path.GetFileName(CType(objNode.Item("PATH"), String))
+                            Dim strTemp As String = IO.Path.GetFileName(CType(objNode.Item("PATH"), String))
                             If trvExplorer.FocusedNode.Tag = "DV" Then
                                 zoomIndex = CType(objSql.cmdExecuteScalar("SELECT ORDERID FROM FOLDERSETTING WHERE FOLDERID IS NULL AND USERID='" & Replace(strUserId, "'", "''") & "' AND PROPERTYID='TH0000'", False), Integer)
                                 If zoomIndex = -1 Then
@@ -667,7 +667,7 @@ Partial Public Class frmMain
                             WaitCursor()
 
                             DefaultCursorSB()
-                            AddHashTable(Path.GetFileName(CType(tcmain.SelectedTabPage.Tag, String)), objGrid)
+                            AddHashTable(IO.Path.GetFileName(CType(tcmain.SelectedTabPage.Tag, String)), objGrid)
                             objGrid = Nothing
                         ElseIf Not (objNode.RootNode.Tag = "WF") Then
                             blnthumbnail = False
@@ -710,7 +710,7 @@ Partial Public Class frmMain
                     objGrid = New clsGrid(Nothing)
                     objGrid.FillGrid(trvExplorer.FocusedNode)
                     blnrefillshare = False
-                    AddHashTable(Path.GetFileName(CType(tcmain.SelectedTabPage.Tag, String)), objGrid)
+                    AddHashTable(IO.Path.GetFileName(CType(tcmain.SelectedTabPage.Tag, String)), objGrid)
                     preNode = trvExplorer.FocusedNode
                     ctlGrid = tcmain.SelectedTabPage.Controls(0)
                     objGrid = Nothing
@@ -730,7 +730,7 @@ Partial Public Class frmMain
                     objGrid.FillGrid(trvExplorer.FocusedNode)
                     preNode = trvExplorer.FocusedNode
                     ctlGrid = tcmain.SelectedTabPage.Controls(0)
-                    AddHashTable(Path.GetFileName(CType(tcmain.SelectedTabPage.Tag, String)), objGrid)
+                    AddHashTable(IO.Path.GetFileName(CType(tcmain.SelectedTabPage.Tag, String)), objGrid)
 
                     pnlSharedSpace.SendToBack()
                     objGrid = Nothing
