@@ -1,4 +1,4 @@
-Imports DocsVaultApp
+Imports MelraNexApp
 Imports CustomFieldsCtrl.CustomFieldsClass
 Imports networkComponents
 Imports DevExpress.XtraEditors

@@ -1,4 +1,4 @@
-Imports DocsVaultApp = MelranexBL.Melranex
+Imports MelraNexApp = MelranexBL.Melranex
 Imports DVCommon
 Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.Utils

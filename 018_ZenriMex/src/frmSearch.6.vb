@@ -1,6 +1,6 @@
 #Region "Imports"
 Imports System.Data.SqlClient
-Imports DocsVaultApp.DocsVaultApp
+Imports MelraNexApp.MelraNexApp
 Imports DVCommon
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraGrid.Columns

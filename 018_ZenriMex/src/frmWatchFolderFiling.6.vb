@@ -15,7 +15,7 @@ Imports DevExpress.XtraBars
 Imports System.IO
 Imports DevExpress.XtraRichEdit
 Imports DevExpress.XtraEditors.TextEdit
-Imports ZenriMex.DocsVaultApp
+Imports ZenriMex.MelraNexApp
 Imports System.Collections.Generic
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DVCommon

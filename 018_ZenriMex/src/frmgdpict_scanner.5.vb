@@ -8,7 +8,7 @@ Imports DevExpress.XtraEditors.Repository
 Imports RecordManagement
 Imports GdPicture
 Imports DevExpress.XtraTreeList.Nodes
-Imports DocsVaultApp.ShareClass
+Imports MelraNexApp.ShareClass
 Imports System.Windows.Forms
 Imports System.Drawing.Drawing2D
 Imports System.IO
