@@ -85,16 +85,6 @@ Namespace My.Resources
                 Return ResourceManager.GetString("Profile_Hint", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property frmIcon_ImageFile() As String
-            Get
-                Return ResourceManager.GetString("frmIcon_ImageFile", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property frmIcon_DialogTitle() As String
-            Get
-                Return ResourceManager.GetString("frmIcon_DialogTitle", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property FileMenu_NewCabinet() As String
             Get
                 Return ResourceManager.GetString("FileMenu_NewCabinet", resourceCulture)
@@ -575,11 +565,6 @@ Namespace My.Resources
                 Return ResourceManager.GetString("Details_Hint", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property Thumbnail_Hint() As String
-            Get
-                Return ResourceManager.GetString("Thumbnail_Hint", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property clsGrid_Section_All() As String
             Get
                 Return ResourceManager.GetString("clsGrid_Section_All", resourceCulture)
@@ -775,91 +760,6 @@ Namespace My.Resources
                 Return ResourceManager.GetString("clsTree_SharedSpace", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property lblAbout_Text1() As String
-            Get
-                Return ResourceManager.GetString("lblAbout_Text1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property lblAbout_Text2() As String
-            Get
-                Return ResourceManager.GetString("lblAbout_Text2", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property lblAbout_Text3() As String
-            Get
-                Return ResourceManager.GetString("lblAbout_Text3", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property lblAbout_Text4() As String
-            Get
-                Return ResourceManager.GetString("lblAbout_Text4", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property lblAbout_Text5() As String
-            Get
-                Return ResourceManager.GetString("lblAbout_Text5", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property lblAbout_Text6() As String
-            Get
-                Return ResourceManager.GetString("lblAbout_Text6", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property lblAbout_Text7() As String
-            Get
-                Return ResourceManager.GetString("lblAbout_Text7", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property lblAbout_Text8() As String
-            Get
-                Return ResourceManager.GetString("lblAbout_Text8", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property App_Validate_Data() As String
-            Get
-                Return ResourceManager.GetString("App_Validate_Data", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Files() As String
-            Get
-                Return ResourceManager.GetString("Files", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Folders() As String
-            Get
-                Return ResourceManager.GetString("Folders", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property PropertyName() As String
-            Get
-                Return ResourceManager.GetString("PropertyName", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Type() As String
-            Get
-                Return ResourceManager.GetString("Type", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Field_Required() As String
-            Get
-                Return ResourceManager.GetString("Field_Required", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property DefaultValue() As String
-            Get
-                Return ResourceManager.GetString("DefaultValue", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Field_inherited() As String
-            Get
-                Return ResourceManager.GetString("Field_inherited", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Index() As String
-            Get
-                Return ResourceManager.GetString("Index", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property Profile_Email() As String
             Get
                 Return ResourceManager.GetString("Profile_Email", resourceCulture)
@@ -905,34 +805,9 @@ Namespace My.Resources
                 Return ResourceManager.GetString("Edit_Indexes", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property frmaddSign_title() As String
-            Get
-                Return ResourceManager.GetString("frmaddSign_title", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property frmaddSign_title2() As String
-            Get
-                Return ResourceManager.GetString("frmaddSign_title2", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property DC_Style() As String
-            Get
-                Return ResourceManager.GetString("DC_Style", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property ButtonCaptionCancel() As String
             Get
                 Return ResourceManager.GetString("ButtonCaptionCancel", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg_Cancelling() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_Cancelling", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg_cancelled() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_cancelled", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property ButtonCaptionClose() As String
@@ -940,104 +815,9 @@ Namespace My.Resources
                 Return ResourceManager.GetString("ButtonCaptionClose", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property Burn_msg_PrepareWrite() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_PrepareWrite", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg_Importing() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_Importing", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg_BurningAt() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_BurningAt", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg_BurningFail() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_BurningFail", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_media_used() As String
-            Get
-                Return ResourceManager.GetString("Burn_media_used", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_media_selected() As String
-            Get
-                Return ResourceManager.GetString("Burn_media_selected", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_media_totalsize() As String
-            Get
-                Return ResourceManager.GetString("Burn_media_totalsize", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg5() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg5", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg2() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg2", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg3() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg3", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg1() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg4() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg4", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg_FileBurnt() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_FileBurnt", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg_BurningSuccess() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_BurningSuccess", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg_verifying() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_verifying", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg_verifyFail() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_verifyFail", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Burn_msg_verifySuccess() As String
-            Get
-                Return ResourceManager.GetString("Burn_msg_verifySuccess", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property Section_Cap_Name() As String
             Get
                 Return ResourceManager.GetString("Section_Cap_Name", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Section_Cap_Desc() As String
-            Get
-                Return ResourceManager.GetString("Section_Cap_Desc", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Section_Cap_color() As String
-            Get
-                Return ResourceManager.GetString("Section_Cap_color", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property Default_Text() As String
@@ -1045,74 +825,9 @@ Namespace My.Resources
                 Return ResourceManager.GetString("Default_Text", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property Profile_Template() As String
-            Get
-                Return ResourceManager.GetString("Profile_Template", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Security_Template() As String
-            Get
-                Return ResourceManager.GetString("Security_Template", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Audit_Template() As String
-            Get
-                Return ResourceManager.GetString("Audit_Template", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Alert_Name() As String
-            Get
-                Return ResourceManager.GetString("Alert_Name", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Create_Profile() As String
-            Get
-                Return ResourceManager.GetString("Create_Profile", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property PP1() As String
-            Get
-                Return ResourceManager.GetString("PP1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property PP5() As String
-            Get
-                Return ResourceManager.GetString("PP5", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property PP2() As String
-            Get
-                Return ResourceManager.GetString("PP2", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property frmCheckIn_grpoptionsText2() As String
-            Get
-                Return ResourceManager.GetString("frmCheckIn_grpoptionsText2", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property frmCheckIn_grpoptionsText3() As String
-            Get
-                Return ResourceManager.GetString("frmCheckIn_grpoptionsText3", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property frmCheckIn_grpoptionsText4() As String
-            Get
-                Return ResourceManager.GetString("frmCheckIn_grpoptionsText4", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property frmCheckIn_grpoptionsText1() As String
-            Get
-                Return ResourceManager.GetString("frmCheckIn_grpoptionsText1", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property Section_Cap_ID() As String
             Get
                 Return ResourceManager.GetString("Section_Cap_ID", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property App_Checkin() As String
-            Get
-                Return ResourceManager.GetString("App_Checkin", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property App_PleaseWait() As String
@@ -1120,39 +835,9 @@ Namespace My.Resources
                 Return ResourceManager.GetString("App_PleaseWait", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property File_Template() As String
-            Get
-                Return ResourceManager.GetString("File_Template", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property File() As String
-            Get
-                Return ResourceManager.GetString("File", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property Version_Original_File() As String
             Get
                 Return ResourceManager.GetString("Version_Original_File", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property ButtonCaptionSave() As String
-            Get
-                Return ResourceManager.GetString("ButtonCaptionSave", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property AuditRemarks_ShareCreated() As String
-            Get
-                Return ResourceManager.GetString("AuditRemarks_ShareCreated", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property AuditRemarks_ShareEdited() As String
-            Get
-                Return ResourceManager.GetString("AuditRemarks_ShareEdited", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property frmDownloadOCR_text() As String
-            Get
-                Return ResourceManager.GetString("frmDownloadOCR_text", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property Grid_Cap_Add() As String
@@ -1170,16 +855,6 @@ Namespace My.Resources
                 Return ResourceManager.GetString("General_Profile", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property Grid_Cap_flagname() As String
-            Get
-                Return ResourceManager.GetString("Grid_Cap_flagname", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Grid_Cap_flagicon() As String
-            Get
-                Return ResourceManager.GetString("Grid_Cap_flagicon", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property ButtonCaptionAdd() As String
             Get
                 Return ResourceManager.GetString("ButtonCaptionAdd", resourceCulture)
@@ -1193,71 +868,6 @@ Namespace My.Resources
         Friend ReadOnly Property Cap_Name() As String
             Get
                 Return ResourceManager.GetString("Cap_Name", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_rescanIns() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_rescanIns", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_btnApplyToAll_Text() As String
-            Get
-                Return ResourceManager.GetString("Scanner_btnApplyToAll_Text", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_btnApplyToAll_Text1() As String
-            Get
-                Return ResourceManager.GetString("Scanner_btnApplyToAll_Text1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property App_Page() As String
-            Get
-                Return ResourceManager.GetString("App_Page", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property highlight_yellow() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("highlight_yellow", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtChanges_act_crop_all() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtChanges_act_crop_all", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Grid_Cap_Location() As String
-            Get
-                Return ResourceManager.GetString("Grid_Cap_Location", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property frmLink_Filename() As String
-            Get
-                Return ResourceManager.GetString("frmLink_Filename", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property frmServer_gvUsers_Col_EMAIL_Cap() As String
-            Get
-                Return ResourceManager.GetString("frmServer_gvUsers_Col_EMAIL_Cap", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property option_Share_Grid_Column2() As String
-            Get
-                Return ResourceManager.GetString("option_Share_Grid_Column2", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Cap_Company() As String
-            Get
-                Return ResourceManager.GetString("Cap_Company", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property strPrivate() As String
-            Get
-                Return ResourceManager.GetString("strPrivate", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Grid_Cap_CreatedBy() As String
-            Get
-                Return ResourceManager.GetString("Grid_Cap_CreatedBy", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property Login_Title() As String
@@ -2483,321 +2093,6 @@ Namespace My.Resources
         Friend ReadOnly Property Option_ClearTem_Msg() As String
             Get
                 Return ResourceManager.GetString("Option_ClearTem_Msg", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_ScanMode_BW() As String
-            Get
-                Return ResourceManager.GetString("Scanner_ScanMode_BW", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_ScanMode_Gray() As String
-            Get
-                Return ResourceManager.GetString("Scanner_ScanMode_Gray", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_ScanMode_Color() As String
-            Get
-                Return ResourceManager.GetString("Scanner_ScanMode_Color", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_Quality_Fast() As String
-            Get
-                Return ResourceManager.GetString("Scanner_Quality_Fast", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_Quality_Normal() As String
-            Get
-                Return ResourceManager.GetString("Scanner_Quality_Normal", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_Quality_Good() As String
-            Get
-                Return ResourceManager.GetString("Scanner_Quality_Good", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_Quality_Better() As String
-            Get
-                Return ResourceManager.GetString("Scanner_Quality_Better", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_Quality_Best() As String
-            Get
-                Return ResourceManager.GetString("Scanner_Quality_Best", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_bstDoc_Caption() As String
-            Get
-                Return ResourceManager.GetString("Scanner_bstDoc_Caption", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property App_Preparing_Data() As String
-            Get
-                Return ResourceManager.GetString("App_Preparing_Data", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_btnScan_Text1() As String
-            Get
-                Return ResourceManager.GetString("Scanner_btnScan_Text1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_btnClose_Text1() As String
-            Get
-                Return ResourceManager.GetString("Scanner_btnClose_Text1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_btnoptBatch_text1() As String
-            Get
-                Return ResourceManager.GetString("Scanner_btnoptBatch_text1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_btnOptBatch_Text() As String
-            Get
-                Return ResourceManager.GetString("Scanner_btnOptBatch_Text", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_RibbonPagePg_Text() As String
-            Get
-                Return ResourceManager.GetString("Scanner_RibbonPagePg_Text", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_highlight() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_highlight", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_erase() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_erase", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_txtBatFlSep_Text1() As String
-            Get
-                Return ResourceManager.GetString("Scanner_txtBatFlSep_Text1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_txtBatFlSep_Text2() As String
-            Get
-                Return ResourceManager.GetString("Scanner_txtBatFlSep_Text2", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_txtBatFlSep_Text3() As String
-            Get
-                Return ResourceManager.GetString("Scanner_txtBatFlSep_Text3", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_txtBatFlSep_Text4() As String
-            Get
-                Return ResourceManager.GetString("Scanner_txtBatFlSep_Text4", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_txtBatFlSep_Text5() As String
-            Get
-                Return ResourceManager.GetString("Scanner_txtBatFlSep_Text5", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_strDefFileNm() As String
-            Get
-                Return ResourceManager.GetString("Scanner_strDefFileNm", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_txtBatAutoName_Text1() As String
-            Get
-                Return ResourceManager.GetString("Scanner_txtBatAutoName_Text1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_txtSimFlNm_Text1() As String
-            Get
-                Return ResourceManager.GetString("Scanner_txtSimFlNm_Text1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property highlight_green() As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("highlight_green", resourceCulture), System.Drawing.Bitmap)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_rotateleft() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_rotateleft", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scan_PageSkipMsg() As String
-            Get
-                Return ResourceManager.GetString("Scan_PageSkipMsg", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_rotateright() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_rotateright", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_delpg() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_delpg", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_despeck() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_despeck", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_deskew() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_deskew", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_rmvbrdr() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_rmvbrdr", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_erode() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_erode", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_dilate() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_dilate", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_BW() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_BW", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_gray() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_gray", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_clr() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_clr", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_Gamma() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_Gamma", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_Bright() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_Bright", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_contra() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_contra", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_green() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_green", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_blue() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_blue", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_red() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_red", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_Cut() As String
-            Get
-                Return ResourceManager.GetString("Scanner_Cut", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_Paste() As String
-            Get
-                Return ResourceManager.GetString("Scanner_Paste", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_delEnd() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_delEnd", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_deldoc() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_deldoc", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_MrgPrev() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_MrgPrev", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_mrgnxt() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_mrgnxt", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_split() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_split", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_rescanreplacefst() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_rescanreplacefst", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_rescanreplace() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_rescanreplace", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_delblnkpg() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_delblnkpg", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtChanges_act_negate() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtChanges_act_negate", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtChanges_act_crop() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtChanges_act_crop", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_form_cap() As String
-            Get
-                Return ResourceManager.GetString("Scanner_form_cap", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property App_Folders() As String
-            Get
-                Return ResourceManager.GetString("App_Folders", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_btnSimImport_Text1() As String
-            Get
-                Return ResourceManager.GetString("Scanner_btnSimImport_Text1", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_btnScan_text() As String
-            Get
-                Return ResourceManager.GetString("Scanner_btnScan_text", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_btnClose_Text() As String
-            Get
-                Return ResourceManager.GetString("Scanner_btnClose_Text", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_dtchanges_act_scanmore() As String
-            Get
-                Return ResourceManager.GetString("Scanner_dtchanges_act_scanmore", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Scanner_ErrMsg() As String
-            Get
-                Return ResourceManager.GetString("Scanner_ErrMsg", resourceCulture)
             End Get
         End Property
     End Module
