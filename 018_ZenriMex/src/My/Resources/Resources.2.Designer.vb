@@ -825,21 +825,6 @@ Namespace My.Resources
                 Return ResourceManager.GetString("Default_Text", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property Section_Cap_ID() As String
-            Get
-                Return ResourceManager.GetString("Section_Cap_ID", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property App_PleaseWait() As String
-            Get
-                Return ResourceManager.GetString("App_PleaseWait", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Version_Original_File() As String
-            Get
-                Return ResourceManager.GetString("Version_Original_File", resourceCulture)
-            End Get
-        End Property
         Friend ReadOnly Property Grid_Cap_Add() As String
             Get
                 Return ResourceManager.GetString("Grid_Cap_Add", resourceCulture)
@@ -855,6 +840,26 @@ Namespace My.Resources
                 Return ResourceManager.GetString("General_Profile", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property Cap_Name() As String
+            Get
+                Return ResourceManager.GetString("Cap_Name", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Section_Cap_ID() As String
+            Get
+                Return ResourceManager.GetString("Section_Cap_ID", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property App_PleaseWait() As String
+            Get
+                Return ResourceManager.GetString("App_PleaseWait", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Version_Original_File() As String
+            Get
+                Return ResourceManager.GetString("Version_Original_File", resourceCulture)
+            End Get
+        End Property
         Friend ReadOnly Property ButtonCaptionAdd() As String
             Get
                 Return ResourceManager.GetString("ButtonCaptionAdd", resourceCulture)
@@ -863,11 +868,6 @@ Namespace My.Resources
         Friend ReadOnly Property ButtonCaptionEdit() As String
             Get
                 Return ResourceManager.GetString("ButtonCaptionEdit", resourceCulture)
-            End Get
-        End Property
-        Friend ReadOnly Property Cap_Name() As String
-            Get
-                Return ResourceManager.GetString("Cap_Name", resourceCulture)
             End Get
         End Property
         Friend ReadOnly Property Login_Title() As String
