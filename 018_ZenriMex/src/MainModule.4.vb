@@ -366,14 +366,28 @@ Partial Module MainModule
         Return IsValidEmailAddress(strEmail)
     End Function
 
-    ''' <summary>The desktop drop folder the user chose (HKCU\...\DVSB\DropFolder).</summary>
-    Public Function GetRegistryDropFolder() As String
-        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB")
-        Return CStr(key.GetValue("DropFolder", ""))
+    ''' <summary>The drop folder's settings (HKCU\Software\Melranex\DVSB\DropFolder); defaults where none are stored.</summary>
+    Public Function GetRegistryDropFolder() As dvDropfolder
+        Dim dv As New dvDropfolder
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB\DropFolder")
+        Dim strLocation() As String = CStr(key.GetValue("Location", "")).Split(","c)
+        Dim x, y As Integer
+        If strLocation.Length = 2 AndAlso Integer.TryParse(strLocation(0), x) AndAlso Integer.TryParse(strLocation(1), y) Then dv.FolderLocation = New Point(x, y)
+        dv.FolderSize = CInt(key.GetValue("Size", dv.FolderSize))
+        dv.BgColor = Color.FromArgb(CInt(key.GetValue("Color", dv.BgColor.ToArgb)))
+        dv.AlwaysOnTop = CStr(key.GetValue("AlwaysOnTop", dv.AlwaysOnTop.ToString)) = Boolean.TrueString
+        dv.EnableDropFolder = CStr(key.GetValue("Enable", dv.EnableDropFolder.ToString)) = Boolean.TrueString
+        Return dv
     End Function
 
-    Public Sub SetRegistryDropFolder(ByVal strFolder As String)
-        Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB").SetValue("DropFolder", If(strFolder, ""))
+    ''' <summary>Stores the drop folder's settings.</summary>
+    Public Sub SetRegistryDropFolder(ByVal dv As dvDropfolder)
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB\DropFolder")
+        key.SetValue("Location", dv.FolderLocation.X & "," & dv.FolderLocation.Y)
+        key.SetValue("Size", dv.FolderSize)
+        key.SetValue("Color", dv.BgColor.ToArgb)
+        key.SetValue("AlwaysOnTop", dv.AlwaysOnTop.ToString)
+        key.SetValue("Enable", dv.EnableDropFolder.ToString)
     End Sub
 
     ''' <summary>A setting of the client's own settings file (%AppData%\Melranex\Settings.xml).</summary>
