@@ -43,7 +43,7 @@ Public Class frmAddProperties
             y += 26
         Next
         cmbType.Properties.Items.AddRange(New Object() {"Text", "Numeric", "Date", "Static"})
-        cmbType.Properties.TextEditStyle = Controls.TextEditStyles.DisableTextEditor
+        cmbType.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         cmbType.SelectedIndex = 0
         chkInherited.Text = "Folders pass the value on to what they hold"
         chkInherited.SetBounds(103, y, 300, 19)
