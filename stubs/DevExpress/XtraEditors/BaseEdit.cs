@@ -212,7 +212,12 @@ namespace DevExpress.XtraEditors
             var a = properties.Appearance;
             if (a.Options.UseFont && a.FontOrNull != null) Font = a.GetFont(Font);
             if (inner == null) return;
-            if (a.Options.UseBackColor && !a.BackColor.IsEmpty) inner.BackColor = a.BackColor;
+            if (a.Options.UseBackColor && !a.BackColor.IsEmpty)
+            {
+                // A text box cannot be transparent: it takes the colour of what it stands on.
+                try { inner.BackColor = a.BackColor; }
+                catch (ArgumentException) { inner.BackColor = Parent != null ? Parent.BackColor : SystemColors.Control; }
+            }
             if (a.Options.UseForeColor && !a.ForeColor.IsEmpty) inner.ForeColor = a.ForeColor;
         }
 

@@ -41,6 +41,13 @@ namespace DevExpress.XtraEditors
 
         protected internal override void OnPropertiesChanged()
         {
+            ApplySizeMode();
+            box.BorderStyle = Properties.BorderStyle == BorderStyles.NoBorder ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.Fixed3D;
+            base.OnPropertiesChanged();
+        }
+
+        private void ApplySizeMode()
+        {
             switch (Properties.SizeMode)
             {
                 case PictureSizeMode.Stretch: case PictureSizeMode.StretchHorizontal: case PictureSizeMode.StretchVertical: box.SizeMode = PictureBoxSizeMode.StretchImage; break;
@@ -51,14 +58,13 @@ namespace DevExpress.XtraEditors
                     break;
                 default: box.SizeMode = PictureBoxSizeMode.Normal; break;
             }
-            box.BorderStyle = Properties.BorderStyle == BorderStyles.NoBorder ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.Fixed3D;
-            base.OnPropertiesChanged();
         }
 
+        // A squeezed picture is zoomed only when it is larger than the box, so the mode follows the image.
         protected override void UpdateInnerControl()
         {
             box.Image = RepositoryItemPictureEdit.ToImage(EditValue);
-            if (Properties.SizeMode == PictureSizeMode.Squeeze) OnPropertiesChanged();
+            if (Properties.SizeMode == PictureSizeMode.Squeeze) ApplySizeMode();
         }
 
         protected override void ApplyAppearance()

@@ -49,6 +49,16 @@ namespace DevExpress.XtraGrid
             Controls.Add(findBox);
         }
 
+        // Occurs once, when the grid is first shown with its data.
+        public event EventHandler Load;
+
+        protected override void OnCreateControl()
+        {
+            base.OnCreateControl();
+            EventHandler handler = Load;
+            if (handler != null) handler(this, EventArgs.Empty);
+        }
+
         // The view the grid shows; the first view it is given when none is set.
         public BaseView MainView
         {
