@@ -50,7 +50,7 @@ Partial Public Class frmEditCabinetFolder
     ''' Field initializers run when the form is created, before the constructor body. The MainModule
     ''' server and database values must be set before this form is built.
     ''' </summary>
-    Dim connectionStringSize As String = DVCommon.ModMain.GetSQLConnectionStringBuilder(MainModule.strDBServerName, "melranex", MainModule.dbPwd, MainModule.dbName, "True", "True", Nothing, CStr(0), "True")
+    Dim connectionStringSize As String = DVCommon.ModMain.GetSQLConnectionStringBuilder(MainModule.strDBServerName, DVCommon.ModMain.dbUserName, DecryptString(MainModule.dbPwd), MainModule.dbName, "True", "True", Nothing, CStr(0), "True")
     Dim display As Display_Size = New Display_Size(AddressOf DisplaySize)
     Dim totalSize As Long = 0
     Dim fleCount As Long = 0
