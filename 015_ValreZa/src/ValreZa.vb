@@ -87,9 +87,10 @@ Public Class ValreZa
     Private blnIndexingIsRunning As Boolean
     Private blnIndexFolder As Boolean
     ''' <summary>
-    ''' The database server is this machine's host name.
+    ''' The database server: the server programs' Server setting where it is set, else this
+    ''' machine's host name.
     ''' </summary>
-    Private strServerName As String = System.Net.Dns.GetHostName
+    Private strServerName As String = If(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server")?.GetValue("Server"), System.Net.Dns.GetHostName)
     Dim connectionString As String
     Public objDB As DBOperation.clsDBOperation
     Dim timerIndex As System.Threading.Timer
@@ -119,7 +120,7 @@ Public Class ValreZa
             strPhysicalLoc = strIdxPath + "Docs\"
             strIdxPath = strIdxPath + "Idx Data"
             OCR_key = Decrypt("<ENCRYPTED_OCR_KEY>", "<PASSPHRASE>", "<SALT_VALUE>", "MD5", 9, "<INIT_VECTOR_16>", 192)
-            dbPwd = Decrypt(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("DBpwd"), "<PASSPHRASE>", "<SALT_VALUE>", "MD5", 9, "<INIT_VECTOR_16>", 192)
+            dbPwd = DVCommon.ComFunctions.Decrypt(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("DBpwd"), "<PASSPHRASE>", "<SALT_VALUE>", "MD5", 9, "<INIT_VECTOR_16>", 192)
             connectionString = "Server=" + strServerName + ";Database=ZenriMex;User=SYSDBA;Password=" + dbPwd
             objDB = New DBOperation.clsDBOperation(connectionString)
             EZTwain.SetAppTitle("Melranex")
@@ -178,9 +179,9 @@ Public Class ValreZa
     Private Sub tmrIndex_TimerCallBack(ByVal state As Object)
         Try
             ' A pass starts only when the system Idle process uses under 30 KB, for example
-            ' 28672 bytes / 1024 = 28. This assumes an "Idle" process is always listed.
+            ' 28672 bytes / 1024 = 28. A system without an "Idle" process counts as idle.
             Dim p As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcessesByName("Idle")
-            Dim k As Double = (p(0).WorkingSet / 1024)
+            Dim k As Double = If(p.Length > 0, p(0).WorkingSet / 1024, 0)
             If k < 30 Then
                 ' The timer fires every 30 seconds on a pool thread. This flag skips a tick
                 ' while a pass is still running.
@@ -219,10 +220,10 @@ Public Class ValreZa
                 End Try
             Next
             ' V ends at 7 only when every attempt failed. End then stops the whole service
-            ' process.
+            ' process on Windows; Mono has no WMI, so there the service goes on without a CPU id.
             If V > Max Then
                 WriteLog("Windows Management Instrumentation service is either not running or is not responding. This operating system service is required by Melranex andit needs to be running properly before startup can proceed. Please start this service and try again. Startup will now be terminated.")
-                End
+                If Type.GetType("Mono.Runtime") Is Nothing Then End
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -770,14 +771,14 @@ Public Class ValreZa
         Try
             Dim reader As Lucene.Net.Index.IndexReader
             Dim IDX_dir As Lucene.Net.Store.Directory
-            ' A new index is created when the folder is missing or has no "segments" file.
+            ' A new index is created when the folder is missing or holds no index.
             ' Otherwise the existing index is opened and kept.
             If System.IO.Directory.Exists(strIdxPath) = False Then
                 writer = New IndexWriter(strIdxPath, New StandardAnalyzer(), True)
                 IDX_dir = Lucene.Net.Store.FSDirectory.GetDirectory(strIdxPath, False)
                 reader = Lucene.Net.Index.IndexReader.Open(IDX_dir)
 
-            ElseIf System.IO.File.Exists(strIdxPath + "\segments") Then
+            ElseIf Lucene.Net.Index.IndexReader.IndexExists(strIdxPath) Then
                 writer = New IndexWriter(strIdxPath, New StandardAnalyzer(), False)
                 IDX_dir = Lucene.Net.Store.FSDirectory.GetDirectory(strIdxPath, False)
                 reader = Lucene.Net.Index.IndexReader.Open(IDX_dir)
