@@ -5,9 +5,9 @@ Imports Xunit
 Public Class ProjectInstallerTests
     <Fact>
     Public Sub InstallerToolFindsTheServiceSettings()
-        Dim attr = CType(Attribute.GetCustomAttribute(GetType(ValreZa.ProjectInstaller), GetType(RunInstallerAttribute)), RunInstallerAttribute)
+        Dim attr = CType(Attribute.GetCustomAttribute(GetType(Global.ValreZa.ProjectInstaller), GetType(RunInstallerAttribute)), RunInstallerAttribute)
         Assert.True(attr.RunInstaller)
-        Dim installer As New ValreZa.ProjectInstaller()
+        Dim installer As New Global.ValreZa.ProjectInstaller()
         Dim process = installer.Installers.OfType(Of ServiceProcessInstaller)().Single()
         Dim service = installer.Installers.OfType(Of ServiceInstaller)().Single()
         Assert.Equal(ServiceAccount.LocalSystem, process.Account)
