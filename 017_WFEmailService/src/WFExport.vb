@@ -547,7 +547,7 @@ Public Class WFExport : Implements IDisposable
                 ' For 157,286,400 bytes there are 150 reads. The last one starts at 156,237,825
                 ' and takes the else branch, with length 157,286,400 - 156,237,825 + 1 =
                 ' 1,048,576.
-                For i As Long = 1 To FileSize - 1 Step CHUNKSIZE
+                For i As Long = 1 To FileSize Step CHUNKSIZE
                     If i + CHUNKSIZE <= FileSize Then
                         arPropNames.Add("INIT") '---------> for verifying the initialization code to identify the database associated with the file.
                         arPropValues.Add(INIT.ToString)

@@ -1,0 +1,14 @@
+-- GET_FILESIZE(INIT, FID): the size in bytes of a file's stored content (CONTAINER.DOCUMENT); 0
+-- when it has none. INIT is the stream code the callers read the content with (see
+-- READFROMFILESTREAM).
+SET TERM ^ ;
+CREATE OR ALTER FUNCTION GET_FILESIZE (
+    INIT CHAR(1),
+    FID  VARCHAR(20))
+RETURNS BIGINT
+AS
+BEGIN
+    RETURN COALESCE((SELECT OCTET_LENGTH(DOCUMENT) FROM CONTAINER WHERE FILEID = :FID), 0);
+END^
+SET TERM ; ^
+COMMIT;

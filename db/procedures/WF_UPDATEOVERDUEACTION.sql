@@ -1,0 +1,16 @@
+-- WF_UPDATEOVERDUEACTION(PROCESSID, ADDNOTIFYUSERLIST, SUBJECT, MESSAGE, OVERDUESENT): marks the
+-- overdue notice of a step as sent (OVERDUESENT), so it goes out once. The notice's addressees,
+-- subject and message are the caller's record of what went out; nothing keeps them.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE WF_UPDATEOVERDUEACTION (
+    PROCESSID         INTEGER,
+    ADDNOTIFYUSERLIST VARCHAR(8000),
+    SUBJECT           VARCHAR(500),
+    MESSAGE           BLOB SUB_TYPE TEXT,
+    OVERDUESENT       SMALLINT)
+AS
+BEGIN
+    UPDATE WFINSTANCEDDETAILS SET OVERDUESENT = :OVERDUESENT WHERE PROCESSID = :PROCESSID;
+END^
+SET TERM ; ^
+COMMIT;

@@ -1,0 +1,111 @@
+Imports System.IO
+Imports Microsoft.Win32
+
+' Starts the workflow e-mail service the way the Service Control Manager does (OnStart/OnStop)
+' on the test database DVSBTEST (DB_NAME and DB_PASSWORD override the database and password),
+' named in the registry as the server setup writes it, with its SMTP settings pointing at a
+' local SMTP listener that keeps what the service sends.
+Public Class WFEmailServiceTests
+    Shared ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
+    Shared ReadOnly Db As String = If(Environment.GetEnvironmentVariable("DB_NAME"), "DVSBTEST")
+    Shared ReadOnly Settings As String() = {"Server", "DBName", "DBUser", "DBpwd", "SMTPHOST", "SMTPPORTNO", "SMTPSENDEREMAIL", "SMTPUSERNAME"}
+
+    Private Class ServiceControl
+        Inherits WF_Email_Service.WFEmailService
+        Public Sub Start()
+            OnStart(New String() {})
+        End Sub
+        Public Sub [Stop]()
+            OnStop()
+        End Sub
+    End Class
+
+    Private Shared Function TestDB() As DBOperation.clsDBOperation
+        Return New DBOperation.clsDBOperation("Server=127.0.0.1;Database=" & Db & ";User=SYSDBA;Password=" & Pwd)
+    End Function
+
+    Private Shared Sub Sql(ByVal ParamArray statements() As String)
+        Using objDB = TestDB()
+            For Each statement In statements
+                objDB.cmdExecuteNonQuery(statement)
+            Next
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(ByVal statement As String) As Object
+        Using objDB = TestDB()
+            Return objDB.cmdExecuteScalar(statement)
+        End Using
+    End Function
+
+    ''' <summary>Runs the service until the condition holds (at most a minute), then stops it.</summary>
+    Private Shared Sub RunService(ByVal smtp As SmtpListener, ByVal done As Func(Of Boolean))
+        Dim key = Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server")
+        Dim saved = Settings.Select(Function(name) key.GetValue(name)).ToArray()
+        key.SetValue("Server", "127.0.0.1")
+        key.SetValue("DBName", Db)
+        key.SetValue("DBUser", "DVSBSA")
+        key.SetValue("DBpwd", DVCommon.ModMain.EncryptString(Pwd))
+        key.SetValue("SMTPHOST", "127.0.0.1")
+        key.SetValue("SMTPPORTNO", smtp.Port.ToString)
+        key.SetValue("SMTPSENDEREMAIL", "workflow@localhost")
+        key.SetValue("SMTPUSERNAME", "")
+        Dim service As New ServiceControl()
+        Try
+            service.Start()
+            Dim until = Now.AddMinutes(1)
+            Do Until done() OrElse Now > until
+                Threading.Thread.Sleep(200)
+            Loop
+            service.Stop()
+        Finally
+            For i = 0 To Settings.Length - 1
+                If saved(i) Is Nothing Then key.DeleteValue(Settings(i), False) Else key.SetValue(Settings(i), saved(i))
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StepPastItsDueDateMailsTheReminderToItsParticipant()
+        Sql("DELETE FROM WFINSTANCEDDETAILS WHERE PROCESSID=95", "DELETE FROM WFINSTANCEMASTER WHERE INSTANCEID=95", "DELETE FROM WFSTEPS WHERE STEPID='ST95'",
+            "DELETE FROM WFMASTER WHERE WFID=95", "DELETE FROM WFUSEROPTIONS WHERE USERID='UR0095'", "DELETE FROM USERMASTER WHERE USERID='UR0095'",
+            "DELETE FROM CONTAINER WHERE FILEID='FL00000095'",
+            "INSERT INTO USERMASTER (USERID, USERNAME, FULLNAME, EMAIL) VALUES ('UR0095', 'pat', 'Pat Participant', 'pat@localhost')",
+            "INSERT INTO WFUSEROPTIONS (USERID, USEEMAILALERT, USENOTIFICATION, TASKOVERDUETOME, FREQUENCYTYPE) VALUES ('UR0095', 1, 0, 1, 0)",
+            "INSERT INTO CONTAINER (FILEID, FILENAME, INDEXFLG) VALUES ('FL00000095', 'Lease contract.pdf', 'Y')",
+            "INSERT INTO WFMASTER (WFID, WFNAME) VALUES (95, 'Contract approval')",
+            "INSERT INTO WFSTEPS (STEPID, WFID, STEPNAME, PARTICIPANTS) VALUES ('ST95', 95, 'Legal review', 'UR0095')",
+            "INSERT INTO WFINSTANCEMASTER (INSTANCEID, WFID, PROCESSID, CURRENTSTEP, DOCIDS) VALUES (95, 95, 95, 'ST95', 'FL00000095')",
+            "INSERT INTO WFINSTANCEDDETAILS (PROCESSID, INSTANCEID, STEPID, PARTICIPANTS, ASSIGNEDDATE, DUEDATE, NEXTDUEDATE, DUEREMINDERNOOFTIMES) " &
+            "VALUES (95, 95, 'ST95', 'UR0095', DATEADD(-3 DAY TO CURRENT_TIMESTAMP), DATEADD(-1 DAY TO CURRENT_TIMESTAMP), DATEADD(-1 DAY TO CURRENT_TIMESTAMP), 1)")
+        Using smtp As New SmtpListener()
+            RunService(smtp, Function() smtp.Mails.Any(Function(m) m.Recipients.Contains("pat@localhost")))
+            Dim sent = smtp.Mails.Single(Function(m) m.Recipients.Contains("pat@localhost"))
+            Dim mail = MsgReader.Mime.Message.Load(New MemoryStream(Text.Encoding.UTF8.GetBytes(sent.Text)))
+            Assert.Equal("Workflow task due: Contract approval - Lease contract.pdf", mail.Headers.Subject)
+            Assert.Contains("Lease contract.pdf", mail.HtmlBody.GetBodyAsText())
+        End Using
+        ' The last of its alerts: the step is not mailed again.
+        Assert.Equal(True, CBool(Scalar("SELECT USEROPTIONOVERDUESENT FROM WFINSTANCEDDETAILS WHERE PROCESSID=95")))
+    End Sub
+
+    <Fact>
+    Public Sub ExportJobWritesTheDocumentFilesToItsFolder()
+        Dim folder = Path.Combine(Path.GetTempPath(), "wfexport-" & Guid.NewGuid.ToString("N"))
+        Dim content = Text.Encoding.UTF8.GetBytes("Quarterly figures" & vbLf)
+        Sql("DELETE FROM WFEXPORT WHERE DOCGUID='WFEXPORT-TEST'", "DELETE FROM CONTAINER WHERE FILEID='FL00000096'")
+        Using objDB = TestDB()
+            objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FILEDESC, OWNERID, INDEXFLG, DOCUMENT) VALUES ('FL00000096', 'figures.txt', 'Q3', 'UR0001', 'Y', @DOC)",
+                                     New ArrayList From {"@DOC"}, New ArrayList From {content})
+            objDB.cmdExecuteNonQuery("INSERT INTO WFEXPORT (DOCGUID, FILENAME, EXPORTLOCATION, DOCIDS) VALUES ('WFEXPORT-TEST', 'export.csv', @LOC, 'FL00000096')",
+                                     New ArrayList From {"@LOC"}, New ArrayList From {folder & "♥0♥T"})
+        End Using
+        Using smtp As New SmtpListener()
+            RunService(smtp, Function() CInt(Scalar("SELECT COUNT(*) FROM WFEXPORT WHERE DOCGUID='WFEXPORT-TEST'")) = 0)
+        End Using
+        Assert.Equal(content, File.ReadAllBytes(Path.Combine(folder, "figures.txt")))
+        Dim csv = File.ReadAllLines(Path.Combine(folder, "figures.txt.csv"))
+        Assert.Equal("filepath,name,id,description,owner,created,modified,path", csv(0))
+        Assert.StartsWith("""" & folder & "\figures.txt"",""figures.txt"",""FL00000096"",""Q3""", csv(1))
+    End Sub
+End Class
