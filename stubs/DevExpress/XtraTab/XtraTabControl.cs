@@ -52,6 +52,21 @@ namespace DevExpress.XtraTab
         public int TabPageWidth { get; set; }
         public bool AllowDrag { get; set; }
         public ToolTipController ToolTipController { get; set; }
+        DefaultBoolean showTabHeader = DefaultBoolean.Default;
+
+        /// <summary>False hides the page headers (the pages are picked by code); the pages then fill the control.</summary>
+        public DefaultBoolean ShowTabHeader
+        {
+            get => showTabHeader;
+            set
+            {
+                showTabHeader = value;
+                bool hide = value == DefaultBoolean.False;
+                base.Appearance = hide ? TabAppearance.FlatButtons : TabAppearance.Normal;
+                SizeMode = hide ? TabSizeMode.Fixed : TabSizeMode.Normal;
+                if (hide) ItemSize = new Size(0, 1);
+            }
+        }
         public void BeginUpdate() { SuspendLayout(); }
         public void EndUpdate() { ResumeLayout(); SyncPages(); }
         public DefaultBoolean AllowHotTrack { get; set; }

@@ -58,6 +58,14 @@ namespace DevExpress.XtraTreeList.Columns
             else treeList.OnColumnsChanged();
         }
 
+        // A new column for the field, shown after the visible ones.
+        public TreeListColumn AddVisible(string fieldName)
+        {
+            TreeListColumn column = new TreeListColumn { FieldName = fieldName, Caption = fieldName, VisibleIndex = int.MaxValue };
+            Add(column);
+            return column;
+        }
+
         public void AddRange(TreeListColumn[] columns)
         {
             foreach (TreeListColumn column in columns) Add(column);
