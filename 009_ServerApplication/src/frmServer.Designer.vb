@@ -418,6 +418,9 @@ Partial Class frmServer
         Me.tpDigitalCertExpired = New DevExpress.XtraTab.XtraTabPage()
         Me.gdDigCert_Expired = New DevExpress.XtraGrid.GridControl()
         Me.gvDigCert_Expired = New DevExpress.XtraGrid.Views.Grid.GridView()
+        CType(Me.tcServer, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.tcProfileProperty, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.tpConcAllUser, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'trvleft
@@ -1499,6 +1502,9 @@ Partial Class frmServer
         Me.Name = "frmServer"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "ZenriMex Server Manager"
+        CType(Me.tcServer, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.tcProfileProperty, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.tpConcAllUser, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
     End Sub
 

@@ -261,6 +261,17 @@ namespace DevExpress.XtraGrid.Views.Grid
 
         internal override void OnCellPainting(DataGridViewCellPaintingEventArgs e, GridColumn column)
         {
+            // A picture in the cell (an Image value) is drawn in its middle.
+            Image picture = GetRowCellValue(e.RowIndex, column) as Image;
+            if (picture != null && CustomDrawCell == null)
+            {
+                e.PaintBackground(e.ClipBounds, (e.State & DataGridViewElementStates.Selected) != 0);
+                Rectangle b = e.CellBounds;
+                e.Graphics.DrawImage(picture, b.X + Math.Max(0, (b.Width - picture.Width) / 2), b.Y + Math.Max(0, (b.Height - picture.Height) / 2),
+                                     Math.Min(picture.Width, b.Width), Math.Min(picture.Height, b.Height));
+                e.Handled = true;
+                return;
+            }
             if (CustomDrawCell == null) return;
             AppearanceObject look = new AppearanceObject(column.AppearanceCell);
             string text = e.FormattedValue == null ? string.Empty : e.FormattedValue.ToString();
@@ -285,10 +296,21 @@ namespace DevExpress.XtraGrid.Views.Grid
 
         private void OnGridCellMouseClick(object sender, DataGridViewCellMouseEventArgs e)
         {
+            if (e.RowIndex >= 0 && e.ColumnIndex >= 0) ClickCellEditor(e.RowIndex, GridControl.Columns[e.ColumnIndex] as GridColumn);
             if (e.RowIndex < 0 || RowClick == null) return;
             Rectangle cell = GridControl.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, false);
             MouseEventArgs mouse = new MouseEventArgs(e.Button, e.Clicks, cell.X + e.X, cell.Y + e.Y, e.Delta);
             RowClick(this, new RowClickEventArgs(mouse, e.RowIndex));
+        }
+
+        // A click on an editable cell whose editor is a picture (the column's, or the one CustomRowCellEdit picks) is a
+        // click on that editor.
+        internal void ClickCellEditor(int rowHandle, GridColumn column)
+        {
+            if (column == null || !column.OptionsColumn.AllowEdit) return;
+            CustomRowCellEditEventArgs args = new CustomRowCellEditEventArgs(rowHandle, column, column.ColumnEdit);
+            CustomRowCellEdit?.Invoke(this, args);
+            if (args.RepositoryItem is DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit picture) picture.RaiseClick(this, EventArgs.Empty);
         }
 
         // Lets CustomRowCellEdit choose a cell's editor (remembered: cells edit with the column's DataGridView cell).
