@@ -5,7 +5,9 @@
 // declares them (missing ones as NULL, or left to their default at the end of the list); a
 // selectable procedure is read with SELECT * FROM, an executable one with EXECUTE PROCEDURE, and
 // the Output/InputOutput parameters take the procedure's output columns of the same name (or,
-// failing a name, the next output column in order).
+// failing a name, the next output column in order). A procedure whose rows take another shape for
+// each kind its first argument names is the Firebird procedure <name>_<kind>; an output declared
+// as an input's name with a trailing "_" comes back under the input's name.
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -111,6 +113,18 @@ namespace SqlServerStandIn
             {
                 meta.Parameters.Add("@N", name);
                 object t = meta.ExecuteScalar();
+                // A SQL Server procedure whose rows have another shape for each kind its first argument names
+                // (REPORTS 9, REPORTS 10 ...) is one Firebird procedure per kind: <name>_<kind>.
+                if (t == null && Parameters.Count > 0 && Parameters[0].Value != null && !(Parameters[0].Value is DBNull))
+                {
+                    string kind = name + "_" + Convert.ToString(Parameters[0].Value, System.Globalization.CultureInfo.InvariantCulture).ToUpperInvariant();
+                    if (Regex.IsMatch(kind, @"^[A-Z0-9_$]+$"))
+                    {
+                        meta.Parameters["@N"].Value = kind;
+                        t = meta.ExecuteScalar();
+                        if (t != null) name = kind;
+                    }
+                }
                 if (t == null) throw new InvalidOperationException("Could not find stored procedure '" + name + "'.");
                 type = t == DBNull.Value ? 0 : Convert.ToInt32(t);
             }
@@ -139,7 +153,12 @@ namespace SqlServerStandIn
                 c.Parameters.Add(given[i] != null ? given[i].ToFirebird(marker) : new FbParameter(marker, DBNull.Value));
             }
             string call = Quote(name) + (args.Count > 0 ? "(" + string.Join(", ", args) + ")" : "");
-            c.CommandText = type == 1 ? "SELECT * FROM " + call : "EXECUTE PROCEDURE " + call;
+            // Firebird lets no output of a procedure share an input's name: such an output is declared with a
+            // trailing "_" and read back under the input's name, as SQL Server gives the column.
+            var renamed = declared.Where(d => d.Output && d.Name.EndsWith("_") && inputs.Any(i => i.Name == d.Name.TrimEnd('_'))).ToList();
+            string columns = renamed.Count == 0 ? "*" : string.Join(", ", declared.Where(d => d.Output)
+                .Select(d => renamed.Contains(d) ? Quote(d.Name) + " AS " + Quote(d.Name.TrimEnd('_')) : Quote(d.Name)));
+            c.CommandText = type == 1 ? "SELECT " + columns + " FROM " + call : "EXECUTE PROCEDURE " + call;
         }
 
         static string Quote(string name)

@@ -1,0 +1,11 @@
+-- DELUSER(UID): deletes a user: marked deleted (DELFLAG 0) and inactive, out of every group.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE DELUSER (
+    UID CHAR(6))
+AS
+BEGIN
+    UPDATE USERMASTER SET DELFLAG = '0', ACTIVE = 0 WHERE USERID = :UID;
+    DELETE FROM USERGROUP WHERE USERID = :UID;
+END^
+SET TERM ; ^
+COMMIT;

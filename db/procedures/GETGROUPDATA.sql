@@ -1,0 +1,19 @@
+-- GETGROUPDATA(GUID): for the group dialog, its first result set: the users who can be members
+-- (USERID, USERNAME, READONLYUSER); GETGROUPDATA_RS2 gives the group's record and GETGROUPDATA_RS3
+-- its members (SQL Server's further result sets). GUID 0 is a new group.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE GETGROUPDATA (
+    GUID VARCHAR(6))
+RETURNS (
+    USERID       CHAR(6),
+    USERNAME     VARCHAR(100),
+    READONLYUSER BIT)
+AS
+BEGIN
+    FOR SELECT U.USERID, U.USERNAME, U.READONLYUSER FROM USERMASTER U
+        WHERE U.DELFLAG = '1' AND U.USERID <> 'UR0000' ORDER BY U.USERNAME
+        INTO :USERID, :USERNAME, :READONLYUSER
+    DO SUSPEND;
+END^
+SET TERM ; ^
+COMMIT;
