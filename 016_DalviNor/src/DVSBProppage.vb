@@ -38,12 +38,12 @@ Partial Public Class DVSBProppage
                 Dim key As RegistryKey
                 ' LoadBehavior 3 makes Office load the add-in at startup, and 0 leaves it
                 ' unloaded. The key must already exist, because OpenSubKey does not create it.
-                key = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\outlook\Addins\GarvaNex.Connect", True)
+                key = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\outlook\Addins\ZenriMex_Addins.Connect", True)
                 key.SetValue("LoadBehavior", 3)
             Else
 
                 Dim key As RegistryKey
-                key = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\outlook\Addins\GarvaNex.Connect", True)
+                key = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\outlook\Addins\ZenriMex_Addins.Connect", True)
                 key.SetValue("LoadBehavior", 0)
 
             End If
@@ -57,7 +57,7 @@ Partial Public Class DVSBProppage
 
     Private Sub chkShowOpen_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowOpen.CheckedChanged
         Try
-            If chkOutlook.Checked = True Then
+            If chkShowOpen.Checked = True Then
 
                 Dim key As RegistryKey
                 ' ShowOpenDV is stored as a string value, not a number, so anything reading it

@@ -162,3 +162,37 @@ Module Main
         End Try
     End Sub
 End Module
+
+''' <summary>
+''' There is no COM here: CreateObject makes the class of a loaded or referenced assembly whose
+''' ProgId attribute or full name is the ProgID asked for (Outlook Redemption's safe items, for
+''' one), and hands any other name to Visual Basic's CreateObject.
+''' </summary>
+Module ComObjects
+    Public Function CreateObject(ByVal ProgId As String, Optional ByVal ServerName As String = "") As Object
+        Dim assemblies As New List(Of Assembly)(AppDomain.CurrentDomain.GetAssemblies())
+        For Each name As AssemblyName In Assembly.GetExecutingAssembly().GetReferencedAssemblies()
+            Try
+                assemblies.Add(Assembly.Load(name))
+            Catch ex As Exception
+            End Try
+        Next
+        For Each asm As Assembly In assemblies
+            Dim types() As Type
+            Try
+                types = asm.GetTypes()
+            Catch ex As ReflectionTypeLoadException
+                types = ex.Types
+            End Try
+            For Each t As Type In types
+                If t Is Nothing OrElse Not t.IsClass OrElse t.IsAbstract Then Continue For
+                Dim progIdAttr As Runtime.InteropServices.ProgIdAttribute = CType(Attribute.GetCustomAttribute(t, GetType(Runtime.InteropServices.ProgIdAttribute)), Runtime.InteropServices.ProgIdAttribute)
+                If String.Equals(t.FullName, ProgId, StringComparison.OrdinalIgnoreCase) OrElse
+                   (progIdAttr IsNot Nothing AndAlso String.Equals(progIdAttr.Value, ProgId, StringComparison.OrdinalIgnoreCase)) Then
+                    Return Activator.CreateInstance(t)
+                End If
+            Next
+        Next
+        Return Interaction.CreateObject(ProgId, ServerName)
+    End Function
+End Module

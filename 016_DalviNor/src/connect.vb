@@ -471,7 +471,7 @@ Public Class Connect
                         Exit Sub
                     End If
 
-                    userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True)
+                    userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
 
                     objOpenVault = New Openvault.frmOpenvault(userregKey.GetValue("UserId").ToString, "ADDINS", applicationObject.activeworkbook.Name(), False, "*.msg", "DV", False)
                     If objOpenVault.ShowDialog() = DialogResult.Cancel Then
@@ -601,7 +601,7 @@ Public Class Connect
                         Exit Sub
                     End If
 
-                    userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True)
+                    userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
                     objOpenVault = New Openvault.frmOpenvault(userregKey.GetValue("UserId").ToString, "ADDINS", applicationObject.activedocument.name(), False, "*.msg", "DV", False)
 
                     If objOpenVault.ShowDialog() = DialogResult.Cancel Then
@@ -682,7 +682,7 @@ Public Class Connect
                         Exit Sub
                     End If
 
-                    userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True)
+                    userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
                     objOpenVault = New Openvault.frmOpenvault(userregKey.GetValue("UserId").ToString, "ADDINS", applicationObject.activepresentation.Name(), False, "*.msg", "DV", False)
 
                     If objOpenVault.ShowDialog() = DialogResult.Cancel Then
@@ -766,7 +766,7 @@ Public Class Connect
     Private Function IsCheckOut(ByVal folder As String, ByVal fname As String) As Boolean
         Dim isCheckedOutFlg As Int16 = 0
         Try
-            Dim DBIP As String = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", False).GetValue("Server")
+            Dim DBIP As String = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("Server")
             objDBOperation = New DBOperation.clsDBOperation("Server=" & DBIP & ";Database=ZenriMex;User=SYSDBA;Password=" & Main.dbPwd)
             isCheckedOutFlg = CShort(objDBOperation.cmdExecuteScalar("select CHECKOUTFLG from container where container.folderid = '" & Replace(folder, "'", "''") & "' and container.filename = '" & Replace(fname, "'", "''") & "'", False))
             If isCheckedOutFlg = 1 Then
@@ -848,7 +848,7 @@ Public Class Connect
 
 #Region "Outlook Events"
     ''Before Sending 
-    Private Sub outApp_ItemSend(ByVal Item As Object, ByRef Cancel As Boolean)
+    Private Sub outApp_ItemSend(ByVal Item As Object, ByRef Cancel As Boolean) Handles outApp.ItemSend
         Dim myMail As Redemption.SafeMailItem
         Try
             filterSendReceive = 1
@@ -885,7 +885,7 @@ Public Class Connect
 
     End Sub
 
-    Private Sub outApp_NewMail()
+    Private Sub outApp_NewMail() Handles outApp.NewMail
         Try
             filterSendReceive = 0 '''recetved mail
             _showFilteredMails(True)
@@ -898,12 +898,105 @@ Public Class Connect
             dsRuleTables.Dispose()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Loads the current user's active rules for the direction in filterSendReceive (createDS);
+    ''' noRuleToFilter tells when there is none. With blnFilterInbox the Inbox mails received after
+    ''' the last one filed (OUTLOOKUSERMASTER.OLMAXDATE of this Outlook user) are run through the
+    ''' rules, and the newest one's time and entry id are kept for the next run.
+    ''' </summary>
+    Private Sub _showFilteredMails(ByVal blnFilterInbox As Boolean)
+        createDS()
+        noRuleToFilter = dsRuleTables.Tables("RuleMaster") Is Nothing OrElse dsRuleTables.Tables("RuleMaster").Rows.Count = 0
+        If noRuleToFilter OrElse Not blnFilterInbox Then
+            Exit Sub
+        End If
+        If IsConneted() = False Then
+            Exit Sub
+        End If
+
+        Dim lastDate As Date = Date.MinValue
+        Dim blnKnownUser As Boolean = dsRuleTables.Tables("OUTLOOKUSERMASTER").Rows.Count > 0
+        If blnKnownUser AndAlso Not IsDBNull(dsRuleTables.Tables("OUTLOOKUSERMASTER").Rows(0).Item("OLMAXDATE")) Then
+            lastDate = CDate(dsRuleTables.Tables("OUTLOOKUSERMASTER").Rows(0).Item("OLMAXDATE"))
+        End If
+        Dim newestDate As Date = lastDate
+        Dim newestEntryId As String = Nothing
+
+        For Each item As Object In Main.applicationObject.GetNamespace("MAPI").GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox).Items
+            If TypeOf item Is Outlook.MailItem AndAlso CDate(item.ReceivedTime) > lastDate Then
+                Dim myMail As Redemption.SafeMailItem = CreateObject("Redemption.SafeMailItem")
+                myMail.Item = item
+                filterMails(myMail)
+                If CDate(item.ReceivedTime) > newestDate Then
+                    newestDate = CDate(item.ReceivedTime)
+                    newestEntryId = item.EntryID
+                End If
+            End If
+        Next
+
+        If newestEntryId Is Nothing Then
+            Exit Sub
+        End If
+        Dim arrParam As New ArrayList
+        Dim arrValue As New ArrayList
+        arrParam.Add("@OLMAXDATE")
+        arrValue.Add(newestDate)
+        arrParam.Add("@OLMAXENTRYID")
+        arrValue.Add(newestEntryId)
+        arrParam.Add("@USERNAME")
+        arrValue.Add(strOlUserName)
+        objDBOperation = New DBOperation.clsDBOperation(Main.connectionString)
+        Try
+            If blnKnownUser Then
+                objDBOperation.cmdExecuteNonQuery("UPDATE OUTLOOKUSERMASTER SET OLMAXDATE = @OLMAXDATE, OLMAXENTRYID = @OLMAXENTRYID WHERE USERNAME = @USERNAME", arrParam, arrValue)
+            Else
+                objDBOperation.cmdExecuteNonQuery("INSERT INTO OUTLOOKUSERMASTER (OLMAXDATE, OLMAXENTRYID, USERNAME) VALUES (@OLMAXDATE, @OLMAXENTRYID, @USERNAME)", arrParam, arrValue)
+            End If
+        Finally
+            objDBOperation.closeConnection()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Outlook 2002 and later: the same as _showFilteredMails, the items being read through
+    ''' Redemption's safe wrappers either way.
+    ''' </summary>
+    Private Sub _showFilteredMailsOL2k2(ByVal blnFilterInbox As Boolean)
+        _showFilteredMails(blnFilterInbox)
+    End Sub
+
+    ''' <summary>
+    ''' The explorer's save buttons are usable while items are selected: Save Items for any item,
+    ''' Save Attachments when a mail is among them.
+    ''' </summary>
+    Private Sub myexplorer_SelectionChange() Handles myexplorer.SelectionChange
+        Try
+            Dim blnAny As Boolean = myexplorer.Selection.Count > 0
+            Dim blnMail As Boolean = False
+            For Each item As Object In myexplorer.Selection
+                If TypeOf item Is Outlook.MailItem Then blnMail = True
+            Next
+            For Each btn As Office.CommandBarButton In New Office.CommandBarButton() {btnSaveMail, btnSaveMail_tlb}
+                If btn IsNot Nothing Then btn.Enabled = blnAny
+            Next
+            For Each btn As Office.CommandBarButton In New Office.CommandBarButton() {btnSaveAttachments, btnSaveAttachments_tlb}
+                If btn IsNot Nothing Then btn.Enabled = blnMail
+            Next
+        Catch ex As Exception
+            Main.WriteLog(ex.ToString)
+            If Main.show_error = True Then
+                MsgBox(ex.ToString)
+            End If
+        End Try
+    End Sub
+
     'This function waits for the user login.
     Private Function manual_IsLoggedIn() As Boolean
         Try
-            Do Until Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", False).GetValue("LIn") = "True"
+            Do Until Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("LIn") = "True"
                 System.Windows.Forms.Application.DoEvents()
-                If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", False).GetValue("LIn") = "2" Then
+                If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("LIn") = "2" Then
                     Return False
                 End If
                 Threading.Thread.Sleep(5000)
@@ -931,10 +1024,10 @@ Public Class Connect
             Manual_check_DV_OUTLOOK = False
 
             If mysendermessageobj.DOCSVAULT_exists() = True Then
-                If Not Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", False).GetValue("LIn") = "True" Then
+                If Not Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("LIn") = "True" Then
                     ' The client is running but not logged in. Its window, whose handle is stored
                     ' under DVHandle, is shown so the user can log in, and the wait below starts.
-                    ShowWindow(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True).GetValue("DVHandle"), 1)
+                    ShowWindow(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True).GetValue("DVHandle"), 1)
                 End If
                 Manual_check_DV_OUTLOOK = manual_IsLoggedIn()
             Else
@@ -950,7 +1043,7 @@ Public Class Connect
                 Else
 
                 End If
-                userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True)
+                userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
                 ' AppPath must end with a path separator, because the executable name is appended
                 ' directly.
                 System.Diagnostics.Process.Start(userregKey.GetValue("AppPath").ToString & "dvClient.exe", "A")
@@ -1006,7 +1099,7 @@ Public Class Connect
                     End If
                 End If
                 check_DV_OUTLOOK = True
-                userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True)
+                userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
                 System.Diagnostics.Process.Start(userregKey.GetValue("AppPath").ToString & "dvClient.exe", "A")
                 check_DV_OUTLOOK = manual_IsLoggedIn()
 
@@ -1024,7 +1117,7 @@ Public Class Connect
     'Check if PIVOT is running and user is login
     Private Function IsLoggedIn(Optional ByVal notFromRuleWiz As Boolean = True) As Boolean
         Try
-            If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", False).GetValue("LIn") <> "True" Then
+            If Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("LIn") <> "True" Then
                 Application.DoEvents()
                 If AskForLogin = True Then
 
@@ -1070,13 +1163,13 @@ Public Class Connect
 
 
             If clsdvIPCMO.DOCSVAULT_exists() = True Then  '''DV is running
-                If Not Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", False).GetValue("LIn") = "True" Then
-                    ShowWindow(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True).GetValue("DVHandle"), 1)
+                If Not Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("LIn") = "True" Then
+                    ShowWindow(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True).GetValue("DVHandle"), 1)
                 End If
                 check_DV_Before = manual_IsLoggedIn()
             Else
                 If MsgBox("The Docsvault small business client needs to be started to perform this action. Do you want to continue?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Docsvault") = MsgBoxResult.Yes Then
-                    userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True)
+                    userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
                     System.Diagnostics.Process.Start(userregKey.GetValue("AppPath").ToString & "dvClient.exe", "A")
                     check_DV_Before = manual_IsLoggedIn()
                 Else
@@ -1096,7 +1189,7 @@ Public Class Connect
     Private Function IsConneted() As Boolean
         Try
             Dim strDBIP As String
-            strDBIP = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", False).GetValue("Server")
+            strDBIP = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("Server")
 
             Dim fbconnect As FirebirdSql.Data.FirebirdClient.FbConnection
             fbconnect = New FirebirdSql.Data.FirebirdClient.FbConnection("Server=" & strDBIP & ";Database=ZenriMex;User=SYSDBA;Password=" & Main.dbPwd)
@@ -1132,7 +1225,7 @@ Public Class Connect
             EmailProp = EmailFolder.Items
             strOlUserName = New Redemption.SafeCurrentUser().Name
 
-            strDBIP = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", False).GetValue("Server")
+            strDBIP = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("Server")
             objDBOperation = New DBOperation.clsDBOperation("Server=" & strDBIP & ";Database=ZenriMex;User=SYSDBA;Password=" & Main.dbPwd)
             ' When the connection did not open, the tables stay cleared, so no rule runs.
             If objDBOperation.blnConOpen = False Then
@@ -1190,7 +1283,6 @@ Public Class Connect
         Dim filteredMail As Boolean = False
         Try
 
-            MsgBox("filterMail -> " & myMail.Item.Subject)
 
             Dim view As DataView
             Dim i As Integer
@@ -1198,7 +1290,6 @@ Public Class Connect
             Dim sender As Redemption.AddressEntry
             Dim address As String
             For j = 0 To dsRuleTables.Tables("RuleMaster").Rows.Count - 1
-                MsgBox("Applying:- " & dsRuleTables.Tables("RuleMaster").Rows(j).Item(3))
 
                 ' RuleCon holds the conditions of all rules, and the view keeps only this rule's
                 ' rows.
@@ -1544,7 +1635,7 @@ Public Class Connect
         Try
             ' ShowOpenDV = 0 starts the client without asking. A missing value compares equal to 0
             ' and does the same.
-            If Not check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", True).GetValue("ShowOpenDV") = 0, True, False), True) Then
+            If Not check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).GetValue("ShowOpenDV") = 0, True, False), True) Then
                 Exit Sub
             End If
             Dim mysendermessageobj As clsDVIPC
@@ -1582,7 +1673,7 @@ Public Class Connect
                 Exit Sub
             End If
 
-            If Manual_check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", True).GetValue("ShowOpenDV") = 0, True, False)) = False Then
+            If Manual_check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).GetValue("ShowOpenDV") = 0, True, False)) = False Then
                 Exit Sub
             End If
 
@@ -1652,11 +1743,11 @@ Public Class Connect
                 Exit Sub
             End If
 
-            If Manual_check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", True).GetValue("ShowOpenDV") = 0, True, False)) = False Then
+            If Manual_check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).GetValue("ShowOpenDV") = 0, True, False)) = False Then
                 Exit Sub
             End If
 
-            userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True)
+            userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
             Try
                 intCount = Main.applicationObject.ActiveExplorer.Selection.Count
             Catch ex As Exception
@@ -1903,7 +1994,7 @@ Public Class Connect
                 Exit Sub
             End If
 
-            If Manual_check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", True).GetValue("ShowOpenDV") = 0, True, False)) = False Then
+            If Manual_check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).GetValue("ShowOpenDV") = 0, True, False)) = False Then
                 Exit Sub
             End If
 
@@ -1991,7 +2082,7 @@ Public Class Connect
 
                 End If
             Next i
-            Dim userregKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True)
+            Dim userregKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
             Dim intCount As Integer = Main.applicationObject.ActiveExplorer.Selection.Count
             strFileName = "Docsvault"
             objOpenVault = New Openvault.frmOpenvault(userregKey.GetValue("UserId").ToString, "SCAN", strFileName, True, "*.msg", "DV", True)
@@ -2172,7 +2263,7 @@ Public Class Connect
                 Exit Sub
             End If
 
-            If Manual_check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", True).GetValue("ShowOpenDV") = 0, True, False)) = False Then
+            If Manual_check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).GetValue("ShowOpenDV") = 0, True, False)) = False Then
                 Exit Sub
             End If
 
@@ -2180,7 +2271,7 @@ Public Class Connect
             strFileName = Me.changeString(strFileName)
 
             Dim userregKey As Microsoft.Win32.RegistryKey
-            userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True)
+            userregKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
             Dim objOpenVault As Openvault.frmOpenvault = New Openvault.frmOpenvault(userregKey.GetValue("UserId").ToString, "ADDINS_O", strFileName, False, getExtensionString(Main.applicationObject.activeInspector.currentItem), "DV", False)
 
             If objOpenVault.ShowDialog() = DialogResult.Cancel Then
@@ -2246,7 +2337,7 @@ Public Class Connect
                 Exit Sub
             End If
 
-            If Manual_check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", True).GetValue("ShowOpenDV") = 0, True, False)) = False Then
+            If Manual_check_DV_OUTLOOK(IIf(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).GetValue("ShowOpenDV") = 0, True, False)) = False Then
                 Exit Sub
             End If
 
@@ -2331,7 +2422,7 @@ Public Class Connect
             End If
 
 
-            Dim userregKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Docsvault\DVSB", True)
+            Dim userregKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
 
             strFileName = "Docsvault"
             objOpenVault = New Openvault.frmOpenvault(userregKey.GetValue("UserId").ToString, "SCAN", strFileName, True, "*.msg", "DV", True)

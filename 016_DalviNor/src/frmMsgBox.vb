@@ -23,7 +23,7 @@ Partial Public Class frmMsgBox
                 cmdNo.Enabled = False
                 Label1.Text = "Waiting for user login..."
                 Label2.Text = "[Process will be cancelled in 30 Seconds]"
-                lblSeconds.Text = "0"
+                lblSeconds.Text = "30"
             Else
                 ' The form is hidden rather than disposed, so the caller still has a live form
                 ' after it reads the Yes result.

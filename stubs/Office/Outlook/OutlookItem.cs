@@ -1,0 +1,96 @@
+// Part of the Outlook stand-in (no such type in Outlook's object model): what every item kind
+// shares. An item is a .msg file in its folder's directory; its properties are read from the file
+// (MsgReader), EntryID is the file's full path, SaveAs copies the file and Display opens it in an
+// inspector.
+using System;
+using System.IO;
+using MsgReader.Outlook;
+
+namespace Microsoft.Office.Interop.Outlook
+{
+    public abstract class OutlookItem
+    {
+        protected OutlookItem(string path, MAPIFolder parent)
+        {
+            FilePath = path;
+            Parent = parent;
+            Attachments = new Attachments();
+            using (var msg = new Storage.Message(path))
+            {
+                Subject = msg.Subject ?? "";
+                Body = msg.BodyText ?? "";
+                if (msg.Sender != null)
+                {
+                    SenderName = msg.Sender.DisplayName ?? msg.Sender.Email ?? "";
+                    SenderEmailAddress = msg.Sender.Email ?? "";
+                }
+                To = Recipients(msg, RecipientType.To);
+                CC = Recipients(msg, RecipientType.Cc);
+                if (msg.Importance.HasValue)
+                    Importance = (OlImportance)(int)msg.Importance.Value;
+                ReceivedTime = (msg.ReceivedOn ?? msg.SentOn ?? File.GetLastWriteTime(path)).DateTime;
+                int i = 1;
+                foreach (object a in msg.Attachments)
+                    if (a is Storage.Attachment att)
+                        Attachments.Add(new Attachment(att.FileName, att.Data, i++));
+            }
+        }
+
+        private static string Recipients(Storage.Message msg, RecipientType type)
+        {
+            var names = new System.Collections.Generic.List<string>();
+            foreach (Storage.Recipient r in msg.Recipients)
+                if (r.Type == type) names.Add(string.IsNullOrEmpty(r.DisplayName) ? r.Email : r.DisplayName);
+            return string.Join("; ", names);
+        }
+
+        /// <summary>Opens a .msg file as the item kind its message class names.</summary>
+        public static OutlookItem Open(string path, MAPIFolder parent = null)
+        {
+            string kind;
+            using (var msg = new Storage.Message(path)) kind = msg.Type.ToString();
+            if (kind.StartsWith("Task")) return new TaskItem(path, parent);
+            if (kind.StartsWith("Contact")) return new ContactItem(path, parent);
+            if (kind.StartsWith("Appointment")) return new AppointmentItem(path, parent);
+            if (kind.StartsWith("StickyNote")) return new NoteItem(path, parent);
+            if (kind.StartsWith("Journal")) return new JournalItem(path, parent);
+            return new MailItem(path, parent);
+        }
+
+        internal string FilePath { get; set; }
+
+        public string EntryID => FilePath;
+        public MAPIFolder Parent { get; internal set; }
+        public string Subject { get; set; }
+        public string Body { get; set; }
+        public string To { get; set; }
+        public string CC { get; set; }
+        public string SenderName { get; set; } = "";
+        public string SenderEmailAddress { get; set; } = "";
+        public OlImportance Importance { get; set; } = OlImportance.olImportanceNormal;
+        public DateTime ReceivedTime { get; set; }
+        public Attachments Attachments { get; }
+        public bool Saved { get; set; } = true;
+
+        /// <summary>Keeps the item in its folder (the file is already there).</summary>
+        public void Save()
+        {
+            if (!File.Exists(FilePath)) throw new IOException("The item is no longer in its folder.");
+            Saved = true;
+        }
+
+        /// <summary>Writes the item as a .msg file (the only format kept here).</summary>
+        public void SaveAs(string Path, object Type = null)
+        {
+            if (!string.Equals(System.IO.Path.GetFullPath(Path), System.IO.Path.GetFullPath(FilePath), StringComparison.Ordinal))
+                File.Copy(FilePath, Path, true);
+        }
+
+        /// <summary>Opens the item in a new inspector window of its application.</summary>
+        public void Display(object Modal = null)
+        {
+            Application app = Parent?.Application ?? Application.Current;
+            app.Inspectors.Open(this);
+        }
+    }
+}

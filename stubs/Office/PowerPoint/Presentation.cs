@@ -1,0 +1,63 @@
+// Stand-in for Microsoft.Office.Interop.PowerPoint.Presentation: a presentation that is a real file on disk. SaveAs writes the
+// file's content to the new path (creating its folder as Office does not; callers make it) and the
+// presentation then stands there; Close asks the application's handlers first.
+using System;
+using System.IO;
+
+namespace Microsoft.Office.Interop.PowerPoint
+{
+    public class Presentation
+    {
+        private readonly Application application;
+
+        internal Presentation(Application application, string fullName)
+        {
+            this.application = application;
+            FullName = fullName;
+            Window = new DocumentWindow(this);
+            Window.Caption = Name;
+        }
+
+        /// <summary>The full path of the file, or just the name of one never saved.</summary>
+        public string FullName { get; private set; }
+        public string Name => System.IO.Path.GetFileName(FullName);
+        /// <summary>The folder of the file; "" for one never saved.</summary>
+        public string Path => System.IO.Path.GetDirectoryName(FullName) ?? "";
+        /// <summary>False while there are changes not written to the file.</summary>
+        public bool Saved { get; set; } = true;
+        public DocumentWindow Window { get; }
+        public Application Application => application;
+
+        /// <summary>Writes the presentation to FileName, which it then is.</summary>
+        public void SaveAs(object FileName = null, object FileFormat = null, object Password = null, object WriteResPassword = null,
+            object ReadOnlyRecommended = null, object CreateBackup = null, object AccessMode = null, object ConflictResolution = null,
+            object AddToRecentFiles = null, object TextCodepage = null, object TextVisualLayout = null, object Local = null)
+        {
+            string target = System.IO.Path.GetFullPath(Convert.ToString(FileName));
+            if (File.Exists(target) && !application.DisplayAlerts && !string.Equals(target, FullName, StringComparison.Ordinal))
+                File.Delete(target);
+            if (File.Exists(target) && !string.Equals(target, FullName, StringComparison.Ordinal))
+                throw new IOException("A file named '" + target + "' already exists in this location.");
+            if (Path != "") File.Copy(FullName, target, true);
+            else File.WriteAllBytes(target, new byte[0]);
+            FullName = target;
+            Window.Caption = Name;
+            Saved = true;
+        }
+
+        public void SaveAs2(object FileName = null, object FileFormat = null) => SaveAs(FileName, FileFormat);
+
+        public void Save()
+        {
+            if (Path == "") throw new IOException("The presentation has never been saved.");
+            Saved = true;
+        }
+
+        /// <summary>Closes the presentation, saving it first when SaveChanges is true; a handler may cancel.</summary>
+        public void Close(object SaveChanges = null, object Filename = null, object RouteWorkbook = null)
+        {
+            if (!application.Presentations.Close(this)) return;
+            if (SaveChanges is bool save && save && !Saved && Path != "") Saved = true;
+        }
+    }
+}

@@ -1,0 +1,69 @@
+// Stand-in for Microsoft.Office.Interop.Word.Documents: the open documents by 1-based index or name; Open opens a
+// file and makes it the active one, raising the open and activation events.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.IO;
+using Microsoft.Office.Core;
+
+namespace Microsoft.Office.Interop.Word
+{
+    public class Documents : IEnumerable
+    {
+        private readonly List<Document> items = new List<Document>();
+        private readonly Application application;
+
+        internal Documents(Application application) { this.application = application; }
+
+        public int Count => items.Count;
+
+        public Document this[object Index]
+        {
+            get
+            {
+                if (Index is string name)
+                    return items.Find(x => string.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase) || x.FullName == name);
+                return items[Convert.ToInt32(Index) - 1];
+            }
+        }
+
+        internal Document Active { get; private set; }
+
+        public Document Open(object FileName, object ReadOnly = null, object Format = null, object Password = null)
+        {
+            string path = Path.GetFullPath(Convert.ToString(FileName));
+            if (!File.Exists(path)) throw new FileNotFoundException("Cannot find " + path, path);
+            Document doc = this[path];
+            if (doc == null)
+            {
+                doc = new Document(application, path);
+                items.Add(doc);
+                HostEvents.Raise(application.DocumentOpenHandlers, doc);
+            }
+            Activate(doc);
+            return doc;
+        }
+
+        internal void Activate(Document doc)
+        {
+            if (Active != null && Active != doc)
+                HostEvents.Raise(application.WindowDeactivateHandlers, Active, Active.Window);
+            Active = doc;
+            HostEvents.Raise(application.WindowActivateHandlers, doc, doc.Window);
+        }
+
+        internal bool Close(Document doc)
+        {
+            object[] args = { doc, false };
+            HostEvents.Raise(application.DocumentBeforeCloseHandlers, args);
+            if ((bool)args[1]) return false;
+            HostEvents.Raise(application.WindowDeactivateHandlers, doc, doc.Window);
+            items.Remove(doc);
+            Active = null;
+            if (items.Count > 0) Activate(items[items.Count - 1]);
+            return true;
+        }
+
+        public IEnumerator GetEnumerator() => items.ToArray().GetEnumerator();
+    }
+}
