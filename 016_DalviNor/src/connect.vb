@@ -902,8 +902,9 @@ Public Class Connect
     ''' <summary>
     ''' Loads the current user's active rules for the direction in filterSendReceive (createDS);
     ''' noRuleToFilter tells when there is none. With blnFilterInbox the Inbox mails received after
-    ''' the last one filed (OUTLOOKUSERMASTER.OLMAXDATE of this Outlook user) are run through the
-    ''' rules, and the newest one's time and entry id are kept for the next run.
+    ''' the last one filed (OUTLOOKUSERMASTER.OLMAXDATE and OLMAXENTRYID of this Outlook user; the
+    ''' stored time is coarser than Outlook's, so the last mail is also known by its entry id) are
+    ''' run through the rules, and the newest one's time and entry id are kept for the next run.
     ''' </summary>
     Private Sub _showFilteredMails(ByVal blnFilterInbox As Boolean)
         createDS()
@@ -916,15 +917,17 @@ Public Class Connect
         End If
 
         Dim lastDate As Date = Date.MinValue
+        Dim lastEntryId As String = ""
         Dim blnKnownUser As Boolean = dsRuleTables.Tables("OUTLOOKUSERMASTER").Rows.Count > 0
         If blnKnownUser AndAlso Not IsDBNull(dsRuleTables.Tables("OUTLOOKUSERMASTER").Rows(0).Item("OLMAXDATE")) Then
             lastDate = CDate(dsRuleTables.Tables("OUTLOOKUSERMASTER").Rows(0).Item("OLMAXDATE"))
+            lastEntryId = dsRuleTables.Tables("OUTLOOKUSERMASTER").Rows(0).Item("OLMAXENTRYID").ToString
         End If
         Dim newestDate As Date = lastDate
         Dim newestEntryId As String = Nothing
 
         For Each item As Object In Main.applicationObject.GetNamespace("MAPI").GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox).Items
-            If TypeOf item Is Outlook.MailItem AndAlso CDate(item.ReceivedTime) > lastDate Then
+            If TypeOf item Is Outlook.MailItem AndAlso CDate(item.ReceivedTime) > lastDate AndAlso item.EntryID <> lastEntryId Then
                 Dim myMail As Redemption.SafeMailItem = CreateObject("Redemption.SafeMailItem")
                 myMail.Item = item
                 filterMails(myMail)

@@ -1,0 +1,179 @@
+Imports System.IO
+Imports Microsoft.Win32
+Imports Excel = Microsoft.Office.Interop.Excel
+Imports Outlook = Microsoft.Office.Interop.Outlook
+
+' The COM add-in 016 in the Office stand-ins (stubs/Office), connected and driven as its host does.
+' 016 names its database (ZenriMex, SYSDBA, password DB_PASSWORD, default masterkey); the tests add
+' their own vault folder and rule there and take them away again. Dialogs are answered as a user
+' would: Yes/OK, and the vault picker gets the test folder.
+Public Class DalviNorTests
+    Shared ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
+    Shared ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "DalviNorTests")
+    Shared ReadOnly Key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB")
+    Private dialogs As New List(Of String)
+
+    Public Sub New()
+        Directory.CreateDirectory(Path.Combine(Work, "client"))
+        Key.SetValue("Server", "localhost")
+        Key.SetValue("DBpwd", DVCommon.ModMain.EncryptString(Pwd))
+        Key.SetValue("UserId", "UR0001")
+        Key.SetValue("AppPath", Path.Combine(Work, "client") & "/")
+        Key.SetValue("LIn", "True")
+        Key.SetValue("ShowOpenDV", "0")
+        ' The desktop client the add-in starts: records how it was started.
+        File.WriteAllText(Path.Combine(Work, "client", "dvClient.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > """ & Path.Combine(Work, "client", "started.txt") & """" & vbLf)
+        Process.Start("chmod", "+x """ & Path.Combine(Work, "client", "dvClient.exe") & """").WaitForExit()
+        Dim settings As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Melranex", "ZenriMex.xml")
+        Directory.CreateDirectory(Path.GetDirectoryName(settings))
+        File.WriteAllText(settings, "<settings><checkoutpath>" & Work & "\Checkout\</checkoutpath></settings>")
+        Sql("UPDATE OR INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, FOLDERDELETEFLAG) VALUES ('FDTS000001', 'Tests016', NULL, 'N') MATCHING (FOLDERID)",
+            "UPDATE OR INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, FOLDERDELETEFLAG) VALUES ('FDTS000002', 'Mail', 'FDTS000001', 'N') MATCHING (FOLDERID)")
+        AddHandler Application.Idle, AddressOf AnswerDialogs
+    End Sub
+
+    Private Shared Sub Sql(ByVal ParamArray statements() As String)
+        Using db As New DBOperation.clsDBOperation("Server=localhost;Database=ZenriMex;User=SYSDBA;Password=" & Pwd)
+            For Each s As String In statements
+                db.cmdExecuteNonQuery(s)
+            Next
+        End Using
+    End Sub
+
+    Private Shared Function Connect(ByVal app As Object) As DalviNor.Connect
+        Dim addin As New DalviNor.Connect()
+        Dim custom As Array = New Object() {}
+        addin.OnConnection(app, Extensibility.ext_ConnectMode.ext_cm_Startup, addin, custom)
+        addin.OnStartupComplete(custom)
+        Return addin
+    End Function
+
+    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
+        For Each form As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            If Not form.Visible OrElse form.Tag Is "answered" Then Continue For
+            form.Tag = "answered"
+            dialogs.Add(form.GetType().Name)
+            If TypeOf form Is Openvault.frmOpenvault Then
+                Dim tree As TreeView = form.Controls.OfType(Of TreeView)().First()
+                tree.SelectedNode = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Tests016").Nodes(0)
+            End If
+            Dim buttons = form.Controls.Cast(Of Control)().SelectMany(Function(c) If(TypeOf c Is Button, {c}, c.Controls.Cast(Of Control)())).OfType(Of Button)()
+            Dim button As Button = buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes" OrElse b.Text.Replace("&", "") = "OK")
+            If button IsNot Nothing Then button.PerformClick()
+        Next
+    End Sub
+
+    Private Shared Function NewMail(ByVal subject As String, ByVal attachment As String) As String
+        Dim file As String = Path.Combine(Work, subject & ".msg")
+        Using email As New MsgKit.Email(New MsgKit.Sender("billing@example.com", "Billing"), subject)
+            email.Recipients.AddTo("rule.tester@example.com", "Rule Tester")
+            email.BodyText = "Text of " & subject
+            email.ReceivedOn = DateTime.Now
+            Using data As New MemoryStream(Text.Encoding.UTF8.GetBytes("attached " & attachment))
+                email.Attachments.Add(data, attachment)
+                email.Save(file)
+            End Using
+        End Using
+        Return file
+    End Function
+
+    ' J-016-01: the File menu's "Save to" button saves the active workbook into the check-out
+    ' folder under the vault folder picked (where the client files it from).
+    <Fact>
+    Public Sub SaveButton_SavesTheWorkbookUnderThePickedVaultFolder()
+        Dim file As String = Path.Combine(Work, "Budget.xlsx")
+        IO.File.WriteAllText(file, "budget figures")
+        Dim app As New Excel.Application()
+        Dim wb As Excel.Workbook = app.Workbooks.Open(file)
+        Connect(app)
+        app.CommandBars("File").FindControl(Tag:="ZenriMex_Office").Execute()
+        Dim saved As String = Path.Combine(Work, "Checkout", "ZenriMex", "Tests016", "Mail", "Budget.xlsx")
+        Assert.Equal(saved, wb.FullName)
+        Assert.Equal("budget figures", IO.File.ReadAllText(saved))
+        Assert.Contains("frmOpenvault", dialogs)
+    End Sub
+
+    ' J-016-08: with no client answering, the add-in asks, starts the client with "A" and waits
+    ' until the user has logged in (LIn) before it goes on.
+    <Fact>
+    Public Sub SaveButton_StartsTheClientAndWaitsForTheLogin()
+        Dim started As String = Path.Combine(Work, "client", "started.txt")
+        If IO.File.Exists(started) Then IO.File.Delete(started)
+        Key.SetValue("LIn", "False")
+        Dim login As New Threading.Thread(Sub()
+                                              Threading.Thread.Sleep(1500)
+                                              Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("LIn", "True")
+                                          End Sub)
+        login.Start()
+        Dim file As String = Path.Combine(Work, "Plan.xlsx")
+        IO.File.WriteAllText(file, "plan")
+        Dim app As New Excel.Application()
+        Dim wb As Excel.Workbook = app.Workbooks.Open(file)
+        Connect(app)
+        app.CommandBars("File").FindControl(Tag:="ZenriMex_Office").Execute()
+        login.Join()
+        Assert.Equal("A", IO.File.ReadAllText(started).Trim())
+        Assert.EndsWith(Path.Combine("Tests016", "Mail", "Plan.xlsx"), wb.FullName)
+    End Sub
+
+    ' J-016-06: a mail arriving (NewMail) is run through the user's rules; one whose subject holds
+    ' the rule's text is saved with its attachments for the client to file into the rule's folder,
+    ' and the newest mail filed is remembered for the next run. Another mail is left alone.
+    <Fact>
+    Public Sub NewMail_MatchingARule_IsSavedForFilingWithItsAttachments()
+        Sql("DELETE FROM RULECON WHERE RULEID = 9016", "DELETE FROM RULEACTION WHERE RULEID = 9016", "DELETE FROM OUTLOOKUSERMASTER WHERE USERNAME = 'Rule Tester'",
+            "UPDATE OR INSERT INTO RULEMASTER (RULEID, RULENAME, ANDOR, I_O, RULESTATUS, DVUSERID, OLUSERNAME) VALUES (9016, 'Bills', '0', 0, 1, 'UR0001', 'Rule Tester') MATCHING (RULEID)",
+            "INSERT INTO RULECON (RULEID, CONDITION, VALU) VALUES (9016, 'Subject', 'bill')",
+            "INSERT INTO RULEACTION (RULEID, MAILPATH, ATTPATH, MENABLE, AENABLE) VALUES (9016, 'FDTS000001\FDTS000002', 'FDTS000001\FDTS000002', '1', '1')")
+        Dim store As String = Path.Combine(Work, "Store")
+        If Directory.Exists(store) Then Directory.Delete(store, True)
+        Dim app As New Outlook.Application(store, "Rule Tester", "rule.tester@example.com")
+        Connect(app)
+        Dim tempRoot As String = Nothing
+        app.Deliver(NewMail("Your Bill for March", "march.pdf"))
+        For Each dir As String In Directory.GetDirectories(Path.GetTempPath())
+            If Directory.Exists(Path.Combine(dir, "OLMail")) Then tempRoot = dir
+        Next
+        Dim mails() As String = Directory.GetFiles(Path.Combine(tempRoot, "OLMail"))
+        Assert.Single(mails)
+        Assert.StartsWith("Your Bill for March-", Path.GetFileName(mails(0)))
+        Assert.Equal("attached march.pdf", IO.File.ReadAllText(Directory.GetFiles(Path.Combine(tempRoot, "OLAttachement"), "march-*.pdf").Single()))
+        Using db As New DBOperation.clsDBOperation("Server=localhost;Database=ZenriMex;User=SYSDBA;Password=" & Pwd)
+            Assert.EndsWith("Your Bill for March.msg", CStr(db.cmdExecuteScalar("SELECT OLMAXENTRYID FROM OUTLOOKUSERMASTER WHERE USERNAME = 'Rule Tester'")))
+        End Using
+
+        Directory.Delete(Path.Combine(tempRoot, "OLMail"), True)
+        app.Deliver(NewMail("Lunch on Friday", "menu.pdf"))
+        Assert.False(Directory.Exists(Path.Combine(tempRoot, "OLMail")))
+        Sql("DELETE FROM RULECON WHERE RULEID = 9016", "DELETE FROM RULEACTION WHERE RULEID = 9016", "DELETE FROM RULEMASTER WHERE RULEID = 9016",
+            "DELETE FROM OUTLOOKUSERMASTER WHERE USERNAME = 'Rule Tester'")
+    End Sub
+
+    ' J-016-09: each box of the Outlook options page saves its own setting at once.
+    <Fact>
+    Public Sub OptionsPage_SavesEachBoxToItsOwnSetting()
+        Dim addinKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Office\outlook\Addins\ZenriMex_Addins.Connect")
+        addinKey.SetValue("LoadBehavior", 0)
+        Using page As New DalviNor.DVSBProppage()
+            Dim chkShowOpen As CheckBox = page.Controls.OfType(Of CheckBox)().First(Function(c) c.Name = "chkShowOpen")
+            Dim chkOutlook As CheckBox = page.Controls.OfType(Of CheckBox)().First(Function(c) c.Name = "chkOutlook")
+            chkShowOpen.Checked = True
+            Assert.Equal("0", Key.GetValue("ShowOpenDV"))
+            Assert.Equal(0, addinKey.GetValue("LoadBehavior"))
+            chkShowOpen.Checked = False
+            Assert.Equal("1", Key.GetValue("ShowOpenDV"))
+            chkOutlook.Checked = True
+            Assert.Equal(3, addinKey.GetValue("LoadBehavior"))
+        End Using
+    End Sub
+
+    ' The login wait's countdown starts at the 30 seconds it tells the user.
+    <Fact>
+    Public Sub LoginWait_CountsDownFrom30Seconds()
+        Using frm As New DalviNor.frmMsgBox()
+            frm.loginYes = True
+            frm.Controls.OfType(Of DevExpress.XtraEditors.SimpleButton)().First(Function(b) b.Name = "cmdYes").PerformClick()
+            Assert.Equal("30", frm.Controls.OfType(Of Label)().First(Function(l) l.Name = "lblSeconds").Text)
+        End Using
+    End Sub
+End Class
