@@ -4,17 +4,17 @@ Imports System.IO
 Partial Module MainModule
 
     ''' <summary>The first value a statement gives; its @P0, @P1 ... take the values in order ("-1" when there is none).</summary>
-    Private Function DbScalar(ByVal strSql As String, ByVal ParamArray values() As Object) As Object
+    Friend Function DbScalar(ByVal strSql As String, ByVal ParamArray values() As Object) As Object
         Return objDB.cmdExecuteScalar(strSql, ParamNames(values), New ArrayList(values))
     End Function
 
     ''' <summary>As DbScalar, but Nothing when there is no value.</summary>
-    Private Function DbScalarOrNothing(ByVal strSql As String, ByVal ParamArray values() As Object) As Object
+    Friend Function DbScalarOrNothing(ByVal strSql As String, ByVal ParamArray values() As Object) As Object
         Return objDB.cmdExecuteScalar(strSql, ParamNames(values), New ArrayList(values), True)
     End Function
 
     ''' <summary>The rows a statement gives; its @P0, @P1 ... take the values in order.</summary>
-    Private Function DbTable(ByVal strSql As String, ByVal ParamArray values() As Object) As DataTable
+    Friend Function DbTable(ByVal strSql As String, ByVal ParamArray values() As Object) As DataTable
         Return objDB.cmdDataTable(strSql, ParamNames(values), New ArrayList(values))
     End Function
 
@@ -33,7 +33,7 @@ Partial Module MainModule
     ''' any of the user's groups having it gives it. Without a security id (or while
     ''' blnGlbCheckRights asks for it) the item's id is asked of the database.
     ''' </summary>
-    Public Function FileFolderRight(ByVal Secuid As String, ByVal OwnId As String, ByVal FR As RIGHT, Optional ByVal strFileiD As String = Nothing, Optional ByVal drsecTable() As DataRow = Nothing) As Boolean
+    Public Function FileFolderRight(Optional ByVal Secuid As String = Nothing, Optional ByVal OwnId As String = Nothing, Optional ByVal FR As RIGHT = RIGHT.LIST, Optional ByVal strFileiD As String = Nothing, Optional ByVal drsecTable() As DataRow = Nothing) As Boolean
         Try
             If blnIsAdmin Then Return True
             If String.IsNullOrEmpty(Secuid) OrElse (blnGlbCheckRights AndAlso Not String.IsNullOrEmpty(strFileiD)) Then
