@@ -43,9 +43,9 @@ Partial Public Class frmSearch
     ''' <summary>
     ''' Only a placeholder; the constructor overwrites it with the split search path.
     ''' </summary>
-    Dim strSearchPath(2) As String
-    Dim strCheckoutby As String = ""
-    Dim strDateCond As String = ""
+    Friend strSearchPath(2) As String
+    Friend strCheckoutby As String = ""
+    Friend strDateCond As String = ""
     Dim dsPropertySearch As New DataSet
     Dim strSearchQuery As String = ""
     Public strOwnerID As String = ""
@@ -56,7 +56,7 @@ Partial Public Class frmSearch
     ''' </summary>
     Dim blnContentSearch As String = CStr(False)
     Dim dsusergroup As New DataSet
-    Dim blnShowRetentionRecords As Boolean = False
+    Friend blnShowRetentionRecords As Boolean = False
     'Object of the Search Class
     Dim objclssearch As New Search
     Dim blnShowAllAnyway As Boolean = False

@@ -15,5 +15,13 @@ namespace DevExpress.XtraScheduler
     /// <summary>Holds the appointments a scheduler shows.</summary>
     public class SchedulerStorage : Component
     {
+        public SchedulerStorage() { }
+        public SchedulerStorage(IContainer container) { container?.Add(this); }
+
+        /// <summary>The appointments kept.</summary>
+        public AppointmentStorage Appointments { get; } = new AppointmentStorage();
+
+        /// <summary>A new appointment of the kind, not yet in the storage.</summary>
+        public Appointment CreateAppointment(AppointmentType type) { return new Appointment(type); }
     }
 }
