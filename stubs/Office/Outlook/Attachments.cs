@@ -1,4 +1,5 @@
-// Stand-in for Microsoft.Office.Interop.Outlook.Attachments: an item's attachments by 1-based index.
+// Stand-in for Microsoft.Office.Interop.Outlook.Attachments: an item's attachments by 1-based index;
+// Add attaches a file.
 using System.Collections;
 using System.Collections.Generic;
 
@@ -9,6 +10,15 @@ namespace Microsoft.Office.Interop.Outlook
         private readonly List<Attachment> items = new List<Attachment>();
 
         internal void Add(Attachment a) { items.Add(a); }
+
+        /// <summary>Attaches a file (its content as it is now).</summary>
+        public Attachment Add(object Source, object Type = null, object Position = null, object DisplayName = null)
+        {
+            string path = System.Convert.ToString(Source);
+            var a = new Attachment(System.IO.Path.GetFileName(path), System.IO.File.ReadAllBytes(path), items.Count + 1);
+            items.Add(a);
+            return a;
+        }
 
         public int Count => items.Count;
 
