@@ -36,6 +36,12 @@ namespace DevExpress.XtraBars
             dropDown.Show(point);
         }
 
+        // Closes the container when it is open.
+        public void HidePopup()
+        {
+            if (dropDown != null) dropDown.Close();
+        }
+
         public void BeginInit()
         {
         }

@@ -33,7 +33,13 @@ namespace DevExpress.XtraBars.Ribbon
                 if (strip.Items.Count > 0) strip.Items.Add(new ToolStripSeparator());
                 ToolStrip part = new ToolStrip();
                 BarUI.Fill(part.Items, group.ItemLinks, BarPlace.Toolbar);
-                while (part.Items.Count > 0) strip.Items.Add(part.Items[0]);
+                while (part.Items.Count > 0)
+                {
+                    // Mono does not take an item off the strip it leaves, so it is taken off first.
+                    ToolStripItem item = part.Items[0];
+                    part.Items.RemoveAt(0);
+                    strip.Items.Add(item);
+                }
                 part.Dispose();
             }
             strip.ResumeLayout(true);
