@@ -181,6 +181,7 @@ namespace GdPicture
         }
 
         public GdPictureStatus CropBorders(int id) { return Edit(id, ImageOps.CropBorders); }
+        public GdPictureStatus RemoveHolePunch(int id, HolePunchMargins margins) { return Edit(id, page => HolePunch.Remove(page, (int)margins)); }
 
         public GdPictureStatus AutoDeskew(int id)
         {
