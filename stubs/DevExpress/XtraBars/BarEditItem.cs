@@ -17,6 +17,8 @@ namespace DevExpress.XtraBars
         private bool pushing;
 
         public event ItemCancelEventHandler ShowingEditor;
+        // The item's value changed (the user's editor or code).
+        public event System.EventHandler EditValueChanged;
 
         public RepositoryItem Edit
         {
@@ -36,6 +38,7 @@ namespace DevExpress.XtraBars
                 if (Equals(editValue, value)) return;
                 editValue = value;
                 UpdateUI();
+                EditValueChanged?.Invoke(this, System.EventArgs.Empty);
             }
         }
 

@@ -14,6 +14,10 @@ namespace DevExpress.XtraBars.Docking
         private readonly List<string> topZIndexControls = new List<string>();
         private Control form;
         private int initializing;
+        private readonly HashSet<DockPanel> watched = new HashSet<DockPanel>();
+
+        // The panel the user works in changed (a root panel took the focus).
+        public event System.EventHandler<ActivePanelChangedEventArgs> ActivePanelChanged;
 
         public DockManager()
         {
@@ -65,6 +69,7 @@ namespace DevExpress.XtraBars.Docking
             if (initializing > 0 || form == null) return;
             foreach (DockPanel panel in rootPanels)
             {
+                if (watched.Add(panel)) panel.Enter += delegate { ActivePanelChanged?.Invoke(this, new ActivePanelChangedEventArgs(panel)); };
                 if (panel.Parent == null) form.Controls.Add(panel);
                 if (panel.Parent != form) continue;
                 int edge = -1;

@@ -39,6 +39,8 @@ namespace DevExpress.XtraBars.Docking
         }
 
         public event DockPanelEventHandler ClosedPanel;
+        public event EventHandler<DockPanelCancelEventArgs> ClosingPanel;
+        public event EventHandler<VisibilityChangedEventArgs> VisibilityChanged;
 
         public Guid ID { get; set; }
         public Size OriginalSize { get; set; }
@@ -129,8 +131,10 @@ namespace DevExpress.XtraBars.Docking
             get { return visibility; }
             set
             {
+                bool changed = visibility != value;
                 visibility = value;
                 Visible = value != DockVisibility.Hidden;
+                if (changed) VisibilityChanged?.Invoke(this, new VisibilityChangedEventArgs(this, value));
             }
         }
 
@@ -148,6 +152,9 @@ namespace DevExpress.XtraBars.Docking
         // Closes the panel as its caption's close button does.
         public void Close()
         {
+            var closing = new DockPanelCancelEventArgs(this);
+            ClosingPanel?.Invoke(this, closing);
+            if (closing.Cancel) return;
             Visibility = DockVisibility.Hidden;
             ClosedPanel?.Invoke(this, new DockPanelEventArgs(this));
         }

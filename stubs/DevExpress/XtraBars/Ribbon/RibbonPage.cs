@@ -41,6 +41,13 @@ namespace DevExpress.XtraBars.Ribbon
                     strip.Items.Add(item);
                 }
                 part.Dispose();
+                if (group.HasCaptionButton)
+                {
+                    RibbonPageGroup owner = group;
+                    ToolStripButton more = new ToolStripButton("\u2026") { ToolTipText = owner.Text };
+                    more.Click += delegate { owner.RaiseCaptionButtonClick(); };
+                    strip.Items.Add(more);
+                }
             }
             strip.ResumeLayout(true);
         }

@@ -38,6 +38,16 @@ namespace DevExpress.XtraBars.Ribbon
         public Image Glyph { get; set; }
         public int ImageIndex { get; set; } = -1;
 
+        // The small button at the group's corner (shown when something handles it).
+        public event System.EventHandler<RibbonPageGroupEventArgs> CaptionButtonClick;
+
+        internal bool HasCaptionButton { get { return ShowCaptionButton && CaptionButtonClick != null; } }
+
+        internal void RaiseCaptionButtonClick()
+        {
+            CaptionButtonClick?.Invoke(this, new RibbonPageGroupEventArgs());
+        }
+
         private void Changed()
         {
             if (Page != null) Page.Build();
