@@ -245,7 +245,7 @@ Partial Public Class frmgdpict_scanner
             If blnApndFlg = False Then
                 ext = getExtension()
             Else
-                ext = Path.GetExtension(strfladrs).ToUpper(Cl_En)
+                ext = IO.Path.GetExtension(strfladrs).ToUpper(Cl_En)
             End If
 
             ' Simple import switches from page view to thumbnails and collects every MASTER

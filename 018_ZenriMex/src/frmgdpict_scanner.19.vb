@@ -1,6 +1,5 @@
 Imports System
 Imports GdPicture
-Imports System.Windows
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
 Imports DVImageViewer

@@ -309,7 +309,7 @@ Partial Public Class frmgdpict_scanner
                         sectionPath = trvBatLocation.FocusedNode("PATH")
                     End If
 
-                    PropProfBat.setFiledetailsprofiledata(dr("DOCID"), RemoveUnreadablechrs(dr("DOCNAME")), sectionPath,
+                    profpropbat.setFiledetailsprofiledata(dr("DOCID"), RemoveUnreadablechrs(dr("DOCNAME")), sectionPath,
                                               lkpBatSection.EditValue, RemoveUnreadablechrs(txtBatDesc.EditValue), "",
                                               ProfileProperty.ProfileProperty.OCRProf.UseUserCurrentSetting, "")
                 End If
@@ -320,15 +320,15 @@ Partial Public Class frmgdpict_scanner
             blnupdating = True
             'Show selected file details on property select
             If rdgScanner.SelectedIndex = 1 Then
-                PropProfBat.getFileDetailsprofiledata(docinfo.DocId)
+                profpropbat.getFileDetailsprofiledata(docinfo.DocId)
 
-                txtBatDesc.Text = PropProfBat.Desc
-                txtBatName.Text = PropProfBat.FileName
+                txtBatDesc.Text = profpropbat.Desc
+                txtBatName.Text = profpropbat.FileName
 
-                setTreeFocusNode(PropProfBat.FolderPath)
+                setTreeFocusNode(profpropbat.FolderPath)
 
-                GetSection_Batch(PropProfBat.FolderPath)
-                lkpBatSection.EditValue = PropProfBat.Sectionid
+                GetSection_Batch(profpropbat.FolderPath)
+                lkpBatSection.EditValue = profpropbat.Sectionid
 
             Else
                 PropProfSim.getFileDetailsprofiledata(docinfo.DocId)

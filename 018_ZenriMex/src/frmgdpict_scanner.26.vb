@@ -203,7 +203,7 @@ Partial Public Class frmgdpict_scanner
                             oGdPictureImaging.TwainCloseSource()
                         End If
                     Else
-                        XtraMessageBox.Show(Message("A35"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        DevExpress.XtraEditors.XtraMessageBox.Show(Message("A35"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         blnresponse = False
                         Exit Do
                     End If
@@ -284,7 +284,7 @@ Partial Public Class frmgdpict_scanner
                                     oGdPictureImaging.TwainSetIndicators(1)
                                 End If
                             Else
-                                XtraMessageBox.Show(Message("A35"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                DevExpress.XtraEditors.XtraMessageBox.Show(Message("A35"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 blnresponse = False
                             End If
                         Else
@@ -305,7 +305,7 @@ Partial Public Class frmgdpict_scanner
                 iRvrsPgCnt = 0
                 SerialiseDataset()
             Else
-                XtraMessageBox.Show(Message("A35"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                DevExpress.XtraEditors.XtraMessageBox.Show(Message("A35"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)

@@ -23,13 +23,7 @@ Partial Public Class frmgdpict_scanner
     Friend WithEvents OWNERID As New TreeListColumn
     Friend WithEvents ICONID As New TreeListColumn
 
-    Dim strScanFolderName As String = System.IO.Path.GetTempPath() & "\Docsvault\Scanner\"
-    Dim strAdrFoldername As String = System.IO.Path.GetTempPath() & "\Docsvault\ADR"
-    Dim dtADR As New DataTable
 #Region "Declarations"
-    Private dslkp As DataSet = New DataSet
-    Dim dsScan_Setting As DataSet = New DataSet
-    Private oGdPictureImaging As New GdPictureImaging()
 
 #End Region
     Public Sub New(ByVal strFullId As String, ByVal strSaveToPath As String, ByVal apndflg As Boolean, ByVal strsection As String)

@@ -309,7 +309,7 @@ Partial Public Class frmgdpict_scanner
                     XtraMessageBox.Show(Me, Message("A305") & " - /\"":*?<>|", strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     e.Cancel = True
                 End If
-                Dim fInfo As FileinfoNew = dvScan.GetFocusedDocInfo
+                Dim fInfo As DVImageViewer.DVViewer.DocDetails = dvScan.GetFocusedDocInfo
                 ' With no focused document, nothing is renamed.
                 If fInfo IsNot Nothing Then
                     Dim dr = (From x In dsscan.Tables("MASTER") Where x.Item("DOCID") = fInfo.DocId Select x)

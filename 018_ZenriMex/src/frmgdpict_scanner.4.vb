@@ -16,24 +16,6 @@ Partial Public Class frmgdpict_scanner
 
 #Region "Declarations"
 
-    'Private Declare Function call declared for Function: CreateIconIndirect
-    <DllImport("user32.dll", EntryPoint:="CreateIconIndirect")> _
-    Private Shared Function CreateIconIndirect(ByVal iconInfo As IntPtr) As IntPtr
-
-    End Function
-
-    'Private Declare Function call declared for Function: DestroyIcon
-    <DllImport("user32.dll", CharSet:=CharSet.Auto)> _
-    Private Shared Function DestroyIcon(ByVal handle As IntPtr) As Boolean
-
-    End Function
-
-    'Private Declare Function call declared for Function: DeleteObject
-    <DllImport("gdi32.dll")> _
-    Private Shared Function DeleteObject(ByVal hObject As IntPtr) As Boolean
-
-    End Function
-
 #End Region
 
 #Region "Private Functions"
