@@ -248,4 +248,42 @@ Public Class InHouseLibsTests
         Directory.Delete(strDir, True)
     End Sub
 
+    <Fact>
+    Public Sub StaticListEdit_AddsAndRemovesTheValuesOfAListProperty()
+        Sql("DELETE FROM PROPERTYVALUE WHERE PROPERTYID='PRB9'", "DELETE FROM PROPERTIES WHERE PROPERTYID='PRB9'",
+            "INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRB9', 'Region', 'Static')",
+            "INSERT INTO PROPERTYVALUE (PID, PROPERTYID, PROPERTYVALUE) VALUES (1, 'PRB9', 'North')")
+        Dim changes As Integer
+        Dim ctl As New StaticListEditControl.ctrlStaticListEdit With {.ConString = Conn, .StaticIndexMode = StaticListEditControl.ctrlStaticListEdit.IndexMode.IndexValue, .strIndex = "PRB9"}
+        AddHandler ctl.StaticValue_Changed, Sub() changes += 1
+        Shown(ctl)
+        Inner(Of TextEdit)(ctl).Last.Text = "South"
+        Click(ctl, "Add")
+        Dim lst As ListBoxControl = Inner(Of ListBoxControl)(ctl)(0)
+        Assert.Equal({"North", "South"}, lst.Items.Cast(Of String).ToArray)
+        lst.SelectedIndex = 0
+        Click(ctl, "Remove")
+        Assert.Equal("South", Scalar("SELECT LIST(PROPERTYVALUE) FROM PROPERTYVALUE WHERE PROPERTYID='PRB9'").ToString)
+        Assert.Equal(2, changes)
+    End Sub
+
+    <Fact>
+    Public Sub EmailTemplate_AddsATemplateThenChangesIt()
+        Sql("DELETE FROM ET_EMAILTEMPLATE_MASTER WHERE NAME IN ('Reminder B', 'Reminder B2')")
+        Dim closedBy As Object = Nothing
+        Dim ctl As New EmailTemplates.EmailTemplate With {.ConString = Conn, .EditNewMode = EmailTemplates.EmailTemplate.Mode.AddNew, .USERID = "UR0001"}
+        AddHandler ctl.FormClose, Sub(sender) closedBy = sender
+        Shown(ctl)
+        Dim texts = Inner(Of TextEdit)(ctl)
+        texts(0).Text = "Reminder B" : texts(2).Text = "a@example.test; b@example.test" : texts(4).Text = "Due soon"
+        Click(ctl, "Save")
+        Assert.Equal("btnSave", CType(closedBy, SimpleButton).Name)
+        Dim strId As String = Scalar("SELECT ID FROM ET_EMAILTEMPLATE_MASTER WHERE NAME='Reminder B'").ToString
+        Dim edit = Shown(New EmailTemplates.EmailTemplate With {.ConString = Conn, .EditNewMode = EmailTemplates.EmailTemplate.Mode.EditNew, .emailTempid = strId})
+        Assert.Equal("Due soon", Inner(Of TextEdit)(edit)(4).Text)
+        Inner(Of TextEdit)(edit)(0).Text = "Reminder B2"
+        Assert.True(edit.SaveTemplate())
+        Assert.Equal("Reminder B2|a@example.test; b@example.test", Scalar("SELECT NAME || '|' || ""TO"" FROM ET_EMAILTEMPLATE_MASTER WHERE ID='" & strId & "'").ToString)
+    End Sub
+
 End Class
