@@ -286,4 +286,33 @@ Public Class InHouseLibsTests
         Assert.Equal("Reminder B2|a@example.test; b@example.test", Scalar("SELECT NAME || '|' || ""TO"" FROM ET_EMAILTEMPLATE_MASTER WHERE ID='" & strId & "'").ToString)
     End Sub
 
+    <Fact>
+    Public Sub AICapture_KeepsThePromptsOfAProfile()
+        Sql("DELETE FROM AICAPTURESETTINGS WHERE PROFILEID='PFB2'", "DELETE FROM PROFILEPROPERTIES WHERE PROFILEID='PFB2'", "DELETE FROM PROPERTIES WHERE PROPERTYID IN ('PRB5','PRB6')",
+            "INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRB5', 'Invoice no', 'Text')",
+            "INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRB6', 'Total', 'Text')",
+            "INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES ('PFB2', 'PRB5', 1)",
+            "INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES ('PFB2', 'PRB6', 2)")
+        Dim ctl = Shown(New AICapture.AICapture With {.ConnectionString = Conn})
+        Dim clicked As Boolean
+        AddHandler ctl.AICaptureClicked, Sub() clicked = True
+        Click(ctl, "AI Capture...")
+        Assert.True(clicked)
+        Dim dt As DataTable = ctl.LoadPrompts("PFB2")
+        dt.Rows(1)("PROMPT") = "The invoice total"
+        ctl.SavePrompts("PFB2", dt)
+        Assert.Equal({"", "The invoice total"}, ctl.LoadPrompts("PFB2").Rows.Cast(Of DataRow).Select(Function(r) r("PROMPT").ToString).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub AIServiceLog_ListsTheCallsOfTheLastDaysWithTheirTokens()
+        Sql("DELETE FROM AI_TRANSACTLOG", "INSERT INTO AI_TRANSACTLOG (USERID, FILENAME, TRANSDATE, TOTALTOKENS, STATUS) VALUES ('UR0001', 'a.pdf', CURRENT_TIMESTAMP, 120, 'Done')",
+            "INSERT INTO AI_TRANSACTLOG (USERID, FILENAME, TRANSDATE, TOTALTOKENS, STATUS) VALUES ('UR0001', 'b.pdf', CURRENT_TIMESTAMP, 30, 'Done')",
+            "INSERT INTO AI_TRANSACTLOG (USERID, FILENAME, TRANSDATE, TOTALTOKENS, STATUS) VALUES ('UR0001', 'old.pdf', '2001-01-01 10:00:00', 999, 'Done')")
+        Dim ctl = Shown(New AIServiceLog.AIServiceLog With {.ConnectionString = Conn})
+        ctl.InitialiseControl()
+        Assert.Equal(2, ctl.Log.Rows.Count)
+        Assert.Equal("Tokens: 150", Inner(Of LabelControl)(ctl).Last.Text)
+    End Sub
+
 End Class
