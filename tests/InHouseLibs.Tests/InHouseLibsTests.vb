@@ -315,4 +315,24 @@ Public Class InHouseLibsTests
         Assert.Equal("Tokens: 150", Inner(Of LabelControl)(ctl).Last.Text)
     End Sub
 
+    <Fact>
+    Public Sub CustomFields_ShowsARecordsValuesAndKeepsThoseTypedForAFile()
+        Sql("DELETE FROM CUSTOMFIELDVALUES WHERE ITEMID='FLB0000021'", "DELETE FROM CUSTOMFIELDS WHERE CFID IN ('CFB1','CFB2')",
+            "INSERT INTO CUSTOMFIELDS (CFID, CFNAME, DATATYPE, SEQUENCE) VALUES ('CFB1', 'Box', 'Text', 1)",
+            "INSERT INTO CUSTOMFIELDS (CFID, CFNAME, DATATYPE, SEQUENCE) VALUES ('CFB2', 'Shelf', 'Text', 2)",
+            "INSERT INTO CUSTOMFIELDVALUES (ITEMID, CFID, CFVALUE) VALUES ('FLB0000021', 'CFB2', 'S-4')")
+        Dim ctl = Shown(New CustomFieldsControl.CustomFieldsControl)
+        ctl.CF_Connection("UR0001", Conn)
+        ctl.createDSFl_CF()
+        ctl.GetLookupData("FLB0000021", False, False)
+        Dim dt As DataTable = GridTable(ctl)
+        Assert.Equal("S-4", dt.Select("CFID='CFB2'")(0)("CFVALUE"))
+        dt.Select("CFID='CFB1'")(0)("CFVALUE") = "B-7"
+        ctl.setFiledetailspCFdata("scan.pdf")
+        ctl.ClearCFValues()
+        Assert.True(IsDBNull(GridTable(ctl).Select("CFID='CFB2'")(0)("CFVALUE")))
+        ctl.GetLookupData("scan.pdf", False, True)
+        Assert.Equal({"B-7", "S-4"}, GridTable(ctl).Rows.Cast(Of DataRow).Select(Function(r) r("CFVALUE").ToString).ToArray)
+    End Sub
+
 End Class
