@@ -335,4 +335,46 @@ Public Class InHouseLibsTests
         Assert.Equal({"B-7", "S-4"}, GridTable(ctl).Rows.Cast(Of DataRow).Select(Function(r) r("CFVALUE").ToString).ToArray)
     End Sub
 
+    <Fact>
+    Public Sub AICapturePrompt_AsksTheServiceForAProfilesValuesAndLogsTheCall()
+        Sql("DELETE FROM AICAPTURESETTINGS WHERE PROFILEID='PFB3'", "DELETE FROM PROPERTIES WHERE PROPERTYID='PRB7'", "DELETE FROM AI_TRANSACTLOG",
+            "DELETE FROM SERVERSETTINGS WHERE TAGNAME IN ('AIAPIURL', 'AIAPIMODEL', 'AIAPIKEY')",
+            "INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRB7', 'Invoice no', 'Text')",
+            "INSERT INTO AICAPTURESETTINGS (PROFILEID, PROPERTYID, PROMPT) VALUES ('PFB3', 'PRB7', 'The invoice number')")
+        Dim capture As New AICapturePrompt.AICapturePrompt(Conn, "UR0001")
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "inv" & Guid.NewGuid.ToString("N") & ".txt")
+        File.WriteAllText(strFile, "Invoice INV-42 from Acme")
+        Assert.Throws(Of MelranexBL.AICaptureException)(Function() capture.RunProfileIndexCapture("PFB3", "Invoices", New ArrayList From {strFile}, "UR0001"))
+        ' A local service answering as an OpenAI-style chat completions address does.
+        Dim port As Integer = FreePort()
+        Dim asked As String = Nothing
+        Using listener As New Net.HttpListener
+            listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+            listener.Start()
+            Dim serve = Threading.Tasks.Task.Run(Sub()
+                                                    Dim ctx = listener.GetContext()
+                                                    asked = New StreamReader(ctx.Request.InputStream).ReadToEnd()
+                                                    Dim body = Text.Encoding.UTF8.GetBytes("{""choices"":[{""message"":{""role"":""assistant"",""content"":""{\""PRB7\"": \""INV-42\""}""}}],""usage"":{""total_tokens"":57}}")
+                                                    ctx.Response.OutputStream.Write(body, 0, body.Length)
+                                                    ctx.Response.Close()
+                                                End Sub)
+            Sql("INSERT INTO SERVERSETTINGS (TAGNAME, TAGVAL) VALUES ('AIAPIURL', 'http://127.0.0.1:" & port & "/v1')")
+            Dim result = capture.RunProfileIndexCapture("PFB3", "Invoices", New ArrayList From {strFile}, "UR0001")
+            serve.Wait()
+            Assert.Contains("The invoice number", asked)
+            Assert.Contains("INV-42 from Acme", asked)
+            Assert.Equal({"PRB7", "INV-42"}, {result(strFile).Tables("VALUES").Rows(0)("PROPERTYID").ToString, result(strFile).Tables("VALUES").Rows(0)("PROPERTYVALUE").ToString})
+            Assert.Equal("57", Scalar("SELECT TOTALTOKENS FROM AI_TRANSACTLOG WHERE AILID=" & CInt(result(strFile).Tables("META").Rows(0)("AILID"))).ToString)
+        End Using
+        Sql("DELETE FROM SERVERSETTINGS WHERE TAGNAME='AIAPIURL'")
+        File.Delete(strFile)
+    End Sub
+
+    Private Shared Function FreePort() As Integer
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        FreePort = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+    End Function
+
 End Class
