@@ -8,7 +8,7 @@ Imports DVCommon.ModMain
 Partial Public Class frmSearch
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private WithEvents replkupProperty, replkupPropVal As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
+    Private WithEvents replkupProperty As New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit, replkupPropVal As New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
 
     ''' <summary>
     ''' Chooses the display editor for each row's PROPERTYVALUE cell. Rows that match no branch

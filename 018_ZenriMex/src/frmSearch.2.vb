@@ -18,15 +18,6 @@ Partial Public Class frmSearch
 #Region "   variables   "
     Public PS_DOCID As String = ""
     Public STRERR As String = "-9999"
-    Dim repCondition As New RepositoryItemLookUpEdit
-    Dim repCriteria As New RepositoryItemLookUpEdit
-    Dim replkupProfile As New RepositoryItemLookUpEdit
-    Dim replkupProperty As New RepositoryItemLookUpEdit
-    Dim replkupPropVal As New RepositoryItemLookUpEdit
-    Dim reppicremove As New RepositoryItemPictureEdit
-    Dim repdateedit As New RepositoryItemDateEdit
-    Dim repdateLookupedit As New RepositoryItemLookUpEdit
-    Dim repdatespinedit As New RepositoryItemSpinEdit
     Dim iMaxSrchResult As Integer = 500
 
     Dim blnabortsrch As Boolean = False

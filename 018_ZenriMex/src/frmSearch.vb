@@ -31,15 +31,14 @@ Partial Public Class frmSearch
     ''' loses them, the new one gains them, and setting the field to Nothing detaches them. A
     ''' repository item held only in a local variable gets none of these handlers.
     ''' </summary>
-    Private WithEvents repCondition As RepositoryItemLookUpEdit
-    Private WithEvents repCriteria As RepositoryItemLookUpEdit
-    Private WithEvents replkupProfile As RepositoryItemLookUpEdit 'Handles replkupProfile.EditValueChanged
+    Private WithEvents repCondition As New RepositoryItemLookUpEdit
+    Private WithEvents repCriteria As New RepositoryItemLookUpEdit
+    Private WithEvents replkupProfile As New RepositoryItemLookUpEdit 'Handles replkupProfile.EditValueChanged
 
-    Private WithEvents replkupPropVal As RepositoryItemLookUpEdit 'Handles replkupPropVal.EditValueChanged, replkupPropVal.ProcessNewValue
-    Private WithEvents reppicremove As RepositoryItemPictureEdit 'Handles reppicremove.Click
-    Private WithEvents repdateedit As DevExpress.XtraEditors.Repository.RepositoryItemDateEdit
-    Private WithEvents repdateLookupedit As RepositoryItemLookUpEdit
-    Private WithEvents repdatespinedit As DevExpress.XtraEditors.Repository.RepositoryItemSpinEdit
+    Private WithEvents reppicremove As New RepositoryItemPictureEdit 'Handles reppicremove.Click
+    Private WithEvents repdateedit As New DevExpress.XtraEditors.Repository.RepositoryItemDateEdit
+    Private WithEvents repdateLookupedit As New RepositoryItemLookUpEdit
+    Private WithEvents repdatespinedit As New DevExpress.XtraEditors.Repository.RepositoryItemSpinEdit
     Dim strsqlFilequery As String
     Dim strsqlFldrquery As String
     Friend WithEvents pnlAdvSearch As DevExpress.XtraEditors.PanelControl

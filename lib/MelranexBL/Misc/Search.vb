@@ -1,12 +1,14 @@
 Imports System.Text
 
 ''' <summary>
-''' A search for documents by words in their name (SFNAME), description (SDESC) and notes (SNOTE),
-''' each "Y" or "N". SEARCHTEXT holds the words; CONDFLG 1 wants all of them, 0 any of them, 2
-''' the text as one phrase (quotes around it are dropped). The result has a FILE table (FFID,
-''' FNAME, FDESC, OWNERID, SEID, VERSIONS, MDDATE, IDNAMEPATH "id>folder\name"), a SECURITY table
-''' of the security IDs met (SECURITYID) and, for the properties in COI_PROPIDs, a PROPVALUE table
-''' (FFID, PROPERTYID, PROPERTYVALUE).
+''' A search for documents by words in their name (SFNAME), description (SDESC), notes (SNOTE)
+''' and version note (SVERSION), each "Y" or "N", by owner, check-out, date, size, folder
+''' (SPATH) and index conditions (SPROFILE). SEARCHTEXT holds the words; CONDFLG 1 wants all of
+''' them, 0 any of them, 2 the text as one phrase (quotes around it are dropped). The result has a
+''' FILE table (FFID, FNAME, FDESC, OWNERID, SEID, VERSIONS, MDDATE, CRDATE, ACDATE, CKOUT, ...,
+''' IDNAMEPATH "id>folder\name"), a SECURITY table of the security IDs met (SECURITYID) and, for the
+''' properties searched or in COI_PROPIDs, a PROPVALUE table (FFID, PROPERTYID, PROPERTYVALUE),
+''' with their PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) outside a COI search.
 ''' </summary>
 Public Class Search
     ''' <summary>Where a search is started from.</summary>
@@ -59,6 +61,22 @@ Public Class Search
         blnCancelled = True
     End Sub
 
+    ''' <summary>
+    ''' The index conditions of a profile search (SPROFILE "1"): rows with CONDITION (AND/OR with
+    ''' the row before), PROFILENAME (profile ID), PROPERTYNAME (property ID), CRITERIA (IS,
+    ''' CONTAINS, =, &lt;, &gt;), PROPERTYVALUE and DATATYPE. The ID "-99" or the value ProfileAny
+    ''' matches anything, the value ProfileEmpty a property without value.
+    ''' </summary>
+    Public Property ProfileConditions As DataTable
+    ''' <summary>How the index conditions join the other criteria: "And" or "Or".</summary>
+    Public Property ProfileWithAbove As String = "And"
+    Public Property ProfileAny As String = "Any"
+    Public Property ProfileEmpty As String = "Empty"
+    ''' <summary>The free-text words are also looked for in the documents' index values.</summary>
+    Public Property ProfileText As Boolean
+
+    Private Const AnyID As String = "-99"
+
     ''' <summary>Runs the search and returns its result tables.</summary>
     Public Function SetSearchQueryFromDB() As DataSet
         blnCancelled = False
@@ -67,6 +85,7 @@ Public Class Search
         If SFNAME = "Y" Then fields.Add("C.FILENAME")
         If SDESC = "Y" Then fields.Add("C.FILEDESC")
         If SNOTE = "Y" Then fields.Add("C.NOTES")
+        If SVERSION = "Y" Then fields.Add("C.VERSIONNOTE")
         Dim words As List(Of String)
         Dim text As String = If(SEARCHTEXT, "").Trim()
         If CONDFLG = 2 Then
@@ -76,21 +95,89 @@ Public Class Search
         End If
         words.RemoveAll(Function(w) w = "")
 
-        Dim sql As New StringBuilder("SELECT C.FILEID AS FFID, C.FILENAME AS FNAME, C.FILEDESC AS FDESC, C.OWNERID, C.SECURITYID AS SEID, C.VERSIONS, C.FILEMODIFIEDDATE AS MDDATE, F.FOLDERNAME FROM CONTAINER C LEFT JOIN FOLDERSTRUCTURE F ON F.FOLDERID=C.FOLDERID")
+        Dim sql As New StringBuilder("SELECT C.FILEID AS FFID, C.FILENAME AS FNAME, C.FILEDESC AS FDESC, C.OWNERID, C.SECURITYID AS SEID, C.VERSIONS, C.FILEMODIFIEDDATE AS MDDATE, " &
+            "C.FILECREATEDDATE AS CRDATE, C.FILEACCESSEDDATE AS ACDATE, C.CHECKOUTBY AS CKOUT, K.USERNAME AS CKNAME, O.USERNAME AS ONAME, C.NOTES, C.VERSIONNOTE, C.PROFID, " &
+            "C.SECTIONID, S.SECTIONNAME, C.DOCUMENTTYPE, C.WFINSTANCEID, C.FILESIZE AS FSIZE, C.LINKTO, C.OCR_FLAG, C.PAGECOUNT AS PAGECOUNTS, C.FLAGID, C.FOLDERID, F.FOLDERNAME " &
+            "FROM CONTAINER C LEFT JOIN FOLDERSTRUCTURE F ON F.FOLDERID=C.FOLDERID LEFT JOIN USERMASTER O ON O.USERID=C.OWNERID " &
+            "LEFT JOIN USERMASTER K ON K.USERID=C.CHECKOUTBY LEFT JOIN SECTION S ON S.SECTIONID=C.SECTIONID WHERE COALESCE(C.FILEDELETEFLAG,'N')<>'Y'")
         Dim args As New List(Of Object)
-        If fields.Count = 0 OrElse words.Count = 0 Then
-            sql.Append(" WHERE 1=0")
-        Else
+        ' The other criteria: the words, owner, check-out, dates and size.
+        Dim other As New List(Of String)
+        Dim blnText As Boolean = words.Count > 0 AndAlso (fields.Count > 0 OrElse ProfileText)
+        If words.Count > 0 AndAlso fields.Count > 0 AndAlso Not ProfileText Then
             Dim conds As New List(Of String)
             For i As Integer = 0 To words.Count - 1
                 conds.Add("(" & String.Join(" OR ", fields.Select(Function(f) "UPPER(" & f & ") LIKE @W" & i)) & ")")
                 args.Add("@W" & i) : args.Add("%" & words(i).ToUpperInvariant() & "%")
             Next
-            sql.Append(" WHERE " & String.Join(If(CONDFLG = 0, " OR ", " AND "), conds))
+            other.Add("(" & String.Join(If(CONDFLG = 0, " OR ", " AND "), conds) & ")")
         End If
+        If OWNERID <> "" Then other.Add("C.OWNERID=@OWNERID") : args.Add("@OWNERID") : args.Add(OWNERID)
+        If CHECKEDBY <> "" Then other.Add("C.CHECKOUTBY=@CHECKEDBY") : args.Add("@CHECKEDBY") : args.Add(CHECKEDBY)
+        Dim dateCol As String = If(If(FILEMODE, "").IndexOf("Modified", StringComparison.OrdinalIgnoreCase) >= 0, "C.FILEMODIFIEDDATE", "C.FILECREATEDDATE")
+        Dim dt As Date
+        If FROM_DT <> "" AndAlso Date.TryParseExact(FROM_DT, "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
+            other.Add(dateCol & ">=@FROMDT") : args.Add("@FROMDT") : args.Add(dt.Date)
+        End If
+        If THROUGH_DT <> "" AndAlso Date.TryParseExact(THROUGH_DT, "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
+            other.Add(dateCol & "<@THRUDT") : args.Add("@THRUDT") : args.Add(dt.Date.AddDays(1))
+        End If
+        If DAYS >= 0 AndAlso FILEMODE <> "" Then
+            other.Add(dateCol & ">=@DAYSDT") : args.Add("@DAYSDT") : args.Add(Date.Today.AddDays(-DAYS))
+        End If
+        Dim size As Double
+        If FSIZE <> "" AndAlso Double.TryParse(FSIZE, size) Then
+            ' The size is given in KB; the mode is "at least" or "at most".
+            other.Add("C.FILESIZE" & If(If(SIZEMODE, "").IndexOf("least", StringComparison.OrdinalIgnoreCase) >= 0, ">=", "<=") & "@FSIZE")
+            args.Add("@FSIZE") : args.Add(CLng(size * 1024))
+        End If
+        Dim folders As List(Of String) = FolderScope()
+        If folders IsNot Nothing Then
+            Dim names As New List(Of String)
+            For i As Integer = 0 To folders.Count - 1
+                names.Add("@F" & i) : args.Add("@F" & i) : args.Add(folders(i))
+            Next
+            sql.Append(" AND C.FOLDERID IN (" & String.Join(",", names) & ")")
+        End If
+        Dim conditions As DataTable = UsedConditions()
+        Dim blnOr As Boolean = conditions IsNot Nothing AndAlso String.Equals(ProfileWithAbove, "Or", StringComparison.OrdinalIgnoreCase)
+        If other.Count = 0 AndAlso conditions Is Nothing AndAlso Not blnText Then
+            sql.Append(" AND 1=0")
+        ElseIf other.Count > 0 AndAlso Not blnOr Then
+            ' The index conditions and index words are checked on the rows found here.
+            sql.Append(" AND " & String.Join(" AND ", other))
+        End If
+        If SFOLDERFILE = 2 Then sql.Append(" AND 1=0")
         Dim dtFile As DataTable = BLData.Table(sql.ToString(), args.ToArray())
         dtFile.TableName = "FILE"
+
+        ' With index conditions or index words the rows found are checked one by one.
+        If conditions IsNot Nothing OrElse (ProfileText AndAlso words.Count > 0) Then
+            Dim otherIds As HashSet(Of String) = Nothing
+            If blnOr AndAlso other.Count > 0 Then otherIds = MatchingOther(sql.ToString(), other, args)
+            For Each r As DataRow In dtFile.Select()
+                If blnCancelled Then Exit For
+                Dim values As DataTable = BLData.Table("SELECT PROPERTYID, PROPERTYVALUE FROM FILEPROPERTIES WHERE FILEID=@FILEID", "@FILEID", Str(r, "FFID"))
+                Dim keep As Boolean = True
+                If conditions IsNot Nothing Then
+                    keep = MatchConditions(conditions, r, values)
+                    If otherIds IsNot Nothing Then keep = keep OrElse otherIds.Contains(Str(r, "FFID"))
+                End If
+                If ProfileText AndAlso words.Count > 0 Then
+                    ' Each word in the name or description (when asked) or in an index value.
+                    Dim found As Func(Of String, Boolean) = Function(w) values.Select().Any(Function(v) Str(v, "PROPERTYVALUE").ToUpperInvariant().Contains(w.ToUpperInvariant())) OrElse
+                        (fields.Count > 0 AndAlso {Str(r, "FNAME"), Str(r, "FDESC")}.Any(Function(f) f.ToUpperInvariant().Contains(w.ToUpperInvariant())))
+                    keep = keep AndAlso If(CONDFLG = 0, words.Any(found), words.All(found))
+                End If
+                If Not keep Then r.Delete()
+            Next
+            dtFile.AcceptChanges()
+        End If
+
         dtFile.Columns.Add("IDNAMEPATH", GetType(String))
+        For Each name As String In {"TOKENID", "ICONID", "FLAGIMAGE", "FLGNAME", "DOCID", "SERIESID", "SERIESNAME"}
+            dtFile.Columns.Add(name, GetType(String))
+        Next
         For Each r As DataRow In dtFile.Rows
             r("IDNAMEPATH") = Str(r, "FFID") & ">" & Str(r, "FOLDERNAME") & "\" & Str(r, "FNAME")
         Next
@@ -104,20 +191,147 @@ Public Class Search
         Next
         ds.Tables.Add(dtSecurity)
 
+        ' The searched index properties (or the COI ones) come back as columns of the result.
+        Dim propIDs As New List(Of String)
         If If(COI_PROPIDs, "").Trim(","c) <> "" Then
+            propIDs.AddRange(COI_PROPIDs.Split(","c).Select(Function(p) p.Trim()).Where(Function(p) p <> ""))
+        ElseIf conditions IsNot Nothing Then
+            For Each c As DataRow In conditions.Rows
+                Dim id As String = Str(c, "PROPERTYNAME")
+                If id <> "" AndAlso id <> AnyID AndAlso Not propIDs.Contains(id) Then propIDs.Add(id)
+            Next
+        End If
+        If propIDs.Count > 0 Then
+            If Not COI Then
+                Dim dtPropNames As New DataTable("PROPERTIES")
+                dtPropNames.Columns.Add("PROPERTYID", GetType(String))
+                dtPropNames.Columns.Add("PROPERTYNAME", GetType(String))
+                dtPropNames.Columns.Add("DATATYPE", GetType(String))
+                For Each propID As String In propIDs
+                    Dim p As DataTable = BLData.Table("SELECT PROPERTYNAME, DATATYPE FROM PROPERTIES WHERE PROPERTYID=@PROPERTYID", "@PROPERTYID", propID)
+                    If p.Rows.Count > 0 Then dtPropNames.Rows.Add(propID, Str(p.Rows(0), "PROPERTYNAME"), Str(p.Rows(0), "DATATYPE"))
+                Next
+                ds.Tables.Add(dtPropNames)
+            End If
             Dim dtProps As New DataTable("PROPVALUE")
             dtProps.Columns.Add("FFID", GetType(String))
             dtProps.Columns.Add("PROPERTYID", GetType(String))
             dtProps.Columns.Add("PROPERTYVALUE", GetType(String))
             For Each r As DataRow In dtFile.Rows
                 If blnCancelled Then Exit For
-                For Each propID As String In COI_PROPIDs.Split(","c).Where(Function(p) p.Trim() <> "")
-                    Dim v As Object = BLData.Scalar("SELECT PROPERTYVALUE FROM FILEPROPERTIES WHERE FILEID=@FILEID AND PROPERTYID=@PROPERTYID", "@FILEID", Str(r, "FFID"), "@PROPERTYID", propID.Trim())
-                    If v IsNot Nothing Then dtProps.Rows.Add(Str(r, "FFID"), propID.Trim(), Convert.ToString(v))
+                For Each propID As String In propIDs
+                    Dim v As Object = BLData.Scalar("SELECT PROPERTYVALUE FROM FILEPROPERTIES WHERE FILEID=@FILEID AND PROPERTYID=@PROPERTYID", "@FILEID", Str(r, "FFID"), "@PROPERTYID", propID)
+                    If v IsNot Nothing Then dtProps.Rows.Add(Str(r, "FFID"), propID, Convert.ToString(v))
                 Next
             Next
             ds.Tables.Add(dtProps)
         End If
         Return ds
+    End Function
+
+    ''' <summary>
+    ''' The folders searched: Nothing for the whole repository, else the folder the search path
+    ''' ends in (an ID path "\FD..\FD..") and, unless only that folder is searched, those under it.
+    ''' </summary>
+    Private Function FolderScope() As List(Of String)
+        Dim path As String = If(SPATH, "").Trim()
+        Dim last As String = path.Split(New Char() {"\"c, ">"c}, StringSplitOptions.RemoveEmptyEntries).LastOrDefault()
+        If last Is Nothing OrElse Not last.StartsWith("FD", StringComparison.OrdinalIgnoreCase) Then Return Nothing
+        Dim found As New List(Of String) From {last}
+        If SRCH_IN_CURNT_FOLDER Then Return found
+        Dim i As Integer = 0
+        While i < found.Count
+            For Each r As DataRow In BLData.Table("SELECT FOLDERID FROM FOLDERSTRUCTURE WHERE FOLDERHEADER=@ID", "@ID", found(i)).Rows
+                Dim id As String = Str(r, "FOLDERID")
+                If Not found.Contains(id) Then found.Add(id)
+            Next
+            i += 1
+        End While
+        Return found
+    End Function
+
+    ''' <summary>The condition rows that name a profile or a property.</summary>
+    Private Function UsedConditions() As DataTable
+        If SPROFILE <> "1" OrElse ProfileConditions Is Nothing Then Return Nothing
+        Dim dt As DataTable = ProfileConditions.Clone()
+        For Each r As DataRow In ProfileConditions.Rows
+            If r.RowState = DataRowState.Deleted Then Continue For
+            If (Str(r, "PROFILENAME") <> "" AndAlso Str(r, "PROFILENAME") <> AnyID) OrElse (Str(r, "PROPERTYNAME") <> "" AndAlso Str(r, "PROPERTYNAME") <> AnyID) Then dt.ImportRow(r)
+        Next
+        Return If(dt.Rows.Count = 0, Nothing, dt)
+    End Function
+
+    ''' <summary>The IDs of the files that meet the other criteria on their own.</summary>
+    Private Function MatchingOther(ByVal sql As String, ByVal other As List(Of String), ByVal args As List(Of Object)) As HashSet(Of String)
+        Dim ids As New HashSet(Of String)
+        For Each r As DataRow In BLData.Table(sql & " AND " & String.Join(" AND ", other), args.ToArray()).Rows
+            ids.Add(Str(r, "FFID"))
+        Next
+        Return ids
+    End Function
+
+    ''' <summary>The file's profile and index values against the conditions, row after row.</summary>
+    Private Function MatchConditions(ByVal conditions As DataTable, ByVal file As DataRow, ByVal values As DataTable) As Boolean
+        Dim result As Boolean = True
+        Dim first As Boolean = True
+        For Each c As DataRow In conditions.Rows
+            Dim ok As Boolean = MatchCondition(c, file, values)
+            If first Then
+                result = ok
+                first = False
+            ElseIf String.Equals(Str(c, "CONDITION"), "OR", StringComparison.OrdinalIgnoreCase) Then
+                result = result OrElse ok
+            Else
+                result = result AndAlso ok
+            End If
+        Next
+        Return result
+    End Function
+
+    Private Function MatchCondition(ByVal c As DataRow, ByVal file As DataRow, ByVal values As DataTable) As Boolean
+        Dim profile As String = Str(c, "PROFILENAME")
+        If profile <> "" AndAlso profile <> AnyID AndAlso Not String.Equals(Str(file, "PROFID"), profile, StringComparison.OrdinalIgnoreCase) Then Return False
+        Dim prop As String = Str(c, "PROPERTYNAME")
+        Dim wanted As String = Str(c, "PROPERTYVALUE")
+        If prop = "" OrElse prop = AnyID Then
+            If wanted = "" OrElse wanted = ProfileAny Then Return True
+            ' The value in any property.
+            Return values.Select().Any(Function(v) Compare(Str(v, "PROPERTYVALUE"), Str(c, "CRITERIA"), wanted, Str(c, "DATATYPE")))
+        End If
+        Dim stored As DataRow = values.Select().FirstOrDefault(Function(v) String.Equals(Str(v, "PROPERTYID"), prop, StringComparison.OrdinalIgnoreCase))
+        Dim have As String = If(stored Is Nothing, "", Str(stored, "PROPERTYVALUE"))
+        If wanted = ProfileEmpty Then Return have = ""
+        If wanted = "" OrElse wanted = ProfileAny Then Return stored IsNot Nothing
+        If stored Is Nothing Then Return False
+        Return Compare(have, Str(c, "CRITERIA"), wanted, Str(c, "DATATYPE"))
+    End Function
+
+    ''' <summary>A stored value against the wanted one: IS (equal), CONTAINS, or =, &lt;, &gt; by kind.</summary>
+    Private Shared Function Compare(ByVal have As String, ByVal criteria As String, ByVal wanted As String, ByVal datatype As String) As Boolean
+        Select Case criteria.Trim().ToUpperInvariant()
+            Case "CONTAINS"
+                Return have.IndexOf(wanted, StringComparison.OrdinalIgnoreCase) >= 0
+            Case "IS", ""
+                Return String.Equals(have.Trim(), wanted.Trim(), StringComparison.OrdinalIgnoreCase)
+        End Select
+        Dim cmp As Integer
+        Dim a, b As Double
+        Dim da, db As Date
+        If Not String.Equals(datatype, "DATE", StringComparison.OrdinalIgnoreCase) AndAlso Double.TryParse(have, a) AndAlso Double.TryParse(wanted, b) Then
+            cmp = a.CompareTo(b)
+        ElseIf Date.TryParse(have, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, da) AndAlso Date.TryParse(wanted, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, db) Then
+            cmp = da.Date.CompareTo(db.Date)
+        Else
+            cmp = String.Compare(have, wanted, StringComparison.OrdinalIgnoreCase)
+        End If
+        Select Case criteria.Trim()
+            Case "=" : Return cmp = 0
+            Case "<" : Return cmp < 0
+            Case ">" : Return cmp > 0
+            Case "<=" : Return cmp <= 0
+            Case ">=" : Return cmp >= 0
+            Case "<>", "!=" : Return cmp <> 0
+        End Select
+        Return False
     End Function
 End Class

@@ -2039,7 +2039,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to &lt;Empty&gt;.
+        '''  Looks up a localized string similar to Empty.
         '''</summary>
         Friend ReadOnly Property strEmpty() As String
             Get
