@@ -35,6 +35,9 @@ namespace DevExpress.XtraEditors
         public FormShowMode ShowMode { get; set; }
         public bool AllowDisplaySuperTips { get; set; }
 
+        /// <summary>The form's scale against 96 DPI, from its device context.</summary>
+        public ScaleDPIInfo ScaleDPI => new ScaleDPIInfo(this);
+
         static string HtmlTextPlain(string s) => DevExpress.Utils.HtmlText.ToPlain(s);
 
         void ApplyAppearance()

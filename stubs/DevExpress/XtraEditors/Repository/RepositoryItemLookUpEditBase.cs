@@ -21,6 +21,8 @@ namespace DevExpress.XtraEditors.Repository
         public int DropDownRows { get; set; } = 7;
         public BestFitMode BestFitMode { get; set; }
         public SearchMode SearchMode { get; set; }
+        /// <summary>Kept as set: values are picked from the list, not matched against typed text.</summary>
+        public bool CaseSensitiveSearch { get; set; }
         public bool ImmediatePopup { get; set; }
         public int PopupWidth { get; set; }
         public bool AutoSearchColumnIndex { get; set; }

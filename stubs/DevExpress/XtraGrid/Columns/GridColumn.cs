@@ -13,6 +13,14 @@ namespace DevExpress.XtraGrid.Columns
 {
     public class GridColumn : DataGridViewColumn
     {
+        private DevExpress.XtraGrid.Views.Layout.LayoutViewField layoutViewField;
+
+        /// <summary>The column's field on the cards of a layout view.</summary>
+        public DevExpress.XtraGrid.Views.Layout.LayoutViewField LayoutViewField
+        {
+            get { return layoutViewField ?? (layoutViewField = new DevExpress.XtraGrid.Views.Layout.LayoutViewField { Name = Name }); }
+        }
+
         private readonly OptionsColumn optionsColumn;
         private readonly OptionsColumnFilter optionsFilter = new OptionsColumnFilter();
         private readonly AppearanceObject appearanceCell = new AppearanceObject();

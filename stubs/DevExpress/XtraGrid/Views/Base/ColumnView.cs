@@ -249,6 +249,13 @@ namespace DevExpress.XtraGrid.Views.Base
             if (IsShown && GridControl.IsCurrentCellInEditMode) GridControl.EndEdit();
         }
 
+        // Writes the value being edited in the focused cell to the data source, the editor staying open.
+        public bool PostEditor()
+        {
+            if (IsShown && GridControl.IsCurrentCellInEditMode) return GridControl.CommitEdit(System.Windows.Forms.DataGridViewDataErrorContexts.Commit);
+            return true;
+        }
+
         public void ShowEditor()
         {
             if (IsShown && GridControl.CurrentCell != null) GridControl.BeginEdit(true);

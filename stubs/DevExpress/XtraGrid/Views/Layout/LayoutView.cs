@@ -30,6 +30,9 @@ namespace DevExpress.XtraGrid.Views.Layout
 
         public event RowCellCustomDrawEventHandler CustomDrawCardFieldValue;
 
+        /// <summary>The card every record is shown on.</summary>
+        public LayoutViewCard TemplateCard { get; set; } = new LayoutViewCard();
+
         public LayoutViewOptionsView OptionsView
         {
             get { return optionsView; }
