@@ -499,7 +499,7 @@ Partial Public Class frmNewTask
             ' The request goes to whoever has the document out (sp checked_out_by).
             Dim dtOut As DataTable = objDB.storeProcedureDataTable("checked_out_by", New ArrayList From {"FILEID"}, New ArrayList From {strId})
             If dtOut.Rows.Count = 0 Then Exit Sub
-            Dim strFileName As String = layoutIcon.GetRowCellValue(layoutIcon.FocusedRowHandle, "FILENAME").ToString & "\" & strId
+            Dim strFileName As String = layoutIcon.GetRowCellValue(layoutIcon.FocusedRowHandle, "FILENAME").ToString & ">" & strId
             Dim frmReqCheckin As New frmRequestCheckIn(strFileName, dtOut.Rows(0)("CHECKEDOUTBY").ToString)
             frmReqCheckin.Show()
         Catch ex As Exception

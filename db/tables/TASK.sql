@@ -1,0 +1,16 @@
+-- Personal tasks (a task the user keeps for himself). STATUS 'C' pending, 'D' done, 'F' filed;
+-- PRIORITY 'H' high, 'N' normal; RECURRENCE 'D', 'W', 'M', 'Y'; REMINDERTIME 'HH:mm'.
+CREATE TABLE TASK (
+    TASKID        VARCHAR(10) NOT NULL PRIMARY KEY,
+    TASKTITLE     VARCHAR(255),
+    DUEDATE       TIMESTAMP,
+    CREATIONDATE  TIMESTAMP,
+    PRIORITY      CHAR(1) DEFAULT 'N',
+    REMINDERDATE  TIMESTAMP,
+    REMINDERTIME  VARCHAR(5),
+    RECURRENCE    CHAR(1),
+    OWNERID       CHAR(6),
+    STATUS        CHAR(1) DEFAULT 'C',
+    EMAILALERTFLG BIT DEFAULT 0
+);
+CREATE SEQUENCE TASK_SEQ;

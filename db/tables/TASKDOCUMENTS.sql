@@ -1,0 +1,6 @@
+-- Documents and folders attached to a task.
+CREATE TABLE TASKDOCUMENTS (
+    TASKID VARCHAR(10) NOT NULL,
+    FILEID CHAR(10) NOT NULL,
+    PRIMARY KEY (TASKID, FILEID)
+);

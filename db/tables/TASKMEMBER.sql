@@ -1,0 +1,6 @@
+-- A user's favourite task receivers.
+CREATE TABLE TASKMEMBER (
+    OWNERID  CHAR(6) NOT NULL,
+    MEMBERID CHAR(6) NOT NULL,
+    PRIMARY KEY (OWNERID, MEMBERID)
+);
