@@ -220,7 +220,6 @@ Public Class frmUser
 
             ar_params.Add("ALLOWWEBACCESS")
             ar_paramValues.Add(isWebaccessAllowed)
-            ar_paramValues.Add(DBNull.Value)
             InParmSize.Add(1)
             pdtyp.Add(SqlDbType.Bit)
             pdsize.Add(1)
@@ -304,7 +303,7 @@ Public Class frmUser
                 Me.chkOverride.CheckState = CheckState.Checked
                 Me.LkpOveruser.EditValue = ds.Tables(1).Rows(0)("OVERRIDEUSER")
             End If
-            If struid = "UR0001" Then
+            If strUserId = "UR0001" Then
                 Me.clbxGroup.CheckAll()
                 Me.clbxAppRight.CheckAll()
             Else

@@ -1,6 +1,7 @@
 // Part of the SQL Server stand-in: SQL Server's bit comes back as Boolean. The Firebird database
 // keeps a bit as a 0/1 SMALLINT of the domain BIT (so T-SQL's "= 1" still works); this finds
-// which result columns are of that domain and turns their values into Boolean.
+// which result columns are of that domain (a table's column, or a selectable procedure's output
+// parameter) and turns their values into Boolean.
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
@@ -19,7 +20,9 @@ namespace SqlServerStandIn
             return ByDatabase.GetOrAdd(c.Connection.ConnectionString, _ =>
             {
                 var set = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
-                using (var q = new FbCommand("SELECT TRIM(RDB$RELATION_NAME) || '.' || TRIM(RDB$FIELD_NAME) FROM RDB$RELATION_FIELDS WHERE RDB$FIELD_SOURCE = 'BIT'", c.Connection, c.Transaction))
+                // Columns of tables and views, and output parameters of selectable procedures.
+                using (var q = new FbCommand("SELECT TRIM(RDB$RELATION_NAME) || '.' || TRIM(RDB$FIELD_NAME) FROM RDB$RELATION_FIELDS WHERE RDB$FIELD_SOURCE = 'BIT' " +
+                    "UNION SELECT TRIM(RDB$PROCEDURE_NAME) || '.' || TRIM(RDB$PARAMETER_NAME) FROM RDB$PROCEDURE_PARAMETERS WHERE RDB$FIELD_SOURCE = 'BIT' AND RDB$PARAMETER_TYPE = 1", c.Connection, c.Transaction))
                 using (FbDataReader r = q.ExecuteReader())
                     while (r.Read()) set.Add(r.GetString(0));
                 return set;

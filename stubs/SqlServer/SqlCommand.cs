@@ -65,6 +65,25 @@ namespace SqlServerStandIn
         /// <summary>The Firebird command last made for this command, made now if there is none.</summary>
         internal FbCommand Prepared() { return firebird ?? ToFirebird(); }
 
+        /// <summary>
+        /// The further result sets of a stored procedure: SQL Server's procedure can give several,
+        /// a Firebird procedure one, so result set n (2, 3, ...) is the procedure NAME$n, called
+        /// with the same parameters. Null when there is no such procedure (or this is no call).
+        /// </summary>
+        internal SqlCommand NextResult(int n)
+        {
+            if (!procedure) return null;
+            string name = Regex.Replace(CommandText.Trim().TrimEnd(';').Trim(), @"^(\[?dbo\]?)\.", "", RegexOptions.IgnoreCase).Trim('[', ']').ToUpperInvariant() + "$" + n;
+            using (var meta = new FbCommand("SELECT 1 FROM RDB$PROCEDURES WHERE RDB$PROCEDURE_NAME = @N AND RDB$PACKAGE_NAME IS NULL", Connection.Firebird, Transaction == null ? null : Transaction.Firebird))
+            {
+                meta.Parameters.Add("@N", name);
+                if (meta.ExecuteScalar() == null) return null;
+            }
+            var next = new SqlCommand(name, Connection) { CommandType = CommandType.StoredProcedure, Transaction = Transaction };
+            next.Parameters.AddRange(Parameters);
+            return next;
+        }
+
         public int ExecuteNonQuery()
         {
             FbCommand c = ToFirebird();

@@ -1,6 +1,7 @@
 // Stand-in for System.Data.SqlClient.SqlDataAdapter: fills DataSets and DataTables from a SQL
 // Server command, here through Firebird's adapter on the command's Firebird form; bit columns
-// come back as Boolean, as SQL Server gives them.
+// come back as Boolean, as SQL Server gives them. A stored procedure's further result sets are
+// the procedures NAME$2, NAME$3 ... (see SqlCommand.NextResult), filled as Table1, Table2 ...
 using System.Data;
 using FirebirdSql.Data.FirebirdClient;
 
@@ -21,6 +22,13 @@ namespace SqlServerStandIn
             int count;
             using (var a = new FbDataAdapter(c)) count = a.Fill(ds, srcTable);
             if (ds.Tables.Contains(srcTable)) BitColumns.Apply(ds.Tables[srcTable], bits, 0);
+            // A procedure's further result sets (NAME$2, NAME$3 ...) fill srcTable1, srcTable2 ...
+            for (int n = 2; ; n++)
+            {
+                SqlCommand next = command.NextResult(n);
+                if (next == null) break;
+                using (next) new SqlDataAdapter(next).Fill(ds, srcTable + (n - 1));
+            }
             return count;
         }
 
