@@ -1,0 +1,42 @@
+-- Saved searches (SSNO 'SS....') and each user's default search options (SSNO = the user's ID).
+-- The flags SFNAME ... SNOTE are 'Y'/'N'; SECURITY '0' for everyone, '1' for its owner SOWNER only;
+-- SHOWCRITERIA 'Y' opens the search dialog on it before it runs; the PS_ columns are those of a
+-- search from the profile search panel (TYPEOFSEARCH 2).
+CREATE TABLE SAVESEARCH (
+    SSNO                 VARCHAR(10) NOT NULL PRIMARY KEY,
+    SSNAME               VARCHAR(255),
+    CONDFLG              SMALLINT,
+    SFNAME               CHAR(1),
+    SDESC                CHAR(1),
+    SCONT                CHAR(1),
+    SVERSION             CHAR(1),
+    SNOTE                CHAR(1),
+    SPATH                VARCHAR(2000),
+    FILECREATED          VARCHAR(50),
+    CHECKEDBY            CHAR(6),
+    FROM_DT              TIMESTAMP,
+    THROUGH_DT           TIMESTAMP,
+    FILEMODE             VARCHAR(50),
+    DAYS                 INTEGER,
+    SIZEMODE             VARCHAR(50),
+    FSIZE                VARCHAR(20),
+    OWNERID              CHAR(6),
+    SPROFILE             CHAR(1),
+    STEXT                VARCHAR(1000),
+    VERSION              SMALLINT,
+    SEARCHTEXT           VARCHAR(1000),
+    FLAGNAME             VARCHAR(100),
+    SFOLDERFILE          SMALLINT,
+    SOWNER               CHAR(6),
+    SECURITY             CHAR(1) DEFAULT '1',
+    TYPEOFSEARCH         CHAR(1),
+    SHOWCRITERIA         CHAR(1) DEFAULT 'N',
+    SRCH_IN_CURNT_FOLDER BIT DEFAULT 0,
+    ARCHIVED             BIT DEFAULT 0,
+    PS_CRDTCRITERIA      VARCHAR(20),
+    PS_CRDTVALUE         VARCHAR(50),
+    PS_MDDTCRITERIA      VARCHAR(20),
+    PS_MDDTVALUE         VARCHAR(50),
+    PS_TEXTINFILE        VARCHAR(1000),
+    PS_DOCID             VARCHAR(50)
+);
