@@ -359,11 +359,6 @@ namespace DevExpress.XtraGrid.Views.Base
             if (RowCount > 0) FocusedRowHandle = 0;
         }
 
-        public void MoveLast()
-        {
-            if (RowCount > 0) FocusedRowHandle = RowCount - 1;
-        }
-
         // Moves the focus; a focus set by code also makes the focused row the only selected one.
         private void SetFocusedRow(int rowHandle, bool byCode)
         {
@@ -472,10 +467,6 @@ namespace DevExpress.XtraGrid.Views.Base
         {
         }
 
-        public void CollapseAllGroups()
-        {
-        }
-
         internal int NextSortIndex(GridColumn column)
         {
             return columns.Cast<GridColumn>().Where(c => c != column && c.SortIndex >= 0).Select(c => c.SortIndex + 1).DefaultIfEmpty(0).Max();
@@ -512,7 +503,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 if (key.Key.SortMode == ColumnSortMode.Custom && CustomColumnSort != null)
                 {
                     e = new CustomColumnSortEventArgs(key.Key, value1, value2, key.Value == ListSortDirection.Descending ? ColumnSortOrder.Descending : ColumnSortOrder.Ascending,
-                        a, b, list.SourceIndexOf(a), list.SourceIndexOf(b));
+                        a, b);
                     CustomColumnSort(this, e);
                 }
                 result = e != null && e.Handled ? e.Result : CompareValues(value1, value2);
@@ -629,10 +620,17 @@ namespace DevExpress.XtraGrid.Views.Base
         // Makes one visible column per field of the data source.
         public void PopulateColumns()
         {
+            PopulateColumns(null);
+        }
+
+        // Makes one visible column per field of the given data (a table or list), before it is shown.
+        public void PopulateColumns(object dataSource)
+        {
+            PropertyDescriptorCollection properties = dataSource == null ? itemProperties : ListBindingHelper.GetListItemProperties(dataSource);
             BeginSort();
             columns.Clear();
             int index = 0;
-            foreach (PropertyDescriptor property in itemProperties)
+            foreach (PropertyDescriptor property in properties)
             {
                 if (!property.IsBrowsable) continue;
                 GridColumn column = new GridColumn { FieldName = property.Name, Name = "col" + property.Name };
