@@ -12,7 +12,6 @@ Partial Public Class frmPdfEditor
     Private WithEvents StampsubItemStatic As DevExpress.XtraBars.BarSubItem
     Private WithEvents StampsubItemDynamic As DevExpress.XtraBars.BarSubItem
 
-    Dim Counter As Short = 1
 
     ''' <summary>
     ''' strflname is the file path that the editor saves to. strfleid and strfleIdLnk are kept as

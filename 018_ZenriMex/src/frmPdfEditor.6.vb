@@ -7,10 +7,6 @@ Imports DevExpress.XtraEditors
 Partial Public Class frmPdfEditor
     Inherits DevExpress.XtraEditors.XtraForm
 
-    ''' <summary>
-    ''' Chooses which check-in routine runs.
-    ''' </summary>
-    Public Property IsOpenFromExplorer As Boolean
 
 
 #Region " MENU MERGE "

@@ -33,7 +33,6 @@ Partial Public Class frmReportWizard : Inherits DevExpress.XtraEditors.XtraForm
     Private WithEvents repdateedit As New RepositoryItemDateEdit
     Private WithEvents repdateLookupedit As New RepositoryItemLookUpEdit
     Private WithEvents repdatespinedit As New RepositoryItemSpinEdit
-    Private repspn As New RepositoryItemSpinEdit
 
 
     Private dsAvailProp As New DataSet

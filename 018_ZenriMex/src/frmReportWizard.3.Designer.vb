@@ -62,6 +62,6 @@ Partial Class frmReportWizard
     Friend WithEvents imgColUserGroup As DevExpress.Utils.ImageCollection
     Friend WithEvents rdoOption As DevExpress.XtraEditors.RadioGroup
     Friend WithEvents chkarchive As DevExpress.XtraEditors.CheckEdit
-    Private WithEvents repspn As DevExpress.XtraEditors.Repository.RepositoryItemSpinEdit
+    Private WithEvents repspn As New DevExpress.XtraEditors.Repository.RepositoryItemSpinEdit
 
 End Class

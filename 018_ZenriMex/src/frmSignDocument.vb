@@ -73,9 +73,6 @@ Partial Public Class frmSignDocument
     ''' In a Dim list, each As applies to every name before it that has no type, so all four flags
     ''' are Boolean and start False.
     ''' </summary>
-    Dim blnAdvancedSign As Boolean
-    Dim blnInvisibleCertify As Boolean
-    Dim blnVisibleCertify As Boolean
 
     Private m_CurrentThumbnail As Integer
     Dim dtsignatures As DataTable

@@ -32,7 +32,7 @@ Partial Public Class frmWFProcess
     Friend WithEvents btnAttach As DevExpress.XtraEditors.DropDownButton
     Friend WithEvents miRefresh As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents dtDueDt As DevExpress.XtraEditors.DateEdit
-    Friend WithEvents miEditInDocsvault As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents miEditInMelranex As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents SpellChecker1 As DevExpress.XtraSpellChecker.SpellChecker
 
     ''' <summary>
