@@ -1,5 +1,5 @@
--- GETUSERDATA(UID): its first result set, the groups (GROUPID, GROUPNAME); GETUSERDATA$2 gives
--- the user's record and GETUSERDATA$3 the user's groups (SQL Server's further result sets).
+-- GETUSERDATA(UID): its first result set, the groups (GROUPID, GROUPNAME); GETUSERDATA_RS2 gives
+-- the user's record and GETUSERDATA_RS3 the user's groups (SQL Server's further result sets).
 SET TERM ^ ;
 CREATE OR ALTER PROCEDURE GETUSERDATA (
     UID CHAR(6))

@@ -1,12 +1,11 @@
--- The columns shown for a folder (FOLDERID), per user (USERID): the property or document column
--- (PROPERTYID; 'DC....' document columns, 'TH0000' thumbnail, 'SO0000' sort), its place and sort.
--- FOLDERID 'FD99999999' holds the columns of search results.
+-- A user's view of a folder (FOLDERID NULL: of the vault's root): the columns shown, by PROPERTYID,
+-- in ORDERID order; the PROPERTYID 'TH0000' row's ORDERID picks detail (200 or more) or thumbnails
+-- at that zoom, 'SO0000' the sort.
 CREATE TABLE FOLDERSETTING (
     FOLDERID   CHAR(10),
-    USERID     CHAR(6),
-    PROPERTYID VARCHAR(10),
-    SORTORDER  VARCHAR(10),
+    PROPERTYID VARCHAR(20) NOT NULL,
     ORDERID    INTEGER,
-    COL_WIDTH  INTEGER
+    USERID     CHAR(6) NOT NULL,
+    SORTORDER  VARCHAR(100)
 );
 CREATE INDEX FOLDERSETTING_FOLDER ON FOLDERSETTING (FOLDERID, USERID);

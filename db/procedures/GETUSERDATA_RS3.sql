@@ -1,6 +1,6 @@
--- GETUSERDATA$3(UID): the third result set of GETUSERDATA, the groups the user is in.
+-- GETUSERDATA_RS3(UID): the third result set of GETUSERDATA, the groups the user is in.
 SET TERM ^ ;
-CREATE OR ALTER PROCEDURE "GETUSERDATA$3" (
+CREATE OR ALTER PROCEDURE GETUSERDATA_RS3 (
     UID CHAR(6))
 RETURNS (
     GROUPID CHAR(6))

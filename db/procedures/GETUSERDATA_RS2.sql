@@ -1,7 +1,7 @@
--- GETUSERDATA$2(UID): the second result set of GETUSERDATA, the user's record; AUTHENTICATION
+-- GETUSERDATA_RS2(UID): the second result set of GETUSERDATA, the user's record; AUTHENTICATION
 -- is 1 for a user who logs in through the domain.
 SET TERM ^ ;
-CREATE OR ALTER PROCEDURE "GETUSERDATA$2" (
+CREATE OR ALTER PROCEDURE GETUSERDATA_RS2 (
     UID CHAR(6))
 RETURNS (
     USERID         CHAR(6),
