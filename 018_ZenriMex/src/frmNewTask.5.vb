@@ -443,7 +443,7 @@ Partial Public Class frmNewTask
             If strId Is Nothing Then Exit Sub
             If Not IsFileFolderExist(strId) Then
                 XtraMessageBox.Show(Message("A156"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            ElseIf Not (FileFolderRight(strId, RIGHT.FWRITE) OrElse FileFolderRight(strId, RIGHT.FWRITEVERSION)) Then
+            ElseIf Not (FileFolderRight(strId, MainModule.RIGHT.READ) AndAlso (FileFolderRight(strId, MainModule.RIGHT.OVERWRITEANDDELETE) OrElse FileFolderRight(strId, MainModule.RIGHT.CREATEVERSION))) Then
                 XtraMessageBox.Show(Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ElseIf IsCheckOut(strId) Then
                 XtraMessageBox.Show(Message("A137"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)

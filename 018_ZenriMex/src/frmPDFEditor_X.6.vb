@@ -13,7 +13,7 @@ Partial Public Class frmPDFEditor_X
 
     Enum CheckoutMode
         CheckoutLocation
-        EditInDocsvault
+        EditInMelranex
     End Enum
 
     ''' <summary>
