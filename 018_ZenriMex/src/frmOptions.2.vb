@@ -119,7 +119,7 @@ Partial Public Class frmOptions
                     Me.lblSelectedBar.Text = Me.tpGeneral.Text
                     Me.lblIcon.Appearance.Image = imglstOption.Images(0)
                     Me.tcOptions.SelectedTabPageIndex = 0
-                    cbxStartDocsvault.Focus()
+                    cbxStartMelranex.Focus()
 
                     Me.lblIcon.BringToFront()
                     ' An idle time of zero or less means the feature is off. The spin box is

@@ -34,7 +34,6 @@ Partial Class frmOptions
     Friend WithEvents rbtnOpen As DevExpress.XtraEditors.RadioGroup
     Friend WithEvents grpCheckoutLocation As DevExpress.XtraEditors.GroupControl
     Friend WithEvents grpStartup As DevExpress.XtraEditors.GroupControl
-    Friend WithEvents cbxStartDocsvault As DevExpress.XtraEditors.CheckEdit
     Friend WithEvents grpDisplay As DevExpress.XtraEditors.GroupControl
     Friend WithEvents Label3 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents chkRowColor As DevExpress.XtraEditors.CheckEdit

@@ -67,7 +67,7 @@ Partial Class frmOptions
         Me.chkImageOpen = New DevExpress.XtraEditors.CheckEdit()
         Me.spnIdleTime = New DevExpress.XtraEditors.SpinEdit()
         Me.chkSysIdle = New DevExpress.XtraEditors.CheckEdit()
-        Me.cbxStartDocsvault = New DevExpress.XtraEditors.CheckEdit()
+        Me.cbxStartMelranex = New DevExpress.XtraEditors.CheckEdit()
         Me.chkPdfOpen = New DevExpress.XtraEditors.CheckEdit()
         Me.tpGroupUser = New DevExpress.XtraTab.XtraTabPage()
         Me.tcGroupUser = New DevExpress.XtraTab.XtraTabControl()
@@ -298,7 +298,7 @@ Partial Class frmOptions
         CType(Me.chkImageOpen.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.spnIdleTime.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.chkSysIdle.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.cbxStartDocsvault.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cbxStartMelranex.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.chkPdfOpen.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tpGroupUser.SuspendLayout()
         CType(Me.tcGroupUser, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -865,7 +865,7 @@ Partial Class frmOptions
         Me.grpStartup.Controls.Add(Me.chkImageOpen)
         Me.grpStartup.Controls.Add(Me.spnIdleTime)
         Me.grpStartup.Controls.Add(Me.chkSysIdle)
-        Me.grpStartup.Controls.Add(Me.cbxStartDocsvault)
+        Me.grpStartup.Controls.Add(Me.cbxStartMelranex)
         Me.grpStartup.Controls.Add(Me.chkPdfOpen)
         resources.ApplyResources(Me.grpStartup, "grpStartup")
         Me.grpStartup.Name = "grpStartup"
@@ -956,13 +956,13 @@ Partial Class frmOptions
         Me.chkSysIdle.Name = "chkSysIdle"
         Me.chkSysIdle.Properties.Caption = resources.GetString("chkSysIdle.Properties.Caption")
         '
-        'cbxStartDocsvault
+        'cbxStartMelranex
         '
-        resources.ApplyResources(Me.cbxStartDocsvault, "cbxStartDocsvault")
-        Me.cbxStartDocsvault.Name = "cbxStartDocsvault"
-        Me.cbxStartDocsvault.Properties.Appearance.ForeColor = System.Drawing.Color.Black
-        Me.cbxStartDocsvault.Properties.Appearance.Options.UseForeColor = True
-        Me.cbxStartDocsvault.Properties.Caption = resources.GetString("cbxStartDocsvault.Properties.Caption")
+        resources.ApplyResources(Me.cbxStartMelranex, "cbxStartMelranex")
+        Me.cbxStartMelranex.Name = "cbxStartMelranex"
+        Me.cbxStartMelranex.Properties.Appearance.ForeColor = System.Drawing.Color.Black
+        Me.cbxStartMelranex.Properties.Appearance.Options.UseForeColor = True
+        Me.cbxStartMelranex.Properties.Caption = resources.GetString("cbxStartMelranex.Properties.Caption")
         '
         'chkPdfOpen
         '
@@ -2341,7 +2341,7 @@ Partial Class frmOptions
         CType(Me.chkImageOpen.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.spnIdleTime.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.chkSysIdle.Properties, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.cbxStartDocsvault.Properties, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cbxStartMelranex.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.chkPdfOpen.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         Me.tpGroupUser.ResumeLayout(False)
         CType(Me.tcGroupUser, System.ComponentModel.ISupportInitialize).EndInit()
