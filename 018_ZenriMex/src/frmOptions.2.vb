@@ -434,7 +434,7 @@ Partial Public Class frmOptions
                     If blnIntegrations = False Then
                         blnIntegrations = True
                         lockcheck = True
-                        chkEnableAdobeR.Checked = IsEnableSaveToDocsvaultAdobeReader()
+                        chkEnableAdobeR.Checked = IsEnableSaveToMelranexAdobeReader()
                         lockcheck = False
 
                         cmbDocApp.SelectedIndex = CInt(objUserDefaults.GetTagCodeValue("137"))
