@@ -296,7 +296,7 @@ Partial Public Class FrmPDFViewer_new
 
             ' The thumbnail setting is applied only with READ right on the file; otherwise the
             ' panel keeps its current state.
-            If MainModule.FileFolderRight(SEID, OWNERID, RIGHT.READ, Path.GetFileName(strFileId)) Then
+            If MainModule.FileFolderRight(SEID, OWNERID, MainModule.RIGHT.READ, Path.GetFileName(strFileId)) Then
 
                 If intPanelshowhide = PanelShowHide.Hide Then
                     panel.Hide()

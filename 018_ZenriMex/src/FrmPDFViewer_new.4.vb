@@ -130,7 +130,7 @@ Partial Public Class FrmPDFViewer_new
                 cmdMenuitem.InsertSeparator(-1)
                 ' The thumbnail entry appears only when FileFolderRight grants read rights on the
                 ' file name for SEID and OWNERID.
-                If FileFolderRight(SEID, OWNERID, RIGHT.READ, IO.Path.GetFileName(strFileId), Nothing) Then
+                If FileFolderRight(SEID, OWNERID, MainModule.RIGHT.READ, IO.Path.GetFileName(strFileId), Nothing) Then
                     cmdMenuitem.InsertItem2(IDThumbnail, -1, 0, 0, Nothing)
                     cmdMenuitem.InsertSeparator(-1)
                 End If

@@ -22,7 +22,7 @@ Partial Public Class FrmPDFViewer_new
         Try
             ' Exporting a copy needs only read rights. The last path segment of strFileId is the
             ' file ID used here, in the audit and in the grid lookup.
-            If FileFolderRight(SEID, OWNERID, RIGHT.READ, System.IO.Path.GetFileName(strFileId), Nothing) Then
+            If FileFolderRight(SEID, OWNERID, MainModule.RIGHT.READ, System.IO.Path.GetFileName(strFileId), Nothing) Then
                 ' The FILENAMEWITHVER server setting decides whether the save dialog suggests a
                 ' versioned file name or starts blank.
                 topname_with_ver = objDB.cmdExecuteScalar("SELECT TAGVAL FROM SERVERSETTINGS WHERE TAGNAME='FILENAMEWITHVER'", False)

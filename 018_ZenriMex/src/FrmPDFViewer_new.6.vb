@@ -24,7 +24,7 @@ Partial Public Class FrmPDFViewer_new
                     ' A checked-out file cannot be renamed; leaving here returns False.
                     If IsCheckOut(strFileId) Then Exit Function
                     Dim canrenamefile As Boolean
-                    canrenamefile = FileFolderRight(strFileId, RIGHT.OVERWRITEANDDELETE, Nothing)
+                    canrenamefile = FileFolderRight(strFileId, MainModule.RIGHT.OVERWRITEANDDELETE, Nothing)
                     If canrenamefile = True Then
                         tbtnRename.Visibility = BarItemVisibility.Always
                         tbtnRename.Tag = "SAVE"
@@ -390,7 +390,7 @@ Partial Public Class FrmPDFViewer_new
             Call OptimizeMemory()
             ' The rights check reads arrSecurityID and arrOwnerID at ipic, so ipic must already
             ' point at the file being opened.
-            If FileFolderRight(arrSecurityID(ipic), arrOwnerID(ipic), RIGHT.PREVIEW, Nothing, Nothing) = True Then
+            If FileFolderRight(arrSecurityID(ipic), arrOwnerID(ipic), MainModule.RIGHT.PREVIEW, Nothing, Nothing) = True Then
                 If IsFileFolderExist(strFileId1.Substring(0)) = True Then
                     Dim strpath As String()
                     Dim strFilePath As String

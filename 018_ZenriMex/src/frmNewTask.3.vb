@@ -179,7 +179,7 @@ Partial Public Class frmNewTask
                     ' do not carry over.
                     For Each itm In strMemberID.Split(",").ToList
                         For Each fileid In strDocId.Split(",").ToList
-                            If FileFolderRight(fileid, RIGHT.READ, itm) = False Then
+                            If FileFolderRight(fileid, MainModule.RIGHT.READ, itm) = False Then
                                 blnaccess = True
                                 ' IDs starting with "FL" are files looked up in CONTAINER. Any
                                 ' other ID is treated as a folder in FOLDERSTRUCTURE.
@@ -430,7 +430,7 @@ Partial Public Class frmNewTask
                 Dim blnaccess As Boolean = False
                 Dim arrAccessfiles As New ArrayList
                 For Each itm In strDocId.Split(",").ToList
-                    If FileFolderRight(itm, RIGHT.READ, strMemberID) = False Then
+                    If FileFolderRight(itm, MainModule.RIGHT.READ, strMemberID) = False Then
                         blnaccess = True
                         If itm.StartsWith("FL") Then
                             arrAccessfiles.Add(objDB.cmdExecuteScalar("SELECT  FILENAME FROM CONTAINER WHERE FILEID='" & Replace(itm, "'", "''") & "'", False))

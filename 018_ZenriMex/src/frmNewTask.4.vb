@@ -76,7 +76,7 @@ Partial Public Class frmNewTask
                     ' Either a READ right or, for an extension the image viewer can open, a
                     ' PREVIEW right is enough to continue. Each later branch that opens the file
                     ' outside the viewer checks READ again.
-                    If FileFolderRight("", "", RIGHT.READ, strFileID, Nothing) OrElse (CanOpenbyGDPictureViewer(Path.GetExtension(Path.GetExtension(strFileName(1).ToString))) AndAlso FileFolderRight("", "", RIGHT.PREVIEW, strFileID, Nothing)) Then
+                    If FileFolderRight("", "", MainModule.RIGHT.READ, strFileID, Nothing) OrElse (CanOpenbyGDPictureViewer(Path.GetExtension(Path.GetExtension(strFileName(1).ToString))) AndAlso FileFolderRight("", "", MainModule.RIGHT.PREVIEW, strFileID, Nothing)) Then
                         ' Documents of type "1" open in the records form. That needs the
                         ' CREATERECORDS application right on top of the file right.
                         If objDB.cmdExecuteScalar("SELECT DOCUMENTTYPE FROM CONTAINER WHERE FILEID ='" & strFileID.Replace("'", "''") & "'", False) = "1" Then
@@ -124,7 +124,7 @@ Partial Public Class frmNewTask
                                         Else
                                             hstfrmPdfviewer(Path.GetFileName(strFileName(0))).ACTIVATE()
                                         End If
-                                    ElseIf FileFolderRight("", "", RIGHT.READ, strFileID, Nothing) Then
+                                    ElseIf FileFolderRight("", "", MainModule.RIGHT.READ, strFileID, Nothing) Then
                                         AddViewFileXML(strDownloadPath.ToString & "\" & RemovePeriodFromFolderName(strFile), strFileID)
                                         clsFile.FileOpen(strDownloadPath.ToString & "\" & strFile, blnOpenwith, True, "", True)
                                         AddHashTableData(HashOpenDocuments, strDownloadPath.ToString & "\" & strFile, strFileID)
@@ -132,7 +132,7 @@ Partial Public Class frmNewTask
                                         XtraMessageBox.Show(Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                     End If
                                 Catch ex As Exception
-                                    If FileFolderRight("", "", RIGHT.READ, strFileID, Nothing) Then
+                                    If FileFolderRight("", "", MainModule.RIGHT.READ, strFileID, Nothing) Then
                                         AddViewFileXML(strDownloadPath.ToString & "\" & RemovePeriodFromFolderName(strFile), strFileID)
                                         clsFile.FileOpen(strDownloadPath.ToString & "\" & strFile, blnOpenwith, True, "", True)
                                         AddHashTableData(HashOpenDocuments, strDownloadPath.ToString & "\" & strFile, strFileID)
@@ -259,7 +259,7 @@ Partial Public Class frmNewTask
 
                 Dim blnEx As Boolean = False
                 ' Rights come from the picker's SecurityID and OwnerID, not from each item's ID.
-                If FileFolderRight(objOpenVault.SecurityID, objOpenVault.OwnerID, RIGHT.READ, Nothing, Nothing) OrElse (CanOpenbyGDPictureViewer(Path.GetExtension(objOpenVault.arrNamePath.Item(j))) AndAlso FileFolderRight(objOpenVault.SecurityID, objOpenVault.OwnerID, RIGHT.PREVIEW, Nothing, Nothing)) Then
+                If FileFolderRight(objOpenVault.SecurityID, objOpenVault.OwnerID, MainModule.RIGHT.READ, Nothing, Nothing) OrElse (CanOpenbyGDPictureViewer(Path.GetExtension(objOpenVault.arrNamePath.Item(j))) AndAlso FileFolderRight(objOpenVault.SecurityID, objOpenVault.OwnerID, MainModule.RIGHT.PREVIEW, Nothing, Nothing)) Then
 
                     Dim i As Short
                     Dim FileID As String

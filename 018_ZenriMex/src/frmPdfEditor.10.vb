@@ -471,7 +471,7 @@ Partial Public Class frmPdfEditor
     ''' </summary>
     Private Sub btnSaveAs_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnSaveAs.ItemClick
         Try
-            If FileFolderRight(SEID, OWNERID, RIGHT.READ, Path.GetFileName(strFullParentIDPath), Nothing) Then
+            If FileFolderRight(SEID, OWNERID, MainModule.RIGHT.READ, Path.GetFileName(strFullParentIDPath), Nothing) Then
                 Dim SaveFile As New SaveFileDialog
                 Dim strExtension As String
                 SaveFile.Title = My.Resources.App_FolderBrowserDesc

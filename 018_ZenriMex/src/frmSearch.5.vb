@@ -201,7 +201,7 @@ Partial Public Class frmSearch
                 If strUserId <> dstemp.Tables("FILE").Rows(ism).Item("OWNERID") AndAlso Not ArrSEIDs.Contains(dstemp.Tables("FILE").Rows(ism).Item("SEID")) Then
                     Dim drr As DataRow() = dt.Select("SECURITYID='" & dstemp.Tables("FILE").Rows(ism)("SEID") & "'")
                     'checks search grid rights
-                    If FileFolderRight(dstemp.Tables("FILE").Rows(ism)("SEID"), dstemp.Tables("FILE").Rows(ism)("OWNERID"), RIGHT.PREVIEW, Nothing, drr) = False Then
+                    If FileFolderRight(dstemp.Tables("FILE").Rows(ism)("SEID"), dstemp.Tables("FILE").Rows(ism)("OWNERID"), MainModule.RIGHT.PREVIEW, Nothing, drr) = False Then
                         ' Rows without PREVIEW right are left out of the grid but still count
                         ' toward j.
                         Continue For

@@ -482,7 +482,7 @@ Partial Public Class frmSignDocument
             End If
             If IsFileFolderExist(docid) = True Then
                 ' Undo runs only if this user holds the checkout or has the undo-checkout right.
-                If IsCheckoutByMe(docid) = True OrElse FileFolderRight(Nothing, Nothing, RIGHT.UNDOCHECKOUT, docid, Nothing) Then
+                If IsCheckoutByMe(docid) = True OrElse FileFolderRight(Nothing, Nothing, MainModule.RIGHT.UNDOCHECKOUT, docid, Nothing) Then
                     Dim S As New CLSCHECKINCHECKOUT(False, "", "")
                     Dim dr As DataRow
                     Dim dt As DataTable = New DataTable

@@ -199,8 +199,8 @@ Partial Public Class frmWatchFolderFiling
             If blntrvfilling Then Exit Sub
             If e.Node.Tag <> "DV" Then
                 ' A node with no Tag skips the rights check. Otherwise the user needs
-                ' RIGHT.NEWFILE on the folder, or gets a warning and is sent back to the root.
-                If e.Node.Tag Is Nothing OrElse FileFolderRight(e.Node.Item("SEID"), e.Node.Item("OWNERID"), RIGHT.NEWFILE, Nothing, Nothing) Then
+                ' MainModule.RIGHT.NEWFILE on the folder, or gets a warning and is sent back to the root.
+                If e.Node.Tag Is Nothing OrElse FileFolderRight(e.Node.Item("SEID"), e.Node.Item("OWNERID"), MainModule.RIGHT.NEWFILE, Nothing, Nothing) Then
                     ProfPropWF.createDSFl_prof()
                     If Not strhasnode = "" Then
                         GetSection_Batch(e.Node.Item("PATH"))

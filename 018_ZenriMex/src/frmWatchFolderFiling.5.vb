@@ -32,7 +32,7 @@ Partial Public Class frmWatchFolderFiling
         Dim arLstSec As New ArrayList
         Try
             ' Without READ on the parent node nothing is loaded, and message A49 is shown instead.
-            If FileFolderRight(parNode.Item("SEID"), parNode.Item("OWNERID"), RIGHT.READ) Then
+            If FileFolderRight(parNode.Item("SEID"), parNode.Item("OWNERID"), MainModule.RIGHT.READ) Then
                 Cols = New ArrayList
                 Cols.Add("INTID")
                 Cols.Add("FLID")
@@ -85,7 +85,7 @@ Partial Public Class frmWatchFolderFiling
                             ' remembered and are checked again for every row that carries them.
                             If Not arLstSec.Contains(dsrFiling.Tables(0).Rows(js)("SEID")) Then
                                 Dim dr() As DataRow = dtSecurity.Select(String.Format("SECURITYID='{0}'", dsrFiling.Tables(0).Rows(js)("SEID")))
-                                If Not FileFolderRight(dsrFiling.Tables(0).Rows(js)("SEID"), dsrFiling.Tables(0).Rows(js)("OWNERID"), RIGHT.LIST, , dr) Then
+                                If Not FileFolderRight(dsrFiling.Tables(0).Rows(js)("SEID"), dsrFiling.Tables(0).Rows(js)("OWNERID"), MainModule.RIGHT.LIST, , dr) Then
                                     Continue For
                                 Else
                                     arLstSec.Add(dsrFiling.Tables(0).Rows(js)("SEID"))
@@ -180,7 +180,7 @@ Partial Public Class frmWatchFolderFiling
                     If Not strUserId = dsCabinetDet.Tables("FOLDERST").Rows(js)("OWNERID") Then
                         If Not arLstSec.Contains(dsCabinetDet.Tables(0).Rows(js)("SEID")) Then
                             Dim dr() As DataRow = dtSecurity.Select(String.Format("SECURITYID='{0}'", dsCabinetDet.Tables(0).Rows(js)("SEID")))
-                            If Not FileFolderRight(dsCabinetDet.Tables(0).Rows(js)("SEID"), dsCabinetDet.Tables(0).Rows(js)("OWNERID"), RIGHT.LIST, , dr) Then
+                            If Not FileFolderRight(dsCabinetDet.Tables(0).Rows(js)("SEID"), dsCabinetDet.Tables(0).Rows(js)("OWNERID"), MainModule.RIGHT.LIST, , dr) Then
                                 Continue For
                             Else
                                 arLstSec.Add(dsCabinetDet.Tables(0).Rows(js)("SEID"))

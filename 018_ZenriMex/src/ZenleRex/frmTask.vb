@@ -809,7 +809,7 @@ Public Class frmTask
                     objOpenVault.arrNamePath(i) = "Docsvault" & "\" & oth.Substring(oth.IndexOf(">") + 1)
                     objOpenVault.arrIDPath(i) = "\" & oth.Substring(0, oth.IndexOf(">"))
                 End If
-                If FileFolderRight(tmpstr, RIGHT.FREAD, Nothing) Then
+                If FileFolderRight(tmpstr, MainModule.RIGHT.FREAD, Nothing) Then
 
                     ' Ids may be stored with or without a leading backslash, so both forms are
                     ' looked up. A match is reported once, after the loop.
@@ -981,7 +981,7 @@ Public Class frmTask
             End If
             If IsFileFolderExist(path) = True Then
                 ' Either the write right or the write-version right is enough to check out.
-                If FileFolderRight(path, RIGHT.FWRITE, Nothing) = True OrElse FileFolderRight(path, RIGHT.FWRITEVERSION, Nothing) = True Then
+                If FileFolderRight(path, MainModule.RIGHT.FWRITE, Nothing) = True OrElse FileFolderRight(path, MainModule.RIGHT.FWRITEVERSION, Nothing) = True Then
                     If IsCheckOut(path) = False Then
                         dr = dt.NewRow
                         dr("ID") = path
@@ -1112,10 +1112,10 @@ Public Class frmTask
                 path = objDB.cmdExecuteScalar("select linkto from container where fileid='" & Replace(path, "'", "''") & "'", False)
             End If
             If IsFileFolderExist(path) = True Then
-                If FileFolderRight(path, RIGHT.FWRITE, Nothing) OrElse FileFolderRight(path, RIGHT.FWRITEVERSION, Nothing) Then
+                If FileFolderRight(path, MainModule.RIGHT.FWRITE, Nothing) OrElse FileFolderRight(path, MainModule.RIGHT.FWRITEVERSION, Nothing) Then
                     ' With only the write-version right, check-in is allowed only when
                     ' blnCreateVersion is set.
-                    If FileFolderRight(path, RIGHT.FWRITE, Nothing) = False And Not blnCreateVersion Then
+                    If FileFolderRight(path, MainModule.RIGHT.FWRITE, Nothing) = False And Not blnCreateVersion Then
                         XtraMessageBox.Show(Message("A49"), strDVTitle.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Exit Sub
                     End If
@@ -1227,7 +1227,7 @@ Public Class frmTask
                 strId = objDB.cmdExecuteScalar("select linkto from container where fileid='" & Replace(strId, "'", "''") & "'", False)
             End If
             If IsFileFolderExist(strId) Then
-                If FileFolderRight(strId, RIGHT.FREAD, Nothing) Then
+                If FileFolderRight(strId, MainModule.RIGHT.FREAD, Nothing) Then
                     arrPath = GetPath(strId, "N").Split(">")
 
                     ' A document checked out by the current user opens from the local checkout
