@@ -304,6 +304,8 @@ Public Module MainModule
         EXPORT = 11
         SETAVAILABLEPROFILE = 12
         FREAD = 3
+        FWRITE = 7
+        FWRITEVERSION = 5
     End Enum
 
     ''' <summary>
