@@ -60,7 +60,7 @@ Partial Class frmPdfEditor
     Private donotrun As Boolean = False
     Private blnLink As Boolean = False
     Private blnPswdProt As Boolean = False
-    Private blnfrmfind As Boolean = False
+    Public blnfrmfind As Boolean = False
     Private blnfrmFlProp As Boolean = False
     Private blnfrmGoto As Boolean = False
     Private blnNavigation As Boolean = False

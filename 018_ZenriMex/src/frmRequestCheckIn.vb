@@ -39,14 +39,14 @@ Public Class frmRequestCheckIn
     Private Sub cmdRequestCheckIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRequestCheckIn.Click
         ' A due date before today is rejected only after the user has changed the date.
         If blnDueDateChanged AndAlso (Me.dtpDueDate.EditValue < Today And Me.dtpDueDate.EditValue <> Nothing) Then
-            XtraMessageBox.Show(Message("A28"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            DevExpress.XtraEditors.XtraMessageBox.Show(Message("A28"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
             dtpDueDate.Focus()
             Exit Sub
         End If
         Try
 
             If Me.txtTaskTitle.Text.Trim.Length = 0 Then
-                XtraMessageBox.Show(Message("A151"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                DevExpress.XtraEditors.XtraMessageBox.Show(Message("A151"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 txtTaskTitle.Focus()
                 Exit Sub
             End If

@@ -377,7 +377,7 @@ Public Class frmWFDocsList
             ' Only real data rows count. DevExpress uses negative row handles for group and
             ' special rows.
             If hitInfo.Column Is View.Columns("ATTACHMENT") And hitInfo.RowHandle >= 0 Then
-                btndocsattached_Click(View, hitInfo.RowHandle, New Drawing.Point(e.Location.X + lstbox.Width, e.Location.Y))
+                btndocsattached_Click(View, hitInfo.RowHandle, New System.Drawing.Point(e.Location.X + lstbox.Width, e.Location.Y))
             Else
                 lstbox.Visible = False
             End If
