@@ -180,7 +180,7 @@ Public Module MainModule
     Public hstfrmPdfviewer As New Hashtable
     Public hstfrmPdfEditor As New Hashtable
     Public frmobjpdfviewer As FrmPDFViewer_new
-    Public frmobjpdfeditor As frmPDFEditor_X
+    Public frmobjpdfeditor As Object
     ''' <summary>Documents copied to the download folder to be viewed: local path -> document id.</summary>
     Public HashOpenDocuments As New Hashtable
     ''' <summary>Tabs whose grid must be filled again ("FALSE" once refreshed), by tab key.</summary>
