@@ -12,11 +12,13 @@ Public Class Report_Master
     Public Property COLUMNDETAILS As New List(Of Report_columns) Implements IReport_Master.COLUMNDETAILS
 End Class
 
-''' <summary>A column of a report: the property it shows, its place and width.</summary>
+''' <summary>A column of a report: the property it shows, its place and width, and the property's
+''' kind ("Numeric" columns are centred).</summary>
 Public Class Report_columns
     Public Property PROPERTYID As String = ""
     Public Property ORDERID As Integer
     Public Property COLUMN_SIZE As Integer
+    Public Property DATATYPE As String = ""
 End Class
 
 Namespace ProfileIndex
