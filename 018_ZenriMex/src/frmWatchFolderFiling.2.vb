@@ -275,10 +275,10 @@ Partial Public Class frmWatchFolderFiling
                                     System.IO.FileAttributes.Directory), System.IO.FileAttributes) Then
 
                                 'don't show recycle and backup folder
-                                If StrComp(filename.Substring(filename.LastIndexOf("\") + 1), My.Resources.Windows_SVI, CompareMethod.Text) <> 0 AndAlso Not (node.RootNode.Tag = "LW" AndAlso System.IO.Path.GetFileName(filename.Substring(filename.LastIndexOf("\") + 1).ToUpper(Cl)) = "BACKUPDATA_DOCSVAULT".ToUpper(Cl)) Then
+                                If StrComp(filename.Substring(filename.LastIndexOf("\") + 1), My.Resources.Windows_SVI, CompareMethod.Text) <> 0 AndAlso Not (node.RootNode.Tag = "LW" AndAlso System.IO.Path.GetFileName(filename.Substring(filename.LastIndexOf("\") + 1).ToUpper(Cl)) = "BACKUPDATA_MELRANEX".ToUpper(Cl)) Then
                                     ' The name after the last backslash is compared, ignoring
                                     ' case, with My.Resources.Windows_SVI. Under the LW root it is
-                                    ' also compared with BACKUPDATA_DOCSVAULT.
+                                    ' also compared with BACKUPDATA_MELRANEX.
                                     Dim strFilename As String = filename.Substring(filename.LastIndexOf("\") + 1)
                                     Dim child As DevExpress.XtraTreeList.Nodes.TreeListNode = trvWF.AppendNode(New Object() {strFilename}, node.Id, -1, 1, 1)
                                     child(1) = filename

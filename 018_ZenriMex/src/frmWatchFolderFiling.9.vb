@@ -92,20 +92,20 @@ Partial Public Class frmWatchFolderFiling
             For ipath = 0 To arrFocusedRowIndexs.Length - 1
                 ' FILEDETAILS rows are created only for selected paths that have none yet. Names,
                 ' descriptions and notes already mapped for a file are kept.
-                If dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Where(Function(N) N("DOCID") = gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "PATH")).Select(Function(N) N).Count = 0 Then
+                If ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Where(Function(N) N("DOCID") = gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "PATH")).Select(Function(N) N).Count = 0 Then
                     Dim strfilepath As String = CType(gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "PATH"), String)
                     Dim outputDir As String = CType(trvFilingLoc.FocusedNode("PATH"), String)
 
                     '7403/7404: Systray is crashing while importing in 19.0.3.1
 
 
-                    Dim strMapDocId As String = SetMappedFileName(gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "PATH").ToString, Path.GetExtension(gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "NAME").ToString), "", Nothing)
+                    Dim strMapDocId As String = ProfPropWF.SetMappedFileName(gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "PATH").ToString, Path.GetExtension(gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "NAME").ToString), "", Nothing)
 
                     Dim strMapDocdesc As String
                     ' Text in the batch description box overrides the mapped description for every
                     ' selected file. Blank text falls back to the mapping.
                     If txtBatDesc.Text.Trim = "" Then
-                        strMapDocdesc = SetMappedFileDesc(gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "PATH").ToString, "", Nothing)
+                        strMapDocdesc = ProfPropWF.SetMappedFileDesc(gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "PATH").ToString, "", Nothing)
                     Else
                         strMapDocdesc = txtBatDesc.Text.Trim
                     End If
@@ -114,12 +114,12 @@ Partial Public Class frmWatchFolderFiling
                     Dim strMapDocNotes As String
                     ' Batch notes override mapped notes in the same way.
                     If txtNotes.Text.Trim = "" Then
-                        strMapDocNotes = SetMappedDocNotes(gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "PATH").ToString, "", Nothing)
+                        strMapDocNotes = ProfPropWF.SetMappedDocNotes(gvFiledata.GetRowCellValue(arrFocusedRowIndexs(ipath), "PATH").ToString, "", Nothing)
                     Else
                         strMapDocNotes = txtNotes.Text.Trim
                     End If
                     'setfiledetailsprofiledata(file name, mappe doc id, dir path,section, mapp desc, selected profile id, ocr flag, docnotes, doc icon)
-                    setfiledetailsprofiledata(strfilepath, strMapDocId, outputDir, lkpBatSection.EditValue, strMapDocdesc, "", ProfileProperty.ProfileProperty.OCRProf.Import, strMapDocNotes, cmbIcon.Value, lkupWF.EditValue, "", False, False, True, Nothing)
+                    ProfPropWF.setfiledetailsprofiledata(strfilepath, strMapDocId, outputDir, lkpBatSection.EditValue, strMapDocdesc, "", ProfileProperty.ProfileProperty.OCRProf.Import, strMapDocNotes, cmbIcon.Value, lkupWF.EditValue, "", False, False, True, Nothing)
                 End If
             Next
 
@@ -134,14 +134,14 @@ Partial Public Class frmWatchFolderFiling
                 End If
                 If gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "TAG").ToString = "b" Then
 
-                    Dim objFolPath = dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Select(Function(N) N).Where(Function(N) N("DOCID") = gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "PATH"))
+                    Dim objFolPath = ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Select(Function(N) N).Where(Function(N) N("DOCID") = gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "PATH"))
                     If objFolPath.Count > 0 Then
                         For Each drFol In objFolPath
                             FolPath = drFol("FOLDERPATH")
                         Next
                     End If
 
-                    Dim dsf = dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Select(Function(N) N).Where(Function(N) N("DOCID") = gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "PATH"))
+                    Dim dsf = ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Select(Function(N) N).Where(Function(N) N("DOCID") = gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "PATH"))
                     If dsf.Count > 0 Then
                         For Each drf In dsf
                             If drf("FOLDERPATH") <> FolPath Then
@@ -194,8 +194,8 @@ Partial Public Class frmWatchFolderFiling
                         getAll_filesFolders(gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "ID"), True, False, gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "PATH"))
                     End If
                 ElseIf gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "TAG").ToString = "c" Then
-                    If dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Where(Function(N) N("DOCID") = gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "ID")).Select(Function(N) N).Count = 0 Then
-                        For Each drower In dsFl_Prof.Tables("PROPERTIES").AsEnumerable.Select(Function(N) N).Where(Function(N) N("DOCID") = gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "ID"))
+                    If ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Where(Function(N) N("DOCID") = gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "ID")).Select(Function(N) N).Count = 0 Then
+                        For Each drower In ProfPropWF.dsFl_Prof.Tables("PROPERTIES").AsEnumerable.Select(Function(N) N).Where(Function(N) N("DOCID") = gvFiledata.GetRowCellValue(arrFocusedRowIndexs(fcnt), "ID"))
                             drower("PROPERTYVALUE") = ""
                         Next
                     End If
@@ -211,14 +211,14 @@ Partial Public Class frmWatchFolderFiling
 
             ' The rights check runs only for filing option 1.
             If rdgFiling.SelectedIndex = 1 Then
-                CheckRights_All()
+                ProfPropWF.CheckRights_All()
             End If
 
 
             ' A single FILEDETAILS row without rights stops the whole filing, not just that item.
             ' Every such row is listed with its DOCID and destination, and DYNPATH is appended
             ' when set.
-            Dim obj = From N In dsFl_Prof.Tables("FILEDETAILS")
+            Dim obj = From N In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS")
                      Where N("HASRIGHTS") = False
                      Select N
             If obj.Count > 0 Then
@@ -295,7 +295,7 @@ Partial Public Class frmWatchFolderFiling
                 End If
 
                 ' One import runs per distinct FOLDERPATH in FILEDETAILS.
-                Dim objFolder = From N In dsFl_Prof.Tables("FILEDETAILS")
+                Dim objFolder = From N In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS")
                                 Select N("FOLDERPATH")
 
                 Dim desFolder As Object = objFolder.Distinct
@@ -322,7 +322,7 @@ Partial Public Class frmWatchFolderFiling
                         End If
 
                         strOriPath = arrselRowHandles(1)
-                        If dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Where(Function(N) N("DOCID") = arrselRowHandles(1) And N("TAG") <> "d").Select(Function(N) N).Count > 0 Then
+                        If ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Where(Function(N) N("DOCID") = arrselRowHandles(1) And N("TAG") <> "d").Select(Function(N) N).Count > 0 Then
                             arrExis.Add(arrselRowHandles(0))
                             alll_File_Folder(intX) = -99
 
@@ -348,7 +348,7 @@ Partial Public Class frmWatchFolderFiling
                     ' AddFileFolder has built dsTree from the source names. Mapped names that
                     ' differ from the source file name are now pushed into the tree before
                     ' cmdImport_Click runs.
-                    For Each drow As DataRow In dsFl_Prof.Tables("FILEDETAILS").Rows
+                    For Each drow As DataRow In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").Rows
 
                         If drow("NAME") <> "" Then
                             If drow("NAME") <> Path.GetFileName(drow("DOCID").ToString) Then
@@ -392,7 +392,7 @@ Partial Public Class frmWatchFolderFiling
                     ' The import form is given this screen's filing option and the same profile
                     ' dataset, so mapped properties reach the import.
                     frmImport.rdgFiling.SelectedIndex = Me.rdgFiling.SelectedIndex
-                    frmImport.PropProf.dsFl_Prof = dsFl_Prof
+                    frmImport.PropProf.dsFl_Prof = ProfPropWF.dsFl_Prof
                     frmImport.cmdImport_Click(sender, e)
                     blnServerWF = False
                     frmImport.Dispose()
@@ -418,7 +418,7 @@ Partial Public Class frmWatchFolderFiling
                 Dim strAll_FileFolder As String
 
 
-                Dim objFolder = From N In dsFl_Prof.Tables("FILEDETAILS")
+                Dim objFolder = From N In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS")
                                 Select N("FOLDERPATH")
 
                 Dim desFolder As Object = objFolder.Distinct
@@ -447,7 +447,7 @@ Partial Public Class frmWatchFolderFiling
                         ' the end to drop that item from the picture list.
                         strOriPath = arrselRowHandles(1)
 
-                        If dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Where(Function(N) N("DOCID") = arrselRowHandles(1) And N("TAG") <> "d").Select(Function(N) N).Count > 0 Then
+                        If ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable.Where(Function(N) N("DOCID") = arrselRowHandles(1) And N("TAG") <> "d").Select(Function(N) N).Count > 0 Then
                             finalArray.Add(arrselRowHandles(1))
                             alll_File_Folder(intX) = -99
 
@@ -495,7 +495,7 @@ Partial Public Class frmWatchFolderFiling
                     If objWF.Count > 0 Then
                         For Each objdraft In objWF
 
-                            Dim objWFMove = From N In dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
+                            Dim objWFMove = From N In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
                                             Where N("TAG") = "d" And N("DOCID") = objdraft("FFID")
                                             Select N
 
@@ -525,19 +525,19 @@ Partial Public Class frmWatchFolderFiling
                                             End If
                                         Next
 
-                                        For itree = 0 To dsFl_Prof.Tables("FILEDETAILS").Rows.Count - 1
-                                            If dsFl_Prof.Tables("FILEDETAILS").Rows(itree)("DOCID").ToString.StartsWith(PhysicalPath) And dsFl_Prof.Tables("FILEDETAILS").Rows(itree)("DOCID").ToString.ToUpper(Cl_En) <> objdraft("PHYSICALPATH").ToString.ToUpper(Cl_En) Then
+                                        For itree = 0 To ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").Rows.Count - 1
+                                            If ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").Rows(itree)("DOCID").ToString.StartsWith(PhysicalPath) And ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").Rows(itree)("DOCID").ToString.ToUpper(Cl_En) <> objdraft("PHYSICALPATH").ToString.ToUpper(Cl_En) Then
 
-                                                dsFl_Prof.Tables("FILEDETAILS").Rows(itree)("DOCID") = ReplaceFirstOccurrence(dsFl_Prof.Tables("FILEDETAILS").Rows(itree)("DOCID"), PhysicalPath, objdraft("PHYSICALPATH"))
+                                                ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").Rows(itree)("DOCID") = ReplaceFirstOccurrence(ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").Rows(itree)("DOCID"), PhysicalPath, objdraft("PHYSICALPATH"))
 
                                             End If
                                         Next
 
 
-                                        For iRow = 0 To dsFl_Prof.Tables("PROPERTIES").Rows.Count - 1
-                                            If dsFl_Prof.Tables("PROPERTIES").Rows(iRow)("DOCID").ToString.StartsWith(PhysicalPath) Then
+                                        For iRow = 0 To ProfPropWF.dsFl_Prof.Tables("PROPERTIES").Rows.Count - 1
+                                            If ProfPropWF.dsFl_Prof.Tables("PROPERTIES").Rows(iRow)("DOCID").ToString.StartsWith(PhysicalPath) Then
 
-                                                dsFl_Prof.Tables("PROPERTIES").Rows(iRow)("DOCID") = ReplaceFirstOccurrence(dsFl_Prof.Tables("PROPERTIES").Rows(iRow)("DOCID"), PhysicalPath, objdraft("PHYSICALPATH"))
+                                                ProfPropWF.dsFl_Prof.Tables("PROPERTIES").Rows(iRow)("DOCID") = ReplaceFirstOccurrence(ProfPropWF.dsFl_Prof.Tables("PROPERTIES").Rows(iRow)("DOCID"), PhysicalPath, objdraft("PHYSICALPATH"))
 
                                             End If
                                         Next
@@ -587,7 +587,7 @@ Partial Public Class frmWatchFolderFiling
                             Dim OcrFlag As Integer = -1
                             Dim wfid As String = ""
                             Dim strKeyNotes As String = ""
-                            Dim objfilePro = From N In dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
+                            Dim objfilePro = From N In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
                                              Where N("DOCID") = dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString
                                              Select N
 
@@ -641,7 +641,7 @@ Partial Public Class frmWatchFolderFiling
                             dr("FLAGID") = OcrFlag
                             dr("WFID") = wfid
 
-                            Dim objdrowCopyFrom = From arrP In dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
+                            Dim objdrowCopyFrom = From arrP In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
                                                   Where arrP("DOCID") = dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString
                                                   Select arrP
 
@@ -670,7 +670,7 @@ Partial Public Class frmWatchFolderFiling
                                     ' is, with the current folder id plus "\".
                                     If arrPath(0).Contains("FALSE") Then
                                         blnActualPath = False
-                                        Dim objrows As DataRow() = dtProfPropMap.Select("MAPPEDTO='BASLOC'")
+                                        Dim objrows As DataRow() = ProfPropWF.dtProfPropMap.Select("MAPPEDTO='BASLOC'")
                                         If objrows.Count > 0 Then
                                             pathMapped = objrows(0)("FORMATNAME").ToString & "\" & objdrowCopyFrom(0)("DYNPATH")
                                         End If
@@ -684,7 +684,7 @@ Partial Public Class frmWatchFolderFiling
                                     Dim propertypropertyValue As String = ""
                                     Dim profid As String = ""
 
-                                    GetFilePropIdPropval(dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString, propertypropertyValue, fileid, profid, False, 1)
+                                    ProfPropWF.GetFilePropIdPropval(dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString, propertypropertyValue, fileid, profid, False, 1)
                                     folderParamList.Add("FOLDERPATH")
                                     ' The five lists stay parallel, one entry per parameter in the
                                     ' same order. Only FOLDERIDPATH is marked 2, and the new
@@ -758,7 +758,7 @@ Partial Public Class frmWatchFolderFiling
                                     ' Once the folder exists, matching FILEDETAILS rows lose
                                     ' DYNPATH and point FOLDERPATH at the new id. AcceptChanges
                                     ' commits this in the in-memory table only.
-                                    Dim objDynFile = From arrdyn In dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
+                                    Dim objDynFile = From arrdyn In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
                                                      Where arrdyn("SFILEPATH") = dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString
 
                                     If objDynFile.Count > 0 Then
@@ -766,7 +766,7 @@ Partial Public Class frmWatchFolderFiling
                                             objD("DYNPATH") = ""
                                             objD("FOLDERPATH") = id
                                         Next
-                                        dsFl_Prof.Tables("FILEDETAILS").AcceptChanges()
+                                        ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AcceptChanges()
                                     End If
 
                                 ElseIf objdrowCopyFrom(0)("BLNDYNPATH") = True Then
@@ -794,7 +794,7 @@ Partial Public Class frmWatchFolderFiling
 
                             dsFile.Tables("CONTAINER").Rows.Add(dr)
                             'For filePropertyValueSearch
-                            Dim filePp = From PrpVal In dsFl_Prof.Tables("PROPERTIES").AsEnumerable
+                            Dim filePp = From PrpVal In ProfPropWF.dsFl_Prof.Tables("PROPERTIES").AsEnumerable
                                          Where PrpVal("DocId") = dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString
                                          Select PrpVal
 
@@ -807,7 +807,7 @@ Partial Public Class frmWatchFolderFiling
                                 ' reaches only the property rows, and only when the file has
                                 ' properties.
                                 If strProfid = "" Then
-                                    strProfid = ProfileId
+                                    strProfid = ProfPropWF.ProfileId
                                 End If
                                 newRow = dsFile.Tables("FILEPROPERTIES").NewRow
                                 newRow("PROFILEID") = strProfid
@@ -841,7 +841,7 @@ Partial Public Class frmWatchFolderFiling
                             Dim wfid As String = ""
                             Dim strFoldername As String = ""
                             Dim strKeyNotes As String = ""
-                            Dim objfilePro = From N In dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
+                            Dim objfilePro = From N In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
                                              Where N("DOCID") = dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString
                                              Select N
 
@@ -905,7 +905,7 @@ Partial Public Class frmWatchFolderFiling
 
                                     If arrPath(0).Contains("FALSE") Then
                                         blnActualPath = False
-                                        Dim objrows As DataRow() = dtProfPropMap.Select("MAPPEDTO='BASLOC'")
+                                        Dim objrows As DataRow() = ProfPropWF.dtProfPropMap.Select("MAPPEDTO='BASLOC'")
                                         If objrows.Count > 0 Then
                                             pathMapped = objrows(0)("FORMATNAME").ToString & "\" & objfilePro(0)("DYNPATH")
                                         End If
@@ -919,7 +919,7 @@ Partial Public Class frmWatchFolderFiling
                                     Dim propertypropertyValue As String = ""
                                     Dim profid As String = ""
 
-                                    GetFilePropIdPropval(dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString, propertypropertyValue, fileid, profid, False, 1)
+                                    ProfPropWF.GetFilePropIdPropval(dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString, propertypropertyValue, fileid, profid, False, 1)
                                     folderParamList.Add("FOLDERPATH")
                                     valuearray.Add(pathMapped & "\")
                                     PropPropMapInsertparamList.Add(1)
@@ -985,7 +985,7 @@ Partial Public Class frmWatchFolderFiling
 
                                     newRowfolder("DESTINATIONFOLDERPATH") = id
 
-                                    Dim objDynFile = From arrdyn In dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
+                                    Dim objDynFile = From arrdyn In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AsEnumerable
                                                      Where arrdyn("SFILEPATH") = dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString
 
                                     If objDynFile.Count > 0 Then
@@ -993,7 +993,7 @@ Partial Public Class frmWatchFolderFiling
                                             objD("DYNPATH") = ""
                                             objD("FOLDERPATH") = id
                                         Next
-                                        dsFl_Prof.Tables("FILEDETAILS").AcceptChanges()
+                                        ProfPropWF.dsFl_Prof.Tables("FILEDETAILS").AcceptChanges()
                                     End If
 
                                 ElseIf objfilePro(0)("BLNDYNPATH") = True Then
@@ -1016,7 +1016,7 @@ Partial Public Class frmWatchFolderFiling
                             newRowfolder("PROFID") = strProfid
                             dsFile.Tables("FOLDERSTRUCTURE").Rows.Add(newRowfolder)
                             'For folderPropValueSearch
-                            Dim filef = From PrpVal In dsFl_Prof.Tables("PROPERTIES").AsEnumerable
+                            Dim filef = From PrpVal In ProfPropWF.dsFl_Prof.Tables("PROPERTIES").AsEnumerable
                                         Where PrpVal("DocId") = dsTree.Tables("GETFILEFOLDER").Rows(k)("PHYSICALPATH").ToString
                                         Select PrpVal
 
@@ -1091,7 +1091,7 @@ Partial Public Class frmWatchFolderFiling
                     ' When auto naming is not applied for its profile, that file name without
                     ' extension is kept for the name template saved below.
                     If Dindex = 0 Then
-                        GetFilePropIdPropval(dsFile.Tables("CONTAINER").Rows(0)("SFILEPATH").ToString, strPropIdList, strPropValueList, strProfileIdList, False, 1)
+                        ProfPropWF.GetFilePropIdPropval(dsFile.Tables("CONTAINER").Rows(0)("SFILEPATH").ToString, strPropIdList, strPropValueList, strProfileIdList, False, 1)
                         Dim IsAutoNaming_Applied As Boolean = IsAutoNamingApplied(strProfileIdList)
                         If IsAutoNaming_Applied = False Then
                             blnAutoYes = True
@@ -1130,7 +1130,7 @@ Partial Public Class frmWatchFolderFiling
                             dtRecentList.AcceptChanges()
                         Next
                         ' for saving Recent list on server
-                        SaveToRecentList(dtRecentList)
+                        ProfPropWF.SaveToRecentList(dtRecentList)
                         If blnAutoYes Then
                             Dim arrParamAddTemplate As New ArrayList
                             Dim arrValueAddTemplate As New ArrayList

@@ -216,6 +216,14 @@ namespace DevExpress.XtraTreeList
             if (node == null) ShowFocusChange(null);
         }
 
+        /// <summary>Starts editing the focused node's text in place (an editable tree with one visible column).</summary>
+        public void ShowEditor()
+        {
+            if (FocusedNode == null || !optionsBehavior.Editable) return;
+            LabelEdit = true;
+            FocusedNode.BeginEdit();
+        }
+
         public TreeListColumn FocusedColumn
         {
             get { return focusedColumn ?? columns.VisibleColumns().FirstOrDefault(); }
