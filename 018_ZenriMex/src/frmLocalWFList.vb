@@ -57,8 +57,8 @@ Public Class frmLocalWFList
             If strId = "" Then Exit Sub
             Dim strName As String = Convert.ToString(gvLWF.GetRowCellValue(gvLWF.FocusedRowHandle, "FOLDERNAME"))
             If XtraMessageBox.Show(Me, Message("A14") & " " & strName & "?", strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
-            objDB.cmdExecuteNonQuery("DELETE FROM WATCHFOLDERPROPERTY WHERE WFID=@WFID", New ArrayList From {"WFID"}, New ArrayList From {CInt(strId)}, Nothing, Nothing)
-            objDB.cmdExecuteNonQuery("DELETE FROM WATCHFOLDER WHERE WFID=@WFID", New ArrayList From {"WFID"}, New ArrayList From {CInt(strId)}, Nothing, Nothing)
+            objDB.cmdExecuteNonQuery("DELETE FROM WATCHFOLDERPROPERTY WHERE WFID=@WFID", New ArrayList From {"WFID"}, New ArrayList From {strId}, Nothing, Nothing)
+            objDB.cmdExecuteNonQuery("DELETE FROM WATCHFOLDER WHERE WFID=@WFID", New ArrayList From {"WFID"}, New ArrayList From {strId}, Nothing, Nothing)
             FillList()
         Catch ex As Exception
             WriteLog(ex.ToString)

@@ -34,7 +34,7 @@ Public Class frmLocalWFSetting
         Try
             If strWFId = "" Then Exit Sub
             Dim dt As DataTable = objDB.cmdDataTable("SELECT FOLDERNAME,FOLDERPATH,DESCRIPTION,INCLUDESUBFOL,KEEPORIGINALDATE,DELETEFROMSOURCE FROM WATCHFOLDER WHERE WFID=@WFID",
-                                                     New ArrayList From {"WFID"}, New ArrayList From {CInt(strWFId)})
+                                                     New ArrayList From {"WFID"}, New ArrayList From {strWFId})
             If dt Is Nothing OrElse dt.Rows.Count = 0 Then Exit Sub
             Dim dr As DataRow = dt.Rows(0)
             txtName.Text = dr("FOLDERNAME").ToString
@@ -85,7 +85,7 @@ Public Class frmLocalWFSetting
             End If
             Dim objSame As Object = objDB.cmdExecuteScalar("SELECT COUNT(*) FROM WATCHFOLDER WHERE LOCAL_GLOBALWATCHFOLDER=0 AND USERID=@UID AND COMPUTERNAME=@PC AND UPPER(FOLDERNAME)=UPPER(@NAME) AND WFID<>@WFID",
                                                            New ArrayList From {"UID", "PC", "NAME", "WFID"},
-                                                           New ArrayList From {strUserId, strComputerName, strName, If(strWFId = "", 0, CInt(strWFId))})
+                                                           New ArrayList From {strUserId, strComputerName, strName, strWFId})
             If objSame IsNot Nothing AndAlso Not IsDBNull(objSame) AndAlso CInt(objSame) > 0 Then
                 XtraMessageBox.Show(Me, strName & " " & Message("A7"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 txtName.Focus()
@@ -95,16 +95,16 @@ Public Class frmLocalWFSetting
             Dim arrNames As New ArrayList From {"NAME", "PATH", "DESC", "SUB", "KEEP", "DEL"}
             Dim arrValues As New ArrayList From {strName, strPath, txtDesc.Text.Trim, If(chkIncludeSub.Checked, 1, 0), If(chkKeepDate.Checked, 1, 0), If(chkDeleteSource.Checked, 1, 0)}
             If strWFId = "" Then
-                Dim objMax As Object = objDB.cmdExecuteScalar("SELECT MAX(WFID) FROM WATCHFOLDER", False)
+                Dim objMax As Object = objDB.cmdExecuteScalar("SELECT MAX(CAST(WFID AS INTEGER)) FROM WATCHFOLDER", False)
                 savedId = (If(objMax Is Nothing OrElse IsDBNull(objMax), 0, CInt(objMax)) + 1).ToString
                 arrNames.AddRange({"WFID", "UID", "PC"})
-                arrValues.AddRange({CInt(savedId), strUserId, strComputerName})
+                arrValues.AddRange({savedId, strUserId, strComputerName})
                 objDB.cmdExecuteNonQuery("INSERT INTO WATCHFOLDER (WFID,FOLDERNAME,FOLDERPATH,DESCRIPTION,LOCAL_GLOBALWATCHFOLDER,USERID,COMPUTERNAME,INCLUDESUBFOL,KEEPORIGINALDATE,DELETEFROMSOURCE,WF_DELETED_MARKED,LASTMODIFYDATETIME) " &
                                          "VALUES (@WFID,@NAME,@PATH,@DESC,0,@UID,@PC,@SUB,@KEEP,@DEL,0,CURRENT_TIMESTAMP)", arrNames, arrValues, Nothing, Nothing)
             Else
                 savedId = strWFId
                 arrNames.Add("WFID")
-                arrValues.Add(CInt(strWFId))
+                arrValues.Add(strWFId)
                 objDB.cmdExecuteNonQuery("UPDATE WATCHFOLDER SET FOLDERNAME=@NAME,FOLDERPATH=@PATH,DESCRIPTION=@DESC,INCLUDESUBFOL=@SUB,KEEPORIGINALDATE=@KEEP,DELETEFROMSOURCE=@DEL,LASTMODIFYDATETIME=CURRENT_TIMESTAMP WHERE WFID=@WFID",
                                          arrNames, arrValues, Nothing, Nothing)
             End If

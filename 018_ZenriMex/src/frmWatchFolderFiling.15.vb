@@ -404,7 +404,7 @@ Partial Public Class frmWatchFolderFiling
             Dim strWFId As String = GetWatchFolderId(trvWF.FocusedNode)
             If strWFId = "" OrElse dtProp_WFServer Is Nothing OrElse Not dtProp_WFServer.Columns.Contains("WFID") Then Exit Sub
             If ProfPropWF.dtProp Is Nothing OrElse Not ProfPropWF.dtProp.Columns.Contains("PROPERTYID") Then Exit Sub
-            For Each drDef As DataRow In dtProp_WFServer.Select("WFID=" & CInt(strWFId).ToString)
+            For Each drDef As DataRow In dtProp_WFServer.Select("WFID='" & strWFId.Replace("'", "''") & "'")
                 For Each dr As DataRow In ProfPropWF.dtProp.Select("PROPERTYID='" & drDef("PROPERTYID").ToString.Replace("'", "''") & "'")
                     If IsDBNull(dr("PROPERTYVALUE")) OrElse dr("PROPERTYVALUE").ToString = "" Then
                         dr("PROPERTYVALUE") = drDef("PROPERTYVALUE")

@@ -2,7 +2,7 @@
 -- subfolders FID WD..., its documents FID WF..., and theirs), each with its PHYSICALPATH.
 SET TERM ^ ;
 CREATE OR ALTER PROCEDURE GETFILEFOLDERLISTWF_SERVER (
-    FFID VARCHAR(12))
+    FFID VARCHAR(10))
 RETURNS (
     FID          VARCHAR(12),
     FOLDERHEADER VARCHAR(12),

@@ -1,16 +1,16 @@
--- What the server found in its watch folders, waiting to be filed: folders (FFID WD...) and files
--- (FFID WF...) of watch folder WFID; FOLDERHEADER is the FFID of the folder above (NULL at the
--- watch folder's top). The file's content stays at PHYSICALPATH until it is filed.
+-- The files and folders found in a watch folder (FFID 'WD...' a folder, 'WF...' a file; FOLDERHEADER
+-- its parent, NULL at the watch folder's top), by name and path, waiting to be filed; the file stays
+-- at PHYSICALPATH until then.
 CREATE TABLE WATCHFILEFOLDERSTRUCTURE (
-    FFID         VARCHAR(12) NOT NULL PRIMARY KEY,
-    WFID         INTEGER,
-    FOLDERHEADER VARCHAR(12),
+    FFID         VARCHAR(10) NOT NULL PRIMARY KEY,
+    WFID         VARCHAR(10),
     FFNAME       VARCHAR(255),
+    PHYSICALPATH VARCHAR(1000),
+    FOLDERHEADER VARCHAR(10),
     FFSIZE       BIGINT DEFAULT 0,
     CREATEDDATE  TIMESTAMP,
     MODIFYDATE   TIMESTAMP,
     ACCESSDATE   TIMESTAMP,
-    PHYSICALPATH VARCHAR(1000),
     THUMBNAIL    BLOB,
     PAGECOUNT    INTEGER
 );

@@ -1,19 +1,22 @@
--- Watch folders: documents dropped in FOLDERPATH wait there to be filed. LOCAL_GLOBALWATCHFOLDER 0 a
--- user's own folder on one computer (USERID, COMPUTERNAME), 1 a server folder (granted through
--- WATCHFOLDERSECURITY, its files listed in WATCHFILEFOLDERSTRUCTURE); ADVANCED marks the server's
--- advanced imports. The import settings (index file, naming, profile) are the server's.
+-- Watch folders whose files are filed into the vault: the server's (LOCAL_GLOBALWATCHFOLDER 1, or an
+-- advanced import when ADVANCED is 1) and the users' own on their computers (0, USERID, COMPUTERNAME).
+-- WFID is a number (the client compares it as one); a server folder is granted through
+-- WATCHFOLDERSECURITY and its files listed in WATCHFILEFOLDERSTRUCTURE. The import settings (index
+-- file, naming, profile) are the server's.
 CREATE TABLE WATCHFOLDER (
-    WFID                    INTEGER NOT NULL PRIMARY KEY,
+    WFID                    VARCHAR(10) NOT NULL PRIMARY KEY,
     FOLDERNAME              VARCHAR(255),
     FOLDERPATH              VARCHAR(1000),
+    INCLUDESUBFOL           BIT DEFAULT 0,
     DESCRIPTION             VARCHAR(2000) DEFAULT '',
-    LOCAL_GLOBALWATCHFOLDER SMALLINT DEFAULT 0,
+    PROFILEID               VARCHAR(10),
     USERID                  CHAR(6),
-    COMPUTERNAME            VARCHAR(255),
-    INCLUDESUBFOL           BIT DEFAULT 1,
-    PRESERVEFOL             BIT DEFAULT 0,
+    COMPUTERNAME            VARCHAR(100),
+    LOCAL_GLOBALWATCHFOLDER BIT DEFAULT 1,
     KEEPORIGINALDATE        BIT DEFAULT 0,
     DELETEFROMSOURCE        BIT DEFAULT 0,
+    ADVANCED                BIT DEFAULT 0,
+    PRESERVEFOL             BIT DEFAULT 0,
     KEEPORIGINALOBJ         BIT DEFAULT 0,
     LASTMODIFYDATETIME      TIMESTAMP,
     LASTMODIFYDATETIME_MOD  TIMESTAMP,
@@ -36,10 +39,7 @@ CREATE TABLE WATCHFOLDER (
     CAPTUREDPATHTOREPLACE   VARCHAR(1000),
     SKIPFIRSTLEVELFLDR      BIT DEFAULT 0,
     FILTEREXTENSION         VARCHAR(1000),
-    ADVANCED                BIT DEFAULT 0,
     ENCODING                VARCHAR(50),
-    PROFILEID               CHAR(10),
     VALUESEPARATOR          VARCHAR(10),
     EMAILMETADATA           BIT DEFAULT 0
 );
-CREATE SEQUENCE WATCHFOLDER_SEQ;

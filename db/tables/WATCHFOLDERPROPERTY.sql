@@ -1,7 +1,7 @@
 -- Default index values of a watch folder's documents: PROPERTYVALUE of PROPERTYID for the files
 -- filed from WFID.
 CREATE TABLE WATCHFOLDERPROPERTY (
-    WFID          INTEGER NOT NULL,
+    WFID          VARCHAR(10) NOT NULL,
     FOLDERNAME    VARCHAR(255),
     PROPERTYID    CHAR(10) NOT NULL,
     PROPERTYVALUE VARCHAR(4000)
