@@ -50,7 +50,7 @@ Partial Public Class frmNewfolder
             layoutIcon.Columns.Item(1).OptionsFilter.AllowAutoFilter = True
             layoutIcon.Columns.Item(1).OptionsColumn.AllowFocus = True
             layoutIcon.Columns.Item(1).ColumnEdit = RepoPict
-            layoutIcon.Columns.Item(1).LayoutViewField.SizeConstraintsType = SizeConstraintsType.Custom
+            layoutIcon.Columns.Item(1).LayoutViewField.SizeConstraintsType = DevExpress.XtraLayout.SizeConstraintsType.Custom
             layoutIcon.OptionsFilter.AllowFilterEditor = False
             layoutIcon.Columns.Item(0).Visible = False
             layoutIcon.Columns.Item(2).Visible = False

@@ -32,6 +32,8 @@ Partial Public Class frmNewfolder
     Dim strsection As String
     Dim dtProfileIndex As DataTable
     Dim dtTempTable As DataTable
+    ''' <summary>The wait box WaitDialogFrm shows while the folders of a CSV file are made.</summary>
+    Private WaitDlgForm As DevExpress.Utils.WaitDialogForm
     ''' <summary>
     ''' Public, so code outside the form can read or replace this value directly. Nothing here
     ''' guards the field.
