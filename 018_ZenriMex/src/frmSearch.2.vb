@@ -22,7 +22,7 @@ Partial Public Class frmSearch
 
     Dim blnabortsrch As Boolean = False
 
-    Dim dtSearchProfile As New DataTable
+    Friend dtSearchProfile As New DataTable
     Dim dtdate As New DataTable
     Friend WithEvents btnSelect1 As New SimpleButton
     Dim dsProfProp As New DataSet

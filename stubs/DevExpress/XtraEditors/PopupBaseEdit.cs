@@ -34,6 +34,7 @@ namespace DevExpress.XtraEditors
         public override string EditorTypeName => "PopupBaseEdit";
         protected override bool HasOwnDropDownButton => InnerControl is ComboBox || InnerControl is DateTimePicker;
 
+        public event EventHandler BeforePopup { add => Properties.BeforePopup += value; remove => Properties.BeforePopup -= value; }
         public event CancelEventHandler QueryPopUp { add => Properties.QueryPopUp += value; remove => Properties.QueryPopUp -= value; }
         public event EventHandler Popup { add => Properties.Popup += value; remove => Properties.Popup -= value; }
         public event CancelEventHandler QueryCloseUp { add => Properties.QueryCloseUp += value; remove => Properties.QueryCloseUp -= value; }

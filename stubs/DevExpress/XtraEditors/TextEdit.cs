@@ -35,7 +35,9 @@ namespace DevExpress.XtraEditors
         protected override void OnTextChanged(EventArgs e)
         {
             base.OnTextChanged(e);
-            CustomHighlightText?.Invoke(this, new TextEditCustomHighlightTextEventArgs(Text));
+            var args = new TextEditCustomHighlightTextEventArgs(Text);
+            CustomHighlightText?.Invoke(this, args);
+            Properties.RaiseCustomHighlightText(this, args);
         }
 
         protected virtual void OnInnerTextChanged()

@@ -8,6 +8,8 @@ namespace DevExpress.XtraEditors.Repository
 {
     public class RepositoryItemPopupBase : RepositoryItemButtonEdit
     {
+        /// <summary>Raised first when the drop-down is about to open (before QueryPopUp), to fill its list.</summary>
+        public event EventHandler BeforePopup;
         public event CancelEventHandler QueryPopUp;
         public event EventHandler Popup;
         public event CancelEventHandler QueryCloseUp;
@@ -24,6 +26,7 @@ namespace DevExpress.XtraEditors.Repository
 
         internal bool RaiseQueryPopUp(object sender)
         {
+            if (!EventsLocked) { BeforePopup?.Invoke(sender ?? OwnerEdit, EventArgs.Empty); (Source as RepositoryItemPopupBase)?.BeforePopup?.Invoke(sender ?? OwnerEdit, EventArgs.Empty); }
             var e = new CancelEventArgs();
             if (!EventsLocked) { QueryPopUp?.Invoke(sender ?? OwnerEdit, e); (Source as RepositoryItemPopupBase)?.QueryPopUp?.Invoke(sender ?? OwnerEdit, e); }
             return !e.Cancel;

@@ -28,5 +28,15 @@ namespace DevExpress.XtraEditors.Repository
         public MaskProperties Mask => mask;
         public MaskSettings MaskSettings => maskSettings;
         public bool AllowMouseWheel { get; set; } = true;
+
+        /// <summary>Raised as the editor's text changes, to mark parts of it (in-place editors too).</summary>
+        public event TextEditCustomHighlightTextEventHandler CustomHighlightText;
+
+        internal void RaiseCustomHighlightText(object sender, TextEditCustomHighlightTextEventArgs e)
+        {
+            if (EventsLocked) return;
+            CustomHighlightText?.Invoke(sender, e);
+            if (Source is RepositoryItemTextEdit source && !ReferenceEquals(source, this)) source.CustomHighlightText?.Invoke(sender, e);
+        }
     }
 }
