@@ -1,9 +1,18 @@
--- The files and folders found in a watch folder (FFID 'WD...' a folder, FOLDERHEADER its parent),
--- by name and path, waiting to be filed.
+-- The files and folders found in a watch folder (FFID 'WD...' a folder, 'WF...' a file; FOLDERHEADER
+-- its parent, NULL at the watch folder's top), by name and path, waiting to be filed; the file stays
+-- at PHYSICALPATH until then.
 CREATE TABLE WATCHFILEFOLDERSTRUCTURE (
     FFID         VARCHAR(10) NOT NULL PRIMARY KEY,
     WFID         VARCHAR(10),
     FFNAME       VARCHAR(255),
     PHYSICALPATH VARCHAR(1000),
-    FOLDERHEADER VARCHAR(10)
+    FOLDERHEADER VARCHAR(10),
+    FFSIZE       BIGINT DEFAULT 0,
+    CREATEDDATE  TIMESTAMP,
+    MODIFYDATE   TIMESTAMP,
+    ACCESSDATE   TIMESTAMP,
+    THUMBNAIL    BLOB,
+    PAGECOUNT    INTEGER
 );
+CREATE INDEX WATCHFILEFOLDERSTRUCTURE_HDR ON WATCHFILEFOLDERSTRUCTURE (FOLDERHEADER);
+CREATE INDEX WATCHFILEFOLDERSTRUCTURE_WFID ON WATCHFILEFOLDERSTRUCTURE (WFID);
