@@ -48,4 +48,12 @@ Public Module MainModule
         RestoreOptimization_StopService()
     End Sub
 
+    ''' <summary>
+    ''' A path the code builds with "\" as it is written on this system, for the database server,
+    ''' which takes paths as given (the program's own file calls map them themselves).
+    ''' </summary>
+    Public Function LocalPath(ByVal strPath As String) As String
+        Return strPath.Replace("\"c, IO.Path.DirectorySeparatorChar)
+    End Function
+
 End Module

@@ -516,7 +516,7 @@ Public Class frmAddADUsers
                         StrTotUser = StrTotUser + 1
                         arrParamPrjLen.Clear()
                         arrParamPrjType.Clear()
-                        arrParamPrjLen.Clear()
+                        arrValueType.Clear()
                         arrParam.Clear()
                         arrValue.Clear()
                     End If
@@ -553,7 +553,7 @@ Public Class frmAddADUsers
                 ' The group's right string becomes one Char per right. For example, "YNY" checks
                 ' items 0 and 2.
                 Dim strRight() As Char = CType(strRightGrp(0)("GROUPAPPRIGHT"), Char())
-                If DirectCast(sender, DevExpress.XtraEditors.CheckedListBoxControl).SelectedValue = "GR0001" Then
+                If DirectCast(sender, DevExpress.XtraEditors.CheckedListBoxControl).GetItemValue(e.Index) = "GR0001" Then
                     clbxAppRight.Enabled = False
                     chkAllowWeb.Checked = True
                     chkAllowWeb.Enabled = False
@@ -579,7 +579,7 @@ Public Class frmAddADUsers
                 Next
             Else
 
-                If DirectCast(sender, DevExpress.XtraEditors.CheckedListBoxControl).SelectedValue = "GR0001" Then
+                If DirectCast(sender, DevExpress.XtraEditors.CheckedListBoxControl).GetItemValue(e.Index) = "GR0001" Then
                     clbxAppRight.Enabled = True
                     chkAllowWeb.Enabled = True
                 Else

@@ -111,7 +111,7 @@ Partial Public Class frmBackupRestore
                     Dim sDate As String
                     Dim dtDate As New Date
                     sDate = objReader.ReadLine
-                    If InStr(sDate, "M", CompareMethod.Text) < 0 Then
+                    If InStr(sDate, "M", CompareMethod.Text) = 0 Then
                         ' The offsets expect the month at 0, day at 3, year at 6, hour at 11
                         ' and minute at 14, as in "MM-dd-yyyy HH:mm".
                         dtDate = New Date(sDate.Substring(6, 4), sDate.Substring(0, 2), sDate.Substring(3, 2), sDate.Substring(11, 2), sDate.Substring(14, 2), 0)

@@ -233,10 +233,10 @@ Partial Public Class frmBackupRestore
                                 File.Delete(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOf("\") + 1) & "\" & fileInfo(i).Name & ".zip")
                                 splits = splits + 1
                                 ' The first split appends the number to the folder name, and later
-                                ' splits replace the last character. For example, "Bk" becomes
-                                ' "Bk1" when splits reaches 2, and then "Bk2" at 3.
+                                ' splits replace the previous number. For example, "Bk" becomes
+                                ' "Bk1" when splits reaches 2, "Bk2" at 3 and "Bk10" at 11.
                                 If splits > 2 Then
-                                    strBackupSubDirectory = strBackupSubDirectory.Substring(0, strBackupSubDirectory.Length - 1) & splits - 1
+                                    strBackupSubDirectory = strBackupSubDirectory.Substring(0, strBackupSubDirectory.Length - (splits - 2).ToString.Length) & splits - 1
                                 Else
                                     strBackupSubDirectory = strBackupSubDirectory & splits - 1
                                 End If
@@ -271,6 +271,7 @@ Partial Public Class frmBackupRestore
 
     Private Sub BackUpIndex()
         Try
+            stop_indexing()
             Try
                 Dim dir As New DirectoryInfo(Path.GetDirectoryName(strDocsLocation) & "\Idx data")
                 Directory.CreateDirectory(strBackupSubDirectory & "\Idx data")
@@ -305,7 +306,7 @@ Partial Public Class frmBackupRestore
             Directory.CreateDirectory(strBackupSubDirectory)
             If Not txtBackupLocation.Text.StartsWith("\\") Then
                 strDrv = txtBackupLocation.Text.Substring(0, 2)
-                mcObj = New System.Management.ManagementObject("win32_logicaldisk.deviceid='" & strDrv & "'")
+                mcObj = New LogicalDisk(strDrv)
                 mcObj.Get()
             End If
             Backup.ConnectionString = connectionString
@@ -316,7 +317,7 @@ Partial Public Class frmBackupRestore
             If (txtBackupLocation.Text.StartsWith("\\")) OrElse mcObj("DriveType").ToString = 4 Then
                 ' For network targets the backup is written to the temp folder first and then
                 ' copied. The expected size is the current DVSB.FDB length.
-                Backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(IO.Path.GetTempPath & "\DVSB.gbk", (FileLen(IO.Path.GetDirectoryName(strDocsLocation) & "\Tab\DVSB.FDB"))))
+                Backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(IO.Path.GetTempPath & "\DVSB.gbk"), (FileLen(IO.Path.GetDirectoryName(strDocsLocation) & "\Tab\DVSB.FDB"))))
                 Backup.Execute()
                 File.Copy(IO.Path.GetTempPath & "DVSB.gbk", strBackupSubDirectory & "\DVSB.gbk")
                 Application.DoEvents()
@@ -329,7 +330,7 @@ Partial Public Class frmBackupRestore
                 ' This path leaves filesize unchanged.
                 Exit Sub
             End If
-            Backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(strBackupSubDirectory & "\DVSB.gbk", (FileLen(IO.Path.GetDirectoryName(strDocsLocation) & "\Tab\DVSB.FDB"))))
+            Backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(strBackupSubDirectory & "\DVSB.gbk"), (FileLen(IO.Path.GetDirectoryName(strDocsLocation) & "\Tab\DVSB.FDB"))))
             Backup.Execute()
 
             filesize = filesize + FileLen(strBackupSubDirectory & "\DVSB.gbk")
@@ -478,7 +479,7 @@ Partial Public Class frmBackupRestore
                     Return True
                 End If
                 strDrive = txtBackupLocation.Text.Substring(0, 2)
-                disc = New System.Management.ManagementObject("win32_logicaldisk.deviceid='" & strDrive & "'")
+                disc = New LogicalDisk(strDrive)
                 disc.Get()
                 ' An incremental local backup skips the space check.
                 If rbtnFullIncremental.SelectedIndex = 0 Then
@@ -495,7 +496,7 @@ Partial Public Class frmBackupRestore
             End If
             TDrv = Path.GetTempPath.Substring(0, 2)
             lcDrvDetails = System.IO.Directory.GetLogicalDrives()
-            disk = New System.Management.ManagementObject("win32_logicaldisk.deviceid='" & TDrv & "'")
+            disk = New LogicalDisk(TDrv)
             disk.Get()
             ' For media backups the staging folder goes on the temp drive if it has room.
             If CLng(CULng(disk("FreeSpace")).ToString) > backupsize() Then
@@ -508,7 +509,7 @@ Partial Public Class frmBackupRestore
                 ' free space is used.
                 For k = 0 To lcDrvDetails.Length - 1
                     If lcDrvDetails(k).Substring(0, 2) <> TDrv Then
-                        disk = New System.Management.ManagementObject("win32_logicaldisk.deviceid='" & lcDrvDetails(k).Substring(0, 2) & "'")
+                        disk = New LogicalDisk(lcDrvDetails(k).Substring(0, 2))
                         disk.Get()
                         DrvType = disk("DriveType").ToString
                         If DrvType = 3 Then

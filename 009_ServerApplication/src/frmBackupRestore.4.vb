@@ -104,7 +104,7 @@ Partial Public Class frmBackupRestore
             Dim sr As StreamReader = System.IO.File.OpenText(ofd.FileName)
             lblLocFileName.Text = "     File Name: " & sr.ReadLine()
             Dim myLine As String = sr.ReadLine()
-            If InStr(myLine, "M", CompareMethod.Text) < 0 Then
+            If InStr(myLine, "M", CompareMethod.Text) = 0 Then
                 Dim myDate As Date = New Date(myLine.Substring((6), (4)), (myLine.Substring((0), (2))), (myLine.Substring((3), (2))), (myLine.Substring((11), (2))), (myLine.Substring((14), (2))), (0))
                 Dim mydateformat As Date = myDate
                 myLine = mydateformat.ToString()
@@ -325,9 +325,9 @@ Partial Public Class frmBackupRestore
                     End Try
                 Else
 
-                    ' This drops as many trailing characters as splits has digits. With splits 12,
-                    ' the last two characters are removed before the config path is built.
-                    If splits > 1 Then strBackupSubDirectory = strBackupSubDirectory.Substring(0, strBackupSubDirectory.Length - splits.ToString.Length)
+                    ' This drops the number the last split folder took (splits - 1). With splits 12,
+                    ' the last two characters ("11") are removed before the config path is built.
+                    If splits > 1 Then strBackupSubDirectory = strBackupSubDirectory.Substring(0, strBackupSubDirectory.Length - (splits - 1).ToString.Length)
                     sw = System.IO.File.CreateText(strBackupSubDirectory & "\DVbackconf.dvf")
                     sw.WriteLine(strBackupFileName)
                     sw.WriteLine(splits)
@@ -575,7 +575,7 @@ Partial Public Class frmBackupRestore
 
                 drive = strRestoreSubDirectory.Substring(0, 2)
 
-                pcName = New ManagementObject("win32_logicaldisk.deviceid=" & "'" & drive & "'")
+                pcName = New LogicalDisk(drive)
 
                 pcName.Get()
 
@@ -587,9 +587,9 @@ Partial Public Class frmBackupRestore
             If strRestoreSubDirectory.StartsWith("\\") = True OrElse CDbl(pcName("DriveType").ToString()) = 4 Then
 
                 File.Copy(strRestoreSubDirectory & "\DVSB.gbk", Path.GetTempPath() & "\DVSB.gbk", True)
-                fbr.BackupFiles.Add(New FbBackupFile(Path.GetTempPath() & "\DVSB.gbk", FileLen(Path.GetTempPath() & "\DVSB.gbk")))
+                fbr.BackupFiles.Add(New FbBackupFile(LocalPath(Path.GetTempPath() & "\DVSB.gbk"), FileLen(Path.GetTempPath() & "\DVSB.gbk")))
             Else
-                fbr.BackupFiles.Add(New FbBackupFile(strRestoreSubDirectory & "\DVSB.gbk", FileLen(strRestoreSubDirectory & "\DVSB.gbk")))
+                fbr.BackupFiles.Add(New FbBackupFile(LocalPath(strRestoreSubDirectory & "\DVSB.gbk"), FileLen(strRestoreSubDirectory & "\DVSB.gbk")))
             End If
 
             fbr.Verbose = True

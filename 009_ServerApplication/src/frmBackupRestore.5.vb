@@ -63,7 +63,7 @@ Partial Public Class frmBackupRestore
             If LocalRestore Then
                 conf = File.OpenText(txtRestorePath.Text & "\DVbackconf.dvf")
                 If blnVerConfig Then conf.ReadLine()
-                For XX As Int16 = 1 To ((cmbBackupIncrements.SelectedIndex + 1) * 4) - 1
+                For XX As Int16 = 1 To ((cmbBackupIncrements.SelectedIndex + 1) * 2) + 1
                     conf.ReadLine()
                 Next
                 freeSpaceOnMedia = CLng(conf.ReadLine())
@@ -82,7 +82,7 @@ Partial Public Class frmBackupRestore
             End If
             ' Win32_LogicalDisk DeviceID takes the "C:" form, which is why backupDrive is the
             ' first two characters of strDocsLocation.
-            Dim disk As Object = New ManagementObject("win32_logicaldisk.deviceid='" & backupDrive & "'")
+            Dim disk As Object = New LogicalDisk(backupDrive)
             disk.Get()
             ' WMI reports FreeSpace as an unsigned 64-bit value. It is brought to Long here so it
             ' can be compared with the size read from the config file.

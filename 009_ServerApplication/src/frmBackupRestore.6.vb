@@ -364,7 +364,7 @@ Partial Public Class frmBackupRestore
         Try
             If MCDBurner.CtlState = 1 Then
                 editvalue = MCDBurner.BlocksWritten
-                If Math.Round(editvalue / pBarProgress.Properties.Maximum) < 100 Then
+                If Math.Round(editvalue / pBarProgress.Properties.Maximum * 100) < 100 Then
                     Me.Invoke(_uiUpdateCallback)
                 End If
             ElseIf MCDBurner.CtlState = 9 Then
@@ -510,7 +510,7 @@ Partial Public Class frmBackupRestore
 
             If MCDBurner.CtlState = 1 Then
                 _reservedCount = MCDBurner.BlocksWritten
-                If Math.Round(_reservedCount / pBarProgress.Properties.Maximum) < 100 Then
+                If Math.Round(_reservedCount / pBarProgress.Properties.Maximum * 100) < 100 Then
                     pBarProgress.EditValue = _reservedCount
                     pBarProgress.Update()
                 End If

@@ -40,12 +40,6 @@ Public Class frmDBCorruptForm
         Dim oWaitForm As DevExpress.Utils.WaitDialogForm
         Try
 
-            Dim gfixPath, strPath As String
-            gfixPath = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", False).GetValue("FirebirdPath")
-            ' The registry value must end in a backslash, because nothing is inserted before
-            ' "bin\".
-            gfixPath = gfixPath & "bin\"
-
             dbFilePath = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", False).GetValue("DocsLocation")
             dbFilePath = dbFilePath & "Tab\"
             oWaitForm = New DevExpress.Utils.WaitDialogForm("", "Please wait..", New Size(150, 60))
@@ -54,36 +48,37 @@ Public Class frmDBCorruptForm
             'stopping the DV Service
             Stop_Service(False)
 
+            ' The repair runs through the local Firebird server's services API, as SYSDBA; the
+            ' server must answer before anything is changed.
+            Dim fbServices As New FirebirdSql.Data.FirebirdClient.FbConnectionStringBuilder With {
+                .DataSource = "localhost", .Database = LocalPath(dbFilePath & "DVSB.fdb"), .UserID = "SYSDBA", .Password = dbPwd}
+            Dim serverInfo As New FirebirdSql.Data.Services.FbServerProperties(fbServices.ToString)
+            serverInfo.GetServerVersion()
 
-            serFirebird.Start()
-
-            ' Status is cached, so Refresh is needed after each 100 ms sleep or the loop never
-            ' sees Running.
-            While (serFirebird.Status <> ServiceControllerStatus.Running)
-                System.Threading.Thread.Sleep(100)
-                serFirebird.Refresh()
-            End While
-
-
-            ' The copy is taken before gfix and gbak rewrite DVSB.fdb in place, and any earlier
+            ' The copy is taken before the repair rewrites DVSB.fdb in place, and any earlier
             ' DVSB_Backup.fdb is overwritten.
             File.Copy(dbFilePath & "DVSB.fdb", dbFilePath & "DVSB_Backup.fdb", True)
 
             'Repair the Database
 
             'Sweep the database
-            strPath = """" + gfixPath + "gfix.exe"" -user SYSDBA -password " + QuoteArg(dbPwd) + " -sweep """ + dbFilePath + "DVSB.fdb"""
-            ' Waiting for each tool to exit keeps the order: sweep, mend, back up to DVSB.gbk,
-            ' then replace DVSB.fdb from that file.
-            Shell(strPath, AppWinStyle.Hide, True)
+            ' Each step waits for the one before: sweep, mend, back up to DVSB.gbk, then replace
+            ' DVSB.fdb from that file.
+            Dim validation As New FirebirdSql.Data.Services.FbValidation With {.ConnectionString = fbServices.ToString,
+                .Options = FirebirdSql.Data.Services.FbValidationFlags.SweepDatabase}
+            validation.Execute()
             'Validate the database for errors
-            strPath = """" + gfixPath + "gfix.exe"" -user SYSDBA -password " + QuoteArg(dbPwd) + " -mend -full -ignore """ + dbFilePath + "DVSB.fdb"""
-            Shell(strPath, AppWinStyle.Hide, True)
+            validation.Options = FirebirdSql.Data.Services.FbValidationFlags.MendDatabase Or FirebirdSql.Data.Services.FbValidationFlags.Full Or FirebirdSql.Data.Services.FbValidationFlags.IgnoreChecksum
+            validation.Execute()
             'Backup and Restore the Database
-            strPath = """" + gfixPath + "gbak.exe"" -user SYSDBA -password " + QuoteArg(dbPwd) + " -backup -v -ignore -garbage -limbo """ + dbFilePath + "DVSB.fdb"" """ + dbFilePath + "DVSB.gbk"""
-            Shell(strPath, AppWinStyle.Hide, True)
-            strPath = """" + gfixPath + "gbak.exe"" -user SYSDBA -password " + QuoteArg(dbPwd) + " -REP -v """ + dbFilePath + "DVSB.gbk"" """ + dbFilePath + "DVSB.fdb"""
-            Shell(strPath, AppWinStyle.Hide, True)
+            Dim backup As New FirebirdSql.Data.Services.FbBackup With {.ConnectionString = fbServices.ToString,
+                .Options = FirebirdSql.Data.Services.FbBackupFlags.IgnoreChecksums Or FirebirdSql.Data.Services.FbBackupFlags.NoGarbageCollect Or FirebirdSql.Data.Services.FbBackupFlags.IgnoreLimbo}
+            backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(dbFilePath & "DVSB.gbk")))
+            backup.Execute()
+            Dim restore As New FirebirdSql.Data.Services.FbRestore With {.ConnectionString = fbServices.ToString,
+                .Options = FirebirdSql.Data.Services.FbRestoreFlags.Replace}
+            restore.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(dbFilePath & "DVSB.gbk")))
+            restore.Execute()
             'checking if the database is open
             objDB = New DBOperation.clsDBOperation(connectionString)
             oWaitForm.Close()
@@ -115,15 +110,20 @@ Public Class frmDBCorruptForm
 
             ' The service is started only if it is Stopped, and the click returns only once it is
             ' Running.
-            docsGuard.Refresh()
-            If (docsGuard.Status = ServiceControllerStatus.Stopped) Then
-                docsGuard.Start()
+            Try
+                docsGuard.Refresh()
+                If (docsGuard.Status = ServiceControllerStatus.Stopped) Then
+                    docsGuard.Start()
 
-                While (docsGuard.Status <> ServiceControllerStatus.Running)
-                    System.Threading.Thread.Sleep(100)
-                    docsGuard.Refresh()
-                End While
-            End If
+                    While (docsGuard.Status <> ServiceControllerStatus.Running)
+                        System.Threading.Thread.Sleep(100)
+                        docsGuard.Refresh()
+                    End While
+                End If
+            Catch ex As Exception
+                ' A file server that can't be reached is logged; the repair itself is done.
+                WriteLog(ex.ToString)
+            End Try
 
         End Try
         Me.Close()

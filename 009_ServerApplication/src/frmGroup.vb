@@ -88,6 +88,9 @@ Public Class frmGroup
             End If
             dsGroup = objDB.storeProcedureDataset("GETGROUPDATA", arrParam, arrValue, Nothing, Nothing, Nothing, Nothing)
             chkReadOnly.Checked = False
+            ' The user list is bound here for a group that is not read-only: setting False on an
+            ' unchecked box raises no CheckedChanged.
+            chkReadOnly_CheckedChanged(chkReadOnly, EventArgs.Empty)
             If intsavemode <> 1 Then
 
                 txtName.Text = dsGroup.Tables(1).Rows(0)("GROUPNAME")
@@ -231,7 +234,6 @@ Public Class frmGroup
                 strSql = strSql & IIf(clbxAppRight.Items(iCnt).CheckState <> CheckState.Unchecked, "Y", "N")
             Next
 
-            If ShowShareLink = False Then strSql = strSql & "N"
             If ShowShareLink = False Then strSql = strSql & "N"
 
             arrParam = New ArrayList

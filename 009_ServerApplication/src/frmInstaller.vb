@@ -383,7 +383,7 @@ Imports DVCommon
                 frmOwner.StartPosition = FormStartPosition.CenterScreen
                 Dim r As Rectangle = SystemInformation.VirtualScreen
 
-                frmOwner.Location = New System.Drawing.Point(r.Bottom + 10, r.Right + 10)
+                frmOwner.Location = New System.Drawing.Point(r.Right + 10, r.Bottom + 10)
                 frmOwner.ControlBox = False
                 frmOwner.ShowInTaskbar = False
 

@@ -119,7 +119,7 @@ Partial Public Class frmServer
             Dim bool As Boolean = False
             ' The UR0001 row is drawn in bold, using a font derived from the view's current row
             ' font.
-            If gvConcUser.GetRowCellValue(e.RowHandle, gvUsers.Columns(0)) = "UR0001" Then
+            If gvConcUser.GetRowCellValue(e.RowHandle, gvConcUser.Columns(0)) = "UR0001" Then
                 bool = True
             End If
             If bool Then

@@ -48,10 +48,24 @@ Partial Public Class frmServer
         InitializeComponent()
     End Sub
 
-    ''' <summary>True when another console already runs on this machine (the shared map exists).</summary>
+    ''' <summary>
+    ''' True when another console already runs on this machine: the shared map exists, or (where
+    ''' maps are not shared between processes, as under Mono) the console whose process id the
+    ''' temp folder's dvSvrMgr.pid holds still runs. Otherwise this console takes both.
+    ''' </summary>
     Public Shared Function IsAlreadyRunning() As Boolean
         Try
+            Dim strPidFile As String = Path.Combine(Path.GetTempPath(), "dvSvrMgr.pid")
+            Dim intPid As Integer
+            If File.Exists(strPidFile) AndAlso Integer.TryParse(File.ReadAllText(strPidFile).Trim, intPid) AndAlso intPid <> Process.GetCurrentProcess().Id Then
+                Try
+                    If Not Process.GetProcessById(intPid).HasExited Then Return True
+                Catch ex As ArgumentException
+                    ' No such process: the file was left by a console that ended.
+                End Try
+            End If
             mmf = MemoryMappedFile.CreateNew("dvSvrMgr", 1)
+            File.WriteAllText(strPidFile, Process.GetCurrentProcess().Id.ToString)
             Return False
         Catch ex As IOException
             Return True
@@ -83,22 +97,37 @@ Partial Public Class frmServer
     End Sub
 
     ''' <summary>
+    ''' Reads the server key into the program's shared settings: the database and its login (the
+    ''' connection string), where the documents are, whether this installation runs the database
+    ''' server (InstallDBbyUs), and the software's and database's version. Nothing when the key is missing.
+    ''' </summary>
+    Public Shared Function ReadServerKey() As RegistryKey
+        Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey(ServerKey, False)
+        If key Is Nothing Then Return Nothing
+        sqlInstanceName = CStr(key.GetValue("SQLInstanceName", "localhost"))
+        DBName = CStr(key.GetValue("DBName", "DVSB"))
+        dbUserName = CStr(key.GetValue("DBUser", "DVSBSA"))
+        dbPwd = DecryptString(CStr(key.GetValue("DBpwd", "")))
+        strDocsLocation = CStr(key.GetValue("DocsLocation", ""))
+        blnSQLhandleByUS = CStr(key.GetValue("InstallDBbyUs", "False")).ToUpper(Cl_En) = "TRUE"
+        connectionString = GetSQLConnectionStringBuilder(CStr(key.GetValue("Server", "localhost")), dbUserName, dbPwd, DBName)
+        strSoftVersion = My.Application.Info.Version.ToString(2)
+        strDBVersion = strSoftVersion
+        Return key
+    End Function
+
+    ''' <summary>
     ''' Connects to the database named under the server key and asks for the administrator's login.
     ''' At the start (blnStart) a remembered login (RemPass) is taken without asking. A cancelled
     ''' or failed login leaves the console logged off.
     ''' </summary>
     Public Sub ServerLogin(ByVal blnStart As Boolean)
         Try
-            Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey(ServerKey, False)
+            Dim key As RegistryKey = ReadServerKey()
             If key Is Nothing Then
                 strConnectMode = connMode.ServerLogOff
                 Exit Sub
             End If
-            sqlInstanceName = CStr(key.GetValue("SQLInstanceName", "localhost"))
-            DBName = CStr(key.GetValue("DBName", "DVSB"))
-            dbUserName = CStr(key.GetValue("DBUser", "DVSBSA"))
-            dbPwd = DecryptString(CStr(key.GetValue("DBpwd", "")))
-            connectionString = GetSQLConnectionStringBuilder(CStr(key.GetValue("Server", "localhost")), dbUserName, dbPwd, DBName)
             If objDB Is Nothing OrElse Not objDB.blnConOpen Then
                 objDB = New DBOperation.clsSQLDBOperation(connectionString)
             End If
@@ -806,6 +835,49 @@ Partial Public Class frmServer
         End Using
         Return dt
     End Function
+#End Region
+
+#Region "Backup page"
+    ''' <summary>The backup page's full and incremental backup buttons open the backup wizard (manual or scheduled backups).</summary>
+    Private Sub btnFullbackup_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFullbackup.Click, brnIncBackup.Click
+        Try
+            Using frm As New frmBackupRestore(True)
+                frm.ShowDialog()
+            End Using
+            defaultSettingBackup()
+        Catch ex As Exception
+            WriteLogServer(ex.ToString)
+            If Show_Error = True Then MessageBox.Show(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>Cancel next to a scheduled backup deletes its task.</summary>
+    Private Sub btnCancelMain_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancelMain.Click, btnIncreCancel.Click
+        Try
+            If XtraMessageBox.Show(Message("BR18"), strDVTitleServer, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
+            Using ts As New TaskService
+                ts.RootFolder.DeleteTask(If(sender Is btnCancelMain, "ZenriMex Full Backup", "ZenriMex Incremental Backup"), False)
+            End Using
+            defaultSettingBackup()
+        Catch ex As Exception
+            WriteLogServer(ex.ToString)
+            If Show_Error = True Then MessageBox.Show(ex.ToString)
+        End Try
+    End Sub
+#End Region
+
+#Region "Drop image display part 2"
+    ''' <summary>The About picture is scaled to fit the group box (never enlarged) whenever the box changes size.</summary>
+    Private Sub grpAbout_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles grpAbout.Resize
+        Try
+            Using img As Image = My.Resources.DVBackground
+                scaleFactor = Math.Min(1.0, Math.Min(grpAbout.Width / Math.Max(1, img.Width), grpAbout.Height / Math.Max(1, img.Height)))
+            End Using
+            grpAbout.Invalidate()
+        Catch ex As Exception
+            WriteLogError(LogLocation.LogFile, ex)
+        End Try
+    End Sub
 #End Region
 
 #Region "Report printing"

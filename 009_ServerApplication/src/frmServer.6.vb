@@ -52,8 +52,8 @@ Partial Public Class frmServer
             ' The list is reloaded after the dialog closes, and the last row is focused on the
             ' assumption that a new rule is appended at the end.
             getAutoEmailSetup()
-            Dim ROWCOUNT As Integer = gvEmailCapture.RowCount
-            gvEmailCapture.FocusedRowHandle = ROWCOUNT - 1
+            Dim ROWCOUNT As Integer = gvAutoEmailConfig.RowCount
+            gvAutoEmailConfig.FocusedRowHandle = ROWCOUNT - 1
         Catch ex As Exception
             WriteLogServer(ex.ToString)
             If Show_Error Then

@@ -338,7 +338,7 @@ Partial Public Class frmServer
 
                         End Try
                     End If
-                    lblConcADUserCnt.Text = gvConcUser.RowCount
+                    lblConcUserCntAns.Text = gvConcUser.RowCount
 
 
                 End If

@@ -540,9 +540,9 @@ Public Class frmUser
     Private Sub clbxGroup_ItemChecking(ByVal sender As System.Object, ByVal e As DevExpress.XtraEditors.Controls.ItemCheckingEventArgs) Handles clbxGroup.ItemChecking
         Try
             If e.NewValue = CheckState.Checked Then
-                Dim Rows() As DataRow = dsuser.Tables(0).Select("GROUPID" & "='" & DirectCast(sender, CheckedListBoxControl).SelectedValue & "'")
+                Dim Rows() As DataRow = dsuser.Tables(0).Select("GROUPID" & "='" & DirectCast(sender, CheckedListBoxControl).GetItemValue(e.Index) & "'")
                 Dim str As Char() = CType(Rows(0)("GROUPAPPRIGHT"), Char())
-                If DirectCast(sender, CheckedListBoxControl).SelectedValue = "GR0001" Then
+                If DirectCast(sender, CheckedListBoxControl).GetItemValue(e.Index) = "GR0001" Then
                     clbxAppRight.Enabled = False
                     chkAllowWeb.Checked = True
 
@@ -568,7 +568,7 @@ Public Class frmUser
                     End If
                 Next
             Else
-                If DirectCast(sender, CheckedListBoxControl).SelectedValue = "GR0001" Then
+                If DirectCast(sender, CheckedListBoxControl).GetItemValue(e.Index) = "GR0001" Then
                     clbxAppRight.Enabled = True
                     chkAllowWeb.Enabled = True
                 Else

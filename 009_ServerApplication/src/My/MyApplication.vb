@@ -20,10 +20,8 @@ Namespace My
             If Global.Server_Application.frmServer.IsAlreadyRunning() Then
                 Environment.Exit(0)
             End If
-            Dim key As Global.Microsoft.Win32.RegistryKey = Global.Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", False)
-            If key IsNot Nothing Then
-                Dim db As New Global.DBOperation.clsSQLDBOperation(GetSQLConnectionStringBuilder(CStr(key.GetValue("Server", "localhost")), CStr(key.GetValue("DBUser", "DVSBSA")),
-                                                                   DecryptString(CStr(key.GetValue("DBpwd", ""))), CStr(key.GetValue("DBName", "DVSB"))))
+            If Global.Server_Application.frmServer.ReadServerKey() IsNot Nothing Then
+                Dim db As New Global.DBOperation.clsSQLDBOperation(connectionString)
                 If Not db.blnConOpen Then
                     Using frm As New Global.Server_Application.frmDBCorruptForm
                         frm.ShowDialog()

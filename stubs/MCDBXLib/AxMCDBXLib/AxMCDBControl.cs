@@ -15,7 +15,7 @@ using Microsoft.Win32;
 
 namespace AxMCDBXLib
 {
-    public class AxMCDBControl : Control
+    public class AxMCDBControl : Control, System.ComponentModel.ISupportInitialize
     {
         private const int BlockSize = 2048;
         private const long CdBlocks = 359847, DvdBlocks = 2295104;
@@ -35,6 +35,10 @@ namespace AxMCDBXLib
 
         /// <summary>The ActiveX's saved state from the form's resources (nothing in it is needed here).</summary>
         public AxHost.State OcxState { get; set; }
+
+        // The designer brackets the control's set-up as it does for any ActiveX host; nothing waits for its end.
+        public void BeginInit() { }
+        public void EndInit() { }
 
         public string AuthorizationKey { get; set; }
         public string AuthorizationName { get; set; }
