@@ -14,7 +14,6 @@ using System.Collections;
 using DBOperation;
 using System.Globalization;
 using System.Reflection;
-using Microsoft.Web.Administration;
 using Microsoft.VisualBasic;
 using IWshRuntimeLibrary;
 
@@ -592,7 +591,6 @@ namespace WebManager
             try
             {
                 appPath = System.Reflection.Assembly.GetExecutingAssembly().Location;
-                appPath = Strings.StrConv(appPath, Microsoft.VisualBasic.VbStrConv.ProperCase, 0);
                 appPath = Path.GetDirectoryName(appPath);               
               
             }
@@ -785,7 +783,7 @@ namespace WebManager
                 }
                 arListParam = new ArrayList();
                 arlistInfo = new ArrayList();
-                arListParam.Add("FILEID");
+                arListParam.Add("FILEIDS");
                 arlistInfo.Add(fileId);
 
                 arListParam.Add("USERID");

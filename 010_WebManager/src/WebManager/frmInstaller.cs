@@ -591,7 +591,7 @@ namespace WebManager
                         {
                             // The third field is decrypted only when it is non-empty; an empty
                             // field leaves Program.DBpwd as it was.
-                            Program.DBpwd = Program.Decrypt(strarrTemp[2].ToString(), "PASS_PHRASE", "SALT_VALUE", "MD5", 9, "INIT_VECTOR_16CH", 192);
+                            Program.DBpwd = DVCommon.ComFunctions.Decrypt(strarrTemp[2].ToString(), "<passphrase>", "<salt>", "MD5", 9, "<init-vector>", 192);
                         }
                         Program.AD = strarrTemp[3].ToString();
                     }
@@ -676,11 +676,11 @@ namespace WebManager
 
                         if (strPort.ToString() != "80" && strProtocol == "http")
                         {
-                            strSelectedSite = strSelectedSite + ":" + strPort.ToString();
+                            strSelectedSite = new UriBuilder(strSelectedSite) { Port = Convert.ToInt32(strPort) }.ToString();
                         }
                         else if (strPort != "443" && strProtocol == "https")
                         {
-                            strSelectedSite = strSelectedSite + ":" + strPort.ToString();
+                            strSelectedSite = new UriBuilder(strSelectedSite) { Port = Convert.ToInt32(strPort) }.ToString();
                         }
                         // Web.config is written before IIS is changed, so the application starts
                         // with its settings already in place.
@@ -938,7 +938,7 @@ namespace WebManager
             {
                 if (txtSiteName.Text.ToString() == "")
                 {
-                    lblNewUrl.Text = NewURL.Substring(0, NewURL.LastIndexOf("//"));
+                    lblNewUrl.Text = NewURL.Substring(0, NewURL.LastIndexOf("//") + 2);
                 }
                 else if (keyPres == "\b")
                 {

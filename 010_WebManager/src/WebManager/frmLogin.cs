@@ -178,7 +178,7 @@ namespace WebManager
                 }
 
                 Program.strUserName = txtUserName.Text.Trim().ToUpper();
-                strLoginPassword = Program.Encrypt(txtPasswd.Text.Trim(), "PASSPHRASE_PLACEHOLDER", "SALT_PLACEHOLDER", "MD5", 9, "IV_PLACEHOLDER16", 192);
+                strLoginPassword = ComFunctions.Encrypt(txtPasswd.Text.Trim(), "PASSPHRASE_PLACEHOLDER", "SALT_PLACEHOLDER", "MD5", 9, "IV_PLACEHOLDER16", 192);
 
                 dtDat = Program.objDB.cmdDataTable("SELECT USERID,USERNAME,AUTHENTICATION,COMPUTERNAME,DELFLAG,ACTIVE,LOGIN,PASSWARD, EMAIL FROM USERMASTER WHERE UPPER(USERNAME)='" + Program.strUserName.Replace("'", "''") + "' AND  DELFLAG='1'");
 
@@ -207,7 +207,7 @@ namespace WebManager
                     return;
                 }
 
-                if ((bool)dtDat.Rows[0]["AUTHENTICATION"])
+                if (Convert.ToString(dtDat.Rows[0]["AUTHENTICATION"]).Trim() == "1")
                 {
                     switch (Program.DOMAINUSER_AUTHENTICATION(txtUserName.Text.Trim(), strLoginPassword))
                     {

@@ -749,11 +749,11 @@ namespace WebManager
                     case 0:
                         foreach (Microsoft.Web.Administration.ApplicationPool item in mgr.ApplicationPools)
                         {
-                            if (item.Name.ToUpper() == ("DocsvaultAppPool").ToUpper())
+                            if (item.Name.ToUpper() == Program.appPoolName.ToUpper())
                             {
                                 item.Stop();
                                 //Check if Service is successfully stopped
-                                if (getServiceStatus("DocsvaultAppPool").ToUpper() == ("STARTED"))
+                                if (getServiceStatus(Program.appPoolName).ToUpper() == ("STARTED"))
                                 {
                                     return;
                                 }

@@ -79,7 +79,7 @@ namespace WebManager
                 this.installyByUs = Program.getXmlNode("add", "InstallbyUs", Program.appPath + @"\Web.config");
                 this.strWebsiteName = Program.getXmlNode("add", "SiteName", Program.appPath + @"\Web.config");
                 this.strLocation = Program.getXmlNode("add", "AppPath", Program.appPath + @"\Web.config");
-                this.lblAppPool.Text = "DocsvaultAppPool";
+                this.lblAppPool.Text = Program.appPoolName;
                 this.lblSite.Text = this.strWebsiteName;
                 this.lblSiteLocation.Text = this.strLocation;
                 this.getWebsiteBindingInfo(Program.WebSiteName);
@@ -97,11 +97,11 @@ namespace WebManager
                 }
                 this.portNo = url.GetComponents(UriComponents.Port, UriFormat.UriEscaped);
                 // Uri omits the port component when it equals the scheme default, which leaves an
-                // empty string here; 80 is then shown, even for an https address whose omitted
-                // default is 443.
+                // empty string here; the scheme's default port (80 for http, 443 for https) is then
+                // shown.
                 if (this.portNo == "")
                 {
-                    this.txtPort.Text = "80";
+                    this.txtPort.Text = url.Port.ToString();
                 }
                 else
                 {
@@ -198,9 +198,9 @@ namespace WebManager
                 DataTable data = new DataTable();
                 DataColumn[] columns = new DataColumn[] { new DataColumn("Name", Type.GetType("System.String")), new DataColumn("Status", Type.GetType("System.String")), new DataColumn("Start", Type.GetType("System.Object")), new DataColumn("Stopped", Type.GetType("System.Object")), new DataColumn("Restart", Type.GetType("System.Object")) };
                 data.Columns.AddRange(columns);
-                str = this.getServiceStatus("DocsvaultAppPool");
+                str = this.getServiceStatus(Program.appPoolName);
                 row = data.NewRow();
-                row["Name"] = "DocsvaultAppPool";
+                row["Name"] = Program.appPoolName;
                 // Any state other than STARTED, including the empty string for an object that was
                 // not found, is shown as stopped.
                 if (str.ToUpper() == "STARTED")
@@ -274,7 +274,7 @@ namespace WebManager
                     }
                     return "";
                 }
-                if (ServiceName.ToUpper() == "DocsvaultAppPool".ToUpper())
+                if (ServiceName.ToUpper() == Program.appPoolName.ToUpper())
                 {
                     foreach (ApplicationPool pool in this.mgr.ApplicationPools)
                     {

@@ -265,7 +265,7 @@ namespace WebManager
                     // held before.
                     if (DBINFO[2].ToString() != "")
                     {
-                        Program.DBpwd = Program.Decrypt(DBINFO[2].ToString(), "<passphrase>", "<salt>",
+                        Program.DBpwd = ComFunctions.Decrypt(DBINFO[2].ToString(), "<passphrase>", "<salt>",
                             "MD5", 9, "<init-vector>", 192);
                     }
                     Program.AD = DBINFO[3].ToString();
@@ -343,7 +343,7 @@ namespace WebManager
         {
             try
             {
-                Program.setXmlNode("add", "MaxSize", txtFileSize.Text.ToString().Trim(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
+                Program.setXmlNode("add", "MaxSize", (Convert.ToInt64(txtFileSize.Text.ToString().Trim()) * (1024 * 1024)).ToString(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
             }
             catch (Exception ex)
             {
@@ -423,6 +423,7 @@ namespace WebManager
                         lblSite.Text = strWebsiteName;
                         lblSiteLocation.Text = strLocation;
                         getWebsiteBindingInfo(Program.WebSiteName);
+                        IISConfiguration();
                         break;
                     case "ABOUT":
                         lblAbout.Text = Properties.Resources.DVAbt_title + Environment.NewLine + Environment.NewLine + Environment.NewLine + Properties.Resources.DVAbt_1 + Environment.NewLine + Properties.Resources.DVAbt_2 + Environment.NewLine + Properties.Resources.DVAbt_3 + Environment.NewLine + Properties.Resources.DVAbt_4 + Environment.NewLine + Environment.NewLine + Properties.Resources.DVAbt_5 + Environment.NewLine + Properties.Resources.DVAbt_6 + Environment.NewLine + Properties.Resources.DVAbt_7;

@@ -111,13 +111,13 @@ namespace WebManager
                         alParamName.Add("TAGVAL");
                         if (portNo != "80" && strUriScheme == "http")
                         {
-                            alParamVal.Add(txtSiteURL.Text.Trim() + ":" + portNo);
-                            strWebsiteName = txtSiteURL.Text.Trim() + ":" + portNo;
+                            alParamVal.Add(new UriBuilder(txtSiteURL.Text.Trim()) { Port = Convert.ToInt32(portNo) }.ToString());
+                            strWebsiteName = new UriBuilder(txtSiteURL.Text.Trim()) { Port = Convert.ToInt32(portNo) }.ToString();
                         }
                         else if (portNo != "443" && strUriScheme == "https")
                         {
-                            alParamVal.Add(txtSiteURL.Text.Trim() + ":" + portNo);
-                            strWebsiteName = txtSiteURL.Text.Trim() + ":" + portNo;
+                            alParamVal.Add(new UriBuilder(txtSiteURL.Text.Trim()) { Port = Convert.ToInt32(portNo) }.ToString());
+                            strWebsiteName = new UriBuilder(txtSiteURL.Text.Trim()) { Port = Convert.ToInt32(portNo) }.ToString();
                         }
                         else
                         {

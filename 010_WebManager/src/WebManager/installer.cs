@@ -18,7 +18,7 @@ using DevExpress.Data;
 using DevExpress.Utils;
 using DevExpress.XtraTreeList.Columns;
 using DevExpress.XtraTreeList.Nodes;
-using MelraNexCommon;
+using DVCommon;
 using Microsoft.Web.Administration;
 using System.Configuration.Install;
 using System.Configuration;
@@ -28,7 +28,6 @@ using System.Net.NetworkInformation;
 using System.Linq;
 using System.Xml.Serialization;
 using System.Reflection.Emit;
-using MelraNexdeveTrans;
 
 namespace WebManager
 {

@@ -84,7 +84,8 @@ namespace DevExpress.XtraEditors
                 var t = DisplayText;
                 if (cb.Text != t) cb.Text = t;
             }
-            lastIndex = cb.SelectedIndex;
+            // lastIndex stays as it was: an index changed from code raises SelectedIndexChanged and
+            // SelectedValueChanged in OnEditValueChanged, as a user's choice does.
         }
 
         protected int FindItemIndex(object value)
