@@ -41,6 +41,13 @@ namespace DevExpress.XtraGrid.Columns
         // The view holding this column.
         public ColumnView View { get; internal set; }
 
+        // A width under the column's minimum gives the minimum, as the suite's columns do.
+        public new int Width
+        {
+            get { return base.Width; }
+            set { base.Width = Math.Max(value, MinimumWidth); }
+        }
+
         public string FieldName
         {
             get { return fieldName; }
