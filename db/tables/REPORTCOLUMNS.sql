@@ -1,0 +1,11 @@
+-- The columns of a custom report, in ORDERID order: an index (PROPERTYID PR...) or a document
+-- column (DC...), its caption and width.
+CREATE TABLE REPORTCOLUMNS (
+    REPORTID    VARCHAR(10) NOT NULL,
+    PROPERTYID  VARCHAR(10) NOT NULL,
+    COLUMNNAME  VARCHAR(255),
+    ORDERID     INTEGER,
+    COLUMN_SIZE INTEGER,
+    DATATYPE    VARCHAR(20)
+);
+CREATE INDEX REPORTCOLUMNS_REPORT ON REPORTCOLUMNS (REPORTID);
