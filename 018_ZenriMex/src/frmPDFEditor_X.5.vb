@@ -45,7 +45,7 @@ Partial Public Class frmPDFEditor_X
                 Or MainModule.objMain.trvExplorer.FocusedNode.Tag = "MWSR" Or MainModule.objMain.trvExplorer.FocusedNode.Tag = "MWRAC" Or MainModule.objMain.trvExplorer.FocusedNode.Tag = "MWRAN" _
                 Or MainModule.objMain.trvExplorer.FocusedNode.Tag = "MWRAA" Then
 
-                    If strmode = "OpenDoc" And MainModule.objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.AllowSendToEditor, Nothing).ToString = "0" Then
+                    If strmode = "OpenDoc" And MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.AllowSendToEditor, Nothing).ToString = "0" Then
 
                         objfrmImportDocument = New frmAddFileFolder(frmAddFileFolder.ImportFrom.DropFolder, "")
 
@@ -139,7 +139,7 @@ Partial Public Class frmPDFEditor_X
                             strCopySFullPath = MainModule.GetPath(FileID, "N").Split(">")
                             ' For OpenDoc the working folder moves into the checkout area, built
                             ' from CheckOutPath and the folder part of the repository path.
-                            strfladrs = IO.Path.GetDirectoryName(MainModule.objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.CheckOutPath, Nothing).ToString & DVCommon.ModMain.GetSubstringFileFolderPath(strCopySFullPath(0)))
+                            strfladrs = IO.Path.GetDirectoryName(MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CheckOutPath, Nothing).ToString & DVCommon.ModMain.GetSubstringFileFolderPath(strCopySFullPath(0)))
 
                             If Not System.IO.Directory.Exists(strfladrs) Then
                                 System.IO.Directory.CreateDirectory(strfladrs)
@@ -347,7 +347,7 @@ Partial Public Class frmPDFEditor_X
             Dim strNewfullPath As String
             Dim arrImpFiles As ArrayList
             Dim dlgFolder As frmAddFileFolder
-            strDefDownldpath = MainModule.objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.DefDwnldPath, Nothing) & "Melranex"
+            strDefDownldpath = MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.DefDwnldPath, Nothing) & "Melranex"
 
             strNewfullPath = Path.Combine(strDefDownldpath, IO.Path.GetFileName(strfladrs))
 
@@ -398,7 +398,7 @@ Partial Public Class frmPDFEditor_X
             ' are not changed here.
             Dim FileID, FileName As String
             Dim lastPathComponent As String = System.IO.Directory.GetParent(strfladrs).Name
-            strDefDownldpath = MainModule.objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.DefDwnldPath, Nothing) & "Melranex\" & lastPathComponent
+            strDefDownldpath = MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.DefDwnldPath, Nothing) & "Melranex\" & lastPathComponent
 
             strNewfullPath = Path.Combine(strDefDownldpath, IO.Path.GetFileName(strfladrs))
 
@@ -427,7 +427,7 @@ Partial Public Class frmPDFEditor_X
 
                 ' Checkout folder is CheckOutPath joined directly to the document's FOLDERID, so
                 ' CheckOutPath must end with a separator.
-                strfladrs = MainModule.objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.CheckOutPath, Nothing) & MainModule.objDB.cmdExecuteScalar("SELECT FOLDERID FROM CONTAINER WHERE FILEID ='" & FileID.Replace("'", "''") & "'", False)
+                strfladrs = MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CheckOutPath, Nothing) & MainModule.objDB.cmdExecuteScalar("SELECT FOLDERID FROM CONTAINER WHERE FILEID ='" & FileID.Replace("'", "''") & "'", False)
                 If System.IO.Path.GetDirectoryName(strNewfullPath) <> System.IO.Path.GetFileName(strfladrs) Or FileName.ToUpper <> IO.Path.GetFileName(strNewfullPath).ToUpper Then
                     ' Copy without overwrite throws if the target exists. The import has already
                     ' happened by then.

@@ -21,7 +21,7 @@ Partial Public Class frmSearch
                 ' Collect the property names that have at least one criteria row set to "Empty".
                 Dim result = From row In DirectCast(gdProfilePropSearch.DataSource, DataTable)
                              Where row("PROPERTYVALUE").ToString = "Empty"
-                             Select row("PROPERTYNAME").ToString
+                             Select PropName = row("PROPERTYNAME").ToString
                 If result.Count > 0 Then
                     Dim rowcount As Integer = gvProfPropSearch.RowCount - 1
                     For index As Integer = 0 To rowcount

@@ -49,6 +49,12 @@ namespace SqlServerStandIn
                     return Convert.ToInt32(v);
                 case SqlDbType.BigInt:
                     return Convert.ToInt64(v);
+                case SqlDbType.DateTime: case SqlDbType.DateTime2: case SqlDbType.SmallDateTime: case SqlDbType.Date:
+                    // SQL Server reads ISO text ("2016-05-01T00:00:00") for a date; Firebird takes the date itself.
+                    DateTime d;
+                    if (v is string && DateTime.TryParse((string)v, System.Globalization.CultureInfo.InvariantCulture,
+                            System.Globalization.DateTimeStyles.None, out d)) return d;
+                    return v;
                 case SqlDbType.Char: case SqlDbType.NChar: case SqlDbType.VarChar: case SqlDbType.NVarChar:
                 case SqlDbType.Text: case SqlDbType.NText:
                     return v is string ? v : Convert.ToString(v);
