@@ -70,6 +70,7 @@ namespace DevExpress.XtraNavBar
                         Padding = new Padding(20, 0, 0, 0), Enabled = link.Item.Enabled, LinkBehavior = LinkBehavior.HoverUnderline,
                         Anchor = AnchorStyles.Left | AnchorStyles.Right | AnchorStyles.Top
                     };
+                    l.LinkClicked += (s, e) => { var ln = (NavBarItemLink)((LinkLabel)s).Tag; ln.Item.RaiseLinkClicked(ln); };
                     Controls.Add(l);
                     y += l.Height;
                 }

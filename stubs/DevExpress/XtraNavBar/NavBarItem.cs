@@ -20,5 +20,10 @@ namespace DevExpress.XtraNavBar
         public string Hint { get; set; } = "";
         public NavBarImageOptions ImageOptions { get; } = new NavBarImageOptions();
         public int SmallImageIndex { get => ImageOptions.SmallImageIndex; set => ImageOptions.SmallImageIndex = value; }
+
+        /// <summary>Raised when one of the item's links is clicked (the item is the sender).</summary>
+        public event NavBarLinkEventHandler LinkClicked;
+
+        internal void RaiseLinkClicked(NavBarItemLink link) { LinkClicked?.Invoke(this, new NavBarLinkEventArgs(link)); }
     }
 }
