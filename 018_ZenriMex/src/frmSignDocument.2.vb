@@ -3,6 +3,7 @@ Imports System.Threading
 Imports System.IO
 Imports System.Security
 Imports MelranexBL
+Imports PDFSignDll.PFXSign
 Imports DVCommon
 Imports Microsoft
 Imports System.Data.SqlClient
@@ -116,7 +117,7 @@ Partial Public Class frmSignDocument
                 Else
                     frm = New frmPDFEditorClose(False, True)
                 End If
-                If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
+                If frm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     ' This is set before check-in or undo so that loadSignatureProps stops at its
                     ' next check instead of invoking into a closing form.
                     blnstopthreadSign = True
