@@ -122,7 +122,7 @@ Public Class frmPreview
 
     End Sub
 
-    Private Sub DvDocViewer_AttachAsEmailEventChanged(e As dvDocViewer.dvDocViewer.EmailAsAttachArg) Handles DvDocViewer.AttachAsEmailEventChanged
+    Private Sub DvDocViewer_AttachAsEmailEventChanged(e As Global.dvDocViewer.dvDocViewer.EmailAsAttachArg) Handles DvDocViewer.AttachAsEmailEventChanged
         Try
             Dim strRootfolder As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Profilelocation, Nothing) & "Docsvault"
             Dim filePath As String = System.IO.Path.Combine(strRootfolder, e.FileName)
@@ -147,12 +147,12 @@ Public Class frmPreview
         End Try
     End Sub
 
-    Private Sub DvDocViewer_AuditEventChanged(e As dvDocViewer.dvDocViewer.AuditEventArg) Handles DvDocViewer.AuditEventChanged
+    Private Sub DvDocViewer_AuditEventChanged(e As Global.dvDocViewer.dvDocViewer.AuditEventArg) Handles DvDocViewer.AuditEventChanged
         Try
-            If e.AuditType = dvDocViewer.dvDocViewer.AuditEvent.ExportAs Then
+            If e.AuditType = Global.dvDocViewer.dvDocViewer.AuditEvent.ExportAs Then
                 AddEvent(e.FileId, AuditEvent.Export, String.Format(My.Resources.AuditRemarks_Export, My.Resources.ExportDocumentPreview, e.ExportLocation), AuditAccess.Access, 2)
             End If
-            If e.AuditType = dvDocViewer.dvDocViewer.AuditEvent.PrintEvent Then
+            If e.AuditType = Global.dvDocViewer.dvDocViewer.AuditEvent.PrintEvent Then
                 AddEvent(e.FileId, AuditEvent.PrintPreview, "", AuditAccess.Access, 2)
             End If
         Catch ex As Exception
@@ -160,7 +160,7 @@ Public Class frmPreview
         End Try
     End Sub
 
-    Private Sub DvDocViewer_SaveToDvEventChanged(e As dvDocViewer.dvDocViewer.SaveToDVArg) Handles DvDocViewer.SaveToDvEventChanged
+    Private Sub DvDocViewer_SaveToDvEventChanged(e As Global.dvDocViewer.dvDocViewer.SaveToDVArg) Handles DvDocViewer.SaveToDvEventChanged
         Try
             Dim strFilePath As String
             ' When the viewer supplies a path, that file is imported where it is, without making a
