@@ -1,5 +1,4 @@
 Imports ZenriMex
-Namespace Global.ZenleRex
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmChangeOwner
     Inherits DevExpress.XtraEditors.XtraForm
@@ -144,4 +143,3 @@ Partial Class frmChangeOwner
     End Sub
     Friend WithEvents rpiuserchkbox As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
 End Class
-End Namespace

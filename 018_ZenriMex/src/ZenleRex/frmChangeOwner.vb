@@ -1,6 +1,5 @@
 Imports ZenriMex
 Imports FirebirdSql.Data.FirebirdClient
-Namespace Global.ZenleRex
 Public Class frmChangeOwner
     Inherits DevExpress.XtraEditors.XtraForm
     Dim strFileId, strOwnID As String
@@ -233,7 +232,7 @@ Public Class frmChangeOwner
                 Me.Close()
                 ' This is reached only if UPDATEOWNER did not throw, so a failed update is never
                 ' audited.
-                AddEvent(Me.strFileId, AuditEvent.ChangeOwner, False)
+                AddEvent(Me.strFileId, AuditEvent.ChangedOwner, "", AuditAccess.Access)
             Else
                 ' With no tick the dialog stays open for another choice.
                 DevExpress.XtraEditors.XtraMessageBox.Show(Message("A90"), strDVTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -255,4 +254,3 @@ Public Class frmChangeOwner
     End Sub
 
 End Class
-End Namespace
