@@ -1,5 +1,4 @@
 Imports ZenriMex
-Namespace Global.ZenleRex
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmExport
     Inherits DevExpress.XtraEditors.XtraForm
@@ -88,4 +87,3 @@ Partial Class frmExport
     End Sub
 
 End Class
-End Namespace

@@ -1,7 +1,6 @@
 Imports ZenriMex
 Imports System.Threading
 
-Namespace Global.ZenleRex
 Public Class frmExport
     Inherits DevExpress.XtraEditors.XtraForm
 
@@ -39,7 +38,7 @@ Public Class frmExport
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Try
             ' This only sets blnCancelProg and closes the form. The thread is not stopped here.
-            blnCancelProg = True
+            clsFile.blnCancelProg = True
             Me.Close()
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -49,4 +48,3 @@ Public Class frmExport
         End Try
     End Sub
 End Class
-End Namespace
