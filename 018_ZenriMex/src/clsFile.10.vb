@@ -501,6 +501,30 @@ Partial Public Class clsFile
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs on objMain's thread through Invoke. The Update calls repaint the controls at once
+    ''' instead of waiting for the message loop.
+    ''' </summary>
+    Private Shared Sub SetDeligate(ByVal intNo As Integer, ByVal intLength As Integer)
+        Try
+            Select Case intNo
+                Case 1
+                    objMain.objExport.pbcFile.Properties.Maximum = intLength
+                Case 2
+                    objMain.objExport.lblMsg.Text = "Exporting files...  "
+                    objMain.objExport.btnCancel.Update()
+                    objMain.objExport.lblMsg.Update()
+                Case 3
+                    objMain.objExport.pbcFile.Increment(1)
+                    objMain.objExport.pbcFile.Update()
+            End Select
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            If Show_Error Then
+                MsgBox(ex.ToString)
+            End If
+        End Try
+    End Sub
 #End Region
 
 End Class

@@ -203,24 +203,6 @@ Partial Public Class clsFile
         If node IsNot Nothing Then objMain.RefreshTree(node)
     End Sub
 
-    ''' <summary>The progress window of an export: 1 sets it up for intValue items, 2 steps it, 3 closes it.</summary>
-    Private Shared Sub SetDeligate(ByVal intMode As Integer, ByVal intValue As Integer)
-        Select Case intMode
-            Case 1
-                objProg = New frmProgress(True)
-                objProg.Owner = objMain
-                objProg.pbcFile.Properties.Maximum = intValue
-                If blnShowProgresbar Then objProg.Show()
-            Case 2
-                If objProg IsNot Nothing Then objProg.pbcFile.PerformStep()
-            Case 3
-                If objProg IsNot Nothing Then
-                    objProg.Close()
-                    objProg = Nothing
-                End If
-        End Select
-    End Sub
-
     ''' <summary>Lists the files an export left out (kept in dtUnExported by the export).</summary>
     Private Shared Sub ShowUnExportedFileList()
         If dtUnExported Is Nothing OrElse dtUnExported.Rows.Count = 0 Then Exit Sub
