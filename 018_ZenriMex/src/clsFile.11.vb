@@ -41,6 +41,7 @@ Partial Public Class clsFile
     ''' <summary>A paste of local files (from outside into the vault).</summary>
     Public Shared blnOuttoIn As Boolean = False
     Public Shared blnCancelProg As Boolean = False
+    Public Shared blnCheckinClose As Boolean = False
     Public Shared blnFailExport As Boolean = False
     Public Shared blnDragRight As Boolean = False
     Public Shared blnPastOperation As Boolean = False

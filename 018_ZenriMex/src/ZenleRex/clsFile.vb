@@ -34,7 +34,6 @@ Partial Public Class clsFile
     Private Shared arrPPFolder As ArrayList
     Private Shared blnOWRights As Boolean = False
     Private Shared strPPMsg As String = ""
-    Public Shared blnCheckinClose As Boolean = False
     Private Shared strParPath As String = String.Empty
 #Region " Call File Open "
     Public Shared Function FileOpen(Optional ByVal blnOpenwith As Boolean = False) As Boolean
