@@ -120,9 +120,95 @@ Partial Public Class clsFile
         Return blnAny
     End Function
 
-    ''' <summary>Opens a vault document given by its id path ("FD..\FL..").</summary>
-    Public Shared Function FileOpen(ByVal strPath As String, ByVal blnOpenwith As Boolean, ByVal blnversion As Boolean, ByVal ViewAddins As String, ByVal blnLatestVersion As Boolean) As Boolean
-        Return FileOpen(blnOpenwith, ViewAddins, New String() {Path.GetFileName(strPath)}, blnversion, blnLatestVersion)
+    ''' <summary>
+    ''' The Finally block sets the result to True, so every path, including errors and a missing
+    ''' file, returns True. An empty path does nothing. blnLatestVersion is taken as the id-taking
+    ''' FileOpen takes it; opening a local copy does not depend on it.
+    ''' </summary>
+    Public Shared Function FileOpen(ByVal strPath As String, Optional ByVal blnOpenwith As Boolean = False, Optional ByVal blnReadOnly As Boolean = True, Optional ByVal strIDPath As String = "", Optional ByVal blnLatestVersion As Boolean = False)
+        Try
+            If strPath <> "" Then
+
+                If IO.File.Exists(strPath) = False Then
+                    XtraMessageBox.Show(Message("A43"), strDVTitle.ToString, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Function
+                End If
+                If blnOpenwith = False Then
+                    If blnReadOnly Then ' Open in read only mode
+                        Try
+                            ' Copies not opened for editing are marked ReadOnly so external
+                            ' programs cannot save over them. Failures are ignored and the open
+                            ' continues.
+                            IO.File.SetAttributes(strPath, IO.FileAttributes.ReadOnly)
+                        Catch ex As Exception
+
+                        End Try
+                    End If
+
+                    ' The setting is read again on each call, so a change takes effect without a
+                    ' restart.
+                    Dim useDVPDFeditor As Boolean = CBool(getXml("useDVPDFeditor"))
+                    If strPath.ToLower.EndsWith(".pdf") And useDVPDFeditor Then
+                        If Not blnReadOnly Then
+                            ' There is at most one editor window per file name. Opening the same
+                            ' file again brings that window to the front.
+                            If Not hstfrmPdfEditor.Contains(Path.GetFileName(strIDPath)) Then
+                                frmobjpdfeditor = New frmPdfEditor(strIDPath, strPath, False, "")
+                                hstfrmPdfEditor.Add(Path.GetFileName(strIDPath), frmobjpdfeditor)
+                                frmobjpdfeditor.Show()
+                            Else
+                                hstfrmPdfEditor(Path.GetFileName(strIDPath)).activate()
+                            End If
+
+                        Else
+                            ' Read-only PDFs go to the shell association even when the built-in
+                            ' editor is enabled.
+                            Process.Start(strPath)
+
+                        End If
+                    Else
+                        Process.Start(strPath)
+
+                    End If
+                Else 'showing the open with dialog
+
+                    If blnReadOnly Then ' Open in read only mode
+                        Try
+                            IO.File.SetAttributes(strPath, IO.FileAttributes.ReadOnly)
+                        Catch ex As Exception
+
+                        End Try
+                    End If
+
+                    ' This shows the Windows "Open with" dialog for the file.
+                    Shell("rundll32.exe shell32.dll,OpenAs_RunDLL " + strPath, AppWinStyle.NormalFocus)
+
+
+                End If
+            Else 'if the file path does not exits..resurn the TRUE
+                Return True
+            End If
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            ' When no program is associated with the file type, the Open With dialog is shown
+            ' instead, after the same read-only marking.
+            If ex.Message = "No application is associated with the specified file for this operation" Then
+                If blnReadOnly Then ' Open in read only mode
+                    Try
+                        IO.File.SetAttributes(strPath, IO.FileAttributes.ReadOnly)
+                    Catch ex1 As Exception
+
+                    End Try
+                End If
+
+                Shell("rundll32.exe shell32.dll,OpenAs_RunDLL " + strPath, AppWinStyle.NormalFocus)
+
+
+            End If
+        Finally
+            FileOpen = True
+        End Try
+
     End Function
 
     ''' <summary>Opens a checked-out document in the client's own editor window, or in its program.</summary>
