@@ -9,7 +9,8 @@ namespace DevExpress.XtraEditors.Repository
         public RepositoryItemCollection() { }
         public RepositoryItem this[int index] => (RepositoryItem)List[index];
         public RepositoryItem this[string name] { get { foreach (RepositoryItem i in List) if (i.Name == name) return i; return null; } }
-        public int Add(RepositoryItem item) => List.Contains(item) ? List.IndexOf(item) : List.Add(item);
+        /// <summary>Adds the item once; Nothing is not added (-1), as the suite documents.</summary>
+        public int Add(RepositoryItem item) => item == null ? -1 : List.Contains(item) ? List.IndexOf(item) : List.Add(item);
         public RepositoryItem Add(string editorTypeName)
         {
             var t = typeof(RepositoryItem).Assembly.GetType("DevExpress.XtraEditors.Repository.RepositoryItem" + editorTypeName.Replace("Edit", "Edit"));
