@@ -1,16 +1,45 @@
 -- Watch folders whose files are filed into the vault: the server's (LOCAL_GLOBALWATCHFOLDER 1, or an
 -- advanced import when ADVANCED is 1) and the users' own on their computers (0, USERID, COMPUTERNAME).
+-- WFID is a number (the client compares it as one); a server folder is granted through
+-- WATCHFOLDERSECURITY and its files listed in WATCHFILEFOLDERSTRUCTURE. The import settings (index
+-- file, naming, profile) are the server's.
 CREATE TABLE WATCHFOLDER (
     WFID                    VARCHAR(10) NOT NULL PRIMARY KEY,
     FOLDERNAME              VARCHAR(255),
     FOLDERPATH              VARCHAR(1000),
     INCLUDESUBFOL           BIT DEFAULT 0,
-    DESCRIPTION             VARCHAR(2000),
+    DESCRIPTION             VARCHAR(2000) DEFAULT '',
     PROFILEID               VARCHAR(10),
     USERID                  CHAR(6),
     COMPUTERNAME            VARCHAR(100),
     LOCAL_GLOBALWATCHFOLDER BIT DEFAULT 1,
     KEEPORIGINALDATE        BIT DEFAULT 0,
     DELETEFROMSOURCE        BIT DEFAULT 0,
-    ADVANCED                BIT DEFAULT 0
+    ADVANCED                BIT DEFAULT 0,
+    PRESERVEFOL             BIT DEFAULT 0,
+    KEEPORIGINALOBJ         BIT DEFAULT 0,
+    LASTMODIFYDATETIME      TIMESTAMP,
+    LASTMODIFYDATETIME_MOD  TIMESTAMP,
+    WF_DELETED_MARKED       BIT DEFAULT 0,
+    CHECKMINUTES            INTEGER DEFAULT 5,
+    LOCATION                VARCHAR(1000),
+    IMPORTOWNER             CHAR(6),
+    SAMPLEINDEXFILENAME     VARCHAR(255),
+    SAMPLEINDEXFILE         BLOB,
+    INDEXFILEFORMAT         VARCHAR(20),
+    INDEXFILELOCATION       VARCHAR(1000),
+    INDEXFILENAME           VARCHAR(255),
+    IMPORTINDEXFILE         BIT DEFAULT 0,
+    FOLDERLOCATION          VARCHAR(1000),
+    FILENAME                VARCHAR(255),
+    TIFFTOPDF               BIT DEFAULT 0,
+    MAINTAINFOLDERSTRUC     BIT DEFAULT 0,
+    FILENAMEFIELD           VARCHAR(255),
+    READINDEXFILEFIRST      BIT DEFAULT 0,
+    CAPTUREDPATHTOREPLACE   VARCHAR(1000),
+    SKIPFIRSTLEVELFLDR      BIT DEFAULT 0,
+    FILTEREXTENSION         VARCHAR(1000),
+    ENCODING                VARCHAR(50),
+    VALUESEPARATOR          VARCHAR(10),
+    EMAILMETADATA           BIT DEFAULT 0
 );
