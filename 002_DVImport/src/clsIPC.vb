@@ -50,7 +50,7 @@ Public Class clsIPC
         ReturnMessageIPC = message
     End Sub
     Public Sub MessageParse(ByVal IPCmessage As String)
-        strUserId = Registry.CurrentUser.OpenSubKey("SOFTWARE\DOCSVAULT\DVSB", False).GetValue("SYSLG")
+        strUserId = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("SYSLG")
         Try
             If IPCmessage.StartsWith("ADSV?") Then
                 WaitDialogFrm()
@@ -703,9 +703,9 @@ Public Class clsIPC
                 If strTemp(1) = "OPEN" Then
                     If strTemp(5).ToUpper(Cl_En) = "1" Then
                         If strTemp(4).ToUpper(Cl_En) = "0" Then
-                            Registry.CurrentUser.OpenSubKey("SOFTWARE\DOCSVAULT\DVSB", True).SetValue("ONDBLCLICKCHECKOUTFILE", "False")
+                            Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("ONDBLCLICKCHECKOUTFILE", "False")
                         Else
-                            Registry.CurrentUser.OpenSubKey("SOFTWARE\DOCSVAULT\DVSB", True).SetValue("ONDBLCLICKCHECKOUTFILE", "True")
+                            Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("ONDBLCLICKCHECKOUTFILE", "True")
                         End If
                     End If
                     If strTemp(4).ToUpper(Cl_En) = "1" Then

@@ -534,8 +534,8 @@ Module modOpenvault
             ' If the key does not exist, OpenSubKey returns Nothing and the call throws. The key
             ' is then not created, only the error is logged. The value is written only when it is
             ' absent.
-            If Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB").GetValue("OpenVault") Is Nothing Then
-                Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", True).SetValue("OpenVault", "DocsVault")
+            If Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB").GetValue("OpenVault") Is Nothing Then
+                Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("OpenVault", "DocsVault")
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)

@@ -48,7 +48,7 @@ Public Class clsDVIPC
     Private messageFlag As Boolean
     Private messageADDIN As String
     Private appObj As Object
-    Private objConnect As Connect
+    Private windowTitle As String = DOCSVAULT_IDENTITY_SMB
 
     Private excelMessageId As IntPtr
     Private outlookMessageId As IntPtr
@@ -75,7 +75,7 @@ Public Class clsDVIPC
         Get
             ' Matches on window title alone, any class; a zero handle is reported as the user not
             ' being logged in.
-            GET_HANDLE_DV_SMB = FindWindow(Nothing, DOCSVAULT_IDENTITY_SMB)
+            GET_HANDLE_DV_SMB = FindWindow(Nothing, windowTitle)
         End Get
     End Property
 
@@ -121,9 +121,11 @@ Public Class clsDVIPC
 
 
     ''' <summary>
-    ''' If the client window is missing, the trimmed text stays in messageADDIN.
+    ''' If the client window is missing, the trimmed text stays in messageADDIN. title: the client
+    ''' window's title, by default the one this add-in's client has.
     ''' </summary>
-    Public Function setAndSendMessage(ByVal val As String)
+    Public Function setAndSendMessage(ByVal val As String, Optional ByVal title As String = DOCSVAULT_IDENTITY_SMB)
+        windowTitle = title
         messageADDIN = Trim(val)
         sendToDVSMB()
     End Function
