@@ -302,18 +302,6 @@ Partial Public Class frmSignDocument
         End Try
     End Sub
 
-    ''' <summary>The signing of a document is recorded (DIGITALSIGNLOG): who, with which certificate, certified or not, why.</summary>
-    Private Sub AddSignatureLog(ByVal strFileID As String, ByVal certify As CertifyMethod, ByVal strReason As String, ByVal strCRID As String)
-        Try
-            objDB.cmdExecuteNonQuery("INSERT INTO DIGITALSIGNLOG (FILEID, USERID, CRID, CERTIFY, REASON, SIGNDATE) VALUES (@FID, @UID, @CRID, @CERT, @REASON, CURRENT_TIMESTAMP)",
-                                     New ArrayList From {"FID", "UID", "CRID", "CERT", "REASON"},
-                                     New ArrayList From {strFileID, strUserId, If(strCRID = "", CObj(DBNull.Value), CObj(CInt(strCRID))), CInt(certify), If(strReason, "")}, Nothing, Nothing)
-            AddEvent(strFileID, AuditEvent.Overwrite, My.Resources.AppVerDigiSignature, AuditAccess.Access, 2)
-        Catch ex As Exception
-            WriteLogError(LogLocation.UILayer, ex)
-        End Try
-    End Sub
-
     ''' <summary>The document's properties (profile, index values) in the profile window.</summary>
     Private Sub ShowProfile(ByVal strFileID As String)
         Try
