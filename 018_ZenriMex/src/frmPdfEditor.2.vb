@@ -67,8 +67,8 @@ Partial Public Class frmPdfEditor
             Dim frm2 As New frmPDFReorderAdv(strfladrs, False)
 
             If frm2.ShowDialog = Windows.Forms.DialogResult.OK Then
-
-
+                ' The file now has its pages in the new order; the editor shows it again.
+                Me.AxVSPDFEdit1.Load(strfladrs, "")
             End If
             ' A form shown with ShowDialog is not disposed when it closes, so it is disposed here.
             frm2.Dispose()

@@ -46,6 +46,48 @@ namespace GdPictureStandIn
             }
         }
 
+        /// <summary>
+        /// The box (in inches from the page's top left) of the occurrence-th (1-based) place the
+        /// text stands on the page (0-based); false when the page has no such occurrence.
+        /// </summary>
+        public static bool FindText(byte[] data, string password, int pageIndex, string text, int occurrence, bool caseSensitive, out RectangleF inches)
+        {
+            inches = RectangleF.Empty;
+            if (string.IsNullOrEmpty(text) || occurrence < 1)
+                return false;
+            using (var reader = Open(data, password, 1.0))
+            using (var pageReader = reader.GetPageReader(pageIndex))
+            {
+                var chars = new System.Collections.Generic.List<Character>(pageReader.GetCharacters());
+                var sb = new System.Text.StringBuilder();
+                foreach (Character c in chars)
+                    sb.Append(c.Char);
+                string page = sb.ToString();
+                StringComparison cmp = caseSensitive ? StringComparison.Ordinal : StringComparison.OrdinalIgnoreCase;
+                int at = -1;
+                for (int n = 0; n < occurrence; n++)
+                {
+                    at = page.IndexOf(text, at + 1, cmp);
+                    if (at < 0)
+                        return false;
+                }
+                // At scale 1 a page pixel is a point (1/72 inch).
+                int left = int.MaxValue, top = int.MaxValue, right = int.MinValue, bottom = int.MinValue;
+                for (int i = at; i < at + text.Length; i++)
+                {
+                    BoundBox b = chars[i].Box;
+                    if (b.Right <= b.Left && b.Bottom <= b.Top)
+                        continue;
+                    left = Math.Min(left, b.Left); top = Math.Min(top, b.Top);
+                    right = Math.Max(right, b.Right); bottom = Math.Max(bottom, b.Bottom);
+                }
+                if (left == int.MaxValue)
+                    return false;
+                inches = new RectangleF(left / 72f, top / 72f, (right - left) / 72f, (bottom - top) / 72f);
+                return true;
+            }
+        }
+
         private static Docnet.Core.Readers.IDocReader Open(byte[] data, string password, double scale)
         {
             return string.IsNullOrEmpty(password)

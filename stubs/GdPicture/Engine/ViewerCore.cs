@@ -109,6 +109,8 @@ namespace GdPictureStandIn
         }
 
         public int PageCount { get { return pdf != null ? SafePdfPageCount() : imagePages.Count; } }
+        /// <summary>The shown PDF's bytes (null when an image is shown).</summary>
+        protected byte[] PdfData { get { return pdf; } }
         public int CurrentPage { get { return page; } }
         public double VerticalResolution { get { return shown == null ? 96 : shown.VerticalResolution; } }
         public double HorizontalResolution { get { return shown == null ? 96 : shown.HorizontalResolution; } }
@@ -406,6 +408,18 @@ namespace GdPictureStandIn
         public void SetRectCoordinatesOnDocument(int left, int top, int width, int height)
         {
             rect = new Rectangle(left, top, width, height);
+            Invalidate();
+        }
+
+        /// <summary>Scrolls so that the selection rectangle is in the middle of the view.</summary>
+        public void CenterOnRect()
+        {
+            if (rect == null || shown == null)
+                return;
+            Rectangle r = rect.Value;
+            int x = (int)((r.X + r.Width / 2.0) * zoom) - ClientSize.Width / 2;
+            int y = (int)((r.Y + r.Height / 2.0) * zoom) - ClientSize.Height / 2;
+            AutoScrollPosition = new Point(Math.Max(0, x), Math.Max(0, y));
             Invalidate();
         }
 
