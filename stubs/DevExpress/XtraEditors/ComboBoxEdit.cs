@@ -35,7 +35,7 @@ namespace DevExpress.XtraEditors
         public int SelectedIndex
         {
             get => Combo.SelectedIndex;
-            set => EditValue = value >= 0 && value < Properties.Items.Count ? Properties.Items[value] : null;
+            set => EditValue = value >= 0 && value < Properties.Items.Count ? ItemValue(Properties.Items[value]) : null;
         }
 
         public object SelectedItem
@@ -92,7 +92,7 @@ namespace DevExpress.XtraEditors
         {
             if (value == null || value is DBNull) return -1;
             var items = Properties.Items;
-            for (int i = 0; i < items.Count; i++) if (Equals(items[i], value)) return i;
+            for (int i = 0; i < items.Count; i++) if (Equals(ItemValue(items[i]), value)) return i;
             var s = value.ToString();
             for (int i = 0; i < items.Count; i++) if (ItemText(items[i]) == s) return i;
             return -1;
