@@ -124,6 +124,7 @@ Partial Public Class frmEditCabinetFolder
             lblFileFol.Text = ""
             lblVersion.Visible = False
             txtVer.Visible = False
+            hkLinkTo.Visible = False
             strProfileTemplate = dr("PROFILEID").ToString.Trim
             If Not IsDBNull(dr("ICONID")) Then ShowIcon(PictIcon, CInt(dr("ICONID")))
             If blnCabinet Then
@@ -162,6 +163,8 @@ Partial Public Class frmEditCabinetFolder
             If IsCheckOut(strFileFolderID) Then txtName.Properties.ReadOnly = True
         End If
         FillSectionLookup(dr("SECTIONID").ToString.Trim)
+        lbltempate.Visible = lbltempateval.Text <> ""
+        lbltempateval.Visible = lbltempate.Visible
     End Sub
 
     Private Function UserName(ByVal strID As String) As String

@@ -227,7 +227,8 @@ Partial Public Class frmEditCabinetFolder
             Case 1
                 strID = If(lkupAuditTemplate.EditValue, "").ToString
             Case Else
-                Dim blnShared As Boolean = strAuditID = "" OrElse
+                ' AT00000001 holds what items get when nobody chose their audit settings: it is never an item's own.
+                Dim blnShared As Boolean = strAuditID = "" OrElse strAuditID = "AT00000001" OrElse
                     CInt(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM TEMPLATEMASTER WHERE TEMPLATEID = @ID", New ArrayList From {"ID"}, New ArrayList From {strAuditID}, False)) > 0 OrElse
                     CInt(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM FOLDERSTRUCTURE WHERE AUDITID = @ID", New ArrayList From {"ID"}, New ArrayList From {strAuditID}, False)) +
                     CInt(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM CONTAINER WHERE AUDITID = @ID", New ArrayList From {"ID"}, New ArrayList From {strAuditID}, False)) > 1

@@ -1,0 +1,9 @@
+-- Folder templates (a tree of folders with their settings, kept in FOLDERTEMPLATESTRUCTURE under
+-- FTID = TEMPLATEID): name, description, whether others may change it, and its owner.
+CREATE TABLE FOLDERTEMPLATEMASTER (
+    TEMPLATEID      CHAR(10) NOT NULL PRIMARY KEY,
+    TEMPLATENAME    VARCHAR(255),
+    TEMPDESCRIPTION VARCHAR(2000),
+    ALLOWEDIT       BIT DEFAULT 1,
+    OWNERID         CHAR(6)
+);
