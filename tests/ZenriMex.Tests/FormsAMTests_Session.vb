@@ -1,0 +1,93 @@
+Imports System.Windows.Forms
+
+' The client as the A-M dialog tests use it: the test database DVSBTEST opened the way the client
+' opens its database (DB_NAME and DB_PASSWORD override it), the administrator UR0001 signed in,
+' and every message box answered (OK, or the answer queued) with its text kept in Messages.
+Friend Module FormsAMSession
+    Friend ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
+    Friend ReadOnly Db As String = If(Environment.GetEnvironmentVariable("DB_NAME"), "DVSBTEST")
+    Friend ReadOnly Messages As New List(Of String)
+    Friend ReadOnly Answers As New Queue(Of DialogResult)
+    ''' <summary>Run on a dialog of that type when it shows (the test's part of the dialog).</summary>
+    Friend ReadOnly OnDialog As New Dictionary(Of String, Action(Of Form))
+    Private answerTimer As Timer
+
+    Friend Sub Start()
+        ZenriMex.MainModule.connectionString = DVCommon.ModMain.GetSQLConnectionStringBuilder("localhost", "DVSBSA", Pwd, Db)
+        ZenriMex.MainModule.objDB = New DBOperation.clsSQLDBOperation(ZenriMex.MainModule.connectionString)
+        MelranexBL.mainmodule.ConnectionString = ZenriMex.MainModule.connectionString
+        ZenriMex.MainModule.strUserId = "UR0001"
+        ZenriMex.MainModule.strUserName = "admin"
+        ZenriMex.MainModule.blnIsAdmin = True
+        ZenriMex.MainModule.strDBServerName = "localhost"
+        ZenriMex.MainModule.dbName = Db
+        ZenriMex.MainModule.dbPwd = DVCommon.ModMain.EncryptString(Pwd)
+        DVCommon.ModMain.dbUserName = "DVSBSA"
+        DVCommon.ModMain.show_error = False
+        Messages.Clear()
+        Answers.Clear()
+        OnDialog.Clear()
+        If answerTimer IsNot Nothing Then answerTimer.Dispose()
+        answerTimer = New Timer With {.Interval = 100}
+        AddHandler answerTimer.Tick, AddressOf Answer
+        answerTimer.Start()
+    End Sub
+
+    ''' <summary>The main window with the icons its load gives cabinets and folders.</summary>
+    Friend Sub MainWindow()
+        If ZenriMex.MainModule.objMain Is Nothing Then ZenriMex.MainModule.objMain = New ZenriMex.frmMain
+        For Each key As String In {"AUM1", "AUM2"}
+            If ZenriMex.MainModule.IconArrayMain.IndexOf(key) < 0 Then
+                ZenriMex.MainModule.objMain.imglstmain.Images.Add(New Drawing.Bitmap(16, 16))
+                ZenriMex.MainModule.IconArrayMain.Add(key)
+            End If
+        Next
+    End Sub
+
+    Private Sub Answer(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not f.Visible Then Continue For
+            If OnDialog.ContainsKey(f.GetType.Name) Then
+                Dim act As Action(Of Form) = OnDialog(f.GetType.Name)
+                OnDialog.Remove(f.GetType.Name)
+                act(f)
+            ElseIf f.GetType.Name = "MessageBoxForm" Then
+                Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Messages.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
+                f.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
+            End If
+        Next
+    End Sub
+
+    Friend Function Scalar(ByVal sql As String, ByVal ParamArray nameValues() As Object) As String
+        Dim names As New ArrayList, values As New ArrayList
+        For i As Integer = 0 To nameValues.Length - 2 Step 2
+            names.Add(nameValues(i))
+            values.Add(nameValues(i + 1))
+        Next
+        Return If(ZenriMex.MainModule.objDB.cmdExecuteScalar(sql, names, values, True), "").ToString
+    End Function
+
+    Friend Sub Exec(ByVal sql As String, ByVal ParamArray nameValues() As Object)
+        Dim names As New ArrayList, values As New ArrayList
+        For i As Integer = 0 To nameValues.Length - 2 Step 2
+            names.Add(nameValues(i))
+            values.Add(nameValues(i + 1))
+        Next
+        ZenriMex.MainModule.objDB.cmdExecuteNonQuery(sql, names, values)
+    End Sub
+
+    ''' <summary>A new cabinet (NEWFOLDER, as the wizard makes one) owned by the administrator.</summary>
+    Friend Function NewCabinet(ByVal strName As String) As String
+        Dim ret As New ArrayList
+        ZenriMex.MainModule.objDB.storeProcedureNonQuery("NEWFOLDER",
+            New ArrayList From {"OPERATION", "FOLDER_STATUS", "SRCFID", "UID", "FHEAD", "FNAME", "USERVALUE", "RIGHTVALUE", "ATID", "FOLDERID"},
+            New ArrayList From {"IMPORT", "NEWFOLDER", DBNull.Value, "UR0001", DBNull.Value, strName, "UR0001,", "YYYYYYYYYYYY,", "AT00000001", DBNull.Value},
+            New ArrayList From {1, 1, 1, 1, 1, 1, 1, 1, 1, 2}, ret, Nothing, Nothing)
+        Return ret(0).ToString.Trim
+    End Function
+
+    Friend Function Unique(ByVal strName As String) As String
+        Return strName & " " & Guid.NewGuid.ToString("N").Substring(0, 6)
+    End Function
+End Module
