@@ -4,7 +4,8 @@
 // parameters by name, as SQL Server does, and they are put in the order the Firebird procedure
 // declares them (missing ones as NULL, or left to their default at the end of the list); a
 // selectable procedure is read with SELECT * FROM, an executable one with EXECUTE PROCEDURE, and
-// the Output/InputOutput parameters take the procedure's output columns of the same name (or,
+// the Output/InputOutput parameters (whose values go in as well, as T-SQL's OUTPUT parameters are
+// input and output alike) take the procedure's output columns of the same name (or,
 // failing a name, the next output column in order). A procedure whose rows take another shape for
 // each kind its first argument names is the Firebird procedure <name>_<kind>; an output declared
 // as an input's name with a trailing "_" comes back under the input's name.
@@ -140,7 +141,8 @@ namespace SqlServerStandIn
             var given = inputs.Select(d =>
             {
                 SqlParameter p = Parameters.Find(d.Name);
-                return p != null && p.Direction != ParameterDirection.Output && p.Direction != ParameterDirection.ReturnValue ? p : null;
+                // A T-SQL OUTPUT parameter is input and output alike: the value an Output parameter holds goes in.
+                return p != null && p.Direction != ParameterDirection.ReturnValue ? p : null;
             }).ToList();
             int count = given.Count;
             while (count > 0 && given[count - 1] == null && inputs[count - 1].HasDefault) count--;

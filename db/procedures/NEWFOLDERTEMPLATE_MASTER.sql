@@ -1,0 +1,19 @@
+-- NEWFOLDERTEMPLATE_MASTER: INTID 2 renames the folder template TID (TNAME), and sets its
+-- description (TDESC) and whether it may be changed (ALLOWEDIT); the owner stays.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE NEWFOLDERTEMPLATE_MASTER (
+    INTID     INTEGER,
+    TNAME     VARCHAR(255),
+    TDESC     VARCHAR(2000),
+    UID       CHAR(6),
+    ALLOWEDIT VARCHAR(10),
+    TID       CHAR(10))
+AS
+BEGIN
+    IF (INTID = 2) THEN
+        UPDATE FOLDERTEMPLATEMASTER SET TEMPLATENAME = TRIM(:TNAME), TEMPDESCRIPTION = :TDESC,
+            ALLOWEDIT = IIF(UPPER(COALESCE(:ALLOWEDIT, '')) IN ('1', 'TRUE', 'T', 'Y'), 1, 0)
+        WHERE TEMPLATEID = :TID;
+END^
+SET TERM ; ^
+COMMIT;
