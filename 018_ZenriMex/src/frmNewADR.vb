@@ -12,7 +12,7 @@ Public Class frmNewADR
         Try
             If OFD1.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                If OFD1.FileName.ToUpper(Cl_En).EndsWith("BMP") OrElse OFD1.FileName.ToUpper(Cl_En).EndsWith("JPG") OrElse OFD1.FileName.ToUpper(Cl_En).EndsWith("P") OrElse OFD1.FileName.ToUpper(Cl_En).EndsWith("TIFF") OrElse OFD1.FileName.ToUpper(Cl_En).EndsWith("TIF") OrElse OFD1.FileName.ToUpper(Cl_En).EndsWith("PDF") Then
+                If OFD1.FileName.ToUpper(Cl_En).EndsWith("BMP") OrElse OFD1.FileName.ToUpper(Cl_En).EndsWith("JPG") OrElse OFD1.FileName.ToUpper(Cl_En).EndsWith("PNG") OrElse OFD1.FileName.ToUpper(Cl_En).EndsWith("TIFF") OrElse OFD1.FileName.ToUpper(Cl_En).EndsWith("TIF") OrElse OFD1.FileName.ToUpper(Cl_En).EndsWith("PDF") Then
 
                     Dim ioNewImageID As Integer
                     ' A PDF page is rendered and saved as a TIFF in the temp folder, so for a PDF
@@ -143,7 +143,7 @@ Public Class frmNewADR
                 arrvalue.Add(imagedBytes)
                 Dim byteImage As Byte()
                 PictureEdit1.Image.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
-                byteImage = New Byte(ms.Length) {}
+                byteImage = New Byte(CInt(ms.Length) - 1) {}
                 ms.Position = 0
                 ms.Read(byteImage, 0, System.Convert.ToInt32(ms.Length))
                 ms.Close()

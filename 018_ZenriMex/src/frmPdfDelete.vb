@@ -10,7 +10,8 @@ Public Class frmPdfDelete
     ''' </summary>
     Public icount As Integer
     Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click
-        Dim intHas As Integer
+        ' The pages the editor that opened the dialog has.
+        Dim intHas As Integer = If(TypeOf Owner Is frmPdfEditor, CType(Owner, frmPdfEditor).AxVSPDFEdit1.pageCount, 0)
         Try
             If CInt(spnFrom.EditValue) > intHas Then
                 XtraMessageBox.Show(Me, Message("A195"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)

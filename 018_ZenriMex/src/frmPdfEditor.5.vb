@@ -439,7 +439,7 @@ Partial Public Class frmPdfEditor
         Try
             setViewTool_None()
             MyFormDelete = New frmPdfDelete()
-            If (MyFormDelete.ShowDialog() = DialogResult.OK) Then
+            If (MyFormDelete.ShowDialog(Me) = DialogResult.OK) Then
                 ' Nothing is deleted unless the range dialog returns OK and the user then answers
                 ' Yes.
                 If (DevExpress.XtraEditors.XtraMessageBox.Show(Me, Message("A192"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes) Then

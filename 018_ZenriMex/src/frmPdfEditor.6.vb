@@ -237,6 +237,8 @@ Partial Public Class frmPdfEditor
                     End If
 
                 Else
+                    ' The new document takes the pages from the split page to the end.
+                    strPath = CInt((dlgextract.spnSplit.EditValue).ToString()) & "-" & AxVSPDFEdit1.pageCount
                     AxVSPDFEdit1.extractPagesToFile(tmpFullPath, strPath)
                     ' deletePages takes a start page and a count, so this removes everything from
                     ' the split page to the end. With 10 pages and a split at 4 it deletes 7 pages

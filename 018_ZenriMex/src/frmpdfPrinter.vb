@@ -21,7 +21,7 @@ Public Class frmpdfPrinter
         End Try
     End Sub
 
-    Private Sub btncancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btncancel.ClientSizeChanged
+    Private Sub btncancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btncancel.Click
         Try
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Catch ex As Exception
