@@ -15,7 +15,7 @@ Public Class frmRecords
     Private intRow As Integer
     Private ReadOnly lblName As New LabelControl
     Private ReadOnly lblLocation As New LabelControl
-    Private ReadOnly lblSeries As New LabelControl
+    Friend ReadOnly lblSeries As New LabelControl
     Private ReadOnly lblSeriesDesc As New LabelControl
     Private ReadOnly lblRetention As New LabelControl
     Private ReadOnly lblBaseDate As New LabelControl

@@ -1,0 +1,29 @@
+-- GETUSERSFROMID(IDS, IDLEN): the user names of the user ids strung together in IDS (each IDLEN
+-- characters, no separator, as WFINSTANCEMASTER.INSTANCEVIEWBY keeps them), joined by ", " in their
+-- order, each once; '' for none.
+SET TERM ^ ;
+CREATE OR ALTER FUNCTION GETUSERSFROMID (
+    IDS   VARCHAR(1000),
+    IDLEN INTEGER)
+RETURNS VARCHAR(4000)
+AS
+DECLARE VARIABLE P INTEGER;
+DECLARE VARIABLE ID VARCHAR(20);
+DECLARE VARIABLE NAME VARCHAR(100);
+DECLARE VARIABLE RESULT VARCHAR(4000);
+BEGIN
+    RESULT = '';
+    P = 1;
+    WHILE (IDLEN > 0 AND P <= CHAR_LENGTH(COALESCE(IDS, ''))) DO
+    BEGIN
+        ID = SUBSTRING(IDS FROM P FOR IDLEN);
+        NAME = NULL;
+        SELECT USERNAME FROM USERMASTER WHERE USERID = :ID INTO :NAME;
+        IF (NAME IS NOT NULL AND POSITION(', ' || NAME || ', ' IN ', ' || RESULT || ', ') = 0) THEN
+            RESULT = IIF(RESULT = '', NAME, RESULT || ', ' || NAME);
+        P = P + IDLEN;
+    END
+    RETURN RESULT;
+END^
+SET TERM ; ^
+COMMIT;
