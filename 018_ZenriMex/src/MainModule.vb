@@ -449,6 +449,20 @@ Public Module MainModule
         CertificateNotUsed = 0
         CertificateUsed = 1
     End Enum
+
+    ''' <summary>Where a PDF version is made from: the main grid, a workflow list, or a workflow step that signs.</summary>
+    Public Enum ConvertPDFModule
+        MainListing = 0
+        WorkflowListing = 1
+        WorkflowDigitallySign = 2
+    End Enum
+
+    ''' <summary>How often a scheduled job runs (WindowsTaskScheduler.TimeFormat, with WeekDay or MonthDay).</summary>
+    Public Enum DayTimeFormat
+        Daily = 0
+        Weekly = 1
+        Monthly = 2
+    End Enum
 #End Region
 
 End Module

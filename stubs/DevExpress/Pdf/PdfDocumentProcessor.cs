@@ -54,6 +54,25 @@ namespace DevExpress.Pdf
             Document = new PdfDocument(doc);
         }
 
+        /// <summary>Adds the pages of another PDF after the pages of the loaded one.</summary>
+        public void AppendDocument(Stream stream)
+        {
+            var copy = new MemoryStream();
+            stream.CopyTo(copy);
+            copy.Position = 0;
+            using (var other = PdfReader.Open(copy, PdfDocumentOpenMode.Import))
+            {
+                foreach (var page in other.Pages)
+                    Document.Document.AddPage(page);
+            }
+            Document = new PdfDocument(Document.Document);
+        }
+
+        public void AppendDocument(string path)
+        {
+            using (var fs = File.OpenRead(path)) AppendDocument(fs);
+        }
+
         public void CloseDocument()
         {
             Document?.Document.Dispose();

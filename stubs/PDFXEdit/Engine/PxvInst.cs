@@ -40,7 +40,7 @@ namespace PDFXEditStandIn
             }
         }
 
-        public object CreateString(string value) { return value; }
+        public IString CreateString(string value) { return new SdkString(value); }
         public void Init(object a = null, string key = "", object b = null, object c = null, object d = null, int flags = 0, object e = null) { }
         public void Shutdown(int flags = 0) { }
         public void AddPluginFromFile(string path) { }

@@ -5,7 +5,7 @@ namespace PDFXEdit
     {
         int Str2ID(string name, bool create = true);
         object GetExtension(string name);
-        object CreateString(string value);
+        IString CreateString(string value);
         void Init(object a = null, string key = "", object b = null, object c = null, object d = null, int flags = 0, object e = null);
         void Shutdown(int flags = 0);
         void AddPluginFromFile(string path);
