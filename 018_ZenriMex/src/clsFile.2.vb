@@ -18,7 +18,7 @@ Imports DevExpress.XtraReports.UI
 Imports PDFSignDll.PFXSign
 
 Partial Public Class clsFile
-    Private Shared arrdepend_files_Names As ArrayList
+    Private Shared arrdepend_files_Names As New ArrayList
 
     ''' <summary>
     ''' Cancels the checkout of the focused tree folder or of each selected grid row. Returns True

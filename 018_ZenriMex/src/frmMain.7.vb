@@ -109,7 +109,7 @@ Partial Public Class frmMain
     End Sub
 #End Region
 #Region "Private Procedures"
-    Private Sub CloseTab(tabPage As XtraTabPage)
+    Friend Sub CloseTab(tabPage As XtraTabPage)
         Dim IsMWThere As Byte
         Dim TabIndex As Short
         Dim iLoopCount As Integer

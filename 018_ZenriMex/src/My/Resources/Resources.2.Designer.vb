@@ -2095,5 +2095,20 @@ Namespace My.Resources
                 Return ResourceManager.GetString("Option_ClearTem_Msg", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property clsFile_CopyOf() As String
+            Get
+                Return ResourceManager.GetString("clsFile_CopyOf", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsFile_ExportMailSubject() As String
+            Get
+                Return ResourceManager.GetString("clsFile_ExportMailSubject", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsFile_ExportMailBody() As String
+            Get
+                Return ResourceManager.GetString("clsFile_ExportMailBody", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace
