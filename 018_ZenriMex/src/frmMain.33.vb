@@ -69,7 +69,7 @@ Partial Public Class frmMain
             GetTaskIndicators()
             GetWorkflowIndicators()
             CheckNotifyIcon()
-            PendingReminder()
+            ShowDueReminders()
             StartStopTimer(True)
         Catch ex As Exception
             WriteLogError(LogLocation.Client, ex)
@@ -150,7 +150,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub tmrReminder_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrReminder.Tick
-        If blnTimerProcess Then PendingReminder()
+        If blnTimerProcess Then ShowDueReminders()
     End Sub
 
     ''' <summary>New tasks and workflow steps: the tree's counts and the tray icon.</summary>

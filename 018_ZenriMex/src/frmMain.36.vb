@@ -297,7 +297,6 @@ Partial Public Class frmMain
         Try
             Dim dt As DataTable = DbTable("SELECT TASKID, TASKTITLE, DUEDATE, STATUS FROM TASK WHERE OWNERID=@P0 AND DUEDATE IS NOT NULL " &
                                           "UNION SELECT TASKID, TASKTITLE, DUEDATE, STATUS FROM TASKROUTING WHERE (USERID=@P0 OR OWNERID=@P0) AND DUEDATE IS NOT NULL", strUserId)
-            dtPersonalTask = dt
             SchedulerStorage1.Appointments.Items.Clear()
             For Each dr As DataRow In dt.Rows
                 Dim apt As DevExpress.XtraScheduler.Appointment = SchedulerStorage1.CreateAppointment(DevExpress.XtraScheduler.AppointmentType.Normal)
@@ -312,6 +311,28 @@ Partial Public Class frmMain
         Catch ex As Exception
             WriteLog(ex.ToString)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The tasks whose reminders PendingReminder looks at (dtPersonalTask): the user's personal
+    ''' tasks and the open tasks sent to or by the user, with the other party (MEMBERID, MEMBERNAME).
+    ''' </summary>
+    Private Sub LoadReminderTasks()
+        Try
+            dtPersonalTask = DbTable("SELECT TASKID, TASKTITLE, DUEDATE, REMINDERDATE, REMINDERTIME, OWNERID AS MEMBERID, '' AS MEMBERNAME FROM TASK WHERE OWNERID=@P0 AND STATUS='C' AND REMINDERDATE IS NOT NULL " &
+                                     "UNION SELECT T.TASKID, T.TASKTITLE, T.DUEDATE, T.REMINDERDATE, T.REMINDERTIME, T.OWNERID, U.USERNAME FROM TASKROUTING T LEFT JOIN USERMASTER U ON U.USERID=T.OWNERID WHERE T.USERID=@P0 AND T.STATUS='C' AND T.REMINDERDATE IS NOT NULL " &
+                                     "UNION SELECT T.TASKID, T.TASKTITLE, T.DUEDATE, T.REMINDERDATE, T.REMINDERTIME, T.USERID, U.USERNAME FROM TASKROUTING T LEFT JOIN USERMASTER U ON U.USERID=T.USERID WHERE T.OWNERID=@P0 AND T.USERID<>@P0 AND T.STATUS='C' AND T.REMINDERDATE IS NOT NULL", strUserId)
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            dtPersonalTask = New DataTable
+        End Try
+    End Sub
+
+    ''' <summary>Reminders due since the last look are shown; the time of this look is kept (DATETIMEONCLIENTPC) for the next.</summary>
+    Private Sub ShowDueReminders()
+        LoadReminderTasks()
+        PendingReminder()
+        objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.DATETIMEONCLIENTPC, Now.ToString("MM/dd/yyyy HH:mm", Globalization.CultureInfo.InvariantCulture))
     End Sub
 
     ''' <summary>Refresh: the selected tab is filled again from the database, with the focused tree node's children.</summary>
