@@ -196,6 +196,10 @@ Public Module MainModule
 
     ''' <summary>Folders opened in turn, for Back and Forward.</summary>
     Public arrfoldersOpend As New ArrayList
+    ''' <summary>The watcher of the PDF printer's folder, whose prints are filed into the vault.</summary>
+    Public PDFPrintwatchfolder As New clsPDFPrintWatcher
+    ''' <summary>The border colour of the tab of a folder in a section (MySkinTabPagePainter).</summary>
+    Public brcolorSECTION As Color = SystemColors.ControlDark
     Public arrCutCopyList As New ArrayList
     Public arrDragDropList As New ArrayList
     ''' <summary>The key of every image of objMain.imglstmain, by index (see GetIconIDX).</summary>

@@ -161,7 +161,7 @@ Public Class clsPDFPrintWatcher
     Private Function isValidFile(ByVal FullPath As String) As Boolean
         Try
             Dim SourceFi As New FileInfo(FullPath)
-            If (Path.GetExtension(FullPath).ToString().ToUpper(Cl_En).StartsWith(".PDF") = False) Then
+            If (IO.Path.GetExtension(FullPath).ToString().ToUpper(Cl_En).StartsWith(".PDF") = False) Then
                 Return False
             End If
 
@@ -174,19 +174,19 @@ Public Class clsPDFPrintWatcher
             If SourceFi.Attributes = CType(-1, FileAttributes) Or SourceFi.Attributes = (FileAttributes.Hidden Or FileAttributes.NotContentIndexed Or FileAttributes.Archive) Then
                 Return False
             End If
-            If Path.GetExtension(FullPath).StartsWith(".~") Then
+            If IO.Path.GetExtension(FullPath).StartsWith(".~") Then
                 Return False
             End If
-            If Path.GetFileName(FullPath).StartsWith("~") Then
+            If IO.Path.GetFileName(FullPath).StartsWith("~") Then
                 Return False
             End If
-            If Path.GetExtension(FullPath).ToUpper(Cl_En) = ".TMP" Then
+            If IO.Path.GetExtension(FullPath).ToUpper(Cl_En) = ".TMP" Then
                 Return False
             End If
-            If Path.GetExtension(FullPath).StartsWith("._") Then
+            If IO.Path.GetExtension(FullPath).StartsWith("._") Then
                 Return False
             End If
-            If Path.GetExtension(FullPath) = "" Then
+            If IO.Path.GetExtension(FullPath) = "" Then
 
 
                 If (SourceFi.Length = 0) Then

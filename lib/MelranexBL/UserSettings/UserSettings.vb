@@ -32,6 +32,9 @@ Namespace MelranexUserSettings
             SaveEmailAndAttachment = 0
             SaveAttachmentOnly = 1
             AskEverytime = 2
+            EmailMsgOnly = 0
+            EmailAttachOnly = 1
+            EmailAttach_Msg = 2
         End Enum
 
         ''' <summary>Where checked-out files go.</summary>

@@ -60,6 +60,13 @@ Namespace MelranexWorkflow
                            "@CANCELLEDBY", CancelledBy, "@CANCELLATIONTYPE", CInt(CancellationType), "@CANCELCOMMENTS", Comments, "@CANCELLEDDATE", Date.Now, "@INSTANCEID", InstanceID)
         End Sub
 
+        ''' <summary>The name of the workflow an instance runs ("" when there is none).</summary>
+        Public Function GetWorkflowNameByInstace(ByVal InstanceID As Object) As String
+            If InstanceID Is Nothing OrElse IsDBNull(InstanceID) OrElse Not IsNumeric(InstanceID) Then Return ""
+            Dim name As Object = BLData.Scalar("SELECT W.WFNAME FROM WFINSTANCEMASTER I JOIN WFMASTER W ON W.WFID=I.WFID WHERE I.INSTANCEID=@INSTANCEID", "@INSTANCEID", CInt(InstanceID))
+            Return If(name Is Nothing OrElse IsDBNull(name), "", CStr(name))
+        End Function
+
         Public Sub Dispose() Implements IDisposable.Dispose
             InstanceDetails.Clear()
         End Sub

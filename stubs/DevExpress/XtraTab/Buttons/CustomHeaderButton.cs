@@ -11,6 +11,9 @@ namespace DevExpress.XtraTab.Buttons
         public CustomHeaderButton() { }
         public CustomHeaderButton(ButtonPredefines kind) : base(kind) { }
         public CustomHeaderButton(ButtonPredefines kind, string caption, int width, bool enabled, bool visible, EditorButtonImageOptions imageOptions,
+            SerializableAppearanceObject appearance, string toolTip, object tag, SuperToolTip superTip)
+            : base(kind, caption, width, enabled, visible, false, imageOptions, new KeyShortcut(System.Windows.Forms.Keys.None), appearance, null, null, null, toolTip, tag, superTip, ToolTipAnchor.Default) { }
+        public CustomHeaderButton(ButtonPredefines kind, string caption, int width, bool enabled, bool visible, EditorButtonImageOptions imageOptions,
             KeyShortcut shortcut, SerializableAppearanceObject appearance, SerializableAppearanceObject appearanceHovered,
             SerializableAppearanceObject appearancePressed, SerializableAppearanceObject appearanceDisabled, string toolTip, object tag, SuperToolTip superTip, ToolTipAnchor toolTipAnchor)
             : base(kind, caption, width, enabled, visible, false, imageOptions, shortcut, appearance, appearanceHovered, appearancePressed, appearanceDisabled, toolTip, tag, superTip, toolTipAnchor) { }
