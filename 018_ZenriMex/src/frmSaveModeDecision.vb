@@ -1,42 +1,41 @@
 Imports DevExpress.XtraEditors
 
 ''' <summary>
-''' Asks how a dropped e-mail is filed when the user's setting says to ask every time: the mail
-''' with its attachments, or the attachments only (rdgSaveModeOptions 0 or 1).
+''' Asks how dropped Outlook mails are filed when the user setting says to ask: option 0 keeps
+''' the mails in Outlook and files a reference (the setting's Always_Reference), option 1 files
+''' the mails themselves (Always_Import).
 ''' </summary>
 Public Class frmSaveModeDecision
     Inherits XtraForm
 
-    Friend WithEvents lblQuestion As New LabelControl
     Friend WithEvents rdgSaveModeOptions As New RadioGroup
-    Friend WithEvents cmdOK As New SimpleButton
+    Friend WithEvents cmdOk As New SimpleButton
     Friend WithEvents cmdCancel As New SimpleButton
 
     Public Sub New()
-        Text = strDVTitleClient
-        StartPosition = FormStartPosition.CenterParent
+        Text = "Save E-mail"
         FormBorderStyle = FormBorderStyle.FixedDialog
         MaximizeBox = False
         MinimizeBox = False
-        ClientSize = New Size(360, 150)
-        lblQuestion.Text = "How should the e-mail be filed?"
-        lblQuestion.SetBounds(12, 12, 336, 16)
-        rdgSaveModeOptions.Properties.Items.Add(New DevExpress.XtraEditors.Controls.RadioGroupItem(0, "The e-mail and its attachments"))
-        rdgSaveModeOptions.Properties.Items.Add(New DevExpress.XtraEditors.Controls.RadioGroupItem(1, "The attachments only"))
+        StartPosition = FormStartPosition.CenterScreen
+        ClientSize = New Size(400, 120)
+        rdgSaveModeOptions.Properties.Items.Add(New Controls.RadioGroupItem(0, "Keep the e-mails in Outlook and file a reference"))
+        rdgSaveModeOptions.Properties.Items.Add(New Controls.RadioGroupItem(1, "File the e-mails themselves"))
+        rdgSaveModeOptions.SetBounds(10, 10, 380, 60)
         rdgSaveModeOptions.SelectedIndex = 0
-        rdgSaveModeOptions.SetBounds(12, 34, 336, 60)
-        cmdOK.Text = "OK"
-        cmdOK.DialogResult = DialogResult.OK
-        cmdOK.SetBounds(182, 112, 80, 26)
-        cmdCancel.Text = "Cancel"
+        cmdOk.Text = "&OK"
+        cmdOk.DialogResult = DialogResult.OK
+        cmdOk.SetBounds(210, 85, 85, 25)
+        cmdCancel.Text = "&Cancel"
         cmdCancel.DialogResult = DialogResult.Cancel
-        cmdCancel.SetBounds(268, 112, 80, 26)
-        Controls.AddRange(New Control() {lblQuestion, rdgSaveModeOptions, cmdOK, cmdCancel})
-        AcceptButton = cmdOK
+        cmdCancel.SetBounds(305, 85, 85, 25)
+        Controls.AddRange(New Control() {rdgSaveModeOptions, cmdOk, cmdCancel})
+        AcceptButton = cmdOk
         CancelButton = cmdCancel
     End Sub
 
-    Private Sub frmSaveModeDecision_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub frmSaveModeDecision_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LoadApplicationIcon(Me)
+        Me.Text = strDVTitleClient & " - " & Me.Text
     End Sub
 End Class
