@@ -42,6 +42,9 @@ namespace DevExpress.XtraEditors
 
         public void Increment(int value) { Position = Position + value; }
 
+        /// <summary>Moves the bar on by its Properties.Step.</summary>
+        public void PerformStep() { Increment(Properties.Step); }
+
         protected internal override void OnPropertiesChanged()
         {
             bar.Minimum = Math.Min(Properties.Minimum, Properties.Maximum);
