@@ -49,18 +49,24 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Hands a mail to the default mail program through Simple MAPI, shown for editing before it
-    ''' goes: to the addresses given (";" between them), with the attachments (m_attachments when
-    ''' none are given), body and subject. False when the mail program refused it or none is there.
+    ''' goes: to and copied to the addresses given (";" between them), with the attachments
+    ''' (m_attachments when none are given), body and subject. False when the mail program refused it or none is there.
     ''' </summary>
-    Public Function SendMailUsingSimpleMapi(Optional ByVal strTo As String = "", Optional ByVal lstAttachments As List(Of String) = Nothing, Optional ByVal strBody As String = "", Optional ByVal strSubject As String = "") As Boolean
+    Public Function SendMailUsingSimpleMapi(Optional ByVal strTo As String = "", Optional ByVal strCC As String = "", Optional ByVal strBody As String = "", Optional ByVal strSubject As String = "", Optional ByVal lstAttachments As List(Of String) = Nothing) As Boolean
         Dim blocks As New List(Of IntPtr)
         Try
             If lstAttachments Is Nothing Then lstAttachments = If(m_attachments, New List(Of String))
             Dim msg As New MapiMessage With {.subject = strSubject, .noteText = strBody}
-            Dim recips As String() = strTo.Split(New Char() {";"c, ","c}, StringSplitOptions.RemoveEmptyEntries)
-            If recips.Length > 0 Then
-                msg.recipCount = recips.Length
-                msg.recips = ToBlock(recips.Select(Function(a) CObj(New MapiRecipDesc With {.recipClass = MAPI_TO, .name = a.Trim, .address = "SMTP:" & a.Trim})).ToList, GetType(MapiRecipDesc), blocks)
+            Dim recips As New List(Of Object)
+            For Each a As String In If(strTo, "").Split(New Char() {";"c, ","c}, StringSplitOptions.RemoveEmptyEntries)
+                recips.Add(New MapiRecipDesc With {.recipClass = MAPI_TO, .name = a.Trim, .address = "SMTP:" & a.Trim})
+            Next
+            For Each a As String In If(strCC, "").Split(New Char() {";"c, ","c}, StringSplitOptions.RemoveEmptyEntries)
+                recips.Add(New MapiRecipDesc With {.recipClass = MAPI_CC, .name = a.Trim, .address = "SMTP:" & a.Trim})
+            Next
+            If recips.Count > 0 Then
+                msg.recipCount = recips.Count
+                msg.recips = ToBlock(recips, GetType(MapiRecipDesc), blocks)
             End If
             If lstAttachments.Count > 0 Then
                 msg.fileCount = lstAttachments.Count
@@ -93,9 +99,9 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' A new Outlook mail, shown to the user: the subject, the body (HTML) above the user's own
-    ''' signature, and the attachments in m_attachments. False when Outlook is not there.
+    ''' signature, and the attachments given (else those in m_attachments). False when Outlook is not there.
     ''' </summary>
-    Public Function CreateEmailWithSignatureAndAttachments(ByVal strSubject As String, ByVal strHtmlBody As String) As Boolean
+    Public Function CreateEmailWithSignatureAndAttachments(ByVal strSubject As String, ByVal strHtmlBody As String, Optional ByVal lstAttachments As List(Of String) = Nothing) As Boolean
         Try
             Dim app As Object = CreateObject("Outlook.Application")
             Dim mail As Object = app.CreateItem(0)
@@ -103,8 +109,9 @@ Partial Public Class frmMain
             mail.Display(False)
             ' Shown once, the mail holds the user's signature; the body goes before it.
             mail.HTMLBody = strHtmlBody & CStr(mail.HTMLBody)
-            If m_attachments IsNot Nothing Then
-                For Each strFile As String In m_attachments
+            If lstAttachments Is Nothing Then lstAttachments = m_attachments
+            If lstAttachments IsNot Nothing Then
+                For Each strFile As String In lstAttachments
                     mail.Attachments.Add(strFile)
                 Next
             End If
@@ -216,6 +223,46 @@ Partial Public Class frmMain
             WriteLogError(LogLocation.Client, ex)
             If show_error Then MessageBox.Show(ex.ToString)
         End Try
+    End Sub
+#End Region
+
+#Region " Documents split out of a PDF "
+    ''' <summary>
+    ''' A document split or extracted out of a PDF (a local file) becomes a row of the paste table
+    ''' (dsFile CONTAINER) to be imported into a folder (strFolderIdPath): named strFileName, with
+    ''' the original's profile (strProfId); the import (clsFile.Import) then adds it.
+    ''' </summary>
+    Public Sub Fillcontainer_tiff(ByVal strFolderIdPath As String, ByVal strFilePath As String, ByVal strFileName As String, ByVal strProfName As String, ByVal strVersionNote As String, ByVal strProfId As String)
+        If dsFile Is Nothing OrElse Not dsFile.Tables.Contains("CONTAINER") OrElse Not IO.File.Exists(strFilePath) Then Exit Sub
+        clsFile.strFolderHeaderIDPath = strFolderIdPath
+        Dim dr As DataRow = dsFile.Tables("CONTAINER").NewRow
+        dr("FILEID") = ""
+        dr("FILENAME") = strFileName
+        dr("FILESIZE") = New IO.FileInfo(strFilePath).Length
+        dr("FOLDERID") = IO.Path.GetFileName(strFolderIdPath)
+        dr("VERSIONNOTE") = strVersionNote
+        If Not String.IsNullOrEmpty(strProfId) Then dr("PROFID") = strProfId
+        dr("PARENTFOLDERPATH") = "\File"
+        dr("PARENTFOLDERIDPATH") = "\File"
+        dr("SFILEPATH") = strFilePath
+        dr("DESTINATIONFILEPATH") = strFolderIdPath
+        dr("FILEFOLDER") = "DF"
+        dsFile.Tables("CONTAINER").Rows.Add(dr)
+    End Sub
+
+    ''' <summary>The index values of the original (dtValues: PROFILEID, PROPERTYID, PROPERTYVALUE) go with a document split out of it (strFilePath).</summary>
+    Public Sub Fillproperties_tiff(ByVal dtValues As DataTable, ByVal strFilePath As String)
+        If dsFile Is Nothing OrElse Not dsFile.Tables.Contains("FILEPROPERTIES") OrElse dtValues Is Nothing OrElse Not dtValues.Columns.Contains("PROPERTYID") Then Exit Sub
+        For Each drValue As DataRow In dtValues.Rows
+            If IsDBNull(drValue("PROPERTYID")) Then Continue For
+            Dim dr As DataRow = dsFile.Tables("FILEPROPERTIES").NewRow
+            dr("PROPERTYID") = drValue("PROPERTYID")
+            If dtValues.Columns.Contains("PROPERTYVALUE") Then dr("PROPERTYVALUE") = drValue("PROPERTYVALUE")
+            If dtValues.Columns.Contains("PROFILEID") Then dr("PROFILEID") = drValue("PROFILEID")
+            dr("SFILEPATH") = strFilePath
+            dr("PARENTFOLDERPATH") = "\File"
+            dsFile.Tables("FILEPROPERTIES").Rows.Add(dr)
+        Next
     End Sub
 #End Region
 
