@@ -33,7 +33,8 @@ Public Module ClientStart
 
     ''' <summary>
     ''' Opens the database the registry names (SQLInstanceName, DBName, DBpwd as EncryptString
-    ''' keeps it; the login is DVSBSA) as objDB. False when it cannot be opened.
+    ''' keeps it; the login is DVSBSA) as objDB, and for the business-logic library. False when it
+    ''' cannot be opened.
     ''' </summary>
     Public Function OpenDatabase() As Boolean
         Dim key As RegistryKey = ClientKey()
@@ -42,6 +43,7 @@ Public Module ClientStart
         dbPwd = CStr(key.GetValue("DBpwd", ""))
         dbUserName = "DVSBSA"
         connectionString = GetSQLConnectionStringBuilder(strDBServerName, dbUserName, DecryptString(dbPwd), dbName)
+        MelranexBL.mainmodule.ConnectionString = connectionString
         objDB = New DBOperation.clsSQLDBOperation(connectionString)
         If Not objDB.blnConOpen Then
             WriteLog("OpenDatabase: " & If(objDB.firebirdException Is Nothing, "", objDB.firebirdException.ToString))
