@@ -40,6 +40,9 @@ Partial Public Class frmMain
             Me.Text = strDVTitleLongClient
             strModule = "Explorer"
             FillImagePlaceholders()
+            ' The grid's tabs take what the tool bars and the bottom panel leave of the middle.
+            pnlCalendar.BringToFront()
+            tcmain.BringToFront()
             LoadIcons()
 
             For Each strRoot As String In New String() {"Documents", "Workflow", "My Workspace", "Shared Space"}
