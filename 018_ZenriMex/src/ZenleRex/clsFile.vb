@@ -34,7 +34,6 @@ Partial Public Class clsFile
     Private Shared arrPPFolder As ArrayList
     Private Shared blnOWRights As Boolean = False
     Private Shared strPPMsg As String = ""
-    Public Shared blnCheckinClose As Boolean = False
     Private Shared strParPath As String = String.Empty
 #Region " Call File Open "
     Public Shared Function FileOpen(Optional ByVal blnOpenwith As Boolean = False) As Boolean
@@ -288,95 +287,6 @@ Partial Public Class clsFile
 #End Region ' Call file open by socket
 
 #Region " File Open "
-    ''' <summary>
-    ''' The Finally block sets the result to True, so every path, including errors and a missing
-    ''' file, returns True. An empty path does nothing.
-    ''' </summary>
-    Public Shared Function FileOpen(ByVal strPath As String, Optional ByVal blnOpenwith As Boolean = False, Optional ByVal blnReadOnly As Boolean = True, Optional ByVal strIDPath As String = "")
-        Try
-            If strPath <> "" Then
-
-                If IO.File.Exists(strPath) = False Then
-                    XtraMessageBox.Show(Message("A43"), strDVTitle.ToString, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Exit Function
-                End If
-                If blnOpenwith = False Then
-                    If blnReadOnly Then ' Open in read only mode
-                        Try
-                            ' Copies not opened for editing are marked ReadOnly so external
-                            ' programs cannot save over them. Failures are ignored and the open
-                            ' continues.
-                            IO.File.SetAttributes(strPath, IO.FileAttributes.ReadOnly)
-                        Catch ex As Exception
-
-                        End Try
-                    End If
-
-                    ' The setting is read again on each call, so a change takes effect without a
-                    ' restart.
-                    useDVPDFeditor = CBool(getXml("useDVPDFeditor"))
-                    If strPath.ToLower.EndsWith(".pdf") And useDVPDFeditor Then
-                        If Not blnReadOnly Then
-                            ' There is at most one editor window per file name. Opening the same
-                            ' file again brings that window to the front.
-                            If Not hstfrmPdfEditor.Contains(Path.GetFileName(strIDPath)) Then
-                                frmobjpdfeditor = New frmPdfEditor(strIDPath, strPath, False, "")
-                                hstfrmPdfEditor.Add(Path.GetFileName(strIDPath), frmobjpdfeditor)
-                                frmobjpdfeditor.Show()
-                            Else
-                                hstfrmPdfEditor(Path.GetFileName(strIDPath)).activate()
-                            End If
-
-                        Else
-                            ' Read-only PDFs go to the shell association even when the built-in
-                            ' editor is enabled.
-                            Process.Start(strPath)
-
-                        End If
-                    Else
-                        Process.Start(strPath)
-
-                    End If
-                Else 'showing the open with dialog
-
-                    If blnReadOnly Then ' Open in read only mode
-                        Try
-                            IO.File.SetAttributes(strPath, IO.FileAttributes.ReadOnly)
-                        Catch ex As Exception
-
-                        End Try
-                    End If
-
-                    ' This shows the Windows "Open with" dialog for the file.
-                    Shell("rundll32.exe shell32.dll,OpenAs_RunDLL " + strPath, AppWinStyle.NormalFocus)
-
-
-                End If
-            Else 'if the file path does not exits..resurn the TRUE
-                Return True
-            End If
-        Catch ex As Exception
-            WriteLog(ex.ToString)
-            ' When no program is associated with the file type, the Open With dialog is shown
-            ' instead, after the same read-only marking.
-            If ex.Message = "No application is associated with the specified file for this operation" Then
-                If blnReadOnly Then ' Open in read only mode
-                    Try
-                        IO.File.SetAttributes(strPath, IO.FileAttributes.ReadOnly)
-                    Catch ex1 As Exception
-
-                    End Try
-                End If
-
-                Shell("rundll32.exe shell32.dll,OpenAs_RunDLL " + strPath, AppWinStyle.NormalFocus)
-
-
-            End If
-        Finally
-            FileOpen = True
-        End Try
-
-    End Function
     Public Declare Function GetDriveType Lib "kernel32" Alias "GetDriveTypeA" (ByVal nDrive As String) As Integer
 
     Private Shared rmDrives(5) As String
