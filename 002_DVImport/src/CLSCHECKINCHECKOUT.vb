@@ -377,7 +377,7 @@ Public Class CLSCHECKINCHECKOUT
     End Enum
 
     Public Function CHECKIN(ByVal DTROW As DataRow, Optional ByVal BLNSCANCHECKIN As Boolean = False, Optional ByVal INTROWINDEX As Integer = -1,
-                            Optional ByVal SaveAs As VersionSaveAs = VersionSaveAs.KeepOriginal) As Boolean
+                            Optional ByVal BLNEDITIN As Boolean = False, Optional ByVal SaveAs As VersionSaveAs = VersionSaveAs.KeepOriginal) As Boolean
 
         Try
             If DTROW("ID").ToString.Substring(0, 2) = "FD" Then
@@ -569,7 +569,8 @@ Public Class CLSCHECKINCHECKOUT
                         RemoveCheckOutXML(STRFILEPATH(0).ToString.Substring((STRFILEPATH(0).ToString.LastIndexOf("\") + 1), 10))
                     End If
                     If BLNKEEPCHECKOUTFILE = False Then
-                        If BLNDELELEFILE = True Then
+                        ' A document checked in from the client's own editor keeps its local copy there.
+                        If BLNDELELEFILE = True AndAlso Not BLNEDITIN Then
                             Try
                                 System.IO.File.Delete(STRCHECKOUTFOLDER & STRFILEPATH(1))
                             Catch ex As Exception
@@ -594,10 +595,11 @@ Public Class CLSCHECKINCHECKOUT
         End Try
     End Function
 
-    Public Function UNDOCHECKOUT(ByVal DTROW As DataRow) As Boolean
+    ''' <summary>Undoes a check-out; a document being edited in the client's own editor (BLNEDITIN) keeps its local copy.</summary>
+    Public Function UNDOCHECKOUT(ByVal DTROW As DataRow, Optional ByVal BLNEDITIN As Boolean = False) As Boolean
 
         Try
-            BLNDELELEFILE = True
+            BLNDELELEFILE = Not BLNEDITIN
             Dim STRFILEPATH() As String = GetPath(CStr(DTROW("ID")), "N").Split(">")
             STRIDPATH = STRFILEPATH(0).ToString
             If STRIDPATH.Substring(STRIDPATH.LastIndexOf("\") + 1, 2) = "FD" Then

@@ -126,6 +126,11 @@ Partial Module MainModule
     End Function
 
     ''' <summary>The scanner's and PDF editor's thumbnail of a file (see createthumbnailDevexpress).</summary>
+    ''' <summary>The thumbnail of a document held in a stream (as createthumbnailDevexpressFileStream).</summary>
+    Public Function CreateThumbnailNew_Stream(ByVal stream As Stream, ByVal W As Integer, ByVal H As Integer, ByRef intPageCount As Integer, ByVal intPage As Integer) As Byte()
+        Return createthumbnailDevexpressFileStream(stream, W, H, intPageCount, intPage)
+    End Function
+
     Public Function CreateThumbnailNew(ByVal strPath As String, ByVal W As Integer, ByVal H As Integer, ByRef intPageCount As Integer, ByVal intPage As Integer) As Byte()
         Return createthumbnailDevexpress(strPath, W, H, intPageCount, intPage)
     End Function
@@ -196,7 +201,7 @@ Partial Module MainModule
     ''' (blnExport), is left writable; a copy to view is made read-only. blnLatestVersion takes
     ''' the content as it is now, not the one the grid last showed. False when it fails.
     ''' </summary>
-    Public Function DownloadFile(ByVal strFileName As String, ByVal strFileID As String, ByVal blnCheckout As Boolean, ByVal blnExport As Boolean, ByRef msFile As MemoryStream, ByVal blnSaveToDisk As Boolean, ByVal blnLatestVersion As Boolean) As Boolean
+    Public Function DownloadFile(ByVal strFileName As String, ByVal strFileID As String, ByVal blnCheckout As Boolean, ByVal blnExport As Boolean, Optional ByRef msFile As MemoryStream = Nothing, Optional ByVal blnSaveToDisk As Boolean = False, Optional ByVal blnLatestVersion As Boolean = False) As Boolean
         Try
             Dim strId As String = Path.GetFileNameWithoutExtension(strFileID)
             If strId.Length > 10 Then strId = strId.Substring(0, 10)

@@ -243,6 +243,20 @@ Partial Public Class clsFile
         End Try
     End Function
 
+    ''' <summary>True when another program has a local file open (it cannot be opened alone).</summary>
+    Public Shared Function IsFileOpen(ByVal strFile As String) As Boolean
+        If Not File.Exists(strFile) Then Return False
+        Try
+            Using fs As New FileStream(strFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            End Using
+            Return False
+        Catch ex As IOException
+            Return True
+        Catch ex As UnauthorizedAccessException
+            Return False
+        End Try
+    End Function
+
     ''' <summary>After a move from outside, the local source of the row iIndex is deleted (kept in arrNotDeleted when it cannot be).</summary>
     Private Shared Sub DELETE_UPLOADFILE(ByVal iIndex As Integer)
         If Not blnOuttoIn OrElse strCutorCopy.ToUpper(Cl_En) <> "CUT" Then Exit Sub

@@ -9,6 +9,7 @@ Partial Class frmMain
     Private Sub InitializeComponentPart2()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
         Me.AlertControl1 = New DevExpress.XtraBars.Alerter.AlertControl(Me.components)
+        Me.AxVSPDFEditmain = New AxVSPDFEditorX.AxVSPDFEdit()
         Me.BarDockControl1 = New DevExpress.XtraBars.BarDockControl()
         Me.BarDockControl10 = New DevExpress.XtraBars.BarDockControl()
         Me.BarDockControl11 = New DevExpress.XtraBars.BarDockControl()
@@ -384,6 +385,11 @@ Partial Class frmMain
         Me.BarDockControl14.CausesValidation = False
         Me.BarDockControl14.Manager = Me.BarManager1
         resources.ApplyResources(Me.BarDockControl14, "BarDockControl14")
+        ' The PDF editor the scanner adds its pages through; it is never shown.
+        Me.AxVSPDFEditmain.Name = "AxVSPDFEditmain"
+        Me.AxVSPDFEditmain.Visible = False
     End Sub
+
+    Friend WithEvents AxVSPDFEditmain As AxVSPDFEditorX.AxVSPDFEdit
 
 End Class

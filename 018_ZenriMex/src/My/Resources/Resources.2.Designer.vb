@@ -2110,5 +2110,10 @@ Namespace My.Resources
                 Return ResourceManager.GetString("clsFile_ExportMailBody", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property AuditRemarks_Checkout() As String
+            Get
+                Return ResourceManager.GetString("AuditRemarks_Checkout", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace
