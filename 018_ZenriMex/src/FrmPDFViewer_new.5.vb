@@ -68,7 +68,7 @@ Partial Public Class FrmPDFViewer_new
         End Try
     End Sub
 
-    Sub SaveAs_SaveToDocsvault()
+    Sub SaveAs_SaveToMelranex()
         Try
 
             ' This saves the document as it now stands in the viewer, including edits not yet

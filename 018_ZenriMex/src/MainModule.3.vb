@@ -396,13 +396,13 @@ Partial Module MainModule
         End Try
     End Sub
 
-    ''' <summary>Queues the task e-mail for its members (comma list) who take task mail (ADDEMAILALERTQUEUE).</summary>
+    ''' <summary>Queues the task e-mail for its members (comma list) who take task mail (TASKEMAILALERT's first flag "T"; ADDEMAILALERTQUEUE).</summary>
     Public Sub SendTaskEmailAlert(ByVal strTaskId As Object, ByVal strMembers As String, ByVal strTitle As String, ByVal kind As TaskType, ByVal strForwardNote As String, ByVal strDocIds As String)
         Try
             For Each strMember As String In CStr(strMembers).Split(","c)
                 strMember = strMember.Trim
                 If strMember = "" OrElse strMember = strUserId Then Continue For
-                If CStr(DbScalar("SELECT TASKEMAILALERT FROM USERMASTER WHERE USERID=@P0", strMember)) <> "Y" Then Continue For
+                If Not CStr(DbScalarOrNothing("SELECT TASKEMAILALERT FROM USERMASTER WHERE USERID=@P0", strMember) & "").StartsWith("T") Then Continue For
                 objDB.storeProcedureNonQuery("ADDEMAILALERTQUEUE", New ArrayList From {"REFID", "USERID", "FROMUSER", "SUBJECT", "ALERTTYPE", "NOTE", "DOCIDS"},
                                              New ArrayList From {If(strTaskId Is Nothing, "", CStr(strTaskId)), strMember, strUserId, strTitle, "TASK" & CInt(kind), strForwardNote, strDocIds})
             Next

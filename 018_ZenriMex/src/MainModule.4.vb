@@ -140,15 +140,15 @@ Partial Module MainModule
 
     ''' <summary>
     ''' Shows where an item is: its folder is chosen in the tree and the item in the grid. The
-    ''' item is an id or an id path ("FD..\FD..\FL..").
+    ''' item is an id or an id path ("FD..\FD..\FL.."); True when its folder was found.
     ''' </summary>
-    Public Sub OpenLocation(ByVal strItem As Object)
+    Public Function OpenLocation(ByVal strItem As Object) As Boolean
         Try
             Dim strIdPath As String = CStr(strItem)
             If Not strIdPath.Contains("\") Then strIdPath = GetPath(strIdPath, "N").Split(">"c)(0)
             If strIdPath = "False" Then
                 DevExpress.XtraEditors.XtraMessageBox.Show(Message("A44"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
+                Return False
             End If
             Dim strId As String = Path.GetFileName(strIdPath)
             Dim strFolderPath As String = If(strId.StartsWith("FL"), Path.GetDirectoryName(strIdPath), strIdPath)
@@ -164,7 +164,7 @@ Partial Module MainModule
                 Next
                 node = objMain.trvExplorer.FindNodeByFieldValue("PATH", strFolderPath)
             End If
-            If node Is Nothing Then Exit Sub
+            If node Is Nothing Then Return False
             objMain.trvExplorer.SetFocusedNode(node)
             If strId.StartsWith("FL") AndAlso objMain.gvActiveView IsNot Nothing Then
                 Dim intRow As Integer = objMain.gvActiveView.LocateByValue("ID", strId)
@@ -175,11 +175,13 @@ Partial Module MainModule
                 End If
             End If
             objMain.Activate()
+            Return True
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then MsgBox(ex.ToString)
         End Try
-    End Sub
+        Return False
+    End Function
 
     ''' <summary>The vault picker asked for a new cabinet (no path) or a new folder under strpath.</summary>
     Public Sub NewCabinetFolder(ByVal blnIsFolder As Boolean, ByVal strpath As String, ByVal blnRefresh As Boolean)
@@ -542,6 +544,72 @@ Partial Module MainModule
         Next
         Return strName
     End Function
+#End Region
+
+#Region " Helpers of the dialogs "
+    ''' <summary>
+    ''' The colours a section tab may take (the section dialog's colour list): each an item whose
+    ''' value is the colour's ARGB (SECTION.SECCOLOR) with a swatch from img; light grey, the
+    ''' table's default, first. The dialogs pick the n-th colour for the n-th section (Mod 16).
+    ''' </summary>
+    Public Sub FillSectionColor(ByVal cmb As DevExpress.XtraEditors.ImageComboBoxEdit, ByVal img As ImageList)
+        Dim colors As Color() = {Color.LightGray, Color.LightSkyBlue, Color.LightGreen, Color.Khaki, Color.LightSalmon, Color.Plum, Color.PaleTurquoise, Color.Wheat,
+                                 Color.LightPink, Color.PaleGreen, Color.LightSteelBlue, Color.Gold, Color.Thistle, Color.Aquamarine, Color.BurlyWood, Color.Silver}
+        img.Images.Clear()
+        cmb.Properties.Items.Clear()
+        cmb.Properties.SmallImages = img
+        For i As Integer = 0 To colors.Length - 1
+            Dim bmp As New Bitmap(16, 16)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                Using br As New SolidBrush(colors(i))
+                    g.FillRectangle(br, 1, 1, 14, 14)
+                End Using
+                g.DrawRectangle(Pens.Gray, 1, 1, 13, 13)
+            End Using
+            img.Images.Add(bmp)
+            cmb.Properties.Items.Add(New DevExpress.XtraEditors.Controls.ImageComboBoxItem(colors(i).Name, colors(i).ToArgb, i))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' After the user's own account was saved (frmUser), the session takes its new full name and
+    ''' e-mail address, which the e-mail alerts and mails of the client use.
+    ''' </summary>
+    Public Sub RefreshEmailAlertFlags()
+        Try
+            Dim dt As DataTable = DbTable("SELECT FULLNAME, EMAIL FROM USERMASTER WHERE USERID=@P0", strUserId)
+            If dt.Rows.Count = 0 Then Exit Sub
+            If Not IsDBNull(dt.Rows(0)("FULLNAME")) Then strUserFullName = CStr(dt.Rows(0)("FULLNAME"))
+            strUserEmail = If(IsDBNull(dt.Rows(0)("EMAIL")), "", CStr(dt.Rows(0)("EMAIL")))
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Set by a check-in's caller when the document's pending sign request is to be cancelled as
+    ''' it is checked in (frmCheckin_new); nothing in the client sets it today.
+    ''' </summary>
+    Public blnSignReqCheckin As Boolean
+
+    ''' <summary>
+    ''' Whether a document can be made a PDF as it is checked in (so protected or watermarked
+    ''' on the way): documents the Office viewers or the image viewer open.
+    ''' </summary>
+    Public Function CanConvertPDFWhileCheckIn(ByVal strFileName As String) As Boolean
+        Dim strExt As String = IO.Path.GetExtension(strFileName).ToUpper(Cl_En)
+        If strExt = "" OrElse strExt = ".PDF" Then Return False
+        Select Case CanOpenbyDevExpress(strExt)
+            Case ViewerType.WordViewer, ViewerType.ExcelViewer
+                Return True
+        End Select
+        Return CanOpenbyGDPictureViewer(strExt)
+    End Function
+
+    ''' <summary>The main window's profile panel shows a file's or folder's profile (the PDF editor's thumbnails ask it).</summary>
+    Public Sub ShowProfile(ByVal strFileFolderId As String)
+        objMain.ShowProfile(strFileFolderId)
+    End Sub
 #End Region
 
 End Module

@@ -241,6 +241,8 @@ Public Module MainModule
     Public blnCreateVersion As Boolean = False
     Public strVersionNote As String = ""
     Public blnImport As Boolean = False
+    ''' <summary>The import deletes its local sources once they are in (ticked in the import dialog).</summary>
+    Public blnImportDelete As Boolean = False
     Public blnScan As Boolean = False
     Public blnStatusScan As Boolean = False
     Public blnCancelOverwrite As Boolean = False

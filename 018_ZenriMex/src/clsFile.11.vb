@@ -45,7 +45,6 @@ Partial Public Class clsFile
     Public Shared blnFailExport As Boolean = False
     Public Shared blnDragRight As Boolean = False
     Public Shared blnPastOperation As Boolean = False
-    Public Shared blnImportDelete As Boolean = False
     Public Shared blnAddinsCheckOut As Boolean = False
     Private Shared dtUnExported As DataTable
 

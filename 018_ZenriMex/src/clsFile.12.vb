@@ -9,6 +9,17 @@ Imports DevExpress.XtraTreeList.Nodes
 ''' </summary>
 Partial Public Class clsFile
 
+    ''' <summary>A clsFile for the import (Import uses the shared paste table and flags).</summary>
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' The watch folder, scanner and PDF editor windows make theirs with two arguments, each
+    ''' passed as Nothing; Import works on the shared paste table and flags only.
+    ''' </summary>
+    Public Sub New(ByVal objOwner As Object, ByVal objProgress As Object)
+    End Sub
+
     ''' <summary>Where the documents of a copy inside the vault are taken out to, one folder per paste.</summary>
     Private Shared strCopyFolder As String
 

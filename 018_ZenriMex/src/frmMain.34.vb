@@ -263,7 +263,7 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>Shows the profile (index values) of a file or folder in the right-hand panel, read-only.</summary>
-    Private Sub ShowProfile(ByVal strFileFolderId As String)
+    Friend Sub ShowProfile(ByVal strFileFolderId As String)
         Try
             If Not pnlProperty.Visible Then Exit Sub
             ProfPropRightPanel.clear_lkpProfile(strUserId, connectionString)

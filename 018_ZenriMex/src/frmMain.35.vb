@@ -97,20 +97,6 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Whether a document can be made a PDF as it is checked in (so protected or watermarked
-    ''' on the way): documents the Office viewers or the image viewer open.
-    ''' </summary>
-    Public Function CanConvertPDFWhileCheckIn(ByVal strFileName As String) As Boolean
-        Dim strExt As String = IO.Path.GetExtension(strFileName).ToUpper(Cl_En)
-        If strExt = "" OrElse strExt = ".PDF" Then Return False
-        Select Case CanOpenbyDevExpress(strExt)
-            Case ViewerType.WordViewer, ViewerType.ExcelViewer
-                Return True
-        End Select
-        Return CanOpenbyGDPictureViewer(strExt)
-    End Function
-
-    ''' <summary>
     ''' True when the user's own column settings of a folder are empty, so the settings saved for
     ''' all users (UR0000) are read in as well.
     ''' </summary>

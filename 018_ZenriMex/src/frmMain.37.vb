@@ -226,54 +226,6 @@ Partial Public Class frmMain
     End Sub
 #End Region
 
-#Region " E-mail templates, recent searches "
-    ''' <summary>
-    ''' The e-mail templates menus list the templates (ET_EMAILTEMPLATE_MASTER) shared with everyone;
-    ''' a template chosen opens the mail of that template with the grid's selected documents.
-    ''' </summary>
-    Public Sub ShowEmailTemplates()
-        Try
-            For Each sub1 As BarSubItem In New BarSubItem() {BarSubEmailTemplate, BarSubEmailTempl}
-                sub1.ItemLinks.Clear()
-                For Each dr As DataRow In DbTable("SELECT ID, NAME FROM ET_EMAILTEMPLATE_MASTER WHERE VISIBILITY=0 OR VISIBILITY IS NULL ORDER BY NAME").Rows
-                    Dim item As New BarButtonItem With {.Caption = CStr(dr("NAME") & "").Replace("&", "&&"), .Tag = CStr(dr("ID")).Trim}
-                    AddHandler item.ItemClick, AddressOf EmailTemplateItem_ItemClick
-                    sub1.AddItem(item)
-                Next
-                sub1.Enabled = sub1.ItemLinks.Count > 0
-            Next
-        Catch ex As Exception
-            WriteLog(ex.ToString)
-        End Try
-    End Sub
-
-    Private Sub EmailTemplateItem_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
-        Try
-            Dim lstIds As New List(Of String)
-            If gvActiveView IsNot Nothing Then
-                For Each intRow As Integer In gvActiveView.GetSelectedRows()
-                    Dim strId As String = CStr(gvActiveView.GetRowCellValue(intRow, "ID") & "")
-                    If strId.StartsWith("FL") Then lstIds.Add(strId)
-                Next
-            End If
-            Using frm As New frmEmailTemplate_Client(CStr(e.Item.Tag), String.Join(",", lstIds))
-                frm.ShowDialog(Me)
-            End Using
-        Catch ex As Exception
-            WriteLog(ex.ToString)
-            If show_error Then MessageBox.Show(ex.ToString)
-        End Try
-    End Sub
-
-    ''' <summary>The search dialog's text box offers the recent search texts (MainModule.dtfilesrch).</summary>
-    Public Sub FillMruFilesearch(ByVal mru As DevExpress.XtraEditors.MRUEdit)
-        mru.Properties.Items.Clear()
-        If dtfilesrch Is Nothing Then Exit Sub
-        For Each dr As DataRow In dtfilesrch.Rows
-            If Not IsDBNull(dr(0)) AndAlso CStr(dr(0)).Trim <> "" Then mru.Properties.Items.Add(CStr(dr(0)))
-        Next
-    End Sub
-#End Region
 
 #Region " Documents split out of a PDF "
     ''' <summary>
