@@ -38,19 +38,19 @@ Partial Module MainModule
     End Sub
 
     ''' <summary>
-    ''' The counts of unread tasks in the task tree: "Task In" shows how many open tasks others
-    ''' sent the user, "Task Out" how many the user sent are still open.
+    ''' The counts in the task tree: "Task In" shows how many tasks others sent the user are not
+    ''' opened yet (NEWTASKFLAG 'Y'), "Task Out" how many the user sent are still pending (STATUS 'C').
     ''' </summary>
     Public Sub GetTaskIndicators()
         Try
             If objMain Is Nothing Then Exit Sub
-            Dim intIn As Integer = CInt(DbScalar("SELECT COUNT(*) FROM TASKROUTING WHERE USERID=@P0 AND STATUS<>'C' AND READFLAG=0", strUserId))
-            Dim intOut As Integer = CInt(DbScalar("SELECT COUNT(*) FROM TASKROUTING WHERE OWNERID=@P0 AND USERID<>@P0 AND STATUS<>'C'", strUserId))
+            Dim intIn As Integer = CInt(DbScalar("SELECT COUNT(*) FROM TASKROUTING WHERE USERID=@P0 AND NEWTASKFLAG='Y'", strUserId))
+            Dim intOut As Integer = CInt(DbScalar("SELECT COUNT(*) FROM TASKROUTING WHERE OWNERID=@P0 AND USERID<>@P0 AND STATUS='C'", strUserId))
             For Each node As TreeListNode In objMain.trvTask.Nodes
                 Dim strBase As String = CStr(node.GetValue(0)).Split("("c)(0).Trim
                 Select Case CStr(node.Tag)
-                    Case "TI" : node.SetValue(0, If(intIn > 0, strBase & " (" & intIn & ")", strBase))
-                    Case "TO" : node.SetValue(0, If(intOut > 0, strBase & " (" & intOut & ")", strBase))
+                    Case "Task In" : node.SetValue(0, If(intIn > 0, strBase & " (" & intIn & ")", strBase))
+                    Case "Task Out" : node.SetValue(0, If(intOut > 0, strBase & " (" & intOut & ")", strBase))
                 End Select
             Next
         Catch ex As Exception
