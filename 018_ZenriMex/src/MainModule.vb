@@ -196,6 +196,10 @@ Public Module MainModule
 
     ''' <summary>Folders opened in turn, for Back and Forward.</summary>
     Public arrfoldersOpend As New ArrayList
+    ''' <summary>The watcher of the PDF printer's folder, whose prints are filed into the vault.</summary>
+    Public PDFPrintwatchfolder As New clsPDFPrintWatcher
+    ''' <summary>The border colour of the tab of a folder in a section (MySkinTabPagePainter).</summary>
+    Public brcolorSECTION As Color = SystemColors.ControlDark
     Public arrCutCopyList As New ArrayList
     Public arrDragDropList As New ArrayList
     ''' <summary>The key of every image of objMain.imglstmain, by index (see GetIconIDX).</summary>
@@ -237,6 +241,8 @@ Public Module MainModule
     Public blnCreateVersion As Boolean = False
     Public strVersionNote As String = ""
     Public blnImport As Boolean = False
+    ''' <summary>The import deletes its local sources once they are in (ticked in the import dialog).</summary>
+    Public blnImportDelete As Boolean = False
     Public blnScan As Boolean = False
     Public blnStatusScan As Boolean = False
     Public blnCancelOverwrite As Boolean = False
@@ -450,6 +456,20 @@ Public Module MainModule
     Public Enum CertifyMethod
         CertificateNotUsed = 0
         CertificateUsed = 1
+    End Enum
+
+    ''' <summary>Where a PDF version is made from: the main grid, a workflow list, or a workflow step that signs.</summary>
+    Public Enum ConvertPDFModule
+        MainListing = 0
+        WorkflowListing = 1
+        WorkflowDigitallySign = 2
+    End Enum
+
+    ''' <summary>How often a scheduled job runs (WindowsTaskScheduler.TimeFormat, with WeekDay or MonthDay).</summary>
+    Public Enum DayTimeFormat
+        Daily = 0
+        Weekly = 1
+        Monthly = 2
     End Enum
 #End Region
 
