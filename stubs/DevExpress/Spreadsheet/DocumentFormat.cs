@@ -12,11 +12,12 @@ using System.Windows.Forms;
 
 namespace DevExpress.Spreadsheet
 {
-    /// <summary>File formats a workbook is loaded from.</summary>
+    /// <summary>File formats a workbook is loaded from or saved as (Xlsx is OpenXml).</summary>
     public enum DocumentFormat
     {
         Undefined = 0,
         OpenXml = 1,
+        Xlsx = 1,
         Xlsm = 2,
         Xls = 3,
         Csv = 4

@@ -124,6 +124,29 @@ namespace DevExpress.Spreadsheet
             }
         }
 
+        /// <summary>Writes the workbook's sheets (one empty sheet when it has none): .xlsx/.xlsm through ClosedXML, CSV as text.</summary>
+        public void SaveDocument(string path, DocumentFormat format)
+        {
+            if (format == DocumentFormat.Csv)
+            {
+                var rows = sheets.Count > 0 ? sheets[0] : new List<object[]>();
+                File.WriteAllLines(path, rows.Select(r => string.Join(",", r.Select(c => "\"" + Convert.ToString(c).Replace("\"", "\"\"") + "\""))));
+                return;
+            }
+            using (var wb = new XLWorkbook())
+            {
+                int n = 0;
+                foreach (var rows in sheets.Count > 0 ? sheets : new List<IList<object[]>> { new List<object[]>() })
+                {
+                    var ws = wb.Worksheets.Add("Sheet" + (++n));
+                    for (int r = 0; r < rows.Count; r++)
+                        for (int c = 0; c < rows[r].Length; c++)
+                            ws.Cell(r + 1, c + 1).Value = Convert.ToString(rows[r][c]);
+                }
+                wb.SaveAs(path);
+            }
+        }
+
         public void Dispose()
         {
             sheets.Clear();
