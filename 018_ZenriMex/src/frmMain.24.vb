@@ -494,7 +494,7 @@ Partial Public Class frmMain
 
     End Function
 
-    Private Sub popbtmCreateLink_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popbtmCreateLink.ItemClick
+    Private Sub popbtmCreateLink_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popbtmCreateLink.ItemClick, mnubtmPublicSharelink.ItemClick
         Try
             ' Links are created only from the Version tab and only when a version row is selected.
             If TabInfo.SelectedTabPage.Name.ToUpper(Cl_En) = "TPVERSION" And gvVersion.SelectedRowsCount > 0 Then

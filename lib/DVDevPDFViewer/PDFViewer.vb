@@ -46,6 +46,7 @@ Public Class PDFViewer
     Public Event AttachAsEmailEventChanged(ByVal e As EmailAsAttachArg)
     Public Event SaveToDvEvent(ByVal e As SaveToDVArg)
     Public Event SplitDocEventChanged(ByVal e As SplitDocArg)
+    Public Event ControlClosed()
 
     Private WithEvents viewer As New dvDocViewer.dvDocViewer With {.Dock = DockStyle.Fill}
     Private ReadOnly tools As New ToolStrip With {.Dock = DockStyle.Bottom, .GripStyle = ToolStripGripStyle.Hidden, .Visible = False}
@@ -196,6 +197,10 @@ Public Class PDFViewer
 
     Private Sub viewer_SaveToDvEventChanged(ByVal e As dvDocViewer.dvDocViewer.SaveToDVArg) Handles viewer.SaveToDvEventChanged
         RaiseEvent SaveToDvEvent(New SaveToDVArg With {.Filename = e.FileName, .FileContent = e.FileContent})
+    End Sub
+
+    Private Sub viewer_ControlClosed() Handles viewer.ControlClosed
+        RaiseEvent ControlClosed()
     End Sub
 
     ''' <summary>Writes the shown PDF to a temporary file and hands its path to the host to split.</summary>

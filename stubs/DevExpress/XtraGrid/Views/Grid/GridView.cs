@@ -134,6 +134,22 @@ namespace DevExpress.XtraGrid.Views.Grid
             GridControl.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells);
         }
 
+        /// <summary>The column chooser: a window listing the view's columns, ticked when shown; a tick shows or hides its column.</summary>
+        public void ShowCustomization()
+        {
+            var form = new Form { Text = "Customization", FormBorderStyle = FormBorderStyle.SizableToolWindow, ShowInTaskbar = false, Size = new Size(220, 320), StartPosition = FormStartPosition.CenterParent };
+            var list = new CheckedListBox { Dock = DockStyle.Fill, CheckOnClick = true };
+            var shown = new System.Collections.Generic.List<GridColumn>();
+            foreach (GridColumn column in Columns)
+            {
+                shown.Add(column);
+                list.Items.Add(string.IsNullOrEmpty(column.Caption) ? column.FieldName : column.Caption, column.Visible);
+            }
+            list.ItemCheck += (s, e) => shown[e.Index].Visible = e.NewValue == CheckState.Checked;
+            form.Controls.Add(list);
+            form.Show(GridControl?.FindForm());
+        }
+
         public GridHitInfo CalcHitInfo(Point point)
         {
             GridHitInfo info = new GridHitInfo { HitPoint = point, View = this };
