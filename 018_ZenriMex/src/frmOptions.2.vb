@@ -119,7 +119,7 @@ Partial Public Class frmOptions
                     Me.lblSelectedBar.Text = Me.tpGeneral.Text
                     Me.lblIcon.Appearance.Image = imglstOption.Images(0)
                     Me.tcOptions.SelectedTabPageIndex = 0
-                    cbxStartDocsvault.Focus()
+                    cbxStartMelranex.Focus()
 
                     Me.lblIcon.BringToFront()
                     ' An idle time of zero or less means the feature is off. The spin box is
@@ -434,7 +434,7 @@ Partial Public Class frmOptions
                     If blnIntegrations = False Then
                         blnIntegrations = True
                         lockcheck = True
-                        chkEnableAdobeR.Checked = IsEnableSaveToDocsvaultAdobeReader()
+                        chkEnableAdobeR.Checked = IsEnableSaveToMelranexAdobeReader()
                         lockcheck = False
 
                         cmbDocApp.SelectedIndex = CInt(objUserDefaults.GetTagCodeValue("137"))

@@ -30,6 +30,9 @@ namespace DevExpress.XtraEditors
         public Image BackgroundImageStore { get => BackgroundImage; set => BackgroundImage = value; }
         public ImageLayout BackgroundImageLayoutStore { get => BackgroundImageLayout; set => BackgroundImageLayout = value; }
 
+        /// <summary>The form's scale against 96 DPI, from its device context.</summary>
+        public ScaleDPIInfo ScaleDPI => new ScaleDPIInfo(this);
+
         static string HtmlTextPlain(string s) => DevExpress.Utils.HtmlText.ToPlain(s);
 
         void ApplyAppearance()
