@@ -139,8 +139,11 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub popSignatureLogGrid_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popSignatureLogGrid.ItemClick
+        Dim strToken As String = CStr(DbScalarOrNothing("SELECT FIRST 1 TOKENID FROM SIGNREQHISTORY_FILEINFO WHERE FILEID=@P0 ORDER BY TOKENID DESC", GridRowId(gvActiveView.GetFocusedDataRow())) & "")
+        If strToken <> "" Then Call New frmSignRequest_history(strToken, 1).ShowDialog(Me)
     End Sub
     Private Sub popDigitalSignGrid_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popDigitalSignGrid.ItemClick
+        If gvActiveView IsNot Nothing AndAlso gvActiveView.FocusedRowHandle >= 0 Then SignDocument(GridRowId(gvActiveView.GetFocusedDataRow()), True)
     End Sub
     Private Sub SpiltpropertyNotes_SplitterMoved(sender As Object, e As System.Windows.Forms.SplitterEventArgs) Handles SpiltpropertyNotes.SplitterMoved
         Try

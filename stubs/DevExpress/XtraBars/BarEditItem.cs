@@ -17,6 +17,8 @@ namespace DevExpress.XtraBars
         private bool pushing;
 
         public event ItemCancelEventHandler ShowingEditor;
+        /// <summary>Raised when EditValue changes (set in code or by its editors).</summary>
+        public event System.EventHandler EditValueChanged;
 
         public RepositoryItem Edit
         {
@@ -36,6 +38,7 @@ namespace DevExpress.XtraBars
                 if (Equals(editValue, value)) return;
                 editValue = value;
                 UpdateUI();
+                EditValueChanged?.Invoke(this, System.EventArgs.Empty);
             }
         }
 
