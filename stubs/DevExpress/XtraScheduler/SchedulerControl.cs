@@ -17,6 +17,9 @@ namespace DevExpress.XtraScheduler
     {
         private readonly ListView list = new ListView { Dock = DockStyle.Fill, View = View.Details, FullRowSelect = true };
         private SchedulerStorage storage;
+        private SchedulerViewType viewType = SchedulerViewType.Day;
+        private bool viewChosen;
+        private DateTime start = DateTime.Today;
 
         public SchedulerControl()
         {
@@ -39,6 +42,37 @@ namespace DevExpress.XtraScheduler
             }
         }
 
+        /// <summary>The period shown from Start: a day, a (work) week, a month, a year; a timeline or Gantt chart
+        /// shows every appointment, as does the scheduler before a view is chosen.</summary>
+        public SchedulerViewType ActiveViewType
+        {
+            get { return viewType; }
+            set { viewType = value; viewChosen = true; Fill(); }
+        }
+
+        /// <summary>The first day shown.</summary>
+        public DateTime Start
+        {
+            get { return start; }
+            set { start = value.Date; Fill(); }
+        }
+
+        private bool Shown(Appointment apt)
+        {
+            if (!viewChosen) return true;
+            DateTime from = start, to;
+            switch (viewType)
+            {
+                case SchedulerViewType.Day: to = from.AddDays(1); break;
+                case SchedulerViewType.Week: case SchedulerViewType.FullWeek: from = start.AddDays(-(int)start.DayOfWeek); to = from.AddDays(7); break;
+                case SchedulerViewType.WorkWeek: from = start.AddDays(1 - (int)start.DayOfWeek); to = from.AddDays(5); break;
+                case SchedulerViewType.Month: from = new DateTime(start.Year, start.Month, 1); to = from.AddMonths(1); break;
+                case SchedulerViewType.Year: from = new DateTime(start.Year, 1, 1); to = from.AddYears(1); break;
+                default: return true;
+            }
+            return apt.Start < to && apt.End >= from;
+        }
+
         private void OnChanged(object sender, EventArgs e) { Fill(); }
 
         private void Fill()
@@ -46,7 +80,7 @@ namespace DevExpress.XtraScheduler
             list.BeginUpdate();
             list.Items.Clear();
             if (storage != null)
-                foreach (var apt in storage.Appointments.Items.OrderBy(a => a.Start))
+                foreach (var apt in storage.Appointments.Items.Where(Shown).OrderBy(a => a.Start))
                     list.Items.Add(new ListViewItem(new[] { apt.Start.ToString("g"), apt.End.ToString("g"), apt.Subject }) { Tag = apt });
             list.EndUpdate();
         }

@@ -1,0 +1,8 @@
+-- Documents and folders moved into the archive cabinet (FD99999998): where each came from, for Reinstate.
+CREATE TABLE ARCHIVEDFILEFOLDER (
+    FFID             CHAR(10) NOT NULL,
+    ORIGINALFOLDERID CHAR(10),
+    ARCHIVEDBY       CHAR(6),
+    ARCHIVEDDATE     TIMESTAMP
+);
+CREATE INDEX ARCHIVEDFILEFOLDER_FFID ON ARCHIVEDFILEFOLDER (FFID);

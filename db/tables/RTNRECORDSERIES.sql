@@ -1,0 +1,13 @@
+-- Records management: the record series (a tree by SERIESPARENTID, 0 at the top) and how long their records are kept.
+CREATE TABLE RTNRECORDSERIES (
+    SERIESID            INTEGER NOT NULL PRIMARY KEY,
+    SERIESPARENTID      INTEGER DEFAULT 0,
+    SERIESTITLE         VARCHAR(255),
+    SERIESDESC          VARCHAR(1000),
+    DURATIONTYPE        VARCHAR(10),
+    DURATION            INTEGER,
+    BASEDATEREQUIRED    BIT DEFAULT 0,
+    BASEDATELABEL       VARCHAR(100),
+    YEARLABEL           VARCHAR(50),
+    ALLOWBASEDATECHANGE VARCHAR(1)
+);
