@@ -17,7 +17,7 @@ namespace DevExpress.XtraBars
         private bool pushing;
 
         public event ItemCancelEventHandler ShowingEditor;
-        /// <summary>Raised when EditValue changes (set in code or by its editors).</summary>
+        // The item's value changed (the user's editor or code).
         public event System.EventHandler EditValueChanged;
 
         public RepositoryItem Edit
