@@ -16,7 +16,7 @@ Imports DevExpress.XtraBars
 Partial Public Class frmMain
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private Sub popupNewCabFolder_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popupNewCabFolder.ItemClick, tbtnNewFolder.ItemClick
+    Private Sub popupNewCabFolder_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popupNewCabFolder.ItemClick, tbtnNewFolder.ItemClick, mnuFolder.ItemClick
         Try
             ' Stays True only while this handler runs. The Finally block always clears it,
             ' including on early Exit Sub or an exception.
@@ -219,7 +219,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub popupFolderTemplate_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popupFolderTemplate.ItemClick
+    Private Sub popupFolderTemplate_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popupFolderTemplate.ItemClick, mnuFolderTemplates.ItemClick
         Try
             ' The single SETTEMPLATE right gates all five template editors. Each opens modeless
             ' through Show, so several may be open at once.

@@ -432,7 +432,7 @@ Partial Public Class frmMain
     ''' The focused row must have NAME, ID, SEID and OWNERID values. An empty cell throws on
     ''' ToString, and the Catch only logs it.
     ''' </summary>
-    Private Sub popCreatePDFVersionGrid_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popCreatePDFVersionGrid.ItemClick
+    Private Sub popCreatePDFVersionGrid_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popCreatePDFVersionGrid.ItemClick, popmnuCnvrtTiff.ItemClick
         Try
             CreatePDFVersion(ConvertPDFModule.MainListing, gvActiveView.GetFocusedRowCellValue("NAME").ToString(), gvActiveView.GetFocusedRowCellValue("ID").ToString(), gvActiveView.GetFocusedRowCellValue("SEID").ToString(), gvActiveView.GetFocusedRowCellValue("OWNERID").ToString())
 

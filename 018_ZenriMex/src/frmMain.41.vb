@@ -11,7 +11,7 @@ Partial Public Class frmMain
 
 #Region " Open "
     ''' <summary>Open/View of the grid's menu: a folder row opens the folder, document rows open in their viewer or program.</summary>
-    Private Sub popViewGrid_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popViewGrid.ItemClick
+    Private Sub popViewGrid_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popViewGrid.ItemClick, tbtnsubPDFView.ItemClick
         Try
             blnClickOnGrid = True
             If CStr(gvActiveView.GetFocusedRowCellValue("TAG") & "") = "b" OrElse CStr(gvActiveView.GetFocusedRowCellValue("ID") & "").Trim = "DR" Then

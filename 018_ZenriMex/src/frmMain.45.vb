@@ -479,13 +479,6 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    ''' <summary>Search Options: the user's search columns and defaults (frmSearchOptions).</summary>
-    Private Sub tbtnSearchOptions_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles tbtnSearchOptions.ItemClick
-        Using frm As New frmSearchOptions
-            frm.ShowDialog(Me)
-        End Using
-    End Sub
-
     ''' <summary>Search from the tree or the grid: the advanced search within that folder.</summary>
     Private Sub popSearchGrid_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popSearchGrid.ItemClick, popSearchTree.ItemClick
         Try
@@ -539,19 +532,26 @@ Partial Public Class frmMain
         QuickSearch(CType(sender, BaseEdit).Text)
     End Sub
 
-    ''' <summary>A free-text search of the vault (or of the Search In place) for the text, its results in the search tab.</summary>
+    ''' <summary>A free-text search of the vault (or of the Search In place) for the text in the fields Search Options keeps, its results in the search tab; a document id shows where that document is.</summary>
     Private Sub QuickSearch(ByVal strText As String)
         Try
             strText = If(strText, "").Trim
             If strText = "" Then Exit Sub
             tbtnSearchMain.EditValue = strText
+            Dim blnTextFields, blnIndex, blnContent, blnDocId As Boolean
+            SearchFields(blnTextFields, blnIndex, blnContent, blnDocId)
+            If blnDocId Then
+                OpenLocation(strText.ToUpper(Cl_En))
+                Exit Sub
+            End If
             If objSearch IsNot Nothing AndAlso Not objSearch.IsDisposed Then objSearch.Dispose()
             strSaveSearchNo = ""
             objSearch = New frmSearch(If(String.IsNullOrEmpty(strFolderSearch), ">", strFolderSearch), False, False)
             objSearch.blnFreeSearch = True
             objSearch.txtFreeTextSearch.Text = strText
-            objSearch.chkTextField.Checked = True
-            objSearch.chkContent.Checked = True
+            objSearch.chkTextField.Checked = blnTextFields
+            objSearch.chkProfile.Checked = blnIndex
+            objSearch.chkContent.Checked = blnContent
             blnquicksearch = True
             objSearch.btnFreeTextSearch_Click(objSearch, EventArgs.Empty)
             Dim dt As DataTable = If(dtfilesrch, New DataTable)

@@ -112,6 +112,13 @@ namespace DevExpress.Pdf
             }
         }
 
+        /// <summary>Takes a page (numbered from 1) out of the loaded document.</summary>
+        public void DeletePage(int pageNumber)
+        {
+            Document.Document.Pages.RemoveAt(pageNumber - 1);
+            Document = new PdfDocument(Document.Document);
+        }
+
         /// <summary>Graphics to draw onto pages of the loaded document.</summary>
         public PdfGraphics CreateGraphics()
         {
