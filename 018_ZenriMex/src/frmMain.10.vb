@@ -181,8 +181,7 @@ Partial Public Class frmMain
                 WaitCursor()
                 trvSearch.Enabled = False
 
-                If trvSearch.FocusedNode.Tag Is Nothing Then Exit Sub
-                If trvSearch.FocusedNode Is Nothing OrElse trvSearch.FocusedNode.Tag = Nothing Then
+                If trvSearch.FocusedNode Is Nothing OrElse trvSearch.FocusedNode.Tag Is Nothing OrElse CStr(trvSearch.FocusedNode.Tag) = "" Then
                     Exit Sub
                 End If
 
