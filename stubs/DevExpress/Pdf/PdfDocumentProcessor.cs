@@ -54,6 +54,25 @@ namespace DevExpress.Pdf
             Document = new PdfDocument(doc);
         }
 
+        /// <summary>Adds the pages of another PDF after the pages of the loaded one.</summary>
+        public void AppendDocument(Stream stream)
+        {
+            var copy = new MemoryStream();
+            stream.CopyTo(copy);
+            copy.Position = 0;
+            using (var other = PdfReader.Open(copy, PdfDocumentOpenMode.Import))
+            {
+                foreach (var page in other.Pages)
+                    Document.Document.AddPage(page);
+            }
+            Document = new PdfDocument(Document.Document);
+        }
+
+        public void AppendDocument(string path)
+        {
+            using (var fs = File.OpenRead(path)) AppendDocument(fs);
+        }
+
         public void CloseDocument()
         {
             Document?.Document.Dispose();
@@ -110,6 +129,13 @@ namespace DevExpress.Pdf
                 s.PermitFullQualityPrint = enc.PrintingPermissions == PdfDocumentPrintingPermissions.Allowed;
                 doc.Save(stream, false);
             }
+        }
+
+        /// <summary>Takes a page (numbered from 1) out of the loaded document.</summary>
+        public void DeletePage(int pageNumber)
+        {
+            Document.Document.Pages.RemoveAt(pageNumber - 1);
+            Document = new PdfDocument(Document.Document);
         }
 
         /// <summary>Graphics to draw onto pages of the loaded document.</summary>
