@@ -1,6 +1,6 @@
 -- NEWFOLDERTEMPLATE: keeps a folder template and its folders and documents (the template window's
 -- save). INTID 1 without TEMPID makes the template (FOLDERTEMPLATEMASTER: TEMPNAME, TEMPDESC, owner
--- UID, ALLOWEDIT) and gives its id back in TEMPID; INTID 1 with FFNAME adds a folder (or, with FPATH,
+-- UID, ALLOWEDIT) and gives its id back in TEMPID; INTID 1 with FFNAME (the top folder's may be empty) adds a folder (or, with FPATH,
 -- a document whose bytes are FILECONTENT) under FHEAD to the template TEMPID and gives its id back in
 -- FFID; INTID 2 changes the folder or document FFID. A folder's settings are made from the lists:
 -- profiles PROFILEVALUE/DEFAULTVALUE ("PF0001,PF0002" / "1,0") as a profile template (PFID),
@@ -66,7 +66,7 @@ BEGIN
         INSERT INTO FOLDERTEMPLATEMASTER (TEMPLATEID, TEMPLATENAME, TEMPDESCRIPTION, ALLOWEDIT, OWNERID)
             VALUES (:TEMPID_, TRIM(:TEMPNAME), :TEMPDESC, IIF(UPPER(COALESCE(:ALLOWEDIT, '')) IN ('1', 'TRUE', 'T', 'Y'), 1, 0), :UID);
     END
-    IF (COALESCE(TRIM(FFNAME), '') = '' AND INTID = 1) THEN
+    IF (FFNAME IS NULL AND INTID = 1) THEN
     BEGIN
         SUSPEND;
         EXIT;

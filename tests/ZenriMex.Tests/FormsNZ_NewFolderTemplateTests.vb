@@ -5,8 +5,7 @@ Imports Xunit
 Public Class FormsNZ_NewFolderTemplateTests
     <Fact>
     Public Sub NewTemplateIsKeptWithItsTopFolder()
-        Start()
-        MainWindow()
+        StartClient()
         Dim strName As String = Unique("Projects")
         Using frm As New ZenriMex.frmNewFolderTemplate(True)
             frm.Show()

@@ -5,8 +5,7 @@ Imports Xunit
 ' its menus open.
 Public Class FormsNZ_PdfEditorTests
     Private Shared Function OpenEditor(ByVal strFile As String) As ZenriMex.frmPdfEditor
-        Start()
-        MainWindow()
+        StartClient()
         Dim frm As New ZenriMex.frmPdfEditor("\FD00000001\FL00000001", strFile, False, "")
         frm.Show()
         Return frm

@@ -18,7 +18,7 @@ using VSPDFEditorX;
 
 namespace AxVSPDFEditorX
 {
-    public class AxVSPDFEdit : UserControl
+    public class AxVSPDFEdit : UserControl, System.ComponentModel.ISupportInitialize
     {
         private byte[] data;
         private string password = "";
@@ -48,6 +48,10 @@ namespace AxVSPDFEditorX
             BackColor = Color.DimGray;
             printerObj = new VSPDFPrinterObj(this);
         }
+
+        // A form's designer brackets the ActiveX's setup (BeginInit ... EndInit); nothing waits for it here.
+        public void BeginInit() { }
+        public void EndInit() { }
 
         /// <summary>The ActiveX's saved state from the form's resources (nothing in it is needed here).</summary>
         public AxHost.State OcxState { get; set; }
