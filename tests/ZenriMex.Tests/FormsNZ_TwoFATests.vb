@@ -1,0 +1,36 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' frmTwoFAAuthApp and frmTwoFAVerify: an authenticator app set up with a code it gives, then a
+' later code of the app lets the user in.
+Public Class FormsNZ_TwoFATests
+    <Fact>
+    Public Sub AppIsSetUpAndItsNextCodeIsAccepted()
+        Start()
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\MELRANEX\DVSB").Dispose()
+        Dim app As New TwoFactorAuthNet.TwoFactorAuth("Melranex")
+        Dim strSecret As String
+        Try
+            Using frm As New ZenriMex.frmTwoFAAuthApp("UR0001")
+                frm.Show()
+                strSecret = frm.lblQRCODE.Text.Replace("-", "")
+                frm.txtCode.Text = app.GetCode(strSecret)
+                frm.btnverify.PerformClick()
+                frm.btnSave.PerformClick()
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            End Using
+            Assert.NotEqual("", Scalar("SELECT TWOFACODE FROM USERMASTER WHERE USERID = 'UR0001'"))
+            Using frm As New ZenriMex.frmTwoFAVerify("UR0001")
+                frm.Show()
+                frm.txtCode.Text = "000000"
+                frm.btnVerify.PerformClick()
+                Assert.NotEqual(DialogResult.OK, frm.DialogResult)
+                frm.txtCode.Text = app.GetCode(strSecret)
+                frm.btnVerify.PerformClick()
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            End Using
+        Finally
+            Exec("UPDATE USERMASTER SET TWOFACODE = NULL WHERE USERID = 'UR0001'")
+        End Try
+    End Sub
+End Class
