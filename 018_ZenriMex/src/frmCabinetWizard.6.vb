@@ -723,4 +723,20 @@ Partial Public Class frmCabinetWizard
         SectionButtonEnableDisable()
     End Sub
 #End Region
+#Region "Folder template"
+    ''' <summary>
+    ''' The cabinet's folders are made from the chosen folder template: its icon can be set then,
+    ''' and without a template it is cleared.
+    ''' </summary>
+    Private Sub lkupFolderTemplate_EditValueChanged(sender As Object, e As EventArgs) Handles lkupFolderTemplate.EditValueChanged
+        Dim blnTemplate As Boolean = If(lkupFolderTemplate.EditValue, "").ToString <> ""
+        lnkChangeIconFolder.Enabled = blnTemplate
+        hylClearIcon.Enabled = blnTemplate
+        If Not blnTemplate Then
+            PictIconFolder.Image = Nothing
+            PictIconFolder.Tag = ""
+        End If
+    End Sub
+#End Region
+
 End Class
