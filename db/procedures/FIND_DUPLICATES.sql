@@ -1,0 +1,44 @@
+-- FIND_DUPLICATES(ID, DUPBY, UID): the documents under the cabinet or folder ID ("DV": the whole
+-- vault) that have a twin there: DUPBY 0 the same name (any case), 1 the same size. Each comes with
+-- its security id and owner (for the caller's rights check), its place as a path of names and its
+-- type. The second result set (FIND_DUPLICATES_RS2) holds the rights rows that concern UID.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE FIND_DUPLICATES (
+    ID    VARCHAR(20),
+    DUPBY SMALLINT,
+    UID   CHAR(6))
+RETURNS (
+    FID          CHAR(10),
+    FILENAME     VARCHAR(255),
+    FILESIZE     BIGINT,
+    DOCID        VARCHAR(50),
+    SECURITYID   CHAR(10),
+    OWNERID      CHAR(6),
+    LOCATION     VARCHAR(8000),
+    DOCUMENTTYPE SMALLINT)
+AS
+DECLARE VARIABLE P VARCHAR(8000);
+BEGIN
+    FOR WITH RECURSIVE T AS (
+            SELECT F.FOLDERID FROM FOLDERSTRUCTURE F
+            WHERE (TRIM(:ID) = 'DV' AND F.FOLDERHEADER IS NULL) OR F.FOLDERID = :ID
+            UNION ALL
+            SELECT F.FOLDERID FROM FOLDERSTRUCTURE F JOIN T ON F.FOLDERHEADER = T.FOLDERID
+            WHERE COALESCE(F.FOLDERDELETEFLAG, 'N') = 'N'),
+        D AS (SELECT C.* FROM CONTAINER C JOIN T ON C.FOLDERID = T.FOLDERID WHERE COALESCE(C.FILEDELETEFLAG, 'N') = 'N')
+        SELECT D.FILEID, D.FILENAME, D.FILESIZE, D.SECURITYID, D.OWNERID, D.DOCUMENTTYPE FROM D
+        WHERE EXISTS (SELECT 1 FROM D D2 WHERE D2.FILEID <> D.FILEID
+                      AND ((:DUPBY = 0 AND UPPER(D2.FILENAME) = UPPER(D.FILENAME)) OR (:DUPBY = 1 AND D2.FILESIZE = D.FILESIZE)))
+        ORDER BY IIF(:DUPBY = 0, UPPER(D.FILENAME), LPAD(D.FILESIZE, 20, '0')), D.FILEID
+        INTO :FID, :FILENAME, :FILESIZE, :SECURITYID, :OWNERID, :DOCUMENTTYPE
+    DO
+    BEGIN
+        P = NULL;
+        SELECT PATH FROM GETPATH(:FID, 'N') INTO :P;
+        LOCATION = IIF(P IS NULL, FILENAME, SUBSTRING(P FROM POSITION('>' IN P) + 1));
+        DOCID = FID;
+        SUSPEND;
+    END
+END^
+SET TERM ; ^
+COMMIT;

@@ -1,0 +1,15 @@
+-- GETVALUES(QUERY): the values an outside-valued index offers: the first column of the rows its
+-- query (EXTERNAL_PROPERTIES.QUERY) gives.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE GETVALUES (
+    QUERY VARCHAR(4000))
+RETURNS (
+    VAL VARCHAR(1000))
+AS
+BEGIN
+    IF (COALESCE(TRIM(QUERY), '') = '') THEN EXIT;
+    FOR EXECUTE STATEMENT :QUERY INTO :VAL DO
+        SUSPEND;
+END^
+SET TERM ; ^
+COMMIT;
