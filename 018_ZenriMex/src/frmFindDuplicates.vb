@@ -57,7 +57,7 @@ Public Class frmFindDuplicates
         Try
             If e.Button.Kind = ButtonPredefines.Ellipsis Then
                 Dim strSelectedv As String
-                strSelectedv = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB").GetValue("Openvault")
+                strSelectedv = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB").GetValue("Openvault")
                 objopenvault = New OpenVault.frmOpenvault(strUserId, "QSEARCH", "", False, "*.msg", "DV", False, 0)
                 objopenvault.DefaultLocation = strSelectedv
                 If (objopenvault.ShowDialog() = Windows.Forms.DialogResult.OK) Then
