@@ -18,8 +18,8 @@ Public Class frmAddSignature
             LoadApplicationIcon(Me)
 
             ' Doubling single quotes keeps the user id inside the SQL literal. The name found here
-            ' is what NAME stores when chkname is checked.
-            lblname.Text = objDB.cmdExecuteScalar("SELECT COMMONNAME FROM CERTIFICATES WHERE USERID='" & Replace(strUserId, "'", "''") & "' AND STATUS=0", False)
+            ' is what NAME stores when chkname is checked; a user without a certificate has none.
+            lblname.Text = CStr(objDB.cmdExecuteScalar("SELECT COMMONNAME FROM CERTIFICATES WHERE USERID='" & Replace(strUserId, "'", "''") & "' AND STATUS=0", True))
             ' This counts all the user's signatures, including web ones. Zero forces a new
             ' signature to be default, and one forces an edited signature to stay default.
             cntSign = CInt(objDB.cmdExecuteScalar("SELECT COUNT(SIGNID) FROM SIGNATURE WHERE USERID='" & Replace(strUserId, "'", "''") & "'", False))
@@ -65,7 +65,7 @@ Public Class frmAddSignature
 
                 ' New text signatures start at the first style, 36 points.
                 ifont = 0
-                sfont = CustomFont.GetInstance(fontcol(0), 36, System.Drawing.FontStyle.Regular)
+                sfont = SignFont(fontcol(0), 36, System.Drawing.FontStyle.Regular)
                 btnPrevStyle.Enabled = False
             End If
         Catch ex As Exception
@@ -139,7 +139,7 @@ Public Class frmAddSignature
             ' FONT is saved as "index♠size", so "3♠36" reloads fontcol(3) at 36 points.
             Dim arr As String() = dr("FONT").ToString.Split(("♠"))
 
-            sfont = CustomFont.GetInstance(fontcol(arr(0)), CInt(arr(1)), System.Drawing.FontStyle.Regular)
+            sfont = SignFont(fontcol(arr(0)), CInt(arr(1)), System.Drawing.FontStyle.Regular)
 
             ifont = arr(0)
             If ifont = 0 Then
@@ -633,7 +633,7 @@ Public Class frmAddSignature
             ' Sizes change in steps of 2. Shrinking is allowed from 6 or more, so the smallest
             ' reachable size is 4, and the next click disables the button.
             If sfont.Size >= 6 Then
-                sfont = CustomFont.GetInstance(fontcol(ifont), sfont.Size - 2, System.Drawing.FontStyle.Regular)
+                sfont = SignFont(fontcol(ifont), sfont.Size - 2, System.Drawing.FontStyle.Regular)
                 CreatepicviewerImage()
             Else
                 btnsmallfont.Enabled = False
@@ -648,7 +648,7 @@ Public Class frmAddSignature
             btnsmallfont.Enabled = True
             ' Growing is allowed up to 44, so the largest reachable size is 46.
             If sfont.Size <= 44 Then
-                sfont = CustomFont.GetInstance(fontcol(ifont), sfont.Size + 2, System.Drawing.FontStyle.Regular)
+                sfont = SignFont(fontcol(ifont), sfont.Size + 2, System.Drawing.FontStyle.Regular)
                 CreatepicviewerImage()
             Else
                 btnbigfont.Enabled = False
@@ -669,7 +669,7 @@ Public Class frmAddSignature
                 btnPrevStyle.Enabled = True
                 btnNextStyle.Enabled = True
             End If
-            sfont = CustomFont.GetInstance(fontcol(ifont), sfont.Size, System.Drawing.FontStyle.Regular)
+            sfont = SignFont(fontcol(ifont), sfont.Size, System.Drawing.FontStyle.Regular)
             CreatepicviewerImage()
             setlblStyle()
         Catch ex As Exception
@@ -689,7 +689,7 @@ Public Class frmAddSignature
                 btnPrevStyle.Enabled = True
                 btnNextStyle.Enabled = True
             End If
-            sfont = CustomFont.GetInstance(fontcol(ifont), sfont.Size, System.Drawing.FontStyle.Regular)
+            sfont = SignFont(fontcol(ifont), sfont.Size, System.Drawing.FontStyle.Regular)
             CreatepicviewerImage()
             setlblStyle()
         Catch ex As Exception
@@ -709,4 +709,14 @@ Public Class frmAddSignature
             WriteLogError(LogLocation.sourceCode, ex)
         End Try
     End Sub
+    ''' <summary>
+    ''' The handwriting font of that name and size; when the embedded fonts are not there (their
+    ''' resources are empty in this checkout) a serif italic of that size, so text signatures can still
+    ''' be drawn and sized.
+    ''' </summary>
+    Private Function SignFont(ByVal fontname As String, ByVal Size As Single, ByVal style As System.Drawing.FontStyle) As Font
+        Dim f As Font = CustomFont.GetInstance(fontname, Size, style)
+        If f Is Nothing Then f = New Font(FontFamily.GenericSerif, Size, System.Drawing.FontStyle.Italic)
+        Return f
+    End Function
 End Class

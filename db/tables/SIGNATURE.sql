@@ -1,7 +1,8 @@
 -- The signatures and initials a user keeps for signing documents: as a picture (IMAGEFILE, the
 -- composed FINALIMAGE) or a text in a font, with the time stamp shown and its format, the name,
--- designation, company, contact and e-mail shown with it; SIGNNAME WEB_SIGNATURE / WEB_INITIALS
--- are the ones placed on documents; DEFAULTSIGN marks the user's default.
+-- designation, company, contact and e-mail shown with it, what it is used for (USEDFOR: SIGN);
+-- SIGNNAME WEB_SIGNATURE / WEB_INITIALS are the ones placed on documents; DEFAULTSIGN marks the
+-- user's default.
 CREATE TABLE SIGNATURE (
     SIGNID           VARCHAR(10) NOT NULL PRIMARY KEY,
     USERID           CHAR(6),
@@ -12,7 +13,7 @@ CREATE TABLE SIGNATURE (
     IMAGEFILE        BLOB,
     SIGN_TEXT        VARCHAR(500),
     FONT             VARCHAR(255),
-    USEDFOR          SMALLINT DEFAULT 0,
+    USEDFOR          VARCHAR(10) DEFAULT 'SIGN',
     DESIGNATION      VARCHAR(255),
     SIGN_VISIBLE     BIT DEFAULT 1,
     CONTACTINFO      VARCHAR(255),
