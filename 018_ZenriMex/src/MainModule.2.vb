@@ -238,23 +238,26 @@ Partial Module MainModule
         Return strPath.Trim("\"c).Split("\"c)(0)
     End Function
 
-    ''' <summary>True when a profile (or the profile of a folder or file) fills its indexes automatically.</summary>
+    ''' <summary>
+    ''' True when a profile (or the profile of a folder or file) files its documents by their values
+    ''' (a base or dynamic location in PROFILEPROPMAPPING), so its folders are made by the filing.
+    ''' </summary>
     Public Function IsAutoFillingApplied(ByVal strId As String) As Boolean
         Try
             Dim strProfile As String = ProfileOf(strId)
             If strProfile = "" Then Return False
-            Return CInt(DbScalar("SELECT COUNT(*) FROM PROFILEAUTOFILL WHERE PROFID=@P0", strProfile)) > 0
+            Return CInt(DbScalar("SELECT COUNT(*) FROM PROFILEPROPMAPPING WHERE PROFILEID=@P0 AND MAPPEDTO IN ('BASLOC', 'DYNLOC')", strProfile)) > 0
         Catch ex As Exception
             WriteLog(ex.ToString)
             Return False
         End Try
     End Function
 
-    ''' <summary>True when a profile (or any of a comma list) names its files by a template.</summary>
+    ''' <summary>True when a profile (or any of a comma list) names its files from its values (FLNAME in PROFILEPROPMAPPING).</summary>
     Public Function IsAutoNamingApplied(ByVal strProfiles As String) As Boolean
         Try
             For Each strProfile As String In CStr(strProfiles).Split(","c)
-                If strProfile.Trim <> "" AndAlso CInt(DbScalar("SELECT COUNT(*) FROM PROFILENAMING WHERE PROFID=@P0", strProfile.Trim)) > 0 Then
+                If strProfile.Trim <> "" AndAlso CInt(DbScalar("SELECT COUNT(*) FROM PROFILEPROPMAPPING WHERE PROFILEID=@P0 AND MAPPEDTO='FLNAME'", strProfile.Trim)) > 0 Then
                     Return True
                 End If
             Next
@@ -268,9 +271,9 @@ Partial Module MainModule
     Private Function ProfileOf(ByVal strId As String) As String
         strId = Path.GetFileName(CStr(strId))
         If strId.StartsWith("FD", StringComparison.OrdinalIgnoreCase) Then
-            Return CStr(DbScalarOrNothing("SELECT PROFID FROM FOLDERSTRUCTURE WHERE FOLDERID=@P0", strId)).Trim
+            Return CStr(DbScalarOrNothing("SELECT PROFID FROM FOLDERSTRUCTURE WHERE FOLDERID=@P0", strId) & "").Trim
         ElseIf strId.StartsWith("FL", StringComparison.OrdinalIgnoreCase) Then
-            Return CStr(DbScalarOrNothing("SELECT PROFID FROM CONTAINER WHERE FILEID=@P0", strId)).Trim
+            Return CStr(DbScalarOrNothing("SELECT PROFID FROM CONTAINER WHERE FILEID=@P0", strId) & "").Trim
         End If
         Return strId
     End Function

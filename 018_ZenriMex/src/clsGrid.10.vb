@@ -16,7 +16,7 @@ Partial Public Class clsGrid
     ''' <summary>
     ''' Fills the grid for a tree node: the vault, a cabinet or a folder with its contents; the
     ''' workspace's lists of documents (checked out 10, recently accessed 11, new 12, added 13);
-    ''' the workspace, recent documents and workflow overviews.
+    ''' the workspace, recent documents and workflow overviews; then lays out the list's columns.
     ''' </summary>
     Public Sub FillGrid(ByVal node As TreeListNode)
         Select Case CStr(node.Tag)
@@ -29,17 +29,32 @@ Partial Public Class clsGrid
             Case "MWRAA" : FillFoldersFiles(node, 13)
             Case Else : FillFoldersFiles(node)
         End Select
+        ' The list's columns as the search's list gets them: the inner ones hidden (with the
+        ' workspace's and the row number this table adds), the folder's
+        ' chosen columns (or the default set) shown in order, dates in the user's format.
+        Dim strRoot As String = CStr(node.RootNode.Tag)
+        If blnthumbnail OrElse strRoot = "WORKFLOW" OrElse gvExplorer Is Nothing OrElse gvExplorer.Columns("ICON") Is Nothing Then Exit Sub
+        hideGridColumns(If(strRoot = "MW" OrElse strRoot = "SHAREDSPACE", strRoot, "DV"))
+        setGridColumns(Path.GetFileName(CStr(node("PATH"))))
+        For Each strCol As String In New String() {"MW", "FOLDER", "ROWNO"}
+            If gvExplorer.Columns(strCol) IsNot Nothing Then gvExplorer.Columns(strCol).Visible = False
+        Next
+        DateFormatColumn()
     End Sub
 
-    ''' <summary>The grid's empty table: the columns every fill of the grid gives values to.</summary>
+    ''' <summary>
+    ''' The grid's empty table: the columns every fill of the grid gives values to, and those the
+    ''' grid's layout names (records series, shared space) that only some fills do.
+    ''' </summary>
     Public Function GridTable() As DataTable
         Dim dt As New DataTable
         For Each strCol As String In New String() {"NAME", "DESCRIPTION", "DISPLAY SIZE", "ID", "PATH", "TAG", "CHECK OUT", "OUT BY", "OWNER", "OWNERID", "SEID",
                                                    "EXTENSION", "VERSION", "VERSIONNOTES", "NOTES", "LOCATION", "LINKTO", "TOKENID", "SECTIONID", "SECTIONNAME",
-                                                   "FOLDERHEADERID", "FLAGNAME", "PROFID", "DOCUMENTID", "PAGECOUNT", "MW", "FOLDER"}
+                                                   "FOLDERHEADERID", "FLAGNAME", "PROFID", "DOCUMENTID", "PAGECOUNT", "MW", "FOLDER",
+                                                   "TYPE", "URIGHTS", "SERIESID", "SERIESNAME", "SHAREDSPACEID", "SHAREDWITH", "SHAREDBY", "ACCESSRIGHTS", "ACCESSRIGHTSENUM"}
             dt.Columns.Add(strCol, GetType(String))
         Next
-        For Each strCol As String In New String() {"CREATED DATE", "MODIFIED DATE", "ACCESSED DATE"}
+        For Each strCol As String In New String() {"CREATED DATE", "MODIFIED DATE", "ACCESSED DATE", "EXPIRYDATE"}
             dt.Columns.Add(strCol, GetType(Date))
         Next
         dt.Columns.Add("SIZE", GetType(Double))

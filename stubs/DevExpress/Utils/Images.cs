@@ -14,8 +14,9 @@ namespace DevExpress.Utils
         public Image this[int index] { get => (Image)List[index]; set => List[index] = value; }
         public Image this[string key] { get { int i = keys.IndexOf(key); return i >= 0 && i < Count ? this[i] : null; } }
 
-        public int Add(Image image) { keys.Add(""); return List.Add(image); }
-        public int Add(Image image, string key) { keys.Add(key ?? ""); return List.Add(image); }
+        // An image added where SetKeyName already named a place (the designer names them before the images come) takes that name.
+        public int Add(Image image) { if (keys.Count <= Count) keys.Add(""); return List.Add(image); }
+        public int Add(Image image, string key) { if (keys.Count <= Count) keys.Add(key ?? ""); else keys[Count] = key ?? ""; return List.Add(image); }
         public void AddRange(IEnumerable images) { foreach (Image i in images) Add(i); }
         public void AddImage(Image image) { Add(image); }
         public void AddImage(Image image, string key) { Add(image, key); }

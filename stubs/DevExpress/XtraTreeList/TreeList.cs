@@ -403,9 +403,17 @@ namespace DevExpress.XtraTreeList
             get { return selectImageList; }
             set
             {
+                if (selectImageList is ImageCollection old) old.Changed -= SelectImagesChanged;
                 selectImageList = value;
+                if (value is ImageCollection images) images.Changed += SelectImagesChanged;
                 ImageList = AsImageList(value);
             }
+        }
+
+        // An image collection that gets images later (icons added as nodes need them) is copied again.
+        private void SelectImagesChanged(object sender, EventArgs e)
+        {
+            ImageList = AsImageList(selectImageList);
         }
 
         public new object StateImageList
@@ -413,9 +421,29 @@ namespace DevExpress.XtraTreeList
             get { return stateImageList; }
             set
             {
+                if (stateImageList is ImageCollection old) old.Changed -= StateImagesChanged;
                 stateImageList = value;
+                if (value is ImageCollection images) images.Changed += StateImagesChanged;
                 base.StateImageList = AsImageList(value);
+                ShowStateImages();
             }
+        }
+
+        private void StateImagesChanged(object sender, EventArgs e)
+        {
+            base.StateImageList = AsImageList(stateImageList);
+            ShowStateImages();
+        }
+
+        private void ShowStateImages()
+        {
+            foreach (TreeListNode node in nodes.All()) node.ShowStateImage();
+        }
+
+        protected override void CreateHandle()
+        {
+            ShowStateImages();
+            base.CreateHandle();
         }
 
         internal ImageList StateImageListCore

@@ -132,7 +132,8 @@ namespace DevExpress.XtraEditors.Repository
                     }
                     object mineValue;
                     try { mineValue = target.GetValue(this); } catch { continue; }
-                    if (mineValue == null || v == null || ReferenceEquals(mineValue, v)) continue;
+                    // a property giving the item itself (a look-up's Properties) is not copied into itself again
+                    if (mineValue == null || v == null || ReferenceEquals(mineValue, v) || ReferenceEquals(mineValue, this) || ReferenceEquals(v, item)) continue;
                     var assign = mineValue.GetType().GetMethod("Assign", new[] { v.GetType() })
                         ?? mineValue.GetType().GetMethod("Assign", new[] { mineValue.GetType() });
                     if (assign != null) { try { assign.Invoke(mineValue, new[] { v }); } catch { } continue; }

@@ -144,6 +144,22 @@ namespace DevExpress.XtraTreeList.Nodes
             }
         }
 
+        // The tree list draws no state picture for an index its list does not hold (yet); the
+        // WinForms tree would fail on it, so it gets the index only while the list has it.
+        private int stateImageIndex = -1;
+
+        public new int StateImageIndex
+        {
+            get { return stateImageIndex; }
+            set { stateImageIndex = value; ShowStateImage(); }
+        }
+
+        internal void ShowStateImage()
+        {
+            ImageList list = TreeView?.StateImageList;
+            base.StateImageIndex = list != null && stateImageIndex >= list.Images.Count ? -1 : stateImageIndex;
+        }
+
         internal int SelectImageIndex
         {
             get { return SelectedImageIndex; }

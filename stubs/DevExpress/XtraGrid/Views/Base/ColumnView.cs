@@ -824,11 +824,9 @@ namespace DevExpress.XtraGrid.Views.Base
 
         private int FirstDisplayedColumn()
         {
-            foreach (DataGridViewColumn column in GridControl.Columns)
-            {
-                if (column.Visible) return column.Index;
-            }
-            return -1;
+            // the leftmost shown column (columns are shown in their visible order, not their index order)
+            DataGridViewColumn first = GridControl.Columns.GetFirstColumn(DataGridViewElementStates.Visible);
+            return first == null ? -1 : first.Index;
         }
 
         private void PushSelection()
