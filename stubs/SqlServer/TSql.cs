@@ -283,6 +283,10 @@ namespace SqlServerStandIn
                         int style = -1;
                         if (a.Count == 3) int.TryParse(Arg(a, 2), out style);
                         if (IsCharType(type) && style >= 0) return DateText(value, style);
+                        // A date literal in the month-first styles (101 mm/dd/yyyy, 110 mm-dd-yyyy), time
+                        // part or not: Firebird reads mm/dd/yyyy as a timestamp.
+                        if ((style == 101 || style == 110) && value.TrimStart().StartsWith("'"))
+                            return "CAST(CAST(" + value.Replace('-', '/') + " AS TIMESTAMP) AS " + FirebirdType(type) + ")";
                         return "CAST(" + value + " AS " + FirebirdType(type) + ")";
                     }
             }

@@ -84,7 +84,6 @@ namespace DevExpress.XtraEditors
                 var t = DisplayText;
                 if (cb.Text != t) cb.Text = t;
             }
-            lastIndex = cb.SelectedIndex;
         }
 
         protected int FindItemIndex(object value)

@@ -1,0 +1,57 @@
+Imports System.Reflection
+
+' What the page tests share: the server manager on the test database DVSBTEST (DB_NAME and
+' DB_PASSWORD override it), a form's own handlers called by name, and the answer given to the
+' message boxes and dialogs a handler opens.
+Public Module TestSupport
+    Public ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
+    Public ReadOnly Db As String = If(Environment.GetEnvironmentVariable("DB_NAME"), "DVSBTEST")
+
+    ''' <summary>Connects the program (objDB, connectionString) to the test database as the administrator UR0001.</summary>
+    Public Sub Connect()
+        DVCommon.connectionString = "Data Source=localhost;Initial Catalog=" & Db & ";User ID=DVSBSA;Password=" & Pwd
+        DVCommon.dbPwd = Pwd
+        DVCommon.objDB = New DBOperation.clsSQLDBOperation(DVCommon.connectionString)
+        DVCommon.strUserId = "UR0001"
+    End Sub
+
+    Public Function Scalar(ByVal strSql As String) As String
+        Return CStr(DVCommon.objDB.cmdExecuteScalar(strSql, False))
+    End Function
+
+    Public Sub Exec(ByVal strSql As String)
+        DVCommon.objDB.cmdExecuteNonQuery(strSql)
+    End Sub
+
+    ''' <summary>Calls a form's own (private) handler or routine by name.</summary>
+    Public Function Invoke(ByVal target As Object, ByVal strName As String, ParamArray args() As Object) As Object
+        Dim m As MethodInfo = target.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
+            First(Function(x) x.Name = strName AndAlso x.GetParameters().Length = args.Length)
+        Return m.Invoke(target, args)
+    End Function
+
+    ''' <summary>Runs an action; each modal window it opens (message boxes, dialogs) is closed with the
+    ''' given answers in turn (the last one for any further window). The windows' texts are returned.</summary>
+    Public Function Answering(ByVal action As Action, ParamArray answers() As DialogResult) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim timer As New Timer With {.Interval = 200}
+        Dim n As Integer
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                       If before.Contains(f) OrElse Not f.Modal Then Continue For
+                                       seen.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text)
+                                       f.DialogResult = answers(Math.Min(n, answers.Length - 1))
+                                       n += 1
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return seen
+    End Function
+End Module
