@@ -98,7 +98,7 @@ Partial Public Class frmServer
 
     ''' <summary>
     ''' Reads the server key into the program's shared settings: the database and its login (the
-    ''' connection string), where the documents are, whether this installation runs the database
+    ''' connection string, also the business layer's), where the documents are, whether this installation runs the database
     ''' server (InstallDBbyUs), and the software's and database's version. Nothing when the key is missing.
     ''' </summary>
     Public Shared Function ReadServerKey() As RegistryKey
@@ -111,6 +111,7 @@ Partial Public Class frmServer
         strDocsLocation = CStr(key.GetValue("DocsLocation", ""))
         blnSQLhandleByUS = CStr(key.GetValue("InstallDBbyUs", "False")).ToUpper(Cl_En) = "TRUE"
         connectionString = GetSQLConnectionStringBuilder(CStr(key.GetValue("Server", "localhost")), dbUserName, dbPwd, DBName)
+        MelranexBL.mainmodule.ConnectionString = connectionString
         strSoftVersion = My.Application.Info.Version.ToString(2)
         strDBVersion = strSoftVersion
         Return key

@@ -46,7 +46,7 @@ Public Class frmWatchFolderWizard
             If dt.Rows.Count > 0 Then
                 txtName.Text = CStr(dt.Rows(0)("FOLDERNAME"))
                 txtPath.Text = If(IsDBNull(dt.Rows(0)("FOLDERPATH")), "", CStr(dt.Rows(0)("FOLDERPATH")))
-                For Each row As DataRow In dtProfiles.Select("PROFILEID = '" & CStr(dt.Rows(0)("PROFID")).Replace("'", "''") & "'")
+                For Each row As DataRow In dtProfiles.Select("PROFILEID = '" & CStr(dt.Rows(0)("PROFILEID")).Replace("'", "''") & "'")
                     cmbProfile.EditValue = row("PROFILENAME")
                 Next
             End If

@@ -12,6 +12,7 @@ Public Module TestSupport
         DVCommon.connectionString = "Data Source=localhost;Initial Catalog=" & Db & ";User ID=DVSBSA;Password=" & Pwd
         DVCommon.dbPwd = Pwd
         DVCommon.objDB = New DBOperation.clsSQLDBOperation(DVCommon.connectionString)
+        MelranexBL.mainmodule.ConnectionString = DVCommon.connectionString
         DVCommon.strUserId = "UR0001"
     End Sub
 

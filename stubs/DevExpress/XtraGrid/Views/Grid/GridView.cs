@@ -303,14 +303,24 @@ namespace DevExpress.XtraGrid.Views.Grid
             RowClick(this, new RowClickEventArgs(mouse, e.RowIndex));
         }
 
-        // A click on an editable cell whose editor is a picture (the column's, or the one CustomRowCellEdit picks) is a
-        // click on that editor.
+        // A click on an editable cell whose editor is a picture or a link (the column's, or the one CustomRowCellEdit
+        // picks) is a click on that editor.
         internal void ClickCellEditor(int rowHandle, GridColumn column)
         {
             if (column == null || !column.OptionsColumn.AllowEdit) return;
             CustomRowCellEditEventArgs args = new CustomRowCellEditEventArgs(rowHandle, column, column.ColumnEdit);
             CustomRowCellEdit?.Invoke(this, args);
             if (args.RepositoryItem is DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit picture) picture.RaiseClick(this, EventArgs.Empty);
+            else if (args.RepositoryItem is DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit link)
+            {
+                // A link cell is clicked through its editor, shown in the cell on the grid while the click runs.
+                var editor = new DevExpress.XtraEditors.HyperLinkEdit { EditValue = GetRowCellValue(rowHandle, column) };
+                int index = GridControl.Columns.IndexOf(column);
+                if (index >= 0 && rowHandle >= 0 && rowHandle < GridControl.RowCount) editor.Bounds = GridControl.GetCellDisplayRectangle(index, rowHandle, false);
+                GridControl.Controls.Add(editor);
+                try { link.RaiseClick(editor, EventArgs.Empty); }
+                finally { GridControl.Controls.Remove(editor); editor.Dispose(); }
+            }
         }
 
         // Lets CustomRowCellEdit choose a cell's editor (remembered: cells edit with the column's DataGridView cell).
