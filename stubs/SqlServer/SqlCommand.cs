@@ -100,7 +100,7 @@ namespace SqlServerStandIn
             }
         }
 
-        class ProcedureParameter { public string Name; public bool Output; public bool HasDefault; }
+        class ProcedureParameter { public string Name; public bool Output; public bool HasDefault; public bool Text; }
 
         void BindProcedure(FbCommand c)
         {
@@ -128,12 +128,12 @@ namespace SqlServerStandIn
                 if (t == null) throw new InvalidOperationException("Could not find stored procedure '" + name + "'.");
                 type = t == DBNull.Value ? 0 : Convert.ToInt32(t);
             }
-            using (var meta = new FbCommand("SELECT TRIM(RDB$PARAMETER_NAME), RDB$PARAMETER_TYPE, IIF(RDB$DEFAULT_SOURCE IS NULL, 0, 1) FROM RDB$PROCEDURE_PARAMETERS WHERE RDB$PROCEDURE_NAME = @N AND RDB$PACKAGE_NAME IS NULL ORDER BY RDB$PARAMETER_TYPE, RDB$PARAMETER_NUMBER", c.Connection, c.Transaction))
+            using (var meta = new FbCommand("SELECT TRIM(P.RDB$PARAMETER_NAME), P.RDB$PARAMETER_TYPE, IIF(P.RDB$DEFAULT_SOURCE IS NULL, 0, 1), IIF(F.RDB$FIELD_TYPE = 261 AND F.RDB$FIELD_SUB_TYPE = 1, 1, 0) FROM RDB$PROCEDURE_PARAMETERS P LEFT JOIN RDB$FIELDS F ON F.RDB$FIELD_NAME = P.RDB$FIELD_SOURCE WHERE P.RDB$PROCEDURE_NAME = @N AND P.RDB$PACKAGE_NAME IS NULL ORDER BY P.RDB$PARAMETER_TYPE, P.RDB$PARAMETER_NUMBER", c.Connection, c.Transaction))
             {
                 meta.Parameters.Add("@N", name);
                 using (FbDataReader r = meta.ExecuteReader())
                     while (r.Read())
-                        declared.Add(new ProcedureParameter { Name = r.GetString(0), Output = r.GetInt32(1) == 1, HasDefault = r.GetInt32(2) == 1 });
+                        declared.Add(new ProcedureParameter { Name = r.GetString(0), Output = r.GetInt32(1) == 1, HasDefault = r.GetInt32(2) == 1, Text = r.GetInt32(3) == 1 });
             }
 
             var inputs = declared.Where(d => !d.Output).ToList();
@@ -150,7 +150,11 @@ namespace SqlServerStandIn
             {
                 string marker = "@P" + i;
                 args.Add(marker);
-                c.Parameters.Add(given[i] != null ? given[i].ToFirebird(marker) : new FbParameter(marker, DBNull.Value));
+                FbParameter p = given[i] != null ? given[i].ToFirebird(marker) : new FbParameter(marker, DBNull.Value);
+                // SQL Server turns a number or date handed to a text (BLOB) parameter into its text; Firebird's client won't.
+                if (inputs[i].Text && p.Value != null && !(p.Value is DBNull) && !(p.Value is string) && !(p.Value is byte[]))
+                    p.Value = Convert.ToString(p.Value, System.Globalization.CultureInfo.InvariantCulture);
+                c.Parameters.Add(p);
             }
             string call = Quote(name) + (args.Count > 0 ? "(" + string.Join(", ", args) + ")" : "");
             // Firebird lets no output of a procedure share an input's name: such an output is declared with a
