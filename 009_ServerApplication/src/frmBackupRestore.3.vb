@@ -176,7 +176,7 @@ Partial Public Class frmBackupRestore
             ' the docs folder name and the subpath are kept. For example, docs "D:\Srv\Docs" and
             ' dirName "D:\Srv\Docs\A" give "Docs\A" under the backup folder. dirName must start
             ' with the docs folder's parent path.
-            Directory.CreateDirectory(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOf("\") + 1))
+            Directory.CreateDirectory(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOfAny({"\"c, "/"c}) + 1))
             Dim dirInfo As DirectoryInfo() = dir.GetDirectories()
 
             Dim fileInfo As FileInfo() = dir.GetFiles()
@@ -189,14 +189,14 @@ Partial Public Class frmBackupRestore
                         ' everything, the same as a full one.
                         If rbtnFullIncremental.SelectedIndex = 0 OrElse dtLastBackupRun = Nothing Then
                             Dim zip As New ZipArchive( _
-                                strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOf("\") + 1) & "\" & fileInfo(i).Name & ".zip", _
+                                strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOfAny({"\"c, "/"c}) + 1) & "\" & fileInfo(i).Name & ".zip", _
                             FileMode.Create)
                             zip.Add(fileInfo(i).FullName, False)
                             zip.Close()
                         ElseIf fileInfo(i).CreationTime >= dtLastBackupRun OrElse _
                                 fileInfo(i).LastWriteTime >= dtLastBackupRun Then
                             Dim zip As New ZipArchive( _
-                                strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOf("\") + 1) & "\" & fileInfo(i).Name & ".zip", _
+                                strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOfAny({"\"c, "/"c}) + 1) & "\" & fileInfo(i).Name & ".zip", _
                             FileMode.Create)
                             zip.Add(fileInfo(i).FullName, False)
                             zip.Close()
@@ -208,17 +208,17 @@ Partial Public Class frmBackupRestore
                 For i = 0 To fileInfo.Length - 1
                     If File.Exists(fileInfo(i).FullName) Then
                         Dim zip As New ZipArchive( _
-                            strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOf("\") + 1) & "\" & fileInfo(i).Name & ".zip", _
+                            strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOfAny({"\"c, "/"c}) + 1) & "\" & fileInfo(i).Name & ".zip", _
                         FileMode.Create)
                         zip.Add(fileInfo(i).FullName, False)
                         zip.Close()
                         ' filesize is a form field, so the total carries across recursive calls
                         ' and into BackUpIndex and BackUpDB. It only grows in the media branch.
-                        filesize = filesize + FileLen(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOf("\") + 1) & "\" & fileInfo(i).Name & ".zip")
+                        filesize = filesize + FileLen(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOfAny({"\"c, "/"c}) + 1) & "\" & fileInfo(i).Name & ".zip")
                         If filesize > splitSize Then
                             ' A single zip larger than splitSize cannot fit in any split, so the
                             ' backup stops with a message instead of opening a new folder.
-                            If FileLen(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOf("\") + 1) & "\" & fileInfo(i).Name & ".zip") > splitSize Then
+                            If FileLen(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOfAny({"\"c, "/"c}) + 1) & "\" & fileInfo(i).Name & ".zip") > splitSize Then
                                 If rbtnDiskType.SelectedIndex = 0 Then
                                     XtraMessageBox.Show(Message("A229"), strDVTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Throw New Exception("File Size Exception")
@@ -230,7 +230,7 @@ Partial Public Class frmBackupRestore
                                 ' The running total has passed splitSize but this zip alone fits,
                                 ' so it is removed here and written again into the next split
                                 ' folder.
-                                File.Delete(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOf("\") + 1) & "\" & fileInfo(i).Name & ".zip")
+                                File.Delete(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOfAny({"\"c, "/"c}) + 1) & "\" & fileInfo(i).Name & ".zip")
                                 splits = splits + 1
                                 ' The first split appends the number to the folder name, and later
                                 ' splits replace the previous number. For example, "Bk" becomes
@@ -240,7 +240,7 @@ Partial Public Class frmBackupRestore
                                 Else
                                     strBackupSubDirectory = strBackupSubDirectory & splits - 1
                                 End If
-                                Directory.CreateDirectory(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOf("\") + 1))
+                                Directory.CreateDirectory(strBackupSubDirectory & "\" & dirName.Remove(0, strDocsLocation.LastIndexOfAny({"\"c, "/"c}) + 1))
                                 ' The count restarts for the new folder.
                                 filesize = 0
                                 ' Stepping the index back makes the loop retry the same file, so
@@ -273,13 +273,13 @@ Partial Public Class frmBackupRestore
         Try
             stop_indexing()
             Try
-                Dim dir As New DirectoryInfo(Path.GetDirectoryName(strDocsLocation) & "\Idx data")
-                Directory.CreateDirectory(strBackupSubDirectory & "\Idx data")
+                Dim dir As New DirectoryInfo(Path.GetDirectoryName(strDocsLocation) & "\Idx Data")
+                Directory.CreateDirectory(strBackupSubDirectory & "\Idx Data")
                 Dim fileInfo As FileInfo() = dir.GetFiles()
                 Dim i As Short
                 For i = 0 To fileInfo.Length - 1
                     Dim zip As New ZipArchive( _
-                    strBackupSubDirectory & "\Idx data\" & fileInfo(i).Name & ".zip", _
+                    strBackupSubDirectory & "\Idx Data\" & fileInfo(i).Name & ".zip", _
                     FileMode.CreateNew)
                     zip.Add(fileInfo(i).FullName)
                     zip.Close()
@@ -316,8 +316,8 @@ Partial Public Class frmBackupRestore
             ' DriveType 4 is a network drive.
             If (txtBackupLocation.Text.StartsWith("\\")) OrElse mcObj("DriveType").ToString = 4 Then
                 ' For network targets the backup is written to the temp folder first and then
-                ' copied. The expected size is the current DVSB.FDB length.
-                Backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(IO.Path.GetTempPath & "\DVSB.gbk"), (FileLen(IO.Path.GetDirectoryName(strDocsLocation) & "\Tab\DVSB.FDB"))))
+                ' copied. The expected size is the current DVSB.fdb length.
+                Backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(IO.Path.GetTempPath & "\DVSB.gbk"), (FileLen(IO.Path.GetDirectoryName(strDocsLocation) & "\Tab\DVSB.fdb"))))
                 Backup.Execute()
                 File.Copy(IO.Path.GetTempPath & "DVSB.gbk", strBackupSubDirectory & "\DVSB.gbk")
                 Application.DoEvents()
@@ -330,7 +330,7 @@ Partial Public Class frmBackupRestore
                 ' This path leaves filesize unchanged.
                 Exit Sub
             End If
-            Backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(strBackupSubDirectory & "\DVSB.gbk"), (FileLen(IO.Path.GetDirectoryName(strDocsLocation) & "\Tab\DVSB.FDB"))))
+            Backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(strBackupSubDirectory & "\DVSB.gbk"), (FileLen(IO.Path.GetDirectoryName(strDocsLocation) & "\Tab\DVSB.fdb"))))
             Backup.Execute()
 
             filesize = filesize + FileLen(strBackupSubDirectory & "\DVSB.gbk")
@@ -537,7 +537,7 @@ Partial Public Class frmBackupRestore
             'Get doc folder size
             size = GetFolderSize(strDocsLocation)
             'Get index folder size
-            size = size + GetFolderSize(Path.GetDirectoryName(strDocsLocation) & "\Idx data")
+            size = size + GetFolderSize(Path.GetDirectoryName(strDocsLocation) & "\Idx Data")
             'Get table folder size
             size = size + GetFolderSize(System.IO.Path.GetDirectoryName(strDocsLocation) & "\Tab")
             backupsize = size

@@ -202,7 +202,7 @@ Partial Public Class frmBackupRestore
 
             ''''check whether the idx directory exists or not
 
-            If System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDocsLocation) & "\Idx data") Then
+            If System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDocsLocation) & "\Idx Data") Then
 
                 BackUpIndex()
 
@@ -394,7 +394,7 @@ Partial Public Class frmBackupRestore
 
                 strRestoreSubDirectory = txtRestorePath.Text & "\" & cmbBackupIncrements.Properties.Items(i)
 
-                RestoreDocs(strRestoreSubDirectory & "\docs")
+                RestoreDocs(strRestoreSubDirectory & "\Docs")
 
             Next
             ' Index and database come only from the chosen entry, so strRestoreSubDirectory is

@@ -45,7 +45,7 @@ Partial Public Class frmBackupRestore
 
             ' The index and database are looked for only in the first disc's folder, before the
             ' loop. Documents are restored from every disc.
-            If Directory.Exists(strRestoreSubDirectory & "\Idx data") = True Then
+            If Directory.Exists(strRestoreSubDirectory & "\Idx Data") = True Then
                 Call RestoreIndex()
             End If
 
@@ -61,8 +61,8 @@ Partial Public Class frmBackupRestore
                     strRestoreSubDirectory = strRestoreSubDirectory & i
                 End If
                 If Directory.Exists(strRestoreSubDirectory) Then
-                    If Directory.Exists(strRestoreSubDirectory & "\docs") Then
-                        RestoreDocs(strRestoreSubDirectory & "\docs")
+                    If Directory.Exists(strRestoreSubDirectory & "\Docs") Then
+                        RestoreDocs(strRestoreSubDirectory & "\Docs")
                     End If
                     If i > 0 Then
                         ' Only the appended digits are stripped, so the base name is intact for

@@ -98,7 +98,8 @@ Partial Public Class frmServer
 
     ''' <summary>
     ''' Reads the server key into the program's shared settings: the database and its login (the
-    ''' connection string, also the business layer's), where the documents are, whether this installation runs the database
+    ''' connection string, also the business layer's), the documents folder (Docs under the data
+    ''' folder DocsLocation, which also holds Tab with the database and Idx Data), whether this installation runs the database
     ''' server (InstallDBbyUs), and the software's and database's version. Nothing when the key is missing.
     ''' </summary>
     Public Shared Function ReadServerKey() As RegistryKey
@@ -108,7 +109,7 @@ Partial Public Class frmServer
         DBName = CStr(key.GetValue("DBName", "DVSB"))
         dbUserName = CStr(key.GetValue("DBUser", "DVSBSA"))
         dbPwd = DecryptString(CStr(key.GetValue("DBpwd", "")))
-        strDocsLocation = CStr(key.GetValue("DocsLocation", ""))
+        strDocsLocation = CStr(key.GetValue("DocsLocation", "")) & "Docs"
         blnSQLhandleByUS = CStr(key.GetValue("InstallDBbyUs", "False")).ToUpper(Cl_En) = "TRUE"
         connectionString = GetSQLConnectionStringBuilder(CStr(key.GetValue("Server", "localhost")), dbUserName, dbPwd, DBName)
         MelranexBL.mainmodule.ConnectionString = connectionString
