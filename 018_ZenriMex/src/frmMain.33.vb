@@ -40,6 +40,9 @@ Partial Public Class frmMain
             Me.Text = strDVTitleLongClient
             strModule = "Explorer"
             FillImagePlaceholders()
+            ' The grid's tabs take what the tool bars and the bottom panel leave of the middle.
+            pnlCalendar.BringToFront()
+            tcmain.BringToFront()
             LoadIcons()
 
             For Each strRoot As String In New String() {"Documents", "Workflow", "My Workspace", "Shared Space"}
@@ -69,7 +72,7 @@ Partial Public Class frmMain
             GetTaskIndicators()
             GetWorkflowIndicators()
             CheckNotifyIcon()
-            PendingReminder()
+            ShowDueReminders()
             StartStopTimer(True)
         Catch ex As Exception
             WriteLogError(LogLocation.Client, ex)
@@ -150,7 +153,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub tmrReminder_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrReminder.Tick
-        If blnTimerProcess Then PendingReminder()
+        If blnTimerProcess Then ShowDueReminders()
     End Sub
 
     ''' <summary>New tasks and workflow steps: the tree's counts and the tray icon.</summary>

@@ -35,7 +35,7 @@ namespace DevExpress.XtraEditors
         public int SelectedIndex
         {
             get => Combo.SelectedIndex;
-            set => EditValue = value >= 0 && value < Properties.Items.Count ? Properties.Items[value] : null;
+            set => EditValue = value >= 0 && value < Properties.Items.Count ? ItemValue(Properties.Items[value]) : null;
         }
 
         public object SelectedItem
@@ -84,13 +84,15 @@ namespace DevExpress.XtraEditors
                 var t = DisplayText;
                 if (cb.Text != t) cb.Text = t;
             }
+            // lastIndex stays as it was: an index changed from code raises SelectedIndexChanged and
+            // SelectedValueChanged in OnEditValueChanged, as a user's choice does.
         }
 
         protected int FindItemIndex(object value)
         {
             if (value == null || value is DBNull) return -1;
             var items = Properties.Items;
-            for (int i = 0; i < items.Count; i++) if (Equals(items[i], value)) return i;
+            for (int i = 0; i < items.Count; i++) if (Equals(ItemValue(items[i]), value)) return i;
             var s = value.ToString();
             for (int i = 0; i < items.Count; i++) if (ItemText(items[i]) == s) return i;
             return -1;
