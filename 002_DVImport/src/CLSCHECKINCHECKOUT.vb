@@ -377,7 +377,7 @@ Public Class CLSCHECKINCHECKOUT
     End Enum
 
     Public Function CHECKIN(ByVal DTROW As DataRow, Optional ByVal BLNSCANCHECKIN As Boolean = False, Optional ByVal INTROWINDEX As Integer = -1,
-                            Optional ByVal SaveAs As VersionSaveAs = VersionSaveAs.KeepOriginal) As Boolean
+                            Optional ByVal blnEditInMelranex As Boolean = False, Optional ByVal SaveAs As VersionSaveAs = VersionSaveAs.KeepOriginal) As Boolean
 
         Try
             If DTROW("ID").ToString.Substring(0, 2) = "FD" Then
@@ -415,6 +415,7 @@ Public Class CLSCHECKINCHECKOUT
             End If
             STRIDPATH = STRFILEPATH(0).ToString & STREXTENSION
             STRFILEPATH(1) = RemovePeriodFromFolderName(STRFILEPATH(1))
+            If blnEditInMelranex Then STRFILEPATH(1) = Path.GetFileName(STRFILEPATH(1))
             Dim STRCHECKOUTFILEPATH As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)
             Dim STRCHECKOUTFOLDER As String
             If String.IsNullOrEmpty(STRCHECKOUTFILEPATH) Then
@@ -594,7 +595,7 @@ Public Class CLSCHECKINCHECKOUT
         End Try
     End Function
 
-    Public Function UNDOCHECKOUT(ByVal DTROW As DataRow) As Boolean
+    Public Function UNDOCHECKOUT(ByVal DTROW As DataRow, Optional ByVal blnEditInMelranex As Boolean = False) As Boolean
 
         Try
             BLNDELELEFILE = True
@@ -625,6 +626,7 @@ Public Class CLSCHECKINCHECKOUT
             End Try
             ''''checking right for checkout file if has checkout file rights--start
             STRFILEPATH(1) = RemovePeriodFromFolderName(STRFILEPATH(1))
+            If blnEditInMelranex Then STRFILEPATH(1) = Path.GetFileName(STRFILEPATH(1))
             Dim STRCHECKOUTFOLDER As String = Nothing
             If (IsCheckoutByMe(STRIDPATH.Substring(STRIDPATH.LastIndexOf("\") + 1, 10)) = True) OrElse FileFolderRight(STRIDPATH.Substring(STRIDPATH.LastIndexOf("\") + 1, 10), RIGHT.UNDOCHECKOUT) = True Then
                 Dim fileIsOpen As Boolean = clsFile.IsFileOpen(CStr(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH) & STRFILEPATH(1).ToString))

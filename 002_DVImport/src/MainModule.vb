@@ -50,6 +50,12 @@ Public Module MainModule
     Partial Private Sub StartClientSession()
     End Sub
 
+    ''' <summary>The message of a code (DVCommon's table; texts kept for DVImport come first). clsIPC's own Message is the window message type, so it asks here.</summary>
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Public Function Message(ByVal tag As String) As String
+        Return DVCommon.ModMain.Message(tag)
+    End Function
+
     ''' <summary>
     ''' True when the document is one the vault only refers to (CONTAINER.DOCUMENTTYPE 1 or 2, a
     ''' document kept outside the vault), so it cannot be checked out; False for a vault document,

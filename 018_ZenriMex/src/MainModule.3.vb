@@ -196,7 +196,7 @@ Partial Module MainModule
     ''' (blnExport), is left writable; a copy to view is made read-only. blnLatestVersion takes
     ''' the content as it is now, not the one the grid last showed. False when it fails.
     ''' </summary>
-    Public Function DownloadFile(ByVal strFileName As String, ByVal strFileID As String, ByVal blnCheckout As Boolean, ByVal blnExport As Boolean, ByRef msFile As MemoryStream, ByVal blnSaveToDisk As Boolean, ByVal blnLatestVersion As Boolean) As Boolean
+    Public Function DownloadFile(ByVal strFileName As String, ByVal strFileID As String, Optional ByVal blnCheckout As Boolean = False, Optional ByVal blnExport As Boolean = False, Optional ByRef msFile As MemoryStream = Nothing, Optional ByVal blnSaveToDisk As Boolean = True, Optional ByVal blnLatestVersion As Boolean = False) As Boolean
         Try
             Dim strId As String = Path.GetFileNameWithoutExtension(strFileID)
             If strId.Length > 10 Then strId = strId.Substring(0, 10)

@@ -81,7 +81,7 @@ Partial Public Class frmAddFileFolder
     Private isFileEncrypted As Boolean
     Private strProfID As String
     Private arrFileFolder As System.Collections.ArrayList
-    Private strFolderHeader As String
+    Friend strFolderHeader As String
     Private strFullParentIDPath As String
     Private blnOpenDialog As Boolean
     Private blnOCRFolder As Boolean
