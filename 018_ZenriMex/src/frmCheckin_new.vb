@@ -598,8 +598,10 @@ Public Class frmCheckin_new
                 ' The form is TopMost, so it is hidden and the main window activated before the
                 ' long check-in. Otherwise the dialog would stay above the wait box and the main
                 ' window.
-                Me.Owner = objMain
-                objMain.Activate()
+                If objMain IsNot Nothing Then
+                    Me.Owner = objMain
+                    objMain.Activate()
+                End If
                 Me.Visible = False
 
                 Dim wait As WaitDialogForm = New WaitDialogForm("", My.Resources.App_Checkin & ControlChars.NewLine & My.Resources.App_PleaseWait, New Size(250, 78))
@@ -676,6 +678,8 @@ Public Class frmCheckin_new
 
             ' For a shared-space node the context comes from the focused grid row and not from the
             ' tree. The path is taken from the part of GetPath's "N" result before the first ">".
+            ' An add-in's check-in runs without the main window: no tree or grid gives a context then.
+            If objMain IsNot Nothing Then
             If objMain.trvExplorer.FocusedNode.Tag = "SHAREDSPACE" Then
                 vSEID = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "SEID")
                 vOWNERID = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "OWNERID")
@@ -687,6 +691,7 @@ Public Class frmCheckin_new
                 vOWNERID = objMain.trvExplorer.FocusedNode(objMain.trvExplorer.Columns("OWNERID"))
                 strPath = objMain.trvExplorer.FocusedNode(objMain.trvExplorer.Columns("PATH"))
                 strIcon = objMain.trvExplorer.FocusedNode(objMain.trvExplorer.Columns("ICONID"))
+            End If
             End If
             '------------------------------------------------------------------------------------------------Addin checkin case
             If blnaddinCheckin = "1" Or blnaddinCheckin = "2" Then

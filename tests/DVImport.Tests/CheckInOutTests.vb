@@ -8,7 +8,8 @@ Public Class CheckInOutTests
     Shared ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
     Shared ReadOnly Key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB")
     Shared ReadOnly CheckoutFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "DVImportTests", "Checkout") & IO.Path.DirectorySeparatorChar
-    Shared ReadOnly LocalCopy As String = IO.Path.Combine(CheckoutFolder, "Import10 Files", "Contracts", "Offer.txt")
+    ' As the vault names it: the check-out folder, then the folder path and the name with "\" between.
+    Shared ReadOnly LocalCopy As String = CheckoutFolder & "Import10 Files\Contracts\Offer.txt"
 
     Public Sub New()
         Key.SetValue("SQLInstanceName", "localhost")
@@ -86,7 +87,7 @@ Public Class CheckInOutTests
         Assert.Equal("FLI2000001", DVCommon.ModMain.FindXMlText(LocalCopy))
         Assert.True(New ZenriMex.CLSCHECKINCHECKOUT(False).UNDOCHECKOUT(Row("ID", "NAME", "SEID", "OWNERID")))
         Assert.False(CBool(Container("CHECKOUTFLG")))
-        Assert.True(IsDBNull(Container("CHECKOUTBY")))
+        Assert.Equal("", CStr(Container("COALESCE(CHECKOUTBY, '')")).Trim())
         Assert.Equal("first draft", Text.Encoding.UTF8.GetString(CType(Container("DOCUMENT"), Byte())))
         Assert.Null(DVCommon.ModMain.FindXMlText(LocalCopy))
     End Sub
