@@ -377,7 +377,7 @@ Public Class CLSCHECKINCHECKOUT
     End Enum
 
     Public Function CHECKIN(ByVal DTROW As DataRow, Optional ByVal BLNSCANCHECKIN As Boolean = False, Optional ByVal INTROWINDEX As Integer = -1,
-                            Optional ByVal blnEditInMelranex As Boolean = False, Optional ByVal SaveAs As VersionSaveAs = VersionSaveAs.KeepOriginal) As Boolean
+                            Optional ByVal BLNEDITIN As Boolean = False, Optional ByVal SaveAs As VersionSaveAs = VersionSaveAs.KeepOriginal) As Boolean
 
         Try
             If DTROW("ID").ToString.Substring(0, 2) = "FD" Then
@@ -415,7 +415,6 @@ Public Class CLSCHECKINCHECKOUT
             End If
             STRIDPATH = STRFILEPATH(0).ToString & STREXTENSION
             STRFILEPATH(1) = RemovePeriodFromFolderName(STRFILEPATH(1))
-            If blnEditInMelranex Then STRFILEPATH(1) = Path.GetFileName(STRFILEPATH(1))
             Dim STRCHECKOUTFILEPATH As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)
             Dim STRCHECKOUTFOLDER As String
             If String.IsNullOrEmpty(STRCHECKOUTFILEPATH) Then
@@ -570,7 +569,8 @@ Public Class CLSCHECKINCHECKOUT
                         RemoveCheckOutXML(STRFILEPATH(0).ToString.Substring((STRFILEPATH(0).ToString.LastIndexOf("\") + 1), 10))
                     End If
                     If BLNKEEPCHECKOUTFILE = False Then
-                        If BLNDELELEFILE = True Then
+                        ' A document checked in from the client's own editor keeps its local copy there.
+                        If BLNDELELEFILE = True AndAlso Not BLNEDITIN Then
                             Try
                                 System.IO.File.Delete(STRCHECKOUTFOLDER & STRFILEPATH(1))
                             Catch ex As Exception
@@ -595,10 +595,11 @@ Public Class CLSCHECKINCHECKOUT
         End Try
     End Function
 
-    Public Function UNDOCHECKOUT(ByVal DTROW As DataRow, Optional ByVal blnEditInMelranex As Boolean = False) As Boolean
+    ''' <summary>Undoes a check-out; a document being edited in the client's own editor (BLNEDITIN) keeps its local copy.</summary>
+    Public Function UNDOCHECKOUT(ByVal DTROW As DataRow, Optional ByVal BLNEDITIN As Boolean = False) As Boolean
 
         Try
-            BLNDELELEFILE = True
+            BLNDELELEFILE = Not BLNEDITIN
             Dim STRFILEPATH() As String = GetPath(CStr(DTROW("ID")), "N").Split(">")
             STRIDPATH = STRFILEPATH(0).ToString
             If STRIDPATH.Substring(STRIDPATH.LastIndexOf("\") + 1, 2) = "FD" Then
@@ -626,7 +627,6 @@ Public Class CLSCHECKINCHECKOUT
             End Try
             ''''checking right for checkout file if has checkout file rights--start
             STRFILEPATH(1) = RemovePeriodFromFolderName(STRFILEPATH(1))
-            If blnEditInMelranex Then STRFILEPATH(1) = Path.GetFileName(STRFILEPATH(1))
             Dim STRCHECKOUTFOLDER As String = Nothing
             If (IsCheckoutByMe(STRIDPATH.Substring(STRIDPATH.LastIndexOf("\") + 1, 10)) = True) OrElse FileFolderRight(STRIDPATH.Substring(STRIDPATH.LastIndexOf("\") + 1, 10), RIGHT.UNDOCHECKOUT) = True Then
                 Dim fileIsOpen As Boolean = clsFile.IsFileOpen(CStr(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH) & STRFILEPATH(1).ToString))

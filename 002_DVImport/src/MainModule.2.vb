@@ -56,6 +56,11 @@ Partial Module MainModule
         Return ZenriMex.MainModule.FileFolderRight(fid, FR)
     End Function
 
+    ''' <summary>A document's content into a local file (a rooted path, else under the check-out folder when blnCheckout); a copy that is not checked out is left read-only.</summary>
+    Public Function DownloadFile(ByVal strFileName As String, ByVal strFileID As String, Optional ByVal blnCheckout As Boolean = False) As Boolean
+        Return ZenriMex.MainModule.DownloadFile(strFileName, strFileID, blnCheckout, False)
+    End Function
+
     ''' <summary>A new cabinet (blnIsFolder False) or a folder under strpath, made with the client's dialogs; no client window to refresh here.</summary>
     Public Sub NewCabinetFolder(ByVal blnIsFolder As Boolean, ByVal strpath As String)
         ZenriMex.MainModule.NewCabinetFolder(blnIsFolder, strpath, False)

@@ -33,8 +33,21 @@ namespace DevExpress.XtraBars.Ribbon
                 if (strip.Items.Count > 0) strip.Items.Add(new ToolStripSeparator());
                 ToolStrip part = new ToolStrip();
                 BarUI.Fill(part.Items, group.ItemLinks, BarPlace.Toolbar);
-                while (part.Items.Count > 0) strip.Items.Add(part.Items[0]);
+                while (part.Items.Count > 0)
+                {
+                    // Mono does not take an item off the strip it leaves, so it is taken off first.
+                    ToolStripItem item = part.Items[0];
+                    part.Items.RemoveAt(0);
+                    strip.Items.Add(item);
+                }
                 part.Dispose();
+                if (group.HasCaptionButton)
+                {
+                    RibbonPageGroup owner = group;
+                    ToolStripButton more = new ToolStripButton("\u2026") { ToolTipText = owner.Text };
+                    more.Click += delegate { owner.RaiseCaptionButtonClick(); };
+                    strip.Items.Add(more);
+                }
             }
             strip.ResumeLayout(true);
         }
