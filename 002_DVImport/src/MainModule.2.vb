@@ -35,16 +35,6 @@ Partial Module MainModule
         End Set
     End Property
 
-    ''' <summary>The import deletes the imported local files afterwards (Outlook items saved for filing).</summary>
-    Public Property blnImportDelete As Boolean
-        Get
-            Return ZenriMex.clsFile.blnImportDelete
-        End Get
-        Set(ByVal value As Boolean)
-            ZenriMex.clsFile.blnImportDelete = value
-        End Set
-    End Property
-
     ''' <summary>The client's cached contents of a folder are out of date; nothing of the client's window is refreshed from here.</summary>
     Public Sub EditHashTable(ByVal strKey As Object)
         ZenriMex.MainModule.EditHashTable(strKey, False)
