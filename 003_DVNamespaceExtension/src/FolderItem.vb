@@ -255,7 +255,7 @@ Public Class FolderItem
                 Dim opnoption As Integer
                 If CKDOPEN Then
 
-                    Dim myfrm As New frmCheckinViewOpt
+                    Dim myfrm As New ZenriMex.frmCheckinViewOpt(FL.FileFolderName)
                     If FL.IsChecout <> "" Then
                         ' A file checked out by another user cannot be checked out here, and the
                         ' watch thread below is not started for it.
@@ -286,7 +286,7 @@ Public Class FolderItem
                 ' application.
                 If opnoption = -1 Then Exit Sub
 
-                If Check_DocsVaultRunning() Then
+                If CheckMelranexRunning() Then
                     Dim foo(0) As String
                     DVImport.MainModule.Main(foo)
 
@@ -366,7 +366,7 @@ Public Class FolderItem
         Try
             Try
 
-                If Check_DocsVaultRunning() Then
+                If CheckMelranexRunning() Then
                     Dim foo(0) As String
                     DVImport.MainModule.Main(foo)
                     Dim msg As String
@@ -389,7 +389,7 @@ Public Class FolderItem
         Try
 
             Try
-                If Check_DocsVaultRunning() Then
+                If CheckMelranexRunning() Then
                     Dim foo(0) As String
                     DVImport.MainModule.Main(foo)
                     Dim msg As String
@@ -451,7 +451,7 @@ Public Class FolderItem
 
     Public Overrides Function GetChildren(ByVal e As LogicNP.EZNamespaceExtensions.GetChildrenEventArgs) As System.Collections.IEnumerable
 
-        If Not CheckDocsvaultRunning() Then Throw New Exception
+        If Not CheckMelranexRunning() Then Throw New Exception
 
         If Not ConnectDatabase() Then Throw New Exception
         Dim list_SEIDs As New ArrayList
@@ -578,7 +578,7 @@ Public Class FolderItem
     Public Overrides Function GetCustomView() As LogicNP.EZNamespaceExtensions.NSEShellView
         ' This check sits outside the Try, so a stopped vault application reaches the shell as an
         ' exception rather than a log entry.
-        If Not CheckDocsvaultRunning() Then Throw New Exception
+        If Not CheckMelranexRunning() Then Throw New Exception
         Try
             Dim view As New FolderView
             view.folder = Me

@@ -138,7 +138,7 @@ Module Module1
         End Try
     End Function
 
-    Public Function GetIconIDX(ByVal ext As String, ByVal chkmode As Integer, Optional ByVal blnIsLink As Boolean = False) As Integer
+    Public Function GetIconIDX(ByVal ext As String, Optional ByVal chkmode As Integer = 0, Optional ByVal blnIsLink As Boolean = False) As Integer
         Try
             Dim iconIDX As Integer = -1
             Dim iconIDXstr As String
