@@ -767,7 +767,7 @@ Partial Public Class frmMain
                         ' run on the UI thread.
                         Dim d As New DataObject()
                         d = CType(Clipboard.GetDataObject(), DataObject)
-                        If d.GetDataPresent(DataFormats.FileDrop) Then
+                        If d IsNot Nothing AndAlso d.GetDataPresent(DataFormats.FileDrop) Then
                             tbtnPaste.Enabled = True
                             mnuPaste.Enabled = True
                         Else
@@ -1053,7 +1053,7 @@ Partial Public Class frmMain
                     Else
                         Dim d As New DataObject()
                         d = CType(Clipboard.GetDataObject(), DataObject)
-                        If d.GetDataPresent(DataFormats.FileDrop) Then
+                        If d IsNot Nothing AndAlso d.GetDataPresent(DataFormats.FileDrop) Then
                             tbtnPaste.Enabled = True
                             mnuPaste.Enabled = True
                         Else
@@ -1205,7 +1205,7 @@ Partial Public Class frmMain
                     Else
                         Dim d As New DataObject()
                         d = CType(Clipboard.GetDataObject(), DataObject)
-                        If d.GetDataPresent(DataFormats.FileDrop) Then
+                        If d IsNot Nothing AndAlso d.GetDataPresent(DataFormats.FileDrop) Then
                             tbtnPaste.Enabled = True
                             mnuPaste.Enabled = True
                         Else
@@ -1309,7 +1309,7 @@ Partial Public Class frmMain
                     Else
                         Dim d As New DataObject()
                         d = CType(Clipboard.GetDataObject(), DataObject)
-                        If d.GetDataPresent(DataFormats.FileDrop) Then
+                        If d IsNot Nothing AndAlso d.GetDataPresent(DataFormats.FileDrop) Then
                             tbtnPaste.Enabled = True
                             mnuPaste.Enabled = True
                         Else
