@@ -134,6 +134,22 @@ namespace DevExpress.XtraGrid.Views.Grid
             GridControl.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells);
         }
 
+        /// <summary>The column chooser: a window listing the view's columns, ticked when shown; a tick shows or hides its column.</summary>
+        public void ShowCustomization()
+        {
+            var form = new Form { Text = "Customization", FormBorderStyle = FormBorderStyle.SizableToolWindow, ShowInTaskbar = false, Size = new Size(220, 320), StartPosition = FormStartPosition.CenterParent };
+            var list = new CheckedListBox { Dock = DockStyle.Fill, CheckOnClick = true };
+            var shown = new System.Collections.Generic.List<GridColumn>();
+            foreach (GridColumn column in Columns)
+            {
+                shown.Add(column);
+                list.Items.Add(string.IsNullOrEmpty(column.Caption) ? column.FieldName : column.Caption, column.Visible);
+            }
+            list.ItemCheck += (s, e) => shown[e.Index].Visible = e.NewValue == CheckState.Checked;
+            form.Controls.Add(list);
+            form.Show(GridControl?.FindForm());
+        }
+
         public GridHitInfo CalcHitInfo(Point point)
         {
             GridHitInfo info = new GridHitInfo { HitPoint = point, View = this };
@@ -303,14 +319,24 @@ namespace DevExpress.XtraGrid.Views.Grid
             RowClick(this, new RowClickEventArgs(mouse, e.RowIndex));
         }
 
-        // A click on an editable cell whose editor is a picture (the column's, or the one CustomRowCellEdit picks) is a
-        // click on that editor.
+        // A click on an editable cell whose editor is a picture or a link (the column's, or the one CustomRowCellEdit
+        // picks) is a click on that editor.
         internal void ClickCellEditor(int rowHandle, GridColumn column)
         {
             if (column == null || !column.OptionsColumn.AllowEdit) return;
             CustomRowCellEditEventArgs args = new CustomRowCellEditEventArgs(rowHandle, column, column.ColumnEdit);
             CustomRowCellEdit?.Invoke(this, args);
             if (args.RepositoryItem is DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit picture) picture.RaiseClick(this, EventArgs.Empty);
+            else if (args.RepositoryItem is DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit link)
+            {
+                // A link cell is clicked through its editor, shown in the cell on the grid while the click runs.
+                var editor = new DevExpress.XtraEditors.HyperLinkEdit { EditValue = GetRowCellValue(rowHandle, column) };
+                int index = GridControl.Columns.IndexOf(column);
+                if (index >= 0 && rowHandle >= 0 && rowHandle < GridControl.RowCount) editor.Bounds = GridControl.GetCellDisplayRectangle(index, rowHandle, false);
+                GridControl.Controls.Add(editor);
+                try { link.RaiseClick(editor, EventArgs.Empty); }
+                finally { GridControl.Controls.Remove(editor); editor.Dispose(); }
+            }
         }
 
         // Lets CustomRowCellEdit choose a cell's editor (remembered: cells edit with the column's DataGridView cell).
