@@ -8,6 +8,7 @@ Imports System.Security.Cryptography.X509Certificates
 Imports DevExpress.Utils.Extensions
 Imports MelranexBL.clsUserRights
 Imports DVCommon
+Imports PDFSignDll.PFXSign
 Partial Public Class frmWFProcess
     Inherits DevExpress.XtraEditors.XtraForm
 
