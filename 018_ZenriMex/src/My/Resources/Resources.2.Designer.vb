@@ -2115,5 +2115,10 @@ Namespace My.Resources
                 Return ResourceManager.GetString("AuditRemarks_Checkout", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property DVEmailJOb() As String
+            Get
+                Return ResourceManager.GetString("DVEmailJOb", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace
