@@ -1,5 +1,5 @@
 -- REPORTS 10 (REPORTS(REPORTTYPE, CONDITION) for REPORTTYPE 10): the members of groups. CONDITION:
--- the group ids separated by commas; empty for every group. USERDESC tells the kind of user.
+-- the group ids separated by commas; empty for every group.
 SET TERM ^ ;
 CREATE OR ALTER PROCEDURE REPORTS_10 (
     REPORTTYPE INTEGER,
@@ -8,11 +8,10 @@ RETURNS (
     GROUPNAME VARCHAR(100),
     USERNAME  VARCHAR(100),
     FULLNAME  VARCHAR(200),
-    USERDESC  VARCHAR(100))
+    USERDESC  VARCHAR(500))
 AS
 BEGIN
-    FOR SELECT G.GROUPNAME, U.USERNAME, U.FULLNAME,
-               IIF(U.ACTIVE = 0, 'Inactive', IIF(U.READONLYUSER = 1, 'Read-only user', 'User'))
+    FOR SELECT G.GROUPNAME, U.USERNAME, U.FULLNAME, U.USERDESC
         FROM GROUPMASTER G INNER JOIN USERGROUP UG ON UG.GROUPID = G.GROUPID
         INNER JOIN USERMASTER U ON U.USERID = UG.USERID AND U.DELFLAG = '1'
         WHERE COALESCE(:CONDITION, '') = '' OR (',' || :CONDITION || ',') CONTAINING (',' || TRIM(G.GROUPID) || ',')

@@ -4,12 +4,11 @@ Imports FirebirdSql.Data.FirebirdClient
 ' The backup wizard: a full local backup of the database (Firebird services API), the index and the
 ' documents, and the restore of that backup over later changes.
 Public Class BackupRestoreTests
-    Private ReadOnly strRoot As String = IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.Backup")
+    Private ReadOnly strRoot As String = IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.Backup", Guid.NewGuid().ToString("N"))
     Private ReadOnly strData As String = IO.Path.Combine(strRoot, "Data") & IO.Path.DirectorySeparatorChar
     Private ReadOnly cs As FbConnectionStringBuilder
 
     Public Sub New()
-        If IO.Directory.Exists(strRoot) Then IO.Directory.Delete(strRoot, True)
         IO.Directory.CreateDirectory(IO.Path.Combine(strData, "Tab"))
         IO.Directory.CreateDirectory(IO.Path.Combine(strData, "Idx Data"))
         IO.Directory.CreateDirectory(IO.Path.Combine(strData, "Docs", "FD001"))

@@ -13,7 +13,7 @@ Public Class DocumentsPageTests
         Exec("DELETE FROM DATAEXPORTJOBS")
         Exec("DELETE FROM PROFILE WHERE PROFILEID = 'PFT002'")
         Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES ('PFT002', 'Test Scans')")
-        Environment.SetEnvironmentVariable("TASKSCHEDULER_FOLDER", IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.Tasks"))
+        Environment.SetEnvironmentVariable("TASKSCHEDULER_FOLDER", IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.Tasks", Guid.NewGuid().ToString("N")))
         frm = New frmServer
     End Sub
 

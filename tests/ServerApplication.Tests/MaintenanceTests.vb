@@ -6,10 +6,9 @@ Public Class MaintenanceTests
     <Fact>
     Public Sub RepairKeepsACopyAndLeavesTheDatabaseOpenable()
         Connect()
-        Dim strDocs As String = IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.Repair", "Docs") & IO.Path.DirectorySeparatorChar
+        Dim strDocs As String = IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.Repair", Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
         Dim strDb As String = IO.Path.Combine(strDocs, "Tab", "DVSB.fdb")
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strDb))
-        For Each f As String In IO.Directory.GetFiles(IO.Path.GetDirectoryName(strDb)) : IO.File.Delete(f) : Next
         Dim cs As New FbConnectionStringBuilder With {.DataSource = "localhost", .Database = strDb, .UserID = "SYSDBA", .Password = Pwd}
         FbConnection.CreateDatabase(cs.ToString)
         Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server")
