@@ -1,7 +1,8 @@
 Imports Server_Application
 
-' The user pages' dialogs on the test database: a group with its members (GROUPS page) and a
-' password change with its alert mail.
+' The user pages' dialogs on the test database: a user edited and a new one refused beyond the
+' licensed count, a group with its members (GROUPS page), a password change with its alert mail and
+' a mail broadcast to the active users (sent to an SMTP listener on the loopback address).
 Public Class UserDialogTests
     Public Sub New()
         Connect()
@@ -10,6 +11,22 @@ Public Class UserDialogTests
         Exec("DELETE FROM USERMASTER WHERE USERID = 'UR9001'")
         Exec("DELETE FROM EMAILALERTQUEUE")
         Exec("INSERT INTO USERMASTER (USERID, USERNAME, FULLNAME, EMAIL, DELFLAG, ACTIVE, AUTHENTICATION, USERTYPE) VALUES ('UR9001', 'tscan', 'Test Scanner', 'tscan@example.com', '1', 1, 'MELRANEX', 0)")
+    End Sub
+
+    <Fact>
+    Public Sub UserIsEditedButNoUserIsAddedBeyondTheLicence()
+        Using dlg As New frmUser(2, "UR9001")
+            Answering(Sub() Invoke(dlg, "frmUser_Load", Nothing, EventArgs.Empty), DialogResult.OK)
+            dlg.txtFullName.Text = "Scanner Operator"
+            Answering(Sub() Invoke(dlg, "cmdSave_Click", Nothing, EventArgs.Empty), DialogResult.OK)
+        End Using
+        Assert.Equal("Scanner Operator", Scalar("SELECT FULLNAME FROM USERMASTER WHERE USERID = 'UR9001'"))
+        Using dlg As New frmUser(1)
+            Answering(Sub() Invoke(dlg, "frmUser_Load", Nothing, EventArgs.Empty), DialogResult.OK)
+            dlg.txtUser.Text = "tnew"
+            Assert.NotEmpty(Answering(Sub() Invoke(dlg, "cmdSave_Click", Nothing, EventArgs.Empty), DialogResult.OK))
+        End Using
+        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM USERMASTER WHERE USERNAME = 'tnew'"))
     End Sub
 
     <Fact>
@@ -42,5 +59,31 @@ Public Class UserDialogTests
         End Try
         Assert.Equal("S3cret!", DVCommon.DecryptString(Scalar("SELECT PASSWARD FROM USERMASTER WHERE USERID = 'UR9001'")))
         Assert.Equal("tscan@example.com", Scalar("SELECT EMAILTO FROM EMAILALERTQUEUE WHERE EMAILALERTID = 'PWDRESET'"))
+    End Sub
+
+    <Fact>
+    Public Sub BroadcastMailReachesTheActiveUsers()
+        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server")
+        Dim names() As String = {"SMTPHOST", "SMTPPORTNO", "SMTPSENDEREMAIL"}
+        Dim old() As Object = names.Select(Function(n) key.GetValue(n)).ToArray
+        Using smtp As New SmtpListener
+            key.SetValue("SMTPHOST", "127.0.0.1")
+            key.SetValue("SMTPPORTNO", CStr(smtp.Port))
+            key.SetValue("SMTPSENDEREMAIL", "server@example.com")
+            Try
+                Using dlg As New frmBroadcastEmail
+                    dlg.txtSubject.Text = "Maintenance"
+                    dlg.txtMsg.Text = "The server restarts at noon."
+                    Answering(Sub() Invoke(dlg, "cmdSend_Click", Nothing, EventArgs.Empty), DialogResult.OK)
+                End Using
+            Finally
+                For i As Integer = 0 To names.Length - 1
+                    key.SetValue(names(i), If(old(i), ""))
+                Next
+            End Try
+            Dim mail As SmtpListener.Mail = Nothing
+            Assert.True(smtp.Mails.TryDequeue(mail))
+            Assert.Contains("tscan@example.com", mail.Recipients)
+        End Using
     End Sub
 End Class
