@@ -80,6 +80,6 @@ Public Class ProfilePageTests
         frm.cmbExportType.SelectedIndex = 0
         frm.FBDRepLocation.SelectedPath = strDir
         Answering(Sub() Invoke(frm, "btnExportTo_Click", Nothing, EventArgs.Empty), DialogResult.OK)
-        Assert.Contains("contract.pdf", IO.File.ReadAllText(IO.Path.Combine(strDir, "Export_Test Contracts.csv")))
+        Assert.Contains(IO.Path.Combine(strDir, "FDT0000001"), IO.File.ReadAllText(IO.Path.Combine(strDir, "Export_Test Contracts.csv")).Replace("\", IO.Path.DirectorySeparatorChar))
     End Sub
 End Class
