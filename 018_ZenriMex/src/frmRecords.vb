@@ -1,145 +1,141 @@
 Imports DevExpress.XtraEditors
-Imports DVCommon
 
 ''' <summary>
-''' A record (a document declared a record of a record series, DOCUMENTTYPE 1): its name and
-''' place, its record series and how long the series keeps it, the base date, who made it a record
-''' and when; the document is viewed (a record is not edited) and, when several are handed over,
-''' the others are gone through. Written from its caller, the task window's documents
-''' (CallRecodsForm("S", 1, file id, the files, the row, their ids, False)).
+''' A record of the records management (a document of a record series, DOCUMENTTYPE 1), as the
+''' task's documents open it: the document, its series and how long its records are kept, who made
+''' it a record and when, and its base date, which the user may set where the series asks for one
+''' and lets it change. With more documents (liFileID) Previous and Next go through them.
 ''' </summary>
 Public Class frmRecords
     Inherits XtraForm
 
-    Private ReadOnly liFiles As New ArrayList
-    Private intRow As Integer
-    Private ReadOnly lblName As New LabelControl
-    Private ReadOnly lblLocation As New LabelControl
-    Friend ReadOnly lblSeries As New LabelControl
-    Private ReadOnly lblSeriesDesc As New LabelControl
-    Private ReadOnly lblRetention As New LabelControl
-    Private ReadOnly lblBaseDate As New LabelControl
-    Private ReadOnly lblAssigned As New LabelControl
-    Friend ReadOnly btnView As New SimpleButton
-    Friend ReadOnly btnPrevious As New SimpleButton
-    Friend ReadOnly btnNext As New SimpleButton
-    Private ReadOnly btnClose As New SimpleButton
+    Friend WithEvents lblDetails As New LabelControl
+    Friend WithEvents lblBaseDate As New LabelControl
+    Friend WithEvents dtBaseDate As New DateEdit
+    Friend WithEvents cmdOpen As New SimpleButton
+    Friend WithEvents cmdPrevious As New SimpleButton
+    Friend WithEvents cmdNext As New SimpleButton
+    Friend WithEvents cmdOK As New SimpleButton
+    Friend WithEvents cmdClose As New SimpleButton
+    Private ReadOnly lstIds As New List(Of String)
+    Private intIndex As Integer
+    Private strShownId As String = ""
 
     ''' <summary>
-    ''' Shows the record strFileID (strMode "S": shown to read; intType 1: a record document). The
-    ''' records liFileID (or dtFiles' FILEID column) are gone through from iRow; blnModal shows the
-    ''' window as a dialog.
+    ''' Shows the record of strFileID, one of liFileID (at iRow); strMode "S" shows it, intKind 1
+    ''' is a document; dtFiles holds the same ids (FILEID) and blnModeless shows it without waiting.
     ''' </summary>
-    Public Shared Sub CallRecodsForm(ByVal strMode As String, ByVal intType As Integer, ByVal strFileID As String, ByVal dtFiles As DataTable,
-                                     ByVal iRow As Integer, ByVal liFileID As ArrayList, ByVal blnModal As Boolean)
-        Try
-            Dim frm As New frmRecords
-            If liFileID IsNot Nothing Then frm.liFiles.AddRange(liFileID)
-            If frm.liFiles.Count = 0 AndAlso dtFiles IsNot Nothing Then
-                For Each dr As DataRow In dtFiles.Rows
-                    frm.liFiles.Add(dr("FILEID").ToString)
-                Next
-            End If
-            If Not frm.liFiles.Contains(strFileID) Then frm.liFiles.Add(strFileID)
-            frm.intRow = If(iRow >= 0 AndAlso iRow < frm.liFiles.Count AndAlso frm.liFiles(iRow).ToString = strFileID, iRow, frm.liFiles.IndexOf(strFileID))
-            frm.ShowRecord()
-            If blnModal Then
-                frm.ShowDialog()
-                frm.Dispose()
-            Else
-                frm.Show()
-            End If
-        Catch ex As Exception
-            WriteLog(ex.ToString)
-            If show_error Then MessageBox.Show(ex.ToString)
-        End Try
+    Public Shared Sub CallRecodsForm(ByVal strMode As String, ByVal intKind As Integer, ByVal strFileID As String, ByVal dtFiles As DataTable, ByVal iRow As Integer, ByVal liFileID As ArrayList, ByVal blnModeless As Boolean)
+        Dim frm As New frmRecords(strFileID, liFileID, iRow)
+        If blnModeless Then
+            frm.Show(objMain)
+        Else
+            frm.ShowDialog(objMain)
+            frm.Dispose()
+        End If
     End Sub
 
-    Public Sub New()
-        Text = strDVTitleClient & " - Record"
+    Public Sub New(ByVal strFileID As String, ByVal liFileID As ArrayList, ByVal iRow As Integer)
+        If liFileID IsNot Nothing Then
+            For Each o As Object In liFileID
+                lstIds.Add(IO.Path.GetFileName(CStr(o).Trim))
+            Next
+        End If
+        If lstIds.Count = 0 Then lstIds.Add(IO.Path.GetFileName(strFileID.Trim))
+        intIndex = Math.Max(0, Math.Min(iRow, lstIds.Count - 1))
+        Text = strDVTitleClient
+        StartPosition = FormStartPosition.CenterParent
         FormBorderStyle = FormBorderStyle.FixedDialog
         MaximizeBox = False
         MinimizeBox = False
-        StartPosition = FormStartPosition.CenterScreen
-        ClientSize = New Size(460, 240)
-        Dim captions() As String = {"Document:", "Location:", "Record series:", "Description:", "Retention:", "Base date:", "Made a record:"}
-        Dim values() As LabelControl = {lblName, lblLocation, lblSeries, lblSeriesDesc, lblRetention, lblBaseDate, lblAssigned}
-        For i As Integer = 0 To values.Length - 1
-            Dim lbl As New LabelControl With {.Text = captions(i)}
-            lbl.SetBounds(12, 12 + i * 24, 100, 16)
-            values(i).AutoSizeMode = LabelAutoSizeMode.None
-            values(i).SetBounds(118, 12 + i * 24, 330, 16)
-            Controls.AddRange(New Control() {lbl, values(i)})
-        Next
-        btnView.Text = "View"
-        btnView.SetBounds(12, 204, 75, 24)
-        btnPrevious.Text = "< Previous"
-        btnPrevious.SetBounds(180, 204, 85, 24)
-        btnNext.Text = "Next >"
-        btnNext.SetBounds(271, 204, 85, 24)
-        btnClose.Text = "Close"
-        btnClose.DialogResult = DialogResult.Cancel
-        btnClose.SetBounds(373, 204, 75, 24)
-        Controls.AddRange(New Control() {btnView, btnPrevious, btnNext, btnClose})
-        CancelButton = btnClose
-        AddHandler btnView.Click, AddressOf btnView_Click
-        AddHandler btnPrevious.Click, Sub()
-                                          intRow -= 1
-                                          ShowRecord()
-                                      End Sub
-        AddHandler btnNext.Click, Sub()
-                                      intRow += 1
-                                      ShowRecord()
-                                  End Sub
-        AddHandler btnClose.Click, Sub() Close()
+        ClientSize = New Size(480, 250)
+        lblDetails.AutoSizeMode = LabelAutoSizeMode.None
+        lblDetails.SetBounds(12, 12, 456, 150)
+        lblBaseDate.Text = "Base date:"
+        lblBaseDate.SetBounds(12, 174, 120, 20)
+        dtBaseDate.SetBounds(140, 172, 150, 20)
+        cmdOpen.Text = "Open"
+        cmdOpen.SetBounds(12, 214, 75, 24)
+        cmdPrevious.Text = "< Previous"
+        cmdPrevious.SetBounds(93, 214, 80, 24)
+        cmdNext.Text = "Next >"
+        cmdNext.SetBounds(179, 214, 80, 24)
+        cmdOK.Text = "OK"
+        cmdOK.SetBounds(312, 214, 75, 24)
+        cmdClose.Text = "Close"
+        cmdClose.SetBounds(393, 214, 75, 24)
+        Controls.AddRange(New Control() {lblDetails, lblBaseDate, dtBaseDate, cmdOpen, cmdPrevious, cmdNext, cmdOK, cmdClose})
+        CancelButton = cmdClose
     End Sub
 
-    Private ReadOnly Property CurrentFileID As String
-        Get
-            Return If(intRow >= 0 AndAlso intRow < liFiles.Count, liFiles(intRow).ToString, "")
-        End Get
-    End Property
+    Private Sub frmRecords_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        LoadApplicationIcon(Me)
+        ShowRecord()
+    End Sub
 
-    ''' <summary>The record of the current row: the document, its series and retention (RTNFILERECORD, RTNRECORDSERIES).</summary>
-    Friend Sub ShowRecord()
-        btnPrevious.Enabled = intRow > 0
-        btnNext.Enabled = intRow < liFiles.Count - 1
-        For Each lbl As LabelControl In New LabelControl() {lblName, lblLocation, lblSeries, lblSeriesDesc, lblRetention, lblBaseDate, lblAssigned}
-            lbl.Text = ""
-        Next
-        Dim strFileID As String = CurrentFileID
-        If strFileID = "" Then Exit Sub
-        Dim arrPath() As String = GetPath(strFileID, "N").Split(">"c)
-        If arrPath.Length > 1 Then
-            lblName.Text = IO.Path.GetFileName(arrPath(1))
-            lblLocation.Text = IO.Path.GetDirectoryName(arrPath(1))
+    ''' <summary>The record of the document at intIndex.</summary>
+    Private Sub ShowRecord()
+        strShownId = lstIds(intIndex)
+        Dim dt As DataTable = DbTable("SELECT C.FILENAME, S.SERIESTITLE, S.SERIESDESC, S.DURATION, S.DURATIONTYPE, S.BASEDATEREQUIRED, S.BASEDATELABEL, S.ALLOWBASEDATECHANGE, " &
+                                      "R.BASEDATE, R.ASSIGNEDDATE, U.USERNAME FROM CONTAINER C LEFT JOIN RTNFILERECORD R ON R.FILEID=C.FILEID LEFT JOIN RTNRECORDSERIES S ON S.SERIESID=R.SERIESID " &
+                                      "LEFT JOIN USERMASTER U ON U.USERID=R.ASSIGNEDBY WHERE C.FILEID=@P0", strShownId)
+        cmdPrevious.Enabled = intIndex > 0
+        cmdNext.Enabled = intIndex < lstIds.Count - 1
+        If dt.Rows.Count = 0 Then
+            lblDetails.Text = Message("A44")
+            dtBaseDate.Enabled = False
+            cmdOpen.Enabled = False
+            cmdOK.Enabled = False
+            Exit Sub
         End If
-        Dim dt As DataTable = objDB.cmdDataTable("SELECT S.SERIESTITLE, S.SERIESDESC, S.YEARLABEL, S.BASEDATELABEL, R.BASEDATE, R.ASSIGNEDDATE, U.FULLNAME " &
-                                                 "FROM RTNFILERECORD R LEFT JOIN RTNRECORDSERIES S ON S.SERIESID = R.SERIESID LEFT JOIN USERMASTER U ON U.USERID = R.ASSIGNEDBY WHERE R.FILEID = @FID",
-                                                 New ArrayList From {"FID"}, New ArrayList From {strFileID})
-        btnView.Enabled = True
-        If dt.Rows.Count = 0 Then Exit Sub
         Dim dr As DataRow = dt.Rows(0)
-        lblSeries.Text = Convert.ToString(dr("SERIESTITLE"))
-        lblSeriesDesc.Text = Convert.ToString(dr("SERIESDESC"))
-        lblRetention.Text = Convert.ToString(dr("YEARLABEL"))
-        lblBaseDate.Text = If(IsDBNull(dr("BASEDATE")), "", CDate(dr("BASEDATE")).ToShortDateString) & If(Convert.ToString(dr("BASEDATELABEL")) = "", "", " (" & Convert.ToString(dr("BASEDATELABEL")) & ")")
-        lblAssigned.Text = If(IsDBNull(dr("ASSIGNEDDATE")), "", CDate(dr("ASSIGNEDDATE")).ToShortDateString) & If(Convert.ToString(dr("FULLNAME")) = "", "", ", " & Convert.ToString(dr("FULLNAME")))
-        Text = strDVTitleClient & " - " & lblName.Text
+        Dim strKept As String = If(IsDBNull(dr("DURATION")), "", CStr(dr("DURATION")) & " " & CStr(dr("DURATIONTYPE") & ""))
+        lblDetails.Text = "Document: " & CStr(dr("FILENAME") & "") & vbCrLf &
+                          "Record series: " & CStr(dr("SERIESTITLE") & "") & vbCrLf &
+                          CStr(dr("SERIESDESC") & "") & vbCrLf &
+                          "Kept for: " & strKept & vbCrLf &
+                          "Made a record by: " & CStr(dr("USERNAME") & "") & If(IsDBNull(dr("ASSIGNEDDATE")), "", ", " & CDate(dr("ASSIGNEDDATE")).ToString(Globalization.CultureInfo.CurrentCulture))
+        If Not IsDBNull(dr("BASEDATELABEL")) AndAlso CStr(dr("BASEDATELABEL")).Trim <> "" Then lblBaseDate.Text = CStr(dr("BASEDATELABEL")) & ":"
+        dtBaseDate.EditValue = If(IsDBNull(dr("BASEDATE")), Nothing, dr("BASEDATE"))
+        Dim blnRequired As Boolean = Not IsDBNull(dr("BASEDATEREQUIRED")) AndAlso CBool(dr("BASEDATEREQUIRED"))
+        dtBaseDate.Enabled = blnRequired AndAlso (IsDBNull(dr("BASEDATE")) OrElse CStr(dr("ALLOWBASEDATECHANGE") & "").ToUpper(Cl_En) = "Y")
+        cmdOK.Enabled = dtBaseDate.Enabled
+        cmdOpen.Enabled = FileFolderRight(strShownId, MainModule.RIGHT.READ)
     End Sub
 
-    ''' <summary>The record's document is opened to read.</summary>
-    Private Sub btnView_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmdPrevious_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPrevious.Click
+        intIndex -= 1
+        ShowRecord()
+    End Sub
+
+    Private Sub cmdNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdNext.Click
+        intIndex += 1
+        ShowRecord()
+    End Sub
+
+    ''' <summary>Opens the document read-only, as the task's documents open others.</summary>
+    Private Sub cmdOpen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOpen.Click
         Try
-            If CurrentFileID = "" Then Exit Sub
-            WaitCursor()
-            FileOpenCommon(CurrentFileID, lblName.Text, False, True)
+            clsFile.FileOpen(False, strShownId)
         Catch ex As Exception
             WriteLog(ex.ToString)
-            If show_error Then MessageBox.Show(ex.ToString)
-        Finally
-            DefaultCursorSB()
+            If show_error Then MsgBox(ex.ToString)
         End Try
     End Sub
 
+    ''' <summary>Keeps the base date the user set (RTNFILERECORD.BASEDATE).</summary>
+    Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOK.Click
+        Try
+            objDB.cmdExecuteNonQuery("UPDATE RTNFILERECORD SET BASEDATE=@BASEDATE WHERE FILEID=@ID", New ArrayList From {"BASEDATE", "ID"},
+                                     New ArrayList From {If(dtBaseDate.EditValue, CObj(DBNull.Value)), strShownId})
+            DialogResult = DialogResult.OK
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            If show_error Then MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub cmdClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdClose.Click
+        Close()
+    End Sub
 End Class

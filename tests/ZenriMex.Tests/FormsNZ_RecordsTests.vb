@@ -1,4 +1,3 @@
-Imports System.Windows.Forms
 Imports Xunit
 
 ' frmRecords: a record opened from a task's documents shows its record series.
@@ -15,10 +14,16 @@ Public Class FormsNZ_RecordsTests
         Dim dt As New DataTable
         dt.Columns.Add("FILEID")
         dt.Rows.Add(strFile)
+        Dim strShown As String = Nothing
+        Dim blnNext As Boolean = True
+        OnDialog("frmRecords") = Sub(f)
+                                     Dim frm = DirectCast(f, ZenriMex.frmRecords)
+                                     strShown = frm.lblDetails.Text
+                                     blnNext = frm.cmdNext.Enabled
+                                     frm.cmdClose.PerformClick()
+                                 End Sub
         ZenriMex.frmRecords.CallRecodsForm("S", 1, strFile, dt, 0, New ArrayList From {strFile}, False)
-        Dim frm As ZenriMex.frmRecords = Application.OpenForms.OfType(Of ZenriMex.frmRecords).Last
-        Assert.Equal("Contracts", frm.lblSeries.Text)
-        Assert.False(frm.btnNext.Enabled)
-        frm.Close()
+        Assert.Contains("Record series: Contracts", strShown)
+        Assert.False(blnNext)
     End Sub
 End Class
