@@ -184,10 +184,17 @@ Public Class Search
         dtFile.Columns.Remove("FOLDERNAME")
         ds.Tables.Add(dtFile)
 
+        ' The rights of the users and groups on the documents found (one row a user of each security id).
         Dim dtSecurity As New DataTable("SECURITY")
         dtSecurity.Columns.Add("SECURITYID", GetType(String))
+        dtSecurity.Columns.Add("USERID", GetType(String))
+        dtSecurity.Columns.Add("URIGHTS", GetType(String))
+        Dim seen As New HashSet(Of String)
         For Each r As DataRow In dtFile.Rows
-            If dtSecurity.Select("SECURITYID='" & Str(r, "SEID").Replace("'", "''") & "'").Length = 0 Then dtSecurity.Rows.Add(Str(r, "SEID"))
+            If Str(r, "SEID") = "" OrElse Not seen.Add(Str(r, "SEID")) Then Continue For
+            For Each s As DataRow In BLData.Table("SELECT SECURITYID, USERID, URIGHTS FROM SECURITY WHERE SECURITYID=@SECURITYID", "@SECURITYID", Str(r, "SEID")).Rows
+                dtSecurity.Rows.Add(Str(s, "SECURITYID"), Str(s, "USERID"), Str(s, "URIGHTS"))
+            Next
         Next
         ds.Tables.Add(dtSecurity)
 

@@ -214,9 +214,9 @@ namespace DevExpress.XtraEditors
             if (inner == null) return;
             if (a.Options.UseBackColor && !a.BackColor.IsEmpty)
             {
-                // A text box cannot be transparent: it takes the colour of what it stands on.
+                // A text box cannot be transparent: it takes the colour of what it stands on (when that is not transparent too).
                 try { inner.BackColor = a.BackColor; }
-                catch (ArgumentException) { inner.BackColor = Parent != null ? Parent.BackColor : SystemColors.Control; }
+                catch (ArgumentException) { inner.BackColor = Parent != null && Parent.BackColor.A == 255 ? Parent.BackColor : SystemColors.Control; }
             }
             if (a.Options.UseForeColor && !a.ForeColor.IsEmpty) inner.ForeColor = a.ForeColor;
         }
