@@ -293,9 +293,9 @@ Partial Public Class clsFile
         Return Path.GetPathRoot(strPath) = strPath OrElse Path.GetPathRoot(strPath) = strPath & "\"
     End Function
 
-    ''' <summary>The removable and CD drives, which an export may not name as its target folder (rmDrives).</summary>
+    ''' <summary>The computer's drives (rmDrives): an export may not name a drive's root as its target folder.</summary>
     Private Shared Sub CheckDrives()
-        rmDrives = (From d In DriveInfo.GetDrives() Where d.DriveType = DriveType.CDRom OrElse d.DriveType = DriveType.Removable Select d.Name).ToArray()
+        rmDrives = Directory.GetLogicalDrives()
     End Sub
 
     ''' <summary>The tree's local-computer node is read again after local files moved.</summary>
