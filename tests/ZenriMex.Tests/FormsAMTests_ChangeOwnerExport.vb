@@ -46,6 +46,7 @@ Public Class FormsAMTests_ChangeOwnerExport
         Dim v() As String = Vault()
         Dim strTarget As String = Path.Combine(Path.GetTempPath(), Unique("ZR_Export"))
         Directory.CreateDirectory(strTarget)
+        ZenriMex.MainModule.objUserDefaults = New MelranexBL.MelranexUserSettings.UserSettings("UR0001", MelranexBL.MelranexUserSettings.UserSettings.UseAt.BL)
         MainWindow()
         Dim objMain As ZenriMex.frmMain = ZenriMex.MainModule.objMain
         objMain.Show()
