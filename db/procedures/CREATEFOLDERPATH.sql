@@ -1,7 +1,8 @@
 -- CREATEFOLDERPATH: the folders of a path of names ("2024\Acme\", under the folder FOLDERID, or from
 -- a cabinet's name when FOLDERID is NULL), made where missing (each taking its parent's security,
 -- audit settings and profile template) with the owner UID; the last one gets the index values
--- PROPROPERTYIDS/PROPROPERTYVALS of profile PROFID when it is new. FOLDERIDPATH is its path of ids.
+-- PROPROPERTYIDS/PROPROPERTYVALS of profile PROFID when it is new. FOLDERIDPATH is the last folder's
+-- id (the callers read it as the new folder's id, in a parameter of 10 characters).
 SET TERM ^ ;
 CREATE OR ALTER PROCEDURE CREATEFOLDERPATH (
     FOLDERPATH      VARCHAR(4000),
@@ -21,7 +22,6 @@ DECLARE VARIABLE I INTEGER;
 DECLARE VARIABLE SEID CHAR(10);
 DECLARE VARIABLE ATID CHAR(10);
 DECLARE VARIABLE PFID CHAR(10);
-DECLARE VARIABLE P VARCHAR(8000);
 BEGIN
     PARENT = NULLIF(TRIM(REPLACE(FOLDERID, '\', '')), '');
     SELECT COUNT(*) FROM SPADESPLIT(REPLACE(:FOLDERPATH, '\', '♠')) WHERE TRIM(ITEM) <> '' INTO :N;
@@ -44,9 +44,7 @@ BEGIN
         END
         PARENT = CHILD;
     END
-    P = NULL;
-    IF (PARENT IS NOT NULL) THEN SELECT PATH FROM GETPATH(:PARENT, 'N') INTO :P;
-    FOLDERIDPATH = IIF(P IS NULL, NULL, SUBSTRING(P FROM 1 FOR POSITION('>' IN P) - 1));
+    FOLDERIDPATH = PARENT;
     SUSPEND;
 END^
 SET TERM ; ^
