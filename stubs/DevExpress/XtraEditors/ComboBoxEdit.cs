@@ -72,6 +72,9 @@ namespace DevExpress.XtraEditors
                 foreach (var i in items) cb.Items.Add(i ?? "");
             }
             finally { cb.EndUpdate(); }
+            // The selected index is where the value now stands in the new list (as DevExpress
+            // reckons it), so a later change of value from there raises SelectedIndexChanged.
+            lastIndex = FindItemIndex(EditValue);
         }
 
         protected override void UpdateInnerControl()
