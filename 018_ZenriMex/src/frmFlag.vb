@@ -298,8 +298,11 @@ Public Class frmFlag
             ' Restores the fields from the focused row, discarding any typed changes.
             strFlagID = gvFlg.GetRowCellValue(gvFlg.FocusedRowHandle, ("FLAGID"))
             txtFlgName.Text = gvFlg.GetRowCellValue(gvFlg.FocusedRowHandle, "FLGNAME")
+            ' Nothing is being added or edited any more; Edit is offered again when there is a flag.
+            strRecMode = ""
             cmdAddNew.Enabled = True
             cmdDelete.Enabled = True
+            cmdUpdate.Enabled = gvFlg.RowCount > 0
             cmdClose.Visible = True
             Me.Height = Me.Height - grpFlagDetails.Height - cmdSave.Height - 13
         Catch ex As Exception
@@ -337,8 +340,9 @@ Public Class frmFlag
                     Exit Sub
                 Else
                     ' The ID is generated before the insert. The DataRow is added only after the
-                    ' INSERT runs, so the grid never shows an unsaved flag.
-                    strFlagID = MainModule.GETMAXNO("FLAG", "", 10)
+                    ' INSERT runs, so the grid never shows an unsaved flag. The flags' table is
+                    ' FLAGMASTER.
+                    strFlagID = MainModule.GETMAXNO("FLAGMASTER", "", 10)
                     objDB.cmdExecuteNonQuery("INSERT INTO FLAGMASTER VALUES('" & strFlagID.Trim() & "','" & Replace(txtFlgName.Text.Trim(), "'", "''") & "'," & cmbIcon.Tag & ")", Nothing, Nothing, Nothing, Nothing)
                     drwFlg = dsFlg.Tables(0).NewRow()
                     drwFlg("FLAGID") = strFlagID.Trim()
