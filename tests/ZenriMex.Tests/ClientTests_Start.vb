@@ -40,7 +40,7 @@ Public Class ClientTests_Start
             Assert.Equal(DialogResult.OK, frm.DialogResult)
         End Using
         Assert.Equal(strId, ZenriMex.MainModule.strUserId)
-        Assert.Equal("1", Scalar("SELECT LOGIN FROM USERMASTER WHERE USERID = @I", "I", strId))
+        Assert.True(CBool(Scalar("SELECT LOGIN FROM USERMASTER WHERE USERID = @I", "I", strId)))
         ZenriMex.ClientStart.EndSession()
     End Sub
 
@@ -57,6 +57,11 @@ Public Class ClientTests_Start
                  "VALUES (@I, @N, @F, 'UR0001', 'N', 2048, 1, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP)", "I", NewId("FLT", 10), "N", strDoc, "F", strCabinetId)
         Next
 
+        ' The document server's link (which the window closes as it goes) to where no server listens.
+        If ZenriMex.MainModule.mySocket Is Nothing Then
+            ZenriMex.MainModule.strServerName = "127.0.0.1"
+            ZenriMex.MainModule.mySocket = New ZenriMex.clsClientSocket
+        End If
         Dim frm As New ZenriMex.frmMain
         ZenriMex.MainModule.objMain = frm
         Try
