@@ -257,8 +257,8 @@ Public Class frmBurnToCD
                 blnShowProgresbar = False
                 strDupMsg = "Yes All"
                 ' A cancel during export ends the worker here with the Close caption and nothing
-                ' written.
-                If clsFile.Export(clsFile.ExportFrom.CDBurning, arrPath, TmpDir + "\Melranex\Burn\Melranex", True) = False Then
+                ' written. Burning is an export: the files are checked for the export right.
+                If clsFile.Export(clsFile.ExportFrom.CDBurning, True, arrPath, TmpDir + "\Melranex\Burn\Melranex", True) = False Then
                     If blnBurningCancel Then
                         Me.Invoke(hp)
                         strLabelMessage = My.Resources.Burn_msg_cancelled
