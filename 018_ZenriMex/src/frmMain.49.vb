@@ -7,9 +7,6 @@ Imports DevExpress.XtraEditors
 ''' </summary>
 Partial Public Class frmMain
 
-    ''' <summary>The PDF editor control the scanner's append mode puts scanned pages into (not shown).</summary>
-    Friend AxVSPDFEditmain As New AxVSPDFEditorX.AxVSPDFEdit
-
 #Region " The document edited "
     ''' <summary>The grid's focused document when it is a PDF (or, with blnImage, a picture); else a word to the user and Nothing.</summary>
     Private Function FocusedPdfRow(Optional ByVal blnImage As Boolean = False) As DataRow
