@@ -126,6 +126,11 @@ Partial Module MainModule
     End Function
 
     ''' <summary>The scanner's and PDF editor's thumbnail of a file (see createthumbnailDevexpress).</summary>
+    ''' <summary>The thumbnail of a document held in a stream (as createthumbnailDevexpressFileStream).</summary>
+    Public Function CreateThumbnailNew_Stream(ByVal stream As Stream, ByVal W As Integer, ByVal H As Integer, ByRef intPageCount As Integer, ByVal intPage As Integer) As Byte()
+        Return createthumbnailDevexpressFileStream(stream, W, H, intPageCount, intPage)
+    End Function
+
     Public Function CreateThumbnailNew(ByVal strPath As String, ByVal W As Integer, ByVal H As Integer, ByRef intPageCount As Integer, ByVal intPage As Integer) As Byte()
         Return createthumbnailDevexpress(strPath, W, H, intPageCount, intPage)
     End Function
@@ -196,7 +201,7 @@ Partial Module MainModule
     ''' (blnExport), is left writable; a copy to view is made read-only. blnLatestVersion takes
     ''' the content as it is now, not the one the grid last showed. False when it fails.
     ''' </summary>
-    Public Function DownloadFile(ByVal strFileName As String, ByVal strFileID As String, ByVal blnCheckout As Boolean, ByVal blnExport As Boolean, ByRef msFile As MemoryStream, ByVal blnSaveToDisk As Boolean, ByVal blnLatestVersion As Boolean) As Boolean
+    Public Function DownloadFile(ByVal strFileName As String, ByVal strFileID As String, ByVal blnCheckout As Boolean, ByVal blnExport As Boolean, Optional ByRef msFile As MemoryStream = Nothing, Optional ByVal blnSaveToDisk As Boolean = False, Optional ByVal blnLatestVersion As Boolean = False) As Boolean
         Try
             Dim strId As String = Path.GetFileNameWithoutExtension(strFileID)
             If strId.Length > 10 Then strId = strId.Substring(0, 10)
@@ -391,13 +396,13 @@ Partial Module MainModule
         End Try
     End Sub
 
-    ''' <summary>Queues the task e-mail for its members (comma list) who take task mail (ADDEMAILALERTQUEUE).</summary>
+    ''' <summary>Queues the task e-mail for its members (comma list) who take task mail (TASKEMAILALERT's first flag "T"; ADDEMAILALERTQUEUE).</summary>
     Public Sub SendTaskEmailAlert(ByVal strTaskId As Object, ByVal strMembers As String, ByVal strTitle As String, ByVal kind As TaskType, ByVal strForwardNote As String, ByVal strDocIds As String)
         Try
             For Each strMember As String In CStr(strMembers).Split(","c)
                 strMember = strMember.Trim
                 If strMember = "" OrElse strMember = strUserId Then Continue For
-                If CStr(DbScalar("SELECT TASKEMAILALERT FROM USERMASTER WHERE USERID=@P0", strMember)) <> "Y" Then Continue For
+                If Not CStr(DbScalarOrNothing("SELECT TASKEMAILALERT FROM USERMASTER WHERE USERID=@P0", strMember) & "").StartsWith("T") Then Continue For
                 objDB.storeProcedureNonQuery("ADDEMAILALERTQUEUE", New ArrayList From {"REFID", "USERID", "FROMUSER", "SUBJECT", "ALERTTYPE", "NOTE", "DOCIDS"},
                                              New ArrayList From {If(strTaskId Is Nothing, "", CStr(strTaskId)), strMember, strUserId, strTitle, "TASK" & CInt(kind), strForwardNote, strDocIds})
             Next

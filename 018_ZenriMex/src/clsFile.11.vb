@@ -45,7 +45,6 @@ Partial Public Class clsFile
     Public Shared blnFailExport As Boolean = False
     Public Shared blnDragRight As Boolean = False
     Public Shared blnPastOperation As Boolean = False
-    Public Shared blnImportDelete As Boolean = False
     Public Shared blnAddinsCheckOut As Boolean = False
     Private Shared dtUnExported As DataTable
 
@@ -239,6 +238,20 @@ Partial Public Class clsFile
             Return True
         Catch ex As Exception
             WriteLog(ex.ToString)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>True when another program has a local file open (it cannot be opened alone).</summary>
+    Public Shared Function IsFileOpen(ByVal strFile As String) As Boolean
+        If Not File.Exists(strFile) Then Return False
+        Try
+            Using fs As New FileStream(strFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            End Using
+            Return False
+        Catch ex As IOException
+            Return True
+        Catch ex As UnauthorizedAccessException
             Return False
         End Try
     End Function
