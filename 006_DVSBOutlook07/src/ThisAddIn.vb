@@ -376,7 +376,7 @@ Public NotInheritable Class ThisAddIn
             For iCount As Integer = 1 To Globals.ThisAddIn.Application.ActiveExplorer.Selection.Count
                 allItems.Add(Globals.ThisAddIn.Application.ActiveExplorer.Selection(iCount))
             Next
-            SaveItemsToDocsvault(allItems)
+            SaveItemsToMelranex(allItems)
 
         Catch ex As System.Exception
             WriteLog(ex.ToString)
@@ -396,7 +396,7 @@ Public NotInheritable Class ThisAddIn
             For iCount As Integer = 1 To Globals.ThisAddIn.Application.ActiveExplorer.Selection.Count
                 allItems.Add(Globals.ThisAddIn.Application.ActiveExplorer.Selection(iCount))
             Next
-            SaveAttachmentToDocsvault(allItems)
+            SaveAttachmentToMelranex(allItems)
         Catch ex As System.Exception
             WriteLog(ex.ToString)
             If show_error Then
@@ -610,7 +610,7 @@ Public NotInheritable Class ThisAddIn
     End Sub
 #End Region
 
-    Public Sub SaveItemsToDocsvault(ByVal SelectedItemArray As ArrayList)
+    Public Sub SaveItemsToMelranex(ByVal SelectedItemArray As ArrayList)
         Dim objItem As Object
         Dim strMailName As String = ""
         Dim AttachFilename As String
@@ -696,7 +696,7 @@ Public NotInheritable Class ThisAddIn
             End If
         End Try
     End Sub
-    Public Function AttchFileFromDocsvault() As Boolean
+    Public Function AttchFileFromMelranex() As Boolean
         Try
             If Not check_DV_Before() Then Exit Function
             Dim arrParamer(0) As String
@@ -721,7 +721,7 @@ Public NotInheritable Class ThisAddIn
 
     End Function
 
-    Public Sub SaveAttachmentToDocsvault(ByVal SyslectedItemArray As ArrayList)
+    Public Sub SaveAttachmentToMelranex(ByVal SyslectedItemArray As ArrayList)
         Dim AttachFilename As String
         Dim arrNameAttchment As New ArrayList()
         Try

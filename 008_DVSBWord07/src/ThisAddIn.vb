@@ -47,7 +47,7 @@ Public NotInheritable Class ThisAddIn
     Dim objSessionStart As DVImport.SessionStart
     Dim tRaiseIdle As New System.Windows.Forms.Timer()
     Public ribbonObj As Object
-    Public dvPanel As DocsvaultPanel
+    Public dvPanel As MelranexPanel
     Public myTaskPaneCollection As Microsoft.Office.Tools.CustomTaskPaneCollection
     Public CheckOutforEditFlag As Boolean
     ''' <summary>
@@ -106,7 +106,7 @@ Public NotInheritable Class ThisAddIn
                 StrTag = FindXMlText(strPath)
                 If (Not StrTag Is Nothing) Then
                     If Not CheckOutforEditFlag Then
-                        dvPanel = New DocsvaultPanel(StrTag, True)
+                        dvPanel = New MelranexPanel(StrTag, True)
                         ctpDVTaspPane = CustomTaskPanes.Add(dvPanel, My.Resources.dvTaskPane)
                         ctpDVTaspPane.Control.Dock = DockStyle.Left
                         ctpDVTaspPane.DockPosition = MsoCTPDockPosition.msoCTPDockPositionRight
@@ -152,13 +152,13 @@ Public NotInheritable Class ThisAddIn
             ' TAGVAL must convert to Boolean, otherwise the registry fallback is used.
             blnMSOfficeRmvLocalSave = CBool(objdb.cmdExecuteScalar("SELECT TAGVAL FROM SERVERSETTINGS WHERE TAGNAME='MSOFFICERMVLOCALSAVE'", False))
             blnMSOfficeSaveOverride = CBool(objdb.cmdExecuteScalar("SELECT TAGVAL FROM SERVERSETTINGS WHERE TAGNAME='MSOFFICESAVEOVERRIDE'", False))
-            Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", True).SetValue("MSOFFICERMVLOCALSAVE", blnMSOfficeRmvLocalSave.ToString)
-            Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", True).SetValue("MSOFFICESAVEOVERRIDE", blnMSOfficeSaveOverride.ToString)
+            Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("MSOFFICERMVLOCALSAVE", blnMSOfficeRmvLocalSave.ToString)
+            Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("MSOFFICESAVEOVERRIDE", blnMSOfficeSaveOverride.ToString)
         Catch ex As Exception
             ' This fallback has no handler of its own, so a missing key or value throws to the
             ' caller. Startup's surrounding Try absorbs it.
-            blnMSOfficeRmvLocalSave = CBool(Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", False).GetValue("MSOFFICERMVLOCALSAVE").ToString)
-            blnMSOfficeSaveOverride = CBool(Registry.CurrentUser.OpenSubKey("Software\Docsvault\DVSB", False).GetValue("MSOFFICESAVEOVERRIDE").ToString)
+            blnMSOfficeRmvLocalSave = CBool(Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("MSOFFICERMVLOCALSAVE").ToString)
+            blnMSOfficeSaveOverride = CBool(Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("MSOFFICESAVEOVERRIDE").ToString)
             WriteLogServer(ex.ToString)
             If show_error Then
                 MessageBox.Show(ex.ToString)
@@ -200,7 +200,7 @@ Public NotInheritable Class ThisAddIn
                     Else
                         blnEnableLocalSave = True
                     End If
-                    If SavetoDocsvault("SV") Then
+                    If SavetoMelranex("SV") Then
                         Cancel = True
                     Else
                         NewDocSaveAsDoc()
@@ -410,7 +410,7 @@ Public NotInheritable Class ThisAddIn
         End If
         Return True
     End Function
-    Public Function SavetoDocsvault(ByVal param As String) As Boolean
+    Public Function SavetoMelranex(ByVal param As String) As Boolean
         Dim strCheckoutFileValue As String
         Dim strCheckOutFilePath As String = String.Empty
         Dim blnCheckedOutFromDV As Boolean = False
@@ -715,7 +715,7 @@ Public NotInheritable Class ThisAddIn
     End Function
     Public Function SaveasNewFile() As Boolean
         Try
-            If SavetoDocsvault("SN") Then
+            If SavetoMelranex("SN") Then
                 RemoveDVTaskPane(Application.ActiveDocument)
                 IsbtnPanel_enabled = False
                 Return True
@@ -992,7 +992,7 @@ Public NotInheritable Class ThisAddIn
     Public Sub AddDVTaskPane(ByVal doc As Word.Document, strTag As String, bln As Boolean)
         Try
 
-            dvPanel = New DocsvaultPanel(strTag, bln)
+            dvPanel = New MelranexPanel(strTag, bln)
             ctpDVTaspPane = CustomTaskPanes.Add(dvPanel, My.Resources.dvTaskPane, doc.ActiveWindow)
             ctpDVTaspPane.Control.Dock = DockStyle.Left
             ctpDVTaspPane.DockPosition = MsoCTPDockPosition.msoCTPDockPositionRight

@@ -46,7 +46,7 @@ Public Class clsReceiveIPC
                 Case "DVVF"
                     If blnDone Then
                         AddHashTableData(ArrOpenDocument, parts(2), parts(3))
-                        objApplication.Documents.Open(parts(2), True)
+                        objApplication.Documents.Open(parts(2), ReadOnly:=True)
                     End If
                 Case Else
                     Return False

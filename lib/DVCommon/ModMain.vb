@@ -598,6 +598,25 @@ Public Module ModMain
         Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False)
         Return key IsNot Nothing AndAlso CStr(key.GetValue("LIn")) = "True"
     End Function
+
+    ''' <summary>
+    ''' A mail's subject made fit for a file name: each of the nine characters Windows forbids in
+    ''' file names becomes a space, so "Re: a/b?" becomes "Re  a b " (the Outlook add-in's file names).
+    ''' </summary>
+    Public Function changeString(ByVal strName As String) As String
+        Try
+            For Each ch As String In {"\", "/", ":", "*", "?", "<", ">", "|", """"}
+                strName = Replace(strName, ch, " ")
+            Next
+            Return strName
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            If show_error Then
+                MsgBox(ex.ToString)
+            End If
+            Return strName
+        End Try
+    End Function
 #End Region
 
 #Region " Server manager "

@@ -64,6 +64,18 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property Menu_AttachFrom() As String
+            Get
+                Return ResourceManager.GetString("Menu_AttachFrom", resourceCulture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property ToolTip_AttachFrom() As String
+            Get
+                Return ResourceManager.GetString("ToolTip_AttachFrom", resourceCulture)
+            End Get
+        End Property
+
         Friend ReadOnly Property Menu_Save() As String
             Get
                 Return ResourceManager.GetString("Menu_Save", resourceCulture)

@@ -23,6 +23,9 @@ namespace Microsoft.Office.Core
 
         public int Count => bars.Count;
 
+        /// <summary>The window's menu bar.</summary>
+        public CommandBar ActiveMenuBar => bars[0];
+
         public CommandBar this[object Index]
         {
             get

@@ -29,7 +29,7 @@ namespace Microsoft.Office.Interop.Excel
 
         internal Workbook Active { get; private set; }
 
-        public Workbook Open(object FileName, object ReadOnly = null, object Format = null, object Password = null)
+        public Workbook Open(object FileName, object UpdateLinks = null, object ReadOnly = null, object Format = null, object Password = null)
         {
             string path = Path.GetFullPath(Convert.ToString(FileName));
             if (!File.Exists(path)) throw new FileNotFoundException("Cannot find " + path, path);

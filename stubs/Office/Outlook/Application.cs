@@ -1,8 +1,12 @@
 // Stand-in for Microsoft.Office.Interop.Outlook.Application: Outlook with one mail store kept as a
 // directory (a subdirectory per folder, a .msg file per item), its explorer on the Inbox, the
 // open inspectors and the session's user. Deliver puts a .msg file into the Inbox and raises
-// NewMail, as a mail arriving; MailItem.Send raises ItemSend.
+// NewMail, as a mail arriving; MailItem.Send raises ItemSend. ShowItemContextMenu and
+// ShowAttachmentContextMenu are the user's right-click (the add-ins add to the menu in the
+// ...ContextMenuDisplay events); ClickContextMenu closes the menu (ContextMenuClose, raised before
+// the click is handled, as Outlook does) and runs the entry.
 using System.IO;
+using Microsoft.Office.Core;
 
 namespace Microsoft.Office.Interop.Outlook
 {
@@ -30,6 +34,36 @@ namespace Microsoft.Office.Interop.Outlook
 
         public event ApplicationEvents_11_ItemSendEventHandler ItemSend;
         public event ApplicationEvents_11_NewMailEventHandler NewMail;
+        public event ApplicationEvents_11_ItemContextMenuDisplayEventHandler ItemContextMenuDisplay;
+        public event ApplicationEvents_11_AttachmentContextMenuDisplayEventHandler AttachmentContextMenuDisplay;
+        public event ApplicationEvents_11_ContextMenuCloseEventHandler ContextMenuClose;
+
+        private OlContextMenu shownMenu;
+
+        /// <summary>The user right-clicks the items selected in the explorer: gives the menu shown.</summary>
+        public CommandBar ShowItemContextMenu()
+        {
+            var bar = new CommandBar("Context Menu");
+            shownMenu = OlContextMenu.olItemContextMenu;
+            HostEvents.Raise(ItemContextMenuDisplay, bar, explorer.Selection);
+            return bar;
+        }
+
+        /// <summary>The user right-clicks attachments of an item: gives the menu shown.</summary>
+        public CommandBar ShowAttachmentContextMenu(AttachmentSelection attachments)
+        {
+            var bar = new CommandBar("Context Menu");
+            shownMenu = OlContextMenu.olAttachmentContextMenu;
+            HostEvents.Raise(AttachmentContextMenuDisplay, bar, attachments);
+            return bar;
+        }
+
+        /// <summary>The user clicks an entry of the context menu shown: the menu closes, then the entry runs.</summary>
+        public void ClickContextMenu(CommandBarControl control)
+        {
+            HostEvents.Raise(ContextMenuClose, shownMenu);
+            control.Execute();
+        }
 
         public NameSpace GetNamespace(string Type) => Session;
 
@@ -44,7 +78,7 @@ namespace Microsoft.Office.Interop.Outlook
             string target = inbox.NewFileName(Path.GetFileName(msgFile));
             File.Copy(msgFile, target);
             var item = new MailItem(target, inbox);
-            Microsoft.Office.Core.HostEvents.Raise(NewMail);
+            HostEvents.Raise(NewMail);
             return item;
         }
 
@@ -52,7 +86,7 @@ namespace Microsoft.Office.Interop.Outlook
         internal bool RaiseItemSend(object item)
         {
             object[] args = { item, false };
-            Microsoft.Office.Core.HostEvents.Raise(ItemSend, args);
+            HostEvents.Raise(ItemSend, args);
             return (bool)args[1];
         }
     }

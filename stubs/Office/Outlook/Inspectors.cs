@@ -1,5 +1,5 @@
 // Stand-in for Microsoft.Office.Interop.Outlook.Inspectors: the open inspector windows; opening an
-// item raises NewInspector.
+// item raises NewInspector; a closed one leaves.
 using System.Collections;
 using System.Collections.Generic;
 using Microsoft.Office.Core;
@@ -18,12 +18,14 @@ namespace Microsoft.Office.Interop.Outlook
 
         internal Inspector Open(object item)
         {
-            var inspector = new Inspector(item);
+            var inspector = new Inspector(item) { Owner = this };
             items.Add(inspector);
             HostEvents.Raise(NewInspector, inspector);
             inspector.Display();
             return inspector;
         }
+
+        internal void Remove(Inspector inspector) { items.Remove(inspector); }
 
         public IEnumerator GetEnumerator() => items.ToArray().GetEnumerator();
     }

@@ -1,8 +1,9 @@
 // Stand-in for Microsoft.Office.Tools.AddInBase: the base of a VSTO add-in's ThisAddIn. The VSTO
 // runtime (the host example here) makes ThisAddIn(factory, services) and calls it through
 // IEntryPoint: Initialize (the generated code takes the host application with GetHostItem), data
-// bindings, then FinishInitialization (OnStartup raises Startup, then the ribbons of
-// CreateRibbonObjects load); OnShutdown raises Shutdown.
+// bindings, then FinishInitialization (the Ribbon XML object of CreateRibbonExtensibilityObject is
+// asked for before Startup, as VSTO does, and shown by CustomUI; OnStartup raises Startup, then the
+// ribbons of CreateRibbonObjects load); OnShutdown raises Shutdown.
 using System;
 using System.ComponentModel;
 using Microsoft.VisualStudio.Tools.Applications.Runtime;
@@ -47,6 +48,8 @@ namespace Microsoft.Office.Tools
         public Ribbon.IRibbonExtension[] Ribbons { get; private set; } = new Ribbon.IRibbonExtension[0];
         /// <summary>The Ribbon XML object asked for at start-up, if any.</summary>
         public Microsoft.Office.Core.IRibbonExtensibility RibbonExtensibility { get; private set; }
+        /// <summary>The host's showing of that Ribbon XML (Nothing without one); the host loads its ribbons into it.</summary>
+        public Microsoft.Office.Core.CustomUIHost CustomUI { get; private set; }
 
         void IEntryPoint.Initialize(IServiceProvider hostContext)
         {
@@ -58,11 +61,12 @@ namespace Microsoft.Office.Tools
 
         void IEntryPoint.FinishInitialization()
         {
+            RibbonExtensibility = CreateRibbonExtensibilityObject();
+            if (RibbonExtensibility != null) CustomUI = new Microsoft.Office.Core.CustomUIHost(RibbonExtensibility);
             FinishInitialization();
             Ribbons = CreateRibbonObjects();
             foreach (Ribbon.IRibbonExtension r in Ribbons)
                 (r as Ribbon.RibbonBase)?.RaiseLoad();
-            RibbonExtensibility = CreateRibbonExtensibilityObject();
         }
 
         void IEntryPoint.OnShutdown() => OnShutdown();

@@ -19,6 +19,10 @@ namespace Microsoft.Office.Interop.Word
         public CommandBars CommandBars { get; } = new CommandBars();
         public Documents Documents { get; }
         public Document ActiveDocument => Documents.Active;
+        /// <summary>Each document has its own window on the task bar (the add-ins' task panes need it).</summary>
+        public bool ShowWindowsInTaskbar { get; set; } = true;
+        /// <summary>The format new documents are saved in ("": Word's own, .docx).</summary>
+        public string DefaultSaveFormat { get; set; } = "";
 
         internal ApplicationEvents4_DocumentOpenEventHandler DocumentOpenHandlers;
         public event ApplicationEvents4_DocumentOpenEventHandler DocumentOpen { add { DocumentOpenHandlers += value; } remove { DocumentOpenHandlers -= value; } }

@@ -1,5 +1,6 @@
 // Stand-in for Microsoft.Office.Interop.Word.Documents: the open documents by 1-based index or name; Open opens a
-// file and makes it the active one, raising the open and activation events.
+// file (read-only when told) and makes it the active one, raising the open and activation events;
+// Add makes a new, never saved document ("Document1", ...) on a template.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -29,17 +30,32 @@ namespace Microsoft.Office.Interop.Word
 
         internal Document Active { get; private set; }
 
-        public Document Open(object FileName, object ReadOnly = null, object Format = null, object Password = null)
+        private int added;
+
+        public Document Open(object FileName, object ConfirmConversions = null, object ReadOnly = null, object AddToRecentFiles = null,
+            object PasswordDocument = null, object PasswordTemplate = null, object Revert = null, object WritePasswordDocument = null,
+            object WritePasswordTemplate = null, object Format = null)
         {
             string path = Path.GetFullPath(Convert.ToString(FileName));
             if (!File.Exists(path)) throw new FileNotFoundException("Cannot find " + path, path);
             Document doc = this[path];
             if (doc == null)
             {
-                doc = new Document(application, path);
+                doc = new Document(application, path, ReadOnly is bool ro && ro);
                 items.Add(doc);
                 HostEvents.Raise(application.DocumentOpenHandlers, doc);
             }
+            Activate(doc);
+            return doc;
+        }
+
+        /// <summary>A new document on the template (Word's Normal template when none is given).</summary>
+        public Document Add(object Template = null, object NewTemplate = null, object DocumentType = null, object Visible = null)
+        {
+            added++;
+            var doc = new Document(application, "Document" + added, false, new byte[0]);
+            if (Template is string t && t != "") doc.AttachedTemplate = new Template(t);
+            items.Add(doc);
             Activate(doc);
             return doc;
         }
@@ -59,6 +75,7 @@ namespace Microsoft.Office.Interop.Word
             if ((bool)args[1]) return false;
             HostEvents.Raise(application.WindowDeactivateHandlers, doc, doc.Window);
             items.Remove(doc);
+            doc.Window.Closed = true;
             Active = null;
             if (items.Count > 0) Activate(items[items.Count - 1]);
             return true;
