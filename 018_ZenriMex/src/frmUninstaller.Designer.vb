@@ -26,6 +26,8 @@ Partial Class frmUninstaller
         Me.tmrFalsh = New System.Windows.Forms.Timer(Me.components)
         Me.LabelControl1 = New DevExpress.XtraEditors.LabelControl()
         Me.PanelControl1 = New DevExpress.XtraEditors.PanelControl()
+        Me.ceRemoveData = New DevExpress.XtraEditors.CheckEdit()
+        CType(Me.ceRemoveData.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.rgUnistall.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PanelControl1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.PanelControl1.SuspendLayout()
@@ -60,8 +62,16 @@ Partial Class frmUninstaller
         Me.LabelControl1.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.LabelControl1.Name = "LabelControl1"
         '
+        'ceRemoveData
+        '
+        resources.ApplyResources(Me.ceRemoveData, "ceRemoveData")
+        Me.ceRemoveData.Name = "ceRemoveData"
+        Me.ceRemoveData.Properties.Caption = resources.GetString("ceRemoveData.Properties.Caption")
+        Me.ceRemoveData.Enabled = False
+        '
         'PanelControl1
         '
+        Me.PanelControl1.Controls.Add(Me.ceRemoveData)
         Me.PanelControl1.Controls.Add(Me.LabelControl1)
         Me.PanelControl1.Controls.Add(Me.rgUnistall)
         resources.ApplyResources(Me.PanelControl1, "PanelControl1")
@@ -81,6 +91,7 @@ Partial Class frmUninstaller
         Me.Name = "frmUninstaller"
         Me.ShowInTaskbar = false
         Me.TopMost = true
+        CType(Me.ceRemoveData.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.rgUnistall.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PanelControl1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.PanelControl1.ResumeLayout(false)
@@ -92,4 +103,5 @@ End Sub
     Friend WithEvents tmrFalsh As System.Windows.Forms.Timer
     Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents PanelControl1 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents ceRemoveData As DevExpress.XtraEditors.CheckEdit
 End Class

@@ -12,6 +12,7 @@ Public Class frmUninstaller
 
     Private Sub rgUnistall_SelectedIndexChanged(sender As Object, e As EventArgs) Handles rgUnistall.SelectedIndexChanged
         Dim selectedIndex As Integer = rgUnistall.SelectedIndex
+        ceRemoveData.Enabled = (selectedIndex = 1)
     End Sub
 
 End Class

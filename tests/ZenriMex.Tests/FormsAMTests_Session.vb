@@ -17,6 +17,7 @@ Friend Module FormsAMSession
         ZenriMex.MainModule.objDB = New DBOperation.clsSQLDBOperation(ZenriMex.MainModule.connectionString)
         MelranexBL.mainmodule.ConnectionString = ZenriMex.MainModule.connectionString
         ZenriMex.MainModule.strUserId = "UR0001"
+        ZenriMex.MainModule.objUserDefaults = New MelranexBL.MelranexUserSettings.UserSettings("UR0001", MelranexBL.MelranexUserSettings.UserSettings.UseAt.BL)
         ZenriMex.MainModule.strUserName = "admin"
         ZenriMex.MainModule.blnIsAdmin = True
         ZenriMex.MainModule.strDBServerName = "localhost"
