@@ -12,8 +12,16 @@ Public Class FormsNZ_SearchTests
             ZenriMex.MainModule.strServerName = "127.0.0.1"
             ZenriMex.MainModule.mySocket = New ZenriMex.clsClientSocket
         End If
-        If ZenriMex.MainModule.objMain Is Nothing OrElse ZenriMex.MainModule.objMain.IsDisposed Then ZenriMex.MainModule.objMain = New ZenriMex.frmMain
+        ' A main window of its own, shown (loaded); the other tests' window and icon keys come back after.
+        Dim previous As ZenriMex.frmMain = ZenriMex.MainModule.objMain
+        Dim icons As ArrayList = DirectCast(ZenriMex.MainModule.IconArrayMain.Clone(), ArrayList)
+        ZenriMex.MainModule.objMain = New ZenriMex.frmMain
         ZenriMex.MainModule.objMain.Show()
+        For i As Integer = 1 To 100
+            Application.DoEvents()
+            If ZenriMex.MainModule.objMain.tcmain.SelectedTabPage IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
         Try
             Dim strFolder As String = NewCabinet(Unique("Invoices"))
             Dim strCustomer As String = Unique("ACME")
@@ -49,7 +57,9 @@ Public Class FormsNZ_SearchTests
             End Using
         Finally
             ZenriMex.MainModule.objMain.Dispose()
-            ZenriMex.MainModule.objMain = Nothing
+            ZenriMex.MainModule.objMain = previous
+            ZenriMex.MainModule.IconArrayMain.Clear()
+            ZenriMex.MainModule.IconArrayMain.AddRange(icons)
             ZenriMex.ClientStart.EndSession()
         End Try
     End Sub
