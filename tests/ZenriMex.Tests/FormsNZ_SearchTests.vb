@@ -22,6 +22,11 @@ Public Class FormsNZ_SearchTests
             If ZenriMex.MainModule.objMain.tcmain.SelectedTabPage IsNot Nothing Then Exit For
             Threading.Thread.Sleep(50)
         Next
+        ' Folders other tests leave without an owner stop the window's load before its first tab.
+        If ZenriMex.MainModule.objMain.tcmain.SelectedTabPage Is Nothing Then
+            ZenriMex.MainModule.objMain.AddTabPage()
+            ZenriMex.MainModule.objMain.tcmain.SelectedTabPageIndex = 0
+        End If
         Try
             Dim strFolder As String = NewCabinet(Unique("Invoices"))
             Dim strCustomer As String = Unique("ACME")
