@@ -1,8 +1,8 @@
 Imports System.Windows.Forms
 
 ' The client as the A-M dialog tests use it: the test database DVSBTEST opened the way the client
-' opens its database (DB_NAME and DB_PASSWORD override it), the administrator UR0001 signed in,
-' and every message box answered (OK, or the answer queued) with its text kept in Messages.
+' opens its database (DB_NAME and DB_PASSWORD override it), the administrator UR0001 signed in as the
+' login does it, and every message box answered (OK, or the answer queued) with its text kept in Messages.
 Friend Module FormsAMSession
     Friend ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
     Friend ReadOnly Db As String = If(Environment.GetEnvironmentVariable("DB_NAME"), "DVSBTEST")
@@ -16,9 +16,8 @@ Friend Module FormsAMSession
         ZenriMex.MainModule.connectionString = DVCommon.ModMain.GetSQLConnectionStringBuilder("localhost", "DVSBSA", Pwd, Db)
         ZenriMex.MainModule.objDB = New DBOperation.clsSQLDBOperation(ZenriMex.MainModule.connectionString)
         MelranexBL.mainmodule.ConnectionString = ZenriMex.MainModule.connectionString
-        ZenriMex.MainModule.strUserId = "UR0001"
-        ZenriMex.MainModule.strUserName = "admin"
-        ZenriMex.MainModule.blnIsAdmin = True
+        ' signed in as the login does it (who, administrator, the user's settings the main window reads)
+        ZenriMex.StartSession(ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM USERMASTER WHERE USERID = 'UR0001'").Rows(0))
         ZenriMex.MainModule.strDBServerName = "localhost"
         ZenriMex.MainModule.dbName = Db
         ZenriMex.MainModule.dbPwd = DVCommon.ModMain.EncryptString(Pwd)
