@@ -41,7 +41,7 @@ Partial Public Class clsFile
                     ' The check is an exact string match, so only a selected path equal to an
                     ' entry of rmDrives is refused.
                     CheckDrives()
-                    For drv As Byte = 0 To rmDrives.Length - 1
+                    For drv As Integer = 0 To rmDrives.Length - 1
                         If objMain.folDlg.SelectedPath = rmDrives(drv) Then
                             XtraMessageBox.Show(Message("A120"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
 

@@ -81,7 +81,7 @@ Partial Public Class clsFile
                         objdataObj = Clipboard.GetDataObject
                         ' Only the FileDrop format is imported. Any other clipboard content falls
                         ' through to the vault cut or copy list further down.
-                        If objdataObj.GetDataPresent(DataFormats.FileDrop) = True Then
+                        If objdataObj IsNot Nothing AndAlso objdataObj.GetDataPresent(DataFormats.FileDrop) = True Then
                             blnOuttoIn = True
                             strDropFiles = CType(objdataObj.GetData(DataFormats.FileDrop), String())
 
@@ -528,7 +528,7 @@ Partial Public Class clsFile
                     If blnDragOrCopy = False Then
                         'Paste from Clipboard
                         objdataObj = Clipboard.GetDataObject
-                        If objdataObj.GetDataPresent(DataFormats.FileDrop) = True Then
+                        If objdataObj IsNot Nothing AndAlso objdataObj.GetDataPresent(DataFormats.FileDrop) = True Then
                             blnOuttoIn = True
                             strDropFiles = CType(objdataObj.GetData(DataFormats.FileDrop), String())
 

@@ -25,7 +25,7 @@ Partial Public Class frmMain
     Private Sub HandlePasteMenu()
         Dim oData_Get As New DataObject
         Dim oDataObj4 As DataObject = Clipboard.GetDataObject()
-        Dim blnisfile As Boolean = oDataObj4.GetDataPresent(DataFormats.FileDrop)
+        Dim blnisfile As Boolean = oDataObj4 IsNot Nothing AndAlso oDataObj4.GetDataPresent(DataFormats.FileDrop)
         If blnisfile = True Then
             tbtnPaste.Enabled = True
             mnuPaste.Enabled = True
@@ -79,7 +79,7 @@ Partial Public Class frmMain
                         Dim oDataObj As DataObject = Clipboard.GetDataObject()
                         ' Only the file-drop format counts. Clipboard text or images leave paste
                         ' disabled.
-                        Dim blnisFileE4 As Boolean = oDataObj.GetDataPresent(DataFormats.FileDrop)
+                        Dim blnisFileE4 As Boolean = oDataObj IsNot Nothing AndAlso oDataObj.GetDataPresent(DataFormats.FileDrop)
                         If blnisFileE4 = True Then
                             tbtnPaste.Enabled = True
                             mnuPaste.Enabled = True
@@ -115,7 +115,7 @@ Partial Public Class frmMain
                     Else
                         Dim oDataObj4 As New DataObject
                         Dim oDataObj4_1 As DataObject = Clipboard.GetDataObject()
-                        Dim blnisFile4 As Boolean = oDataObj4_1.GetDataPresent(DataFormats.FileDrop)
+                        Dim blnisFile4 As Boolean = oDataObj4_1 IsNot Nothing AndAlso oDataObj4_1.GetDataPresent(DataFormats.FileDrop)
                         If blnisFile4 = True Then
                             tbtnPaste.Enabled = True
                             mnuPaste.Enabled = True

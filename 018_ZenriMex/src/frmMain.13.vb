@@ -170,7 +170,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                     Else
                         Dim objDataObject As New DataObject
                         objDataObject = Clipboard.GetDataObject()
-                        If objDataObject.GetDataPresent(DataFormats.FileDrop) Then
+                        If objDataObject IsNot Nothing AndAlso objDataObject.GetDataPresent(DataFormats.FileDrop) Then
                             popPasteGrid.Enabled = True
                         Else
                             popPasteGrid.Enabled = False
@@ -385,7 +385,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
 
                         Dim objDataObject As New DataObject
                         objDataObject = Clipboard.GetDataObject()
-                        If objDataObject.GetDataPresent(DataFormats.FileDrop) Then
+                        If objDataObject IsNot Nothing AndAlso objDataObject.GetDataPresent(DataFormats.FileDrop) Then
                             popPasteGrid.Enabled = True
                         Else
                             popPasteGrid.Enabled = False

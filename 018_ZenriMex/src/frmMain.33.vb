@@ -60,10 +60,14 @@ Partial Public Class frmMain
             TaskNotify.Visible = False
             Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB").SetValue("DVHANDLE", Me.Handle.ToString)
 
+            ' The vault's node is focused before the tabs come (their change reads the focused node).
+            blnLockFocusChange = True
+            trvExplorer.SetFocusedNode(Getnode("DV"))
+            blnLockFocusChange = False
+            If trvExplorer.FocusedNode IsNot Nothing Then objtree.FillChildrenOnce(trvExplorer.FocusedNode)
             AddTabPage()
             AddTabPage()
             tcmain.SelectedTabPageIndex = 0
-            trvExplorer.SetFocusedNode(Getnode("DV"))
             If trvExplorer.FocusedNode IsNot Nothing Then
                 FillTabPage()
                 MenuEnableDisable(CStr(trvExplorer.FocusedNode.Tag))
