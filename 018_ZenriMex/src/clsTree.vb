@@ -103,17 +103,17 @@ Public Class clsTree
             For Each dr As DataRow In ds.Tables(0).Rows
                 Dim strId As String = CStr(dr("FFID")).Trim
                 If Not strId.StartsWith("FD") Then Continue For
-                If CStr(dr("OWNERID")).Trim <> strUserId AndAlso Not IsDBNull(dr("SEID")) Then
+                If CStr(dr("OWNERID") & "").Trim <> strUserId AndAlso Not IsDBNull(dr("SEID")) Then
                     If ds.Tables.Count > 1 Then drsSecurity = ds.Tables(1).Select("SECURITYID='" & CStr(dr("SEID")).Replace("'", "''") & "'")
-                    If Not FileFolderRight(CStr(dr("SEID")), CStr(dr("OWNERID")).Trim, RIGHT.LIST, strId, drsSecurity) Then Continue For
+                    If Not FileFolderRight(CStr(dr("SEID")), CStr(dr("OWNERID") & "").Trim, RIGHT.LIST, strId, drsSecurity) Then Continue For
                 End If
                 Dim intImage As Integer = If(IsDBNull(dr("ICONID")), 0, GetIconIDX("AUM" & CStr(dr("ICONID"))))
                 Dim child As TreeListNode
                 If strTag = "DV" Then
-                    child = AddNode(node, CStr(dr("FNAME")), strId, "DR", intImage, dr)
+                    child = AddNode(node, CStr(dr("FNAME") & ""), strId, "DR", intImage, dr)
                 Else
                     Dim strChildPath As String = strPath & "\" & strId
-                    child = AddNode(node, CStr(dr("FNAME")), strChildPath, strChildPath, intImage, dr)
+                    child = AddNode(node, CStr(dr("FNAME") & ""), strChildPath, strChildPath, intImage, dr)
                 End If
                 If HasSubfolders(strId) Then AddNode(child, "", Placeholder, Placeholder, -1)
             Next
