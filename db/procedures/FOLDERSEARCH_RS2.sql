@@ -1,0 +1,20 @@
+-- FOLDERSEARCH_RS2: the second result set of FOLDERSEARCH (same parameters): the rights rows
+-- (SECURITYID, USERID, URIGHTS) that concern UID, his own and his groups', for the list right of each folder found.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE FOLDERSEARCH_RS2 (
+    SRCHQUERY VARCHAR(255),
+    UID       CHAR(6))
+RETURNS (
+    SECURITYID CHAR(10),
+    USERID     CHAR(6),
+    URIGHTS    VARCHAR(20))
+AS
+BEGIN
+    FOR SELECT S.SECURITYID, S.USERID, S.URIGHTS FROM SECURITY S
+        WHERE S.USERID = :UID OR S.USERID IN (SELECT GROUPID FROM USERGROUP WHERE USERID = :UID)
+        INTO :SECURITYID, :USERID, :URIGHTS
+    DO
+        SUSPEND;
+END^
+SET TERM ; ^
+COMMIT;
