@@ -36,8 +36,6 @@ Friend Module FormsAMSession
 
     ''' <summary>The main window with the icons its load gives cabinets and folders.</summary>
     Friend Sub MainWindow()
-        ' The user's settings come before the main window, as the login makes them.
-        If ZenriMex.MainModule.objUserDefaults Is Nothing Then ZenriMex.MainModule.objUserDefaults = New MelranexBL.MelranexUserSettings.UserSettings("UR0001", MelranexBL.MelranexUserSettings.UserSettings.UseAt.BL)
         If ZenriMex.MainModule.objMain Is Nothing Then ZenriMex.MainModule.objMain = New ZenriMex.frmMain
         For Each key As String In {"AUM1", "AUM2"}
             If ZenriMex.MainModule.IconArrayMain.IndexOf(key) < 0 Then
