@@ -63,7 +63,9 @@ Public Class frmDBCorruptForm
 
             'Sweep the database
             ' Each step waits for the one before: sweep, mend, back up to DVSB.gbk, then replace
-            ' DVSB.fdb from that file.
+            ' DVSB.fdb from that file. Backup and restore only wait for the server's task when they
+            ' read its output (Verbose); without it the restore could read a half-written DVSB.gbk
+            ' and the database be opened while the restore still holds it shut down.
             Dim validation As New FirebirdSql.Data.Services.FbValidation With {.ConnectionString = fbServices.ToString,
                 .Options = FirebirdSql.Data.Services.FbValidationFlags.SweepDatabase}
             validation.Execute()
@@ -72,11 +74,11 @@ Public Class frmDBCorruptForm
             validation.Execute()
             'Backup and Restore the Database
             Dim backup As New FirebirdSql.Data.Services.FbBackup With {.ConnectionString = fbServices.ToString,
-                .Options = FirebirdSql.Data.Services.FbBackupFlags.IgnoreChecksums Or FirebirdSql.Data.Services.FbBackupFlags.NoGarbageCollect Or FirebirdSql.Data.Services.FbBackupFlags.IgnoreLimbo}
+                .Verbose = True, .Options = FirebirdSql.Data.Services.FbBackupFlags.IgnoreChecksums Or FirebirdSql.Data.Services.FbBackupFlags.NoGarbageCollect Or FirebirdSql.Data.Services.FbBackupFlags.IgnoreLimbo}
             backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(dbFilePath & "DVSB.gbk")))
             backup.Execute()
             Dim restore As New FirebirdSql.Data.Services.FbRestore With {.ConnectionString = fbServices.ToString,
-                .Options = FirebirdSql.Data.Services.FbRestoreFlags.Replace}
+                .Verbose = True, .Options = FirebirdSql.Data.Services.FbRestoreFlags.Replace}
             restore.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(dbFilePath & "DVSB.gbk")))
             restore.Execute()
             'checking if the database is open
