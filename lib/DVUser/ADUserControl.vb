@@ -5,8 +5,9 @@ Imports DevExpress.XtraEditors.Controls
 ''' <summary>
 ''' Adds users from the Active Directory the server is set up with: the directory's accounts not
 ''' yet users are listed to check, with the groups they join and whether they are read-only. New
-''' users are counted against the licence (KeyCount named, RKeyCount read-only keys; none in
-''' trial). Save is PerformSaveClose(1), Close PerformSaveClose(0).
+''' users are counted against the licence (KeyCount named, RKeyCount read-only keys), in trial
+''' too, as the server manager's own directory import counts them. Save is PerformSaveClose(1),
+''' Close PerformSaveClose(0).
 ''' </summary>
 Public Class ADUserControl
     Inherits XtraUserControl
@@ -100,7 +101,7 @@ Public Class ADUserControl
             Using db As ParamDatabase = OpenDB(ConnectionString)
                 Dim blnReadOnly As Boolean = chkReadOnly.Checked
                 Dim created As Integer = CInt(db.Value("SELECT COUNT(*) FROM USERMASTER WHERE DELFLAG='1' AND USERTYPE=0 AND READONLYUSER=@RO AND USERID<>'UR0000'", "@RO", If(blnReadOnly, 1, 0)))
-                If blnTrail OrElse created + accounts.Count > If(blnReadOnly, RKeyCount, KeyCount) Then
+                If created + accounts.Count > If(blnReadOnly, RKeyCount, KeyCount) Then
                     Inform(Me, If(blnReadOnly, "UL9", "GU18"), ControlUseAt, MessageBoxIcon.Warning)
                     Exit Sub
                 End If
