@@ -27,25 +27,12 @@ Partial Public Class frmAddFileFolder
         strFolderHeader = ""
     End Sub
 
-    ''' <summary>
-    ''' Opened by an Office add-in or Outlook with what they sent, whose files are listed: the
-    ''' document of ADSV?path?version?SV|SN?..., or the files of ADSO?folder\?name1&lt;name2&lt;?pattern?dates?...
-    ''' (saved mails or attachments, "&lt;"-separated names in the folder).
-    ''' </summary>
+    ''' <summary>Opened by the drop folder, the add-ins or Outlook: the message is what they sent.</summary>
     Public Sub New(ByVal importFrom As ImportFrom, ByVal strMessage As String)
         Me.New()
         impFrom = importFrom
         strAddinsMsg = strMessage
-        Dim strFields() As String = If(strMessage, "").Split("?"c)
-        Dim arrFiles As New ArrayList
-        If strFields(0) = "ADSV" AndAlso strFields.Length > 1 Then
-            arrFiles.Add(strFields(1))
-        ElseIf strFields(0) = "ADSO" AndAlso strFields.Length > 2 Then
-            For Each strName As String In strFields(2).Split(New Char() {"<"c}, StringSplitOptions.RemoveEmptyEntries)
-                arrFiles.Add(strFields(1) & strName)
-            Next
-        End If
-        If arrFiles.Count > 0 Then AddFileFolder(arrFiles)
+        blnAddinsProfile = (importFrom = ImportFrom.Addins OrElse importFrom = ImportFrom.Outlook) AndAlso Not String.IsNullOrEmpty(strMessage)
     End Sub
 
     ''' <summary>
