@@ -31,7 +31,7 @@ namespace Microsoft.Office.Interop.Excel
 
         public Workbook Open(object FileName, object UpdateLinks = null, object ReadOnly = null, object Format = null, object Password = null)
         {
-            string path = Path.GetFullPath(Convert.ToString(FileName));
+            string path = HostPath.Full(Convert.ToString(FileName));
             if (!File.Exists(path)) throw new FileNotFoundException("Cannot find " + path, path);
             Workbook doc = this[path];
             if (doc == null)

@@ -31,7 +31,7 @@ namespace Microsoft.Office.Interop.PowerPoint
 
         public Presentation Open(object FileName, object ReadOnly = null, object Format = null, object Password = null)
         {
-            string path = Path.GetFullPath(Convert.ToString(FileName));
+            string path = HostPath.Full(Convert.ToString(FileName));
             if (!File.Exists(path)) throw new FileNotFoundException("Cannot find " + path, path);
             Presentation doc = this[path];
             if (doc == null)

@@ -25,9 +25,9 @@ namespace Microsoft.Office.Interop.Word
 
         /// <summary>The full path of the file, or just the name of one never saved.</summary>
         public string FullName { get; private set; }
-        public string Name => System.IO.Path.GetFileName(FullName);
+        public string Name => Microsoft.Office.Core.HostPath.Name(FullName);
         /// <summary>The folder of the file; "" for one never saved.</summary>
-        public string Path => System.IO.Path.GetDirectoryName(FullName) ?? "";
+        public string Path => Microsoft.Office.Core.HostPath.Folder(FullName);
         /// <summary>False while there are changes not written to the file.</summary>
         public bool Saved { get; set; } = true;
         /// <summary>True when the document was opened read-only.</summary>
@@ -64,7 +64,7 @@ namespace Microsoft.Office.Interop.Word
                 Save();
                 return;
             }
-            string target = System.IO.Path.GetFullPath(Convert.ToString(FileName));
+            string target = Microsoft.Office.Core.HostPath.Full(Convert.ToString(FileName));
             if (File.Exists(target) && !application.DisplayAlerts && !string.Equals(target, FullName, StringComparison.Ordinal))
                 File.Delete(target);
             if (File.Exists(target) && !string.Equals(target, FullName, StringComparison.Ordinal))

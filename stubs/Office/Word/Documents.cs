@@ -36,7 +36,7 @@ namespace Microsoft.Office.Interop.Word
             object PasswordDocument = null, object PasswordTemplate = null, object Revert = null, object WritePasswordDocument = null,
             object WritePasswordTemplate = null, object Format = null)
         {
-            string path = Path.GetFullPath(Convert.ToString(FileName));
+            string path = HostPath.Full(Convert.ToString(FileName));
             if (!File.Exists(path)) throw new FileNotFoundException("Cannot find " + path, path);
             Document doc = this[path];
             if (doc == null)
