@@ -43,7 +43,12 @@ namespace Microsoft.Office.Interop.Word
             {
                 doc = new Document(application, path, ReadOnly is bool ro && ro);
                 items.Add(doc);
+                // As in Word, the document is the active one while DocumentOpen is handled; its
+                // window's activation is raised after.
+                Document previous = Active;
+                Active = doc;
                 HostEvents.Raise(application.DocumentOpenHandlers, doc);
+                Active = previous;
             }
             Activate(doc);
             return doc;
