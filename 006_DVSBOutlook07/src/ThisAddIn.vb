@@ -366,7 +366,7 @@ Public NotInheritable Class ThisAddIn
     End Sub
 
 #Region "Events - Toolbar Command"
-    Private Sub MnuBtnSavemail_Click(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean) Handles TlbPopUpSaveMail.Click
+    Private Sub MnuBtnSavemail_Click(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean) Handles TlbPopUpSaveMail.Click, PopUpSaveMail.Click
         Dim allItems As ArrayList
         Try
 
@@ -389,7 +389,7 @@ Public NotInheritable Class ThisAddIn
     End Sub
 
 
-    Private Sub MnuBtnSaveAttachments_Click(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean) Handles TlbPopUpSaveAttachments.Click
+    Private Sub MnuBtnSaveAttachments_Click(ByVal Ctrl As CommandBarButton, ByRef CancelDefault As Boolean) Handles TlbPopUpSaveAttachments.Click, PopUpSaveAttachments.Click
         Try
 
             Dim allItems As ArrayList = New ArrayList
