@@ -59,6 +59,7 @@ Partial Public Class frmAddFileFolder
         dt.Columns.Add("CREATEDDATE", GetType(Object))
         dt.Columns.Add("SECTION", GetType(String))
         dt.PrimaryKey = New DataColumn() {dt.Columns("PATH")}
+        dt.Columns.Add("HASHCODEB", GetType(Byte()))
         Return ds
     End Function
 #End Region
