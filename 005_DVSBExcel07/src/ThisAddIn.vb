@@ -29,7 +29,7 @@ Partial Public Class ThisAddIn
 
         If Application.Workbooks.Count > 0 Then
 
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(Application.Workbooks)
+            If System.Runtime.InteropServices.Marshal.IsComObject(Application.Workbooks) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Application.Workbooks)
             If Globals.Ribbons.RibbonCtrl.btnSaveasNew.Enabled = True Then
             Else
                 Globals.Ribbons.RibbonCtrl.btnSave.Enabled = True

@@ -210,7 +210,7 @@ Partial Public NotInheritable Class ThisAddIn
 	Private Sub Application_WindowActivate(ByVal Pres As Presentation, ByVal Wn As DocumentWindow) Handles Application.WindowActivate
 		If Application.Presentations.Count > 0 Then
 			Globals.Ribbons.RibbonCtrl.btnSave.Enabled = True
-			Marshal.ReleaseComObject(Application.Presentations)
+			If Marshal.IsComObject(Application.Presentations) Then Marshal.ReleaseComObject(Application.Presentations)
 		End If
 		' A checked-out presentation is returned through check-in, undo or save-as-new, so plain
 		' save is off. Any other presentation gets the reverse.

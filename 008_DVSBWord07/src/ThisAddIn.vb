@@ -268,7 +268,7 @@ Public NotInheritable Class ThisAddIn
         If Application.Documents.Count > 0 Then
             IsbtnSave_enabled = True
             'release objApplication.Documents
-            Runtime.InteropServices.Marshal.ReleaseComObject(Application.Documents)
+            If Runtime.InteropServices.Marshal.IsComObject(Application.Documents) Then Runtime.InteropServices.Marshal.ReleaseComObject(Application.Documents)
         End If
         ' A checked-out document allows check-in and undo check-out but not plain save or a new
         ' check-out.
