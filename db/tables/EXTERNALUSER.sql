@@ -5,5 +5,7 @@ CREATE TABLE EXTERNALUSER (
     FULLNAME            VARCHAR(200),
     PASSWARD            VARCHAR(500),
     EMAIL               VARCHAR(200),
+    USERDESC            VARCHAR(500),
+    OVERRIDEUSER        CHAR(6),
     DELFLAG             CHAR(1) DEFAULT '1'
 );

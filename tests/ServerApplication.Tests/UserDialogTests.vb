@@ -86,4 +86,34 @@ Public Class UserDialogTests
             Assert.Contains("tscan@example.com", mail.Recipients)
         End Using
     End Sub
+    ' The older external user dialog: a user added, then edited, keeps the rights on the folder
+    ' shared with him.
+    <Fact>
+    Public Sub ExternalUserKeepsHisFolderRightsWhenEdited()
+        Exec("DELETE FROM EXTUSERFOLDER WHERE FOLDERID = 'FD99000002'")
+        Exec("DELETE FROM EXTERNALUSER WHERE USERNAME = 'tguest'")
+        Exec("DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID IN ('FD99000001', 'FD99000002')")
+        Exec("INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME) VALUES ('FD99000001', 'Test Cabinet')")
+        Exec("INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER) VALUES ('FD99000002', 'Shared', 'FD99000001')")
+        Using dlg As New frmExtUser(1)
+            Invoke(dlg, "frmExtUser_Load", Nothing, EventArgs.Empty)
+            dlg.txtUser.Text = "tguest"
+            dlg.txtPwd.Text = "pw"
+            dlg.txtConPwd.Text = "pw"
+            dlg.txtFullName.Text = "Test Guest"
+            dlg.txtEmail.Text = "tguest@example.com"
+            dlg.LkpOveruser.EditValue = "UR0001"
+            Answering(Sub() Invoke(dlg, "cmdSave_Click", Nothing, EventArgs.Empty), DialogResult.OK)
+            Assert.Equal(DialogResult.OK, dlg.DialogResult)
+        End Using
+        Dim strId As String = Scalar("SELECT USERID FROM EXTERNALUSER WHERE USERNAME = 'tguest'")
+        Exec("INSERT INTO EXTUSERFOLDER (USERID, FOLDERID, URIGHTS) VALUES ('" & strId & "', 'FD99000002', 'YNY')")
+        Using dlg As New frmExtUser(2, strId)
+            Invoke(dlg, "frmExtUser_Load", Nothing, EventArgs.Empty)
+            Assert.Equal("Test Cabinet\Shared", dlg.gvList.GetRowCellValue(0, "LOCATION"))
+            dlg.txtFullName.Text = "Guest Reviewer"
+            Answering(Sub() Invoke(dlg, "cmdSave_Click", Nothing, EventArgs.Empty), DialogResult.OK)
+        End Using
+        Assert.Equal("Guest Reviewer YNY", Scalar("SELECT E.FULLNAME || ' ' || F.URIGHTS FROM EXTERNALUSER E INNER JOIN EXTUSERFOLDER F ON F.USERID = E.USERID WHERE E.USERID = '" & strId & "'"))
+    End Sub
 End Class

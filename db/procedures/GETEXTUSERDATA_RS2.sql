@@ -1,0 +1,29 @@
+-- GETEXTUSERDATA_RS2(UID): the second result set of GETEXTUSERDATA, the folders shared with the
+-- external user: the folder, its name, where it is by name (LOCATION) and by ids (IDPATH), and
+-- the user's rights on it (read, new file, new folder).
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE GETEXTUSERDATA_RS2 (
+    UID CHAR(6))
+RETURNS (
+    FOLDERID   CHAR(10),
+    FOLDERNAME VARCHAR(255),
+    LOCATION   VARCHAR(4000),
+    IDPATH     VARCHAR(4000),
+    URIGHTS    CHAR(3))
+AS
+DECLARE VARIABLE P VARCHAR(8000);
+BEGIN
+    FOR SELECT E.FOLDERID, F.FOLDERNAME, E.URIGHTS FROM EXTUSERFOLDER E
+        INNER JOIN FOLDERSTRUCTURE F ON F.FOLDERID = E.FOLDERID
+        WHERE E.USERID = :UID
+        INTO :FOLDERID, :FOLDERNAME, :URIGHTS
+    DO
+    BEGIN
+        SELECT PATH FROM GETPATH(:FOLDERID, 'N') INTO :P;
+        IDPATH = SUBSTRING(P FROM 1 FOR POSITION('>' IN P) - 1);
+        LOCATION = SUBSTRING(P FROM POSITION('>' IN P) + 1);
+        SUSPEND;
+    END
+END^
+SET TERM ; ^
+COMMIT;
