@@ -100,7 +100,8 @@ Partial Public Class frmServer
     ''' Reads the server key into the program's shared settings: the database and its login (the
     ''' connection string, also the business layer's), the documents folder (Docs under the data
     ''' folder DocsLocation, which also holds Tab with the database and Idx Data), whether this installation runs the database
-    ''' server (InstallDBbyUs), and the software's and database's version. Nothing when the key is missing.
+    ''' server (InstallDBbyUs), the skin (stored again on exit), and the software's and database's
+    ''' version. Nothing when the key is missing.
     ''' </summary>
     Public Shared Function ReadServerKey() As RegistryKey
         Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey(ServerKey, False)
@@ -111,6 +112,7 @@ Partial Public Class frmServer
         dbPwd = DecryptString(CStr(key.GetValue("DBpwd", "")))
         strDocsLocation = CStr(key.GetValue("DocsLocation", "")) & "Docs"
         blnSQLhandleByUS = CStr(key.GetValue("InstallDBbyUs", "False")).ToUpper(Cl_En) = "TRUE"
+        strskinname = CStr(key.GetValue("skin", "Default Style"))
         connectionString = GetSQLConnectionStringBuilder(CStr(key.GetValue("Server", "localhost")), dbUserName, dbPwd, DBName)
         MelranexBL.mainmodule.ConnectionString = connectionString
         strSoftVersion = My.Application.Info.Version.ToString(2)

@@ -131,9 +131,9 @@ Partial Public Class frmServer
                 ' under LocalMachine needs write rights. Either failure jumps to the catch, and
                 ' the icon, tooltip and mode below are left unchanged.
                 Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True).SetValue("RemPass", "False")
+                strConnectMode = connMode.ServerLogOff
                 RefreshIcon()
                 dvpNotifyIcon.Text = My.Resources.DVSB_LogOff
-                strConnectMode = connMode.ServerLogOff
             Else
                 Me.Visible = False
                 ServerLogin(False)
