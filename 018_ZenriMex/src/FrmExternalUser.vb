@@ -9,9 +9,10 @@ Public Class FrmExternalUser
             DvExternalUserControl1.ConnectionString = connectionString
             DvExternalUserControl1.UserID = struid
             DvExternalUserControl1.ExtUserID = extUid
-            DvExternalUserControl1.ScaleFactor = CSng(objMain.scaleFactor)
             DvExternalUserControl1.intSaveMode = intSaveMode
             DvExternalUserControl1.ControlUseAt = DVUser.DVUserModule.UseAt.General_Settings
+            ' Last: the server manager has no main window to take the scale from.
+            DvExternalUserControl1.ScaleFactor = CSng(objMain.scaleFactor)
         Catch ex As Exception
             DVCommon.ModMain.WriteLogError(DVCommon.ModMain.LogLocation.Client, ex)
         End Try
