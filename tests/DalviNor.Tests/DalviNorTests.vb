@@ -88,7 +88,7 @@ Public Class DalviNorTests
         Connect(app)
         app.CommandBars("File").FindControl(Tag:="ZenriMex_Office").Execute()
         Dim saved As String = Path.Combine(Work, "Checkout", "ZenriMex", "Tests016", "Mail", "Budget.xlsx")
-        Assert.Equal(saved, wb.FullName)
+        Assert.Equal(saved, wb.FullName.Replace("\", "/"))
         Assert.Equal("budget figures", IO.File.ReadAllText(saved))
         Assert.Contains("frmOpenvault", dialogs)
     End Sub
@@ -113,7 +113,7 @@ Public Class DalviNorTests
         app.CommandBars("File").FindControl(Tag:="ZenriMex_Office").Execute()
         login.Join()
         Assert.Equal("A", IO.File.ReadAllText(started).Trim())
-        Assert.EndsWith(Path.Combine("Tests016", "Mail", "Plan.xlsx"), wb.FullName)
+        Assert.EndsWith(Path.Combine("Tests016", "Mail", "Plan.xlsx"), wb.FullName.Replace("\", "/"))
     End Sub
 
     ' J-016-06: a mail arriving (NewMail) is run through the user's rules; one whose subject holds
