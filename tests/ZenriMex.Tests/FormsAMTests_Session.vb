@@ -34,7 +34,8 @@ Friend Module FormsAMSession
 
     ''' <summary>The main window with the icons its load gives cabinets and folders.</summary>
     Friend Sub MainWindow()
-        If ZenriMex.MainModule.objMain Is Nothing Then ZenriMex.MainModule.objMain = New ZenriMex.frmMain
+        ' A new window's icon list is empty: the keys of an earlier (loaded) window's list go with it.
+        If ZenriMex.MainModule.objMain Is Nothing Then ZenriMex.MainModule.objMain = New ZenriMex.frmMain : ZenriMex.MainModule.IconArrayMain.Clear()
         For Each key As String In {"AUM1", "AUM2"}
             If ZenriMex.MainModule.IconArrayMain.IndexOf(key) < 0 Then
                 ZenriMex.MainModule.objMain.imglstmain.Images.Add(New Drawing.Bitmap(16, 16))
