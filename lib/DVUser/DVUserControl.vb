@@ -89,7 +89,8 @@ Public Class DVUserControl
     Friend Shared Sub AddRow(ByVal tbl As TableLayoutPanel, ByVal strCaption As String, ByVal ctl As Control)
         tbl.RowStyles.Add(New RowStyle(SizeType.Absolute, 26))
         tbl.Controls.Add(New LabelControl With {.Text = strCaption}, 0, tbl.RowStyles.Count - 1)
-        ctl.Dock = DockStyle.Fill
+        ' A button keeps its size (the last row takes what the panel has left).
+        If TypeOf ctl Is SimpleButton Then ctl.Anchor = AnchorStyles.Top Or AnchorStyles.Left Else ctl.Dock = DockStyle.Fill
         tbl.Controls.Add(ctl, 1, tbl.RowStyles.Count - 1)
     End Sub
 
