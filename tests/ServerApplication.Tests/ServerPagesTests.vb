@@ -9,8 +9,8 @@ Public Class ServerPagesTests
 
     Public Sub New()
         Connect()
-        Exec("DELETE FROM USERGROUP WHERE USERID = 'UR9002'")
-        Exec("DELETE FROM USERMASTER WHERE USERID = 'UR9002'")
+        Exec("DELETE FROM USERGROUP WHERE USERID IN ('UR9002', 'UR9003')")
+        Exec("DELETE FROM USERMASTER WHERE USERID IN ('UR9002', 'UR9003')")
         Exec("DELETE FROM EXTERNALUSER WHERE USERID = 'EU9001'")
         frm = New frmServer
     End Sub
@@ -47,6 +47,30 @@ Public Class ServerPagesTests
         frm.txtVersion.Text = "7"
         Invoke(frm, "txtVersion_KeyUp", frm.txtVersion, New KeyEventArgs(Keys.D7))
         Assert.Equal("7", Scalar("SELECT TAGVAL FROM SERVERSETTINGS WHERE TAGNAME = 'VERDEL'"))
+    End Sub
+
+    ' CONCURRENT page: without a concurrent key (none is ever made) New and Add from AD are refused
+    ' before any dialog or directory lookup; Delete removes the focused user from the list and the
+    ' database's users.
+    <Fact>
+    Public Sub NoConcurrentUserIsAddedWithoutAConcurrentKey()
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server").Close()
+        Dim strCount As String = Scalar("SELECT COUNT(*) FROM USERMASTER")
+        For Each strHandler As String In {"btnConcNew_Click", "btnConcActAdd_Click"}
+            Assert.Equal("OK " & DVCommon.strDVTitleServer, Assert.Single(Answering(Sub() Invoke(frm, strHandler, Nothing, EventArgs.Empty), DialogResult.OK)))
+        Next
+        Assert.Equal(strCount, Scalar("SELECT COUNT(*) FROM USERMASTER"))
+    End Sub
+
+    <Fact>
+    Public Sub ConcurrentUserIsDeleted()
+        Exec("INSERT INTO USERMASTER (USERID, USERNAME, FULLNAME, DELFLAG, ACTIVE, AUTHENTICATION, USERTYPE, LOGIN) VALUES ('UR9003', 'tconc', 'Test Concurrent', '1', 1, 'MELRANEX', 1, 0)")
+        Invoke(frm, "tcServer_SelectedPageChanged", frm.tcServer, New DevExpress.XtraTab.TabPageChangedEventArgs(Nothing, frm.tpConcurrent))
+        frm.gvConcUser.FocusedRowHandle = frm.gvConcUser.LocateByValue("USERID", "UR9003")
+        Answering(Sub() Invoke(frm, "btnConcDelete_Click", Nothing, EventArgs.Empty), DialogResult.Yes)
+        Assert.Equal("0", Scalar("SELECT DELFLAG FROM USERMASTER WHERE USERID = 'UR9003'"))
+        Assert.True(frm.gvConcUser.LocateByValue("USERID", "UR9003") < 0)
+        Assert.Equal(CStr(frm.gvConcUser.RowCount), frm.lblConcUserCntAns.Text)
     End Sub
 
     <Fact>
