@@ -36,14 +36,19 @@ namespace Microsoft.Office.Interop.Word
             object PasswordDocument = null, object PasswordTemplate = null, object Revert = null, object WritePasswordDocument = null,
             object WritePasswordTemplate = null, object Format = null)
         {
-            string path = Path.GetFullPath(Convert.ToString(FileName));
+            string path = HostPath.Full(Convert.ToString(FileName));
             if (!File.Exists(path)) throw new FileNotFoundException("Cannot find " + path, path);
             Document doc = this[path];
             if (doc == null)
             {
                 doc = new Document(application, path, ReadOnly is bool ro && ro);
                 items.Add(doc);
+                // As in Word, the document is the active one while DocumentOpen is handled; its
+                // window's activation is raised after.
+                Document previous = Active;
+                Active = doc;
                 HostEvents.Raise(application.DocumentOpenHandlers, doc);
+                Active = previous;
             }
             Activate(doc);
             return doc;
