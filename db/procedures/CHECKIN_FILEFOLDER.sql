@@ -1,6 +1,6 @@
 -- CHECKIN_FILEFOLDER(FFID, ...): checks a file's edited copy back in. FILE_STATUS 'NEWVERSION'
 -- keeps the content as it was as a version (FILEVERSION: FILEID the file's id, 'V' and the
--- version number in four digits; its size, note, author, date, extension and content) and counts
+-- version number in four digits; its size, note, author, date, name and content) and counts
 -- the file's VERSIONS up, with VERNOTE as the new version's note; 'OVERWRITE' replaces the content
 -- only. The file (a shortcut's target when FFID is a shortcut) takes DOCUMENT, or SAVEASDOCUMENT
 -- under the name SAVEASEXTNAME when the copy was saved in another format, its size, thumbnail,
@@ -51,7 +51,7 @@ BEGIN
         INSERT INTO FILEVERSION (FILEID, VERSION, FILESIZE, VERSIONNOTE, USERID, FILECREATEDATE, INDEXFLG, SAVEASEXTNAME, DOCUMENT)
             SELECT TRIM(FILEID) || 'V' || LPAD(CAST(:VER AS VARCHAR(4)), 4, '0'), :VER, FILESIZE, VERSIONNOTE,
                    COALESCE(VERSIONOWNER, OWNERID), COALESCE(FILEMODIFIEDDATE, FILECREATEDDATE), 'N',
-                   IIF(POSITION('.' IN REVERSE(FILENAME)) > 0, RIGHT(FILENAME, POSITION('.' IN REVERSE(FILENAME))), ''), DOCUMENT
+                   FILENAME, DOCUMENT
               FROM CONTAINER WHERE FILEID = :ID;
         UPDATE CONTAINER SET VERSIONS = :VER + 1, VERSIONNOTE = :VERNOTE, VERSIONOWNER = :UID WHERE FILEID = :ID;
     END

@@ -1,5 +1,5 @@
 -- Versions of a file: FILEID is the file's FILEID (10 characters) followed by the version's suffix;
--- DOCUMENT the version's content.
+-- SAVEASEXTNAME the version's file name; DOCUMENT the version's content.
 CREATE TABLE FILEVERSION (
     FILEID         VARCHAR(20) NOT NULL PRIMARY KEY,
     VERSION        INTEGER,
@@ -8,6 +8,6 @@ CREATE TABLE FILEVERSION (
     USERID         CHAR(6),
     FILECREATEDATE TIMESTAMP,
     INDEXFLG       CHAR(1) DEFAULT 'N',
-    SAVEASEXTNAME  VARCHAR(20),
+    SAVEASEXTNAME  VARCHAR(255),
     DOCUMENT       BLOB
 );

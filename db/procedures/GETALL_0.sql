@@ -1,0 +1,26 @@
+-- GETALL_0(INTID 0, FID, UID): GETALL's kind 0 (the main window's General tab of a document or
+-- folder, FID an id or id path): the item's flag (document status), as one row with its name and
+-- image; no row when it has none.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE GETALL_0 (
+    INTID INTEGER,
+    FID   VARCHAR(4000),
+    UID   CHAR(6))
+RETURNS (
+    FLAGID      INTEGER,
+    FLGNAME     VARCHAR(100),
+    FLAGIMAGEID INTEGER)
+AS
+DECLARE VARIABLE ID VARCHAR(4000);
+BEGIN
+    ID = TRIM(FID);
+    WHILE (POSITION('\' IN ID) > 0) DO ID = SUBSTRING(ID FROM POSITION('\' IN ID) + 1);
+    ID = SUBSTRING(ID FROM 1 FOR 10);
+    FOR SELECT M.FLAGID, M.FLGNAME, M.FLAGIMAGEID FROM FLAGMASTER M
+        WHERE M.FLAGID = (SELECT C.FLAGID FROM CONTAINER C WHERE C.FILEID = :ID)
+           OR M.FLAGID = (SELECT F.FLAGID FROM FOLDERSTRUCTURE F WHERE F.FOLDERID = :ID)
+        INTO :FLAGID, :FLGNAME, :FLAGIMAGEID
+    DO SUSPEND;
+END^
+SET TERM ; ^
+COMMIT;
