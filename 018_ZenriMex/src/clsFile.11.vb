@@ -219,8 +219,9 @@ Partial Public Class clsFile
     End Sub
 
     ''' <summary>
-    ''' Adds the row iIndex of the paste table (dsFile CONTAINER: a local file, SFILEPATH, going to
-    ''' strFolderHeaderIDPath) to the vault as a new file; its id is kept in strMaxFileID.
+    ''' Adds the row iIndex of the paste or import table (dsFile CONTAINER: a local file, SFILEPATH,
+    ''' going to the folder DESTINATIONFILEPATH ends in) to the vault as a new file; its id is kept
+    ''' in strMaxFileID.
     ''' </summary>
     Private Shared Function InsertFile(ByVal iIndex As Integer) As Boolean
         Try
@@ -229,7 +230,7 @@ Partial Public Class clsFile
             If data Is Nothing Then Return False
             strMaxFileID = GETMAXNO("CONTAINER", "FL", 10)
             strMaxFileName = CStr(dr("FILENAME"))
-            Dim strFolder As String = Path.GetFileName(CStr(strFolderHeaderIDPath))
+            Dim strFolder As String = Path.GetFileName(CStr(dr("DESTINATIONFILEPATH")))
             objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, FILEDESC, OWNERID, FILECREATEDDATE, FILEMODIFIEDDATE, FILEACCESSEDDATE, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, SECURITYID) " &
                                      "SELECT @FILEID, @FILENAME, FOLDERID, @FILEDESC, @OWNERID, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, @FILESIZE, 1, @DOCUMENT, 0, SECURITYID FROM FOLDERSTRUCTURE WHERE FOLDERID=@FOLDERID",
                                      New ArrayList From {"FILEID", "FILENAME", "FILEDESC", "OWNERID", "FILESIZE", "DOCUMENT", "FOLDERID"},
@@ -311,22 +312,11 @@ Partial Public Class clsFile
         End Using
     End Sub
 
-    ''' <summary>Shows the files and folders a paste or move could not take (arrNotDeleted, or the rows given).</summary>
-    Private Shared Sub NotDoneFileFolderTable(Optional ByVal dsNotDone As DataSet = Nothing)
-        Dim dt As DataTable
-        If dsNotDone IsNot Nothing AndAlso dsNotDone.Tables.Count > 0 Then
-            dt = dsNotDone.Tables(0)
-        Else
-            dt = New DataTable
-            dt.Columns.Add("NAME")
-            dt.Columns.Add("PATH")
-            For Each strItem As String In arrNotDeleted
-                dt.Rows.Add(Path.GetFileName(strItem), strItem)
-            Next
-        End If
-        If dt.Rows.Count = 0 Then Exit Sub
-        Using frm As New frmErrorFileList(dt, True)
-            frm.ShowDialog(objMain)
-        End Using
+    ''' <summary>
+    ''' Starts the list of the files and folders an import, paste or move could not take
+    ''' (dsNotDoneFileFolders: NAME and DESCRIPTION, the reason), shown when the run ends.
+    ''' </summary>
+    Private Shared Sub NotDoneFileFolderTable()
+        frmWatchFolderFiling.NotDoneFileFolderTable(dsNotDoneFileFolders)
     End Sub
 End Class

@@ -58,6 +58,8 @@ Partial Public Class frmAddFileFolder
         dt.Columns.Add("FILEFOLDER", GetType(String))
         dt.Columns.Add("CREATEDDATE", GetType(Object))
         dt.Columns.Add("SECTION", GetType(String))
+        dt.Columns.Add("DOCID", GetType(String), "PATH")
+        dt.Columns.Add("HASHCODEB", GetType(Byte()))
         dt.PrimaryKey = New DataColumn() {dt.Columns("PATH")}
         Return ds
     End Function

@@ -43,12 +43,21 @@ Partial Public Class ProfileProperty
         End Try
     End Sub
 
+    ''' <summary>No profile's mappings: the columns of PROFILEPROPMAPPING the hosts select on, without rows.</summary>
+    Private Shared Function NoMappings() As DataTable
+        Dim dt As New DataTable
+        For Each strCol As String In {"PROFILEID", "MAPPEDTO", "FORMAT", "MAPID", "LOCKED", "FORMATNAME"}
+            dt.Columns.Add(strCol)
+        Next
+        Return dt
+    End Function
+
     ''' <summary>Empties the property grid and the chosen profile's mappings.</summary>
     Public Sub clear_PropGrid()
         Try
             dtProp = New DataTable
             gdProfile.DataSource = Nothing
-            dtProfPropMap = New DataTable
+            dtProfPropMap = NoMappings()
             dtExt_prop = New DataTable
             blnIsLive_Profile = False
         Catch ex As Exception

@@ -109,7 +109,7 @@ Partial Public Class ProfileProperty
     ''' <summary>The properties of the chosen profile with their values, as the grid shows them.</summary>
     Public dtProp As New DataTable
     ''' <summary>The chosen profile's mappings (FLNAME, FLDESC, FLNOTE, BASLOC, DYNLOC) from PROFILEPROPMAPPING.</summary>
-    Public dtProfPropMap As New DataTable
+    Public dtProfPropMap As DataTable = NoMappings()
     ''' <summary>The chosen profile's external lookups (EXT_PROFILE_DETAIL).</summary>
     Public dtExt_prop As New DataTable
     ''' <summary>The values kept for documents waiting to be filed: FILEDETAILS and PROPERTIES by DOCID.</summary>
