@@ -28,7 +28,7 @@ Public Class frmCreateFileFromTemplate
     ''' </summary>
     Sub New(ByVal strHeaderid As String, ByVal sectionid As String)
 
-        strHeaderId = strHeaderid
+        Me.strHeaderId = strHeaderid
         strSectionID = sectionid
         InitializeComponent()
         ' This must run after InitializeComponent, because PropProf is created there.
