@@ -1,0 +1,24 @@
+Imports System.IO
+
+Partial Public Class ExcelAddInTests
+    ' J-005-05 then J-005-02: the vault's workbook checked out through the ribbon opens in Excel;
+    ' changed there and checked in as a new version, the vault keeps the old content as version 1
+    ' and holds the new one.
+    <Fact>
+    Public Sub CheckIn_StoresTheChangedWorkbookAsANewVersion()
+        strPick = "Excel05 Files\Sheets\Budget.xlsx"
+        Press("btnCheckout")
+        Dim workbook As Microsoft.Office.Interop.Excel.Workbook = app.ActiveWorkbook
+        Assert.Equal("Budget.xlsx", workbook.Name)
+        IO.File.WriteAllText(workbook.FullName, "Budget of 2024, revised")
+        workbook.Save()
+        Press("btnCheckin")
+        Assert.Equal(0, app.Workbooks.Count)
+        Dim row As DataRow = DVCommon.ModMain.objDB.cmdDataTable("SELECT VERSIONS, CHECKOUTFLG, DOCUMENT FROM CONTAINER WHERE FILEID = 'FLX5000001'").Rows(0)
+        Assert.Equal(2, CInt(row("VERSIONS")))
+        Assert.False(CBool(row("CHECKOUTFLG")))
+        Assert.Equal("Budget of 2024, revised", Text.Encoding.UTF8.GetString(CType(row("DOCUMENT"), Byte())))
+        Dim old As Object = DVCommon.ModMain.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = 'FLX5000001V0001'")
+        Assert.Equal("Budget of 2024", Text.Encoding.UTF8.GetString(CType(old, Byte())))
+    End Sub
+End Class
