@@ -32,7 +32,6 @@ Partial Public Class frmAddFileFolder
         Me.New()
         impFrom = importFrom
         strAddinsMsg = strMessage
-        blnAddinsProfile = (importFrom = ImportFrom.Addins OrElse importFrom = ImportFrom.Outlook) AndAlso Not String.IsNullOrEmpty(strMessage)
     End Sub
 
     ''' <summary>
@@ -136,6 +135,7 @@ Partial Public Class frmAddFileFolder
             btnSplitPDF.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
             popSplit.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
             SetButtons(True)
+            If impFrom = ImportFrom.Addins AndAlso Not String.IsNullOrEmpty(strAddinsMsg) Then AddFileFolder(New ArrayList From {strAddinsMsg.Split("?"c)(1)})
             If trvAdd.Nodes.Count > 0 Then
                 trvAdd.FocusedNode = trvAdd.Nodes(0)
                 ShowDetails(trvAdd.Nodes(0))
