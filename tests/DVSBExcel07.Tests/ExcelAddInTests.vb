@@ -1,6 +1,19 @@
 Imports System.IO
 
 Partial Public Class ExcelAddInTests
+    ' J-005-01: the ribbon's Save with a workbook open: the import dialog's destination is picked
+    ' in the vault and the workbook lands there with its bytes.
+    <Fact>
+    Public Sub Save_PutsTheOpenWorkbookIntoThePickedFolder()
+        Dim file As String = Path.Combine(Work, "Quarterly report.xlsx")
+        IO.File.WriteAllText(file, "Quarterly figures")
+        app.Workbooks.Open(file)
+        strPick = "Excel05 Files\Sheets"
+        Press("btnSave")
+        Dim document As Object = DVCommon.ModMain.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FOLDERID = 'FDX5000002' AND FILENAME = 'Quarterly report.xlsx'")
+        Assert.Equal(IO.File.ReadAllBytes(file), CType(document, Byte()))
+    End Sub
+
     ' J-005-05 then J-005-02: the vault's workbook checked out through the ribbon opens in Excel;
     ' changed there and checked in as a new version, the vault keeps the old content as version 1
     ' and holds the new one.
