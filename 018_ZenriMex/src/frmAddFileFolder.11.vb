@@ -32,7 +32,6 @@ Partial Public Class frmAddFileFolder
         Me.New()
         impFrom = importFrom
         strAddinsMsg = strMessage
-        blnAddinsProfile = (importFrom = ImportFrom.Addins OrElse importFrom = ImportFrom.Outlook) AndAlso Not String.IsNullOrEmpty(strMessage)
     End Sub
 
     ''' <summary>
@@ -135,6 +134,21 @@ Partial Public Class frmAddFileFolder
             btnApplytoSubFolders.Enabled = False
             btnSplitPDF.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
             popSplit.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
+            ' The files the add-in's request names: ADSV?file?..., ADSO?folder?name<name<?...
+            If (impFrom = ImportFrom.Addins OrElse impFrom = ImportFrom.Outlook) AndAlso Not String.IsNullOrEmpty(strAddinsMsg) Then
+                Dim strTemp() As String = strAddinsMsg.Split("?"c)
+                Dim arr As New ArrayList
+                If impFrom = ImportFrom.Outlook Then
+                    For Each strName As String In strTemp(2).Split(New Char() {"<"c}, StringSplitOptions.RemoveEmptyEntries)
+                        arr.Add(strTemp(1) & strName)
+                    Next
+                Else
+                    arr.Add(strTemp(1))
+                End If
+                arrImpFilesFolders.AddRange(arr)
+                AddFileFolder(arr)
+                AddProfPro(False)
+            End If
             SetButtons(True)
             If trvAdd.Nodes.Count > 0 Then
                 trvAdd.FocusedNode = trvAdd.Nodes(0)
