@@ -43,7 +43,7 @@ Module Module1
 
     Public ReadOnly Property UserID() As String
         Get
-            Return Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("Syslg")
+            Return Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("SYSLG")
         End Get
     End Property
 

@@ -16,7 +16,7 @@ Public Class TestVault
     Public Shared ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
     Public Shared ReadOnly Db As String = If(Environment.GetEnvironmentVariable("DB_NAME"), "DVSBTEST")
     Public Const User As String = "URT301"
-    Shared ReadOnly Names As String() = {"Syslg", "LIn", "AppPath", "SQLInstanceName", "DBName", "DBpwd", "LNCULTURE"}
+    Shared ReadOnly Names As String() = {"SYSLG", "LIn", "AppPath", "SQLInstanceName", "DBName", "DBpwd", "LNCULTURE"}
 
     ReadOnly key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB")
     ReadOnly saved As Object()
@@ -26,7 +26,7 @@ Public Class TestVault
         saved = Names.Select(Function(n) key.GetValue(n)).ToArray()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "DVNamespaceExtension.Tests")
         Directory.CreateDirectory(dir)
-        key.SetValue("Syslg", User)
+        key.SetValue("SYSLG", User)
         key.SetValue("LIn", "True")
         key.SetValue("AppPath", dir)
         key.SetValue("SQLInstanceName", "127.0.0.1")

@@ -1,0 +1,54 @@
+Imports LogicNP.EZNamespaceExtensions
+Imports DVNamespaceExtension
+
+' J-003-04: in an Open dialog, OK on a vault file asks what to do with it (the check-in options);
+' Check Out goes to DVImport (SHELLDVOPENSAVE?OPEN) and checks the file out to the logged-in user.
+Public Class Ipc3_OpenDialogCheckOutTests
+    Implements IClassFixture(Of TestVault)
+
+    Shared ReadOnly CheckoutFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "DVNamespaceExtension.Tests", "Checkout") & IO.Path.DirectorySeparatorChar
+
+    <Fact>
+    Public Sub OpenDialog_CheckOut_ChecksTheFileOutToTheUser()
+        TestVault.Sql("UPDATE CONTAINER SET DOCUMENT = 'dear sir' WHERE FILEID = 'FLT3000001'")
+        DVImport.MainModule.Main(New String(0) {})
+        If IO.Directory.Exists(CheckoutFolder) Then IO.Directory.Delete(CheckoutFolder, True)
+        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, CheckoutFolder)
+        DVCommon.SharedMMF.ReadObjectFromMMF(DVCommon.SharedMMF.MapMode.Read)
+        Dim strAsk As String = DVCommon.SharedMMF.strDVVariables.ONDBLCLICKCHECKOUTFILE
+        DVCommon.SharedMMF.strDVVariables.ONDBLCLICKCHECKOUTFILE = "True"
+        DVCommon.SharedMMF.ReadObjectFromMMF(DVCommon.SharedMMF.MapMode.Write)
+        Dim answered As Boolean = False
+        Dim answer As EventHandler = Sub(sender, e)
+                                         Dim form As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "frmCheckinViewOpt" AndAlso f.Visible)
+                                         If form Is Nothing OrElse answered Then Return
+                                         answered = True
+                                         CType(form.Controls.Find("btnCheckOut", True)(0), Button).PerformClick()
+                                     End Sub
+        AddHandler Application.Idle, answer
+        Using window As New Form()
+            Try
+                window.Show()
+                Dim root As New CabinetItem()
+                root.HostType = CommonDialogType.ROfd
+                Dim cabinet As NSEFolder = root.BindToObject(root.EnumObjects(ChildrenType.Folders).Single(Function(i) i.GetDisplayName() = "T3 Cabinet").GetIDList())
+                Dim folder As NSEFolder = cabinet.BindToObject(cabinet.EnumObjects(ChildrenType.Folders).Single(Function(i) i.GetDisplayName() = "Letters").GetIDList())
+                folder.CreateViewObject(Nothing).CreateViewWindow(window)
+                Dim grid As DataGridView = window.Controls.Find("gdExplorer", True).OfType(Of DataGridView)().First()
+                Dim row As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CType(r.DataBoundItem, DataRowView)("FITEM").ToString = "a.txt")
+                grid.CurrentCell = row.Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+                row.Selected = True
+                folder.OnCommonDialogOKButtonClicked(New CommonDialogOKButtonClickedEventArgs("a.txt"))
+            Finally
+                RemoveHandler Application.Idle, answer
+                DVCommon.SharedMMF.strDVVariables.ONDBLCLICKCHECKOUTFILE = strAsk
+                DVCommon.SharedMMF.ReadObjectFromMMF(DVCommon.SharedMMF.MapMode.Write)
+            End Try
+        End Using
+        Assert.True(answered)
+        Dim file As DataRow = DVCommon.ModMain.objDB.cmdDataTable("SELECT CHECKOUTFLG, CHECKOUTBY FROM CONTAINER WHERE FILEID = 'FLT3000001'").Rows(0)
+        Assert.True(CBool(file("CHECKOUTFLG")))
+        Assert.Equal(TestVault.User, CStr(file("CHECKOUTBY")).Trim())
+        Assert.Equal("dear sir", IO.File.ReadAllText(IO.Path.Combine(CheckoutFolder, "T3 Cabinet", "Letters", "a.txt")))
+    End Sub
+End Class
