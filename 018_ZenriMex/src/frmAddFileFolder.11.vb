@@ -134,8 +134,22 @@ Partial Public Class frmAddFileFolder
             btnApplytoSubFolders.Enabled = False
             btnSplitPDF.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
             popSplit.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
+            ' The files the add-in's request names: ADSV?file?..., ADSO?folder?name<name<?...
+            If (impFrom = ImportFrom.Addins OrElse impFrom = ImportFrom.Outlook) AndAlso Not String.IsNullOrEmpty(strAddinsMsg) Then
+                Dim strTemp() As String = strAddinsMsg.Split("?"c)
+                Dim arr As New ArrayList
+                If impFrom = ImportFrom.Outlook Then
+                    For Each strName As String In strTemp(2).Split(New Char() {"<"c}, StringSplitOptions.RemoveEmptyEntries)
+                        arr.Add(strTemp(1) & strName)
+                    Next
+                Else
+                    arr.Add(strTemp(1))
+                End If
+                arrImpFilesFolders.AddRange(arr)
+                AddFileFolder(arr)
+                AddProfPro(False)
+            End If
             SetButtons(True)
-            If impFrom = ImportFrom.Addins AndAlso Not String.IsNullOrEmpty(strAddinsMsg) Then AddFileFolder(New ArrayList From {strAddinsMsg.Split("?"c)(1)})
             If trvAdd.Nodes.Count > 0 Then
                 trvAdd.FocusedNode = trvAdd.Nodes(0)
                 ShowDetails(trvAdd.Nodes(0))
