@@ -14,7 +14,8 @@ Partial Public Class clsFile
     ''' </summary>
     Private Shared Function UploadFile() As Boolean
         Dim blnSTran As Boolean
-        If blnShowProgressBar Then
+        ' A paste of copied vault items shows no progress bar, but the rows' loop writes its label.
+        If blnShowProgressBar OrElse objProg Is Nothing OrElse objProg.IsDisposed Then
             objProg = New frmProgress(True)
         End If
 
