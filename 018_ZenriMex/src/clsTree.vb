@@ -71,7 +71,7 @@ Public Class clsTree
         Dim values() As Object = {strName, strPath, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing}
         If dr IsNot Nothing Then
             values(2) = dr("NOTES") : values(3) = dr("SEID") : values(4) = dr("OWNERID")
-            values(5) = dr("ICONID") : values(6) = dr("WFINSTANCEID") : values(7) = dr("PROFID")
+            values(5) = dr("ICONID") & "" : values(6) = dr("WFINSTANCEID") : values(7) = dr("PROFID")
         End If
         Dim node As TreeListNode = trv.AppendNode(values, parent, strTag)
         node.Tag = strTag
