@@ -194,7 +194,7 @@ Partial Module MainModule
     End Function
 
     ''' <summary>
-    ''' Gets a document's content from the vault (CONTAINER.DOCUMENT). A rooted strFileName is
+    ''' Gets a document's content from the vault (CONTAINER.DOCUMENT, a version's FILEVERSION.DOCUMENT). A rooted strFileName is
     ''' where it goes; else a check-out (blnCheckout) goes to the user's check-out folder and
     ''' anything else to the download folder. With a stream given, the content goes into it (from
     ''' its start) and onto disk only when blnSaveToDisk is set. A file checked out, or exported
@@ -204,8 +204,10 @@ Partial Module MainModule
     Public Function DownloadFile(ByVal strFileName As String, ByVal strFileID As String, ByVal blnCheckout As Boolean, ByVal blnExport As Boolean, Optional ByRef msFile As MemoryStream = Nothing, Optional ByVal blnSaveToDisk As Boolean = False, Optional ByVal blnLatestVersion As Boolean = False) As Boolean
         Try
             Dim strId As String = Path.GetFileNameWithoutExtension(strFileID)
+            ' A version's id (the document's id and "V0001" ...) takes that version's content.
+            Dim objContent As Object = If(strId.Length > 10, DbScalarOrNothing("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID=@P0", strId), Nothing)
             If strId.Length > 10 Then strId = strId.Substring(0, 10)
-            Dim objContent As Object = DbScalarOrNothing("SELECT DOCUMENT FROM CONTAINER WHERE FILEID=@P0", strId)
+            If objContent Is Nothing Then objContent = DbScalarOrNothing("SELECT DOCUMENT FROM CONTAINER WHERE FILEID=@P0", strId)
             If objContent Is Nothing Then
                 WriteLog("DownloadFile: no content for " & strFileID)
                 Return False

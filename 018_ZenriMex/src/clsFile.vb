@@ -224,9 +224,10 @@ Partial Public Class clsFile
 
                             Dim strm As New MemoryStream
                             ' The built-in viewer windows below are given strm, so a normal open
-                            ' downloads into it. Open With passes no stream, so strm stays empty.
+                            ' downloads into it, and onto disk for a program to open it. Open With
+                            ' passes no stream, so strm stays empty.
                             If Not blnOpenwith Then
-                                If Not DownloadFile(strFileName, Path.GetFileNameWithoutExtension(arrPathParts(0)), False, False, strm, False, blnLatestVersion) Then
+                                If Not DownloadFile(strFileName, Path.GetFileNameWithoutExtension(arrPathParts(0)), False, False, strm, True, blnLatestVersion) Then
                                     ' A failed download stops the rest of the selection, yet the
                                     ' method still reaches Return True.
                                     Exit For

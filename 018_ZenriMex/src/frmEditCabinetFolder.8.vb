@@ -17,9 +17,10 @@ Partial Public Class frmEditCabinetFolder
         If SaveChanges() Then CmdApply.Enabled = False
     End Sub
 
-    ''' <summary>The main window shows what was saved once the dialog has closed.</summary>
+    ''' <summary>The main window shows what was saved once the dialog has closed; the item's Properties opens a new window again.</summary>
     Private Sub frmEditCabinetFolder_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try
+            hstfrmedit.Remove(strFileFolderID)
             If blnRefreshMain AndAlso objMain IsNot Nothing Then objMain.RefreshTree()
         Catch ex As Exception
             WriteLog(ex.ToString)

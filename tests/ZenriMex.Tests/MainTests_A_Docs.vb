@@ -1,0 +1,135 @@
+Imports Xunit
+
+' frmMain's commands on the grid's document: Open (J-018m-21), Properties (J-018m-10), Edit Description
+' (J-018m-11), flags (J-018m-33) and the version history of the bottom panel (J-018m-29).
+Public Class MainTests_A_Docs
+
+    ''' <summary>The window on a new cabinet whose one document is selected in the grid.</summary>
+    Private Shared Function OnDocument(ByVal strName As String, ByVal strContent As String, ByRef strId As String) As ZenriMex.frmMain
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim strCab As String = NewCabinet(Unique("Docs"))
+        strId = NewDocument(strCab, strName, strContent)
+        ShowFolder(frm, strCab)
+        SelectRows(frm, strName)
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub OpenDownloadsTheDocumentAndNotesTheView()
+        Dim strId As String = Nothing, strDoc As String = Unique("notes") & ".txt"
+        Dim frm As ZenriMex.frmMain = OnDocument(strDoc, "read me", strId)
+        Try
+            frm.popViewGrid.PerformClick()
+            ' The copy to view: in the download folder, under its folder's id.
+            Dim strLocal As String = ZenriMex.MainModule.strDownloadPath & "\" & Scalar("SELECT FOLDERID FROM CONTAINER WHERE FILEID = @I", "I", strId).Trim & "\" & strDoc
+            Assert.Equal("read me", IO.File.ReadAllText(strLocal))
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM AUDITEVENT WHERE FILEID = @I AND EVENTID = @E", "I", strId, "E", CInt(ZenriMex.MainModule.AuditEvent.Viewed)))
+            Assert.NotEqual("", Scalar("SELECT FILEACCESSEDDATE FROM CONTAINER WHERE FILEID = @I", "I", strId))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PropertiesSavesTheDescriptionTyped()
+        Dim strId As String = Nothing, strDoc As String = Unique("deed") & ".txt"
+        Dim frm As ZenriMex.frmMain = OnDocument(strDoc, "deed", strId)
+        Try
+            frm.popPropertiesGrid.PerformClick()
+            Dim dlg As ZenriMex.frmEditCabinetFolder = CType(ZenriMex.MainModule.hstfrmedit(strId), ZenriMex.frmEditCabinetFolder)
+            Assert.NotNull(dlg)
+            WaitUntil(Function() dlg.Visible)
+            Assert.Equal(strDoc, dlg.txtName.Text)
+            dlg.txtDescr.Text = "signed deed"
+            dlg.cmdOK.PerformClick()
+            Assert.Equal("signed deed", Scalar("SELECT FILEDESC FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            ' Properties again: a new window.
+            SelectRows(frm, strDoc)
+            frm.popPropertiesGrid.PerformClick()
+            Dim dlg2 As ZenriMex.frmEditCabinetFolder = CType(ZenriMex.MainModule.hstfrmedit(strId), ZenriMex.frmEditCabinetFolder)
+            Assert.NotSame(dlg, dlg2)
+            Assert.True(WaitUntil(Function() dlg2.Visible))
+            dlg2.Close()
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EditDescriptionStoresTheNewTextAndShowsItInTheGrid()
+        Dim strId As String = Nothing, strDoc As String = Unique("lease") & ".txt"
+        Dim frm As ZenriMex.frmMain = OnDocument(strDoc, "lease", strId)
+        Try
+            OnDialog("Form") = Sub(f)
+                                   f.Controls.Find("Input", False)(0).Text = "lease of the office"
+                                   CType(f, Form).AcceptButton.PerformClick()
+                               End Sub
+            frm.tbtnEditDesc.PerformClick()
+            Assert.Equal("lease of the office", Scalar("SELECT FILEDESC FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Assert.Equal("lease of the office", CStr(frm.gvActiveView.GetFocusedRowCellValue("DESCRIPTION")))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFlagOfTheFlagMenuIsGivenAndClearFlagTakesItAway()
+        Dim strId As String = Nothing, strDoc As String = Unique("bill") & ".txt"
+        Dim frm As ZenriMex.frmMain = OnDocument(strDoc, "bill", strId)
+        Try
+            Dim intFlag As Integer = CInt(Scalar("SELECT COALESCE(MAX(FLAGID), 0) + 1 FROM FLAGMASTER"))
+            Exec("INSERT INTO FLAGMASTER (FLAGID, FLGNAME, FLAGIMAGEID) VALUES (@I, @N, 0)", "I", intFlag, "N", Unique("Pay"))
+            ' The Flag menu opens (its Popup lists the flags).
+            frm.GetType.GetMethod("popFlag_Popup", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.popFlag, EventArgs.Empty})
+            Dim item As DevExpress.XtraBars.BarItem = frm.popFlag.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).First(Function(i) Equals(i.Tag, intFlag))
+            OnDialog("frmMakeCurrent") = Sub(f)
+                                             Dim dlg As ZenriMex.frmMakeCurrent = CType(f, ZenriMex.frmMakeCurrent)
+                                             dlg.tbxSavesearch.Text = "pay by Friday"
+                                             dlg.btnOK.PerformClick()
+                                         End Sub
+            item.PerformClick()
+            Assert.Equal(CStr(intFlag), Scalar("SELECT FLAGID FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Assert.Equal("pay by Friday", Scalar("SELECT REMARKS FROM AUDITEVENT WHERE FILEID = @I AND EVENTID = @E", "I", strId, "E", CInt(ZenriMex.MainModule.AuditEvent.AssignFlag)))
+
+            SelectRows(frm, strDoc)
+            OnDialog("frmClearFlag") = Sub(f) CType(f, ZenriMex.frmClearFlag).cmdSave.PerformClick()
+            frm.popupClearFlag.PerformClick()
+            Assert.Equal("", Scalar("SELECT FLAGID FROM CONTAINER WHERE FILEID = @I", "I", strId))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub VersionHistoryListsTheVersionsAndMakeCurrentRestoresAnOldOne()
+        Dim strId As String = Nothing, strDoc As String = Unique("spec") & ".txt"
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Versions"))
+            strId = NewDocument(strCab, strDoc, "spec two")
+            Exec("UPDATE CONTAINER SET VERSIONS = 2 WHERE FILEID = @I", "I", strId)
+            Exec("INSERT INTO FILEVERSION (FILEID, VERSION, FILESIZE, VERSIONNOTE, USERID, FILECREATEDATE, SAVEASEXTNAME, DOCUMENT) VALUES (@I, 1, 8, 'first cut', 'UR0001', CURRENT_TIMESTAMP, @N, @D)",
+                 "I", strId & "V0001", "N", strDoc, "D", Text.Encoding.UTF8.GetBytes("spec one"))
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strDoc)
+            frm.popVersionGrid.PerformClick()
+            Assert.True(frm.PnlBottom.Visible)
+            Dim ids As New List(Of String)
+            For i As Integer = 0 To frm.gvVersion.RowCount - 1
+                ids.Add(CStr(frm.gvVersion.GetRowCellValue(i, "FILEID")).Trim)
+            Next
+            Assert.Contains(strId & "V0001", ids)
+
+            frm.gvVersion.FocusedRowHandle = ids.IndexOf(strId & "V0001")
+            OnDialog("frmMakeCurrent") = Sub(f)
+                                             Dim dlg As ZenriMex.frmMakeCurrent = CType(f, ZenriMex.frmMakeCurrent)
+                                             dlg.tbxSavesearch.Text = "back to the first"
+                                             dlg.btnOK.PerformClick()
+                                         End Sub
+            frm.popbtmMkCrnt.PerformClick()
+            Assert.Equal("3|back to the first|spec one", Scalar("SELECT VERSIONS || '|' || VERSIONNOTE || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+End Class
