@@ -110,4 +110,13 @@ Friend Module MainTestsA
         ZenriMex.MainModule.blnClickOnGrid = True
         frm.GridSelectionMenu(False, "E", "N", False)
     End Sub
+
+    ''' <summary>The next folder dialog (the computer's folders) picks this folder, as the user's OK does.</summary>
+    Friend Sub PickFolder(ByVal strDir As String)
+        OnDialog("DialogForm") = Sub(f)
+                                     Dim fld As Reflection.FieldInfo = f.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                     CType(fld.GetValue(f), FolderBrowserDialog).SelectedPath = strDir
+                                     f.DialogResult = DialogResult.OK
+                                 End Sub
+    End Sub
 End Module
