@@ -1,0 +1,69 @@
+Imports Xunit
+
+' frmMain's view of the grid and its panels: the extension filter (J-018m-07), the bottom panel shown
+' and hidden (J-018m-06) with the Audit Trail tab of the focused document (J-018m-36), and a document
+' added to the user's favourites and taken out again (J-018m-13).
+Public Class MainTests_A_View
+
+    <Fact>
+    Public Sub TheExtensionFilterHidesTheKindUntickedAndTheButtonShowsAllAgain()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Filter"))
+            Dim strPdf As String = Unique("scan") & ".pdf", strTxt As String = Unique("note") & ".txt"
+            NewDocument(strCab, strPdf, "%PDF-1.4")
+            NewDocument(strCab, strTxt, "note")
+            ShowFolder(frm, strCab)
+            frm.mnuFilterText.PerformClick()
+            Assert.Equal({strPdf}, GridNames(frm).ToArray)
+            frm.tbtnExtFilter.PerformClick()
+            Assert.Equal({strPdf, strTxt}.OrderBy(Function(s) s, StringComparer.Ordinal), GridNames(frm).OrderBy(Function(s) s, StringComparer.Ordinal))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AuditTrailShowsTheDocumentsEventsInTheBottomPanelWhichTheMenuHides()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Audit"))
+            Dim strDoc As String = Unique("audited") & ".txt"
+            Dim strId As String = NewDocument(strCab, strDoc, "audited")
+            Exec("INSERT INTO AUDITEVENT (FILEID, USERID, EVENTID, EVENTTIME, FLG, REMARKS, ACCESS) VALUES (@I, 'UR0001', @E, CURRENT_TIMESTAMP, 2, 'looked at', 0)",
+                 "I", strId, "E", CInt(ZenriMex.MainModule.AuditEvent.Viewed))
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strDoc)
+            frm.popAudittrailGrid.PerformClick()
+            Assert.True(frm.PnlBottom.Visible)
+            Assert.Equal("TPAUDITTRAIL", frm.TabInfo.SelectedTabPage.Name.ToUpperInvariant)
+            Dim dt As DataTable = CType(frm.gdAudittrail.DataSource, DataTable)
+            Assert.Contains(dt.Rows.Cast(Of DataRow), Function(r) r.ItemArray.Any(Function(v) CStr(v & "") = "looked at"))
+
+            frm.mnuBtmPnl.PerformClick()
+            Assert.False(frm.mnuBtmPnl.Checked)
+            Assert.False(frm.PnlBottom.Visible)
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AddToFavoritesAndRemoveFromFavorites()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Fav"))
+            Dim strDoc As String = Unique("often used") & ".txt"
+            Dim strId As String = NewDocument(strCab, strDoc, "often")
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strDoc)
+            frm.popAddToFav.PerformClick()
+            Assert.Equal(strDoc, Scalar("SELECT FFNAME FROM FAVORITES WHERE USERID = 'UR0001' AND FFID = @I", "I", strId))
+            SelectRows(frm, strDoc)
+            frm.popRemoveFav.PerformClick()
+            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM FAVORITES WHERE USERID = 'UR0001' AND FFID = @I", "I", strId))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+End Class
