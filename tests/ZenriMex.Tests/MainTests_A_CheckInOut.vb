@@ -1,8 +1,8 @@
 Imports Xunit
 
-' frmMain's check-out (J-018m-22), check-in (J-018m-23) and undo check-out (J-018m-24) on the grid's
-' document, into the user's check-out folder (a temporary folder for the test; the setting is put
-' back after it).
+' frmMain's check-out (J-018m-22), check-in (J-018m-23), undo check-out (J-018m-24) and request
+' check-in (J-018m-25) on the grid's document, into the user's check-out folder (a temporary folder
+' for the test; the setting is put back after it).
 Public Class MainTests_A_CheckInOut
     Private Shared ReadOnly Setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
 
@@ -79,6 +79,32 @@ Public Class MainTests_A_CheckInOut
             Assert.Equal("0", Scalar("SELECT COUNT(*) FROM FILEVERSION WHERE FILEID STARTING WITH @I", "I", strId))
         Finally
             Finish(frm, oldSetting)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RequestCheckInAsksTheUserWhoHasTheDocumentOutAsATask()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Request"))
+            Dim strDoc As String = Unique("budget") & ".txt"
+            Dim strId As String = NewDocument(strCab, strDoc, "budget")
+            Dim strOther As String = NewUser("Other Holder")
+            Exec("UPDATE CONTAINER SET CHECKOUTFLG = 1, CHECKOUTBY = @U WHERE FILEID = @I", "U", strOther, "I", strId)
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strDoc)
+            OnDialog("frmRequestCheckIn") = Sub(f)
+                                                Dim dlg As ZenriMex.frmRequestCheckIn = CType(f, ZenriMex.frmRequestCheckIn)
+                                                dlg.txtTaskTitle.Text = "please check the budget in"
+                                                dlg.cmdRequestCheckIn.PerformClick()
+                                                If dlg.Visible Then dlg.Close()
+                                            End Sub
+            frm.popRequestCheckIn.PerformClick()
+            Dim strTask As String = Scalar("SELECT TASKID FROM TASKROUTING WHERE USERID = @U AND OWNERID = 'UR0001' AND TASKTITLE = 'please check the budget in'", "U", strOther)
+            Assert.NotEqual("", strTask)
+            Assert.Equal(strId, Scalar("SELECT FILEID FROM TASKDOCUMENTS WHERE TASKID = @T", "T", strTask))
+        Finally
+            CloseMain(frm)
         End Try
     End Sub
 End Class

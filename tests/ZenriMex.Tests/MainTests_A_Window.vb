@@ -119,4 +119,23 @@ Friend Module MainTestsA
                                      f.DialogResult = DialogResult.OK
                                  End Sub
     End Sub
+
+    ''' <summary>The next file dialog (the computer's files) picks this file, as the user's OK does.</summary>
+    Friend Sub PickFile(ByVal strFile As String)
+        OnDialog("DialogForm") = Sub(f)
+                                     Dim fld As Reflection.FieldInfo = f.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                     Dim dlg As Object = fld.GetValue(f)
+                                     Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                                     CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = strFile
+                                     CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
+                                 End Sub
+    End Sub
+
+    ''' <summary>Another user of the vault (a new one), who may have documents checked out.</summary>
+    Friend Function NewUser(ByVal strName As String) As String
+        Dim strId As String = ("UT" & Guid.NewGuid.ToString("N").ToUpperInvariant).Substring(0, 6)
+        Exec("INSERT INTO USERMASTER (USERID, USERNAME, FULLNAME, PASSWARD, DELFLAG, ACTIVE, USERTYPE) VALUES (@I, @N, @F, @P, '1', 1, 0)",
+             "I", strId, "N", strName.Replace(" ", "").ToLowerInvariant & strId.ToLowerInvariant, "F", strName, "P", DVCommon.ModMain.EncryptString("Other#Pwd1"))
+        Return strId
+    End Function
 End Module
