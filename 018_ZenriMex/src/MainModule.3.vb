@@ -313,10 +313,10 @@ Partial Module MainModule
         WriteLog("[OCR] " & strText)
     End Sub
 
-    ''' <summary>Doubles the quotes and escapes the LIKE wildcards of a search text in place.</summary>
-    Public Sub ReplaceSpecialSQLCharacters(ByRef strText As String)
-        strText = strText.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
-    End Sub
+    ''' <summary>A search text with its quotes doubled and its LIKE wildcards escaped; the text given stays as it is (the folder search passes its own wildcards on).</summary>
+    Public Function ReplaceSpecialSQLCharacters(ByVal strText As String) As String
+        Return strText.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
+    End Function
 #End Region
 
 #Region " The open-document tables "

@@ -2,7 +2,8 @@ Imports Xunit
 
 ' frmMain's view of the grid and its panels: the extension filter (J-018m-07), the bottom panel shown
 ' and hidden (J-018m-06) with the Audit Trail tab of the focused document (J-018m-36), and a document
-' added to the user's favourites and taken out again (J-018m-13).
+' added to the user's favourites and taken out again (J-018m-13); the grid's menu as the selected
+' document's check-out makes it (J-018m-02).
 Public Class MainTests_A_View
 
     <Fact>
@@ -62,6 +63,31 @@ Public Class MainTests_A_View
             SelectRows(frm, strDoc)
             frm.popRemoveFav.PerformClick()
             Assert.Equal("0", Scalar("SELECT COUNT(*) FROM FAVORITES WHERE USERID = 'UR0001' AND FFID = @I", "I", strId))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheGridsMenuFollowsTheSelectedDocumentsCheckOut()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Menus"))
+            Dim strFree As String = Unique("free") & ".txt", strOut As String = Unique("held") & ".txt"
+            NewDocument(strCab, strFree, "free")
+            Dim strOutId As String = NewDocument(strCab, strOut, "held")
+            Exec("UPDATE CONTAINER SET CHECKOUTFLG = 1, CHECKOUTBY = @U WHERE FILEID = @I", "U", NewUser("Menu Holder"), "I", strOutId)
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strFree)
+            Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, frm.popCheckOutGrid.Visibility)
+            Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, frm.popCheckInGrid.Visibility)
+            Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, frm.popRequestCheckIn.Visibility)
+            Assert.True(frm.popCutGrid.Enabled)
+            SelectRows(frm, strOut)
+            Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, frm.popCheckOutGrid.Visibility)
+            Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, frm.popRequestCheckIn.Visibility)
+            Assert.False(frm.popCutGrid.Enabled)
+            Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, frm.popRenameGrid.Visibility)
         Finally
             CloseMain(frm)
         End Try

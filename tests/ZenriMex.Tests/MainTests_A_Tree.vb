@@ -1,0 +1,55 @@
+Imports Xunit
+
+' frmMain's tree tools: the folder search of the tree's box (J-018m-14), a found folder opened with
+' Enter; Folder Usage of the tree's folder (J-018m-36).
+Public Class MainTests_A_Tree
+
+    Private Shared Sub KeyUp(ByVal ctl As Control, ByVal key As Keys)
+        GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {New KeyEventArgs(key)})
+    End Sub
+
+    <Fact>
+    Public Sub FolderSearchFindsTheFolderAndEnterShowsItInTheTree()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Search"))
+            Dim strName As String = Unique("Quarterly")
+            Dim strSub As String = NewSubfolder(strCab, strName)
+            Dim strDoc As String = Unique("q1") & ".txt"
+            NewDocument(strSub, strDoc, "q1")
+            frm.RefreshTree(frm.Getnode("DV"))
+            frm.mruSrchFldr.Text = strName.Substring(strName.Length - 9)
+            frm.mruSrchFldr.PerformClick(frm.mruSrchFldr.Properties.Buttons(0))
+            Assert.True(frm.TrvTop.Visible)
+            Dim found As DevExpress.XtraTreeList.Nodes.TreeListNode = frm.TrvTop.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Single
+            Assert.Equal(strSub, CStr(found.Tag))
+            frm.TrvTop.SetFocusedNode(found)
+            KeyUp(frm.TrvTop, Keys.Enter)
+            Assert.False(frm.TrvTop.Visible)
+            Assert.Equal(strCab & "\" & strSub, CStr(frm.trvExplorer.FocusedNode("PATH")))
+            WaitUntil(Function() GridNames(frm).Contains(strDoc))
+            Assert.Equal({strDoc}, GridNames(frm).ToArray)
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FolderUsageCountsTheFoldersAndDocumentsBelowTheFolder()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Usage"))
+            Dim strSub As String = NewSubfolder(strCab, "Inner")
+            NewDocument(strCab, "one.txt", "12345")
+            NewDocument(strSub, "two.txt", "1234567")
+            ShowFolder(frm, strCab)
+            Messages.Clear()
+            frm.popFolderUsageTree.PerformClick()
+            Dim strMsg As String = Messages.Single
+            Assert.Contains(ZenriMex.My.Resources.Grid_Cap_Foldername & ": 1", strMsg)
+            Assert.Contains(ZenriMex.My.Resources.TotalFiles & " 2", strMsg)
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+End Class
