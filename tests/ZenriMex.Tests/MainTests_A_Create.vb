@@ -1,7 +1,7 @@
 Imports Xunit
 
 ' frmMain's New Folder (J-018m-17): on a cabinet chosen in the tree, the new-folder dialog makes the
-' folder under it, and the tree and the grid show it.
+' folder under it, and the tree and the grid show it; New File from a template (J-018m-18).
 Public Class MainTests_A_Create
 
     <Fact>
@@ -22,6 +22,30 @@ Public Class MainTests_A_Create
             Assert.Equal("price quotes", Scalar("SELECT FOLDERDESC FROM FOLDERSTRUCTURE WHERE FOLDERID = @I", "I", strId))
             Assert.Contains("Quotes", GridNames(frm))
             Assert.NotNull(frm.trvExplorer.FindNodeByFieldValue("PATH", strCab & "\" & strId.Trim))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NewFileFromATemplateMakesTheDocumentInTheChosenCabinet()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("FromTemplate"))
+            Dim strTemplate As String = "FT" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
+            Exec("INSERT INTO FILETEMPLATEMASTER (TEMPLATEID, TEMPLATENAME, OWNERID) VALUES (@T, 'Letter', 'UR0001')", "T", strTemplate)
+            Exec("INSERT INTO FILETEMPLATEDETAILS (TEMPLATEID, FILENAME, DESCRIPTION, FILECONTENT) VALUES (@T, 'letter.txt', 'a letter', @C)", "T", strTemplate, "C", Text.Encoding.ASCII.GetBytes("Dear Sir"))
+            ShowFolder(frm, strCab)
+            OnDialog("frmCreateFileFromTemplate") = Sub(f)
+                                                        Dim dlg As ZenriMex.frmCreateFileFromTemplate = CType(f, ZenriMex.frmCreateFileFromTemplate)
+                                                        dlg.lkupFileTemplate.EditValue = strTemplate
+                                                        dlg.txtFileName.Text = "letter to Bolt.txt"
+                                                        dlg.txtDesc.Text = "for Bolt"
+                                                        dlg.btnSave.PerformClick()
+                                                    End Sub
+            frm.popupNewFile.PerformClick()
+            Assert.Equal("for Bolt|Dear Sir", Scalar("SELECT FILEDESC || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = 'letter to Bolt.txt'", "F", strCab))
+            Assert.Contains("letter to Bolt.txt", GridNames(frm))
         Finally
             CloseMain(frm)
         End Try

@@ -3,7 +3,7 @@ Imports Xunit
 ' frmMain's view of the grid and its panels: the extension filter (J-018m-07), the bottom panel shown
 ' and hidden (J-018m-06) with the Audit Trail tab of the focused document (J-018m-36), and a document
 ' added to the user's favourites and taken out again (J-018m-13); the grid's menu as the selected
-' document's check-out makes it (J-018m-02).
+' document's check-out makes it (J-018m-02); thumbnails and details of the grid (J-018m-05).
 Public Class MainTests_A_View
 
     <Fact>
@@ -89,6 +89,27 @@ Public Class MainTests_A_View
             Assert.False(frm.popCutGrid.Enabled)
             Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, frm.popRenameGrid.Visibility)
         Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThumbnailsShowTheFolderAsCardsAndDetailsBringsTheListBack()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Cards"))
+            Dim strDoc As String = Unique("card") & ".txt"
+            NewDocument(strCab, strDoc, "card")
+            ShowFolder(frm, strCab)
+            frm.tbtnthumbnails.PerformClick()
+            Assert.IsType(Of DevExpress.XtraGrid.Views.Layout.LayoutView)(frm.gvActiveView)
+            Assert.Equal({strDoc}, GridNames(frm).ToArray)
+            Assert.Equal("75", Scalar("SELECT ORDERID FROM FOLDERSETTING WHERE FOLDERID = @F AND USERID = 'UR0001' AND PROPERTYID = 'TH0000'", "F", strCab))
+            frm.tbtnDetail.PerformClick()
+            Assert.IsType(Of DevExpress.XtraGrid.Views.Grid.GridView)(frm.gvActiveView)
+            Assert.Equal({strDoc}, GridNames(frm).ToArray)
+        Finally
+            If ZenriMex.MainModule.blnthumbnail Then frm.tbtnDetail.PerformClick()
             CloseMain(frm)
         End Try
     End Sub
