@@ -27,8 +27,8 @@ Partial Public Class clsFile
         Addins
     End Enum
 
-    ''' <summary>The local paths of a drop from outside (files and folders).</summary>
-    Public Shared copyStr() As String
+    ''' <summary>The local paths of a drop from outside (files and folders); its first entry is Nothing when the drop is none.</summary>
+    Public Shared copyStr(0) As String
     ''' <summary>"CUT" or "COPY" while the clipboard holds vault items (arrCutCopyList).</summary>
     Public Shared strCutorCopy As String = ""
     ''' <summary>The id path of the folder a paste or import goes to.</summary>

@@ -73,6 +73,7 @@ Partial Public Class frmMain
             blnDragOrCopy = True
             blnFlagDragCopy = (e.Effect = DragDropEffects.Copy)
             blnClickOnGrid = False
+            ReDim clsFile.copyStr(0)
             If e.Data.GetDataPresent(GetType(TreeListNode)) Then
                 Dim nodDrag As TreeListNode = CType(e.Data.GetData(GetType(TreeListNode)), TreeListNode)
                 If Not blnFlagDragCopy AndAlso XtraMessageBox.Show(Message("A332"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub

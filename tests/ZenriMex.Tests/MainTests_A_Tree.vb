@@ -1,7 +1,7 @@
 Imports Xunit
 
 ' frmMain's tree tools: the folder search of the tree's box (J-018m-14), a found folder opened with
-' Enter; Folder Usage of the tree's folder (J-018m-36).
+' Enter; Folder Usage of the tree's folder (J-018m-36); a folder dragged onto another (J-018m-16).
 Public Class MainTests_A_Tree
 
     Private Shared Sub KeyUp(ByVal ctl As Control, ByVal key As Keys)
@@ -48,6 +48,33 @@ Public Class MainTests_A_Tree
             Dim strMsg As String = Messages.Single
             Assert.Contains(ZenriMex.My.Resources.Grid_Cap_Foldername & ": 1", strMsg)
             Assert.Contains(ZenriMex.My.Resources.TotalFiles & " 2", strMsg)
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DraggingAFolderOntoAnotherMovesItThere()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Drag"))
+            Dim strMoved As String = NewSubfolder(strCab, "Moved")
+            Dim strInto As String = NewSubfolder(strCab, "Into")
+            ShowFolder(frm, strCab)
+            frm.trvExplorer.FocusedNode.Expanded = True
+            Dim nodDrag As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strCab & "\" & strMoved)
+            Dim nodTarget As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strCab & "\" & strInto)
+            nodTarget.EnsureVisible()
+            Application.DoEvents()
+            Dim pt As Drawing.Point = frm.trvExplorer.PointToScreen(New Drawing.Point(nodTarget.Bounds.Left + 5, nodTarget.Bounds.Top + nodTarget.Bounds.Height \ 2))
+            Dim data As New DataObject
+            data.SetData(GetType(DevExpress.XtraTreeList.Nodes.TreeListNode), nodDrag)
+            Answers.Enqueue(DialogResult.Yes)
+            ' The drop as the tree raises it: a move of the dragged folder onto the other one.
+            GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.trvExplorer,
+                {New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Move Or DragDropEffects.Copy, DragDropEffects.Move)})
+            Assert.Equal(strInto, Scalar("SELECT FOLDERHEADER FROM FOLDERSTRUCTURE WHERE FOLDERID = @I", "I", strMoved))
+            Assert.NotNull(FolderNode(frm, strCab & "\" & strInto & "\" & strMoved))
         Finally
             CloseMain(frm)
         End Try
