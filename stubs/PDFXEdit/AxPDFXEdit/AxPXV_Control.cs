@@ -14,7 +14,7 @@ using PDFXEditStandIn;
 
 namespace AxPDFXEdit
 {
-    public class AxPXV_Control : UserControl
+    public class AxPXV_Control : UserControl, System.ComponentModel.ISupportInitialize
     {
         private readonly EditorHost host = new EditorHost();
         private readonly PxvInst inst;
@@ -46,6 +46,10 @@ namespace AxPDFXEdit
             BuildToolbar();
             ShowPage(1);
         }
+
+        // A form's designer brackets the ActiveX's setup (BeginInit ... EndInit); nothing waits for it here.
+        public void BeginInit() { }
+        public void EndInit() { }
 
         /// <summary>The ActiveX's saved state from the form's resources (nothing in it is needed here).</summary>
         public AxHost.State OcxState { get; set; }
