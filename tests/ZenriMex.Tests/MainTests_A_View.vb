@@ -3,7 +3,8 @@ Imports Xunit
 ' frmMain's view of the grid and its panels: the extension filter (J-018m-07), the bottom panel shown
 ' and hidden (J-018m-06) with the Audit Trail tab of the focused document (J-018m-36), and a document
 ' added to the user's favourites and taken out again (J-018m-13); the grid's menu as the selected
-' document's check-out makes it (J-018m-02); thumbnails and details of the grid (J-018m-05).
+' document's check-out makes it (J-018m-02); thumbnails and details of the grid (J-018m-05); the
+' bottom panel's Security tab (J-018m-08).
 Public Class MainTests_A_View
 
     <Fact>
@@ -110,6 +111,26 @@ Public Class MainTests_A_View
             Assert.Equal({strDoc}, GridNames(frm).ToArray)
         Finally
             If ZenriMex.MainModule.blnthumbnail Then frm.tbtnDetail.PerformClick()
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheBottomPanelsSecurityTabListsWhoHasRightsOnTheDocument()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Rights"))
+            Dim strDoc As String = Unique("secured") & ".txt"
+            NewDocument(strCab, strDoc, "secured")
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strDoc)
+            If Not frm.mnuBtmPnl.Checked Then frm.mnuBtmPnl.PerformClick()
+            Assert.True(frm.PnlBottom.Visible)
+            frm.TabInfo.SelectedTabPage = frm.TabInfo.TabPages.Cast(Of DevExpress.XtraTab.XtraTabPage).First(Function(p) p.Name.ToUpperInvariant = "TPSECURITY")
+            Dim dt As DataTable = CType(frm.gdRight.DataSource, DataTable)
+            Assert.Contains(dt.Rows.Cast(Of DataRow), Function(r) r.ItemArray.Any(Function(v) CStr(v & "").Trim = "admin" OrElse CStr(v & "").Trim = "UR0001"))
+        Finally
+            If frm.mnuBtmPnl.Checked Then frm.mnuBtmPnl.PerformClick()
             CloseMain(frm)
         End Try
     End Sub
