@@ -1,6 +1,8 @@
 Imports Xunit
 
-' frmMain's browsing (J-018m-01 a folder chosen in the tree fills the grid, J-018m-04 up one folder) on a cabinet with a subfolder and documents made for the test.
+' frmMain's browsing (J-018m-01 a folder chosen in the tree fills the grid, J-018m-03 a folder row
+' opened in a new tab, J-018m-04 up one folder) on a cabinet with a subfolder and documents made for
+' the test.
 Public Class MainTests_A_Browse
 
     <Fact>
@@ -35,6 +37,29 @@ Public Class MainTests_A_Browse
             frm.tbtnUpfolder.PerformClick()
             Assert.Equal(strCab, CStr(frm.trvExplorer.FocusedNode("PATH")))
             Assert.Contains(strTop, GridNames(frm))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFolderRowOpensInANewTab()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = Unique("Tabs")
+            Dim strCabId As String = NewCabinet(strCab)
+            Dim strSub As String = NewSubfolder(strCabId, "Reports")
+            Dim strInner As String = Unique("inner") & ".txt"
+            NewDocument(strSub, strInner, "inner")
+            ShowFolder(frm, strCabId)
+            Dim pageFirst As DevExpress.XtraTab.XtraTabPage = frm.tcmain.SelectedTabPage
+            SelectRows(frm, "Reports")
+            frm.popOpenNewTabGrid.PerformClick()
+            Assert.NotSame(pageFirst, frm.tcmain.SelectedTabPage)
+            Assert.Equal("Reports", frm.tcmain.SelectedTabPage.Text)
+            Assert.Equal({strInner}, GridNames(frm).ToArray)
+            Assert.Equal(strCab, pageFirst.Text)
+            Assert.True(frm.tcmain.TabPages.Contains(pageFirst))
         Finally
             CloseMain(frm)
         End Try
