@@ -186,9 +186,10 @@ Partial Public Class frmMain
             pnlProperty.Visible = mnuChkProfile.Checked
             pnlNotes.Visible = mnuChkNote.Checked
             pnlTask.Visible = mnuChkTask.Checked
-            SpiltpropertyNotes.Visible = pnlProperty.Visible AndAlso (pnlNotes.Visible OrElse pnlTask.Visible)
-            spiltNotesTasks.Visible = pnlNotes.Visible AndAlso pnlTask.Visible
-            Dim blnAny As Boolean = pnlProperty.Visible OrElse pnlNotes.Visible OrElse pnlTask.Visible
+            ' The menu's checks, not the parts' Visible (False while the hidden panel holds them).
+            SpiltpropertyNotes.Visible = mnuChkProfile.Checked AndAlso (mnuChkNote.Checked OrElse mnuChkTask.Checked)
+            spiltNotesTasks.Visible = mnuChkNote.Checked AndAlso mnuChkTask.Checked
+            Dim blnAny As Boolean = mnuChkProfile.Checked OrElse mnuChkNote.Checked OrElse mnuChkTask.Checked
             If Not blnAny Then
                 DockPanelProfile.Visible = False
                 spiltright.Visible = False

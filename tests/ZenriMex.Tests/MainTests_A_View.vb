@@ -4,7 +4,8 @@ Imports Xunit
 ' and hidden (J-018m-06) with the Audit Trail tab of the focused document (J-018m-36), and a document
 ' added to the user's favourites and taken out again (J-018m-13); the grid's menu as the selected
 ' document's check-out makes it (J-018m-02); thumbnails and details of the grid (J-018m-05); the
-' bottom panel's Security tab (J-018m-08).
+' bottom panel's Security tab (J-018m-08); the right-hand panel shown from the View menu, its index
+' values edited and saved (J-018m-09).
 Public Class MainTests_A_View
 
     <Fact>
@@ -131,6 +132,41 @@ Public Class MainTests_A_View
             Assert.Contains(dt.Rows.Cast(Of DataRow), Function(r) r.ItemArray.Any(Function(v) CStr(v & "").Trim = "admin" OrElse CStr(v & "").Trim = "UR0001"))
         Finally
             If frm.mnuBtmPnl.Checked Then frm.mnuBtmPnl.PerformClick()
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheRightPanelsProfileIsEditedAndSaved()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim blnWasShown As Boolean = frm.mnuChkProfile.Checked
+        Try
+            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
+            Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES (@P, 'Customer', 'Text')", "P", "PR" & k)
+            Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES (@F, 'Invoice')", "F", "PF" & k)
+            Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES (@F, @P, 1)", "F", "PF" & k, "P", "PR" & k)
+            Dim strCab As String = NewCabinet(Unique("Index"))
+            Dim strDoc As String = Unique("invoice") & ".txt"
+            Dim strId As String = NewDocument(strCab, strDoc, "invoice")
+            Exec("UPDATE CONTAINER SET PROFID = @F WHERE FILEID = @I", "F", "PF" & k, "I", strId)
+            Exec("INSERT INTO FILEPROPERTIES (FILEID, PROPERTYID, PROPERTYVALUE) VALUES (@I, @P, 'Old Ltd')", "I", strId, "P", "PR" & k)
+            ShowFolder(frm, strCab)
+            If frm.mnuChkProfile.Checked Then frm.mnuChkProfile.PerformClick()
+            frm.mnuChkProfile.PerformClick()
+            SelectRows(frm, strDoc)
+            frm.ShowRightPanelProfile()
+            Assert.True(frm.DockPanelProfile.Visible)
+            Assert.Equal("Old Ltd", CStr(frm.ProfPropRightPanel.dtProp.Rows(0)("PROPERTYVALUE")))
+            ' The panel's buttons clicked as the button raises it (Mono's PerformClick asks the button to be selectable).
+            Dim click As Reflection.MethodInfo = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            click.Invoke(frm.cmdEditProfile, {EventArgs.Empty})
+            Assert.True(frm.ProfPropRightPanel.AllowEdit)
+            frm.ProfPropRightPanel.dtProp.Rows(0)("PROPERTYVALUE") = "Acme"
+            click.Invoke(frm.cmdsaveprof, {EventArgs.Empty})
+            Assert.Equal("Acme", Scalar("SELECT PROPERTYVALUE FROM FILEPROPERTIES WHERE FILEID = @I AND PROPERTYID = @P", "I", strId, "P", "PR" & k))
+            Assert.False(frm.ProfPropRightPanel.AllowEdit)
+        Finally
+            If frm.mnuChkProfile.Checked <> blnWasShown Then frm.mnuChkProfile.PerformClick()
             CloseMain(frm)
         End Try
     End Sub
