@@ -1,7 +1,8 @@
 Imports Xunit
 
 ' frmMain's New Folder (J-018m-17): on a cabinet chosen in the tree, the new-folder dialog makes the
-' folder under it, and the tree and the grid show it; New File from a template (J-018m-18).
+' folder under it, and the tree and the grid show it; New File from a template (J-018m-18); the file
+' templates kept (J-018m-20).
 Public Class MainTests_A_Create
 
     <Fact>
@@ -47,6 +48,35 @@ Public Class MainTests_A_Create
             Assert.Equal("for Bolt|Dear Sir", Scalar("SELECT FILEDESC || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = 'letter to Bolt.txt'", "F", strCab))
             Assert.Contains("letter to Bolt.txt", GridNames(frm))
         Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FileTemplatesOfTheNewMenuListsTheTemplatesAndDeletesOne()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim dlg As ZenriMex.frmFolderPropertyTemplate = Nothing
+        Try
+            Dim strTemplate As String = "FT" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
+            Dim strName As String = Unique("Memo form")
+            Exec("INSERT INTO FILETEMPLATEMASTER (TEMPLATEID, TEMPLATENAME, OWNERID) VALUES (@T, @N, 'UR0001')", "T", strTemplate, "N", strName)
+            Exec("INSERT INTO FILETEMPLATEDETAILS (TEMPLATEID, FILENAME, DESCRIPTION, FILECONTENT) VALUES (@T, 'memo.txt', 'a memo', @C)", "T", strTemplate, "C", Text.Encoding.ASCII.GetBytes("Memo"))
+            frm.popupFileTemplate.PerformClick()
+            dlg = Application.OpenForms.OfType(Of ZenriMex.frmFolderPropertyTemplate).Single
+            WaitUntil(Function() dlg.Visible)
+            Dim view = dlg.grvFileTemplate
+            Dim intRow As Integer = view.LocateByValue("TEMPLATEID", strTemplate)
+            Assert.True(intRow >= 0)
+            Assert.Equal(strName, CStr(view.GetRowCellValue(intRow, "TEMPLATENAME")))
+            view.ClearSelection()
+            view.FocusedRowHandle = intRow
+            view.SelectRow(intRow)
+            Answers.Enqueue(DialogResult.Yes)
+            dlg.cmdDeleteFileTemlate.PerformClick()
+            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM FILETEMPLATEMASTER WHERE TEMPLATEID = @T", "T", strTemplate))
+            Assert.True(view.LocateByValue("TEMPLATEID", strTemplate) < 0)
+        Finally
+            If dlg IsNot Nothing Then dlg.Dispose()
             CloseMain(frm)
         End Try
     End Sub
