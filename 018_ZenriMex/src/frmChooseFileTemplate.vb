@@ -12,14 +12,15 @@ Public Class frmChooseFileTemplate
         Else
             Text = "Choose Template"
         End If
-        Dim WhName As String = objUserDefaults.GetTagCodeValue(strUserId, MelranexBL.MelranexUserSettings.UserSettings.UserProperty.FileTemplate_WH)
+        ' Until a size is saved (on closing) the designer's size stands for it.
+        Dim WhName As String = objUserDefaults.GetTagCodeValue(strUserId, MelranexBL.MelranexUserSettings.UserSettings.UserProperty.FileTemplate_WH, Me.Width & "," & Me.Height)
         ' The saved setting must be "width,height". Text with no comma, or a non-numeric part,
         ' throws here and the dialog is not created.
         Dim w As Integer = WhName.Split(",")(0)
         Dim h As Integer = WhName.Split(",")(1)
         Me.Size = New Size(w, h)
 
-        Dim strConString As String = DVCommon.ModMain.GetSQLConnectionStringBuilder(strDBServerName, "DVSBSA", dbPwd, dbName, "True", "True",,, "True")
+        Dim strConString As String = DVCommon.ModMain.GetSQLConnectionStringBuilder(strDBServerName, "DVSBSA", DecryptString(dbPwd), dbName, "True", "True",,, "True")
         FileTemplatesCtrl1.ConString = strConString
         FileTemplatesCtrl1.StrUserID = strUserId
         ' LoadApplicationIcon has already run, so Me.Icon holds the application icon passed to the
@@ -102,13 +103,13 @@ Public Class frmChooseFileTemplate
                 Dim dProp As DataRow = dtTemplate.Rows(0)
                 Dim TemplateName As String = dProp("FILENAME").ToString()
                 Dim buffer = DirectCast(dProp("FILECONTENT"), Byte())
-                tempPath = Path.Combine(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Temp_folder_path).ToString() & "Melranex\", TemplateName)
+                tempPath = Path.Combine(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Temp_folder_path, Path.GetTempPath()).ToString() & "Melranex\", TemplateName)
 
                 ' Existing files are never overwritten. For example, if "Report.docx" exists, the
                 ' names tried are "Report_1.docx", then "Report_2.docx", and so on.
                 Dim i As Integer = 1
                 While File.Exists(tempPath)
-                    tempPath = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Temp_folder_path).ToString() & "Melranex\" & Path.GetFileNameWithoutExtension(TemplateName) & "_" & i & Path.GetExtension(TemplateName)
+                    tempPath = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Temp_folder_path, Path.GetTempPath()).ToString() & "Melranex\" & Path.GetFileNameWithoutExtension(TemplateName) & "_" & i & Path.GetExtension(TemplateName)
                     i = i + 1
                 End While
 
