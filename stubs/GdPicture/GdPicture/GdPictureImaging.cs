@@ -250,7 +250,8 @@ namespace GdPicture
 
         private GdPictureStatus SaveAs(int id, string path, ImageFormat format)
         {
-            return Do(() => Image(id).Current.Save(path, format));
+            // Written through a managed stream, as every file here is read, so that the path is taken the same way.
+            return Do(() => { using (var output = File.Create(path)) Image(id).Current.Save(output, format); });
         }
 
         public GdPictureStatus SaveAsBMP(int id, string path) { return SaveAs(id, path, ImageFormat.Bmp); }
