@@ -874,9 +874,9 @@ Public Class frmBurnToCD
             Dim allDrives() As String = Directory.GetLogicalDrives()
 
             Dim disk As Object
-            disk = New Management.ManagementObject("win32_logicaldisk.deviceid='" & strRoot & "'")
-            disk.Get()
-            If CLng(CULng(disk("FreeSpace")).ToString) > SelectedSize Then
+            ' The temp path's drive is asked through DriveInfo: WMI (win32_logicaldisk), which only
+            ' Windows has, made every burn stop here for want of temp space.
+            If New DriveInfo(System.IO.Path.GetTempPath()).TotalFreeSpace > SelectedSize Then
                 TmpDir = System.IO.Path.GetTempPath
                 Return True ' "True , Well you have the freespace required."
             Else

@@ -169,7 +169,7 @@ namespace AxMCDBXLib
             {
                 if (!hidden && (File.GetAttributes(file) & FileAttributes.Hidden) != 0)
                     continue;
-                staged[Join(discFolder, file.Substring(source.TrimEnd('\\', '/').Length))] = file;
+                staged[Join(discFolder, file.Substring(source.TrimEnd('\\', '/').Length).Replace('/', '\\'))] = file;
             }
         }
 
