@@ -192,7 +192,9 @@ Partial Public Class frmEditPropertyTemplate
                 objDB.cmdExecuteNonQuery("UPDATE TEMPLATEMASTER SET TEMPNAME = @NAME, TEMPDESC = @DESC, TEMPLOCK = @LOCK WHERE TEMPLATEID = @ID",
                     New ArrayList From {"NAME", "DESC", "LOCK", "ID"}, New ArrayList From {strName, strDesc, If(blnLock, 1, 0), strTemplateID})
             Else
-                strTemplateID = GETMAXNO("TEMPLATEMASTER", strType, 10)
+                ' An audit template's id is taken past every AUDITTEMPLATE id, which items' own audit
+                ' settings share (from TEMPLATEMASTER alone it was AT00000001, everyone's default).
+                strTemplateID = GETMAXNO(If(strType = "AT", "AUDITTEMPLATE", "TEMPLATEMASTER"), strType, 10)
                 objDB.cmdExecuteNonQuery("INSERT INTO TEMPLATEMASTER (TEMPLATEID, TEMPNAME, TEMPDESC, TEMPTYPE, USERTEMPLATE, TEMPLOCK, OWNERID) VALUES (@ID, @NAME, @DESC, @TYPE, 1, @LOCK, @OWNER)",
                     New ArrayList From {"ID", "NAME", "DESC", "TYPE", "LOCK", "OWNER"}, New ArrayList From {strTemplateID, strName, strDesc, strType, If(blnLock, 1, 0), strUserId})
             End If

@@ -3,7 +3,8 @@ Imports Xunit
 ' The template manager (frmFolderPropertyTemplate) as the main window's Audit Templates opens it,
 ' and its New button's template editor (frmEditPropertyTemplate): a template without a name is
 ' refused (A260); named, Save stores it (TEMPLATEMASTER, type AT, listed) with the events ticked
-' (AUDITTEMPLATE.AUDITFLG) and the list shows it; Delete, answered Yes, takes both rows out.
+' (AUDITTEMPLATE.AUDITFLG) under an id of its own and the list shows it; Delete, answered Yes,
+' takes both rows out.
 Public Class FormsAMTests_A_FolderPropertyTemplate
     <Fact>
     Public Sub AnAuditTemplateIsSavedWithItsEventsAndDeleted()
@@ -30,6 +31,8 @@ Public Class FormsAMTests_A_FolderPropertyTemplate
             Assert.Equal("AT|1|views and additions|UR0001", Scalar("SELECT TEMPTYPE || '|' || USERTEMPLATE || '|' || TEMPDESC || '|' || OWNERID FROM TEMPLATEMASTER WHERE TEMPLATEID = @I", "I", strId))
             Assert.StartsWith("0110000", Scalar("SELECT AUDITFLG FROM AUDITTEMPLATE WHERE AUDITTEMPID = @I", "I", strId))
             Assert.Equal(strId, frm.gvAuditTemplate.GetRowCellValue(frm.gvAuditTemplate.FocusedRowHandle, "TEMPLATEID").ToString.Trim)
+            ' (the default audit settings of items, AT00000001, are no template's)
+            Assert.Equal(New String("1"c, 29), Scalar("SELECT AUDITFLG FROM AUDITTEMPLATE WHERE AUDITTEMPID = 'AT00000001'"))
 
             Answers.Enqueue(DialogResult.Yes)
             frm.cmdDelAuditTemp.PerformClick()
