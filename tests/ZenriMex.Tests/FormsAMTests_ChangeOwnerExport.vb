@@ -49,6 +49,10 @@ Public Class FormsAMTests_ChangeOwnerExport
         ZenriMex.MainModule.objUserDefaults = New MelranexBL.MelranexUserSettings.UserSettings("UR0001", MelranexBL.MelranexUserSettings.UserSettings.UseAt.BL)
         MainWindow()
         Dim objMain As ZenriMex.frmMain = ZenriMex.MainModule.objMain
+        ' The cabinet's focus asks the clipboard whether files lie on it (the paste menu). Mono waits
+        ' seconds per data format for an answer from the clipboard's owner, and a test of another
+        ' assembly run in this process may own it in an application domain that no longer answers.
+        Clipboard.Clear()
         objMain.Show()
         Try
             ' As the export menu runs it: the cabinet focused in the tree, the target folder chosen,
