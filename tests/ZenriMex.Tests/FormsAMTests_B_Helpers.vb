@@ -16,4 +16,50 @@ Friend Module FormsAMTests_B_Helpers
     Friend Function ButtonOf(ByVal parent As Control, ByVal strText As String) As Button
         Return Inside(Of Button)(parent).Single(Function(b) b.Text = strText)
     End Function
+
+    ''' <summary>Runs the window's messages until cond holds (or about 10 seconds pass).</summary>
+    Friend Sub WaitUntil(ByVal cond As Func(Of Boolean))
+        For i As Integer = 1 To 200
+            Application.DoEvents()
+            If cond() Then Exit Sub
+            Threading.Thread.Sleep(50)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A main window of its own (objMain while it lives), shown, with the cabinet focused in its tree and the
+    ''' cabinet's intRows items in the grid; ClosedMainWindow ends it.
+    ''' </summary>
+    Friend Function MainWindowAt(ByVal strCabinetId As String, ByVal intRows As Integer) As ZenriMex.frmMain
+        ' The document server's link (which the window closes as it goes) to where no server listens.
+        If ZenriMex.MainModule.mySocket Is Nothing Then
+            ZenriMex.MainModule.strServerName = "127.0.0.1"
+            ZenriMex.MainModule.mySocket = New ZenriMex.clsClientSocket
+        End If
+        ' A cabinet's focus asks the clipboard for files; its owner may be another assembly's test that no longer answers.
+        Clipboard.Clear()
+        Dim frm As New ZenriMex.frmMain
+        ZenriMex.MainModule.objMain = frm
+        frm.Show()
+        WaitUntil(Function() frm.trvExplorer.Nodes.Count > 0)
+        frm.trvExplorer.SetFocusedNode(frm.trvExplorer.FindNodeByFieldValue("PATH", strCabinetId))
+        WaitUntil(Function() frm.gvActiveView IsNot Nothing AndAlso frm.gvActiveView.RowCount = intRows)
+        Return frm
+    End Function
+
+    Friend Sub ClosedMainWindow(ByVal frm As ZenriMex.frmMain)
+        frm.Dispose()
+        ZenriMex.MainModule.objMain = Nothing
+    End Sub
+
+    ''' <summary>Brings the tab pages holding the control to the front (as the user picks the tab before its button).</summary>
+    Friend Sub Reveal(ByVal ctl As Control)
+        Dim c As Control = ctl
+        While c IsNot Nothing
+            If TypeOf c Is DevExpress.XtraTab.XtraTabPage AndAlso TypeOf c.Parent Is DevExpress.XtraTab.XtraTabControl Then
+                CType(c.Parent, DevExpress.XtraTab.XtraTabControl).SelectedTabPage = CType(c, DevExpress.XtraTab.XtraTabPage)
+            End If
+            c = c.Parent
+        End While
+    End Sub
 End Module
