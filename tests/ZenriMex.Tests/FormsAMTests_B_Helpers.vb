@@ -62,4 +62,9 @@ Friend Module FormsAMTests_B_Helpers
             c = c.Parent
         End While
     End Sub
+
+    ''' <summary>A control a library control keeps in a private field of that name.</summary>
+    Friend Function FieldOf(Of T)(ByVal owner As Object, ByVal strName As String) As T
+        Return CType(owner.GetType.GetField(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner), T)
+    End Function
 End Module

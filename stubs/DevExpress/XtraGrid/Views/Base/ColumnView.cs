@@ -816,6 +816,11 @@ namespace DevExpress.XtraGrid.Views.Base
             catch (InvalidOperationException)
             {
             }
+            catch (ArgumentOutOfRangeException)
+            {
+                // Mono's grid, rebinding (a column added to a bound grid), still holds the old rows' selection
+                // while moving to the new current cell; the focus is pushed again once the rows stand.
+            }
             finally
             {
                 syncing = false;
