@@ -14,7 +14,7 @@ using DevExpress.XtraBars;
 namespace DevExpress.XtraRichEdit.UI
 {
     /// <summary>Ties rich-edit bar items to the editor they work on.</summary>
-    public class RichEditBarController : Component
+    public class RichEditBarController : Component, ISupportInitialize
     {
         private RichEditControl control;
 
@@ -38,6 +38,17 @@ namespace DevExpress.XtraRichEdit.UI
                 control = value;
                 foreach (IRichEditItem item in BarItems.OfType<IRichEditItem>()) item.RichEditControl = value;
             }
+        }
+
+        // The designer's initialization (a form's InitializeComponent) brackets the controller's settings.
+        public void BeginInit()
+        {
+        }
+
+        // The items added while initializing work on the editor too.
+        public void EndInit()
+        {
+            Control = control;
         }
     }
 }
