@@ -18,7 +18,8 @@ Public Class FormsAMTests_B_EmailTemplateClient
         Exec("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, FILEDELETEFLAG, FILESIZE, VERSIONS, DOCUMENT) VALUES (@ID, 'brief.txt', @FD, 'UR0001', 'N', 5, 1, @DOC)",
              "ID", strFile, "FD", strCab, "DOC", Text.Encoding.UTF8.GetBytes("hello"))
         Exec("INSERT INTO FILEPROPERTIES (FILEID, PROPERTYID, PROPERTYVALUE) VALUES (@ID, @P, 'C-42')", "ID", strFile, "P", strProp)
-        Dim strTemplate As String = "EMT" & s
+        ' An id of the templates' own kind (EM and eight digits), as the template dialog numbers them.
+        Dim strTemplate As String = "EM9" & New Random().Next(0, 9999999).ToString("0000000")
         Exec("INSERT INTO ET_EMAILTEMPLATE_MASTER (ID, NAME, ""TO"", SUBJECT, MESSAGE, VISIBILITY) VALUES (@ID, @N, 'boss@example.org', @SUB, '<p>See attached.</p>', 0)",
              "ID", strTemplate, "N", Unique("Brief"), "SUB", "Brief for <<" & strIndex & ">>")
 
