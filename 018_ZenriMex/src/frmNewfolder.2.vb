@@ -177,11 +177,12 @@ Partial Public Class frmNewfolder
 
             dsTrigger = New DataSet
             ' This expects exactly one FOLDERSTRUCTURE row for the parent. No row, or a DBNull in
-            ' any of these four columns, throws here and the dialog stays unloaded.
+            ' SECURITYID, AUDITID or AUDITINHERIT, throws here and the dialog stays unloaded; a
+            ' parent without a profile template (PROFILEID NULL) gives an empty ProfileTId.
             objDB.cmdDataset("SELECT SECURITYID,AUDITID,PROFILEID,AUDITINHERIT FROM FOLDERSTRUCTURE WHERE FOLDERID='" & StrParentId.Replace("'", "''") & "'", dsTrigger, "PARENTTEMPID")
             SecurityTid = dsTrigger.Tables("PARENTTEMPID").Rows(0).Item("SECURITYID")
             AuditTid = dsTrigger.Tables("PARENTTEMPID").Rows(0).Item("AUDITID")
-            ProfileTId = dsTrigger.Tables("PARENTTEMPID").Rows(0).Item("PROFILEID")
+            ProfileTId = dsTrigger.Tables("PARENTTEMPID").Rows(0).Item("PROFILEID").ToString
             blnAuditInherit = dsTrigger.Tables("PARENTTEMPID").Rows(0).Item("AUDITINHERIT")
             If pnlFoder.Visible Then
                 PropProf.AutoFillInheritedProps = True

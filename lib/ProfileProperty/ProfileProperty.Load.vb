@@ -52,7 +52,7 @@ Partial Public Class ProfileProperty
         Return dt
     End Function
 
-    ''' <summary>Empties the property grid and the chosen profile's mappings.</summary>
+    ''' <summary>Empties the property grid (dtProp keeps its columns, no rows) and the chosen profile's mappings.</summary>
     Public Sub clear_PropGrid()
         Try
             dtProp = New DataTable
@@ -60,6 +60,7 @@ Partial Public Class ProfileProperty
             dtProfPropMap = NoMappings()
             dtExt_prop = New DataTable
             blnIsLive_Profile = False
+            dtProp = DB.Table(PROFILE_QUERY, "@PROFILEID", "")
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then MsgBox(ex.ToString)
