@@ -277,7 +277,7 @@ Partial Public Class frmNewfolder
                 Dim intPValue As Integer = 0
                 Dim dtvTemp As String = ""
                 Dim PropertyValues As New ArrayList
-                Dim ReadMasterPropertyIDS As String = PropProf.GetLiveMasterPropIDs()
+                Dim ReadMasterPropertyIDS As ArrayList = PropProf.GetLiveMasterPropIDs()
                 ' Builds two parallel ♠-separated strings, one of property ids and one of
                 ' values. For example, three properties P1, P2 and P3 with values "A", 5 and
                 ' "" give "P1♠P2♠P3" and "A♠5♠". A trailing ♠ is added to both when they are

@@ -46,4 +46,38 @@ Public Class FormsNZ_A_NewFolder
         Assert.Equal("Drawings,Invoices", Folders(strNew))
         Assert.Equal("a project", Scalar("SELECT FOLDERDESC FROM FOLDERSTRUCTURE WHERE FOLDERID = @ID", "ID", strNew))
     End Sub
+
+    ''' <summary>Picks a file in the open-file dialog the way a user types its name and presses Open.</summary>
+    Private Shared Sub PickFile(ByVal f As Form, ByVal strFile As String)
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim dlg As Object = f.GetType.GetField("owner", flags).GetValue(f)
+        DirectCast(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = strFile
+        DirectCast(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub CsvMakesAFolderForEachRow()
+        StartClient()
+        Dim strCabinet As String = NewCabinet(Unique("Suppliers"))
+        Dim strCsv As String = IO.Path.Combine(IO.Path.GetTempPath(), "nz" & Guid.NewGuid.ToString("N") & ".csv")
+        IO.File.WriteAllLines(strCsv, {"Name,City", "Northwind,Leeds", "Contoso,York"})
+        OnDialog("DialogForm") = Sub(f) PickFile(f, strCsv)
+        Exec("DELETE FROM PROFILEPROPERTIES WHERE PROFILEID = 'PF9302'")
+        Exec("DELETE FROM PROFILE WHERE PROFILEID = 'PF9302'")
+        Exec("DELETE FROM PROPERTIES WHERE PROPERTYID = 'PR9302'")
+        Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES ('PF9302', 'Supplier')")
+        Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PR9302', 'City', 'TEXT')")
+        Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES ('PF9302', 'PR9302', 1)")
+        Using frm As New ZenriMex.frmNewfolder(strCabinet, "", False, True)
+            frm.Show()
+            frm.btnBrowseCSV.PerformClick()
+            Assert.Equal(strCsv, frm.txtCSVFileName.Text)
+            frm.cmbColumnName.SelectedIndex = 0
+            frm.lkpProfile.EditValue = "PF9302"
+            frm.gvProfile.SetRowCellValue(0, "PROPERTYVALUE", "City")
+            frm.cmdSave.PerformClick()
+        End Using
+        Assert.Equal("Contoso,Northwind", Folders(strCabinet))
+        Assert.Equal("Leeds", Scalar("SELECT P.PROPERTYVALUE FROM FOLDERPROPERTIES P JOIN FOLDERSTRUCTURE F ON F.FOLDERID = P.FOLDERID WHERE F.FOLDERHEADER = @P AND F.FOLDERNAME = 'Northwind' AND P.PROPERTYID = 'PR9302'", "P", strCabinet))
+    End Sub
 End Class
