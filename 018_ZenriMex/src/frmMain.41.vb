@@ -269,8 +269,9 @@ Partial Public Class frmMain
                 strId = GridRowId(gvActiveView.GetFocusedDataRow())
             End If
             If Not strId.StartsWith("FL") OrElse Not IsCheckOut(strId) OrElse IsCheckoutByMe(strId) Then Exit Sub
-            Dim strOutBy As String = CStr(DbScalar("SELECT CHECKOUTBY FROM CONTAINER WHERE FILEID=@P0", strId) & "").Trim
-            Using frm As New frmRequestCheckIn(GetPath(strId, "N").Split(">"c)(0), strOutBy)
+            ' The dialog takes "name path>file id" and "user name\user id" (sp checked_out_by), as the task dialog hands them.
+            Dim strOutBy As String = objDB.storeProcedureDataTable("checked_out_by", New ArrayList From {"FILEID"}, New ArrayList From {strId}).Rows(0)("CHECKEDOUTBY").ToString
+            Using frm As New frmRequestCheckIn(GetPath(strId, "N").Split(">"c)(1) & ">" & strId, strOutBy)
                 frm.ShowDialog(Me)
             End Using
         Catch ex As Exception
