@@ -43,14 +43,15 @@ namespace PDFXEditStandIn
             }
         }
 
-        public bool AuthorizeWithPassword(string password)
+        /// <summary>Granted when the document opens with this password (then kept), else denied.</summary>
+        public PXC_PermStatus AuthorizeWithPassword(string password)
         {
             string before = Password;
             Password = password ?? "";
             if (CanOpen())
-                return true;
+                return PXC_PermStatus.Perm_ReqGranted;
             Password = before;
-            return false;
+            return PXC_PermStatus.Perm_ReqDenied;
         }
 
         /// <summary>Granted when the document opens for changing with the password given so far.</summary>

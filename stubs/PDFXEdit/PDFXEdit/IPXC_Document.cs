@@ -4,7 +4,7 @@ namespace PDFXEdit
     public interface IPXC_Document
     {
         IPXC_Page Pages(int index);
-        bool AuthorizeWithPassword(string password);
+        PXC_PermStatus AuthorizeWithPassword(string password);
         PXC_PermStatus RequestPermission(PXC_RequestObj obj, PXC_RequestOper oper, int flags = 0);
         void WriteTo(object target, object progress = null, int flags = 0);
         void WriteToFile(string path, object progress = null, int flags = 0);
