@@ -47,14 +47,6 @@ Public Class FormsNZ_A_NewFolder
         Assert.Equal("a project", Scalar("SELECT FOLDERDESC FROM FOLDERSTRUCTURE WHERE FOLDERID = @ID", "ID", strNew))
     End Sub
 
-    ''' <summary>Picks a file in the open-file dialog the way a user types its name and presses Open.</summary>
-    Private Shared Sub PickFile(ByVal f As Form, ByVal strFile As String)
-        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim dlg As Object = f.GetType.GetField("owner", flags).GetValue(f)
-        DirectCast(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = strFile
-        DirectCast(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
-    End Sub
-
     <Fact>
     Public Sub CsvMakesAFolderForEachRow()
         StartClient()

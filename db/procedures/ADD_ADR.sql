@@ -1,0 +1,14 @@
+-- ADD_ADR(ADRID, ADRNAME, ADRFILE, ADRTHUMBNAIL): keeps a new page template (ADR) of the scanner with
+-- its template file and thumbnail (the new-ADR dialog's Save).
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE ADD_ADR (
+    ADRID        VARCHAR(20),
+    ADRNAME      VARCHAR(255),
+    ADRFILE      BLOB,
+    ADRTHUMBNAIL BLOB)
+AS
+BEGIN
+    INSERT INTO ADR (ADRID, ADRNAME, ADRFILE, ADRTHUMBNAIL) VALUES (:ADRID, :ADRNAME, :ADRFILE, :ADRTHUMBNAIL);
+END^
+SET TERM ; ^
+COMMIT;
