@@ -17,15 +17,6 @@ Friend Module FormsAMTests_B_Helpers
         Return Inside(Of Button)(parent).Single(Function(b) b.Text = strText)
     End Function
 
-    ''' <summary>Runs the window's messages until cond holds (or about 10 seconds pass).</summary>
-    Friend Sub WaitUntil(ByVal cond As Func(Of Boolean))
-        For i As Integer = 1 To 200
-            Application.DoEvents()
-            If cond() Then Exit Sub
-            Threading.Thread.Sleep(50)
-        Next
-    End Sub
-
     ''' <summary>
     ''' A main window of its own (objMain while it lives), shown, with the cabinet focused in its tree and the
     ''' cabinet's intRows items in the grid; ClosedMainWindow ends it.

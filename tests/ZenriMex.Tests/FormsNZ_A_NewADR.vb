@@ -18,7 +18,7 @@ Public Class FormsNZ_A_NewADR
         dt.Columns.Add("ADRNAME")
         dt.Columns.Add("ADRTHUMBNAIL", GetType(Object))
         dt.Columns.Add("DELETE", GetType(Object))
-        OnDialog("DialogForm") = Sub(f) PickFile(f, strImage)
+        OnDialog("DialogForm") = Sub(f) FormsNZAHelpers.PickFile(f, strImage)
         Using frm As New ZenriMex.frmNewADR(dt)
             frm.Show()
             frm.btnImport.PerformClick()

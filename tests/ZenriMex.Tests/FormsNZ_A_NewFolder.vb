@@ -53,7 +53,7 @@ Public Class FormsNZ_A_NewFolder
         Dim strCabinet As String = NewCabinet(Unique("Suppliers"))
         Dim strCsv As String = IO.Path.Combine(IO.Path.GetTempPath(), "nz" & Guid.NewGuid.ToString("N") & ".csv")
         IO.File.WriteAllLines(strCsv, {"Name,City", "Northwind,Leeds", "Contoso,York"})
-        OnDialog("DialogForm") = Sub(f) PickFile(f, strCsv)
+        OnDialog("DialogForm") = Sub(f) FormsNZAHelpers.PickFile(f, strCsv)
         Exec("DELETE FROM PROFILEPROPERTIES WHERE PROFILEID = 'PF9302'")
         Exec("DELETE FROM PROFILE WHERE PROFILEID = 'PF9302'")
         Exec("DELETE FROM PROPERTIES WHERE PROPERTYID = 'PR9302'")

@@ -12,7 +12,7 @@ Public Class FormsNZ_A_Preview
         Exec("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, DOCUMENTTYPE, FILEDELETEFLAG, DOCUMENT) VALUES (@ID, 'minutes.txt', @FD, 'UR0001', 1, 'N', @D)",
              "ID", strFile, "FD", strFolder, "D", Text.Encoding.UTF8.GetBytes("Board meeting minutes"))
         Dim strTarget As String = IO.Path.Combine(IO.Path.GetTempPath(), "nz" & Guid.NewGuid.ToString("N") & ".txt")
-        OnDialog("DialogForm") = Sub(f) PickFile(f, strTarget)
+        OnDialog("DialogForm") = Sub(f) FormsNZAHelpers.PickFile(f, strTarget)
         Using frm As New ZenriMex.frmPreview("minutes.txt", strFile)
             frm.Show()
             Dim btn = DirectCast(frm.DvDocViewer.GetType.GetField("btnExportAs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm.DvDocViewer), DevExpress.XtraBars.BarButtonItem)

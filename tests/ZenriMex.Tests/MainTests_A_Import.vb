@@ -38,7 +38,7 @@ Public Class MainTests_A_Import
             IO.File.WriteAllText(strFile, "agenda two")
             ShowFolder(frm, strCab)
             SelectRows(frm, strDoc)
-            PickFile(strFile)
+            MainTestsA.PickFile(strFile)
             OnDialog("frmAddVersionNotes") = Sub(f)
                                                  CType(f, ZenriMex.frmAddVersionNotes).txtVerNotes.Text = "second agenda"
                                                  f.DialogResult = DialogResult.OK
