@@ -59,6 +59,9 @@ namespace SqlServerStandIn
                     case "password": case "pwd":
                         fb.Password = value;
                         break;
+                    case "maxpoolsize":
+                        fb.MaxPoolSize = int.Parse(value);
+                        break;
                     case "connecttimeout": case "connectiontimeout": case "timeout":
                         int seconds;
                         if (int.TryParse(value, out seconds) && seconds > 0) fb.ConnectionTimeout = seconds;

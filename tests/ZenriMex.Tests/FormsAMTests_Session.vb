@@ -13,7 +13,9 @@ Friend Module FormsAMSession
     Private answerTimer As Timer
 
     Friend Sub Start()
-        ZenriMex.MainModule.connectionString = DVCommon.ModMain.GetSQLConnectionStringBuilder("localhost", "DVSBSA", Pwd, Db)
+        ' Every test signs in anew and opens windows whose connections stay open in this one process, so the
+        ' pool (100 by default, as SQL Server's) is made large enough for all the tests.
+        ZenriMex.MainModule.connectionString = DVCommon.ModMain.GetSQLConnectionStringBuilder("localhost", "DVSBSA", Pwd, Db) & ";Max Pool Size=1000"
         ZenriMex.MainModule.objDB = New DBOperation.clsSQLDBOperation(ZenriMex.MainModule.connectionString)
         MelranexBL.mainmodule.ConnectionString = ZenriMex.MainModule.connectionString
         ' signed in as the login does it (who, administrator, the user's settings the main window reads)
