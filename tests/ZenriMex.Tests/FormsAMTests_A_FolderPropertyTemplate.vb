@@ -40,4 +40,32 @@ Public Class FormsAMTests_A_FolderPropertyTemplate
             Assert.True(frm.gvAuditTemplate.LocateByValue("TEMPLATEID", strId) < 0)
         End Using
     End Sub
+    ' Security Templates: New, a name and the administrators' group added (its rights dialog, with
+    ' the right to see the item it gives a new member) and saved: the template (type SE) with the
+    ' group's rights (SECURITYTEMPLATE).
+    <Fact>
+    Public Sub ASecurityTemplateIsSavedWithTheGroupAdded()
+        Start()
+        MainWindow()
+        Dim strName As String = Unique("Readers")
+        OnDialog("frmSecurityAssign") = Sub(f)
+                                            Dim lst As DevExpress.XtraEditors.CheckedListBoxControl = f.Controls.OfType(Of DevExpress.XtraEditors.CheckedListBoxControl).First
+                                            Dim dtNames As DataTable = CType(lst.DataSource, DataTable)
+                                            lst.SetItemChecked(dtNames.Rows.IndexOf(dtNames.Select("GUID = 'GR0001'")(0)), True)
+                                            f.Controls.OfType(Of DevExpress.XtraEditors.SimpleButton).First(Function(b) b.Text = "&OK").PerformClick()
+                                        End Sub
+        OnDialog("frmEditPropertyTemplate") = Sub(f) f.BeginInvoke(Sub()
+                                                                       Dim frmEdit As ZenriMex.frmEditPropertyTemplate = CType(f, ZenriMex.frmEditPropertyTemplate)
+                                                                       frmEdit.txtSecurityTemplate.Text = strName
+                                                                       frmEdit.cmdAdd.PerformClick()
+                                                                       frmEdit.btnSecTempSave.PerformClick()
+                                                                   End Sub)
+        Using frm As New ZenriMex.frmFolderPropertyTemplate(ZenriMex.frmFolderPropertyTemplate.OtherTemplate.Security)
+            frm.Show()
+            frm.cmdNewSecTemp.PerformClick()
+        End Using
+        Dim strId As String = Scalar("SELECT TEMPLATEID FROM TEMPLATEMASTER WHERE TEMPNAME = @N AND TEMPTYPE = 'SE' AND USERTEMPLATE = 1", "N", strName).Trim
+        Assert.StartsWith("SE", strId)
+        Assert.Equal("GR0001|YNNNNNNNNNNN", Scalar("SELECT LIST(TRIM(USERID) || '|' || URIGHTS) FROM SECURITYTEMPLATE WHERE SECURITYID = @I", "I", strId))
+    End Sub
 End Class
