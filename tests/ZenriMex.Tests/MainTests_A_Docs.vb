@@ -2,7 +2,7 @@ Imports Xunit
 
 ' frmMain's commands on the grid's document: Open (J-018m-21), Properties (J-018m-10), Edit Description
 ' (J-018m-11), flags (J-018m-33), the version history of the bottom panel (J-018m-29) and Compare
-' with an older version (J-018m-30).
+' with an older version (J-018m-30); Change Profile to an auto-filing profile (J-018m-12).
 Public Class MainTests_A_Docs
 
     ''' <summary>The window on a new cabinet whose one document is selected in the grid.</summary>
@@ -164,6 +164,43 @@ Public Class MainTests_A_Docs
                     f.Dispose()
                 Next
             End Try
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ChangeProfileFilesTheSelectedDocumentByTheNewProfile()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
+            Dim strSrc As String = NewCabinet(Unique("Profiles"))
+            Dim strBaseName As String = Unique("Filed by")
+            Dim strBase As String = NewCabinet(strBaseName)
+            Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRA" & k & "', 'Vendor', 'Text')")
+            Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRB" & k & "', 'Supplier', 'Text')")
+            Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES ('PFA" & k & "', 'Plain')")
+            Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES ('PFB" & k & "', 'Filing')")
+            Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES ('PFA" & k & "', 'PRA" & k & "', 1)")
+            Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE, REQUIREDFIELD) VALUES ('PFB" & k & "', 'PRB" & k & "', 1, 1)")
+            Exec("DELETE FROM PROFILEPROPMAPPING WHERE MAPPEDTO IN ('BASLOC', 'DYNLOC')")
+            Exec("INSERT INTO PROFILEPROPMAPPING (MAPID, PROFILEID, MAPPEDTO, FORMAT, FORMATNAME) SELECT COALESCE(MAX(MAPID), 0) + 1, 'PFB" & k & "', 'BASLOC', '" & strBase & "', 'Filed' FROM PROFILEPROPMAPPING")
+            Exec("INSERT INTO PROFILEPROPMAPPING (MAPID, PROFILEID, MAPPEDTO, FORMAT, FORMATNAME) SELECT MAX(MAPID) + 1, 'PFB" & k & "', 'DYNLOC', 'PRB" & k & "', '[Supplier]' FROM PROFILEPROPMAPPING")
+            Dim strDoc As String = Unique("order") & ".txt"
+            Dim strId As String = NewDocument(strSrc, strDoc, "order")
+            Exec("UPDATE CONTAINER SET PROFID = 'PFA" & k & "' WHERE FILEID = @I", "I", strId)
+            Exec("INSERT INTO FILEPROPERTIES (FILEID, PROPERTYID, PROPERTYVALUE) VALUES (@I, 'PRA" & k & "', 'Acme')", "I", strId)
+            ShowFolder(frm, strSrc)
+            SelectRows(frm, strDoc)
+            OnDialog("frmChangeProfile") = Sub(f)
+                                               Dim dlg As ZenriMex.frmChangeProfile = CType(f, ZenriMex.frmChangeProfile)
+                                               dlg.gvMappingProfile.SetRowCellValue(0, "DestinationPropertyName", "PRB" & k)
+                                               dlg.btnOK.PerformClick()
+                                               If dlg.Visible Then dlg.Close()
+                                           End Sub
+            frm.popmnuChangeProfile.PerformClick()
+            Assert.Equal("PFB" & k, Scalar("SELECT TRIM(PROFID) FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Assert.Equal(strBaseName & "\Acme\" & strDoc, Scalar("SELECT NAMEPATH(@I, 'X') FROM RDB$DATABASE", "I", strId))
         Finally
             CloseMain(frm)
         End Try
