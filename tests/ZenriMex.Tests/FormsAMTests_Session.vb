@@ -25,6 +25,9 @@ Friend Module FormsAMSession
         ZenriMex.MainModule.dbPwd = DVCommon.ModMain.EncryptString(Pwd)
         DVCommon.ModMain.dbUserName = "DVSBSA"
         DVCommon.ModMain.show_error = False
+        ' The clipboard this process answers: an earlier test assembly's owner no longer does, and the
+        ' main window's paste menu asks the clipboard on every focus change.
+        Clipboard.Clear()
         Messages.Clear()
         Answers.Clear()
         OnDialog.Clear()
