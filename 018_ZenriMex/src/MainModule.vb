@@ -228,7 +228,7 @@ Public Module MainModule
     Public blnSaveSearch As Boolean = False
     Public strsearchText As String = ""
     Public strSaveSearchNo As String = ""
-    Public DefaultSortString As String = "DOCUMENTTYPE DESC,NAME"
+    Public DefaultSortString As String = "DOCTYPE DESC,NAME"
     Public sortString As String = DefaultSortString
     Public blnRename As Boolean = False
     Public blnActivate As Boolean = False

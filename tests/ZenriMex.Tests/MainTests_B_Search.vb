@@ -1,0 +1,82 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' The main window's searches (J-018m-52): the quick search box of the tool bar lists the vault's
+' documents whose name holds the text in the search tab, and so does Advanced Search; Save Search
+' (J-018m-53) stores the advanced search, and a double click on it in the saved searches runs it again.
+Public Class MainTests_B_Search
+    ''' <summary>The search box's search button pressed (its handler as the box's editor raises it) with that text.</summary>
+    Private Shared Sub QuickSearch(ByVal frm As ZenriMex.frmMain, ByVal strText As String)
+        frm.tbtnSearchMain.EditValue = strText
+        GetType(ZenriMex.frmMain).GetMethod("repmruSearch_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(frm, New Object() {Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(frm.repmruSearch.Buttons(0))})
+    End Sub
+
+    Private Shared Function GridIds(ByVal frm As ZenriMex.frmMain) As List(Of String)
+        Dim ids As New List(Of String)
+        For i As Integer = 0 To frm.gvActiveView.RowCount - 1
+            ids.Add(CStr(frm.gvActiveView.GetRowCellValue(i, "ID") & "").Trim)
+        Next
+        Return ids
+    End Function
+
+    <Fact>
+    Public Sub QuickSearchListsTheDocumentsWhoseNameHoldsTheText()
+        Using w As New MainBWindow("Search")
+            Dim strWord As String = "Zq" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strHit As String = w.AddDocument("Invoice " & strWord & ".pdf", IO.File.ReadAllBytes(NewPdf("invoice")))
+            Dim strOther As String = w.AddDocument(Unique("Letter") & ".pdf", IO.File.ReadAllBytes(NewPdf("letter")))
+            QuickSearch(w.Frm, strWord)
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso w.Frm.gvActiveView.RowCount > 0)
+
+            Assert.Equal("<Search>", CStr(w.Frm.tcmain.SelectedTabPage.Tag))
+            Dim ids As List(Of String) = GridIds(w.Frm)
+            Assert.Contains(strHit, ids)
+            Assert.DoesNotContain(strOther, ids)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AdvancedSearchIsSavedAndRunsAgainFromTheSearchTree()
+        Using w As New MainBWindow("Saved search")
+            Dim strWord As String = "Zs" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strHit As String = w.AddDocument("Report " & strWord & ".pdf", IO.File.ReadAllBytes(NewPdf("report")))
+            ' Advanced Search: the search dialog's free text search
+            OnDialog("frmSearch") = Sub(f)
+                                        Dim frm As ZenriMex.frmSearch = CType(f, ZenriMex.frmSearch)
+                                        frm.txtFreeTextSearch.Text = strWord
+                                        frm.chkTextField.Checked = True
+                                        frm.BeginInvoke(New Action(Sub() frm.btnFreeTextSearch_Click(frm, EventArgs.Empty)))
+                                    End Sub
+            w.Frm.mnuSearch.PerformClick()
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso w.Frm.gvActiveView.RowCount > 0)
+            Assert.Contains(strHit, GridIds(w.Frm))
+
+            Dim strName As String = Unique("My reports")
+            OnDialog("frmSaveSearch") = Sub(f)
+                                            Dim frm As ZenriMex.frmSaveSearch = CType(f, ZenriMex.frmSaveSearch)
+                                            frm.tbxSavesearch.Text = strName
+                                            frm.btnOK.PerformClick()
+                                            If f.Visible Then f.Close()
+                                        End Sub
+            w.Frm.tbtnSaveSearch.PerformClick()
+            Dim strNo As String = Scalar("SELECT SSNO FROM SAVESEARCH WHERE SSNAME = @N", "N", strName).Trim
+            Assert.StartsWith("SS", strNo)
+            Assert.Equal("UR0001", Scalar("SELECT SOWNER FROM SAVESEARCH WHERE SSNO = @N", "N", strNo).Trim)
+
+            ' back to the cabinet, then the saved search's node double-clicked
+            w.ShowCabinet(1)
+            Dim node As DevExpress.XtraTreeList.Nodes.TreeListNode = Nothing
+            For Each n As DevExpress.XtraTreeList.Nodes.TreeListNode In w.Frm.trvSearch.Nodes(0).Nodes
+                If CStr(n.Tag) = strNo Then node = n
+            Next
+            Assert.NotNull(node)
+            w.Frm.trvSearch.SetFocusedNode(node)
+            GetType(ZenriMex.frmMain).GetMethod("trvSearch_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(w.Frm, New Object() {w.Frm.trvSearch, EventArgs.Empty})
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit))
+            Assert.Equal("<Search>", CStr(w.Frm.tcmain.SelectedTabPage.Tag))
+            Assert.Contains(strHit, GridIds(w.Frm))
+        End Using
+    End Sub
+End Class
