@@ -1,0 +1,57 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' The main window's administration and session commands: the recycle bin (J-018m-63) puts a
+' deleted document back; Log Out (J-018m-65) ends the session and the login starts it again.
+Public Class MainTests_B_Admin
+    <Fact>
+    Public Sub RecycleBinRestoresTheDeletedDocument()
+        Using w As New MainBWindow("Recycle")
+            Dim strId As String = w.AddDocument(Unique("Old memo") & ".pdf", IO.File.ReadAllBytes(NewPdf("memo")))
+            Exec("UPDATE CONTAINER SET FILEDELETEFLAG = 'Y', SELFDELETEFLAG = 'Y' WHERE FILEID = @F", "F", strId)
+            Dim blnListed As Boolean
+            OnDialog("XtraForm") = Sub(f)
+                                       Dim grid As DevExpress.XtraGrid.GridControl = f.Controls.OfType(Of DevExpress.XtraGrid.GridControl).First
+                                       Dim view As DevExpress.XtraGrid.Views.Grid.GridView = CType(grid.MainView, DevExpress.XtraGrid.Views.Grid.GridView)
+                                       For i As Integer = 0 To view.RowCount - 1
+                                           If CStr(view.GetRowCellValue(i, "ID")).Trim = strId Then
+                                               blnListed = True
+                                               view.ClearSelection()
+                                               view.FocusedRowHandle = i
+                                               view.SelectRow(i)
+                                           End If
+                                       Next
+                                       Dim btn As DevExpress.XtraEditors.SimpleButton = f.Controls.OfType(Of DevExpress.XtraEditors.SimpleButton).First
+                                       f.BeginInvoke(New Action(Sub()
+                                                                    If blnListed Then btn.PerformClick()
+                                                                    f.Close()
+                                                                End Sub))
+                                   End Sub
+            w.Frm.mnuRecyclebin.PerformClick()
+            Assert.True(blnListed)
+            Assert.Equal("N", Scalar("SELECT FILEDELETEFLAG FROM CONTAINER WHERE FILEID = @F", "F", strId).Trim)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LogOutEndsTheSessionAndTheLoginStartsItAgain()
+        Using w As New MainBWindow("Log out")
+            Dim strLoginDuring As String = Nothing
+            Dim blnHidden As Boolean
+            OnDialog("frmLogin") = Sub(f)
+                                       Dim frm As ZenriMex.frmLogin = CType(f, ZenriMex.frmLogin)
+                                       strLoginDuring = Scalar("SELECT LOGIN FROM USERMASTER WHERE USERID = 'UR0001'")
+                                       blnHidden = Not w.Frm.Visible
+                                       frm.txtUserName.Text = "admin"
+                                       frm.txtPassword.Text = "Admin@2026"
+                                       frm.BeginInvoke(New Action(Sub() frm.cmdOk.PerformClick()))
+                                   End Sub
+            w.Frm.mnuLogOutIn.PerformClick()
+            Assert.False(CBool(strLoginDuring))
+            Assert.True(blnHidden)
+            Assert.True(w.Frm.Visible)
+            Assert.Equal("UR0001", ZenriMex.MainModule.strUserId)
+            Assert.True(CBool(Scalar("SELECT LOGIN FROM USERMASTER WHERE USERID = 'UR0001'")))
+        End Using
+    End Sub
+End Class
