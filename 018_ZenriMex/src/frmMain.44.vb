@@ -322,7 +322,7 @@ Partial Public Class frmMain
             If objInst IsNot Nothing AndAlso Not IsDBNull(objInst) AndAlso CInt(objInst) > 0 Then
                 GenerateWorkMenu(WorkflowMode.InProcess, CStr(objInst))
             Else
-                Dim strProfile As String = CStr(DbScalar(If(items(0)(1).StartsWith("FL"), "SELECT PROFID FROM CONTAINER WHERE FILEID=@P0", "SELECT PROFID FROM FOLDERSTRUCTURE WHERE FOLDERID=@P0"), items(0)(1)) & "")
+                Dim strProfile As String = CStr(DbScalar(If(items(0)(1).StartsWith("FL"), "SELECT PROFID FROM CONTAINER WHERE FILEID=@P0", "SELECT PROFID FROM FOLDERSTRUCTURE WHERE FOLDERID=@P0"), items(0)(1)) & "").Trim
                 GenerateWorkMenu(WorkflowMode.Initiate, strProfile)
             End If
         Catch ex As Exception
