@@ -36,6 +36,8 @@ Public Class MainTests_B_Admin
     <Fact>
     Public Sub LogOutEndsTheSessionAndTheLoginStartsItAgain()
         Using w As New MainBWindow("Log out")
+            ' the administrator's password as the login is to be given it (other tests change it)
+            Exec("UPDATE USERMASTER SET PASSWARD = @P WHERE USERID = 'UR0001'", "P", DVCommon.ModMain.EncryptString("Admin@2026"))
             Dim strLoginDuring As String = Nothing
             Dim blnHidden As Boolean
             OnDialog("frmLogin") = Sub(f)
@@ -44,7 +46,10 @@ Public Class MainTests_B_Admin
                                        blnHidden = Not w.Frm.Visible
                                        frm.txtUserName.Text = "admin"
                                        frm.txtPassword.Text = "Admin@2026"
-                                       frm.BeginInvoke(New Action(Sub() frm.cmdOk.PerformClick()))
+                                       frm.BeginInvoke(New Action(Sub()
+                                                                      frm.cmdOk.PerformClick()
+                                                                      If frm.Visible Then frm.Close()
+                                                                  End Sub))
                                    End Sub
             w.Frm.mnuLogOutIn.PerformClick()
             Assert.False(CBool(strLoginDuring))
