@@ -253,6 +253,13 @@ Partial Public Class frmMain
         BarstaticUser.Caption = strUserFullName
     End Sub
 
+    ''' <summary>Change Password of the File menu: the signed-in user's own password.</summary>
+    Private Sub mnuChangePassword_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles mnuChangePassword.ItemClick
+        Using frm As New frmChangePassword(strUserId)
+            frm.ShowDialog(Me)
+        End Using
+    End Sub
+
     ''' <summary>Manage Users (administration): users and groups.</summary>
     Private Sub tbtnManageUsers_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles tbtnManageUsers.ItemClick
         If Not blnIsAdmin Then

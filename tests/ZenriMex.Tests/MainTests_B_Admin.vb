@@ -1,8 +1,9 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's administration and session commands: the recycle bin (J-018m-63) puts a
-' deleted document back; Log Out (J-018m-65) ends the session and the login starts it again.
+' The main window's administration and session commands (J-018m-63): the recycle bin puts a
+' deleted document back, Change Password stores the user's new password; Log Out (J-018m-65)
+' ends the session and the login starts it again.
 Public Class MainTests_B_Admin
     <Fact>
     Public Sub RecycleBinRestoresTheDeletedDocument()
@@ -30,6 +31,25 @@ Public Class MainTests_B_Admin
             w.Frm.mnuRecyclebin.PerformClick()
             Assert.True(blnListed)
             Assert.Equal("N", Scalar("SELECT FILEDELETEFLAG FROM CONTAINER WHERE FILEID = @F", "F", strId).Trim)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChangePasswordOfTheFileMenuStoresTheNewPassword()
+        Using w As New MainBWindow("Password")
+            Exec("UPDATE USERMASTER SET PASSWARD = @P WHERE USERID = 'UR0001'", "P", DVCommon.ModMain.EncryptString("Old#Pass1"))
+            OnDialog("frmChangePassword") = Sub(f)
+                                                Dim frm As ZenriMex.frmChangePassword = CType(f, ZenriMex.frmChangePassword)
+                                                frm.txtPass.Text = "Old#Pass1"
+                                                frm.txtNew.Text = "New#Pass2"
+                                                frm.txtCon.Text = "New#Pass2"
+                                                frm.BeginInvoke(New Action(Sub()
+                                                                               frm.cmdOk.PerformClick()
+                                                                               If frm.Visible Then frm.Close()
+                                                                           End Sub))
+                                            End Sub
+            w.Frm.mnuChangePassword.PerformClick()
+            Assert.Equal("New#Pass2", DVCommon.ModMain.DecryptString(Scalar("SELECT PASSWARD FROM USERMASTER WHERE USERID = 'UR0001'")))
         End Using
     End Sub
 
