@@ -93,7 +93,8 @@ Partial Public Class clsFile
 
     ''' <summary>
     ''' Checks in the grid's selected files the user has checked out: the local copy becomes the
-    ''' document's new content, as a new version when blnNewVersion, with the version note of
+    ''' document's new content, as a new version when blnNewVersion (the old content kept in
+    ''' FILEVERSION), with the version note of
     ''' strVersionNote; the file stays checked out when blnKeepCheckout. dtrESID and strRemarks are
     ''' the e-signature rows and audit remark a caller may give.
     ''' </summary>
@@ -105,6 +106,9 @@ Partial Public Class clsFile
             Dim strLocal As String = Path.Combine(GetCheckOutPathValue(), CStr(objMain.gvActiveView.GetRowCellValue(intRow, "NAME")))
             Dim data() As Byte = GetBytesFromFile(strLocal)
             If data Is Nothing Then Continue For
+            ' A new version keeps the content it replaces as the file's FILEVERSION row, as CHECKIN_FILEFOLDER does.
+            If blnNewVersion Then objDB.cmdExecuteNonQuery("INSERT INTO FILEVERSION (FILEID, VERSION, FILESIZE, VERSIONNOTE, USERID, FILECREATEDATE, INDEXFLG, SAVEASEXTNAME, DOCUMENT) SELECT TRIM(FILEID) || 'V' || LPAD(CAST(COALESCE(VERSIONS,1) AS VARCHAR(4)), 4, '0'), COALESCE(VERSIONS,1), FILESIZE, VERSIONNOTE, COALESCE(VERSIONOWNER, OWNERID), COALESCE(FILEMODIFIEDDATE, FILECREATEDDATE), 'N', FILENAME, DOCUMENT FROM CONTAINER WHERE FILEID=@FILEID",
+                                     New ArrayList From {"FILEID"}, New ArrayList From {strId})
             objDB.cmdExecuteNonQuery("UPDATE CONTAINER SET DOCUMENT=@DOCUMENT, FILESIZE=@FILESIZE, FILEMODIFIEDDATE=CURRENT_TIMESTAMP, VERSIONS=COALESCE(VERSIONS,1)+@STEP, VERSIONNOTE=@NOTE WHERE FILEID=@FILEID",
                                      New ArrayList From {"DOCUMENT", "FILESIZE", "STEP", "NOTE", "FILEID"}, New ArrayList From {data, data.Length, If(blnNewVersion, 1, 0), strVersionNote, strId})
             If Not blnKeepCheckout Then

@@ -1,0 +1,46 @@
+Imports Xunit
+
+' frmPdfEditor's check-in (J-018-N17): the grid's PDF opened for editing from the main window's
+' Edit PDF (checked out into a temporary check-out folder), a page rotated, then Check In.
+Public Class FormsNZ_Pdf_PdfEditor
+    Private Shared ReadOnly Setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
+
+    <Fact>
+    Public Sub CheckInStoresTheRotatedPdfAsANewVersion()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim oldSetting As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(Setting)
+        Try
+            Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "nzpdf", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, strFolder)
+            Dim strDoc As String = Unique("scan") & ".pdf"
+            Dim strId As String = NewDocument(NewCabinet(Unique("Pdf")), strDoc, "")
+            Dim original() As Byte = IO.File.ReadAllBytes(NewPdf("alpha", "bravo"))
+            Exec("UPDATE CONTAINER SET DOCUMENT = @D, FILESIZE = @S WHERE FILEID = @I", "D", original, "S", original.Length, "I", strId)
+            ShowFolder(frm, CStr(Scalar("SELECT FOLDERID FROM CONTAINER WHERE FILEID = @I", "I", strId)).Trim)
+            SelectRows(frm, strDoc)
+            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+            frm.popEditpdfgrid.PerformClick()
+            Dim editor As ZenriMex.frmPdfEditor = Application.OpenForms.OfType(Of ZenriMex.frmPdfEditor).Single
+            Try
+                Assert.Equal("1|UR0001", Scalar("SELECT CHECKOUTFLG || '|' || CHECKOUTBY FROM CONTAINER WHERE FILEID = @I", "I", strId))
+                editor.tbtnrotateright.PerformClick()
+                editor.tbtnCheck_In.PerformClick()
+                Assert.True(editor.IsDisposed)
+            Finally
+                If Not editor.IsDisposed Then editor.Dispose()
+            End Try
+            Assert.Equal("0|2", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Dim bytes() As Byte = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FILEID = '" & strId & "'", False), Byte())
+            Using doc As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(New IO.MemoryStream(bytes), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                Assert.Equal(2, doc.PageCount)
+                Assert.Equal(90, doc.Pages(0).Rotate)
+                Assert.Equal(0, doc.Pages(1).Rotate)
+            End Using
+            ' The content replaced is kept as version 1.
+            Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
+        Finally
+            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, oldSetting)
+            CloseMain(frm)
+        End Try
+    End Sub
+End Class
