@@ -193,7 +193,8 @@ Partial Public Class frmReportWizard
             Me.gvDefCol.Columns(3).Visible = False
 
             Dim DV As DataView
-            DV = dsAssgProp.Tables("DEFCOL").AsDataView
+            ' A DataView of the table (AsDataView, of the LINQ extensions, is not supported under Mono).
+            DV = New DataView(dsAssgProp.Tables("DEFCOL"))
             ' The row with PROPERTYID -9999 stays in the table but is hidden from the grid and its
             ' row count.
             DV.RowFilter = "PROPERTYID <>'-9999'"
@@ -294,7 +295,7 @@ Partial Public Class frmReportWizard
 
 
                     Dim dvu As DataView
-                    dvu = dsAssgProp.Tables("DEFCOL").AsDataView
+                    dvu = New DataView(dsAssgProp.Tables("DEFCOL"))
                     dvu.RowFilter = "PROPERTYID <>'-9999'"
                     ' The old view pointed at the discarded table, so the grid needs a new view
                     ' with the same -9999 filter.
@@ -354,7 +355,7 @@ Partial Public Class frmReportWizard
 
 
                     Dim dvu As DataView
-                    dvu = dsAssgProp.Tables("DEFCOL").AsDataView
+                    dvu = New DataView(dsAssgProp.Tables("DEFCOL"))
                     dvu.RowFilter = "PROPERTYID <>'-9999'"
                     Me.gdAssgProp.DataSource = dvu
                     gvAssgProp.RefreshData()

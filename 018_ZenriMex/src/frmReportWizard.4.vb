@@ -86,7 +86,7 @@ Partial Public Class frmReportWizard
                     Dim dvdefcol As DataView
                     ' The copy keeps the old table's name, so "DEFCOL" finds the table that was
                     ' just added.
-                    dvdefcol = dsAssgProp.Tables("DEFCOL").AsDataView
+                    dvdefcol = New DataView(dsAssgProp.Tables("DEFCOL"))
                     dvdefcol.RowFilter = "PROPERTYID <>'-9999'"
                     gdAssgProp.DataSource = dvdefcol
                     gvAssgProp.RefreshData()
@@ -161,7 +161,7 @@ Partial Public Class frmReportWizard
                 dsAssgProp.Tables.Clear()
                 dsAssgProp.Tables.Add(dt)
                 Dim dvdefcol As DataView
-                dvdefcol = dsAssgProp.Tables("DEFCOL").AsDataView
+                dvdefcol = New DataView(dsAssgProp.Tables("DEFCOL"))
                 dvdefcol.RowFilter = "PROPERTYID <>'-9999'"
                 gdAssgProp.DataSource = dvdefcol
                 gvAssgProp.RefreshData()
