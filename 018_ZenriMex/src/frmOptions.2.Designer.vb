@@ -49,6 +49,8 @@ Partial Class frmOptions
         ' Add any initialization after the InitializeComponent() call.
         Dim tn As DevExpress.XtraTreeList.Nodes.TreeListNode
         For Each tn In trvOptions.Nodes
+            ' The page a node opens (trvOptions_Click reads the tag): its designer name in capitals.
+            tn.Tag = tn(0).ToString.ToUpper(Cl_En)
             Select Case tn(0).ToString.ToUpper(Cl_En)
                 Case "GENERAL"
                     tn(0) = My.Resources.OptionNode1

@@ -1,0 +1,62 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' frmOptions' Profiles page (the main window's Tools > Options, the Profiles node clicked in its
+' tree): a profile edited in its dialog is stored; a profile in use is not deleted when the user
+' declines the warning.
+Public Class FormsNZ_Opts_Options
+    ''' <summary>A profile with one text index (a profile without one shows no name in its dialog).</summary>
+    Private Function NewProfile(ByVal k As String) As String
+        Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRX" & k & "', @N, 'Text')", "N", Unique("Ref"))
+        Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME, PROFILEDESC) VALUES ('PFX" & k & "', @N, 'old')", "N", Unique("Contract"))
+        Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE, REQUIREDFIELD) VALUES ('PFX" & k & "', 'PRX" & k & "', 1, 0)")
+        Return "PFX" & k
+    End Function
+
+    ''' <summary>Opens Options from the main window, clicks its Profiles node, focuses the profile and runs the test's part; then Cancel.</summary>
+    Private Sub OnProfile(ByVal strProfID As String, ByVal act As Action(Of ZenriMex.frmOptions))
+        Dim err As Exception = Nothing
+        OnDialog("frmOptions") = Sub(f) f.BeginInvoke(Sub()
+                                                          Dim frm As ZenriMex.frmOptions = CType(f, ZenriMex.frmOptions)
+                                                          Try
+                                                              frm.trvOptions.FocusedNode = frm.trvOptions.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).First(Function(n) CStr(n(0)) = ZenriMex.My.Resources.OptionNode3)
+                                                              GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.trvOptions, {EventArgs.Empty})
+                                                              Assert.Equal(frm.tpProfileProp.Text, frm.lblSelectedBar.Text)
+                                                              frm.gvProfile.FocusedRowHandle = frm.gvProfile.LocateByValue("PROFILEID", strProfID)
+                                                              act(frm)
+                                                          Catch ex As Exception
+                                                              err = ex
+                                                          Finally
+                                                              frm.cmdCancel.PerformClick()
+                                                          End Try
+                                                      End Sub)
+        ZenriMex.MainModule.objMain.mnuOptions.PerformClick()
+        If err IsNot Nothing Then Throw err
+    End Sub
+
+    <Fact>
+    Public Sub EditProfileStoresTheDescription()
+        StartClient()
+        Dim strProfID As String = NewProfile(Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant)
+        OnDialog("frmAddProfile") = Sub(f) f.BeginInvoke(Sub()
+                                                             Dim frm As ZenriMex.frmAddProfile = CType(f, ZenriMex.frmAddProfile)
+                                                             frm.txtDescr.Text = "renewed yearly"
+                                                             frm.cmdSave.PerformClick()
+                                                         End Sub)
+        OnProfile(strProfID, Sub(frm) frm.cmdEditProf.PerformClick())
+        Assert.Equal("renewed yearly", Scalar("SELECT PROFILEDESC FROM PROFILE WHERE PROFILEID = @P", "P", strProfID))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteOfAProfileInUseWarnsAndKeepsItWhenDeclined()
+        StartClient()
+        Dim strProfID As String = NewProfile(Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant)
+        Dim strCab As String = NewCabinet(Unique("Contracts"))
+        Exec("UPDATE FOLDERSTRUCTURE SET PROFID = @P WHERE FOLDERID = @F", "P", strProfID, "F", strCab)
+        Answers.Enqueue(DialogResult.Cancel)
+        OnProfile(strProfID, Sub(frm) frm.cmdDeleteProf.PerformClick())
+        Assert.Equal({DVCommon.ModMain.Message("W11")}, Messages.ToArray)
+        Assert.Equal("1", Scalar("SELECT COUNT(*) FROM PROFILE WHERE PROFILEID = @P", "P", strProfID))
+        Assert.Equal(strProfID, Scalar("SELECT PROFID FROM FOLDERSTRUCTURE WHERE FOLDERID = @F", "F", strCab).Trim)
+    End Sub
+End Class
