@@ -207,7 +207,8 @@ Public Class frmUser
             pdsize.Add(1)
 
             ar_params.Add("UID")
-            ar_paramValues.Add(strUserId)
+            ' The signed-in user's ID: the local struserid (the group list) would shadow it.
+            ar_paramValues.Add(MainModule.strUserId)
             InParmSize.Add(3)
             pdtyp.Add(SqlDbType.Char)
             pdsize.Add(6)
