@@ -9,7 +9,7 @@ Public Class frmStaticListEdit
         Me.StartPosition = FormStartPosition.CenterScreen
 
         LoadApplicationIcon(Me)
-        Dim connString = GetSQLConnectionStringBuilder(strDBServerName, "DVSBSA", dbPwd, dbName, "True", "True", Nothing, Nothing, "True")
+        Dim connString = GetSQLConnectionStringBuilder(strDBServerName, "DVSBSA", DecryptString(dbPwd), dbName, "True", "True", Nothing, Nothing, "True")
         CtrlStaticListEdit1.ConString = connString
         CtrlStaticListEdit1.StrUserID = strUserId
 
@@ -26,7 +26,7 @@ Public Class frmStaticListEdit
         Me.StartPosition = FormStartPosition.CenterScreen
 
         LoadApplicationIcon(Me)
-        Dim connString = GetSQLConnectionStringBuilder(strDBServerName, "DVSBSA", dbPwd, dbName, "True", "True", Nothing, Nothing, "True")
+        Dim connString = GetSQLConnectionStringBuilder(strDBServerName, "DVSBSA", DecryptString(dbPwd), dbName, "True", "True", Nothing, Nothing, "True")
         CtrlStaticListEdit1.ConString = connString
         CtrlStaticListEdit1.StrUserID = strUserId
 
