@@ -10,7 +10,8 @@ Public Class FormsNZ_B_StaticListEdit
     <Fact>
     Public Sub ValueIsAddedOnceToTheList()
         StartClient()
-        Dim strId As String = "PR" & New Random().Next(10000000, 99999999).ToString
+        ' the next ID as SAVEPROPERTY gives it, so that the later ones stay in step
+        Dim strId As String = Scalar("SELECT 'PR' || LPAD(COALESCE(MAX(CAST(SUBSTRING(PROPERTYID FROM 3) AS INTEGER)), 0) + 1, 4, '0') FROM PROPERTIES WHERE PROPERTYID SIMILAR TO 'PR[0-9]+'")
         Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES (@ID, @N, 'STATIC')", "ID", strId, "N", Unique("Region"))
         Exec("INSERT INTO PROPERTYVALUE (PID, PROPERTYID, PROPERTYVALUE) VALUES (1, @ID, 'North')", "ID", strId)
         ZenriMex.MainModule.objMain.tbtnStaticList.PerformClick()
