@@ -112,7 +112,7 @@ Partial Public Class frmgdpict_scanner
             profpropbat.createDSFl_prof()
             ' In append mode the scan type is not restored from the saved settings.
             If Not blnApndFlg Then
-                rdgScanner.SelectedIndex = getXml("ScanType")
+                rdgScanner.SelectedIndex = Val(getXml("ScanType"))
             End If
             ' The saved value is compared as the string "True". Only the UI checkbox of the active
             ' scan mode is set; the other checkbox is left as it is.
