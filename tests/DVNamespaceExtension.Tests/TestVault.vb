@@ -36,6 +36,11 @@ Public Class TestVault
         Dim exe As String = Path.Combine(dir, "dvClient")
         If Not File.Exists(exe) Then File.Copy("/bin/sleep", exe)
         client = Process.Start(exe, "600")
+        ' The add-ins look for the client by process name, which the new process has only once it runs the copy.
+        For i As Integer = 1 To 100
+            If Process.GetProcessesByName("dvClient").Any(Function(p) p.Id = client.Id) Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
         Sql("DELETE FROM CONTAINER WHERE FILEID STARTING WITH 'FLT3'", "DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID STARTING WITH 'FDT3'",
             "DELETE FROM SECURITY WHERE SECURITYID STARTING WITH 'SET3'",
             "INSERT INTO SECURITY (SECURITYID, USERID, URIGHTS) VALUES ('SET3000001', '" & User & "', 'YYYYYYYYYYYY')",

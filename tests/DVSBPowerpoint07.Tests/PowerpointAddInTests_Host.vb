@@ -40,6 +40,11 @@ Partial Public Class PowerpointAddInTests
         Dim exe As String = Path.Combine(Work, "dvClient")
         If Not File.Exists(exe) Then File.Copy("/bin/sleep", exe)
         client = Process.Start(exe, "600")
+        ' The add-ins look for the client by process name, which the new process has only once it runs the copy.
+        For i As Integer = 1 To 100
+            If Process.GetProcessesByName("dvClient").Any(Function(p) p.Id = client.Id) Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
         If addin Is Nothing Then
             app = New PowerPoint.Application()
             addin = Microsoft.Office.Tools.AddInRuntime.Start(Of DVSBPowerpoint07.ThisAddIn)(app)

@@ -68,6 +68,11 @@ Partial Public Class WordAddInTests
         Dim exe As String = Path.Combine(Work, "dvClient")
         If Not File.Exists(exe) Then File.Copy("/bin/sleep", exe)
         client = Process.Start(exe, "600")
+        ' The add-ins look for the client by process name, which the new process has only once it runs the copy.
+        For i As Integer = 1 To 100
+            If Process.GetProcessesByName("dvClient").Any(Function(p) p.Id = client.Id) Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
         DVCommon.ModMain.objApplication = app
         DVCommon.ModMain.appVersion = 16
         AddHandler Application.Idle, AddressOf AnswerDialogs
