@@ -26,7 +26,7 @@ Public Class FormsAMTests_B_EmailTemplateClient
         Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server")
         Dim names() As String = {"SMTPHOST", "SMTPPORTNO", "SMTPSENDEREMAIL"}
         Dim old() As Object = names.Select(Function(n) key.GetValue(n)).ToArray
-        Using smtp As New FormsAMTests_B_SmtpListener
+        Using smtp As New SmtpListener
             Try
                 key.SetValue("SMTPHOST", "127.0.0.1")
                 key.SetValue("SMTPPORTNO", CStr(smtp.Port))
@@ -49,7 +49,7 @@ Public Class FormsAMTests_B_EmailTemplateClient
                 Next
                 key.Close()
             End Try
-            Dim mail As FormsAMTests_B_SmtpListener.Mail = Nothing
+            Dim mail As SmtpListener.Mail = Nothing
             Assert.True(smtp.Mails.TryDequeue(mail))
             Assert.Equal({"boss@example.org"}, mail.Recipients.ToArray)
             Assert.Contains("Subject: Brief for C-42", mail.Text)
