@@ -345,6 +345,10 @@ Partial Public Class frmMain
             Dim intProcess As Integer = CInt(DbScalar("SELECT MAX(PROCESSID) FROM WFINSTANCEDDETAILS WHERE INSTANCEID=@P0", intInstance))
             objDB.cmdExecuteNonQuery("INSERT INTO WFINSTANCEMASTER (INSTANCEID, WFID, PROCESSID, CURRENTSTEP, DOCIDS, INITIATEDBY, INITIATEDATE, TRIGGERTYPE, COMPLETED, CANCELLED) VALUES (@ID, @WF, @PROC, @STEP, @DOCS, @BY, CURRENT_TIMESTAMP, 0, 0, 0)",
                                      New ArrayList From {"ID", "WF", "PROC", "STEP", "DOCS", "BY"}, New ArrayList From {intInstance, intWFID, intProcess, drStep("STEPID"), String.Join(",", lstDocs), strUserId})
+            ' the names the run was started with, which its history and documents list read
+            Dim strDocNames As String = String.Join("♠", lstDocs.Select(Function(d) CStr(DbScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID=@P0", d) & "")))
+            objDB.cmdExecuteNonQuery("INSERT INTO WFINSTANCEMASTER_LOG (INSTANCEID, WFNAME, INITIATEDATE, INITIATEDBY, DOCIDS, DOCNAMES) SELECT @ID, WFNAME, CURRENT_TIMESTAMP, @BY, @DOCS, @NAMES FROM WFMASTER WHERE WFID=@WF",
+                                     New ArrayList From {"ID", "BY", "DOCS", "NAMES", "WF"}, New ArrayList From {intInstance, strUserName, String.Join(",", lstDocs), strDocNames, intWFID})
             For Each strDoc As String In lstDocs
                 objDB.cmdExecuteNonQuery("UPDATE CONTAINER SET WFINSTANCEID=@ID WHERE FILEID=@DOC", New ArrayList From {"ID", "DOC"}, New ArrayList From {intInstance, strDoc})
             Next
