@@ -261,8 +261,9 @@ Partial Public Class clsFile
         End Try
     End Function
 
-    ''' <summary>After a move from outside, the local source of the row iIndex is deleted (kept in arrNotDeleted when it cannot be).</summary>
+    ''' <summary>After a move from outside, or an import asked to delete its sources (blnImportDelete), the local source of the row iIndex is deleted (kept in arrNotDeleted when it cannot be).</summary>
     Private Shared Sub DELETE_UPLOADFILE(ByVal iIndex As Integer)
+        If blnImport AndAlso blnImportDelete Then DeleteFile(CStr(dsFile.Tables("CONTAINER").Rows(iIndex)("SFILEPATH"))) : Exit Sub
         If Not blnOuttoIn OrElse strCutorCopy.ToUpper(Cl_En) <> "CUT" Then Exit Sub
         DeleteFile(CStr(dsFile.Tables("CONTAINER").Rows(iIndex)("SFILEPATH")))
     End Sub

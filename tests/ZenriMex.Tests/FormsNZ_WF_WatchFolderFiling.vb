@@ -2,8 +2,9 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ' frmWatchFolderFiling (J-018-N62) as the main window's Filing Area opens it: a document waiting in
-' the user's local watch folder, the watch folder clicked in its tree, the document clicked in the
-' list, the cabinet chosen as the location, File stores the document in the cabinet.
+' the user's local watch folder (one that deletes what it files), the watch folder clicked in its
+' tree, the document clicked in the list, the cabinet chosen as the location, File stores the
+' document in the cabinet and takes it out of the watch folder.
 Public Class FormsNZ_WF_WatchFolderFiling
     <Fact>
     Public Sub LocalWatchFolderDocumentIsFiledIntoTheCabinet()
@@ -11,10 +12,12 @@ Public Class FormsNZ_WF_WatchFolderFiling
             Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "wf" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(strDir)
             Dim strName As String = Unique("Letter").Replace(" ", "_") & ".pdf"
-            IO.File.Copy(NewPdf("letter"), IO.Path.Combine(strDir, strName))
+            Dim strFile As String = IO.Path.Combine(strDir, strName)
+            IO.File.Copy(NewPdf("letter"), strFile)
+            Dim lngSize As Long = New IO.FileInfo(strFile).Length
             Dim strWF As String = (800000000 + New Random().Next(99999999)).ToString
             Exec("INSERT INTO WATCHFOLDER (WFID, FOLDERNAME, FOLDERPATH, INCLUDESUBFOL, USERID, COMPUTERNAME, LOCAL_GLOBALWATCHFOLDER, KEEPORIGINALDATE, DELETEFROMSOURCE) " &
-                 "VALUES (@W, @N, @P, 0, 'UR0001', @C, 0, 0, 0)", "W", strWF, "N", Unique("Scans"), "P", strDir, "C", ZenriMex.MainModule.strComputerName)
+                 "VALUES (@W, @N, @P, 0, 'UR0001', @C, 0, 0, 1)", "W", strWF, "N", Unique("Scans"), "P", strDir, "C", ZenriMex.MainModule.strComputerName)
             w.Frm.tbtnFillingArea.PerformClick()
             Dim frm As ZenriMex.frmWatchFolderFiling = Application.OpenForms.OfType(Of ZenriMex.frmWatchFolderFiling).Single
             Try
@@ -44,8 +47,9 @@ Public Class FormsNZ_WF_WatchFolderFiling
                 frm.Close()
                 frm.Dispose()
             End Try
-            ' the document's content in the cabinet
-            Assert.Equal(New IO.FileInfo(IO.Path.Combine(strDir, strName)).Length.ToString, Scalar("SELECT OCTET_LENGTH(DOCUMENT) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", w.CabinetId, "N", strName))
+            ' the document's content in the cabinet, no longer waiting in the watch folder
+            Assert.False(IO.File.Exists(strFile))
+            Assert.Equal(lngSize.ToString, Scalar("SELECT OCTET_LENGTH(DOCUMENT) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", w.CabinetId, "N", strName))
             Exec("DELETE FROM WATCHFOLDER WHERE WFID = @W", "W", strWF)
             IO.Directory.Delete(strDir, True)
         End Using
