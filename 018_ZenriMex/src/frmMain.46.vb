@@ -40,7 +40,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub SendDocumentsByMail(ByVal lstFiles As List(Of String), ByVal strSubject As String, Optional ByVal lstIds As List(Of String) = Nothing)
         If lstFiles.Count = 0 Then Exit Sub
-        Dim intUsing As Integer = CInt(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EMAILUSING, Nothing) & "0")
+        Dim intUsing As Integer = CInt("0" & objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EMAILUSING, Nothing))
         Dim blnSent As Boolean = False
         If intUsing = 0 Then
             blnSent = CreateEmailWithSignatureAndAttachments(strSubject, "", lstFiles)

@@ -1,0 +1,58 @@
+Imports Microsoft.Win32
+Imports Xunit
+
+' frmMain's e-mail of documents through the user's mail program (J-018m-50): with the setting "e-mail
+' using" Simple MAPI, the File menu's E-mail item hands the selected documents to MAPISendMail, which the
+' Simple MAPI stand-in (stubs/MAPI32) writes as an .eml into the outbox folder the Mail settings name.
+Public Class MainTests_D_Mail
+
+    ''' <summary>The attachments of an .eml (MIME, base64 parts): file name -> text.</summary>
+    Private Shared Function Attachments(ByVal strEml As String) As Dictionary(Of String, String)
+        Dim result As New Dictionary(Of String, String)
+        Dim strBoundary As String = Text.RegularExpressions.Regex.Match(strEml, "boundary=""([^""]+)""").Groups(1).Value
+        For Each strPart As String In strEml.Split(New String() {"--" & strBoundary}, StringSplitOptions.None)
+            Dim m = Text.RegularExpressions.Regex.Match(strPart, "filename=""([^""]+)""")
+            If Not m.Success Then Continue For
+            Dim strBody As String = strPart.Substring(strPart.IndexOf(vbCrLf & vbCrLf) + 4).Replace(vbCrLf, "")
+            result(m.Groups(1).Value) = Text.Encoding.UTF8.GetString(Convert.FromBase64String(strBody))
+        Next
+        Return result
+    End Function
+
+    <Fact>
+    Public Sub EmailOfTwoSelectedDocumentsLandsInThePickupFolderWithBothAttachments()
+        Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "MainTestsD", Guid.NewGuid.ToString("N"))
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB\Mail")
+        Dim oldFolder As Object = key.GetValue("PickupFolder")
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim oldUsing As Object = ZenriMex.MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EMAILUSING, Nothing)
+        Try
+            key.SetValue("PickupFolder", strDir)
+            ' Mono's registry writes its file later; the stand-in (native code) reads the file.
+            key.Flush()
+            ZenriMex.MainModule.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EMAILUSING, 1)
+            Dim strCab As String = NewCabinet(Unique("Mail"))
+            Dim strDocs As String() = {Unique("offer") & ".txt", Unique("contract") & ".txt"}
+            NewDocument(strCab, strDocs(0), "the offer")
+            NewDocument(strCab, strDocs(1), "the contract")
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strDocs)
+            ' Were the mail not handed on, the client's own mail window would open instead: closed, the test fails.
+            OnDialog("frmEmailTemplate_Client") = Sub(f) f.Close()
+            frm.mnuEmail.PerformClick()
+            Dim strEml As String = IO.File.ReadAllText(IO.Directory.GetFiles(strDir, "*.eml").Single)
+            Dim files As Dictionary(Of String, String) = Attachments(strEml)
+            Assert.Equal(2, files.Count)
+            Assert.Equal("the offer", files(strDocs(0)))
+            Assert.Equal("the contract", files(strDocs(1)))
+            Dim strSubject As String = strEml.Split({vbCrLf}, StringSplitOptions.None).First(Function(l) l.StartsWith("Subject: "))
+            Assert.True(strSubject.Contains(strDocs(0)) AndAlso strSubject.Contains(strDocs(1)), strSubject)
+        Finally
+            If oldFolder Is Nothing Then key.DeleteValue("PickupFolder", False) Else key.SetValue("PickupFolder", oldFolder)
+            key.Flush()
+            key.Close()
+            ZenriMex.MainModule.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EMAILUSING, If(oldUsing, 0))
+            CloseMain(frm)
+        End Try
+    End Sub
+End Class
