@@ -731,7 +731,7 @@ Partial Public Class frmImageEditor
             Try
                 Marshal.StructureToPtr(desc, ptr, False)
                 Dim msg As New MapiMessage With {.subject = Path.GetFileName(strFile), .noteText = "", .fileCount = 1}
-                msg.files = desc
+                msg.files = ptr
                 Dim intResult As Integer = MAPISendMail(IntPtr.Zero, Me.Handle, msg, MAPI_DIALOG Or MAPI_LOGON_UI, 0)
                 If intResult > 1 Then XtraMessageBox.Show(Me, "The mail program could not send the message (" & intResult & ").", strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Finally

@@ -144,11 +144,11 @@ Partial Public Class frmImageEditor
         Dim dateReceived As String
         Dim conversationID As String
         Dim flags As Integer
-        Dim originator As [MapiRecipDesc]
+        Dim originator As IntPtr
         Dim recipientCount As Integer
-        Dim recipients As [MapiRecipDesc]
+        Dim recipients As IntPtr
         Dim fileCount As Integer
-        Dim files As [MapiFileDesc]
+        Dim files As IntPtr
     End Structure
 
     ''' <summary>
@@ -170,7 +170,7 @@ Partial Public Class frmImageEditor
     ''' </summary>
     Private Declare Function MAPISendMail Lib "MAPI32.DLL" _
         (ByVal sess As IntPtr, ByVal hwnd As IntPtr, _
-        ByVal message As MapiMessage, ByVal flg As Integer, ByVal rsv As Integer) As Integer
+        ByRef message As MapiMessage, ByVal flg As Integer, ByVal rsv As Integer) As Integer
 #End Region
     ''' <summary>
     ''' An icon handle made here is not freed by the garbage collector and must be released with

@@ -6,15 +6,15 @@ Imports Xunit
 ' Simple MAPI stand-in (stubs/MAPI32) writes as an .eml into the outbox folder the Mail settings name.
 Public Class MainTests_D_Mail
 
-    ''' <summary>The attachments of an .eml (MIME, base64 parts): file name -> text.</summary>
-    Private Shared Function Attachments(ByVal strEml As String) As Dictionary(Of String, String)
-        Dim result As New Dictionary(Of String, String)
+    ''' <summary>The attachments of an .eml (MIME, base64 parts): file name -> content.</summary>
+    Private Shared Function Attachments(ByVal strEml As String) As Dictionary(Of String, Byte())
+        Dim result As New Dictionary(Of String, Byte())
         Dim strBoundary As String = Text.RegularExpressions.Regex.Match(strEml, "boundary=""([^""]+)""").Groups(1).Value
         For Each strPart As String In strEml.Split(New String() {"--" & strBoundary}, StringSplitOptions.None)
             Dim m = Text.RegularExpressions.Regex.Match(strPart, "filename=""([^""]+)""")
             If Not m.Success Then Continue For
             Dim strBody As String = strPart.Substring(strPart.IndexOf(vbCrLf & vbCrLf) + 4).Replace(vbCrLf, "")
-            result(m.Groups(1).Value) = Text.Encoding.UTF8.GetString(Convert.FromBase64String(strBody))
+            result(m.Groups(1).Value) = Convert.FromBase64String(strBody)
         Next
         Return result
     End Function
@@ -41,10 +41,10 @@ Public Class MainTests_D_Mail
             OnDialog("frmEmailTemplate_Client") = Sub(f) f.Close()
             frm.mnuEmail.PerformClick()
             Dim strEml As String = IO.File.ReadAllText(IO.Directory.GetFiles(strDir, "*.eml").Single)
-            Dim files As Dictionary(Of String, String) = Attachments(strEml)
+            Dim files As Dictionary(Of String, Byte()) = Attachments(strEml)
             Assert.Equal(2, files.Count)
-            Assert.Equal("the offer", files(strDocs(0)))
-            Assert.Equal("the contract", files(strDocs(1)))
+            Assert.Equal("the offer", Text.Encoding.UTF8.GetString(files(strDocs(0))))
+            Assert.Equal("the contract", Text.Encoding.UTF8.GetString(files(strDocs(1))))
             Dim strSubject As String = strEml.Split({vbCrLf}, StringSplitOptions.None).First(Function(l) l.StartsWith("Subject: "))
             Assert.True(strSubject.Contains(strDocs(0)) AndAlso strSubject.Contains(strDocs(1)), strSubject)
         Finally
@@ -53,6 +53,37 @@ Public Class MainTests_D_Mail
             key.Close()
             ZenriMex.MainModule.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EMAILUSING, If(oldUsing, 0))
             CloseMain(frm)
+        End Try
+    End Sub
+
+    ''' <summary>The image editor's E-mail: the edited picture attached to a message of the mail program (the same stand-in).</summary>
+    <Fact>
+    Public Sub ImageEditorsEmailLandsInThePickupFolderWithThePicture()
+        Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "MainTestsD", Guid.NewGuid.ToString("N"))
+        Dim strLocal As String = IO.Path.Combine(IO.Path.GetTempPath(), "MainTestsD", Guid.NewGuid.ToString("N"), "page.png")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strLocal))
+        Using bmp As New Drawing.Bitmap(40, 20)
+            bmp.Save(strLocal, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB\Mail")
+        Dim oldFolder As Object = key.GetValue("PickupFolder")
+        Start()
+        Try
+            key.SetValue("PickupFolder", strDir)
+            key.Flush()
+            Using frm As New ZenriMex.frmImageEditor(strLocal)
+                frm.Show()
+                frm.tbtnEmail.PerformClick()
+            End Using
+            Dim files As Dictionary(Of String, Byte()) = Attachments(IO.File.ReadAllText(IO.Directory.GetFiles(strDir, "*.eml").Single))
+            Using ms As New IO.MemoryStream(files.Single.Value), img As Drawing.Image = Drawing.Image.FromStream(ms)
+                Assert.Equal(New Drawing.Size(40, 20), img.Size)
+            End Using
+            Assert.Equal(New String() {}, Messages)
+        Finally
+            If oldFolder Is Nothing Then key.DeleteValue("PickupFolder", False) Else key.SetValue("PickupFolder", oldFolder)
+            key.Flush()
+            key.Close()
         End Try
     End Sub
 End Class
