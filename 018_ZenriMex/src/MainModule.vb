@@ -282,7 +282,10 @@ Public Module MainModule
         {"JAPANESE", "jpn"}, {"KOREAN", "kor"}, {"NORWEGIAN", "nor"}, {"POLISH", "pol"}, {"PORTUGUESE", "por"},
         {"ROMANIAN", "ron"}, {"RUSSIAN", "rus"}, {"SERBIAN", "srp"}, {"SLOVAK", "slk"}, {"SLOVENIAN", "slv"},
         {"SPANISH", "spa"}, {"SWEDISH", "swe"}, {"THAI", "tha"}, {"TURKISH", "tur"}, {"UKRAINIAN", "ukr"},
-        {"VIETNAMESE", "vie"}}
+        {"VIETNAMESE", "vie"}, {"CATALAN", "cat"}, {"CHINESE-SIMPLIFIED", "chi_sim"}, {"CHINESE-TRADITIONAL", "chi_tra"},
+        {"DANISH-STANDARD", "dan"}, {"DANISH-FRAKTUR", "dan-frak"}, {"FRAKTUR", "deu-frak"}, {"HINDI", "hin"},
+        {"INDONESIAN", "ind"}, {"LATVIAN", "lav"}, {"LITHUANIAN", "lit"}, {"SLOVAK-STANDARD", "slk"}, {"SLOVAK-FRAKTUR", "slk-frak"},
+        {"TAGALOG", "tgl"}, {"UKRANIAN", "ukr"}}
     Public OCRLang As String = "eng"
     Public iScan_OCR_apnd As Integer = -1
     Public ScannerSize As String = ""
