@@ -442,6 +442,8 @@ Partial Public Class frmgdpict_scanner
             ' DESTINATIONFOLDER is filled using the last segment of the folder path, with single
             ' quotes doubled for the SQL literal.
             If blnApndFlg = False Then
+                ' The filing counts as done unless clsFile.Import clears the flag (a target folder gone).
+                blnStatusScan = True
                 Dim clsFl As New clsFile(Nothing, Nothing)
                 dsFile = Schema_dataset()
                 If rdgScanner.SelectedIndex = 0 Then

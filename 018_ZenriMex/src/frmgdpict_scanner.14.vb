@@ -137,9 +137,10 @@ Partial Public Class frmgdpict_scanner
             If rdgScanner.SelectedIndex = 0 Then
                 For Each rdr As DataRow In PropProfSim.dsFl_Prof.Tables("FILEDETAILS").Rows
                     ' ArrayList.Contains compares boxed values with Equals, so arrdocid1 must hold
-                    ' the same numeric type as the DOCID column. An Integer 5 does not match a
-                    ' Long 5.
-                    If arrdocid1.Contains(rdr("DOCID")) Then
+                    ' the same numeric type as the column: the document's number is ATTACH_ID
+                    ' (Integer, as aCol holds it; DOCID keeps it as text). An Integer 5 does not
+                    ' match a Long 5.
+                    If arrdocid1.Contains(rdr("ATTACH_ID")) Then
                         Dim rowfilereation As DataRow = dsFile.Tables("CONTAINER").NewRow
                         ' FileLen throws when the scanned file is missing. The catch then ends the
                         ' whole loop, and rows already added stay in CONTAINER.

@@ -185,6 +185,9 @@ Partial Public Class frmgdpict_scanner
         pnlsavebtn.Height = 36
         ICPlace(btnSimImport, pnlsavebtn, 8, 6, 100, 24, "&Import")
         ICPlace(btnClose, pnlsavebtn, 240, 6, 100, 24, "&Close")
+        ' the buttons' starting states, as their handlers read them (a first Scan is a new scan)
+        btnScan.Tag = "SCAN"
+        btnClose.Tag = "CLOSE"
         ICPlace(test, pnlsavebtn, 120, 6, 10, 10, "")
         test.Visible = False
         pnlSimpleScan.Controls.AddRange(New Control() {grpsimprofile, pnlsavebtn, GroupControl2, GroupControl1})

@@ -95,6 +95,12 @@ Public Class DVViewer
     Public Property PageOrderFieldName As String = "ORDERID"
     Public Property FileNameFieldName As String = "FILENAME"
     Public Property InfoFieldName As String
+    ''' <summary>
+    ''' Child table columns the viewer keeps for its host: a page's place among all pages shown (0, 1, 2 ...,
+    ''' document by document; the scanner files pages in this order) and its place in its document (1, 2 ...).
+    ''' </summary>
+    Private Const ImageIndexFieldName As String = "IMAGEINDEX"
+    Private Const PositionFieldName As String = "POSITIONS"
     Public Property ScanDocFolderName As String
     Public Property AspectRatio As SizeF = New SizeF(1.7F, 2.2F)
     Public Property MaxThumbnailSize As Integer = 200
@@ -201,6 +207,9 @@ Public Class DVViewer
     ''' <summary>Binds the viewer to the scanner's data set; reset clears focus, selection and counters.</summary>
     Public Sub Databind(ByVal data As DataSet, ByVal reset As Boolean)
         ds = data
+        For Each column In {ImageIndexFieldName, PositionFieldName}
+            If Child IsNot Nothing AndAlso Not Child.Columns.Contains(column) Then Child.Columns.Add(column, GetType(Integer))
+        Next
         If reset Then
             focusDoc = -1
             focusPage = -1
@@ -752,13 +761,19 @@ Public Class DVViewer
         Dim size = ThumbSize
         Dim width = Math.Max(size.Width + 2 * Gap, canvas.ClientSize.Width)
         Dim y = Gap
+        Dim index = 0
         For Each d In Docs()
             Dim doc = ToDoc(d)
             tiles.Add(New KeyValuePair(Of Rectangle, Object)(New Rectangle(Gap, y, width - 2 * Gap, HeaderHeight), doc))
             y += HeaderHeight + 4
             Dim x = Gap
             Dim list = Pages(doc.DocId)
+            Dim position = 1
             For Each p In list
+                SetIfChanged(p, ImageIndexFieldName, index)
+                SetIfChanged(p, PositionFieldName, position)
+                index += 1
+                position += 1
                 If x + size.Width > width - Gap AndAlso x > Gap Then
                     x = Gap
                     y += size.Height + Gap
@@ -770,6 +785,10 @@ Public Class DVViewer
         Next
         canvas.AutoScrollMinSize = New Size(0, y)
         canvas.Invalidate()
+    End Sub
+
+    Private Shared Sub SetIfChanged(ByVal row As DataRow, ByVal column As String, ByVal value As Integer)
+        If row.Table.Columns.Contains(column) AndAlso Not value.Equals(row(column)) Then row(column) = value
     End Sub
 
     Private Function Thumb(ByVal page As PageDetails) As Image

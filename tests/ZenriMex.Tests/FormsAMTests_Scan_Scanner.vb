@@ -1,0 +1,106 @@
+Imports System.IO
+Imports Microsoft.Win32
+Imports Xunit
+
+' The scanner window (frmgdpict_scanner) as the main window's Scan opens it on the folder chosen in
+' the tree: its Scan acquires the pages of the folder scanner (the image files of the folder that
+' HKCU Software\Melranex\DVSB\Scanner "Folder" names), "scan more?" is answered Done, and Import
+' files the scanned document into the folder, a PDF of the pages in the viewer's order (J-018-AM19, AM24).
+Public Class FormsAMTests_Scan_Scanner
+
+    ''' <summary>A folder of page pictures for the folder scanner, each of its own size, named in page order.</summary>
+    Private Shared Function ScanPages(ByVal ParamArray sizes() As Drawing.Size) As String
+        Dim strDir As String = Path.Combine(Path.GetTempPath(), "FormsAMTests_Scan", Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strDir)
+        For i As Integer = 0 To sizes.Length - 1
+            Using bmp As New Drawing.Bitmap(sizes(i).Width, sizes(i).Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
+                g.Clear(Drawing.Color.White)
+                g.FillRectangle(Drawing.Brushes.Black, 10, 10, sizes(i).Width \ 3, sizes(i).Height \ 4)
+                bmp.Save(Path.Combine(strDir, "page" & i & ".png"), Drawing.Imaging.ImageFormat.Png)
+            End Using
+        Next
+        Return strDir
+    End Function
+
+    ''' <summary>Runs act with the folder scanner on strDir; the Scanner key's Folder value is put back after.</summary>
+    Private Shared Sub WithScanner(ByVal strDir As String, ByVal act As Action)
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB\Scanner")
+            Dim old As Object = key.GetValue("Folder")
+            key.SetValue("Folder", strDir)
+            Try
+                act()
+            Finally
+                If old Is Nothing Then key.DeleteValue("Folder", False) Else key.SetValue("Folder", old)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The user's part of the scanner window when it shows: act, then the window closed. The "scan
+    ''' more?" question is answered Done. (act runs from the window's own message loop, not from the
+    ''' answering timer's tick, so the dialogs it opens are answered too.)
+    ''' </summary>
+    Private Shared Sub OnScanner(ByVal act As Action(Of ZenriMex.frmgdpict_scanner))
+        OnDialog("frmgdpict_scanner") = Sub(f)
+                                            f.BeginInvoke(Sub()
+                                                              Dim scanner As ZenriMex.frmgdpict_scanner = CType(f, ZenriMex.frmgdpict_scanner)
+                                                              OnDialog("frmdialogscan") = Sub(d) CType(d, ZenriMex.frmdialogscan).btnDone.PerformClick()
+                                                              Try
+                                                                  act(scanner)
+                                                              Finally
+                                                                  If Not scanner.IsDisposed AndAlso scanner.Visible Then scanner.Close()
+                                                              End Try
+                                                          End Sub)
+                                        End Sub
+    End Sub
+
+    ''' <summary>The pages (size of each) of a stored PDF.</summary>
+    Private Shared Function PdfPageSizes(ByVal pdf() As Byte) As List(Of String)
+        Dim sizes As New List(Of String)
+        Using ms As New MemoryStream(pdf), doc = PdfSharp.Pdf.IO.PdfReader.Open(ms, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+            For Each p As PdfSharp.Pdf.PdfPage In doc.Pages
+                sizes.Add(If(p.Width.Point > p.Height.Point, "wide", "tall"))
+            Next
+        End Using
+        Return sizes
+    End Function
+
+    <Fact>
+    Public Sub ScanFromTheMainWindowFilesTheScannedPagesIntoTheChosenFolder()
+        Dim strDir As String = ScanPages(New Drawing.Size(300, 400), New Drawing.Size(400, 300))
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Scanned"))
+            ShowFolder(frm, strCab)
+            Dim strName As String = "letter" & Guid.NewGuid.ToString("N").Substring(0, 6)
+            Dim intPages As Integer = -1
+            Dim strState As String = ""
+            Dim blnEnglish As Boolean = False
+            WithScanner(strDir, Sub()
+                                    OnScanner(Sub(scanner)
+                                                  ' (the load went as far as showing the OCR language, English)
+                                                  blnEnglish = scanner.popbtnOCREnglish.Down
+                                                  scanner.txtSimFlNm.Text = strName
+                                                  scanner.cmbFileFormat.SelectedIndex = 2 ' PDF
+                                                  scanner.btnScan.PerformClick()
+                                                  intPages = scanner.dvScan.GetFocusedDocumentPageCount
+                                                  scanner.btnSimImport.PerformClick()
+                                                  strState = CStr(scanner.btnScan.Tag) & "|" & scanner.dvScan.GetFocusedDocumentPageCount
+                                              End Sub)
+                                    frm.tbtnScan.PerformClick()
+                                End Sub)
+            Assert.True(blnEnglish)
+            Assert.Equal(2, intPages)
+            ' filed: the window is ready for a new scan, its pages gone
+            Assert.Equal("SCAN|0", strState)
+            Dim strFile As String = Scalar("SELECT FILENAME FROM CONTAINER WHERE FOLDERID = @F", "F", strCab)
+            Assert.Equal(strName & ".pdf", strFile)
+            Dim doc() As Byte = ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FOLDERID = @F", New ArrayList From {"F"}, New ArrayList From {strCab}, True)
+            Assert.Equal({"tall", "wide"}, PdfPageSizes(doc))
+            Assert.Contains(strName & ".pdf", GridNames(frm))
+        Finally
+            CloseMain(frm)
+            Directory.Delete(strDir, True)
+        End Try
+    End Sub
+End Class
