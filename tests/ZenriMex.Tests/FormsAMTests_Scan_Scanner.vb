@@ -5,7 +5,8 @@ Imports Xunit
 ' The scanner window (frmgdpict_scanner) as the main window's Scan opens it on the folder chosen in
 ' the tree: its Scan acquires the pages of the folder scanner (the image files of the folder that
 ' HKCU Software\Melranex\DVSB\Scanner "Folder" names), "scan more?" is answered Done, and Import
-' files the scanned document into the folder, a PDF of the pages in the viewer's order (J-018-AM19, AM24).
+' files the scanned document into the folder, a PDF of the pages in the viewer's order (J-018-AM19,
+' AM24); a page turned (AM20) or deleted (AM21) in the thumbnails before the import.
 Public Class FormsAMTests_Scan_Scanner
 
     ''' <summary>A folder of page pictures for the folder scanner, each of its own size, named in page order.</summary>
@@ -54,9 +55,28 @@ Public Class FormsAMTests_Scan_Scanner
                                         End Sub
     End Sub
 
-    ''' <summary>The pages (size of each) of a stored PDF.</summary>
-    Private Shared Function PdfPageSizes(ByVal pdf() As Byte) As List(Of String)
+    ''' <summary>
+    ''' In the scanner window the main window's Scan opens on the cabinet: a new scan (a PDF named
+    ''' strName) of the pages of the folder scanner on strDir, the user's edit of the pages, Import;
+    ''' gives the pages of the PDF stored in the cabinet ("tall" or "wide" each).
+    ''' </summary>
+    Private Shared Function ScanAndImport(ByVal frm As ZenriMex.frmMain, ByVal strCab As String, ByVal strDir As String, ByVal strName As String,
+                                          ByVal edit As Action(Of ZenriMex.frmgdpict_scanner)) As List(Of String)
+        ShowFolder(frm, strCab)
+        WithScanner(strDir, Sub()
+                                OnScanner(Sub(scanner)
+                                              scanner.txtSimFlNm.Text = strName
+                                              scanner.cmbFileFormat.SelectedIndex = 2 ' PDF
+                                              scanner.btnScan.PerformClick()
+                                              edit(scanner)
+                                              scanner.btnSimImport.PerformClick()
+                                          End Sub)
+                                frm.tbtnScan.PerformClick()
+                            End Sub)
         Dim sizes As New List(Of String)
+        Dim pdf() As Byte = ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N",
+                                                                      New ArrayList From {"F", "N"}, New ArrayList From {strCab, strName & ".pdf"}, True)
+        If pdf Is Nothing Then Return sizes
         Using ms As New MemoryStream(pdf), doc = PdfSharp.Pdf.IO.PdfReader.Open(ms, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
             For Each p As PdfSharp.Pdf.PdfPage In doc.Pages
                 sizes.Add(If(p.Width.Point > p.Height.Point, "wide", "tall"))
@@ -65,39 +85,70 @@ Public Class FormsAMTests_Scan_Scanner
         Return sizes
     End Function
 
+    ''' <summary>The first scanned page focused and selected in the thumbnails (as a click on it does).</summary>
+    Private Shared Sub SelectFirstPage(ByVal scanner As ZenriMex.frmgdpict_scanner)
+        scanner.dvScan.MovePosition(DVImageViewer.DVViewer.MoveTo.First)
+    End Sub
+
     <Fact>
     Public Sub ScanFromTheMainWindowFilesTheScannedPagesIntoTheChosenFolder()
         Dim strDir As String = ScanPages(New Drawing.Size(300, 400), New Drawing.Size(400, 300))
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
             Dim strCab As String = NewCabinet(Unique("Scanned"))
-            ShowFolder(frm, strCab)
             Dim strName As String = "letter" & Guid.NewGuid.ToString("N").Substring(0, 6)
+            Dim blnEnglish As Boolean = False
             Dim intPages As Integer = -1
             Dim strState As String = ""
-            Dim blnEnglish As Boolean = False
-            WithScanner(strDir, Sub()
-                                    OnScanner(Sub(scanner)
-                                                  ' (the load went as far as showing the OCR language, English)
-                                                  blnEnglish = scanner.popbtnOCREnglish.Down
-                                                  scanner.txtSimFlNm.Text = strName
-                                                  scanner.cmbFileFormat.SelectedIndex = 2 ' PDF
-                                                  scanner.btnScan.PerformClick()
-                                                  intPages = scanner.dvScan.GetFocusedDocumentPageCount
-                                                  scanner.btnSimImport.PerformClick()
-                                                  strState = CStr(scanner.btnScan.Tag) & "|" & scanner.dvScan.GetFocusedDocumentPageCount
-                                              End Sub)
-                                    frm.tbtnScan.PerformClick()
-                                End Sub)
+            Dim pages As List(Of String) = ScanAndImport(frm, strCab, strDir, strName,
+                                                         Sub(scanner)
+                                                             ' (the load went as far as showing the OCR language, English)
+                                                             blnEnglish = scanner.popbtnOCREnglish.Down
+                                                             intPages = scanner.dvScan.GetFocusedDocumentPageCount
+                                                             AddHandler scanner.btnSimImport.Click, Sub() strState = CStr(scanner.btnScan.Tag) & "|" & scanner.dvScan.GetFocusedDocumentPageCount
+                                                         End Sub)
             Assert.True(blnEnglish)
             Assert.Equal(2, intPages)
-            ' filed: the window is ready for a new scan, its pages gone
+            Assert.Equal({"tall", "wide"}, pages)
+            Assert.Equal("1|" & strName & ".pdf", Scalar("SELECT COUNT(*) || '|' || MIN(FILENAME) FROM CONTAINER WHERE FOLDERID = @F", "F", strCab))
+            ' filed: the window is ready for a new scan, its pages gone; the grid lists the document
             Assert.Equal("SCAN|0", strState)
-            Dim strFile As String = Scalar("SELECT FILENAME FROM CONTAINER WHERE FOLDERID = @F", "F", strCab)
-            Assert.Equal(strName & ".pdf", strFile)
-            Dim doc() As Byte = ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FOLDERID = @F", New ArrayList From {"F"}, New ArrayList From {strCab}, True)
-            Assert.Equal({"tall", "wide"}, PdfPageSizes(doc))
             Assert.Contains(strName & ".pdf", GridNames(frm))
+        Finally
+            CloseMain(frm)
+            Directory.Delete(strDir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RotateLeftTurnsTheSelectedPageOfTheFiledDocument()
+        Dim strDir As String = ScanPages(New Drawing.Size(300, 400), New Drawing.Size(300, 400))
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strName As String = "turned" & Guid.NewGuid.ToString("N").Substring(0, 6)
+            Assert.Equal({"wide", "tall"}, ScanAndImport(frm, NewCabinet(Unique("Scanned")), strDir, strName,
+                                                          Sub(scanner)
+                                                              SelectFirstPage(scanner)
+                                                              scanner.tbtnRotateleft.PerformClick()
+                                                          End Sub))
+        Finally
+            CloseMain(frm)
+            Directory.Delete(strDir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeletePageLeavesTheSelectedPageOutOfTheFiledDocument()
+        Dim strDir As String = ScanPages(New Drawing.Size(300, 400), New Drawing.Size(400, 300), New Drawing.Size(300, 400))
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strName As String = "shorter" & Guid.NewGuid.ToString("N").Substring(0, 6)
+            Assert.Equal({"wide", "tall"}, ScanAndImport(frm, NewCabinet(Unique("Scanned")), strDir, strName,
+                                                          Sub(scanner)
+                                                              SelectFirstPage(scanner)
+                                                              Answers.Enqueue(DialogResult.Yes) ' delete the selected page?
+                                                              scanner.tbtnDelPg.PerformClick()
+                                                          End Sub))
         Finally
             CloseMain(frm)
             Directory.Delete(strDir, True)
