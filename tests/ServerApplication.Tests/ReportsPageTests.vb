@@ -30,14 +30,14 @@ Public Class ReportsPageTests
     <Fact>
     Public Sub TotalFilesPerProfile()
         Answering(Sub() Invoke(frm, "btnTotalFileProfile_Click", Nothing, EventArgs.Empty), DialogResult.OK)
-        Assert.Equal(2, frm.gvReport.GetRowCellValue(Row("PROFILE", "Test Receipts"), "FILECOUNT"))
+        Assert.Equal(2, frm.gvReport.GetRowCellValue(Row("PROFILENAME", "Test Receipts"), "Column2"))
     End Sub
 
     <Fact>
     Public Sub NewFilesPerUserInTheRange()
         frm.cmbRange1.SelectedIndex = 0
         Answering(Sub() Invoke(frm, "btnNewFilesUser_Click", Nothing, EventArgs.Empty), DialogResult.OK)
-        Assert.Equal(2, frm.gvReport.GetRowCellValue(Row("PROFILE", "Test Receipts"), "FILECOUNT"))
+        Assert.Equal(2, frm.gvReport.GetRowCellValue(Row("PROFILENAME", "Test Receipts"), "Column1"))
     End Sub
 
     <Fact>
@@ -46,7 +46,7 @@ Public Class ReportsPageTests
         frm.dtFrom.DateTime = Today.AddDays(-1)
         frm.dtTo.DateTime = Today
         Answering(Sub() Invoke(frm, "btnNewFilesCabinet_Click", Nothing, EventArgs.Empty), DialogResult.OK)
-        Assert.Equal(2, frm.gvReport.GetRowCellValue(Row("CABINET", "Test Cabinet"), "FILESADDED"))
+        Assert.Equal(2, frm.gvReport.GetRowCellValue(Row("FOLDERNAME", "Test Cabinet"), "Column2"))
     End Sub
 
     <Fact>
