@@ -1,10 +1,11 @@
 -- FILLFOLDERFILES(INTID, FID, UID, VIEW, STARTNO, ENDNO): the rows of the client's document grid.
 -- INTID 3: the subfolders, then the files, of the folder FID (an id path; its last id counts), or
--- the cabinets when FID is "DV". INTID 10: the files UID has checked out; 11: the files accessed in
--- the last 30 days; 12: those created in the last 7 days; 13: those UID added in the last 30 days
--- (these four with IDNAMEPATH, "idpath>namepath"). Not deleted items only, by name. VIEW (thumbnail
--- view) and STARTNO/ENDNO (paging) are accepted and not used. The grid's second and third result
--- sets are FILLFOLDERFILES_RS2 (rights) and FILLFOLDERFILES_RS3 (sections).
+-- the cabinets when FID is "DV", UID's favourite folders when FID is "MWFD" and favourite files
+-- when it is "MWFL" (My Workspace's Favorites). INTID 10: the files UID has checked out; 11: the
+-- files accessed in the last 30 days; 12: those created in the last 7 days; 13: those UID added in
+-- the last 30 days (these four with IDNAMEPATH, "idpath>namepath"). Not deleted items only, by
+-- name. VIEW (thumbnail view) and STARTNO/ENDNO (paging) are accepted and not used. The grid's
+-- second and third result sets are FILLFOLDERFILES_RS2 (rights) and FILLFOLDERFILES_RS3 (sections).
 SET TERM ^ ;
 CREATE OR ALTER PROCEDURE FILLFOLDERFILES (
     INTID   INTEGER,
@@ -58,7 +59,8 @@ BEGIN
             LEFT JOIN USERMASTER OU ON OU.USERID = F.OWNERID
             LEFT JOIN SECTION S ON S.SECTIONID = F.SECTIONID
             WHERE F.FOLDERDELETEFLAG = 'N'
-              AND ((TRIM(:FID) = 'DV' AND F.FOLDERHEADER IS NULL) OR F.FOLDERHEADER = :FOLDER)
+              AND ((TRIM(:FID) = 'DV' AND F.FOLDERHEADER IS NULL) OR F.FOLDERHEADER = :FOLDER
+                OR (TRIM(:FID) = 'MWFD' AND F.FOLDERID IN (SELECT FFID FROM FAVORITES WHERE USERID = :UID)))
             ORDER BY F.FOLDERNAME
             INTO :FFID, :FNAME, :FDESC, :CRDATE, :MDDATE, :ACDATE, :CKOUT, :CKNAME, :SECTIONID, :SECTIONNAME, :SEID,
                  :OWNERID, :ICONID, :NOTES, :ONAME, :WFINSTANCEID, :PROFID
@@ -79,6 +81,7 @@ BEGIN
         LEFT JOIN SECTION S ON S.SECTIONID = C.SECTIONID
         WHERE C.FILEDELETEFLAG = 'N'
           AND ((:INTID = 3 AND C.FOLDERID = :FOLDER)
+            OR (:INTID = 3 AND TRIM(:FID) = 'MWFL' AND C.FILEID IN (SELECT FFID FROM FAVORITES WHERE USERID = :UID))
             OR (:INTID = 10 AND C.CHECKOUTBY = :UID)
             OR (:INTID = 11 AND C.FILEACCESSEDDATE >= DATEADD(-30 DAY TO CURRENT_TIMESTAMP))
             OR (:INTID = 12 AND C.FILECREATEDDATE >= DATEADD(-7 DAY TO CURRENT_TIMESTAMP))

@@ -1,0 +1,31 @@
+Imports Xunit
+
+' My Workspace (J-018m-13): a document added to the favourites with the grid's Add to Favorites is
+' listed under Favorites > Favorite Files, and only there, not the cabinet's other document.
+Public Class MainTests_C_Workspace
+    <Fact>
+    Public Sub AFavouriteDocumentIsListedInFavoriteFiles()
+        Using w As New MainBWindow("Favourites")
+            Dim strFav As String = w.AddDocument(Unique("Price list") & ".pdf", IO.File.ReadAllBytes(NewPdf("prices")))
+            Dim strOther As String = w.AddDocument(Unique("Memo") & ".pdf", IO.File.ReadAllBytes(NewPdf("memo")))
+            w.ShowCabinet(2)
+            w.SelectDocument(strFav)
+            w.Frm.popAddToFav.PerformClick()
+
+            Dim node As DevExpress.XtraTreeList.Nodes.TreeListNode = w.Frm.trvExplorer.FindNodeByFieldValue("PATH", "MWFL")
+            Assert.NotNull(node)
+            w.Frm.trvExplorer.SetFocusedNode(node)
+            Dim ids As New List(Of String)
+            MainBWindow.WaitFor(Function()
+                                    ids.Clear()
+                                    If w.Frm.gvActiveView Is Nothing OrElse w.Frm.gvActiveView.Columns("ID") Is Nothing Then Return False
+                                    For i As Integer = 0 To w.Frm.gvActiveView.RowCount - 1
+                                        ids.Add(CStr(w.Frm.gvActiveView.GetRowCellValue(i, "ID") & "").Trim)
+                                    Next
+                                    Return ids.Contains(strFav)
+                                End Function)
+            Assert.Contains(strFav, ids)
+            Assert.DoesNotContain(strOther, ids)
+        End Using
+    End Sub
+End Class
