@@ -170,7 +170,7 @@ Partial Public Class frmProfileSearch
 
             If dssavesearch Is Nothing Then
                 ' Either way the lookup starts on the "PF-999" entry.
-                If objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.LastProperty, Nothing).ToString = "" Then
+                If objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.LastProperty, "").ToString = "" Then
 
                     lkpProfile.EditValue = "PF-999"
                 Else
@@ -393,7 +393,7 @@ Partial Public Class frmProfileSearch
                             End If
                         Next
                     Else
-                        If objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.LastProperty, Nothing).ToString = "" Then
+                        If objUserDefaults.GetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.LastProperty, "").ToString = "" Then
 
                             lkpProfile.EditValue = "PF-999"
                         Else

@@ -1570,9 +1570,9 @@ Namespace My.Resources
                 Return ResourceManager.GetString("ExportDocumentPreview", resourceCulture)
             End Get
         End Property
-        Friend ReadOnly Property plusgreen() As String
+        Friend ReadOnly Property plusgreen() As System.Drawing.Bitmap
             Get
-                Return ResourceManager.GetString("plusgreen", resourceCulture)
+                Return CType(ResourceManager.GetObject("plusgreen", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         Friend ReadOnly Property txtFileReport1() As String

@@ -1,0 +1,69 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' frmProfileSearch from the main window's Profile Search (J-018-N27, J-018m-52): for a user with no
+' last profile kept it opens on "any profile"; a profile chosen, a value given to one of its
+' indexes, Search lists in the main window's search tab the documents with that value and not the
+' others.
+Public Class FormsNZ_PS_ProfileSearch
+    Private Shared Function GridIds(ByVal frm As ZenriMex.frmMain) As List(Of String)
+        Dim ids As New List(Of String)
+        For i As Integer = 0 To frm.gvActiveView.RowCount - 1
+            ids.Add(CStr(frm.gvActiveView.GetRowCellValue(i, "ID") & "").Trim)
+        Next
+        Return ids
+    End Function
+
+    ''' <summary>The administrator's settings without a last profile (LastProperty, tag 233).</summary>
+    Private Shared Sub ForgetLastProfile()
+        Start()
+        Dim strXml As String = Scalar("SELECT USERSETTING_XML FROM USERMASTER WHERE USERID = 'UR0001'")
+        If strXml = "" Then Exit Sub
+        Dim doc As New Xml.XmlDocument
+        doc.LoadXml(strXml)
+        Dim tag As Xml.XmlNode = doc.DocumentElement.SelectSingleNode("TAG[@CODE='233']")
+        If tag Is Nothing Then Exit Sub
+        tag.ParentNode.RemoveChild(tag)
+        Exec("UPDATE USERMASTER SET USERSETTING_XML = @X WHERE USERID = 'UR0001'", "X", doc.OuterXml)
+    End Sub
+
+    <Fact>
+    Public Sub IndexValueSearchListsTheMatchingDocumentOnly()
+        ForgetLastProfile()
+        Using w As New MainBWindow("Profile search")
+            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
+            Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES (@P, 'Customer', 'Text')", "P", "PRS" & k)
+            Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES (@F, @N)", "F", "PFS" & k, "N", Unique("Invoice"))
+            Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES (@F, @P, 1)", "F", "PFS" & k, "P", "PRS" & k)
+            Dim strCustomer As String = Unique("Acme")
+            Dim ids As New List(Of String)
+            For Each strValue As String In {strCustomer, Unique("Bolt")}
+                Dim strId As String = w.AddDocument(Unique("invoice") & ".txt", Text.Encoding.ASCII.GetBytes("invoice"))
+                Exec("UPDATE CONTAINER SET PROFID = @F WHERE FILEID = @I", "F", "PFS" & k, "I", strId)
+                Exec("INSERT INTO FILEPROPERTIES (FILEID, PROPERTYID, PROPERTYVALUE) VALUES (@I, @P, @V)", "I", strId, "P", "PRS" & k, "V", strValue)
+                ids.Add(strId)
+            Next
+            Dim strOpenedOn As String = Nothing, strError As String = Nothing
+            OnDialog("frmProfileSearch") = Sub(f)
+                                               Try
+                                                   Dim frm As ZenriMex.frmProfileSearch = CType(f, ZenriMex.frmProfileSearch)
+                                                   strOpenedOn = CStr(frm.lkpProfile.EditValue)
+                                                   frm.lkpProfile.EditValue = "PFS" & k
+                                                   frm.gvProfile.SetRowCellValue(0, "PROPERTYVALUE", strCustomer)
+                                                   frm.btnSearch.PerformClick()
+                                               Catch ex As Exception
+                                                   strError = ex.ToString
+                                               End Try
+                                               If f.Visible Then f.Close()
+                                           End Sub
+            w.Frm.tbtnProfileSearchs.PerformClick()
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(ids(0)), 20)
+            Assert.Null(strError)
+            Assert.Equal("PF-999", strOpenedOn)
+            Assert.Equal("<Search>", CStr(w.Frm.tcmain.SelectedTabPage.Tag))
+            Dim found As List(Of String) = GridIds(w.Frm)
+            Assert.Contains(ids(0), found)
+            Assert.DoesNotContain(ids(1), found)
+        End Using
+    End Sub
+End Class
