@@ -78,6 +78,9 @@ Public Class FormsNZ_PS_ProfileSearch
             Dim found As List(Of String) = GridIds(w.Frm)
             Assert.Contains(ids(0), found)
             Assert.DoesNotContain(ids(1), found)
+            ' the search tab set up: its search icon, the explorer's button off while it shows
+            Assert.NotNull(w.Frm.tcmain.SelectedTabPage.Image)
+            Assert.False(w.Frm.tbtnExplorer.Enabled)
         End Using
     End Sub
 
