@@ -568,7 +568,7 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Sign: the focused PDF document, taken out to a temporary copy, opens in the signing window
+    ''' Sign: the focused PDF document, checked out, opens in the signing window
     ''' (e-signature, or a digital one with blnDigital), which files the signed document as a new version.
     ''' </summary>
     Private Sub SignDocument(ByVal strId As String, ByVal blnDigital As Boolean)
@@ -584,10 +584,18 @@ Partial Public Class frmMain
                 XtraMessageBox.Show(Message("A137"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            Dim strDir As String = IO.Path.Combine(strDownloadPath, "Sign", Guid.NewGuid.ToString("N"))
-            IO.Directory.CreateDirectory(strDir)
-            Dim strLocal As String = IO.Path.Combine(strDir, strName)
-            If Not DownloadFile(strLocal, strId, False, False, Nothing, True, False) Then Exit Sub
+            ' The signing window signs the checked-out copy and checks it in (or undoes the check-out),
+            ' so the document is checked out first, as Check Out does it, without opening it.
+            If Not IsCheckoutByMe(strId) Then
+                Dim objCheck As New CLSCHECKINCHECKOUT(False, "", "")
+                objCheck.SETCHECKOUTPARAMETER(False, False)
+                Dim dt As New DataTable
+                For Each strCol As String In New String() {"ID", "NAME", "LINKTO", "PATH"}
+                    dt.Columns.Add(strCol)
+                Next
+                If Not objCheck.CHECKOUT(dt.Rows.Add(strId, strName, DBNull.Value, GetPath(strId, "N").Split(">"c)(0))) OrElse Not blnGlbCheckRights Then Exit Sub
+            End If
+            Dim strLocal As String = SetChekoutPath(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)) & RemovePeriodFromFolderName(GetPath(strId, "N").Split(">"c)(1))
             Using frm As New frmSignDocument(strLocal, If(blnDigital, "1", "0"), strId)
                 frm.ShowDialog(Me)
             End Using

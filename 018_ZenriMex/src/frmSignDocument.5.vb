@@ -302,17 +302,6 @@ Partial Public Class frmSignDocument
         End Try
     End Sub
 
-    ''' <summary>The document's properties (profile, index values) in the profile window.</summary>
-    Private Sub ShowProfile(ByVal strFileID As String)
-        Try
-            Using frm As New frmEditProfile(strFileID)
-                frm.ShowDialog(Me)
-            End Using
-        Catch ex As Exception
-            WriteLogError(LogLocation.UILayer, ex)
-        End Try
-    End Sub
-
     ''' <summary>Leaves the document as it was: the check-out is undone (the workflow's, for a workflow document) and the window closes.</summary>
     Private Sub tbtnUndoCheckout_ItemClick(ByVal sender As Object, ByVal e As EventArgs)
         Try
