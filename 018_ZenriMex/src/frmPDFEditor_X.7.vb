@@ -112,7 +112,7 @@ Partial Public Class frmPDFEditor_X
             If Not blnClosing AndAlso pdfctrl.Doc IsNot Nothing AndAlso pdfctrl.Doc.Modified AndAlso Not String.IsNullOrEmpty(strfladrs) Then
                 pdfctrl.Doc.CoreDoc.WriteToFile(strfladrs, Nothing, 0)
             End If
-            Dim frmCheckin As New frmCheckin_new(FileID)
+            Dim frmCheckin As New frmCheckin_new(FileID, frmCheckin_new.OpenMode.Addins)
             If frmCheckin.ShowDialog(Me) = DialogResult.OK Then
                 blnCheckIn = True
                 If Not blnClosing Then Me.Close()

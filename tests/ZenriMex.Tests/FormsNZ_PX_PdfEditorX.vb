@@ -1,0 +1,47 @@
+Imports Xunit
+
+' The full PDF editor frmPDFEditor_X (J-018-N18): the grid's PDF opened from the main window's
+' Advanced Edit (checked out into a temporary check-out folder), then the editor closed, which checks
+' it in (the check-in dialog, a new version chosen): the document becomes version 2 and the content
+' replaced is kept as version 1.
+Public Class FormsNZ_PX_PdfEditorX
+    Private Shared ReadOnly Setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
+
+    <Fact>
+    Public Sub ClosingTheEditorChecksThePdfInAsVersionTwo()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim oldSetting As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(Setting)
+        Try
+            Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "nzpx", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, strFolder)
+            Dim strDoc As String = Unique("edit") & ".pdf"
+            Dim strId As String = NewDocument(NewCabinet(Unique("PdfX")), strDoc, "")
+            Dim original() As Byte = IO.File.ReadAllBytes(NewPdf("alpha", "bravo"))
+            Exec("UPDATE CONTAINER SET DOCUMENT = @D, FILESIZE = @S WHERE FILEID = @I", "D", original, "S", original.Length, "I", strId)
+            ShowFolder(frm, CStr(Scalar("SELECT FOLDERID FROM CONTAINER WHERE FILEID = @I", "I", strId)).Trim)
+            SelectRows(frm, strDoc)
+            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+            frm.tbtnsubAdvanceEdit.PerformClick()
+            Dim editor As ZenriMex.frmPDFEditor_X = Application.OpenForms.OfType(Of ZenriMex.frmPDFEditor_X).Single
+            Try
+                Assert.Equal("1|UR0001", Scalar("SELECT CHECKOUTFLG || '|' || CHECKOUTBY FROM CONTAINER WHERE FILEID = @I", "I", strId))
+                ' Closing the editor checks the document in: the check-in dialog, a new version chosen.
+                OnDialog("frmCheckin_new") = Sub(f)
+                                                 Dim dlg As ZenriMex.frmCheckin_new = CType(f, ZenriMex.frmCheckin_new)
+                                                 dlg.chkNewVersion.Checked = True
+                                                 dlg.btnOk.PerformClick()
+                                             End Sub
+                editor.Close()
+                Assert.True(editor.IsDisposed)
+            Finally
+                If Not editor.IsDisposed Then editor.Dispose()
+            End Try
+            Assert.Equal("0|2", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            ' The content replaced is kept as version 1.
+            Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
+        Finally
+            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, oldSetting)
+            CloseMain(frm)
+        End Try
+    End Sub
+End Class
