@@ -8,7 +8,7 @@ Partial Public Class ExcelAddInTests
         Dim file As String = Path.Combine(Work, "Quarterly report.xlsx")
         IO.File.WriteAllText(file, "Quarterly figures")
         app.Workbooks.Open(file)
-        strPick = "Excel05 Files\Sheets"
+        session.Pick = "Excel05 Files\Sheets"
         Press("btnSave")
         Dim document As Object = DVCommon.ModMain.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FOLDERID = 'FDX5000002' AND FILENAME = 'Quarterly report.xlsx'")
         Assert.Equal(IO.File.ReadAllBytes(file), CType(document, Byte()))
@@ -19,7 +19,7 @@ Partial Public Class ExcelAddInTests
     ' and holds the new one.
     <Fact>
     Public Sub CheckIn_StoresTheChangedWorkbookAsANewVersion()
-        strPick = "Excel05 Files\Sheets\Budget.xlsx"
+        session.Pick = "Excel05 Files\Sheets\Budget.xlsx"
         Press("btnCheckout")
         Dim workbook As Microsoft.Office.Interop.Excel.Workbook = app.ActiveWorkbook
         Assert.Equal("Budget.xlsx", workbook.Name)

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Microsoft.Win32
 Imports Outlook = Microsoft.Office.Interop.Outlook
 
 ' The Outlook add-in (006) started by the Office stand-in as Outlook 2010, on DVSBTEST (DB_NAME;
@@ -10,7 +9,6 @@ Imports Outlook = Microsoft.Office.Interop.Outlook
 Partial Public Class OutlookAddInTests
     Implements IDisposable
 
-    Shared ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
     Shared ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "DVSBOutlook07.Tests")
     ReadOnly client As Process
     Shared app As Outlook.Application
@@ -19,15 +17,7 @@ Partial Public Class OutlookAddInTests
 
     Public Sub New()
         If addin Is Nothing AndAlso Directory.Exists(Work) Then Directory.Delete(Work, True)
-        Directory.CreateDirectory(Work)
-        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB")
-        key.SetValue("SQLInstanceName", "localhost")
-        key.SetValue("DBName", If(Environment.GetEnvironmentVariable("DB_NAME"), "DVSBTEST"))
-        key.SetValue("DBpwd", DVCommon.ModMain.EncryptString(Pwd))
-        key.SetValue("SYSLG", "UR0001")
-        key.SetValue("LIn", "True")
-        DVImport.MainModule.Main(New String(0) {})
-        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.UP_DefaultAutosavedir, Work & Path.DirectorySeparatorChar)
+        AddInSession.Prepare(Work)
         For Each strSql As String In {"DELETE FROM CONTAINER WHERE FOLDERID STARTING WITH 'FDO6'", "DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID STARTING WITH 'FDO6'",
                                       "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDO6000001', 'Outlook06 Files', NULL, 'UR0001', 'N')",
                                       "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDO6000002', 'Mail', 'FDO6000001', 'UR0001', 'N')"}
@@ -35,14 +25,7 @@ Partial Public Class OutlookAddInTests
         Next
         DVCommon.ModMain.objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, FILEDELETEFLAG, CHECKOUTFLG) VALUES ('FLO6000001', 'Terms.txt', 'FDO6000002', 'UR0001', 9, 1, @DOC, 0, 'N', 0)",
                                                   New ArrayList From {"DOC"}, New ArrayList From {Text.Encoding.UTF8.GetBytes("our terms")})
-        Dim exe As String = Path.Combine(Work, "dvClient")
-        If Not File.Exists(exe) Then File.Copy("/bin/sleep", exe)
-        client = Process.Start(exe, "600")
-        ' The add-ins look for the client by process name, which the new process has only once it runs the copy.
-        For i As Integer = 1 To 100
-            If Process.GetProcessesByName("dvClient").Any(Function(p) p.Id = client.Id) Then Exit For
-            Threading.Thread.Sleep(50)
-        Next
+        client = AddInSession.StartClient(Work)
         If addin Is Nothing Then
             app = New Outlook.Application(Path.Combine(Work, "Store"), "Test User", "test.user@example.com", "14.0.0.0")
             addin = Microsoft.Office.Tools.AddInRuntime.Start(Of DVSBOutlook07.ThisAddIn)(app)

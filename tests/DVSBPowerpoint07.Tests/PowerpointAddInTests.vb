@@ -8,7 +8,7 @@ Partial Public Class PowerpointAddInTests
         Dim file As String = Path.Combine(Work, "Product launch.pptx")
         IO.File.WriteAllText(file, "Launch slides")
         app.Presentations.Open(file)
-        strPick = "Powerpoint07 Files\Decks"
+        session.Pick = "Powerpoint07 Files\Decks"
         Press("btnSave")
         Dim document As Object = DVCommon.ModMain.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FOLDERID = 'FDP7000002' AND FILENAME = 'Product launch.pptx'")
         Assert.Equal(IO.File.ReadAllBytes(file), CType(document, Byte()))
@@ -19,7 +19,7 @@ Partial Public Class PowerpointAddInTests
     ' version 1 and holds the new one.
     <Fact>
     Public Sub CheckIn_StoresTheChangedPresentationAsANewVersion()
-        strPick = "Powerpoint07 Files\Decks\Roadmap.pptx"
+        session.Pick = "Powerpoint07 Files\Decks\Roadmap.pptx"
         Press("btnCheckout")
         Dim deck As Microsoft.Office.Interop.PowerPoint.Presentation = app.ActivePresentation
         Assert.Equal("Roadmap.pptx", deck.Name)

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Microsoft.Win32
 Imports PowerPoint = Microsoft.Office.Interop.PowerPoint
 
 ' The PowerPoint add-in (007) started by the Office stand-in (PowerPoint 16) on DVSBTEST (DB_NAME;
@@ -11,25 +10,14 @@ Imports PowerPoint = Microsoft.Office.Interop.PowerPoint
 Partial Public Class PowerpointAddInTests
     Implements IDisposable
 
-    Shared ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
     Shared ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "DVSBPowerpoint07.Tests")
-    ReadOnly client As Process
+    ReadOnly session As AddInSession
     Shared app As PowerPoint.Application
     Shared addin As DVSBPowerpoint07.ThisAddIn
-    Dim strPick As String
 
     Public Sub New()
         If addin Is Nothing AndAlso Directory.Exists(Work) Then Directory.Delete(Work, True)
-        Directory.CreateDirectory(Work)
-        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB")
-        key.SetValue("SQLInstanceName", "localhost")
-        key.SetValue("DBName", If(Environment.GetEnvironmentVariable("DB_NAME"), "DVSBTEST"))
-        key.SetValue("DBpwd", DVCommon.ModMain.EncryptString(Pwd))
-        key.SetValue("SYSLG", "UR0001")
-        key.SetValue("LIn", "True")
-        DVImport.MainModule.Main(New String(0) {})
-        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, Path.Combine(Work, "Checkout") & Path.DirectorySeparatorChar)
-        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.UP_DefaultAutosavedir, Work & Path.DirectorySeparatorChar)
+        session = New AddInSession(Work, "revised in PowerPoint")
         For Each strSql As String In {"DELETE FROM FILEVERSION WHERE FILEID STARTING WITH 'FLP7'", "DELETE FROM CONTAINER WHERE FOLDERID STARTING WITH 'FDP7'", "DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID STARTING WITH 'FDP7'",
                                       "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDP7000001', 'Powerpoint07 Files', NULL, 'UR0001', 'N')",
                                       "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDP7000002', 'Decks', 'FDP7000001', 'UR0001', 'N')"}
@@ -37,21 +25,12 @@ Partial Public Class PowerpointAddInTests
         Next
         DVCommon.ModMain.objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, FILEDELETEFLAG, CHECKOUTFLG) VALUES ('FLP7000001', 'Roadmap.pptx', 'FDP7000002', 'UR0001', 12, 1, @DOC, 0, 'N', 0)",
                                                   New ArrayList From {"DOC"}, New ArrayList From {Text.Encoding.UTF8.GetBytes("Roadmap 2024")})
-        Dim exe As String = Path.Combine(Work, "dvClient")
-        If Not File.Exists(exe) Then File.Copy("/bin/sleep", exe)
-        client = Process.Start(exe, "600")
-        ' The add-ins look for the client by process name, which the new process has only once it runs the copy.
-        For i As Integer = 1 To 100
-            If Process.GetProcessesByName("dvClient").Any(Function(p) p.Id = client.Id) Then Exit For
-            Threading.Thread.Sleep(50)
-        Next
         If addin Is Nothing Then
             app = New PowerPoint.Application()
             addin = Microsoft.Office.Tools.AddInRuntime.Start(Of DVSBPowerpoint07.ThisAddIn)(app)
         End If
         DVCommon.ModMain.objApplication = app
         DVCommon.ModMain.appVersion = 16
-        AddHandler Application.Idle, AddressOf AnswerDialogs
     End Sub
 
     ''' <summary>Presses the add-in's ribbon button of that name (its Click, as PowerPoint raises it).</summary>
@@ -63,54 +42,11 @@ Partial Public Class PowerpointAddInTests
         button.PerformClick()
     End Sub
 
-    ''' <summary>
-    ''' Answers the import library's dialog on top as a user would: the vault picker gets strPick
-    ''' (folders and document name with "\" between) and OK; the import dialog gets its destination
-    ''' through the picker and Import; the check-in dialog a new version and OK; the check-out
-    ''' question OK.
-    ''' </summary>
-    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
-        For Each form As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Tag Is Nothing).Reverse().Take(1).ToArray()
-            form.Tag = "answered"
-            Select Case form.GetType().Name
-                Case "frmOpenvault"
-                    Dim tree As TreeView = AllControls(form).OfType(Of TreeView)().First()
-                    Dim node As TreeNode = tree.Nodes(0)
-                    For Each strName As String In strPick.Split("\"c)
-                        node.Expand()
-                        node = node.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = strName)
-                    Next
-                    tree.SelectedNode = node
-                    CType(form, Openvault.frmOpenvault).btnOk.PerformClick()
-                Case "frmAddFileFolder"
-                    Dim path As DevExpress.XtraEditors.ButtonEdit = CType(AllControls(form).First(Function(c) c.Name = "cmdPath"), DevExpress.XtraEditors.ButtonEdit)
-                    path.PerformClick(path.Properties.Buttons(0))
-                    Click(form, "cmdImport")
-                    If form.Visible Then form.Close()
-                Case "frmCheckin_new"
-                    CType(AllControls(form).First(Function(c) c.Name = "chkNewVersion"), DevExpress.XtraEditors.CheckEdit).Checked = True
-                    AllControls(form).First(Function(c) c.Name = "tbxVersion").Text = "revised in PowerPoint"
-                    Click(form, "btnOk")
-                Case "frmCheckoutAddins"
-                    Click(form, "cmdOk")
-            End Select
-        Next
-    End Sub
-
-    Private Shared Sub Click(ByVal form As Form, ByVal strName As String)
-        CType(AllControls(form).First(Function(c) c.Name = strName), Button).PerformClick()
-    End Sub
-
-    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) New Control() {c}.Concat(AllControls(c)))
-    End Function
-
     Public Sub Dispose() Implements IDisposable.Dispose
-        RemoveHandler Application.Idle, AddressOf AnswerDialogs
         For Each deck As PowerPoint.Presentation In app.Presentations.Cast(Of PowerPoint.Presentation)().ToArray()
             DVCommon.ModMain.ArrCheckOutDocument.Remove(deck.FullName)
             deck.Close()
         Next
-        If Not client.HasExited Then client.Kill()
+        session.Dispose()
     End Sub
 End Class

@@ -8,7 +8,7 @@ Partial Public Class WordAddInTests
         Dim file As String = Path.Combine(Work, "Meeting notes.docx")
         IO.File.WriteAllText(file, "Notes of the meeting")
         app.Documents.Open(file)
-        strPick = "Word08 Files\Letters"
+        session.Pick = "Word08 Files\Letters"
         Press("btnSave")
         Dim document As Object = DVCommon.ModMain.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FOLDERID = 'FDW8000002' AND FILENAME = 'Meeting notes.docx'")
         Assert.Equal(IO.File.ReadAllBytes(file), CType(document, Byte()))
@@ -19,7 +19,7 @@ Partial Public Class WordAddInTests
     ' and holds the new one.
     <Fact>
     Public Sub CheckIn_StoresTheChangedDocumentAsANewVersion()
-        strPick = "Word08 Files\Letters\Contract.docx"
+        session.Pick = "Word08 Files\Letters\Contract.docx"
         Press("btnCheckout")
         Dim doc As Microsoft.Office.Interop.Word.Document = app.ActiveDocument
         Assert.Equal("Contract.docx", doc.Name)
