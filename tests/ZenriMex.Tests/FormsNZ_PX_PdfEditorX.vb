@@ -14,12 +14,8 @@ Public Class FormsNZ_PX_PdfEditorX
         Try
             Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "nzpx", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
             DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, strFolder)
-            Dim strDoc As String = Unique("edit") & ".pdf"
-            Dim strId As String = NewDocument(NewCabinet(Unique("PdfX")), strDoc, "")
-            Dim original() As Byte = IO.File.ReadAllBytes(NewPdf("alpha", "bravo"))
-            Exec("UPDATE CONTAINER SET DOCUMENT = @D, FILESIZE = @S WHERE FILEID = @I", "D", original, "S", original.Length, "I", strId)
-            ShowFolder(frm, CStr(Scalar("SELECT FOLDERID FROM CONTAINER WHERE FILEID = @I", "I", strId)).Trim)
-            SelectRows(frm, strDoc)
+            Dim original() As Byte = Nothing
+            Dim strId As String = FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "edit", original)
             OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
             frm.tbtnsubAdvanceEdit.PerformClick()
             Dim editor As ZenriMex.frmPDFEditor_X = Application.OpenForms.OfType(Of ZenriMex.frmPDFEditor_X).Single

@@ -5,6 +5,17 @@ Imports Xunit
 Public Class FormsNZ_Pdf_PdfEditor
     Private Shared ReadOnly Setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
 
+    ''' <summary>A two-page PDF named strName in a new cabinet, shown and selected in the main window's grid; its id, and its content in original.</summary>
+    Friend Shared Function SelectedPdf(ByVal frm As ZenriMex.frmMain, ByVal strName As String, ByRef original() As Byte) As String
+        Dim strDoc As String = Unique(strName) & ".pdf"
+        Dim strId As String = NewDocument(NewCabinet(Unique("Pdf")), strDoc, "")
+        original = IO.File.ReadAllBytes(NewPdf("alpha", "bravo"))
+        Exec("UPDATE CONTAINER SET DOCUMENT = @D, FILESIZE = @S WHERE FILEID = @I", "D", original, "S", original.Length, "I", strId)
+        ShowFolder(frm, CStr(Scalar("SELECT FOLDERID FROM CONTAINER WHERE FILEID = @I", "I", strId)).Trim)
+        SelectRows(frm, strDoc)
+        Return strId
+    End Function
+
     <Fact>
     Public Sub CheckInStoresTheRotatedPdfAsANewVersion()
         Dim frm As ZenriMex.frmMain = OpenMain()
@@ -12,12 +23,8 @@ Public Class FormsNZ_Pdf_PdfEditor
         Try
             Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "nzpdf", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
             DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, strFolder)
-            Dim strDoc As String = Unique("scan") & ".pdf"
-            Dim strId As String = NewDocument(NewCabinet(Unique("Pdf")), strDoc, "")
-            Dim original() As Byte = IO.File.ReadAllBytes(NewPdf("alpha", "bravo"))
-            Exec("UPDATE CONTAINER SET DOCUMENT = @D, FILESIZE = @S WHERE FILEID = @I", "D", original, "S", original.Length, "I", strId)
-            ShowFolder(frm, CStr(Scalar("SELECT FOLDERID FROM CONTAINER WHERE FILEID = @I", "I", strId)).Trim)
-            SelectRows(frm, strDoc)
+            Dim original() As Byte = Nothing
+            Dim strId As String = SelectedPdf(frm, "scan", original)
             OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
             frm.popEditpdfgrid.PerformClick()
             Dim editor As ZenriMex.frmPdfEditor = Application.OpenForms.OfType(Of ZenriMex.frmPdfEditor).Single
