@@ -55,6 +55,14 @@ Friend Module FormsAMSession
             If OnDialog.ContainsKey(f.GetType.Name) Then
                 Dim act As Action(Of Form) = OnDialog(f.GetType.Name)
                 OnDialog.Remove(f.GetType.Name)
+                ' Mono's file dialog makes thumbnails of the folder's pictures on a thread that calls back into
+                ' this one; closed while that runs, the two wait for each other. It is let finish first.
+                If f.GetType.Name = "DialogForm" Then
+                    Dim dtEnd As Date = Now.AddSeconds(1)
+                    While Now < dtEnd
+                        Application.DoEvents()
+                    End While
+                End If
                 act(f)
             ElseIf f.GetType.Name = "MessageBoxForm" Then
                 Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
