@@ -1,0 +1,131 @@
+Imports System.Windows.Forms
+Imports Microsoft.Win32
+Imports Xunit
+
+' The main window's links and sharing of vault items: the external share link mailed or edited
+' (J-018m-44), the upload-request link of a cabinet (J-018m-45), the internal link copied or mailed
+' (J-018m-46). Mail goes through Simple MAPI (the setting "e-mail using" 1), whose stand-in writes an
+' .eml into the pickup folder the Mail settings name.
+Public Class MainTests_E_Share
+
+    ''' <summary>Runs act with the portal's address set and mail handed to Simple MAPI's pickup folder; gives the folder.</summary>
+    Private Shared Function WithWebHostAndMail(ByVal act As Action) As String
+        Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "MainTestsE", Guid.NewGuid.ToString("N"))
+        Dim strOld As String = Scalar("SELECT TAGVAL FROM SERVERSETTINGS WHERE TAGNAME = 'WEBHOST'")
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB\Mail")
+        Dim oldFolder As Object = key.GetValue("PickupFolder")
+        Dim oldUsing As Object = ZenriMex.MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EMAILUSING, Nothing)
+        Exec("UPDATE SERVERSETTINGS SET TAGVAL = 'http://portal.test' WHERE TAGNAME = 'WEBHOST'")
+        Try
+            key.SetValue("PickupFolder", strDir)
+            key.Flush()
+            ZenriMex.MainModule.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EMAILUSING, 1)
+            act()
+        Finally
+            Exec("UPDATE SERVERSETTINGS SET TAGVAL = @V WHERE TAGNAME = 'WEBHOST'", "V", strOld)
+            If oldFolder Is Nothing Then key.DeleteValue("PickupFolder", False) Else key.SetValue("PickupFolder", oldFolder)
+            key.Flush()
+            key.Close()
+            ZenriMex.MainModule.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EMAILUSING, If(oldUsing, 0))
+        End Try
+        Return strDir
+    End Function
+
+    ''' <summary>The text of the one mail written into the folder (its first part, base64).</summary>
+    Private Shared Function OneMail(ByVal strDir As String) As String
+        Dim strEml As String = IO.File.ReadAllText(IO.Directory.GetFiles(strDir, "*.eml").Single)
+        Dim strPart As String = strEml.Substring(strEml.IndexOf("Content-Type: text/plain"))
+        strPart = strPart.Substring(strPart.IndexOf(vbCrLf & vbCrLf) + 4)
+        Return Text.Encoding.UTF8.GetString(Convert.FromBase64String(strPart.Substring(0, strPart.IndexOf("--")).Replace(vbCrLf, "")))
+    End Function
+
+    <Fact>
+    Public Sub EmailExternalLinkMailsTheAddressOfTheDocumentsNewLink()
+        Using w As New MainBWindow("Share mail")
+            Dim strName As String = Unique("Quote") & ".pdf"
+            Dim strId As String = w.AddDocument(strName, IO.File.ReadAllBytes(NewPdf("quote")))
+            w.ShowCabinet(1)
+            w.SelectDocument(strId)
+            Dim strDir As String = WithWebHostAndMail(Sub() w.Frm.submnuEmailExternalLink.PerformClick())
+
+            Dim strToken As String = Scalar("SELECT TRIM(TOKENID) FROM PUBLICSHARELINK WHERE DOCUMENTID = @D", "D", strId)
+            Assert.NotEqual("", strToken)
+            Assert.Contains("http://portal.test/sharedlink.aspx?tokenid=" & strToken, OneMail(strDir))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditExternalLinkStoresWhatTheDialogChanges()
+        Using w As New MainBWindow("Share edit")
+            Dim strId As String = w.AddDocument(Unique("Terms") & ".pdf", IO.File.ReadAllBytes(NewPdf("terms")))
+            w.ShowCabinet(1)
+            w.SelectDocument(strId)
+            WithWebHostAndMail(Sub()
+                                   w.Frm.submnuCopyExternalLink.PerformClick()
+                                   OnDialog("frmPublicShareLink") = Sub(f)
+                                                                        Dim frm As ZenriMex.frmPublicShareLink = CType(f, ZenriMex.frmPublicShareLink)
+                                                                        frm.txtRecipients.Text = "buyer@example.com"
+                                                                        frm.chkSendEmail.Checked = False
+                                                                        frm.chkDisableDownload.Checked = True
+                                                                        frm.cmdOK.PerformClick()
+                                                                    End Sub
+                                   w.Frm.submnuEditExternalLink.PerformClick()
+                               End Sub)
+
+            Dim dt As DataTable = ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM PUBLICSHARELINK WHERE DOCUMENTID = '" & strId & "'")
+            Assert.Equal(1, dt.Rows.Count)
+            Assert.Equal("buyer@example.com", CStr(dt.Rows(0)("RECIPIENTS")).Trim)
+            Assert.True(CBool(dt.Rows(0)("DISABLEDOWNLOAD")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CopyUploadLinkOfACabinetStoresARequestIntoItAndCopiesItsAddress()
+        Using w As New MainBWindow("Upload")
+            w.ShowCabinet(0)
+            ZenriMex.MainModule.blnClickOnGrid = False
+            WithWebHostAndMail(Sub() w.Frm.submnuCopyUploadLnk.PerformClick())
+
+            Dim dt As DataTable = ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM REQUESTLINK WHERE DESTFOLDERID = '" & w.CabinetId & "'")
+            Assert.Equal(1, dt.Rows.Count)
+            Assert.Equal("UR0001", CStr(dt.Rows(0)("NOTIFYUSERS")).Trim)
+            Assert.Equal(Now.Date.AddDays(30), CDate(dt.Rows(0)("EXPIRYDATE")).Date)
+            Assert.Equal("http://portal.test/requestlink.aspx?tokenid=" & CStr(dt.Rows(0)("TOKENID")).Trim, Clipboard.GetText())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EmailUploadLinkMailsTheRequestsAddress()
+        Using w As New MainBWindow("Upload mail")
+            w.ShowCabinet(0)
+            ZenriMex.MainModule.blnClickOnGrid = False
+            Dim strDir As String = WithWebHostAndMail(Sub() w.Frm.submnuEmailUploadLnk.PerformClick())
+
+            Dim strToken As String = Scalar("SELECT TRIM(TOKENID) FROM REQUESTLINK WHERE DESTFOLDERID = @F", "F", w.CabinetId)
+            Assert.Contains("http://portal.test/requestlink.aspx?tokenid=" & strToken, OneMail(strDir))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CopyInternalLinkPutsTheDocumentsVaultAddressOnTheClipboard()
+        Using w As New MainBWindow("Internal")
+            Dim strName As String = Unique("Memo") & ".pdf"
+            Dim strId As String = w.AddDocument(strName, IO.File.ReadAllBytes(NewPdf("memo")))
+            w.ShowCabinet(1)
+            w.SelectDocument(strId)
+            w.Frm.submnuCopyInternalLnk.PerformClick()
+            Assert.Equal(strName & " dvrl://" & strId, Clipboard.GetText().Trim)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EmailInternalLinkMailsTheDocumentsVaultAddress()
+        Using w As New MainBWindow("Internal mail")
+            Dim strId As String = w.AddDocument(Unique("Note") & ".pdf", IO.File.ReadAllBytes(NewPdf("note")))
+            w.ShowCabinet(1)
+            w.SelectDocument(strId)
+            Dim strDir As String = WithWebHostAndMail(Sub() w.Frm.submnuEmailInternalLnk.PerformClick())
+            Assert.Contains("dvrl://" & strId, OneMail(strDir))
+        End Using
+    End Sub
+End Class
