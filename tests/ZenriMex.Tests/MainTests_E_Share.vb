@@ -107,6 +107,28 @@ Public Class MainTests_E_Share
     End Sub
 
     <Fact>
+    Public Sub EditUploadLinkOfACabinetStoresTheRequestTheDialogGives()
+        Using w As New MainBWindow("Upload edit")
+            w.ShowCabinet(0)
+            ZenriMex.MainModule.blnClickOnGrid = False
+            OnDialog("frmRequestLink") = Sub(f)
+                                             Dim frm As ZenriMex.frmRequestLink = CType(f, ZenriMex.frmRequestLink)
+                                             frm.txtEmailTo.Text = "supplier@example.com"
+                                             frm.chkExtensions.Checked = True
+                                             frm.txtExtensions.Text = ".pdf"
+                                             frm.spnFileCount.Value = 3
+                                             frm.cmdOK.PerformClick()
+                                         End Sub
+            WithWebHostAndMail(Sub() w.Frm.submnuEditUploadLnk.PerformClick())
+
+            Dim dt As DataTable = ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM REQUESTLINK WHERE DESTFOLDERID = '" & w.CabinetId & "'")
+            Assert.Equal(1, dt.Rows.Count)
+            Assert.Equal("supplier@example.com|.pdf|3", CStr(dt.Rows(0)("EMAILEDTO")).Trim & "|" & CStr(dt.Rows(0)("EXTENSIONS")).Trim & "|" & CStr(dt.Rows(0)("FILECOUNT")))
+            Assert.True(CBool(dt.Rows(0)("REQUIREEXTENSION")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CopyInternalLinkPutsTheDocumentsVaultAddressOnTheClipboard()
         Using w As New MainBWindow("Internal")
             Dim strName As String = Unique("Memo") & ".pdf"
