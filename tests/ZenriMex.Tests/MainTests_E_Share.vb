@@ -80,6 +80,34 @@ Public Class MainTests_E_Share
     End Sub
 
     <Fact>
+    Public Sub CopyOfAnExpiredExternalLinkRenewsItThroughTheDialogFirst()
+        Using w As New MainBWindow("Share renew")
+            Dim strId As String = w.AddDocument(Unique("Tender") & ".pdf", IO.File.ReadAllBytes(NewPdf("tender")))
+            w.ShowCabinet(1)
+            w.SelectDocument(strId)
+            WithWebHostAndMail(Sub()
+                                   w.Frm.submnuCopyExternalLink.PerformClick()
+                                   Exec("UPDATE PUBLICSHARELINK SET EXPIRYDATE = @D WHERE DOCUMENTID = @F", "D", Now.Date.AddDays(-2), "F", strId)
+                                   Clipboard.Clear()
+                                   Messages.Clear()
+                                   Answers.Enqueue(DialogResult.OK)
+                                   OnDialog("frmPublicShareLink") = Sub(f)
+                                                                        Dim frm As ZenriMex.frmPublicShareLink = CType(f, ZenriMex.frmPublicShareLink)
+                                                                        frm.chkSendEmail.Checked = False
+                                                                        frm.cmdOK.PerformClick()
+                                                                    End Sub
+                                   w.Frm.submnuCopyExternalLink.PerformClick()
+                               End Sub)
+
+            Assert.Equal({DVCommon.ModMain.Message("A713")}, Messages.ToArray)
+            Dim dt As DataTable = ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM PUBLICSHARELINK WHERE DOCUMENTID = '" & strId & "'")
+            Assert.Equal(1, dt.Rows.Count)
+            Assert.Equal(Now.Date.AddDays(30), CDate(dt.Rows(0)("EXPIRYDATE")).Date)
+            Assert.Equal("http://portal.test/sharedlink.aspx?tokenid=" & CStr(dt.Rows(0)("TOKENID")).Trim, Clipboard.GetText())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CopyUploadLinkOfACabinetStoresARequestIntoItAndCopiesItsAddress()
         Using w As New MainBWindow("Upload")
             w.ShowCabinet(0)
