@@ -3,7 +3,8 @@ Imports Xunit
 
 ' The main window's administration menu (J-018m-63): the Security Report lists each user's rights on
 ' a cabinet, the Audit Query what was done in the date range asked, Edit Profile Index opens the
-' options on the Profiles page, where a profile is edited.
+' options on the Profiles page, where a profile is edited; Manage Users refuses a new named user while
+' the licence counts no free named key (no document server grants one).
 Public Class MainTests_E_Admin
 
     ''' <summary>The rows of the next table window (its grid), as the window shows them; the window then closed. A date range asked before it is taken as offered (this month).</summary>
@@ -95,6 +96,37 @@ Public Class MainTests_E_Admin
             Assert.Equal("profiles", strPage)
             Assert.True(intRow >= 0)
             Assert.Equal("yearly lease", Scalar("SELECT PROFILEDESC FROM PROFILE WHERE PROFILEID = @P", "P", "PFE" & k))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub ManageUsersRefusesANewNamedUserWithoutAFreeKey()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strName As String = ("ed" & Guid.NewGuid.ToString("N").Substring(0, 8)).ToLowerInvariant
+            Dim blnSaved As Boolean = True
+            OnDialog("FrmUsersAndGroups") = Later(Sub(f)
+                                                      Dim users As ZenriMex.FrmUsersAndGroups = CType(f, ZenriMex.FrmUsersAndGroups)
+                                                      OnDialog("FrmDVnewuser") = Later(Sub(n)
+                                                                                           Dim dlg As ZenriMex.FrmDVnewuser = CType(n, ZenriMex.FrmDVnewuser)
+                                                                                           FieldOf(Of DevExpress.XtraEditors.TextEdit)(dlg.DvUserControl1, "txtUser").Text = strName
+                                                                                           FieldOf(Of DevExpress.XtraEditors.TextEdit)(dlg.DvUserControl1, "txtPwd").Text = "Eddy#2026a"
+                                                                                           FieldOf(Of DevExpress.XtraEditors.TextEdit)(dlg.DvUserControl1, "txtConPwd").Text = "Eddy#2026a"
+                                                                                           FieldOf(Of DevExpress.XtraEditors.TextEdit)(dlg.DvUserControl1, "txtFullName").Text = "Eddy Gray"
+                                                                                           FieldOf(Of DevExpress.XtraEditors.TextEdit)(dlg.DvUserControl1, "txtEmail").Text = "eddy@example.org"
+                                                                                           dlg.BtnSave.PerformClick()
+                                                                                           blnSaved = dlg.DialogResult = DialogResult.OK
+                                                                                           If dlg.Visible Then dlg.Close()
+                                                                                       End Sub)
+                                                      Reveal(users.cmdAddUser)
+                                                      users.cmdAddUser.PerformClick()
+                                                      users.Close()
+                                                  End Sub)
+            frm.tbtnManageUsers.PerformClick()
+            Assert.False(blnSaved)
+            Assert.Equal({DVCommon.ModMain.Message("GU18")}, Messages.ToArray)
+            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM USERMASTER WHERE USERNAME = @N", "N", strName))
         Finally
             CloseMain(frm)
         End Try
