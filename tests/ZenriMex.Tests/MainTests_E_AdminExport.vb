@@ -1,8 +1,9 @@
 Imports Xunit
 
-' frmMain's grid list exported (J-018m-35) as PDF, XLS, XLSX and XML into the folder picked (the file
-' named after the tab), or shown as a report in the print preview; Print (J-018m-34): the grid's
-' list in the print preview, written from there as a PDF file.
+' frmMain's grid list exported (J-018m-35) as PDF, XLSX and XML into the folder picked (the file
+' named after the tab), or shown as a report in the print preview (the window's Export List menu
+' hides its XLS item); Print (J-018m-34): the grid's list in the print preview, written from there
+' as a PDF file.
 Public Class MainTests_E_AdminExport
 
     Private Shared Function NewDir() As String
@@ -23,7 +24,7 @@ Public Class MainTests_E_AdminExport
         Return strCab
     End Function
 
-    ''' <summary>The texts of the first sheet's cells of a workbook file (XLS or XLSX).</summary>
+    ''' <summary>The texts of the first sheet's cells of a workbook file.</summary>
     Private Shared Function SheetTexts(ByVal strFile As String) As List(Of String)
         Dim texts As New List(Of String)
         Using fs As New IO.FileStream(strFile, IO.FileMode.Open, IO.FileAccess.Read)
@@ -54,24 +55,6 @@ Public Class MainTests_E_AdminExport
             Using doc As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(strFile, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
                 Assert.True(doc.PageCount >= 1)
             End Using
-        Finally
-            CloseMain(frm)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub ExportListAsXlsWritesTheGridsRows()
-        Dim frm As ZenriMex.frmMain = OpenMain()
-        Try
-            Dim strDocs As String() = Nothing
-            Dim strCab As String = ShowList(frm, strDocs)
-            Dim strDir As String = NewDir()
-            PickFolder(strDir)
-            frm.btnXls.PerformClick()
-            Dim texts As List(Of String) = SheetTexts(IO.Path.Combine(strDir, strCab & ".xls"))
-            For Each strDoc As String In strDocs
-                Assert.Contains(strDoc, texts)
-            Next
         Finally
             CloseMain(frm)
         End Try
