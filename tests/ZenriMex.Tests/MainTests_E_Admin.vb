@@ -4,7 +4,9 @@ Imports Xunit
 ' The main window's administration menu (J-018m-63): the Security Report lists each user's rights on
 ' a cabinet, the Audit Query what was done in the date range asked, Edit Profile Index opens the
 ' options on the Profiles page, where a profile is edited; Manage Users refuses a new named user while
-' the licence counts no free named key (no document server grants one).
+' the licence counts no free named key (no document server grants one). A user who is not an
+' administrator is refused the Security Report, and Edit Profile Index unless his application rights
+' give him profiles.
 Public Class MainTests_E_Admin
 
     ''' <summary>The rows of the next table window (its grid), as the window shows them; the window then closed. A date range asked before it is taken as offered (this month).</summary>
@@ -128,6 +130,38 @@ Public Class MainTests_E_Admin
             Assert.Equal({DVCommon.ModMain.Message("GU18")}, Messages.ToArray)
             Assert.Equal("0", Scalar("SELECT COUNT(*) FROM USERMASTER WHERE USERNAME = @N", "N", strName))
         Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub AUserWhoIsNotAnAdministratorIsRefusedTheReportAndProfilesWithoutTheRight()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strUser As String = NewUser("Clerk")
+            Exec("UPDATE USERMASTER SET APPRIGHT = 'YNYYYY' WHERE USERID = @U", "U", strUser)
+            ZenriMex.StartSession(ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM USERMASTER WHERE USERID = '" & strUser & "'").Rows(0))
+            Assert.False(ZenriMex.MainModule.blnIsAdmin)
+            Dim rows = NextTableWindow()
+            frm.mnuSecurityReport.PerformClick()
+            Assert.Null(rows())
+            Dim blnOpened As Boolean = False
+            OnDialog("frmOptions") = Sub(f)
+                                         blnOpened = True
+                                         f.BeginInvoke(New Action(AddressOf CType(f, ZenriMex.frmOptions).cmdCancel.PerformClick))
+                                     End Sub
+            frm.tbtnEditProfIndx.PerformClick()
+            Assert.False(blnOpened)
+            Assert.Equal({DVCommon.ModMain.Message("A49"), DVCommon.ModMain.Message("A49")}, Messages.ToArray)
+            ' the right to make profiles and index fields given: the profiles open
+            Exec("UPDATE USERMASTER SET APPRIGHT = 'YYYYYY' WHERE USERID = @U", "U", strUser)
+            OnDialog("frmOptions") = Sub(f)
+                                         blnOpened = True
+                                         f.BeginInvoke(New Action(AddressOf CType(f, ZenriMex.frmOptions).cmdCancel.PerformClick))
+                                     End Sub
+            frm.tbtnEditProfIndx.PerformClick()
+            Assert.True(blnOpened)
+        Finally
+            OnDialog.Remove("XtraForm")
             CloseMain(frm)
         End Try
     End Sub
