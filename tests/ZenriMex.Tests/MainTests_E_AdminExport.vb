@@ -117,8 +117,9 @@ Public Class MainTests_E_AdminExport
         Try
             Dim strDocs As String() = Nothing
             ShowList(frm, strDocs)
+            Dim before As List(Of DevExpress.XtraPrinting.Preview.PrintPreviewFormEx) = Application.OpenForms.OfType(Of DevExpress.XtraPrinting.Preview.PrintPreviewFormEx).ToList
             frm.btnShowReport.PerformClick()
-            preview = Application.OpenForms.OfType(Of DevExpress.XtraPrinting.Preview.PrintPreviewFormEx).Single
+            preview = Application.OpenForms.OfType(Of DevExpress.XtraPrinting.Preview.PrintPreviewFormEx).Single(Function(p) Not before.Contains(p))
             Dim texts As List(Of String) = PreviewTexts(preview.PrintingSystem)
             For Each strDoc As String In strDocs
                 Assert.Contains(strDoc, texts)
