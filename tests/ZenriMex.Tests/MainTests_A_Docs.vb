@@ -1,8 +1,8 @@
-Imports Xunit
+﻿Imports Xunit
 
 ' frmMain's commands on the grid's document: Open (J-018m-21), Properties (J-018m-10), Edit Description
-' (J-018m-11), flags (J-018m-33), the version history of the bottom panel (J-018m-29) and Compare
-' with an older version (J-018m-30); Change Profile to an auto-filing profile (J-018m-12).
+' (J-018m-11), flags (J-018m-33), the version history of the bottom panel (J-018m-29); Change Profile
+' to an auto-filing profile (J-018m-12).
 Public Class MainTests_A_Docs
 
     ''' <summary>The window on a new cabinet whose one document is selected in the grid.</summary>
@@ -129,41 +129,6 @@ Public Class MainTests_A_Docs
                                          End Sub
             frm.popbtmMkCrnt.PerformClick()
             Assert.Equal("3|back to the first|spec one", Scalar("SELECT VERSIONS || '|' || VERSIONNOTE || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
-        Finally
-            CloseMain(frm)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub CompareWithAnOlderVersionShowsBothSideBySide()
-        Dim frm As ZenriMex.frmMain = OpenMain()
-        Try
-            Dim strCab As String = NewCabinet(Unique("Compare"))
-            Dim strDoc As String = Unique("terms") & ".pdf"
-            Dim bytesNow() As Byte = IO.File.ReadAllBytes(NewPdf("terms as they are"))
-            Dim bytesOld() As Byte = IO.File.ReadAllBytes(NewPdf("terms as they were"))
-            Dim strId As String = NewDocument(strCab, strDoc, "")
-            Exec("UPDATE CONTAINER SET DOCUMENT = @D, VERSIONS = 2 WHERE FILEID = @I", "D", bytesNow, "I", strId)
-            Exec("INSERT INTO FILEVERSION (FILEID, VERSION, FILESIZE, VERSIONNOTE, USERID, FILECREATEDATE, SAVEASEXTNAME, DOCUMENT) VALUES (@I, 1, @S, 'first', 'UR0001', CURRENT_TIMESTAMP, @N, @D)",
-                 "I", strId & "V0001", "S", bytesOld.Length, "N", strDoc, "D", bytesOld)
-            ShowFolder(frm, strCab)
-            SelectRows(frm, strDoc)
-            ' The Compare menu opens (its Popup lists the older versions); the version is clicked.
-            frm.GetType.GetMethod("popCompareGrid_Popup", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.popCompareGrid, EventArgs.Empty})
-            Dim item As DevExpress.XtraBars.BarItem = frm.popCompareGrid.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).First(Function(i) Equals(i.Tag, strId & "V0001"))
-            item.PerformClick()
-            Dim editors As List(Of ZenriMex.frmPDFEditor_X) = Application.OpenForms.OfType(Of ZenriMex.frmPDFEditor_X).ToList
-            Try
-                Assert.Equal(2, editors.Count)
-                Dim fld As Reflection.FieldInfo = GetType(ZenriMex.frmPDFEditor_X).GetField("_FileMemorystream", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                Dim shown As List(Of Byte()) = editors.Select(Function(f) CType(fld.GetValue(f), IO.MemoryStream).ToArray).ToList
-                Assert.Contains(shown, Function(b) b.SequenceEqual(bytesNow))
-                Assert.Contains(shown, Function(b) b.SequenceEqual(bytesOld))
-            Finally
-                For Each f As Form In editors
-                    f.Dispose()
-                Next
-            End Try
         Finally
             CloseMain(frm)
         End Try

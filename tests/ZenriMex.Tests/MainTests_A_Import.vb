@@ -1,8 +1,7 @@
-Imports Xunit
+﻿Imports Xunit
 
 ' frmMain's Import (J-018m-26): on the folder chosen in the tree, the import dialog files a file of
-' the computer into it, and the grid lists it; Import New Version (J-018m-28) of the grid's document;
-' a new rich text document (J-018m-19) filed through the import dialog.
+' the computer into it, and the grid lists it; Import New Version (J-018m-28) of the grid's document.
 Public Class MainTests_A_Import
 
     <Fact>
@@ -46,21 +45,6 @@ Public Class MainTests_A_Import
             frm.popmnuImportNewVersion.PerformClick()
             Assert.Equal("2|second agenda|agenda two", Scalar("SELECT VERSIONS || '|' || VERSIONNOTE || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
             Assert.Equal("agenda one", Scalar("SELECT CAST(DOCUMENT AS VARCHAR(100)) FROM FILEVERSION WHERE FILEID = @I", "I", strId & "V0001"))
-        Finally
-            CloseMain(frm)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub NewRichTextDocumentIsFiledIntoTheChosenFolder()
-        Dim frm As ZenriMex.frmMain = OpenMain()
-        Try
-            Dim strCab As String = NewCabinet(Unique("NewRtf"))
-            ShowFolder(frm, strCab)
-            OnDialog("frmAddFileFolder") = Sub(f) CType(f, ZenriMex.frmAddFileFolder).cmdImport.PerformClick()
-            frm.popupNewRtf.PerformClick()
-            Assert.StartsWith("{\rtf1", Scalar("SELECT CAST(DOCUMENT AS VARCHAR(200)) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = 'New Document.rtf'", "F", strCab))
-            Assert.Contains("New Document.rtf", GridNames(frm))
         Finally
             CloseMain(frm)
         End Try

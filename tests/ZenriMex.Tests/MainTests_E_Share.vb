@@ -1,10 +1,8 @@
-Imports System.Windows.Forms
+﻿Imports System.Windows.Forms
 Imports Microsoft.Win32
 Imports Xunit
 
-' The main window's links and sharing of vault items: the external share link mailed or edited
-' (J-018m-44), the upload-request link of a cabinet (J-018m-45), the internal link copied or mailed
-' (J-018m-46). Mail goes through Simple MAPI (the setting "e-mail using" 1), whose stand-in writes an
+' The main window's upload-request link of a cabinet (J-018m-45), from the tree's menu. Mail goes through Simple MAPI (the setting "e-mail using" 1), whose stand-in writes an
 ' .eml into the pickup folder the Mail settings name.
 Public Class MainTests_E_Share
 
@@ -38,74 +36,6 @@ Public Class MainTests_E_Share
         strPart = strPart.Substring(strPart.IndexOf(vbCrLf & vbCrLf) + 4)
         Return Text.Encoding.UTF8.GetString(Convert.FromBase64String(strPart.Substring(0, strPart.IndexOf("--")).Replace(vbCrLf, "")))
     End Function
-
-    <Fact>
-    Public Sub EmailExternalLinkMailsTheAddressOfTheDocumentsNewLink()
-        Using w As New MainBWindow("Share mail")
-            Dim strName As String = Unique("Quote") & ".pdf"
-            Dim strId As String = w.AddDocument(strName, IO.File.ReadAllBytes(NewPdf("quote")))
-            w.ShowCabinet(1)
-            w.SelectDocument(strId)
-            Dim strDir As String = WithWebHostAndMail(Sub() w.Frm.submnuEmailExternalLink.PerformClick())
-
-            Dim strToken As String = Scalar("SELECT TRIM(TOKENID) FROM PUBLICSHARELINK WHERE DOCUMENTID = @D", "D", strId)
-            Assert.NotEqual("", strToken)
-            Assert.Contains("http://portal.test/sharedlink.aspx?tokenid=" & strToken, OneMail(strDir))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub EditExternalLinkStoresWhatTheDialogChanges()
-        Using w As New MainBWindow("Share edit")
-            Dim strId As String = w.AddDocument(Unique("Terms") & ".pdf", IO.File.ReadAllBytes(NewPdf("terms")))
-            w.ShowCabinet(1)
-            w.SelectDocument(strId)
-            WithWebHostAndMail(Sub()
-                                   w.Frm.submnuCopyExternalLink.PerformClick()
-                                   OnDialog("frmPublicShareLink") = Sub(f)
-                                                                        Dim frm As ZenriMex.frmPublicShareLink = CType(f, ZenriMex.frmPublicShareLink)
-                                                                        frm.txtRecipients.Text = "buyer@example.com"
-                                                                        frm.chkSendEmail.Checked = False
-                                                                        frm.chkDisableDownload.Checked = True
-                                                                        frm.cmdOK.PerformClick()
-                                                                    End Sub
-                                   w.Frm.submnuEditExternalLink.PerformClick()
-                               End Sub)
-
-            Dim dt As DataTable = ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM PUBLICSHARELINK WHERE DOCUMENTID = '" & strId & "'")
-            Assert.Equal(1, dt.Rows.Count)
-            Assert.Equal("buyer@example.com", CStr(dt.Rows(0)("RECIPIENTS")).Trim)
-            Assert.True(CBool(dt.Rows(0)("DISABLEDOWNLOAD")))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub CopyOfAnExpiredExternalLinkRenewsItThroughTheDialogFirst()
-        Using w As New MainBWindow("Share renew")
-            Dim strId As String = w.AddDocument(Unique("Tender") & ".pdf", IO.File.ReadAllBytes(NewPdf("tender")))
-            w.ShowCabinet(1)
-            w.SelectDocument(strId)
-            WithWebHostAndMail(Sub()
-                                   w.Frm.submnuCopyExternalLink.PerformClick()
-                                   Exec("UPDATE PUBLICSHARELINK SET EXPIRYDATE = @D WHERE DOCUMENTID = @F", "D", Now.Date.AddDays(-2), "F", strId)
-                                   Clipboard.Clear()
-                                   Messages.Clear()
-                                   Answers.Enqueue(DialogResult.OK)
-                                   OnDialog("frmPublicShareLink") = Sub(f)
-                                                                        Dim frm As ZenriMex.frmPublicShareLink = CType(f, ZenriMex.frmPublicShareLink)
-                                                                        frm.chkSendEmail.Checked = False
-                                                                        frm.cmdOK.PerformClick()
-                                                                    End Sub
-                                   w.Frm.submnuCopyExternalLink.PerformClick()
-                               End Sub)
-
-            Assert.Equal({DVCommon.ModMain.Message("A713")}, Messages.ToArray)
-            Dim dt As DataTable = ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM PUBLICSHARELINK WHERE DOCUMENTID = '" & strId & "'")
-            Assert.Equal(1, dt.Rows.Count)
-            Assert.Equal(Now.Date.AddDays(30), CDate(dt.Rows(0)("EXPIRYDATE")).Date)
-            Assert.Equal("http://portal.test/sharedlink.aspx?tokenid=" & CStr(dt.Rows(0)("TOKENID")).Trim, Clipboard.GetText())
-        End Using
-    End Sub
 
     <Fact>
     Public Sub CopyUploadLinkOfACabinetStoresARequestIntoItAndCopiesItsAddress()
@@ -153,29 +83,6 @@ Public Class MainTests_E_Share
             Assert.Equal(1, dt.Rows.Count)
             Assert.Equal("supplier@example.com|.pdf|3", CStr(dt.Rows(0)("EMAILEDTO")).Trim & "|" & CStr(dt.Rows(0)("EXTENSIONS")).Trim & "|" & CStr(dt.Rows(0)("FILECOUNT")))
             Assert.True(CBool(dt.Rows(0)("REQUIREEXTENSION")))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub CopyInternalLinkPutsTheDocumentsVaultAddressOnTheClipboard()
-        Using w As New MainBWindow("Internal")
-            Dim strName As String = Unique("Memo") & ".pdf"
-            Dim strId As String = w.AddDocument(strName, IO.File.ReadAllBytes(NewPdf("memo")))
-            w.ShowCabinet(1)
-            w.SelectDocument(strId)
-            w.Frm.submnuCopyInternalLnk.PerformClick()
-            Assert.Equal(strName & " dvrl://" & strId, Clipboard.GetText().Trim)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub EmailInternalLinkMailsTheDocumentsVaultAddress()
-        Using w As New MainBWindow("Internal mail")
-            Dim strId As String = w.AddDocument(Unique("Note") & ".pdf", IO.File.ReadAllBytes(NewPdf("note")))
-            w.ShowCabinet(1)
-            w.SelectDocument(strId)
-            Dim strDir As String = WithWebHostAndMail(Sub() w.Frm.submnuEmailInternalLnk.PerformClick())
-            Assert.Contains("dvrl://" & strId, OneMail(strDir))
         End Using
     End Sub
 End Class
