@@ -23,6 +23,10 @@ Partial Public Class FrmPDFViewer_new
         arrOwnerID = New ArrayList
         arrDesc = New ArrayList
         InitializeComponent()
+        ' The viewer's extensions and the ids of its bars and panes, which its load and commands use.
+        uiInst = CType(pdfctrl.Inst.GetExtension("UIX"), PDFXEdit.IUIX_Inst)
+        fsInst = CType(pdfctrl.Inst.GetExtension("AFS"), PDFXEdit.IAFS_Inst)
+        nIDS = PdfXChangeIDs(pdfctrl.Inst)
         Me.Text = My.Resources.frmPDFViewerTitle & " - " & strflname.Substring(strflname.LastIndexOf("\") + 1)
         AddHandler Me.Load, AddressOf FrmViewer_new_Load
         AddHandler Me.FormClosing, AddressOf FrmViewer_new_FormClosing

@@ -250,6 +250,14 @@ Partial Module MainModule
         Return strPath
     End Function
 
+    ''' <summary>
+    ''' Where a document checked out by the user lies: the check-out folder and the document's name
+    ''' path in the vault, as CLSCHECKINCHECKOUT.CHECKOUT writes it and CHECKIN reads it back.
+    ''' </summary>
+    Public Function CheckedOutFilePath(ByVal strFileId As String) As String
+        Return GetCheckOutPathValue() & RemovePeriodFromFolderName(GetPath(strFileId, "N").Split(">"c)(1))
+    End Function
+
     ''' <summary>The network path a mapped drive ("X:") stands for; the drive itself when it is local.</summary>
     Public Function GetUNCPath(ByVal strDrive As String) As String
         Try

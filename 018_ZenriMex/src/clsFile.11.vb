@@ -103,7 +103,7 @@ Partial Public Class clsFile
         For Each intRow As Integer In objMain.gvActiveView.GetSelectedRows()
             Dim strId As String = CStr(objMain.gvActiveView.GetRowCellValue(intRow, "ID"))
             If strId Is Nothing OrElse Not IsCheckoutByMe(strId) Then Continue For
-            Dim strLocal As String = Path.Combine(GetCheckOutPathValue(), CStr(objMain.gvActiveView.GetRowCellValue(intRow, "NAME")))
+            Dim strLocal As String = CheckedOutFilePath(strId)
             Dim data() As Byte = GetBytesFromFile(strLocal)
             If data Is Nothing Then Continue For
             ' A new version keeps the content it replaces as the file's FILEVERSION row, as CHECKIN_FILEFOLDER does.

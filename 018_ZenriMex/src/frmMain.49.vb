@@ -37,7 +37,7 @@ Partial Public Class frmMain
             End If
             If Not CheckOutItems(New List(Of String()) From {New String() {CStr(dr("PATH")), strId, strName}}, New List(Of DataRow) From {dr}) Then Return ""
         End If
-        Dim strLocal As String = IO.Path.Combine(GetCheckOutPathValue(), strName)
+        Dim strLocal As String = CheckedOutFilePath(strId)
         If Not IO.File.Exists(strLocal) AndAlso Not DownloadFile(strLocal, strId, True, False, Nothing, True, True) Then Return ""
         Return strLocal
     End Function

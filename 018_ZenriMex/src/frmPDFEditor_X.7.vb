@@ -27,6 +27,11 @@ Partial Public Class frmPDFEditor_X
         FileID = Path.GetFileName(If(strIDPath, ""))
         FileName = Path.GetFileName(If(strFilePath, ""))
         InitializeComponent()
+        ' The editor's extensions and the ids of its bars and panes, which the commands the form adds use.
+        uiInst = CType(pdfctrl.Inst.GetExtension("UIX"), PDFXEdit.IUIX_Inst)
+        fsInst = CType(pdfctrl.Inst.GetExtension("AFS"), PDFXEdit.IAFS_Inst)
+        auxInst = CType(pdfctrl.Inst.GetExtension("AUX"), PDFXEdit.IAUX_Inst)
+        nIDS = PdfXChangeIDs(pdfctrl.Inst)
         AddHandler Me.Activated, AddressOf frmPDFEditor_X_Activated
         AddHandler Me.FormClosing, AddressOf frmPDFEditor_X_FormClosing
     End Sub

@@ -1,6 +1,5 @@
 // Stand-in for the PDF-XChange editor's helper extension (IAUX_Inst): error codes as text, colours.
 using System.ComponentModel;
-using System.Drawing;
 using PDFXEdit;
 
 namespace PDFXEditStandIn
@@ -12,6 +11,7 @@ namespace PDFXEditStandIn
             return string.Format("0x{0:X8}: {1}", hr, new Win32Exception(hr & 0xFFFF).Message);
         }
 
-        public object CreateColor(ColorType type) { return Color.Black; }
+        /// <summary>A new colour (black until set); only the RGB kind is made here.</summary>
+        public object CreateColor(ColorType type) { return new AuxColor(); }
     }
 }

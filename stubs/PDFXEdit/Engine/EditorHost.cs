@@ -28,6 +28,9 @@ namespace PDFXEditStandIn
             Cmds = new UiCmds(this);
             Ui = new UiInst(this);
             // The editor's own commands on its file bar.
+            // The operations this editor runs (see Operation) are known by name, as the editor's own are.
+            foreach (string operation in new[] { "op.document.optimize", "op.annots.addNew" })
+                Str2ID(operation, true);
             UiCmdBar file = Bar("cmdbar.file");
             foreach (string builtIn in new[] { "cmd.save", "cmd.Save_As" })
             {
@@ -56,9 +59,10 @@ namespace PDFXEditStandIn
             return names.TryGetValue(id, out name) ? name : null;
         }
 
+        /// <summary>A command bar by its name or by its id (Str2ID of the name): both give the same bar.</summary>
         public UiCmdBar Bar(object key)
         {
-            string name = Convert.ToString(key);
+            string name = key is int ? NameOf((int)key) ?? Convert.ToString(key) : Convert.ToString(key);
             UiCmdBar bar;
             if (!Bars.TryGetValue(name, out bar))
                 Bars[name] = bar = new UiCmdBar(this, name);

@@ -1,5 +1,6 @@
 // Stand-in for an annotation of the PDF-XChange editor core (IPXC_Annotation): a free-text box whose data, once
-// set, is drawn on its page (PDFsharp) in its rectangle, font, size and colour.
+// set, is drawn on its page (PDFsharp) in its rectangle, font and size, on its colour.
+using System;
 using System.Drawing;
 using PDFXEdit;
 using PdfSharp.Drawing;
@@ -36,9 +37,15 @@ namespace PDFXEditStandIn
                     {
                         var font = new XFont(text.Font == null ? "Arial" : text.Font.Name, text.DefaultFontSize > 0 ? text.DefaultFontSize : 12, text.Font != null && text.Font.Bold ? XFontStyleEx.Bold : XFontStyleEx.Regular);
                         double height = target.Height.Point;
-                        var box = new XRect(rect.left, height - rect.top, rect.right - rect.left, rect.top - rect.bottom);
-                        Color colour = text.Color is Color ? (Color)text.Color : Color.Black;
-                        new XTextFormatter(g).DrawString(text.Contents, font, new XSolidBrush(XColor.FromArgb(colour.R, colour.G, colour.B)), box);
+                        // The editor takes a rectangle whose top and bottom (or left and right) are given the other way round as well.
+                        var box = new XRect(Math.Min(rect.left, rect.right), height - Math.Max(rect.top, rect.bottom), Math.Abs(rect.right - rect.left), Math.Abs(rect.top - rect.bottom));
+                        // The annotation's colour (an editor colour) fills its box; the text is black.
+                        if (text.Color is AuxColor)
+                        {
+                            Color fill = ((AuxColor)text.Color).Value;
+                            g.DrawRectangle(new XSolidBrush(XColor.FromArgb(fill.R, fill.G, fill.B)), box);
+                        }
+                        new XTextFormatter(g).DrawString(text.Contents, font, XBrushes.Black, box);
                     }
                     page.Document.Store(document);
                 }
