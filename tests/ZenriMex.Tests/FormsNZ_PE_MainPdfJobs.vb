@@ -1,0 +1,63 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' The main window's PDF jobs on the grid's documents: Merge (J-018m-41) makes one new document of the
+' selected PDFs beside them; Convert to PDF and watermark (J-018m-38) writes the document as a PDF in the
+' user's file folder and lays the watermark over it.
+Public Class FormsNZ_PE_MainPdfJobs
+    <Fact>
+    Public Sub MergeOfTwoPdfsIsANewDocumentOfTheirPages()
+        Using w As New MainBWindow("Merge")
+            Dim strName As String = Unique("Part").Replace(" ", "_")
+            Dim strFirst As String = w.AddDocument(strName & "_a.pdf", IO.File.ReadAllBytes(NewPdf("one", "two")))
+            Dim strSecond As String = w.AddDocument(strName & "_b.pdf", IO.File.ReadAllBytes(NewPdf("three")))
+            w.ShowCabinet(2)
+            w.SelectDocument(strFirst)
+            For i As Integer = 0 To w.Frm.gvActiveView.RowCount - 1
+                If CStr(w.Frm.gvActiveView.GetRowCellValue(i, "ID") & "").Trim = strSecond Then w.Frm.gvActiveView.SelectRow(i)
+            Next
+            w.Frm.popMergeFile.PerformClick()
+            Dim data As Byte() = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", New ArrayList From {"F", "N"}, New ArrayList From {w.CabinetId, strName & "_a_merged.pdf"}, True), Byte())
+            Using doc As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(New IO.MemoryStream(data), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                Assert.Equal(3, doc.PageCount)
+            End Using
+            ' the documents merged stay as they were
+            Assert.Equal("3", Scalar("SELECT COUNT(*) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME STARTING WITH @N", "F", w.CabinetId, "N", strName))
+            Assert.Equal("1|1", Scalar("SELECT MAX(VERSIONS) || '|' || MIN(VERSIONS) FROM CONTAINER WHERE FILEID IN (@A, @B)", "A", strFirst, "B", strSecond))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConvertToPdfAndWatermarkOfATextDocument()
+        Dim fileSetting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.FilePath
+        Using w As New MainBWindow("Convert")
+            Dim oldPath As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(fileSetting)
+            Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "nzpe", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+            Try
+                DVCommon.ModMain.objUserDefaults.SetTagCodeValue(fileSetting, strFolder)
+                Dim strName As String = Unique("Memo").Replace(" ", "_")
+                Dim strId As String = w.AddDocument(strName & ".txt", Text.Encoding.UTF8.GetBytes("Quarterly figures"))
+                w.ShowCabinet(1)
+                w.SelectDocument(strId)
+                OnDialog("frmWatermarkPDF") =
+                    Sub(f)
+                        Dim frm As ZenriMex.frmWatermarkPDF = CType(f, ZenriMex.frmWatermarkPDF)
+                        frm.txtWatermark.Text = "DRAFT COPY"
+                        OnDialog("DialogForm") = Sub(d) d.DialogResult = DialogResult.Cancel
+                        frm.BeginInvoke(New Action(Sub() frm.btnSaveAs.PerformClick()))
+                    End Sub
+                w.Frm.popCnvrtPDFWatermark.PerformClick()
+                Dim strPdf As String = IO.Path.Combine(strFolder, "Docsvault", strName & ".pdf")
+                Assert.True(IO.File.Exists(strPdf))
+                Using viewer As New GdPicture.GdViewer
+                    viewer.DisplayFromFile(strPdf)
+                    Dim l, t, wd, h As Single
+                    Assert.True(viewer.PdfSearchText(1, "Quarterly", 1, False, l, t, wd, h))
+                    Assert.True(viewer.PdfSearchText(1, "DRAFT COPY", 1, False, l, t, wd, h))
+                End Using
+            Finally
+                DVCommon.ModMain.objUserDefaults.SetTagCodeValue(fileSetting, oldPath)
+            End Try
+        End Using
+    End Sub
+End Class
