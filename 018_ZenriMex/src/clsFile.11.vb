@@ -73,7 +73,7 @@ Partial Public Class clsFile
                 sbRefused.AppendLine(strName)
                 Continue For
             End If
-            Dim strLocal As String = Path.Combine(GetCheckOutPathValue(), strName)
+            Dim strLocal As String = CheckedOutFilePath(strId)
             If Not DownloadFile(strLocal, strId, True, False, Nothing, True, True) Then
                 sbRefused.AppendLine(strName)
                 Continue For
@@ -88,6 +88,8 @@ Partial Public Class clsFile
         If blnAsk AndAlso sbRefused.Length > 0 Then
             DevExpress.XtraEditors.XtraMessageBox.Show(Message("A137") & vbNewLine & sbRefused.ToString, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
+        ' The caller goes on with the checked-out copy while this is set (Optimize Size).
+        objMain.blnCheckoutScan = blnAny
         Return blnAny
     End Function
 

@@ -277,20 +277,8 @@ Partial Public Class frmMain
 
                         If blnCheckoutScan = True Then
                             Dim strfilefolderpath As String = Me.gvActiveView.GetRowCellValue(Me.gvActiveView.FocusedRowHandle, "PATH")
-                            strfladrs_pdf = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.ClientModuleWorkingDirectory, Nothing)
-                            Arr(1) = RemovePeriodFromFolderName(Arr(1))
-                            Dim strfilename_pdf As String = Arr(1).ToString
-                            Dim strFoldername As String
-                            strFoldername = System.IO.Path.GetDirectoryName(Arr(0))       'Bug 4870 new folder name is created when existing folder with '.' replaced with '_' getting appended to name so get the  the folder name 
-                            If strFoldername.Contains("\") Then
-                                strFoldername = System.IO.Path.GetFileName(strFoldername)
-
-                            End If
-                            ' Example: Arr(0) "D:\Store\F1\FL9" and file "a.pdf" give "F1\a.pdf".
-                            ' This is appended to the working directory, which must therefore end
-                            ' with a backslash.
-                            strfilename_pdf = strFoldername + "\" + System.IO.Path.GetFileName(Arr(1))
-                            strfladrs_pdf = strfladrs_pdf + strfilename_pdf
+                            ' The copy the check-out made, which the check-in below reads back.
+                            strfladrs_pdf = CheckedOutFilePath(strseleted)
 
                             ' The wait dialog opened here is closed on both outcomes of
                             ' PDFOptimize and again in the catch.

@@ -19,7 +19,7 @@ Partial Public Class frmMain
     ''' <summary>The place in arrfoldersOpend of the folder shown (Back and Forward move it).</summary>
     Private icurrent_folder As Integer = -1
     Private blnBackForward As Boolean = False
-    Private blnCheckoutScan As Boolean = False
+    Friend blnCheckoutScan As Boolean = False
     Private blnThRefresh As Boolean = False
     Private blnArchiveAction As Boolean = False
     ''' <summary>Since when the user has not touched mouse or keyboard; Nothing right after a fill.</summary>

@@ -84,7 +84,8 @@ Public Class FormsNZ_PE_PdfEdits
                 If Not viewer.IsDisposed Then viewer.Dispose()
             End Try
         Finally
-            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(lockSetting, oldLock)
+            ' (a setting the user never had reads as False; an empty one would not read as a Boolean)
+            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(lockSetting, If(oldLock, False))
             DVCommon.ModMain.objUserDefaults.SetTagCodeValue(panelSetting, oldPanels)
             CloseMain(frm)
         End Try
