@@ -73,7 +73,7 @@ Partial Public Class clsFile
                 sbRefused.AppendLine(strName)
                 Continue For
             End If
-            Dim strLocal As String = Path.Combine(GetCheckOutPathValue(), strName)
+            Dim strLocal As String = CheckedOutFilePath(strId)
             If Not DownloadFile(strLocal, strId, True, False, Nothing, True, True) Then
                 sbRefused.AppendLine(strName)
                 Continue For
@@ -88,6 +88,8 @@ Partial Public Class clsFile
         If blnAsk AndAlso sbRefused.Length > 0 Then
             DevExpress.XtraEditors.XtraMessageBox.Show(Message("A137") & vbNewLine & sbRefused.ToString, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
+        ' The caller goes on with the checked-out copy while this is set (Optimize Size).
+        objMain.blnCheckoutScan = blnAny
         Return blnAny
     End Function
 
@@ -103,7 +105,7 @@ Partial Public Class clsFile
         For Each intRow As Integer In objMain.gvActiveView.GetSelectedRows()
             Dim strId As String = CStr(objMain.gvActiveView.GetRowCellValue(intRow, "ID"))
             If strId Is Nothing OrElse Not IsCheckoutByMe(strId) Then Continue For
-            Dim strLocal As String = Path.Combine(GetCheckOutPathValue(), CStr(objMain.gvActiveView.GetRowCellValue(intRow, "NAME")))
+            Dim strLocal As String = CheckedOutFilePath(strId)
             Dim data() As Byte = GetBytesFromFile(strLocal)
             If data Is Nothing Then Continue For
             ' A new version keeps the content it replaces as the file's FILEVERSION row, as CHECKIN_FILEFOLDER does.
