@@ -116,13 +116,21 @@ Public Class Search
         If CHECKEDBY <> "" Then other.Add("C.CHECKOUTBY=@CHECKEDBY") : args.Add("@CHECKEDBY") : args.Add(CHECKEDBY)
         Dim dateCol As String = If(If(FILEMODE, "").IndexOf("Modified", StringComparison.OrdinalIgnoreCase) >= 0, "C.FILEMODIFIEDDATE", "C.FILECREATEDDATE")
         Dim dt As Date
-        If FROM_DT <> "" AndAlso Date.TryParseExact(FROM_DT, "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
+        ' A profile search (TYPEOFSEARCH 2) gives its created and modified dates as PS_ criteria
+        ' (see DateRange); the dialog's own date range, checked for it, is not the user's there.
+        For Each pd As String() In {New String() {"C.FILECREATEDDATE", PS_CRDTCRITERIA, PS_CRDTVALUE, "@CR"}, New String() {"C.FILEMODIFIEDDATE", PS_MDDTCRITERIA, PS_MDDTVALUE, "@MD"}}
+            Dim range() As Date = DateRange(pd(1), pd(2))
+            If range Is Nothing Then Continue For
+            other.Add(pd(0) & ">=" & pd(3) & "FROM AND " & pd(0) & "<" & pd(3) & "TO")
+            args.Add(pd(3) & "FROM") : args.Add(range(0)) : args.Add(pd(3) & "TO") : args.Add(range(1))
+        Next
+        If FROM_DT <> "" AndAlso TYPEOFSEARCH <> "2" AndAlso Date.TryParseExact(FROM_DT, "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
             other.Add(dateCol & ">=@FROMDT") : args.Add("@FROMDT") : args.Add(dt.Date)
         End If
-        If THROUGH_DT <> "" AndAlso Date.TryParseExact(THROUGH_DT, "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
+        If THROUGH_DT <> "" AndAlso TYPEOFSEARCH <> "2" AndAlso Date.TryParseExact(THROUGH_DT, "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
             other.Add(dateCol & "<@THRUDT") : args.Add("@THRUDT") : args.Add(dt.Date.AddDays(1))
         End If
-        If DAYS >= 0 AndAlso FILEMODE <> "" Then
+        If DAYS >= 0 AndAlso FILEMODE <> "" AndAlso TYPEOFSEARCH <> "2" Then
             other.Add(dateCol & ">=@DAYSDT") : args.Add("@DAYSDT") : args.Add(Date.Today.AddDays(-DAYS))
         End If
         Dim size As Double
@@ -313,9 +321,58 @@ Public Class Search
         Return Compare(have, Str(c, "CRITERIA"), wanted, Str(c, "DATATYPE"))
     End Function
 
-    ''' <summary>A stored value against the wanted one: IS (equal), CONTAINS, or =, &lt;, &gt; by kind.</summary>
+    ''' <summary>
+    ''' The days [from, to) a date criterion of the profile search stands for: IS a named period
+    ''' (TODAY, LASTWEEK, NEXT3MONTHS ...) or one date, IN the last n days, WITHIN the next n days,
+    ''' BETWEEN two dates (MM/dd/yyyy joined by ♠), =, &lt;, &gt; one date; Nothing for any other.
+    ''' </summary>
+    Private Shared Function DateRange(ByVal criteria As String, ByVal value As String) As Date()
+        Dim us As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+        Dim today As Date = Date.Today, d1, d2 As Date, n As Integer
+        Dim week As Date = today.AddDays(-((7 + today.DayOfWeek - Globalization.CultureInfo.CurrentCulture.DateTimeFormat.FirstDayOfWeek) Mod 7))
+        Dim month As New Date(today.Year, today.Month, 1), year As New Date(today.Year, 1, 1)
+        value = If(value, "").Trim()
+        Select Case If(criteria, "").Trim().ToUpperInvariant()
+            Case "IN" : If Integer.TryParse(value, n) Then Return {today.AddDays(-n), today.AddDays(1)}
+            Case "WITHIN" : If Integer.TryParse(value, n) Then Return {today, today.AddDays(n + 1)}
+            Case "BETWEEN"
+                Dim parts() As String = value.Split("♠"c)
+                If parts.Length = 2 AndAlso Date.TryParse(parts(0), us, Globalization.DateTimeStyles.None, d1) AndAlso Date.TryParse(parts(1), us, Globalization.DateTimeStyles.None, d2) Then Return {d1.Date, d2.Date.AddDays(1)}
+            Case "IS", "="
+                Select Case value.ToUpperInvariant()
+                    Case "TODAY" : Return {today, today.AddDays(1)}
+                    Case "YESTERDAY" : Return {today.AddDays(-1), today}
+                    Case "TOMORROW" : Return {today.AddDays(1), today.AddDays(2)}
+                    Case "THISWEEK" : Return {week, week.AddDays(7)}
+                    Case "LASTWEEK" : Return {week.AddDays(-7), week}
+                    Case "NEXTWEEK" : Return {week.AddDays(7), week.AddDays(14)}
+                    Case "THISMONTH" : Return {month, month.AddMonths(1)}
+                    Case "LASTMONTH" : Return {month.AddMonths(-1), month}
+                    Case "NEXTMONTH" : Return {month.AddMonths(1), month.AddMonths(2)}
+                    Case "LAST3MONTHS" : Return {month.AddMonths(-3), month}
+                    Case "NEXT3MONTHS" : Return {month.AddMonths(1), month.AddMonths(4)}
+                    Case "LAST6MONTHS" : Return {month.AddMonths(-6), month}
+                    Case "NEXT6MONTHS" : Return {month.AddMonths(1), month.AddMonths(7)}
+                    Case "THISYEAR" : Return {year, year.AddYears(1)}
+                    Case "LASTYEAR" : Return {year.AddYears(-1), year}
+                    Case "NEXTYEAR" : Return {year.AddYears(1), year.AddYears(2)}
+                End Select
+                If Date.TryParse(value, us, Globalization.DateTimeStyles.None, d1) Then Return {d1.Date, d1.Date.AddDays(1)}
+            Case "<" : If Date.TryParse(value, us, Globalization.DateTimeStyles.None, d1) Then Return {New Date(1, 1, 1), d1.Date}
+            Case ">" : If Date.TryParse(value, us, Globalization.DateTimeStyles.None, d1) Then Return {d1.Date.AddDays(1), New Date(9999, 12, 31)}
+        End Select
+        Return Nothing
+    End Function
+
+    ''' <summary>A stored value against the wanted one: IS (equal), CONTAINS, or =, &lt;, &gt; by kind; IN, WITHIN, BETWEEN and a date's IS by DateRange.</summary>
     Private Shared Function Compare(ByVal have As String, ByVal criteria As String, ByVal wanted As String, ByVal datatype As String) As Boolean
-        Select Case criteria.Trim().ToUpperInvariant()
+        Dim crit As String = criteria.Trim().ToUpperInvariant()
+        If crit = "IN" OrElse crit = "WITHIN" OrElse crit = "BETWEEN" OrElse (crit = "IS" AndAlso String.Equals(datatype, "DATE", StringComparison.OrdinalIgnoreCase)) Then
+            ' A date index against the days the criterion stands for.
+            Dim range() As Date = DateRange(crit, wanted), d As Date
+            Return range IsNot Nothing AndAlso Date.TryParse(have, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) AndAlso d >= range(0) AndAlso d < range(1)
+        End If
+        Select Case crit
             Case "CONTAINS"
                 Return have.IndexOf(wanted, StringComparison.OrdinalIgnoreCase) >= 0
             Case "IS", ""
