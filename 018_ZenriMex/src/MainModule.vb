@@ -224,7 +224,8 @@ Public Module MainModule
     ' The grid, search and tab state.
     Public blnthumbnail As Boolean = False
     Public blnClickOnGrid As Boolean = False
-    Public blnSearchThread As Boolean = False
+    ' True while no search runs (a search sets it False until it is over).
+    Public blnSearchThread As Boolean = True
     Public blnSaveSearch As Boolean = False
     Public strsearchText As String = ""
     Public strSaveSearchNo As String = ""

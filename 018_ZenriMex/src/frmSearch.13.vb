@@ -114,6 +114,8 @@ Partial Public Class frmSearch
                 If dtdate.Rows.Count = 0 Then
                     FilldtDate()
                 End If
+                ' The tab's search is kept (dsSaveSearch) for its title and tip, and for Save Search.
+                FillSaveSearch()
                 objMain.SetSearchTabText(dtdate)
                 blnImgShow = objMain.grpImage.Visible
                 objMain.grpImage.Visible = False

@@ -88,6 +88,9 @@ Partial Public Class frmSearch
         Dim ds As DataSet = Await Task.Run(Function() search.SetSearchQueryFromDB())
         If Not objfrmSearchWaitForm.IsDisposed Then objfrmSearchWaitForm.Close()
         SetGridSearch(ds)
+        ' The search is over (as its wait window's Cancel also says): the search tab may be left
+        ' and another search, a saved one too, started.
+        blnSearchThread = True
     End Function
 
     ''' <summary>The free-text search: the words in names, content and index values.</summary>

@@ -1,0 +1,120 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' The main window's saved searches (J-018m-53) and the profile search's date conditions:
+' a saved search run from the search tree lists its documents in a search tab named after it, with
+' its criteria as the tab's tip; Refine shows its criteria in the search dialog to be run anew;
+' Edit saves the dialog's changed criteria over it; Delete takes it out of the database and the
+' tree. The profile search panel's date index picked "between" two dates lists only the documents
+' whose date lies in that range.
+Public Class MainTests_E_Search
+    Private Shared Function GridIds(ByVal frm As ZenriMex.frmMain) As List(Of String)
+        Dim ids As New List(Of String)
+        If frm.gvActiveView Is Nothing Then Return ids
+        For i As Integer = 0 To frm.gvActiveView.RowCount - 1
+            ids.Add(CStr(frm.gvActiveView.GetRowCellValue(i, "ID") & "").Trim)
+        Next
+        Return ids
+    End Function
+
+    ''' <summary>A saved search (as Save Search stores one) of the administrator: the words in document names.</summary>
+    Private Shared Function SavedSearch(ByVal strName As String, ByVal strWord As String, ByVal strShowCriteria As String) As String
+        Dim strNo As String = "SS" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
+        Exec("INSERT INTO SAVESEARCH (SSNO, SSNAME, CONDFLG, SFNAME, SDESC, SCONT, SVERSION, SNOTE, SPATH, SPROFILE, VERSION, SEARCHTEXT, SFOLDERFILE, SOWNER, SECURITY, TYPEOFSEARCH, SHOWCRITERIA, SRCH_IN_CURNT_FOLDER, ARCHIVED) " &
+             "VALUES (@NO, @N, 0, 'Y', 'N', 'N', 'N', 'N', 'DV', '0', 0, @W, 1, 'UR0001', '1', '1', @SC, 0, 0)",
+             "NO", strNo, "N", strName, "W", strWord, "SC", strShowCriteria)
+        Return strNo
+    End Function
+
+    ''' <summary>The saved search's node of the search tree (read again first), focused as a click does it.</summary>
+    Private Shared Sub FocusSavedSearch(ByVal w As MainBWindow, ByVal strNo As String)
+        w.Frm.FillSaveSearchTree()
+        Dim node As DevExpress.XtraTreeList.Nodes.TreeListNode = Nothing
+        For Each n As DevExpress.XtraTreeList.Nodes.TreeListNode In w.Frm.trvSearch.Nodes(0).Nodes
+            If CStr(n.Tag) = strNo Then node = n
+        Next
+        Assert.NotNull(node)
+        w.Frm.trvSearch.SetFocusedNode(node)
+    End Sub
+
+    Private Shared Sub Invoke(ByVal w As MainBWindow, ByVal strHandler As String, ByVal ParamArray args() As Object)
+        GetType(ZenriMex.frmMain).GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.Frm, args)
+    End Sub
+
+    <Fact>
+    Public Sub SavedSearchRunsFromTheTreeInATabNamedAfterIt()
+        Using w As New MainBWindow("Saved search run")
+            Dim strWord As String = "Zr" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strHit As String = w.AddDocument("Contract " & strWord & ".txt", Text.Encoding.ASCII.GetBytes("contract"))
+            Dim strOther As String = w.AddDocument(Unique("Memo") & ".txt", Text.Encoding.ASCII.GetBytes("memo"))
+            Dim strName As String = Unique("Contracts")
+            Dim strNo As String = SavedSearch(strName, strWord, "N")
+
+            FocusSavedSearch(w, strNo)
+            Invoke(w, "trvSearch_DoubleClick", w.Frm.trvSearch, EventArgs.Empty)
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso GridIds(w.Frm).Contains(strHit) AndAlso w.Frm.tcmain.SelectedTabPage.Text = strName)
+
+            Assert.Contains(strHit, GridIds(w.Frm))
+            Assert.DoesNotContain(strOther, GridIds(w.Frm))
+            Assert.Equal(strName, w.Frm.tcmain.SelectedTabPage.Text)
+            Assert.Contains(strWord, w.Frm.tcmain.SelectedTabPage.Tooltip)
+        End Using
+    End Sub
+
+    ''' <summary>A profile (PFD + k) with one date index, Due (PRD + k), and a document of the window's cabinet per date (MM/dd/yyyy, as the index editor stores it).</summary>
+    Private Shared Function DatedDocuments(ByVal w As MainBWindow, ByVal k As String, ByVal ParamArray dates() As String) As List(Of String)
+        Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES (@P, 'Due', 'Date')", "P", "PRD" & k)
+        Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES (@F, @N)", "F", "PFD" & k, "N", Unique("Bill"))
+        Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES (@F, @P, 1)", "F", "PFD" & k, "P", "PRD" & k)
+        Dim ids As New List(Of String)
+        For Each strDate As String In dates
+            Dim strId As String = w.AddDocument(Unique("bill") & ".txt", Text.Encoding.ASCII.GetBytes("bill"))
+            Exec("UPDATE CONTAINER SET PROFID = @F WHERE FILEID = @I", "F", "PFD" & k, "I", strId)
+            Exec("INSERT INTO FILEPROPERTIES (FILEID, PROPERTYID, PROPERTYVALUE) VALUES (@I, @P, @V)", "I", strId, "P", "PRD" & k, "V", strDate)
+            ids.Add(strId)
+        Next
+        Return ids
+    End Function
+
+    Private Shared Function Field(Of T)(ByVal frm As ZenriMex.frmProfileSearch, ByVal strName As String) As T
+        ' a WithEvents field keeps its control under the name with an underscore
+        Dim fi As Reflection.FieldInfo = GetType(ZenriMex.frmProfileSearch).GetField(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If fi Is Nothing Then fi = GetType(ZenriMex.frmProfileSearch).GetField("_" & strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return CType(fi.GetValue(frm), T)
+    End Function
+
+    <Fact>
+    Public Sub ProfileSearchDateBetweenListsTheDocumentsInTheRangeOnly()
+        Using w As New MainBWindow("Profile search dates")
+            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
+            Dim ids As List(Of String) = DatedDocuments(w, k, "03/10/2026", "03/31/2026", "06/15/2026", "02/28/2026")
+            Dim strError As String = Nothing
+            OnDialog("frmProfileSearch") = Sub(f)
+                                               Try
+                                                   Dim frm As ZenriMex.frmProfileSearch = CType(f, ZenriMex.frmProfileSearch)
+                                                   frm.lkpProfile.EditValue = "PFD" & k
+                                                   ' the date picker of the Due index: Between 03/01/2026 and 03/31/2026, closed
+                                                   frm.gvProfile.FocusedRowHandle = 0
+                                                   Field(Of DevExpress.XtraEditors.LookUpEdit)(frm, "lkpdatecriteria").EditValue = "BETWEEN"
+                                                   Field(Of DevExpress.XtraEditors.DateEdit)(frm, "dt_From").EditValue = New Date(2026, 3, 1)
+                                                   Field(Of DevExpress.XtraEditors.DateEdit)(frm, "dt_TO").EditValue = New Date(2026, 3, 31)
+                                                   GetType(ZenriMex.frmProfileSearch).GetMethod("reppopContainerDate_Closed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                                       Invoke(frm, New Object() {Nothing, New DevExpress.XtraEditors.Controls.ClosedEventArgs(DevExpress.XtraEditors.PopupForm.PopupCloseMode.Normal)})
+                                                   frm.btnSearch.PerformClick()
+                                               Catch ex As Exception
+                                                   strError = ex.ToString
+                                               End Try
+                                               If f.Visible Then f.Close()
+                                           End Sub
+            w.Frm.tbtnProfileSearchs.PerformClick()
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso GridIds(w.Frm).Contains(ids(0)), 20)
+
+            Assert.Null(strError)
+            Dim found As List(Of String) = GridIds(w.Frm)
+            Assert.Contains(ids(0), found)
+            Assert.Contains(ids(1), found)
+            Assert.DoesNotContain(ids(2), found)
+            Assert.DoesNotContain(ids(3), found)
+        End Using
+    End Sub
+End Class
