@@ -19,7 +19,9 @@ Public Class MainTests_E_Search
 
     ''' <summary>A saved search (as Save Search stores one) of the administrator: the words in document names.</summary>
     Private Shared Function SavedSearch(ByVal strName As String, ByVal strWord As String, ByVal strShowCriteria As String) As String
-        Dim strNo As String = "SS" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
+        ' numbered as Save Search numbers them (the next after the highest), clear of the built-in ones
+        Dim strLast As String = Scalar("SELECT MAX(SSNO) FROM SAVESEARCH WHERE SSNO LIKE 'SS%' AND SSNO <> 'SS9999'").Trim
+        Dim strNo As String = "SS" & Math.Max(If(strLast = "", 0, CInt(strLast.Substring(2))) + 1, 5001).ToString("0000")
         Exec("INSERT INTO SAVESEARCH (SSNO, SSNAME, CONDFLG, SFNAME, SDESC, SCONT, SVERSION, SNOTE, SPATH, SPROFILE, VERSION, SEARCHTEXT, SFOLDERFILE, SOWNER, SECURITY, TYPEOFSEARCH, SHOWCRITERIA, SRCH_IN_CURNT_FOLDER, ARCHIVED) " &
              "VALUES (@NO, @N, 0, 'Y', 'N', 'N', 'N', 'N', 'DV', '0', 0, @W, 1, 'UR0001', '1', '1', @SC, 0, 0)",
              "NO", strNo, "N", strName, "W", strWord, "SC", strShowCriteria)
@@ -58,6 +60,73 @@ Public Class MainTests_E_Search
             Assert.DoesNotContain(strOther, GridIds(w.Frm))
             Assert.Equal(strName, w.Frm.tcmain.SelectedTabPage.Text)
             Assert.Contains(strWord, w.Frm.tcmain.SelectedTabPage.Tooltip)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RefineShowsTheSavedCriteriaAndRunsTheChangedSearch()
+        Using w As New MainBWindow("Saved search refine")
+            Dim strWord As String = "Zf" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strNewWord As String = "Zg" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strOld As String = w.AddDocument("Offer " & strWord & ".txt", Text.Encoding.ASCII.GetBytes("offer"))
+            Dim strNew As String = w.AddDocument("Offer " & strNewWord & ".txt", Text.Encoding.ASCII.GetBytes("offer"))
+            Dim strNo As String = SavedSearch(Unique("Offers"), strWord, "N")
+            Dim strShown As String = Nothing, blnName As Boolean
+            OnDialog("frmSearch") = Sub(f)
+                                        Dim frm As ZenriMex.frmSearch = CType(f, ZenriMex.frmSearch)
+                                        strShown = frm.mruSearchText.Text
+                                        blnName = frm.cbkFileName.Checked
+                                        frm.mruSearchText.Text = strNewWord
+                                        frm.BeginInvoke(New Action(Sub() frm.cmdSearch_Click(frm, EventArgs.Empty)))
+                                    End Sub
+            FocusSavedSearch(w, strNo)
+            Invoke(w, "popupSaveSearchrefine_ItemClick", Nothing, Nothing)
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso GridIds(w.Frm).Contains(strNew))
+
+            Assert.Equal(strWord, strShown)
+            Assert.True(blnName)
+            Assert.Contains(strNew, GridIds(w.Frm))
+            Assert.DoesNotContain(strOld, GridIds(w.Frm))
+            ' the saved search itself stays as it was
+            Assert.Equal(strWord, Scalar("SELECT SEARCHTEXT FROM SAVESEARCH WHERE SSNO = @N", "N", strNo).Trim)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditSavesTheChangedCriteriaOverTheSavedSearch()
+        Using w As New MainBWindow("Saved search edit")
+            Dim strWord As String = "Ze" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strNewWord As String = "Zh" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strName As String = Unique("Orders")
+            Dim strNo As String = SavedSearch(strName, strWord, "N")
+            Dim intCount As Integer = CInt(Scalar("SELECT COUNT(*) FROM SAVESEARCH"))
+            OnDialog("frmSearch") = Sub(f)
+                                        Dim frm As ZenriMex.frmSearch = CType(f, ZenriMex.frmSearch)
+                                        frm.mruSearchText.Text = strNewWord
+                                        frm.BeginInvoke(New Action(Sub()
+                                                                       frm.btnAdvSave.PerformClick()
+                                                                       frm.Close()
+                                                                   End Sub))
+                                    End Sub
+            FocusSavedSearch(w, strNo)
+            Invoke(w, "popupsavesearchEdit_ItemClick", Nothing, Nothing)
+
+            Assert.Equal(strNewWord, Scalar("SELECT SEARCHTEXT FROM SAVESEARCH WHERE SSNO = @N", "N", strNo).Trim)
+            Assert.Equal(strName, Scalar("SELECT SSNAME FROM SAVESEARCH WHERE SSNO = @N", "N", strNo).Trim)
+            Assert.Equal(intCount, CInt(Scalar("SELECT COUNT(*) FROM SAVESEARCH")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteTakesTheSavedSearchOutOfTheDatabaseAndTheTree()
+        Using w As New MainBWindow("Saved search delete")
+            Dim strNo As String = SavedSearch(Unique("Old letters"), "Zd" & Guid.NewGuid.ToString("N").Substring(0, 8), "N")
+            FocusSavedSearch(w, strNo)
+            Answers.Enqueue(DialogResult.Yes)
+            Invoke(w, "popupSaveSearchDelete_ItemClick", Nothing, Nothing)
+
+            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM SAVESEARCH WHERE SSNO = @N", "N", strNo))
+            Assert.DoesNotContain(strNo, w.Frm.trvSearch.Nodes(0).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Select(Function(n) CStr(n.Tag)))
         End Using
     End Sub
 
