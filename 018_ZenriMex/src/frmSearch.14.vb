@@ -111,6 +111,8 @@ Partial Public Class frmSearch
         objfrmSearchWaitForm = New frmSearchWaitForm(objclssearch)
         ShowPanel = AddressOf ShowSearchPanel
         SetGridSearch(objclssearch.SetSearchQueryFromDB())
+        ' over as the advanced search is (see SearchFromDB)
+        blnSearchThread = True
     End Sub
 
     ''' <summary>Search is possible once any criterion is given.</summary>

@@ -1,12 +1,12 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's saved searches (J-018m-53) and the profile search's date conditions:
-' a saved search run from the search tree lists its documents in a search tab named after it, with
-' its criteria as the tab's tip; Refine shows its criteria in the search dialog to be run anew;
-' Edit saves the dialog's changed criteria over it; Delete takes it out of the database and the
-' tree. The profile search panel's date index picked "between" two dates lists only the documents
-' whose date lies in that range.
+' The main window's saved searches (J-018m-53) and searches (J-018m-52): a saved search run from
+' the search tree lists its documents in a search tab named after it, with its criteria as the
+' tab's tip; Refine shows its criteria in the search dialog to be run anew; Edit saves the dialog's
+' changed criteria over it; Delete takes it out of the database and the tree. After a quick search
+' another tab can be chosen again. The profile search panel's date index picked "between" two dates
+' lists only the documents whose date lies in that range.
 Public Class MainTests_E_Search
     Private Shared Function GridIds(ByVal frm As ZenriMex.frmMain) As List(Of String)
         Dim ids As New List(Of String)
@@ -60,6 +60,26 @@ Public Class MainTests_E_Search
             Assert.DoesNotContain(strOther, GridIds(w.Frm))
             Assert.Equal(strName, w.Frm.tcmain.SelectedTabPage.Text)
             Assert.Contains(strWord, w.Frm.tcmain.SelectedTabPage.Tooltip)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AfterAQuickSearchTheCabinetsTabCanBeChosenAgain()
+        Using w As New MainBWindow("Quick search over")
+            Dim strWord As String = "Zt" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strHit As String = w.AddDocument("Order " & strWord & ".txt", Text.Encoding.ASCII.GetBytes("order"))
+            w.Frm.tbtnSearchMain.EditValue = strWord
+            Invoke(w, "repmruSearch_ButtonClick", Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(w.Frm.repmruSearch.Buttons(0)))
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso GridIds(w.Frm).Contains(strHit))
+            Assert.Contains(strHit, GridIds(w.Frm))
+            Dim intSearch As Integer = w.Frm.tcmain.SelectedTabPageIndex
+
+            ' the first tab clicked: the search is over, so the tab may be left
+            w.Frm.tcmain.SelectedTabPageIndex = 0
+            MainBWindow.WaitFor(Function() w.Frm.tcmain.SelectedTabPageIndex = 0, 2)
+            Assert.NotEqual(intSearch, 0)
+            Assert.Equal(0, w.Frm.tcmain.SelectedTabPageIndex)
+            Assert.NotEqual("<Search>", CStr(w.Frm.tcmain.SelectedTabPage.Tag))
         End Using
     End Sub
 
