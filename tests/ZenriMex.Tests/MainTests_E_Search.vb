@@ -6,7 +6,8 @@ Imports Xunit
 ' tab's tip; Refine shows its criteria in the search dialog to be run anew; Edit saves the dialog's
 ' changed criteria over it; Delete takes it out of the database and the tree. After a quick search
 ' another tab can be chosen again. The profile search panel's date index picked "between" two dates
-' lists only the documents whose date lies in that range.
+' lists only the documents whose date lies in that range, and a created date "in" the last days
+' only the documents created since.
 Public Class MainTests_E_Search
     Private Shared Function GridIds(ByVal frm As ZenriMex.frmMain) As List(Of String)
         Dim ids As New List(Of String)
@@ -204,6 +205,40 @@ Public Class MainTests_E_Search
             Assert.Contains(ids(1), found)
             Assert.DoesNotContain(ids(2), found)
             Assert.DoesNotContain(ids(3), found)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProfileSearchCreatedInTheLastDaysListsTheNewerDocumentsOnly()
+        Using w As New MainBWindow("Profile search created")
+            Dim strWord As String = "Zc" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strNew As String = w.AddDocument("Plan " & strWord & ".txt", Text.Encoding.ASCII.GetBytes("plan"))
+            Dim strOld As String = w.AddDocument("Plan " & strWord & " draft.txt", Text.Encoding.ASCII.GetBytes("plan"))
+            Exec("UPDATE CONTAINER SET FILECREATEDDATE = @D WHERE FILEID = @I", "D", Date.Now.AddDays(-10), "I", strNew)
+            Exec("UPDATE CONTAINER SET FILECREATEDDATE = @D WHERE FILEID = @I", "D", Date.Now.AddDays(-40), "I", strOld)
+            Dim strError As String = Nothing
+            OnDialog("frmProfileSearch") = Sub(f)
+                                               Try
+                                                   Dim frm As ZenriMex.frmProfileSearch = CType(f, ZenriMex.frmProfileSearch)
+                                                   frm.gvContentSearch.SetRowCellValue(frm.gvContentSearch.LocateByValue("ID", "DV0001"), "VALUE", strWord)
+                                                   ' the created date's picker: In the last 30 days, closed
+                                                   frm.gvContentSearch.FocusedRowHandle = frm.gvContentSearch.LocateByValue("ID", "DV0005")
+                                                   Field(Of DevExpress.XtraEditors.LookUpEdit)(frm, "lkpdatecriteria").EditValue = "IN"
+                                                   Field(Of DevExpress.XtraEditors.SpinEdit)(frm, "spndate").Value = 30
+                                                   GetType(ZenriMex.frmProfileSearch).GetMethod("reppopContainerDate_srch_Closed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                                       Invoke(frm, New Object() {Nothing, New DevExpress.XtraEditors.Controls.ClosedEventArgs(DevExpress.XtraEditors.PopupForm.PopupCloseMode.Normal)})
+                                                   frm.btnSearch.PerformClick()
+                                               Catch ex As Exception
+                                                   strError = ex.ToString
+                                               End Try
+                                               If f.Visible Then f.Close()
+                                           End Sub
+            w.Frm.tbtnProfileSearchs.PerformClick()
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso GridIds(w.Frm).Contains(strNew), 20)
+
+            Assert.Null(strError)
+            Assert.Contains(strNew, GridIds(w.Frm))
+            Assert.DoesNotContain(strOld, GridIds(w.Frm))
         End Using
     End Sub
 End Class
