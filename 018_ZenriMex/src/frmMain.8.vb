@@ -750,8 +750,9 @@ Partial Public Class frmMain
                         Else
                             setModuleContext("Explorer")
                         End If
-                        ''Records the selected rows to select them again later
-                        intRowSelectedindx = gvActiveView.GetSelectedRows()
+                        ''Records the selected rows to select them again later (the window's first tab,
+                        ' added by its load, comes before any grid: as the counts above, it has none)
+                        If Not gvActiveView Is Nothing Then intRowSelectedindx = gvActiveView.GetSelectedRows()
 
                         tbtnBack.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
                         tbtnForward.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
