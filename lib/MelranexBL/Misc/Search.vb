@@ -64,8 +64,9 @@ Public Class Search
     ''' <summary>
     ''' The index conditions of a profile search (SPROFILE "1"): rows with CONDITION (AND/OR with
     ''' the row before), PROFILENAME (profile ID), PROPERTYNAME (property ID), CRITERIA (IS,
-    ''' CONTAINS, =, &lt;, &gt;), PROPERTYVALUE and DATATYPE. The ID "-99" or the value ProfileAny
-    ''' matches anything, the value ProfileEmpty a property without value.
+    ''' CONTAINS, =, &lt;, &gt;; for dates also IN, WITHIN, BETWEEN), PROPERTYVALUE and DATATYPE.
+    ''' The ID "-99" or the value ProfileAny matches anything, the value ProfileEmpty a property
+    ''' without value.
     ''' </summary>
     Public Property ProfileConditions As DataTable
     ''' <summary>How the index conditions join the other criteria: "And" or "Or".</summary>
