@@ -98,9 +98,10 @@ Partial Public Class frmgdpict_scanner
 
                 ' arrdocid1 is indexed with the form field x. The options-panel slide also writes
                 ' x on every timer tick, so the entry chosen depends on x at call time. A Nothing
-                ' arrdocid1 throws here and the error is only logged.
-                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("DOCID") = arrdocid1(x) Select c)
-                    For Each rdrProperty As DataRow In (From d In profpropbat.dsFl_Prof.Tables("PROPERTIES") Where d.Field(Of Integer)("DOCID") = rdr.Item("DOCID") Select d)
+                ' arrdocid1 throws here and the error is only logged. The document's number is
+                ' ATTACH_ID (PROFCNT in the values; DOCID keeps it as text).
+                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("ATTACH_ID") = arrdocid1(x) Select c)
+                    For Each rdrProperty As DataRow In (From d In profpropbat.dsFl_Prof.Tables("PROPERTIES") Where d.Field(Of Integer)("PROFCNT") = rdr.Item("ATTACH_ID") Select d)
                         Dim rowfilemaster As DataRow = dsFile.Tables("FILEPROPERTIES").NewRow
                         rowfilemaster("PROFILEID") = rdr("PROFILEID")
                         rowfilemaster("PROPERTYID") = rdrProperty("PROPERTYID")
@@ -185,11 +186,11 @@ Partial Public Class frmgdpict_scanner
                 Exit Sub
             End If
             If blnsel = False Then
-                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("DOCID") = arrdocid1(x) Select c)
-                    ' The inner query reads the same FILEDETAILS table by the outer row's DOCID,
-                    ' and every field comes from rdr. So k rows sharing a DOCID give k × k
-                    ' container rows.
-                    For Each rdrProperty As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("DOCID") = rdr("DOCID") Select c)
+                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("ATTACH_ID") = arrdocid1(x) Select c)
+                    ' The inner query reads the same FILEDETAILS table by the outer row's number
+                    ' (ATTACH_ID), and every field comes from rdr. So k rows sharing a number give
+                    ' k × k container rows.
+                    For Each rdrProperty As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("ATTACH_ID") = rdr("ATTACH_ID") Select c)
                         Dim rowfilereation As DataRow = dsFile.Tables("CONTAINER").NewRow
                         rowfilereation("FILESIZE") = FileLen(strScanFolderName & rdr("FILENAMEPATH").ToString)
                         rowfilereation("PARENTFOLDERPATH") = "\File"

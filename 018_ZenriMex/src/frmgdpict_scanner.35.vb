@@ -151,7 +151,7 @@ Partial Public Class frmgdpict_scanner
         ICPlace(rdgScanner, pnlRadiogrpscanner, 6, 4, 330, 26)
         pnlSimpleScan.Dock = DockStyle.Fill
         pnlbatchscan.Dock = DockStyle.Fill
-        DockPanel2_Container.Controls.AddRange(New Control() {pnlSimpleScan, pnlbatchscan, pnlRadiogrpscanner})
+        DockPanel2_Container.Controls.AddRange(New Control() {pnlSimpleScan, pnlbatchscan, pnlsavebtn, pnlRadiogrpscanner})
 
         ' simple scan
         GroupControl1.Text = "Scanner"
@@ -163,8 +163,7 @@ Partial Public Class frmgdpict_scanner
         ICPlace(lkpSimScanSettings, GroupControl1, 80, 51, 180, 20)
         ICPlace(hypsimAddEditScanSetting, GroupControl1, 266, 53, 80, 18, "Add/edit")
         ICPlace(chkScanUI, GroupControl1, 6, 78, 330, 19, "Show the scanner's own window")
-        ICPlace(btnScan, GroupControl1, 8, 100, 90, 24, "&Scan")
-        ICPlace(btnsimopt, GroupControl1, 104, 100, 90, 24, "Options...")
+        ICPlace(btnsimopt, GroupControl1, 8, 100, 90, 24, "Options...")
         GroupControl2.Text = "Document"
         GroupControl2.Dock = DockStyle.Top
         GroupControl2.Height = 136
@@ -181,16 +180,19 @@ Partial Public Class frmgdpict_scanner
         grpsimprofile.Dock = DockStyle.Fill
         PropProfSim.Dock = DockStyle.Fill
         grpsimprofile.Controls.Add(PropProfSim)
+        ' Scan, Import and Close below both scan panels: Scan and Close serve the batch scan too (its
+        ' Import is its own panel's; the mode change hides the simple Import)
         pnlsavebtn.Dock = DockStyle.Bottom
         pnlsavebtn.Height = 36
-        ICPlace(btnSimImport, pnlsavebtn, 8, 6, 100, 24, "&Import")
+        ICPlace(btnScan, pnlsavebtn, 8, 6, 100, 24, "&Scan")
+        ICPlace(btnSimImport, pnlsavebtn, 124, 6, 100, 24, "&Import")
         ICPlace(btnClose, pnlsavebtn, 240, 6, 100, 24, "&Close")
         ' the buttons' starting states, as their handlers read them (a first Scan is a new scan)
         btnScan.Tag = "SCAN"
         btnClose.Tag = "CLOSE"
         ICPlace(test, pnlsavebtn, 120, 6, 10, 10, "")
         test.Visible = False
-        pnlSimpleScan.Controls.AddRange(New Control() {grpsimprofile, pnlsavebtn, GroupControl2, GroupControl1})
+        pnlSimpleScan.Controls.AddRange(New Control() {grpsimprofile, GroupControl2, GroupControl1})
 
         ' batch scan
         GroupControl3.Text = "Scanner"
