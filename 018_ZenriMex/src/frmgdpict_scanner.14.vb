@@ -96,11 +96,11 @@ Partial Public Class frmgdpict_scanner
             End If
             If blnsel = False Then
 
-                ' arrdocid1 is indexed with the form field x. The options-panel slide also writes
-                ' x on every timer tick, so the entry chosen depends on x at call time. A Nothing
-                ' arrdocid1 throws here and the error is only logged. The document's number is
-                ' ATTACH_ID (PROFCNT in the values; DOCID keeps it as text).
-                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("ATTACH_ID") = arrdocid1(x) Select c)
+                ' The documents of arrdocid1 that go to the folder fldr (arrdocid1 was indexed with
+                ' the form field x, which the options-panel slide writes, so only one document
+                ' was filed). A Nothing arrdocid1 throws here and the error is only logged. The
+                ' document's number is ATTACH_ID (PROFCNT in the values; DOCID keeps it as text).
+                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where arrdocid1.Contains(c.Field(Of Integer)("ATTACH_ID")) AndAlso c("ATTACH_NMBR") = fldr Select c)
                     For Each rdrProperty As DataRow In (From d In profpropbat.dsFl_Prof.Tables("PROPERTIES") Where d.Field(Of Integer)("PROFCNT") = rdr.Item("ATTACH_ID") Select d)
                         Dim rowfilemaster As DataRow = dsFile.Tables("FILEPROPERTIES").NewRow
                         rowfilemaster("PROFILEID") = rdr("PROFILEID")
@@ -113,7 +113,7 @@ Partial Public Class frmgdpict_scanner
                 Next
             Else
 
-                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("PROFILECODE") = arrdocid1(x) Select c)
+                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where arrdocid1.Contains(c.Field(Of Integer)("PROFILECODE")) AndAlso c("ATTACH_NMBR") = fldr Select c)
                     For Each rdrProperty As DataRow In (From d In profpropbat.dsFl_Prof.Tables("PROPERTIES") Where d.Field(Of Integer)("PROFCNT") = rdr.Item("PROFCNT") Select d)
                         Dim rowfilemaster As DataRow = dsFile.Tables("FILEPROPERTIES").NewRow
                         rowfilemaster("PROFILEID") = rdr("PROFILEID")
@@ -186,7 +186,7 @@ Partial Public Class frmgdpict_scanner
                 Exit Sub
             End If
             If blnsel = False Then
-                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("ATTACH_ID") = arrdocid1(x) Select c)
+                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where arrdocid1.Contains(c.Field(Of Integer)("ATTACH_ID")) AndAlso c("ATTACH_NMBR") = fldr Select c)
                     ' The inner query reads the same FILEDETAILS table by the outer row's number
                     ' (ATTACH_ID), and every field comes from rdr. So k rows sharing a number give
                     ' k × k container rows.
@@ -227,7 +227,7 @@ Partial Public Class frmgdpict_scanner
                     Next
                 Next
             Else
-                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("PROFILECODE") = arrdocid1(x) Select c)
+                For Each rdr As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where arrdocid1.Contains(c.Field(Of Integer)("PROFILECODE")) AndAlso c("ATTACH_NMBR") = fldr Select c)
                     ' Same pairing by PROFCNT: k FILEDETAILS rows sharing a PROFCNT give k × k
                     ' container rows, all filled from rdr.
                     For Each rdrProperty As DataRow In (From c In profpropbat.dsFl_Prof.Tables("FILEDETAILS") Where c.Field(Of Integer)("PROFCNT") = rdr("PROFCNT") Select c)

@@ -22,6 +22,19 @@ Public Class FormsAMTests_Scan5
         Return strDir
     End Function
 
+    ''' <summary>The page picture of strDir named strName with a Code 39 barcode of strText printed on it.</summary>
+    Private Shared Sub PrintBarcode(ByVal strDir As String, ByVal strName As String, ByVal strText As String)
+        Dim writer As New ZXing.BarcodeWriter With {.Format = ZXing.BarcodeFormat.CODE_39,
+                                                    .Options = New ZXing.Common.EncodingOptions With {.Width = 240, .Height = 80, .Margin = 10}}
+        Dim strFile As String = Path.Combine(strDir, strName)
+        Dim page As New Drawing.Bitmap(strFile)
+        Using bmp As New Drawing.Bitmap(page), code As Drawing.Bitmap = writer.Write(strText), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
+            page.Dispose()
+            g.DrawImage(code, 30, 200, code.Width, code.Height)
+            bmp.Save(strFile, Drawing.Imaging.ImageFormat.Png)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' The main window's Scan on the cabinet with the folder scanner on strDir; in the scanner window
     ''' act (the user's part), then the window closed. "Scan more?" is answered Done.
@@ -105,6 +118,37 @@ Public Class FormsAMTests_Scan5
         Finally
             CloseMain(frm)
             Directory.Delete(strDir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BatchScanStartsANewDocumentAtEachPageWithTheChosenBarcode()
+        ' three pages, the second with a Code 39 barcode; a scan setting that separates at Code 39 (32)
+        Dim strDir As String = ScanPages(3)
+        PrintBarcode(strDir, "page1.png", "NEXT-DOC")
+        Dim strSetting As String = NewId("SC")
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Exec("INSERT INTO SCAN_SETTING (SCAN_SETTING_ID, SCANSETTINGNAME, SCANMODE, QUALITY, PAPERSIZE, FILEFORMAT, FEEDER, SKIPBLANKPAGETHRESH, AUTODESKEW, " &
+             "DUPLEXSCANNING, THRESHOLD, BRIGHTNESS, CONTRAST, AUTOROTATE, PROG_INDICATOR, REMOVEBORDER, REMOVEWHITEBORDER, NEGATE, OCR, FILE_SEPTR, ""OPTION"", " &
+             "DEF_FILE_NAME, FILE_NAME_COUNTER) SELECT @I, @N, SCANMODE, QUALITY, PAPERSIZE, FILEFORMAT, FEEDER, SKIPBLANKPAGETHRESH, AUTODESKEW, DUPLEXSCANNING, " &
+             "THRESHOLD, BRIGHTNESS, CONTRAST, AUTOROTATE, PROG_INDICATOR, REMOVEBORDER, REMOVEWHITEBORDER, NEGATE, OCR, 2, '32', DEF_FILE_NAME, FILE_NAME_COUNTER " &
+             "FROM SCAN_SETTING WHERE SCAN_SETTING_ID = 'SC0001'", "I", strSetting, "N", Unique("Barcode"))
+        Try
+            Dim strCab As String = NewCabinet(Unique("Batch"))
+            KeepingSettings(Sub()
+                                ' the user's last choice in the scanner window: batch scan with that setting
+                                ZenriMex.MainModule.editXml("ScanType", "1")
+                                ZenriMex.MainModule.editXml("ScanSettingID", strSetting)
+                                ScanInWindow(frm, strCab, strDir, Sub(scanner)
+                                                                      scanner.btnScan.PerformClick()
+                                                                      BatchButton(scanner, "btnBatImport").PerformClick() ' Import all
+                                                                  End Sub)
+                            End Sub)
+            Assert.Equal({1, 2}, StoredPages(strCab).Select(Function(p) CInt(p.Substring(p.LastIndexOf(":"c) + 1))).ToArray)
+        Finally
+            CloseMain(frm)
+            Directory.Delete(strDir, True)
+            Exec("DELETE FROM SCAN_SETTING WHERE SCAN_SETTING_ID = @I", "I", strSetting)
         End Try
     End Sub
 End Class
