@@ -71,9 +71,10 @@ Partial Public Class frmMain
         Try
             Dim intId As Integer = FocusedWFRun()
             If intId = 0 Then Exit Sub
-            Dim blnHigh As Boolean = CStr(DbScalar("SELECT PRIORITY FROM WFINSTANCEMASTER WHERE INSTANCEID=@P0", intId) & "").Trim = "H"
-            objDB.cmdExecuteNonQuery("UPDATE WFINSTANCEMASTER SET PRIORITY=@P WHERE INSTANCEID=@ID", New ArrayList From {"P", "ID"}, New ArrayList From {If(blnHigh, "N", "H"), intId})
-            If gvActiveView.Columns("PRIORITY") IsNot Nothing Then gvActiveView.SetFocusedRowCellValue("PRIORITY", If(blnHigh, "N", "H"))
+            ' PRIORITY is the run's 0/1 flag (as the task window's Priority toggles it)
+            Dim blnHigh As Boolean = CBool(DbScalar("SELECT COALESCE(PRIORITY, 0) FROM WFINSTANCEMASTER WHERE INSTANCEID=@P0", intId))
+            objDB.cmdExecuteNonQuery("UPDATE WFINSTANCEMASTER SET PRIORITY=@P WHERE INSTANCEID=@ID", New ArrayList From {"P", "ID"}, New ArrayList From {Not blnHigh, intId})
+            If gvActiveView.Columns("PRIORITY") IsNot Nothing Then gvActiveView.SetFocusedRowCellValue("PRIORITY", Not blnHigh)
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then MessageBox.Show(ex.ToString)
@@ -97,7 +98,7 @@ Partial Public Class frmMain
             Dim strResult As String = DVSendEmail.clsSendEmail.SendEmail(String.Join(";", lstMail), "", "", DVCommon.SMTPSettings.SenderEmail, strSubject,
                                                                          strSubject & vbNewLine & CStr(dt.Rows(0)("DUEDATE") & ""), Nothing, DVCommon.SMTPSettings.SMTPHost, DVCommon.SMTPSettings.PortNo,
                                                                          DVCommon.SMTPSettings.UserName, DVCommon.SMTPSettings.Pwd, DVCommon.SMTPSettings.EnabledSSL, DVCommon.SMTPSettings.SenderName)
-            XtraMessageBox.Show(If(strResult = "", Message("A362"), strResult), strDVTitleClient, MessageBoxButtons.OK, If(strResult = "", MessageBoxIcon.Information, MessageBoxIcon.Exclamation))
+            XtraMessageBox.Show(If(strResult = "", Message("EA13"), strResult), strDVTitleClient, MessageBoxButtons.OK, If(strResult = "", MessageBoxIcon.Information, MessageBoxIcon.Exclamation))
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then MessageBox.Show(ex.ToString)
