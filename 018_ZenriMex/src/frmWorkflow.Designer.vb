@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmWorkflow
     Inherits DevExpress.XtraEditors.XtraForm
 
