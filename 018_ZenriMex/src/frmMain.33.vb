@@ -188,11 +188,11 @@ Partial Public Class frmMain
 #End Region
 
 #Region " Tabs "
-    ''' <summary>Adds an empty tab at the end: the spare tab a folder opens in.</summary>
+    ''' <summary>Adds an empty tab at the end, tagged "&lt;New Tab&gt;": the spare tab a folder or task list opens in.</summary>
     Public Sub AddTabPage()
         Dim page As New XtraTabPage
         page.Text = My.Resources.App_NewTab
-        page.Tag = ""
+        page.Tag = "<New Tab>"
         tcmain.TabPages.Add(page)
     End Sub
 

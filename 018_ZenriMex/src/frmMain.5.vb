@@ -539,6 +539,8 @@ Partial Public Class frmMain
                     DvDocViewer.SetNoPreview(False)
                     DvPDFViewer1.setnopreview(True)
                     objNode = trvExplorer.FocusedNode
+                    ' The tab is tagged with the path of the node it shows, as the calendar's is below.
+                    tcmain.SelectedTabPage.Tag = objNode.Item("PATH")
                     ' Each workflow list tag selects its fill mode. Any other WFLOW tag keeps the
                     ' previous objclsWorkflow.
                     If objNode.Tag.ToString.StartsWith("WFLOW") Then

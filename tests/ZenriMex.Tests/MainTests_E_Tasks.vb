@@ -1,0 +1,83 @@
+Imports Xunit
+
+' The main window's task lists (J-018m-57): Tasks of the tool bar lists the tasks sent to the user
+' in a tab of its own; Edit, Delete and Priority of the task tool bar work on the list's focused task.
+Public Class MainTests_E_Tasks
+    ''' <summary>A pending task from one user to another (TASKROUTING), new to its receiver.</summary>
+    Private Shared Function SentTask(ByVal strOwner As String, ByVal strUser As String) As String
+        If Scalar("SELECT COUNT(*) FROM USERMASTER WHERE USERID = 'UR0087'") = "0" Then
+            Exec("INSERT INTO USERMASTER (USERID, USERNAME, FULLNAME, DELFLAG, ACTIVE) VALUES ('UR0087', 'carol87', 'carol87', '1', '1')")
+        End If
+        Dim strTask As String = "TR" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
+        Exec("INSERT INTO TASKROUTING (TASKID, TASKTITLE, DUEDATE, CREATIONDATE, PRIORITY, OWNERID, USERID, STATUS, NEWTASKFLAG) " &
+             "VALUES (@T, @N, @D, CURRENT_TIMESTAMP, 'N', @O, @U, 'C', 'Y')", "T", strTask, "N", Unique("Renew the lease"), "D", Today.AddDays(3), "O", strOwner, "U", strUser)
+        Return strTask
+    End Function
+
+    Private Shared Function ListedTasks(ByVal w As MainBWindow) As List(Of String)
+        Dim ids As New List(Of String)
+        For i As Integer = 0 To w.Frm.gvActiveView.RowCount - 1
+            ids.Add(CStr(w.Frm.gvActiveView.GetRowCellValue(i, "TASKID") & "").Trim)
+        Next
+        Return ids
+    End Function
+
+    ''' <summary>Tasks of the tool bar, the task tree's list (0 Task In, 1 Task Out) chosen and the task's row focused.</summary>
+    Private Shared Sub ShowTask(ByVal w As MainBWindow, ByVal intList As Integer, ByVal strTask As String)
+        w.Frm.tbtnTask.PerformClick()
+        If intList <> 0 Then w.Frm.trvTask.SetFocusedNode(w.Frm.trvTask.Nodes(intList))
+        Dim intRow As Integer = ListedTasks(w).IndexOf(strTask)
+        If intRow < 0 Then Throw New InvalidOperationException("task " & strTask & " not listed")
+        w.Frm.gvActiveView.FocusedRowHandle = intRow
+    End Sub
+
+    <Fact>
+    Public Sub TaskSentToTheUserIsListedInTaskIn()
+        Using w As New MainBWindow("Tasks E")
+            Dim strTask As String = SentTask("UR0087", "UR0001")
+            w.Frm.tbtnTask.PerformClick()
+            Assert.Equal("<Task In>", CStr(w.Frm.tcmain.SelectedTabPage.Tag))
+            Assert.Contains(strTask, ListedTasks(w))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OpeningANewTaskOfTaskInMarksItRead()
+        Using w As New MainBWindow("Tasks E")
+            Dim strTask As String = SentTask("UR0087", "UR0001")
+            ShowTask(w, 0, strTask)
+            OnDialog("frmNewTask") = Later(Sub(f)
+                                               CType(f, ZenriMex.frmNewTask).cmdCancel.PerformClick()
+                                               If f.Visible Then f.Close()
+                                           End Sub)
+            w.Frm.tbtnEditTask.PerformClick()
+            Assert.Equal("N", Scalar("SELECT NEWTASKFLAG FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeletedSentTaskLeavesTheDatabaseAndTheList()
+        Using w As New MainBWindow("Tasks E")
+            Dim strTask As String = SentTask("UR0001", "UR0087")
+            ShowTask(w, 1, strTask)
+            OnDialog("frmYesNo") = Later(Sub(f)
+                                             CType(f, ZenriMex.frmYesNo).btnYes.PerformClick()
+                                             If f.Visible Then f.Close()
+                                         End Sub)
+            w.Frm.tbtnDeleteTask.PerformClick()
+            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
+            Assert.DoesNotContain(strTask, ListedTasks(w))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PriorityOfASentTaskTurnsHighAndTellsItsReceiver()
+        Using w As New MainBWindow("Tasks E")
+            Dim strTask As String = SentTask("UR0001", "UR0087")
+            ShowTask(w, 1, strTask)
+            w.Frm.tbtnPriority.PerformClick()
+            Assert.Equal("H", Scalar("SELECT PRIORITY FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM EVENTNOTIFICATION WHERE REFID = @T AND USERID = 'UR0087'", "T", strTask))
+        End Using
+    End Sub
+End Class
