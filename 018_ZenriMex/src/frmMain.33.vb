@@ -242,7 +242,7 @@ Partial Public Class frmMain
             Dim dt As DataTable = CType(grid.DataSource, DataTable)
             If Not dt.Columns.Contains("THUMBNAIL") Then Continue For
             For Each dr As DataRow In dt.Rows
-                If TypeOf dr("THUMBNAIL") Is Image AndAlso Not imglstmain.Images.Contains(CType(dr("THUMBNAIL"), Image)) Then CType(dr("THUMBNAIL"), Image).Dispose()
+                If TypeOf dr("THUMBNAIL") Is Image Then CType(dr("THUMBNAIL"), Image).Dispose()
             Next
         Next
     End Sub

@@ -385,6 +385,8 @@ Partial Public Class frmMain
                                                  If RestoreItems(lst) > 0 Then
                                                      grid.DataSource = RecycleBinTable()
                                                      RefreshTree()
+                                                     ' the tab shown is filled again, not reused as it was
+                                                     EditHashTable(IO.Path.GetFileName(CStr(tcmain.SelectedTabPage.Tag)), True)
                                                      FillTabPage()
                                                  End If
                                              End Sub
