@@ -300,6 +300,12 @@ Partial Public Class frmMain
             WaitCursor()
             blnClickOnGrid = False
             objtree.FillChildrenOnce(e.Node)
+            ' The calendar's node opens the calendar (as its favourite does); leaving it, the tree is the explorer's again.
+            If CStr(e.Node.Tag) = "Calendar" Then
+                setModuleContext("Calendar")
+            ElseIf strModule = "Calendar" Then
+                setModuleContext("Explorer")
+            End If
             FillTabPage()
             MenuEnableDisable(CStr(e.Node.Tag))
             StatusbarDisplay()

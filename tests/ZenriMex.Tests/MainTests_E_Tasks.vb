@@ -80,4 +80,39 @@ Public Class MainTests_E_Tasks
             Assert.Equal("1", Scalar("SELECT COUNT(*) FROM EVENTNOTIFICATION WHERE REFID = @T AND USERID = 'UR0087'", "T", strTask))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub CalendarOfTheTreeShowsTheUsersTasksOnTheirDueDates()
+        Using w As New MainBWindow("Tasks E")
+            Dim strTask As String = SentTask("UR0087", "UR0001")
+            w.Frm.trvExplorer.SetFocusedNode(w.Frm.trvExplorer.FindNodeByFieldValue("PATH", "Calendar"))
+            Dim apt As DevExpress.XtraScheduler.Appointment = w.Frm.SchedulerStorage1.Appointments.Items.FirstOrDefault(Function(a) a.Description = strTask)
+            Assert.NotNull(apt)
+            Assert.Equal(Today.AddDays(3), apt.Start)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReminderDueSinceTheLastLookShowsWithTheWindowAndDismissEndsIt()
+        Start()
+        Dim dtNow As Date = Now
+        ' the user last looked five minutes ago; the task's reminder is this minute
+        ZenriMex.MainModule.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.DATETIMEONCLIENTPC, dtNow.AddMinutes(-5).ToString("MM/dd/yyyy HH:mm", Globalization.CultureInfo.InvariantCulture))
+        Dim strTask As String = SentTask("UR0087", "UR0001")
+        Exec("UPDATE TASKROUTING SET REMINDERDATE = @D, REMINDERTIME = @T WHERE TASKID = @ID", "D", dtNow.Date, "T", dtNow.ToString("HH:mm"), "ID", strTask)
+        Dim strTitle As String = Scalar("SELECT TASKTITLE FROM TASKROUTING WHERE TASKID = @ID", "ID", strTask)
+        Using w As New MainBWindow("Tasks E")
+            Dim reminders As List(Of ZenriMex.frmReminder) = Windows.Forms.Application.OpenForms.OfType(Of ZenriMex.frmReminder).ToList
+            Try
+                Dim frm As ZenriMex.frmReminder = reminders.FirstOrDefault(Function(f) f.lblTitle.Text = strTitle)
+                Assert.NotNull(frm)
+                frm.cmdDismiss.PerformClick()
+                Assert.Equal("", Scalar("SELECT REMINDERDATE FROM TASKROUTING WHERE TASKID = @ID", "ID", strTask))
+            Finally
+                For Each f As ZenriMex.frmReminder In reminders
+                    f.Dispose()
+                Next
+            End Try
+        End Using
+    End Sub
 End Class
