@@ -1,7 +1,9 @@
 Imports Xunit
 
 ' The main window's task lists (J-018m-57): Tasks of the tool bar lists the tasks sent to the user
-' in a tab of its own; Edit, Delete and Priority of the task tool bar work on the list's focused task.
+' in a tab of its own; Edit, Delete, Priority and Mark Done of the task tool bar work on the list's
+' focused task. The calendar (J-018m-60) shows the tasks on their due dates; a task's reminder
+' (J-018m-59) shows when the main window opens.
 Public Class MainTests_E_Tasks
     ''' <summary>A pending task from one user to another (TASKROUTING), new to its receiver.</summary>
     Private Shared Function SentTask(ByVal strOwner As String, ByVal strUser As String) As String
@@ -77,6 +79,17 @@ Public Class MainTests_E_Tasks
             ShowTask(w, 1, strTask)
             w.Frm.tbtnPriority.PerformClick()
             Assert.Equal("H", Scalar("SELECT PRIORITY FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM EVENTNOTIFICATION WHERE REFID = @T AND USERID = 'UR0087'", "T", strTask))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TaskInMarkedDoneFromTheListTellsItsSender()
+        Using w As New MainBWindow("Tasks E")
+            Dim strTask As String = SentTask("UR0087", "UR0001")
+            ShowTask(w, 0, strTask)
+            w.Frm.tbtnMarkDone.PerformClick()
+            Assert.Equal("D", Scalar("SELECT STATUS FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
             Assert.Equal("1", Scalar("SELECT COUNT(*) FROM EVENTNOTIFICATION WHERE REFID = @T AND USERID = 'UR0087'", "T", strTask))
         End Using
     End Sub
