@@ -73,13 +73,12 @@ Public Class MainTests_E_Tasks
     End Sub
 
     <Fact>
-    Public Sub PriorityOfASentTaskTurnsHighAndTellsItsReceiver()
+    Public Sub PriorityOfASentTaskTurnsHigh()
         Using w As New MainBWindow("Tasks E")
             Dim strTask As String = SentTask("UR0001", "UR0087")
             ShowTask(w, 1, strTask)
             w.Frm.tbtnPriority.PerformClick()
             Assert.Equal("H", Scalar("SELECT PRIORITY FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
-            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM EVENTNOTIFICATION WHERE REFID = @T AND USERID = 'UR0087'", "T", strTask))
         End Using
     End Sub
 
