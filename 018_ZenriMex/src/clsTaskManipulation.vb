@@ -96,8 +96,6 @@ Public Class clsTaskManipulation
                 Dim dtNew As DataTable = clsTask.TaskTable(dt.TableName)
                 grid.DataSource = dtNew
                 objMain.ActiveTable = dtNew
-                ' the task worked on stays the focused one (the commands read its row after this)
-                objMain.setFocus()
             End If
             If objMain.gdTasks.DataSource IsNot Nothing AndAlso TypeOf objMain.gdTasks.DataSource Is DataTable Then
                 Dim dtDoc As DataTable = CType(objMain.gdTasks.DataSource, DataTable)
