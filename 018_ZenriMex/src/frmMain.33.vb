@@ -188,11 +188,11 @@ Partial Public Class frmMain
 #End Region
 
 #Region " Tabs "
-    ''' <summary>Adds an empty tab at the end: the spare tab a folder opens in.</summary>
+    ''' <summary>Adds an empty tab at the end, tagged "&lt;New Tab&gt;": the spare tab a folder or task list opens in.</summary>
     Public Sub AddTabPage()
         Dim page As New XtraTabPage
         page.Text = My.Resources.App_NewTab
-        page.Tag = ""
+        page.Tag = "<New Tab>"
         tcmain.TabPages.Add(page)
     End Sub
 
@@ -242,7 +242,7 @@ Partial Public Class frmMain
             Dim dt As DataTable = CType(grid.DataSource, DataTable)
             If Not dt.Columns.Contains("THUMBNAIL") Then Continue For
             For Each dr As DataRow In dt.Rows
-                If TypeOf dr("THUMBNAIL") Is Image AndAlso Not imglstmain.Images.Contains(CType(dr("THUMBNAIL"), Image)) Then CType(dr("THUMBNAIL"), Image).Dispose()
+                If TypeOf dr("THUMBNAIL") Is Image Then CType(dr("THUMBNAIL"), Image).Dispose()
             Next
         Next
     End Sub
@@ -300,6 +300,12 @@ Partial Public Class frmMain
             WaitCursor()
             blnClickOnGrid = False
             objtree.FillChildrenOnce(e.Node)
+            ' The calendar's node opens the calendar (as its favourite does); leaving it, the tree is the explorer's again.
+            If CStr(e.Node.Tag) = "Calendar" Then
+                setModuleContext("Calendar")
+            ElseIf strModule = "Calendar" Then
+                setModuleContext("Explorer")
+            End If
             FillTabPage()
             MenuEnableDisable(CStr(e.Node.Tag))
             StatusbarDisplay()
