@@ -1,63 +1,8 @@
-Imports System.Windows.Forms
+﻿Imports System.Windows.Forms
 Imports Xunit
 
-' What the PDF editors change reaches the vault (J-018-N18): the full editor frmPDFEditor_X opened on the
-' grid's PDF by Advanced Edit (checked out into a temporary check-out folder), its stamp put on the first
-' page, then closed and checked in as a new version: the new version's content is the stamped PDF. And
-' the PDF-XChange viewer FrmPDFViewer_new (J-018-N21) opened by the main window's View on a PDF.
+' The PDF-XChange viewer FrmPDFViewer_new (J-018-N21) opened by the main window's View on a PDF.
 Public Class FormsNZ_PE_PdfEdits
-    Private Shared ReadOnly Setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
-
-    ''' <summary>The text of page intPage of a stored PDF holds strText.</summary>
-    Private Shared Function PageHolds(ByVal data() As Byte, ByVal intPage As Integer, ByVal strText As String) As Boolean
-        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".pdf")
-        IO.File.WriteAllBytes(strFile, data)
-        Try
-            Using viewer As New GdPicture.GdViewer
-                viewer.DisplayFromFile(strFile)
-                Dim l, t, w, h As Single
-                Return viewer.PdfSearchText(intPage, strText, 1, False, l, t, w, h)
-            End Using
-        Finally
-            IO.File.Delete(strFile)
-        End Try
-    End Function
-
-    <Fact>
-    Public Sub StampedPdfCheckedInOnCloseIsTheNewVersionsContent()
-        Dim frm As ZenriMex.frmMain = OpenMain()
-        Dim oldSetting As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(Setting)
-        Try
-            Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "nzpe", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, strFolder)
-            Dim original() As Byte = Nothing
-            Dim strId As String = FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "stamp", original)
-            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
-            frm.tbtnsubAdvanceEdit.PerformClick()
-            Dim editor As ZenriMex.frmPDFEditor_X = Application.OpenForms.OfType(Of ZenriMex.frmPDFEditor_X).Single
-            Try
-                editor.Button1.PerformClick()
-                OnDialog("frmCheckin_new") = Sub(f)
-                                                 Dim dlg As ZenriMex.frmCheckin_new = CType(f, ZenriMex.frmCheckin_new)
-                                                 dlg.chkNewVersion.Checked = True
-                                                 dlg.btnOk.PerformClick()
-                                             End Sub
-                editor.Close()
-                Assert.True(editor.IsDisposed)
-            Finally
-                If Not editor.IsDisposed Then editor.Dispose()
-            End Try
-            Assert.Equal("0|2", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", strId))
-            Dim stored() As Byte = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FILEID = '" & strId & "'", False), Byte())
-            Assert.NotEqual(original, stored)
-            Assert.True(PageHolds(stored, 1, "Gallatra"))
-            Assert.False(PageHolds(original, 1, "Gallatra"))
-            Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
-        Finally
-            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, oldSetting)
-            CloseMain(frm)
-        End Try
-    End Sub
 
     <Fact>
     Public Sub ViewOfAPdfOpensItInThePdfViewer()

@@ -1,11 +1,26 @@
-Imports Xunit
+﻿Imports Xunit
 
 ' The full PDF editor frmPDFEditor_X (J-018-N18): the grid's PDF opened from the main window's
-' Advanced Edit (checked out into a temporary check-out folder), then the editor closed, which checks
-' it in (the check-in dialog, a new version chosen): the document becomes version 2 and the content
-' replaced is kept as version 1.
+' Advanced Edit (checked out into a temporary check-out folder), its stamp put on the first page, then
+' the editor closed, which checks it in (the check-in dialog, a new version chosen): the document
+' becomes version 2 whose content is the stamped PDF, and the content replaced is kept as version 1.
 Public Class FormsNZ_PX_PdfEditorX
     Private Shared ReadOnly Setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
+
+    ''' <summary>The text of page intPage of a stored PDF holds strText.</summary>
+    Private Shared Function PageHolds(ByVal data() As Byte, ByVal intPage As Integer, ByVal strText As String) As Boolean
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".pdf")
+        IO.File.WriteAllBytes(strFile, data)
+        Try
+            Using viewer As New GdPicture.GdViewer
+                viewer.DisplayFromFile(strFile)
+                Dim l, t, w, h As Single
+                Return viewer.PdfSearchText(intPage, strText, 1, False, l, t, w, h)
+            End Using
+        Finally
+            IO.File.Delete(strFile)
+        End Try
+    End Function
 
     <Fact>
     Public Sub ClosingTheEditorChecksThePdfInAsVersionTwo()
@@ -21,6 +36,7 @@ Public Class FormsNZ_PX_PdfEditorX
             Dim editor As ZenriMex.frmPDFEditor_X = Application.OpenForms.OfType(Of ZenriMex.frmPDFEditor_X).Single
             Try
                 Assert.Equal("1|UR0001", Scalar("SELECT CHECKOUTFLG || '|' || CHECKOUTBY FROM CONTAINER WHERE FILEID = @I", "I", strId))
+                editor.Button1.PerformClick()
                 ' Closing the editor checks the document in: the check-in dialog, a new version chosen.
                 OnDialog("frmCheckin_new") = Sub(f)
                                                  Dim dlg As ZenriMex.frmCheckin_new = CType(f, ZenriMex.frmCheckin_new)
@@ -33,6 +49,10 @@ Public Class FormsNZ_PX_PdfEditorX
                 If Not editor.IsDisposed Then editor.Dispose()
             End Try
             Assert.Equal("0|2", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Dim stored() As Byte = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FILEID = '" & strId & "'", False), Byte())
+            Assert.NotEqual(original, stored)
+            Assert.True(PageHolds(stored, 1, "Gallatra"))
+            Assert.False(PageHolds(original, 1, "Gallatra"))
             ' The content replaced is kept as version 1.
             Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
         Finally
