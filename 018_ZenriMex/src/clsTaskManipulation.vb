@@ -94,8 +94,12 @@ Public Class clsTaskManipulation
             If dt IsNot Nothing Then
                 Dim grid As GridControl = CType(objMain.tcmain.SelectedTabPage.Controls("gdTask"), GridControl)
                 Dim dtNew As DataTable = clsTask.TaskTable(dt.TableName)
+                Dim strKeep As String = objMain.strTaskId
                 grid.DataSource = dtNew
                 objMain.ActiveTable = dtNew
+                ' the refill focuses the first row; the task being worked on is focused again, as the callers read on from its row
+                objMain.strTaskId = strKeep
+                objMain.setFocus()
             End If
             If objMain.gdTasks.DataSource IsNot Nothing AndAlso TypeOf objMain.gdTasks.DataSource Is DataTable Then
                 Dim dtDoc As DataTable = CType(objMain.gdTasks.DataSource, DataTable)

@@ -12,7 +12,7 @@ Public Class FormsNZ_PE_PdfEdits
         Dim oldLock As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(lockSetting)
         Dim oldPanels As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(panelSetting)
         Try
-            ' PDFs open in the client's viewer; the viewer's side panels: shown, profile, notes and description on
+            ' PDFs open in the client's viewer; its side panels as a new user starts with them
             DVCommon.ModMain.objUserDefaults.SetTagCodeValue(lockSetting, True)
             DVCommon.ModMain.objUserDefaults.SetTagCodeValue(panelSetting, "0,True,True,True")
             Dim original() As Byte = Nothing
@@ -24,10 +24,13 @@ Public Class FormsNZ_PE_PdfEdits
                 ' the load ran to its end: the document's notes pane is this document's, its name shown
                 Assert.Equal(strId, CStr(viewer.DocNotesWindow.FileFolderId).Trim)
                 Assert.Equal(CStr(frm.gvActiveView.GetFocusedRowCellValue("NAME")), CStr(viewer.tbtnFilename.EditValue))
+                ' the profile pane closed: closing keeps the panels for the next view
+                viewer.cmdCloseProfile.PerformClick()
             Finally
                 viewer.Close()
                 If Not viewer.IsDisposed Then viewer.Dispose()
             End Try
+            Assert.Equal("0,False,True,True", CStr(DVCommon.ModMain.objUserDefaults.GetTagCodeValue(panelSetting)))
         Finally
             ' (a setting the user never had reads as False; an empty one would not read as a Boolean)
             DVCommon.ModMain.objUserDefaults.SetTagCodeValue(lockSetting, If(oldLock, False))

@@ -1,4 +1,4 @@
-Imports Xunit
+﻿Imports Xunit
 
 ' The main window's task lists (J-018m-57): Tasks of the tool bar lists the tasks sent to the user
 ' in a tab of its own; Edit, Delete, Priority and Mark Done of the task tool bar work on the list's
@@ -73,12 +73,15 @@ Public Class MainTests_E_Tasks
     End Sub
 
     <Fact>
-    Public Sub PriorityOfASentTaskTurnsHigh()
+    Public Sub PriorityOfASentTaskTurnsHighAndTellsItsReceiver()
         Using w As New MainBWindow("Tasks E")
+            ' a task listed above it, which the refilled list must not pick up instead
+            Exec("UPDATE TASKROUTING SET DUEDATE = @D WHERE TASKID = @T", "D", Today.AddDays(-400), "T", SentTask("UR0001", "UR0001"))
             Dim strTask As String = SentTask("UR0001", "UR0087")
             ShowTask(w, 1, strTask)
             w.Frm.tbtnPriority.PerformClick()
             Assert.Equal("H", Scalar("SELECT PRIORITY FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM EVENTNOTIFICATION WHERE REFID = @T AND USERID = 'UR0087'", "T", strTask))
         End Using
     End Sub
 

@@ -94,7 +94,7 @@ Namespace MelranexUserSettings
             IsAllowImagesPDFViewer = 229
             IsAllowPDFViewer = 230
             KeepCheckoutSelect = 231
-            KeepDocumentOpenInPDFViewer = 232
+            KeepDocumentOpenInPDFViewer = 276
             LastProperty = 233
             LocalPath = 234
             Lockpdffilessaved = 235
@@ -111,7 +111,7 @@ Namespace MelranexUserSettings
             ProfilePropertyValueDisplayType = 246
             Profilelocation = 247
             REFRESH_DOCVIEWER = 248
-            RecentlyUsedTool = 249
+            RecentlyUsedTool = 276
             ResultGridRowEven = 250
             ResultGridRowOdd = 251
             RowEvenAppearance = 252
@@ -219,12 +219,6 @@ Namespace MelranexUserSettings
                         If Boolean.TryParse(item.InnerText, b) Then ht(item.GetAttribute("KEY")) = b Else ht(item.GetAttribute("KEY")) = item.InnerText
                     Next
                     Return ht
-                Case "PANELS"
-                    Return New PanelWindowCollection With {
-                        .ViewerRightPanelVisibility = CType(CInt(tag.GetAttribute("ViewerRightPanelVisibility")), PanelShowHide),
-                        .ShowProfile = tag.GetAttribute("ShowProfile"),
-                        .ShowDocumentNotes = tag.GetAttribute("ShowDocumentNotes"),
-                        .ShowDescription = tag.GetAttribute("ShowDescription")}
                 Case Else
                     Return tag.InnerText
             End Select
@@ -248,11 +242,8 @@ Namespace MelranexUserSettings
                 Next
             ElseIf TypeOf Value Is PanelWindowCollection Then
                 Dim p As PanelWindowCollection = CType(Value, PanelWindowCollection)
-                tag.SetAttribute("TYPE", "PANELS")
-                tag.SetAttribute("ViewerRightPanelVisibility", CInt(p.ViewerRightPanelVisibility).ToString())
-                tag.SetAttribute("ShowProfile", p.ShowProfile)
-                tag.SetAttribute("ShowDocumentNotes", p.ShowDocumentNotes)
-                tag.SetAttribute("ShowDescription", p.ShowDescription)
+                ' the text the viewer reads back: dock mode, then profile, notes and description shown
+                tag.InnerText = String.Join(",", CInt(p.ViewerRightPanelVisibility), p.ShowProfile, p.ShowDocumentNotes, p.ShowDescription)
             ElseIf TypeOf Value Is [Enum] Then
                 tag.InnerText = Convert.ToInt32(Value).ToString()
             Else
