@@ -3,7 +3,7 @@
 // constructs the suite's given SQL uses are adapted: N'..' literals, [..] names, dbo. prefixes,
 // TOP n, GETDATE(), ISNULL, LEN, SUBSTRING(s,i,n), CHARINDEX, LTRIM/RTRIM, YEAR/MONTH/DAY,
 // DATEADD/DATEDIFF units, CONVERT(type,x[,style]) and CAST type names, string + and 'alias'
-// names, = 'True'/'False' on a bit, DELETE without FROM, column names Firebird reserves, a
+// names, NAME = expression in a select list, = 'True'/'False' on a bit, DELETE without FROM, column names Firebird reserves, a
 // UNION's ORDER BY names; a SELECT without FROM reads from RDB$DATABASE.
 using System;
 using System.Collections.Generic;
@@ -165,6 +165,7 @@ namespace SqlServerStandIn
             DropSchemaPrefix(list);
             RewriteFunctions(list);
             RewriteTop(list);
+            SelectListAliases(list);
             QuoteStringAliases(list);
             BitLiterals(list);
             QuoteFirebirdKeywords(list);
@@ -394,6 +395,34 @@ namespace SqlServerStandIn
                 {
                     list.Insert(i + 1, new Node(Kind.Raw, " FIRST "));
                     list.Insert(i + 2, count);
+                }
+            }
+        }
+
+        /// <summary>T-SQL names a select-list column as NAME = expression: that is expression AS NAME.</summary>
+        static void SelectListAliases(List<Node> list)
+        {
+            for (int i = 0; i < list.Count; i++)
+            {
+                if (!list[i].Is("SELECT")) continue;
+                int item = i + 1;
+                while (item < list.Count)
+                {
+                    int end = item;
+                    while (end < list.Count && list[end].Kind != Kind.Comma && !list[end].Is("FROM") && list[end].Kind != Kind.Semi) end++;
+                    int name = NextSolid(list, item);
+                    if (name < end && list[name].Is("DISTINCT")) name = NextSolid(list, name + 1);
+                    int eq = NextSolid(list, name + 1);
+                    if (eq < end && list[name].Kind == Kind.Ident && list[eq].Kind == Kind.Op && list[eq].Text == "=")
+                    {
+                        Node alias = list[name];
+                        list.Insert(end, new Node(Kind.Raw, " AS "));
+                        list.Insert(end + 1, alias);
+                        list.RemoveRange(name, eq + 1 - name);
+                        end = end + 2 - (eq + 1 - name);
+                    }
+                    if (end >= list.Count || list[end].Kind != Kind.Comma) break;
+                    item = end + 1;
                 }
             }
         }

@@ -75,6 +75,11 @@ Public Class MainTests_E_Admin
             Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRE" & k & "', @N, 'Text')", "N", Unique("Ref"))
             Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME, PROFILEDESC) VALUES ('PFE" & k & "', @N, 'old')", "N", Unique("Lease"))
             Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE, REQUIREDFIELD) VALUES ('PFE" & k & "', 'PRE" & k & "', 1, 0)")
+            ' a second index whose values depend on the first (an index relation)
+            Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRF" & k & "', @N, 'Text')", "N", Unique("Unit"))
+            Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE, REQUIREDFIELD) VALUES ('PFE" & k & "', 'PRF" & k & "', 2, 0)")
+            Exec("INSERT INTO EXT_PROFILE_DETAIL (ID, PROFILEID, PROPERTYIDS, DEPENDENTON, INDEXRELATION) SELECT COALESCE(MAX(ID), 0) + 1, 'PFE" & k & "', 'PRF" & k & "', 'PRE" & k & "', 1 FROM EXT_PROFILE_DETAIL")
+            Dim strDependsOn As String = Nothing
             Dim strPage As String = Nothing
             Dim intRow As Integer = -1
             OnDialog("frmOptions") = Sub(f) f.BeginInvoke(Sub()
@@ -86,6 +91,7 @@ Public Class MainTests_E_Admin
                                                                   dlg.gvProfile.FocusedRowHandle = intRow
                                                                   OnDialog("frmAddProfile") = Sub(p) p.BeginInvoke(Sub()
                                                                                                                        Dim add As ZenriMex.frmAddProfile = CType(p, ZenriMex.frmAddProfile)
+                                                                                                                       strDependsOn = CStr(add.gvAssgProp.GetRowCellValue(add.gvAssgProp.LocateByValue("PROPERTYID", "PRF" & k), "DEPENDSON") & "")
                                                                                                                        add.txtDescr.Text = "yearly lease"
                                                                                                                        add.cmdSave.PerformClick()
                                                                                                                    End Sub)
@@ -98,6 +104,9 @@ Public Class MainTests_E_Admin
             Assert.Equal("profiles", strPage)
             Assert.True(intRow >= 0)
             Assert.Equal("yearly lease", Scalar("SELECT PROFILEDESC FROM PROFILE WHERE PROFILEID = @P", "P", "PFE" & k))
+            ' the relation is shown in the edit and kept by the save, once
+            Assert.Equal("PRE" & k, strDependsOn)
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM EXT_PROFILE_DETAIL WHERE PROFILEID = @P AND DEPENDENTON = @D", "P", "PFE" & k, "D", "PRE" & k))
         Finally
             CloseMain(frm)
         End Try
