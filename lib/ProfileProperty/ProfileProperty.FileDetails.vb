@@ -125,6 +125,9 @@ Partial Public Class ProfileProperty
             Dim strDyn As String = If(strProfile = "", "", SetMapped_DynamicLocation(strDocId, "", Nothing))
             file("DYNPATH") = strDyn
             file("BLNDYNPATH") = (strDyn <> "").ToString
+            ' Filed by the profile's location (no folder given): the dynamic path is under its base location.
+            Dim baseLoc() As DataRow = If(strDyn = "" OrElse file("FOLDERPATH").ToString <> "", New DataRow() {}, MappingOf(strProfile).Select("MAPPEDTO='BASLOC'"))
+            If baseLoc.Length > 0 Then file("FOLDERPATH") = baseLoc(0)("FORMAT").ToString : file("FOLDERNAMEPATH") = FolderNames(file("FOLDERPATH").ToString)
             file("FILEFOLDER") = strFileFolder
             file("TAG") = If(strTag, "")
             file("HASRIGHTS") = blnHadRights
