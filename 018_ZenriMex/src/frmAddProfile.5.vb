@@ -102,7 +102,7 @@ Partial Public Class frmAddProfile
                     locked = row("LOCKED")
 
                 Else
-                    locked = locked + ("♠") + row("LOCKED")
+                    locked = locked & ("♠") & row("LOCKED")
 
                 End If
             Next

@@ -7,19 +7,42 @@ Imports Xunit
 Public Class MainTests_F_DropZone
 
     ''' <summary>
-    ''' A profile with one required index (Supplier) that files documents under the cabinet strBase
-    ''' in the folder the Supplier value names: the rows the profile dialog's mapping window writes
-    ''' (base location: the picked folder's id path and name path; dynamic location: the property id,
-    ''' shown as [Supplier]).
+    ''' A profile made in the profile dialog: one index (Supplier), and in its mapping window the
+    ''' base location the cabinet strBase (picked in the vault picker) and the dynamic location the
+    ''' Supplier value, so documents are filed under strBase in the folder their Supplier names.
     ''' </summary>
-    Private Shared Function LocationProfile(ByVal k As String, ByVal strBase As String, ByVal strBaseName As String) As String
-        Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRZ" & k & "', 'Supplier', 'Text')")
-        Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES ('PFZ" & k & "', @N)", "N", "Drop " & k)
-        Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE, REQUIREDFIELD) VALUES ('PFZ" & k & "', 'PRZ" & k & "', 1, 1)")
-        Exec("INSERT INTO PROFILEPROPMAPPING (MAPID, PROFILEID, MAPPEDTO, FORMAT, FORMATNAME, LOCKED) SELECT COALESCE(MAX(MAPID), 0) + 1, 'PFZ" & k & "', 'BASLOC', @F, @N, 0 FROM PROFILEPROPMAPPING",
-             "F", "\" & strBase, "N", DVCommon.ModMain.openVaultMainNodeName & "\" & strBaseName)
-        Exec("INSERT INTO PROFILEPROPMAPPING (MAPID, PROFILEID, MAPPEDTO, FORMAT, FORMATNAME, LOCKED) SELECT MAX(MAPID) + 1, 'PFZ" & k & "', 'DYNLOC', 'PRZ" & k & "', '[Supplier]', 0 FROM PROFILEPROPMAPPING")
-        Return "PFZ" & k
+    Private Shared Function LocationProfile(ByVal strBase As String, ByVal strBaseName As String) As String
+        Dim strName As String = Unique("Drop")
+        Dim strProp As String = ZenriMex.MainModule.objDB.storeProcedureScalar("SAVEPROPERTY", New ArrayList From {"PROPERTYID", "PROPERTYNAME", "PROPERTYDESC", "DATATYPE"},
+                                                                               New ArrayList From {"", Unique("Supplier"), "", "Text"}, Nothing, Nothing, Nothing, Nothing).ToString
+        Using dlg As New ZenriMex.frmAddProfile(CShort(0))
+            dlg.Show()
+            dlg.txtProfile.Text = strName
+            dlg.gvAvailProp.FocusedRowHandle = dlg.gvAvailProp.LocateByValue("PROPERTYID", strProp)
+            dlg.cmdAdd.PerformClick()
+            OnDialog("frmPropFlnmMapping") = Later(Sub(f)
+                                                       Dim m As ZenriMex.frmPropFlnmMapping = CType(f, ZenriMex.frmPropFlnmMapping)
+                                                       Try
+                                                           m.cmbMapTo.SelectedIndex = 3
+                                                           OnDialog("frmOpenvault") = Sub(picker)
+                                                                                          Dim v As Object = picker
+                                                                                          v.arrIDPath.Add("\" & strBase & "\")
+                                                                                          v.arrNamePath.Add(DVCommon.ModMain.openVaultMainNodeName & "\" & strBaseName)
+                                                                                          v.DialogResult = DialogResult.OK
+                                                                                      End Sub
+                                                           m.btnLocation.PerformClick(m.btnLocation.Properties.Buttons(0))
+                                                           m.cmdApply.PerformClick()
+                                                           m.cmbMapTo.SelectedIndex = 4
+                                                           m.txtFormat.Text = m.lstFields.Items(0).ToString
+                                                           m.cmdApply.PerformClick()
+                                                       Finally
+                                                           m.cmdClose.PerformClick()
+                                                       End Try
+                                                   End Sub)
+            dlg.btnprofmap.PerformClick()
+            dlg.cmdSave.PerformClick()
+        End Using
+        Return CStr(Scalar("SELECT TRIM(PROFILEID) FROM PROFILE WHERE PROFILENAME = @N", "N", strName))
     End Function
 
     ''' <summary>
@@ -71,11 +94,13 @@ Public Class MainTests_F_DropZone
     Public Sub FilesDroppedOnTheDropZoneAreFiledWhereTheProfilesLocationMappingSays()
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
-            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
             Dim strBaseName As String = Unique("Suppliers")
             Dim strBase As String = NewCabinet(strBaseName)
             Dim strOne As String = Unique("offer") & ".txt", strTwo As String = Unique("offer") & ".txt"
-            Assert.Equal(1, DropAndFile(frm, LocationProfile(k, strBase, strBaseName), "Acme", strOne, strTwo))
+            Dim strProfile As String = LocationProfile(strBase, strBaseName)
+            ' saving a profile with a location mapping shows the drop zone
+            Assert.True(frm.pnldropzone.Visible)
+            Assert.Equal(1, DropAndFile(frm, strProfile, "Acme", strOne, strTwo))
             ' the folder "Acme" did not exist under the base location: it is made there, both filed in it
             Dim strFolder As String = CStr(Scalar("SELECT TRIM(FOLDERID) FROM FOLDERSTRUCTURE WHERE FOLDERHEADER = @B AND FOLDERNAME = 'Acme'", "B", strBase))
             Assert.Equal(strFolder & "|" & strBase & "|Acme", FiledIn(strOne))
@@ -90,12 +115,11 @@ Public Class MainTests_F_DropZone
     Public Sub AFolderTheIndexValueNamesThatExistsAlreadyTakesTheDroppedFiles()
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
-            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
             Dim strBaseName As String = Unique("Suppliers")
             Dim strBase As String = NewCabinet(strBaseName)
             Dim strBolt As String = NewSubfolder(strBase, "Bolt Ltd")
             Dim strOne As String = Unique("invoice") & ".txt"
-            DropAndFile(frm, LocationProfile(k, strBase, strBaseName), "Bolt Ltd", strOne)
+            DropAndFile(frm, LocationProfile(strBase, strBaseName), "Bolt Ltd", strOne)
             Assert.Equal(strBolt & "|" & strBase & "|Bolt Ltd", FiledIn(strOne))
             Assert.Equal(1, Scalar("SELECT COUNT(*) FROM FOLDERSTRUCTURE WHERE FOLDERHEADER = @B", "B", strBase))
         Finally
