@@ -48,6 +48,9 @@ Partial Public Class frmMain
             For Each strRoot As String In New String() {"Documents", "Workflow", "My Workspace", "Shared Space"}
                 If Not htLeftPanelNode.ContainsKey(strRoot) Then htLeftPanelNode(strRoot) = True
             Next
+            ' The drop zone shows while some profile files by location, as the profile dialog's save decides.
+            IsDropZoneVisible = CInt(objDB.cmdExecuteScalar("SELECT COUNT(PM.PROFILEID) FROM PROFILE PR INNER JOIN PROFILEPROPMAPPING PM ON PM.PROFILEID =PR.PROFILEID WHERE PM.MAPPEDTO ='BASLOC'", False)) > 0
+            pnldropzone.Visible = IsDropZoneVisible
             objtree = New clsTree(trvExplorer)
             objtree.FillTree()
 

@@ -98,7 +98,10 @@ Public Class MainTests_F_DropZone
             Dim strBase As String = NewCabinet(strBaseName)
             Dim strOne As String = Unique("offer") & ".txt", strTwo As String = Unique("offer") & ".txt"
             Dim strProfile As String = LocationProfile(strBase, strBaseName)
-            ' saving a profile with a location mapping shows the drop zone
+            ' saving a profile with a location mapping shows the drop zone, and so does the next start
+            Assert.True(frm.pnldropzone.Visible)
+            CloseMain(frm)
+            frm = OpenMain()
             Assert.True(frm.pnldropzone.Visible)
             Assert.Equal(1, DropAndFile(frm, strProfile, "Acme", strOne, strTwo))
             ' the folder "Acme" did not exist under the base location: it is made there, both filed in it
