@@ -95,7 +95,7 @@ Partial Public Class frmAddProfile
                     mapid = row("MAPID")
 
                 Else
-                    mapid = mapid + ("♠") + row("MAPID")
+                    mapid = mapid & ("♠") & row("MAPID")
 
                 End If
                 If locked = "" Then

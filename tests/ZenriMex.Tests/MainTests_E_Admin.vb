@@ -79,6 +79,9 @@ Public Class MainTests_E_Admin
             Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRF" & k & "', @N, 'Text')", "N", Unique("Unit"))
             Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE, REQUIREDFIELD) VALUES ('PFE" & k & "', 'PRF" & k & "', 2, 0)")
             Exec("INSERT INTO EXT_PROFILE_DETAIL (ID, PROFILEID, PROPERTYIDS, DEPENDENTON, INDEXRELATION) SELECT COALESCE(MAX(ID), 0) + 1, 'PFE" & k & "', 'PRF" & k & "', 'PRE" & k & "', 1 FROM EXT_PROFILE_DETAIL")
+            ' and two mappings (the file name, the description), which the save sends back with their ids
+            Exec("INSERT INTO PROFILEPROPMAPPING (MAPID, PROFILEID, MAPPEDTO, FORMAT, FORMATNAME, LOCKED) SELECT COALESCE(MAX(MAPID), 0) + 1, 'PFE" & k & "', 'FLNAME', 'PRE" & k & "', '[Ref]', 0 FROM PROFILEPROPMAPPING")
+            Exec("INSERT INTO PROFILEPROPMAPPING (MAPID, PROFILEID, MAPPEDTO, FORMAT, FORMATNAME, LOCKED) SELECT MAX(MAPID) + 1, 'PFE" & k & "', 'FLDESC', 'PRF" & k & "', '[Unit]', 0 FROM PROFILEPROPMAPPING")
             Dim strDependsOn As String = Nothing
             Dim strPage As String = Nothing
             Dim intRow As Integer = -1
