@@ -126,8 +126,13 @@ Partial Public Class ProfileProperty
             file("DYNPATH") = strDyn
             file("BLNDYNPATH") = (strDyn <> "").ToString
             ' Filed by the profile's location (no folder given): the dynamic path is under its base location.
-            Dim baseLoc() As DataRow = If(strDyn = "" OrElse file("FOLDERPATH").ToString <> "", New DataRow() {}, MappingOf(strProfile).Select("MAPPEDTO='BASLOC'"))
-            If baseLoc.Length > 0 Then file("FOLDERPATH") = baseLoc(0)("FORMAT").ToString : file("FOLDERNAMEPATH") = FolderNames(file("FOLDERPATH").ToString)
+            If strDyn <> "" AndAlso file("FOLDERPATH").ToString = "" Then
+                Dim baseLoc() As DataRow = MappingOf(strProfile).Select("MAPPEDTO='BASLOC'")
+                If baseLoc.Length > 0 Then
+                    file("FOLDERPATH") = baseLoc(0)("FORMAT").ToString
+                    file("FOLDERNAMEPATH") = FolderNames(file("FOLDERPATH").ToString)
+                End If
+            End If
             file("FILEFOLDER") = strFileFolder
             file("TAG") = If(strTag, "")
             file("HASRIGHTS") = blnHadRights

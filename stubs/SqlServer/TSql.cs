@@ -3,8 +3,9 @@
 // constructs the suite's given SQL uses are adapted: N'..' literals, [..] names, dbo. prefixes,
 // TOP n, GETDATE(), ISNULL, LEN, SUBSTRING(s,i,n), CHARINDEX, LTRIM/RTRIM, YEAR/MONTH/DAY,
 // DATEADD/DATEDIFF units, CONVERT(type,x[,style]) and CAST type names, string + and 'alias'
-// names, NAME = expression in a select list, = 'True'/'False' on a bit, DELETE without FROM, column names Firebird reserves, a
-// UNION's ORDER BY names; a SELECT without FROM reads from RDB$DATABASE.
+// names, NAME = expression in a select list, = 'True'/'False' on a bit, DELETE without FROM,
+// column names Firebird reserves, a UNION's ORDER BY names; a SELECT without FROM reads from
+// RDB$DATABASE.
 using System;
 using System.Collections.Generic;
 using System.Linq;
