@@ -25,6 +25,10 @@ Friend Module FormsAMSession
         ZenriMex.MainModule.dbPwd = DVCommon.ModMain.EncryptString(Pwd)
         DVCommon.ModMain.dbUserName = "DVSBSA"
         DVCommon.ModMain.show_error = False
+        ' The language the client's installer leaves (the PDF viewer's and signing window's loads read it).
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\MELRANEX\DVSB")
+            If key.GetValue("LNCULTURE") Is Nothing Then key.SetValue("LNCULTURE", "en-US")
+        End Using
         ' The clipboard this process answers: an earlier test assembly's owner no longer does, and the
         ' main window's paste menu asks the clipboard on every focus change.
         Clipboard.Clear()
@@ -40,7 +44,8 @@ Friend Module FormsAMSession
     ''' <summary>The main window with the icons its load gives cabinets and folders.</summary>
     Friend Sub MainWindow()
         ' A new window's icon list is empty: the keys of an earlier (loaded) window's list go with it.
-        If ZenriMex.MainModule.objMain Is Nothing Then ZenriMex.MainModule.objMain = New ZenriMex.frmMain : ZenriMex.MainModule.IconArrayMain.Clear()
+        ' (a window an earlier test closed is not used again)
+        If ZenriMex.MainModule.objMain Is Nothing OrElse ZenriMex.MainModule.objMain.IsDisposed Then ZenriMex.MainModule.objMain = New ZenriMex.frmMain : ZenriMex.MainModule.IconArrayMain.Clear()
         For Each key As String In {"AUM1", "AUM2"}
             If ZenriMex.MainModule.IconArrayMain.IndexOf(key) < 0 Then
                 ZenriMex.MainModule.objMain.imglstmain.Images.Add(New Drawing.Bitmap(16, 16))
