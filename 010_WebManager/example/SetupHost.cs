@@ -12,6 +12,7 @@ using System.IO;
 using System.Linq;
 using System.Reflection;
 using System.Runtime.Serialization.Formatters.Binary;
+using System.Text.RegularExpressions;
 
 static class SetupHost
 {
@@ -19,9 +20,11 @@ static class SetupHost
     static int Main(string[] args)
     {
         bool uninstall = args.Contains("/u", StringComparer.OrdinalIgnoreCase);
-        string program = Path.GetFullPath(args.Last(a => !a.StartsWith("/")));
+        // The options are /u and /NAME=value; any other argument (an absolute path too) is the program.
+        Func<string, bool> isParameter = a => Regex.IsMatch(a, @"^/\w+=");
+        string program = Path.GetFullPath(args.Last(a => !isParameter(a) && !a.Equals("/u", StringComparison.OrdinalIgnoreCase)));
         // NAME=value: Mono's InstallContext keeps a leading "/" in the name.
-        string[] parameters = args.Where(a => a.StartsWith("/") && a.Contains("=")).Select(a => a.Substring(1)).ToArray();
+        string[] parameters = args.Where(isParameter).Select(a => a.Substring(1)).ToArray();
         string stateFile = Path.ChangeExtension(program, ".InstallState");
         var formatter = new BinaryFormatter();
         // The program's own libraries (its resource reader among them) are found beside it.

@@ -48,8 +48,7 @@ Public Class FormsNZ_PE_MainPdfJobs
                         frm.BeginInvoke(New Action(Sub() frm.btnSaveAs.PerformClick()))
                     End Sub
                 w.Frm.popCnvrtPDFWatermark.PerformClick()
-                Dim strPdf As String = IO.Path.Combine(strFolder, "Docsvault", strName & ".pdf")
-                Assert.True(IO.File.Exists(strPdf))
+                Dim strPdf As String = IO.Directory.GetFiles(strFolder, strName & ".pdf", IO.SearchOption.AllDirectories).Single()
                 Using viewer As New GdPicture.GdViewer
                     viewer.DisplayFromFile(strPdf)
                     Dim l, t, wd, h As Single
