@@ -16,8 +16,8 @@ Partial Public Class frmMain
     Public Delegate Sub LoadDocument(ByVal strFileId As String)
 
     Private frmWFPrc As frmWFProcessEx
-    ''' <summary>The place in arrfoldersOpend of the folder shown (Back and Forward move it).</summary>
-    Private icurrent_folder As Integer = -1
+    ''' <summary>The place in arrfoldersOpend of the folder shown, counted from 1 as Back and Forward read it.</summary>
+    Private icurrent_folder As Integer = 0
     Private blnBackForward As Boolean = False
     Friend blnCheckoutScan As Boolean = False
     Private blnThRefresh As Boolean = False
@@ -252,11 +252,13 @@ Partial Public Class frmMain
 
     ''' <summary>Remembers a folder opened, for Back and Forward: what came after the current one is dropped.</summary>
     Private Sub Addtoarrfoldersopend(ByVal strPath As String)
-        Do While arrfoldersOpend.Count > icurrent_folder + 1
+        Do While arrfoldersOpend.Count > icurrent_folder
             arrfoldersOpend.RemoveAt(arrfoldersOpend.Count - 1)
         Loop
         If arrfoldersOpend.Count = 0 OrElse CStr(arrfoldersOpend(arrfoldersOpend.Count - 1)) <> strPath Then arrfoldersOpend.Add(strPath)
-        icurrent_folder = arrfoldersOpend.Count - 1
+        icurrent_folder = arrfoldersOpend.Count
+        tbtnBack.Enabled = icurrent_folder > 1
+        tbtnForward.Enabled = False
     End Sub
 
     ''' <summary>The loader of a document into the preview panel (LoadDocument_Delegate).</summary>

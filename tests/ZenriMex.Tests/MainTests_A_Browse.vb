@@ -43,6 +43,23 @@ Public Class MainTests_A_Browse
     End Sub
 
     <Fact>
+    Public Sub BackAndForwardGoToTheFoldersOpenedBeforeAndAfter()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strFirst As String = NewCabinet(Unique("Contracts")), strSecond As String = NewCabinet(Unique("Letters"))
+            ShowFolder(frm, strFirst)
+            ShowFolder(frm, strSecond)
+            frm.tbtnBack.PerformClick()
+            Assert.Equal(strFirst, CStr(frm.trvExplorer.FocusedNode("PATH")))
+            frm.tbtnForward.PerformClick()
+            Assert.Equal(strSecond, CStr(frm.trvExplorer.FocusedNode("PATH")))
+            Assert.False(frm.tbtnForward.Enabled)
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AFolderRowOpensInANewTab()
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
