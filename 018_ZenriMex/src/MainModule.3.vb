@@ -242,9 +242,9 @@ Partial Module MainModule
         End Try
     End Function
 
-    ''' <summary>The local check-out folder (user setting Checkoutpath), created when missing.</summary>
+    ''' <summary>The local check-out folder (user setting Checkoutpath, as SetChekoutPath makes it ready), created when missing.</summary>
     Public Function GetCheckOutPathValue() As String
-        Dim strPath As String = CStr(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Checkoutpath, Nothing))
+        Dim strPath As String = SetChekoutPath(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Checkoutpath, Nothing))
         If String.IsNullOrEmpty(strPath) Then strPath = Path.Combine(strDownloadPath, "Checkout")
         Directory.CreateDirectory(strPath)
         Return strPath

@@ -8,8 +8,9 @@ Partial Module ModMain
     ''' <summary>
     ''' The check-out folder a user setting names, made ready to take files: environment variables
     ''' in it stand for their values (%UserProfile% for the user's home also where the system has
-    ''' no such variable), it ends with a separator and exists. "" when no folder is named or it
-    ''' cannot be made.
+    ''' no such variable), it ends with a separator and exists. The user's setting (CHECKOUTPATH)
+    ''' is set to that folder, as the check-in and the client's other readers take it as it is.
+    ''' "" when no folder is named or it cannot be made.
     ''' </summary>
     Public Function SetChekoutPath(ByVal strPath As Object) As String
         Try
@@ -19,6 +20,7 @@ Partial Module ModMain
             strFolder = Environment.ExpandEnvironmentVariables(strFolder)
             If Not strFolder.EndsWith("\") AndAlso Not strFolder.EndsWith("/") Then strFolder &= Path.DirectorySeparatorChar
             Directory.CreateDirectory(strFolder)
+            If strFolder <> CStr(strPath) Then objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, strFolder)
             Return strFolder
         Catch ex As Exception
             WriteLog(ex.ToString)

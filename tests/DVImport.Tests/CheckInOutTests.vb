@@ -3,13 +3,17 @@ Imports Microsoft.Win32
 ' Check-out, check-in and undo of a vault document as the add-ins have them done: through
 ' CLSCHECKINCHECKOUT (built into the client) and through clsIPC.MessageParse, on DVSBTEST (see
 ' OpenvaultTests). The document "Offer.txt" of the folder "Import10 Files\Contracts" holds "first
-' draft"; the user's check-out folder is a temporary folder.
+' draft"; the user's check-out folder is the one the seeded user settings name.
 Public Class CheckInOutTests
     Shared ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
     Shared ReadOnly Key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB")
-    Shared ReadOnly CheckoutFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "DVImportTests", "Checkout") & IO.Path.DirectorySeparatorChar
-    ' As the vault names it: the check-out folder, then the folder path and the name with "\" between.
-    Shared ReadOnly LocalCopy As String = CheckoutFolder & "Import10 Files\Contracts\Offer.txt"
+    ' As the vault names it: the check-out folder (the setting, as the check-out left it), then the
+    ' folder path and the name with "\" between.
+    Shared ReadOnly Property LocalCopy As String
+        Get
+            Return CStr(DVCommon.ModMain.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)) & "Import10 Files\Contracts\Offer.txt"
+        End Get
+    End Property
 
     Public Sub New()
         Key.SetValue("SQLInstanceName", "localhost")
@@ -17,8 +21,6 @@ Public Class CheckInOutTests
         Key.SetValue("DBpwd", DVCommon.ModMain.EncryptString(Pwd))
         Key.SetValue("SYSLG", "UR0001")
         MainModule.Main(New String(0) {})
-        If IO.Directory.Exists(CheckoutFolder) Then IO.Directory.Delete(CheckoutFolder, True)
-        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, CheckoutFolder)
         For Each strSql As String In {"DELETE FROM FILEVERSION WHERE FILEID LIKE 'FLI20%'", "DELETE FROM CONTAINER WHERE FILEID LIKE 'FLI20%'", "DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID LIKE 'FDI20%'",
                                       "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDI2000001', 'Import10 Files', NULL, 'UR0001', 'N')",
                                       "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDI2000002', 'Contracts', 'FDI2000001', 'UR0001', 'N')"}

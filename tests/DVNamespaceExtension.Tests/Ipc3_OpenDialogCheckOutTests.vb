@@ -6,14 +6,10 @@ Imports DVNamespaceExtension
 Public Class Ipc3_OpenDialogCheckOutTests
     Implements IClassFixture(Of TestVault)
 
-    Shared ReadOnly CheckoutFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "DVNamespaceExtension.Tests", "Checkout") & IO.Path.DirectorySeparatorChar
-
     <Fact>
     Public Sub OpenDialog_CheckOut_ChecksTheFileOutToTheUser()
         TestVault.Sql("UPDATE CONTAINER SET DOCUMENT = 'dear sir' WHERE FILEID = 'FLT3000001'")
         DVImport.MainModule.Main(New String(0) {})
-        If IO.Directory.Exists(CheckoutFolder) Then IO.Directory.Delete(CheckoutFolder, True)
-        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, CheckoutFolder)
         DVCommon.SharedMMF.ReadObjectFromMMF(DVCommon.SharedMMF.MapMode.Read)
         Dim strAsk As String = DVCommon.SharedMMF.strDVVariables.ONDBLCLICKCHECKOUTFILE
         DVCommon.SharedMMF.strDVVariables.ONDBLCLICKCHECKOUTFILE = "True"
@@ -49,6 +45,7 @@ Public Class Ipc3_OpenDialogCheckOutTests
         Dim file As DataRow = DVCommon.ModMain.objDB.cmdDataTable("SELECT CHECKOUTFLG, CHECKOUTBY FROM CONTAINER WHERE FILEID = 'FLT3000001'").Rows(0)
         Assert.True(CBool(file("CHECKOUTFLG")))
         Assert.Equal(TestVault.User, CStr(file("CHECKOUTBY")).Trim())
-        Assert.Equal("dear sir", IO.File.ReadAllText(IO.Path.Combine(CheckoutFolder, "T3 Cabinet", "Letters", "a.txt")))
+        ' in the user's check-out folder (the setting, as the check-out left it)
+        Assert.Equal("dear sir", IO.File.ReadAllText(CStr(DVCommon.ModMain.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)) & "T3 Cabinet\Letters\a.txt"))
     End Sub
 End Class

@@ -3,8 +3,8 @@ Imports Microsoft.Win32
 
 ' Shared by the Office add-in tests (linked into each project; Outlook's answer their own dialogs): what the client's
 ' installer and a logged-in client leave on DVSBTEST (DB_NAME; DB_PASSWORD, default masterkey) - the
-' seeded administrator UR0001 logged in (HKCU Software\Melranex\DVSB, LIn), check-outs in the work
-' folder -, a process named dvClient (a copy of sleep) standing for the running client, and a user
+' seeded administrator UR0001 logged in (HKCU Software\Melranex\DVSB, LIn), check-outs in the
+' user's check-out folder -, a process named dvClient (a copy of sleep) standing for the running client, and a user
 ' answering the import library's dialogs while a test runs.
 Friend Class AddInSession
     Implements IDisposable
@@ -25,7 +25,6 @@ Friend Class AddInSession
         key.SetValue("SYSLG", "UR0001")
         key.SetValue("LIn", "True")
         DVImport.MainModule.Main(New String(0) {})
-        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, Path.Combine(strWork, "Checkout") & Path.DirectorySeparatorChar)
         DVCommon.ModMain.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.UP_DefaultAutosavedir, strWork & Path.DirectorySeparatorChar)
     End Sub
 

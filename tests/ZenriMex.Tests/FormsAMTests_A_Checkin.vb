@@ -14,8 +14,6 @@ Public Class FormsAMTests_A_Checkin
         ' (the editors' check-in reads the main window's focused tree node; a window never loaded has none)
         ZenriMex.MainModule.objMain = Nothing
         Try
-            Dim strFolder As String = Path.Combine(Path.GetTempPath(), "FormsAMTests_A_Checkin", Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
-            ZenriMex.MainModule.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, strFolder)
             Dim strCabName As String = Unique("Terms")
             Dim strCab As String = NewCabinet(strCabName)
             Dim strId As String = "FL" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
@@ -27,7 +25,7 @@ Public Class FormsAMTests_A_Checkin
             Dim co As New ZenriMex.CLSCHECKINCHECKOUT(False)
             co.SETCHECKOUTPARAMETER(False, False, False)
             Assert.True(co.CHECKOUT(dt.Rows.Add(strId, "terms.txt")))
-            Dim strLocal As String = strFolder & strCabName & "\terms.txt"
+            Dim strLocal As String = CStr(ZenriMex.MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)) & strCabName & "\terms.txt"
             File.WriteAllText(strLocal, "terms v2")
 
             Dim blnRefused As Boolean

@@ -12,8 +12,6 @@ Public Class FormsAMTests_A_ImageEditor
         ' (the check-in reads the main window's focused tree node; a window never loaded has none)
         ZenriMex.MainModule.objMain = Nothing
         Try
-            Dim strFolder As String = Path.Combine(Path.GetTempPath(), "FormsAMTests_A_ImageEditor", Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
-            ZenriMex.MainModule.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, strFolder)
             Dim strCabName As String = Unique("Scans")
             Dim strCab As String = NewCabinet(strCabName)
             Dim strId As String = "FL" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
@@ -30,7 +28,7 @@ Public Class FormsAMTests_A_ImageEditor
             Dim co As New ZenriMex.CLSCHECKINCHECKOUT(False)
             co.SETCHECKOUTPARAMETER(False, False, False)
             Assert.True(co.CHECKOUT(dt.Rows.Add(strId, "page.png")))
-            Dim strLocal As String = strFolder & strCabName & "\page.png"
+            Dim strLocal As String = CStr(ZenriMex.MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)) & strCabName & "\page.png"
             Assert.True(File.Exists(strLocal))
 
             OnDialog("frmCheckin_new") = Sub(f)

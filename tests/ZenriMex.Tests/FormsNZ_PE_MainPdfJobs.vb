@@ -64,44 +64,37 @@ Public Class FormsNZ_PE_MainPdfJobs
 
     <Fact>
     Public Sub OptimizeSizeChecksTheCompressedPdfInAsANewVersion()
-        Dim setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
         Using w As New MainBWindow("Optimize")
-            Dim oldPath As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(setting)
-            Try
-                DVCommon.ModMain.objUserDefaults.SetTagCodeValue(setting, IO.Path.Combine(IO.Path.GetTempPath(), "nzpe", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar)
-                Dim original() As Byte
-                Using doc As New PdfSharp.Pdf.PdfDocument
-                    ' uncompressed page contents, as a scanner's PDF may have them
-                    doc.Options.CompressContentStreams = False
-                    doc.Options.NoCompression = True
-                    For Each strText As String In {"one", "two"}
-                        Using g As PdfSharp.Drawing.XGraphics = PdfSharp.Drawing.XGraphics.FromPdfPage(doc.AddPage())
-                            For i As Integer = 0 To 40
-                                g.DrawString(strText & " line " & i, New PdfSharp.Drawing.XFont("Arial", 10), PdfSharp.Drawing.XBrushes.Black, 40, 40 + i * 15)
-                            Next
-                        End Using
-                    Next
-                    Using ms As New IO.MemoryStream
-                        doc.Save(ms, False)
-                        original = ms.ToArray
+            Dim original() As Byte
+            Using doc As New PdfSharp.Pdf.PdfDocument
+                ' uncompressed page contents, as a scanner's PDF may have them
+                doc.Options.CompressContentStreams = False
+                doc.Options.NoCompression = True
+                For Each strText As String In {"one", "two"}
+                    Using g As PdfSharp.Drawing.XGraphics = PdfSharp.Drawing.XGraphics.FromPdfPage(doc.AddPage())
+                        For i As Integer = 0 To 40
+                            g.DrawString(strText & " line " & i, New PdfSharp.Drawing.XFont("Arial", 10), PdfSharp.Drawing.XBrushes.Black, 40, 40 + i * 15)
+                        Next
                     End Using
+                Next
+                Using ms As New IO.MemoryStream
+                    doc.Save(ms, False)
+                    original = ms.ToArray
                 End Using
-                Dim strId As String = w.AddDocument(Unique("Scan").Replace(" ", "_") & ".pdf", original)
-                w.ShowCabinet(1)
-                w.SelectDocument(strId)
-                w.Frm.popmnuOptimizeSize.PerformClick()
-                Assert.Equal("0|2|Size Optimized", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || VERSIONNOTE FROM CONTAINER WHERE FILEID = @I", "I", strId))
-                Dim stored() As Byte = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FILEID = '" & strId & "'", False), Byte())
-                ' the document as the optimiser wrote it again
-                Assert.NotEqual(original, stored)
-                Using doc As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(New IO.MemoryStream(stored), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
-                    Assert.Equal(2, doc.PageCount)
-                End Using
-                ' the content replaced is kept as version 1
-                Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
-            Finally
-                DVCommon.ModMain.objUserDefaults.SetTagCodeValue(setting, oldPath)
-            End Try
+            End Using
+            Dim strId As String = w.AddDocument(Unique("Scan").Replace(" ", "_") & ".pdf", original)
+            w.ShowCabinet(1)
+            w.SelectDocument(strId)
+            w.Frm.popmnuOptimizeSize.PerformClick()
+            Assert.Equal("0|2|Size Optimized", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || VERSIONNOTE FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Dim stored() As Byte = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FILEID = '" & strId & "'", False), Byte())
+            ' the document as the optimiser wrote it again
+            Assert.NotEqual(original, stored)
+            Using doc As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(New IO.MemoryStream(stored), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                Assert.Equal(2, doc.PageCount)
+            End Using
+            ' the content replaced is kept as version 1
+            Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
         End Using
     End Sub
 End Class

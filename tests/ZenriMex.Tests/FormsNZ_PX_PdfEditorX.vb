@@ -1,12 +1,10 @@
 ﻿Imports Xunit
 
 ' The full PDF editor frmPDFEditor_X (J-018-N18): the grid's PDF opened from the main window's
-' Advanced Edit (checked out into a temporary check-out folder), its stamp put on the first page, then
+' Advanced Edit (checked out into the user's check-out folder), its stamp put on the first page, then
 ' the editor closed, which checks it in (the check-in dialog, a new version chosen): the document
 ' becomes version 2 whose content is the stamped PDF, and the content replaced is kept as version 1.
 Public Class FormsNZ_PX_PdfEditorX
-    Private Shared ReadOnly Setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
-
     ''' <summary>The text of page intPage of a stored PDF holds strText.</summary>
     Private Shared Function PageHolds(ByVal data() As Byte, ByVal intPage As Integer, ByVal strText As String) As Boolean
         Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".pdf")
@@ -25,10 +23,7 @@ Public Class FormsNZ_PX_PdfEditorX
     <Fact>
     Public Sub ClosingTheEditorChecksThePdfInAsVersionTwo()
         Dim frm As ZenriMex.frmMain = OpenMain()
-        Dim oldSetting As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(Setting)
         Try
-            Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "nzpx", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, strFolder)
             Dim original() As Byte = Nothing
             Dim strId As String = FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "edit", original)
             OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
@@ -56,7 +51,6 @@ Public Class FormsNZ_PX_PdfEditorX
             ' The content replaced is kept as version 1.
             Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
         Finally
-            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, oldSetting)
             CloseMain(frm)
         End Try
     End Sub

@@ -1,10 +1,8 @@
 Imports Xunit
 
 ' frmPdfEditor's check-in (J-018-N17): the grid's PDF opened for editing from the main window's
-' Edit PDF (checked out into a temporary check-out folder), a page rotated, then Check In.
+' Edit PDF (checked out into the user's check-out folder), a page rotated, then Check In.
 Public Class FormsNZ_Pdf_PdfEditor
-    Private Shared ReadOnly Setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
-
     ''' <summary>A two-page PDF named strName in a new cabinet, shown and selected in the main window's grid; its id, and its content in original.</summary>
     Friend Shared Function SelectedPdf(ByVal frm As ZenriMex.frmMain, ByVal strName As String, ByRef original() As Byte) As String
         Dim strDoc As String = Unique(strName) & ".pdf"
@@ -19,10 +17,7 @@ Public Class FormsNZ_Pdf_PdfEditor
     <Fact>
     Public Sub CheckInStoresTheRotatedPdfAsANewVersion()
         Dim frm As ZenriMex.frmMain = OpenMain()
-        Dim oldSetting As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(Setting)
         Try
-            Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "nzpdf", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, strFolder)
             Dim original() As Byte = Nothing
             Dim strId As String = SelectedPdf(frm, "scan", original)
             OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
@@ -46,7 +41,6 @@ Public Class FormsNZ_Pdf_PdfEditor
             ' The content replaced is kept as version 1.
             Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
         Finally
-            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, oldSetting)
             CloseMain(frm)
         End Try
     End Sub

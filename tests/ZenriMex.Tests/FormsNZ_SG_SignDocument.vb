@@ -14,14 +14,10 @@ Public Class FormsNZ_SG_SignDocument
              "P", Convert.FromBase64String(TestPfx), "W", DVCommon.ModMain.EncryptString("secret"))
     End Sub
 
-    Private Shared ReadOnly Setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
-
     <Fact>
     Public Sub ASignedPdfIsSavedAsTheDocumentsNextVersion()
         Using w As New MainBWindow("Sign")
             OwnCertificate()
-            Dim oldSetting As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(Setting)
-            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, IO.Path.Combine(IO.Path.GetTempPath(), "sign", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar)
             Dim original As Byte() = IO.File.ReadAllBytes(NewPdf("contract"))
             Dim strId As String = w.AddDocument(Unique("Contract").Replace(" ", "_") & ".pdf", original)
             w.ShowCabinet(1)
@@ -47,7 +43,6 @@ Public Class FormsNZ_SG_SignDocument
             Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = @ID", New ArrayList From {"ID"}, New ArrayList From {strId & "V0001"}, True), Byte()))
             Assert.Equal("0", Scalar("SELECT COALESCE(CHECKOUTFLG, 0) FROM CONTAINER WHERE FILEID = @ID", "ID", strId))
             Exec("DELETE FROM CERTIFICATES WHERE USERID = 'UR0001'")
-            DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, oldSetting)
         End Using
     End Sub
 End Class

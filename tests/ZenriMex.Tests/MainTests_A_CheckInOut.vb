@@ -1,17 +1,13 @@
 Imports Xunit
 
 ' frmMain's check-out (J-018m-22), check-in (J-018m-23), undo check-out (J-018m-24) and request
-' check-in (J-018m-25) on the grid's document, into the user's check-out folder (a temporary folder
-' for the test; the setting is put back after it).
+' check-in (J-018m-25) on the grid's document, into the user's check-out folder as the seeded user
+' settings name it.
 Public Class MainTests_A_CheckInOut
-    Private Shared ReadOnly Setting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH
 
-    ''' <summary>The window on a new cabinet with one document, its check-out folder a new temporary folder.</summary>
-    Private Shared Function Prepare(ByRef strDoc As String, ByRef strId As String, ByRef strFolder As String, ByRef oldSetting As Object) As ZenriMex.frmMain
+    ''' <summary>The window on a new cabinet with one document, checked out from the grid's menu.</summary>
+    Private Shared Function Prepare(ByRef strDoc As String, ByRef strId As String) As ZenriMex.frmMain
         Dim frm As ZenriMex.frmMain = OpenMain()
-        oldSetting = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(Setting)
-        strFolder = IO.Path.Combine(IO.Path.GetTempPath(), "MainTestsA", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, strFolder)
         Dim strCab As String = Unique("Out")
         strDoc = Unique("plan") & ".txt"
         strId = NewDocument(NewCabinet(strCab), strDoc, "first plan")
@@ -23,34 +19,31 @@ Public Class MainTests_A_CheckInOut
         Return frm
     End Function
 
-    Private Shared Sub Finish(ByVal frm As ZenriMex.frmMain, ByVal oldSetting As Object)
-        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, oldSetting)
-        CloseMain(frm)
-    End Sub
-
-    Private Shared Function LocalCopy(ByVal strFolder As String, ByVal strDoc As String) As String
+    ''' <summary>The document's copy in the user's check-out folder (the setting, as the check-out left it).</summary>
+    Private Shared Function LocalCopy(ByVal strDoc As String) As String
+        Dim strFolder As String = CStr(DVCommon.ModMain.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH))
         Return IO.Directory.GetFiles(strFolder, strDoc, IO.SearchOption.AllDirectories).FirstOrDefault
     End Function
 
     <Fact>
     Public Sub CheckOutPutsTheDocumentInTheCheckOutFolderAndMarksItOut()
-        Dim strDoc As String = Nothing, strId As String = Nothing, strFolder As String = Nothing, oldSetting As Object = Nothing
-        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId, strFolder, oldSetting)
+        Dim strDoc As String = Nothing, strId As String = Nothing
+        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId)
         Try
             Assert.Equal("1|UR0001", Scalar("SELECT CHECKOUTFLG || '|' || CHECKOUTBY FROM CONTAINER WHERE FILEID = @I", "I", strId))
-            Assert.NotNull(LocalCopy(strFolder, strDoc))
-            Assert.Equal("first plan", IO.File.ReadAllText(LocalCopy(strFolder, strDoc)))
+            Assert.StartsWith(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), LocalCopy(strDoc))
+            Assert.Equal("first plan", IO.File.ReadAllText(LocalCopy(strDoc)))
         Finally
-            Finish(frm, oldSetting)
+            CloseMain(frm)
         End Try
     End Sub
 
     <Fact>
     Public Sub CheckInStoresTheEditedCopyAsANewVersion()
-        Dim strDoc As String = Nothing, strId As String = Nothing, strFolder As String = Nothing, oldSetting As Object = Nothing
-        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId, strFolder, oldSetting)
+        Dim strDoc As String = Nothing, strId As String = Nothing
+        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId)
         Try
-            IO.File.WriteAllText(LocalCopy(strFolder, strDoc), "second plan")
+            IO.File.WriteAllText(LocalCopy(strDoc), "second plan")
             SelectRows(frm, strDoc)
             OnDialog("frmCheckin_new") = Sub(f)
                                              Dim dlg As ZenriMex.frmCheckin_new = CType(f, ZenriMex.frmCheckin_new)
@@ -62,23 +55,23 @@ Public Class MainTests_A_CheckInOut
             Assert.Equal("0|2|reworked|second plan", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || VERSIONNOTE || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
             Assert.Equal("first plan", Scalar("SELECT CAST(DOCUMENT AS VARCHAR(100)) FROM FILEVERSION WHERE FILEID = @I", "I", strId & "V0001"))
         Finally
-            Finish(frm, oldSetting)
+            CloseMain(frm)
         End Try
     End Sub
 
     <Fact>
     Public Sub UndoCheckOutKeepsTheVaultsContentAndEndsTheCheckOut()
-        Dim strDoc As String = Nothing, strId As String = Nothing, strFolder As String = Nothing, oldSetting As Object = Nothing
-        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId, strFolder, oldSetting)
+        Dim strDoc As String = Nothing, strId As String = Nothing
+        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId)
         Try
-            IO.File.WriteAllText(LocalCopy(strFolder, strDoc), "changes thrown away")
+            IO.File.WriteAllText(LocalCopy(strDoc), "changes thrown away")
             SelectRows(frm, strDoc)
             Answers.Enqueue(DialogResult.Yes)
             frm.popUndoCheckOutGrid.PerformClick()
             Assert.Equal("0|1|first plan", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
             Assert.Equal("0", Scalar("SELECT COUNT(*) FROM FILEVERSION WHERE FILEID STARTING WITH @I", "I", strId))
         Finally
-            Finish(frm, oldSetting)
+            CloseMain(frm)
         End Try
     End Sub
 
