@@ -1,5 +1,7 @@
 -- GETALL_3(INTID 3, FID, UID): GETALL's kind 3 (frmChangeProfile): the index fields of a file's or
--- folder's profile in their order, each with the item's value (NULL when it has none).
+-- folder's profile in their order, each with the item's value (NULL when it has none). An item
+-- whose profile has no index fields, or that has no profile, gives one row: its profile (NULL when
+-- it has none) without a field.
 SET TERM ^ ;
 CREATE OR ALTER PROCEDURE GETALL_3 (
     INTID INTEGER,
@@ -15,6 +17,7 @@ RETURNS (
     "SEQUENCE"    INTEGER)
 AS
 DECLARE VARIABLE ID CHAR(10);
+DECLARE VARIABLE N INTEGER = 0;
 BEGIN
     ID = SUBSTRING(FID FROM 1 FOR 10);
     IF (ID STARTING WITH 'FL') THEN
@@ -34,8 +37,11 @@ BEGIN
             SELECT FIRST 1 PROPERTYVALUE FROM FILEPROPERTIES WHERE FILEID = :ID AND PROPERTYID = :PROPERTYID INTO :PROPERTYVALUE;
         ELSE
             SELECT FIRST 1 PROPERTYVALUE FROM FOLDERPROPERTIES WHERE FOLDERID = :ID AND PROPERTYID = :PROPERTYID INTO :PROPERTYVALUE;
+        N = N + 1;
         SUSPEND;
     END
+    IF (N = 0) THEN
+        SUSPEND;
 END^
 SET TERM ; ^
 COMMIT;
