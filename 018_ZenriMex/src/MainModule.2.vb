@@ -234,7 +234,7 @@ Partial Module MainModule
     ''' <summary>The cabinet (topmost folder) an item is in.</summary>
     Private Function CabinetOf(ByVal strId As String) As String
         Dim strPath As String = GetPath(strId, "N").Split(">"c)(0)
-        If strPath = "False" OrElse strPath = "" Then Return strId
+        If strPath = "FALSE" OrElse strPath = "" Then Return strId
         Return strPath.Trim("\"c).Split("\"c)(0)
     End Function
 

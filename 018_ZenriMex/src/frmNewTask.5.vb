@@ -187,7 +187,7 @@ Partial Public Class frmNewTask
         arrValue = New ArrayList From {strTaskId}
         For Each drDoc As DataRow In objDB.storeProcedureDataTable("GET_TASK_DOCUMENTS", arrParam, arrValue).Rows
             Dim strPath As String = GetPath(drDoc("FILEID").ToString, "N")
-            If String.IsNullOrEmpty(strPath) OrElse Not strPath.Contains(">") OrElse strPath = "False>False" Then
+            If String.IsNullOrEmpty(strPath) OrElse Not strPath.Contains(">") OrElse strPath = "FALSE>FALSE" Then
                 AddDocs(drDoc("FILENAME").ToString, drDoc("FILEID").ToString)
             Else
                 AddDocs(strPath.Substring(strPath.IndexOf(">") + 1), strPath.Substring(0, strPath.IndexOf(">")))

@@ -802,14 +802,14 @@ Public Module ModMain
     End Function
 
     ''' <summary>
-    ''' The vault path of a file or folder as "idpath>namepath" (procedure GETPATH); "False>False"
-    ''' when it has none or the lookup fails.
+    ''' The vault path of a file or folder as "idpath>namepath" (procedure GETPATH); "FALSE>FALSE"
+    ''' when it has none or the lookup fails (the callers look for "FALSE" in it).
     ''' </summary>
     Public Function GetPath(ByVal filefolderid As String, Optional ByVal strState As String = "N") As String
         Dim reader As IDataReader = Nothing
         Dim arrPathParam As New ArrayList
         Dim arrPathValue As New ArrayList
-        GetPath = "False>False"
+        GetPath = "FALSE>FALSE"
         Try
             arrPathParam.Add("FID")
             arrPathValue.Add(filefolderid)

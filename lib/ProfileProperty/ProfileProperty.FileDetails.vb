@@ -154,7 +154,7 @@ Partial Public Class ProfileProperty
         Dim strId As String = Path.GetFileName(strFolderPath.TrimEnd("\"c))
         If Not strId.StartsWith("FD", StringComparison.OrdinalIgnoreCase) Then Return ""
         Dim parts() As String = GetPath(strId, "N").Split(">"c)
-        If parts.Length < 2 OrElse parts(1) = "False" Then Return ""
+        If parts.Length < 2 OrElse parts(1) = "FALSE" Then Return ""
         Return parts(1)
     End Function
 

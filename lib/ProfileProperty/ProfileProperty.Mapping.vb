@@ -176,7 +176,7 @@ Partial Public Class ProfileProperty
             If rows.Length = 0 Then Return ""
             Dim strFormat As String = rows(0)("FORMAT").ToString
             Dim strPath As String = GetPath(Path.GetFileName(strFormat.TrimEnd("\"c)), "N")
-            If strPath.Contains("False") Then Return strFormat & "," & rows(0)("FORMATNAME").ToString
+            If strPath.Contains("FALSE") Then Return strFormat & "," & rows(0)("FORMATNAME").ToString
             Return strPath.Replace(">", ",")
         Catch ex As Exception
             WriteLog(ex.ToString)

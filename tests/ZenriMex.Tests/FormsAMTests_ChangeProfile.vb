@@ -1,7 +1,8 @@
 Imports Xunit
 
 ' frmChangeProfile: files given an auto-filing profile take its index values from the mapped old
-' ones and move to its location (base cabinet \ the value of the mapped index).
+' ones and move to its location (base cabinet \ the value of the mapped index); the base cabinet
+' the profile names is gone, so it is made again under the mapping's name.
 Public Class FormsAMTests_ChangeProfile
     <Fact>
     Public Sub MappedValuesAreKeptAndTheFilesAreFiledByThem()
@@ -11,7 +12,7 @@ Public Class FormsAMTests_ChangeProfile
         Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
         Dim strSrc As String = NewCabinet(Unique("Contracts"))
         Dim strBaseName As String = Unique("Filed")
-        Dim strBase As String = NewCabinet(strBaseName)
+        Dim strBase As String = "FD" & k & "0"
         Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRA" & k & "', 'Vendor', 'Text')")
         Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRB" & k & "', 'Supplier', 'Text')")
         Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES ('PFA" & k & "', 'Plain')")
@@ -19,7 +20,7 @@ Public Class FormsAMTests_ChangeProfile
         Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES ('PFA" & k & "', 'PRA" & k & "', 1)")
         Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE, REQUIREDFIELD) VALUES ('PFB" & k & "', 'PRB" & k & "', 1, 1)")
         Exec("DELETE FROM PROFILEPROPMAPPING WHERE MAPPEDTO IN ('BASLOC', 'DYNLOC')")
-        Exec("INSERT INTO PROFILEPROPMAPPING (MAPID, PROFILEID, MAPPEDTO, FORMAT, FORMATNAME) SELECT COALESCE(MAX(MAPID), 0) + 1, 'PFB" & k & "', 'BASLOC', '" & strBase & "', 'Filed' FROM PROFILEPROPMAPPING")
+        Exec("INSERT INTO PROFILEPROPMAPPING (MAPID, PROFILEID, MAPPEDTO, FORMAT, FORMATNAME) SELECT COALESCE(MAX(MAPID), 0) + 1, 'PFB" & k & "', 'BASLOC', '" & strBase & "', '" & strBaseName & "' FROM PROFILEPROPMAPPING")
         Exec("INSERT INTO PROFILEPROPMAPPING (MAPID, PROFILEID, MAPPEDTO, FORMAT, FORMATNAME) SELECT MAX(MAPID) + 1, 'PFB" & k & "', 'DYNLOC', 'PRB" & k & "', '[Supplier]' FROM PROFILEPROPMAPPING")
         For Each f In {"1|a.pdf|Acme", "2|b.pdf|Bolt Ltd"}
             Dim p() As String = f.Split("|"c)
