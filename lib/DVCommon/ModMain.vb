@@ -278,7 +278,8 @@ Public Module ModMain
     ''' <summary>
     ''' The text of a message code from the embedded message table (msgDVCommon.xml). Where the
     ''' table gives a code its own text in the calling program (a message with the program's root
-    ''' namespace), that text is taken. A code the table does not hold is logged and gives Nothing.
+    ''' namespace) or class (its full name; the caller of the program's own Message that hands on
+    ''' here), that text is taken. A code the table does not hold is logged and gives Nothing.
     ''' </summary>
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
     Public Function Message(ByVal tag As String) As String
@@ -293,14 +294,16 @@ Public Module ModMain
                 End If
             End SyncLock
             Dim strCaller As String = ""
-            Dim callerType As Type = New StackFrame(1).GetMethod().DeclaringType
+            Dim callerFrame As New StackFrame(1)
+            If callerFrame.GetMethod().Name = "Message" Then callerFrame = New StackFrame(2)
+            Dim callerType As Type = callerFrame.GetMethod().DeclaringType
             If callerType IsNot Nothing AndAlso callerType.Namespace IsNot Nothing Then
                 strCaller = callerType.Namespace.Split("."c)(0)
             End If
             Dim strText As String = Nothing
             For Each node As XmlElement In xmlMessages.DocumentElement.SelectNodes("message")
                 If node.GetAttribute("code") = tag Then
-                    If node.GetAttribute("namespace") = strCaller Then
+                    If node.GetAttribute("namespace") = strCaller OrElse (callerType IsNot Nothing AndAlso node.GetAttribute("namespace") = callerType.FullName) Then
                         Return node.InnerText
                     ElseIf Not node.HasAttribute("namespace") Then
                         strText = node.InnerText

@@ -3,7 +3,7 @@ Imports Xunit
 ' frmMain's grid list exported (J-018m-35) as PDF, XLSX and XML into the folder picked (the file
 ' named after the tab), or shown as a report in the print preview (the window's Export List menu
 ' hides its XLS item); Print (J-018m-34): the grid's list in the print preview, written from there
-' as a PDF file.
+' as a PDF file. Each export is told done.
 Public Class MainTests_E_AdminExport
 
     Private Shared Function NewDir() As String
@@ -52,6 +52,7 @@ Public Class MainTests_E_AdminExport
             frm.btnPDF.PerformClick()
             Dim strFile As String = IO.Path.Combine(strDir, strCab & ".pdf")
             Assert.True(IO.File.Exists(strFile))
+            Assert.Equal({"The data has been exported."}, Messages.ToArray)
             Using doc As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(strFile, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
                 Assert.True(doc.PageCount >= 1)
             End Using
