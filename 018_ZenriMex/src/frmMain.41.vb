@@ -281,7 +281,7 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>Edit in the client: the focused document (checked out by the user, else checked out now) opens for editing.</summary>
-    Private Sub mnuEditInMelranex_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles mnuEditInMelranex.ItemClick, miEditInMelranex.ItemClick
+    Private Sub mnuEditInMelranex_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles mnuEditInMelranex.ItemClick, miEditInMelranex.ItemClick, popEditInMelranex.ItemClick
         Try
             Dim strId As String
             If e IsNot Nothing AndAlso e.Item Is miEditInMelranex Then

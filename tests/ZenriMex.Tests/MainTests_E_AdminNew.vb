@@ -4,8 +4,8 @@ Imports Xunit
 ' frmMain's New menu (J-018m-19) in the basic edition (the document server grants no licence): new
 ' rich text, Excel and PDF documents and new retention records are enterprise commands, hidden
 ' when the menu opens on a cabinet, and the e-forms are hidden as the server allows none; a new
-' file from a template is offered. The grid's menu on a document hides the other enterprise jobs
-' (compare, archive, reinstate, workflow, records, share links, shared spaces), and the tree has no
+' file from a template is offered. The grid's menu on a PDF hides the other enterprise jobs (edit in
+' the client, compare, archive, reinstate, workflow, records, share links, shared spaces), and the tree has no
 ' workflow or shared-space views.
 Public Class MainTests_E_AdminNew
 
@@ -37,11 +37,11 @@ Public Class MainTests_E_AdminNew
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
             Dim strCab As String = NewCabinet(Unique("Basic"))
-            Dim strName As String = Unique("offer") & ".txt"
+            Dim strName As String = Unique("offer") & ".pdf"
             NewDocument(strCab, strName, "offer")
             ShowFolder(frm, strCab)
             SelectRows(frm, strName)
-            For Each item As BarItem In New BarItem() {frm.popCompareGrid, frm.popArchiveGrid, frm.popUnachiveGrid, frm.popWorkflow, frm.popViewRecordGrid, frm.popAssignRetentionGrid, frm.popShareLinks, frm.btbnShareDocument}
+            For Each item As BarItem In New BarItem() {frm.popEditInMelranex, frm.popCompareGrid, frm.popArchiveGrid, frm.popUnachiveGrid, frm.popWorkflow, frm.popViewRecordGrid, frm.popAssignRetentionGrid, frm.popShareLinks, frm.btbnShareDocument}
                 Assert.Equal(BarItemVisibility.Never, item.Visibility)
             Next
             Assert.Null(frm.Getnode("WORKFLOW"))
