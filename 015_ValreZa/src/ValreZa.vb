@@ -849,8 +849,12 @@ Public Class ValreZa
     End Function
     Private Function addOfficeDocument(ByVal path As String) As Boolean
         Dim doc As New Document
+        ' The client keeps a document's content in the database (CONTAINER.DOCUMENT, a version's in
+        ' FILEVERSION), not under Docs: the OCR and the parser below read a temporary copy of it.
+        Dim strFile As String = System.IO.Path.GetTempPath() + path.Substring(path.LastIndexOf("\") + 1) + strExt.ToString
         Try
             Dim strFilename As String = path.ToString.Substring(path.ToString.LastIndexOf("\") + 1)
+            File.WriteAllBytes(strFile, If(TryCast(objDB.cmdExecuteScalar("SELECT DOCUMENT FROM " & If(strFilename.Length > 10, "FILEVERSION", "CONTAINER") & " WHERE FILEID=@FILEID", New ArrayList From {"@FILEID"}, New ArrayList From {strFilename}), Byte()), New Byte() {}))
             System.Windows.Forms.Application.DoEvents()
             Try
                 Dim blnContents As Boolean = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", False).GetValue("ContentsIndex")
@@ -864,14 +868,14 @@ Public Class ValreZa
                         Try
                             intVal = 0
                             EZTwain.OCR_SetEngineKey(OCR_key)
-                            Dim intPages As Integer = EZTwain.PagesInFile(strPhysicalLoc.ToString + path + strExt.ToString)
+                            Dim intPages As Integer = EZTwain.PagesInFile(strFile)
                             If intPages > 0 Then
                                 Dim hDib As System.IntPtr
                                 While intVal < intPages
                                     ' Pages are selected 0-based before each load. The text of
                                     ' every recognized page is joined with newlines.
                                     EZTwain.DIB_SelectPageToLoad(intVal)
-                                    hDib = EZTwain.DIB_LoadFromFilename(strPhysicalLoc.ToString + path + strExt.ToString)
+                                    hDib = EZTwain.DIB_LoadFromFilename(strFile)
                                     If EZTwain.OCR_RecognizeDib(hDib) > 0 Then
                                         txtData = txtData + vbNewLine + EZTwain.OCR_Text()
                                     End If
@@ -895,9 +899,9 @@ Public Class ValreZa
                     Else
                         ' A parser exception is swallowed, so the document is still added,
                         ' just without a TEXT field.
-                        If blnContents AndAlso Parser.IsParseable(strPhysicalLoc.ToString + path + strExt.ToString) Then
+                        If blnContents AndAlso Parser.IsParseable(strFile) Then
                             Try
-                                doc.Add(Field.UnStored("TEXT", Parser.Parse(strPhysicalLoc.ToString + path + strExt.ToString)))
+                                doc.Add(Field.UnStored("TEXT", Parser.Parse(strFile)))
                             Catch ex As Exception
                             End Try
                         Else
@@ -905,9 +909,9 @@ Public Class ValreZa
                         End If
                     End If
                 Else
-                    If blnContents AndAlso Parser.IsParseable(strPhysicalLoc.ToString + path + strExt.ToString) Then
+                    If blnContents AndAlso Parser.IsParseable(strFile) Then
                         Try
-                            doc.Add(Field.UnStored("TEXT", Parser.Parse(strPhysicalLoc.ToString + path + strExt.ToString)))
+                            doc.Add(Field.UnStored("TEXT", Parser.Parse(strFile)))
                         Catch ex As Exception
                         End Try
                     Else
@@ -967,6 +971,7 @@ Public Class ValreZa
             WriteLog(ex.ToString)
             Return False
         Finally
+            File.Delete(strFile)
             OptimizeMemory()
         End Try
     End Function

@@ -44,14 +44,15 @@ Public Class IndexingTests
         End Using
     End Function
 
-    ''' <summary>A folder FD0000097x with file FL0000097x (a text file holding text) waiting to be indexed.</summary>
+    ''' <summary>A folder FD0000097x with file FL0000097x (a text file holding text, kept in the database as the client files it) waiting to be indexed.</summary>
     Private Sub NewFile(ByVal n As Integer, ByVal text As String)
         Dim fd = "FD0000097" & n, fl = "FL0000097" & n
         Sql("DELETE FROM CONTAINER WHERE FILEID='" & fl & "'", "DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID='" & fd & "'",
-            "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, OWNERID, FOLDERDELETEFLAG, INDEXFLG) VALUES ('" & fd & "', 'Harbour', 'UR0001', 'N', 'N')",
-            "INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, FILEDELETEFLAG, INDEXFLG, OCR_FLAG) VALUES ('" & fl & "', 'minutes.txt', '" & fd & "', 'UR0001', 'N', 'N', 0)")
-        Directory.CreateDirectory(store & "Docs/" & fd)
-        File.WriteAllText(store & "Docs/" & fd & "/" & fl & ".txt", text)
+            "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, OWNERID, FOLDERDELETEFLAG, INDEXFLG) VALUES ('" & fd & "', 'Harbour', 'UR0001', 'N', 'N')")
+        Using objDB = TestDB()
+            objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, FILEDELETEFLAG, INDEXFLG, OCR_FLAG, DOCUMENT) VALUES ('" & fl & "', 'minutes.txt', '" & fd & "', 'UR0001', 'N', 'N', 0, @DOC)",
+                                     New ArrayList From {"@DOC"}, New ArrayList From {System.Text.Encoding.UTF8.GetBytes(text)})
+        End Using
     End Sub
 
     ''' <summary>Runs the service until the condition holds (at most a minute), then stops it.</summary>
@@ -107,9 +108,9 @@ Public Class IndexingTests
         NewFile(2, "Tide tables for the pier")
         RunService(Function() CStr(Scalar("SELECT INDEXFLG FROM CONTAINER WHERE FILEID='FL00000972'")) = "Y")
         Assert.Equal({"FL00000972"}, Search("TEXT", "pier"))
-        ' The client queues a deleted file's stored path in INDEX_DELETE and removes its row.
-        Sql("INSERT INTO INDEX_DELETE (IDPATH) VALUES ('FD00000972\FL00000972')", "DELETE FROM CONTAINER WHERE FILEID='FL00000972'")
-        RunService(Function() CInt(Scalar("SELECT COUNT(*) FROM INDEX_DELETE")) = 0)
+        ' The client's delete (to the recycle bin).
+        Sql("EXECUTE PROCEDURE DELETEFILEFOLDER('FL00000972', 'UR0001')")
+        RunService(Function() CStr(Scalar("SELECT INDEXFLG FROM CONTAINER WHERE FILEID='FL00000972'")) = "Y")
         Assert.Empty(Search("TEXT", "pier"))
         Assert.Equal({"FD00000972"}, Search("FILENAME", "harbour"))
     End Sub
