@@ -29,6 +29,7 @@ Public Class WFEmailService
             Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", False)
             connectionString = GetSQLConnectionStringBuilder(CStr(key.GetValue("Server", "localhost")), CStr(key.GetValue("DBUser", "DVSBSA")),
                                                              DecryptString(CStr(key.GetValue("DBpwd", ""))), CStr(key.GetValue("DBName", "DVSB")))
+            MelranexBL.mainmodule.ConnectionString = connectionString
             tmrAutoWFAction = New Timer(AddressOf tmrAutoWFAction_Tick, Nothing, Timeout.Infinite, Timeout.Infinite)
             tmrWFExport = New Timer(AddressOf tmrWFExport_Tick, Nothing, Timeout.Infinite, Timeout.Infinite)
             tmrAutoWFAction.Change(0, Timeout.Infinite)

@@ -90,6 +90,31 @@ Public Class WFEmailServiceTests
     End Sub
 
     <Fact>
+    Public Sub DueStepsMoveOnOrCancelTheirRunAndThePassStillMails()
+        Sql("DELETE FROM WFUSERACTIONS WHERE PROCESSID=93", "DELETE FROM WFINSTANCEDDETAILS WHERE INSTANCEID IN (92, 93, 94)", "DELETE FROM WFINSTANCEMASTER WHERE INSTANCEID IN (92, 93, 94)",
+            "DELETE FROM WFSTEPTRANSITIONS WHERE TRANSID='TR93'", "DELETE FROM WFSTEPS WHERE WFID=93", "DELETE FROM WFMASTER WHERE WFID=93", "DELETE FROM USERMASTER WHERE USERID='UR0093'",
+            "INSERT INTO USERMASTER (USERID, USERNAME, FULLNAME, EMAIL) VALUES ('UR0093', 'ada', 'Ada Admin', 'ada@localhost')",
+            "INSERT INTO WFMASTER (WFID, WFNAME) VALUES (93, 'Invoice approval')",
+            "INSERT INTO WFSTEPS (STEPID, WFID, STEPNAME, ENABLEOVERDUENOTIFICATION, OVERDUENOTIFYTO, OVERDUESUBJECT, OVERDUEMESSAGE) VALUES ('ST92', 93, 'Filing', 1, 'UR0093', 'Filing overdue', 'File it')",
+            "INSERT INTO WFSTEPS (STEPID, WFID, STEPNAME, ENABLEAUTOTRANSITION, AUTOTRANSMODE, AUTOTRANSTO) VALUES ('ST93', 93, 'Review', 1, 0, 'TR93')",
+            "INSERT INTO WFSTEPS (STEPID, WFID, STEPNAME, PARTICIPANTS) VALUES ('ST93P', 93, 'Payment', 'UR0001')",
+            "INSERT INTO WFSTEPTRANSITIONS (TRANSID, STEPID, ACTIONNAME, MOVESTOSTEP) VALUES ('TR93', 'ST93', 'Approve', 'ST93P')",
+            "INSERT INTO WFSTEPS (STEPID, WFID, STEPNAME, ENABLEAUTOTRANSITION, AUTOTRANSMODE) VALUES ('ST94', 93, 'Check', 1, 1)")
+        ' Three runs a day past their step's due date: the filing step's overdue notice, the review
+        ' moving on by itself (mode 0) and the check cancelling its run (mode 1).
+        For Each n In {"92", "93", "94"}
+            Sql("INSERT INTO WFINSTANCEMASTER (INSTANCEID, WFID, PROCESSID, CURRENTSTEP) VALUES (" & n & ", 93, " & n & ", 'ST" & n & "')",
+                "INSERT INTO WFINSTANCEDDETAILS (PROCESSID, INSTANCEID, STEPID, ASSIGNEDDATE, DUEDATE) VALUES (" & n & ", " & n & ", 'ST" & n & "', DATEADD(-3 DAY TO CURRENT_TIMESTAMP), DATEADD(-1 DAY TO CURRENT_TIMESTAMP))")
+        Next
+        Using smtp As New SmtpListener()
+            RunService(smtp, Function() smtp.Mails.Any(Function(m) m.Recipients.Contains("ada@localhost")))
+            Assert.Contains(smtp.Mails, Function(m) m.Recipients.Contains("ada@localhost"))
+        End Using
+        Assert.Equal("ST93P", CStr(Scalar("SELECT CURRENTSTEP FROM WFINSTANCEMASTER WHERE INSTANCEID=93")))
+        Assert.Equal(True, CBool(Scalar("SELECT CANCELLED FROM WFINSTANCEMASTER WHERE INSTANCEID=94")))
+    End Sub
+
+    <Fact>
     Public Sub ExportJobWritesTheDocumentFilesToItsFolder()
         Dim folder = Path.Combine(Path.GetTempPath(), "wfexport-" & Guid.NewGuid.ToString("N"))
         Dim content = Text.Encoding.UTF8.GetBytes("Quarterly figures" & vbLf)
