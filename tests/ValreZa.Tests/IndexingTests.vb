@@ -55,8 +55,8 @@ Public Class IndexingTests
         End Using
     End Sub
 
-    ''' <summary>Runs the service until the condition holds (at most a minute), then stops it.</summary>
-    Private Sub RunService(ByVal done As Func(Of Boolean))
+    ''' <summary>Runs the service until the condition holds (at most a minute), then (after running, while it runs) stops it.</summary>
+    Private Sub RunService(ByVal done As Func(Of Boolean), Optional ByVal running As Action = Nothing)
         Dim key = Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server")
         Dim saved = Settings.Select(Function(name) key.GetValue(name)).ToArray()
         key.SetValue("DocsLocation", store)
@@ -71,6 +71,7 @@ Public Class IndexingTests
             Do Until done() OrElse Now > until
                 Threading.Thread.Sleep(200)
             Loop
+            If running IsNot Nothing Then running()
             service.Stop()
             ' The stop lets the timer fire once more; that pass ends on the closed connection.
             Threading.Thread.Sleep(1000)
@@ -96,8 +97,19 @@ Public Class IndexingTests
     Public Sub DocumentRowWithTextIsIndexedAndFoundByASearchTerm()
         NothingElsePending()
         NewFile(1, "Minutes of the lighthouse committee")
-        RunService(Function() CStr(Scalar("SELECT INDEXFLG FROM CONTAINER WHERE FILEID='FL00000971'")) = "Y")
+        ' The client's Advanced Search with only "Inside File" ticked, as its dialog hands it to the business layer.
+        MelranexBL.mainmodule.ConnectionString = "Data Source=localhost;Initial Catalog=" & Db & ";User ID=DVSBSA;password =" & Pwd
+        Dim insideFile As Func(Of String, String()) = Function(word) New MelranexBL.Search With {.UserID = "UR0001", .CONDFLG = 1, .SCONT = "Y", .SPATH = "DV", .SEARCHTEXT = word, .TYPEOFSEARCH = "1"}.
+            SetSearchQueryFromDB().Tables("FILE").Select().Select(Function(r) CStr(r("FFID")).Trim()).ToArray()
+        Dim byItsWord As String() = Nothing, byAnother As String() = Nothing
+        RunService(Function() CStr(Scalar("SELECT INDEXFLG FROM CONTAINER WHERE FILEID='FL00000971'")) = "Y",
+                   Sub()
+                       byItsWord = insideFile("lighthouse")
+                       byAnother = insideFile("harbour")
+                   End Sub)
         Assert.Equal({"FL00000971"}, Search("TEXT", "lighthouse"))
+        Assert.Equal({"FL00000971"}, byItsWord)
+        Assert.DoesNotContain("FL00000971", byAnother)
         ' The folder is indexed by its name.
         Assert.Equal({"FD00000971"}, Search("FILENAME", "harbour"))
     End Sub

@@ -1,8 +1,9 @@
 Imports System.Text
 
 ''' <summary>
-''' A search for documents by words in their name (SFNAME), description (SDESC), notes (SNOTE)
-''' and version note (SVERSION), each "Y" or "N", by owner, check-out, date, size, folder
+''' A search for documents by words in their name (SFNAME), description (SDESC), notes (SNOTE),
+''' version note (SVERSION) and content (SCONT: the indexing service's full-text index; a profile
+''' search gives its own content text in PS_TEXTINFILE), each "Y" or "N", by owner, check-out, date, size, folder
 ''' (SPATH) and index conditions (SPROFILE). SEARCHTEXT holds the words; CONDFLG 1 wants all of
 ''' them, 0 any of them, 2 the text as one phrase (quotes around it are dropped). The result has a
 ''' FILE table (FFID, FNAME, FDESC, OWNERID, SEID, VERSIONS, MDDATE, CRDATE, ACDATE, CKOUT, ...,
@@ -104,15 +105,20 @@ Public Class Search
         Dim args As New List(Of Object)
         ' The other criteria: the words, owner, check-out, dates and size.
         Dim other As New List(Of String)
-        Dim blnText As Boolean = words.Count > 0 AndAlso (fields.Count > 0 OrElse ProfileText)
-        If words.Count > 0 AndAlso fields.Count > 0 AndAlso Not ProfileText Then
+        ' A profile search (TYPEOFSEARCH 2) looks inside the files for its own text (PS_TEXTINFILE).
+        Dim blnContent As Boolean = SCONT = "Y" AndAlso TYPEOFSEARCH <> "2"
+        Dim blnText As Boolean = words.Count > 0 AndAlso (fields.Count > 0 OrElse ProfileText OrElse blnContent)
+        If words.Count > 0 AndAlso (fields.Count > 0 OrElse blnContent) AndAlso Not ProfileText Then
             Dim conds As New List(Of String)
             For i As Integer = 0 To words.Count - 1
-                conds.Add("(" & String.Join(" OR ", fields.Select(Function(f) "UPPER(" & f & ") LIKE @W" & i)) & ")")
-                args.Add("@W" & i) : args.Add("%" & words(i).ToUpperInvariant() & "%")
+                Dim ors As List(Of String) = fields.Select(Function(f) "UPPER(" & f & ") LIKE @W" & i).ToList()
+                If blnContent Then ors.Add(InFiles(ContentIds(words(i)), "@C" & i & "_", args))
+                conds.Add("(" & String.Join(" OR ", ors) & ")")
+                If fields.Count > 0 Then args.Add("@W" & i) : args.Add("%" & words(i).ToUpperInvariant() & "%")
             Next
             other.Add("(" & String.Join(If(CONDFLG = 0, " OR ", " AND "), conds) & ")")
         End If
+        If SCONT = "Y" AndAlso TYPEOFSEARCH = "2" AndAlso If(PS_TEXTINFILE, "").Trim() <> "" Then other.Add(InFiles(ContentIds(PS_TEXTINFILE.Trim().Trim(""""c)), "@PC", args))
         If OWNERID <> "" Then other.Add("C.OWNERID=@OWNERID") : args.Add("@OWNERID") : args.Add(OWNERID)
         If CHECKEDBY <> "" Then other.Add("C.CHECKOUTBY=@CHECKEDBY") : args.Add("@CHECKEDBY") : args.Add(CHECKEDBY)
         Dim dateCol As String = If(If(FILEMODE, "").IndexOf("Modified", StringComparison.OrdinalIgnoreCase) >= 0, "C.FILEMODIFIEDDATE", "C.FILECREATEDDATE")
@@ -164,6 +170,7 @@ Public Class Search
         If conditions IsNot Nothing OrElse (ProfileText AndAlso words.Count > 0) Then
             Dim otherIds As HashSet(Of String) = Nothing
             If blnOr AndAlso other.Count > 0 Then otherIds = MatchingOther(sql.ToString(), other, args)
+            Dim inFile As Dictionary(Of String, HashSet(Of String)) = If(blnContent AndAlso ProfileText, words.Distinct().ToDictionary(Function(w) w, Function(w) ContentIds(w)), Nothing)
             For Each r As DataRow In dtFile.Select()
                 If blnCancelled Then Exit For
                 Dim values As DataTable = BLData.Table("SELECT PROPERTYID, PROPERTYVALUE FROM FILEPROPERTIES WHERE FILEID=@FILEID", "@FILEID", Str(r, "FFID"))
@@ -173,9 +180,10 @@ Public Class Search
                     If otherIds IsNot Nothing Then keep = keep OrElse otherIds.Contains(Str(r, "FFID"))
                 End If
                 If ProfileText AndAlso words.Count > 0 Then
-                    ' Each word in the name or description (when asked) or in an index value.
+                    ' Each word in the name or description (when asked), in an index value or inside the file (when asked).
                     Dim found As Func(Of String, Boolean) = Function(w) values.Select().Any(Function(v) Str(v, "PROPERTYVALUE").ToUpperInvariant().Contains(w.ToUpperInvariant())) OrElse
-                        (fields.Count > 0 AndAlso {Str(r, "FNAME"), Str(r, "FDESC")}.Any(Function(f) f.ToUpperInvariant().Contains(w.ToUpperInvariant())))
+                        (fields.Count > 0 AndAlso {Str(r, "FNAME"), Str(r, "FDESC")}.Any(Function(f) f.ToUpperInvariant().Contains(w.ToUpperInvariant()))) OrElse
+                        (inFile IsNot Nothing AndAlso inFile(w).Contains(Str(r, "FFID")))
                     keep = keep AndAlso If(CONDFLG = 0, words.Any(found), words.All(found))
                 End If
                 If Not keep Then r.Delete()
@@ -264,6 +272,54 @@ Public Class Search
             i += 1
         End While
         Return found
+    End Function
+
+    ''' <summary>
+    ''' The documents whose content holds the text (its words in this order), as the indexing
+    ''' service's full-text index finds them: the Lucene index in "Idx Data" under the server's
+    ''' DocsLocation (HKLM\Software\Melranex\DVSB\Server), its TEXT field analysed as the service
+    ''' writes it; a version's entry (FILEID the document's ID, "V" and its number) counts for its document.
+    ''' </summary>
+    Private Shared Function ContentIds(ByVal text As String) As HashSet(Of String)
+        Dim ids As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", False)
+        Dim idx As String = If(key Is Nothing, "", CStr(key.GetValue("DocsLocation", ""))) & "Idx Data"
+        If Not IO.Directory.Exists(idx) Then Return ids
+        Using dir As Lucene.Net.Store.FSDirectory = Lucene.Net.Store.FSDirectory.Open(idx)
+            If Not Lucene.Net.Index.DirectoryReader.IndexExists(dir) Then Return ids
+            Dim query As New Lucene.Net.Search.PhraseQuery
+            Using analyzer As New Lucene.Net.Analysis.Standard.StandardAnalyzer(Lucene.Net.Util.LuceneVersion.LUCENE_48), tokens As Lucene.Net.Analysis.TokenStream = analyzer.GetTokenStream("TEXT", text)
+                Dim term As Lucene.Net.Analysis.TokenAttributes.ICharTermAttribute = tokens.AddAttribute(Of Lucene.Net.Analysis.TokenAttributes.ICharTermAttribute)()
+                Dim inc As Lucene.Net.Analysis.TokenAttributes.IPositionIncrementAttribute = tokens.AddAttribute(Of Lucene.Net.Analysis.TokenAttributes.IPositionIncrementAttribute)()
+                Dim pos As Integer = -1
+                tokens.Reset()
+                While tokens.IncrementToken()
+                    pos += inc.PositionIncrement
+                    query.Add(New Lucene.Net.Index.Term("TEXT", term.ToString()), pos)
+                End While
+                tokens.End()
+            End Using
+            If query.GetTerms().Length = 0 Then Return ids
+            Using reader As Lucene.Net.Index.DirectoryReader = Lucene.Net.Index.DirectoryReader.Open(dir)
+                Dim searcher As New Lucene.Net.Search.IndexSearcher(reader)
+                For Each hit As Lucene.Net.Search.ScoreDoc In searcher.Search(query, Math.Max(1, reader.MaxDoc)).ScoreDocs
+                    Dim id As String = searcher.Doc(hit.Doc).Get("FILEID")
+                    ids.Add(If(id.Length > 10, id.Substring(0, 10), id))
+                Next
+            End Using
+        End Using
+        Return ids
+    End Function
+
+    ''' <summary>The SQL condition that a document is one of the IDs (named parameters prefix0, prefix1 ...; "1=0" for none).</summary>
+    Private Shared Function InFiles(ByVal ids As HashSet(Of String), ByVal prefix As String, ByVal args As List(Of Object)) As String
+        If ids.Count = 0 Then Return "1=0"
+        Dim names As New List(Of String)
+        For Each id As String In ids
+            names.Add(prefix & names.Count) : args.Add(names.Last()) : args.Add(id)
+        Next
+        ' Firebird takes at most 1500 values in one IN list.
+        Return "(" & String.Join(" OR ", Enumerable.Range(0, (names.Count + 999) \ 1000).Select(Function(k) "C.FILEID IN (" & String.Join(",", names.Skip(k * 1000).Take(1000)) & ")")) & ")"
     End Function
 
     ''' <summary>The condition rows that name a profile or a property.</summary>
