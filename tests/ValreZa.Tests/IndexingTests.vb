@@ -55,7 +55,7 @@ Public Class IndexingTests
         End Using
     End Sub
 
-    ''' <summary>Runs the service until the condition holds (at most a minute), then (after running, while it runs) stops it.</summary>
+    ''' <summary>Runs the service until the condition holds (at most a minute), then does running (if given) while it still runs, and stops it.</summary>
     Private Sub RunService(ByVal done As Func(Of Boolean), Optional ByVal running As Action = Nothing)
         Dim key = Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server")
         Dim saved = Settings.Select(Function(name) key.GetValue(name)).ToArray()
