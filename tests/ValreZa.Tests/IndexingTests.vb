@@ -44,18 +44,19 @@ Public Class IndexingTests
         End Using
     End Function
 
-    ''' <summary>A folder FD0000097x with file FL0000097x (a text file holding text) waiting to be indexed.</summary>
+    ''' <summary>A folder FD0000097x with file FL0000097x (a text file holding text, kept in the database as the client files it) waiting to be indexed.</summary>
     Private Sub NewFile(ByVal n As Integer, ByVal text As String)
         Dim fd = "FD0000097" & n, fl = "FL0000097" & n
         Sql("DELETE FROM CONTAINER WHERE FILEID='" & fl & "'", "DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID='" & fd & "'",
-            "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, OWNERID, FOLDERDELETEFLAG, INDEXFLG) VALUES ('" & fd & "', 'Harbour', 'UR0001', 'N', 'N')",
-            "INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, FILEDELETEFLAG, INDEXFLG, OCR_FLAG) VALUES ('" & fl & "', 'minutes.txt', '" & fd & "', 'UR0001', 'N', 'N', 0)")
-        Directory.CreateDirectory(store & "Docs/" & fd)
-        File.WriteAllText(store & "Docs/" & fd & "/" & fl & ".txt", text)
+            "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, OWNERID, FOLDERDELETEFLAG, INDEXFLG) VALUES ('" & fd & "', 'Harbour', 'UR0001', 'N', 'N')")
+        Using objDB = TestDB()
+            objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, FILEDELETEFLAG, INDEXFLG, OCR_FLAG, DOCUMENT) VALUES ('" & fl & "', 'minutes.txt', '" & fd & "', 'UR0001', 'N', 'N', 0, @DOC)",
+                                     New ArrayList From {"@DOC"}, New ArrayList From {System.Text.Encoding.UTF8.GetBytes(text)})
+        End Using
     End Sub
 
-    ''' <summary>Runs the service until the condition holds (at most a minute), then stops it.</summary>
-    Private Sub RunService(ByVal done As Func(Of Boolean))
+    ''' <summary>Runs the service until the condition holds (at most a minute), then does running (if given) while it still runs, and stops it.</summary>
+    Private Sub RunService(ByVal done As Func(Of Boolean), Optional ByVal running As Action = Nothing)
         Dim key = Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server")
         Dim saved = Settings.Select(Function(name) key.GetValue(name)).ToArray()
         key.SetValue("DocsLocation", store)
@@ -70,6 +71,7 @@ Public Class IndexingTests
             Do Until done() OrElse Now > until
                 Threading.Thread.Sleep(200)
             Loop
+            If running IsNot Nothing Then running()
             service.Stop()
             ' The stop lets the timer fire once more; that pass ends on the closed connection.
             Threading.Thread.Sleep(1000)
@@ -95,8 +97,19 @@ Public Class IndexingTests
     Public Sub DocumentRowWithTextIsIndexedAndFoundByASearchTerm()
         NothingElsePending()
         NewFile(1, "Minutes of the lighthouse committee")
-        RunService(Function() CStr(Scalar("SELECT INDEXFLG FROM CONTAINER WHERE FILEID='FL00000971'")) = "Y")
+        ' The client's Advanced Search with only "Inside File" ticked, as its dialog hands it to the business layer.
+        MelranexBL.mainmodule.ConnectionString = "Data Source=localhost;Initial Catalog=" & Db & ";User ID=DVSBSA;password =" & Pwd
+        Dim insideFile As Func(Of String, String()) = Function(word) New MelranexBL.Search With {.UserID = "UR0001", .CONDFLG = 1, .SCONT = "Y", .SPATH = "DV", .SEARCHTEXT = word, .TYPEOFSEARCH = "1"}.
+            SetSearchQueryFromDB().Tables("FILE").Select().Select(Function(r) CStr(r("FFID")).Trim()).ToArray()
+        Dim byItsWord As String() = Nothing, byAnother As String() = Nothing
+        RunService(Function() CStr(Scalar("SELECT INDEXFLG FROM CONTAINER WHERE FILEID='FL00000971'")) = "Y",
+                   Sub()
+                       byItsWord = insideFile("lighthouse")
+                       byAnother = insideFile("harbour")
+                   End Sub)
         Assert.Equal({"FL00000971"}, Search("TEXT", "lighthouse"))
+        Assert.Equal({"FL00000971"}, byItsWord)
+        Assert.DoesNotContain("FL00000971", byAnother)
         ' The folder is indexed by its name.
         Assert.Equal({"FD00000971"}, Search("FILENAME", "harbour"))
     End Sub
@@ -107,9 +120,9 @@ Public Class IndexingTests
         NewFile(2, "Tide tables for the pier")
         RunService(Function() CStr(Scalar("SELECT INDEXFLG FROM CONTAINER WHERE FILEID='FL00000972'")) = "Y")
         Assert.Equal({"FL00000972"}, Search("TEXT", "pier"))
-        ' The client queues a deleted file's stored path in INDEX_DELETE and removes its row.
-        Sql("INSERT INTO INDEX_DELETE (IDPATH) VALUES ('FD00000972\FL00000972')", "DELETE FROM CONTAINER WHERE FILEID='FL00000972'")
-        RunService(Function() CInt(Scalar("SELECT COUNT(*) FROM INDEX_DELETE")) = 0)
+        ' The client's delete (to the recycle bin).
+        Sql("EXECUTE PROCEDURE DELETEFILEFOLDER('FL00000972', 'UR0001')")
+        RunService(Function() CStr(Scalar("SELECT INDEXFLG FROM CONTAINER WHERE FILEID='FL00000972'")) = "Y")
         Assert.Empty(Search("TEXT", "pier"))
         Assert.Equal({"FD00000972"}, Search("FILENAME", "harbour"))
     End Sub
