@@ -392,14 +392,18 @@ Partial Module MainModule
         key.SetValue("Enable", dv.EnableDropFolder.ToString)
     End Sub
 
-    ''' <summary>A setting of the client's own settings file (%AppData%\Melranex\Settings.xml).</summary>
+    ''' <summary>The settings file's values on a fresh install: checked-out PDFs are not opened in the program's PDF editor.</summary>
+    Private ReadOnly xmlDefaults As New Dictionary(Of String, String) From {{"useDVPDFeditor", "False"}}
+
+    ''' <summary>A setting of the client's own settings file (%AppData%\Melranex\Settings.xml); one not in the file has its fresh install's value.</summary>
     Public Function getXml(ByVal strTag As String) As String
         Dim strFile As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Melranex\Settings.xml")
-        If Not File.Exists(strFile) Then Return ""
+        Dim strDefault As String = If(xmlDefaults.ContainsKey(strTag), xmlDefaults(strTag), "")
+        If Not File.Exists(strFile) Then Return strDefault
         Dim doc As New Xml.XmlDocument
         doc.Load(strFile)
         Dim node As Xml.XmlNode = doc.DocumentElement.SelectSingleNode(strTag)
-        Return If(node Is Nothing, "", node.InnerText)
+        Return If(node Is Nothing, strDefault, node.InnerText)
     End Function
 
     ''' <summary>Sets (or, with blnRemove, drops) a setting of the client's settings file.</summary>
