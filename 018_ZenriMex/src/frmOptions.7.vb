@@ -27,8 +27,8 @@ Partial Public Class frmOptions
             chkPdfOpen.Checked = CBool(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.IsAllowPDFViewer, False))
             chkImageOpen.Checked = CBool(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.IsAllowImagesPDFViewer, False))
             chkSpellCheck.Checked = CBool(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.EnableSpellCheck, False))
-            chkEvenRows.Checked = CStr(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.ResultGridRowEven, "")) <> ""
-            chkOddRows.Checked = CStr(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.ResultGridRowOdd, "")) <> ""
+            chkEvenRows.Checked = CBool(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.ResultGridRowEven, False))
+            chkOddRows.Checked = CBool(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.ResultGridRowOdd, False))
             chkRowColor.Checked = chkEvenRows.Checked OrElse chkOddRows.Checked
             chkEvenRows.Enabled = chkRowColor.Checked
             chkOddRows.Enabled = chkRowColor.Checked
@@ -158,7 +158,7 @@ Partial Public Class frmOptions
     Private Function SaveOptions() As Boolean
         Try
             If txtChkFld.Text.Trim = "" Then
-                XtraMessageBox.Show(Message("A167"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                XtraMessageBox.Show(Message("OP1"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 txtChkFld.Focus()
                 Return False
             End If
@@ -173,8 +173,8 @@ Partial Public Class frmOptions
             objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.IsAllowPDFViewer, chkPdfOpen.Checked)
             objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.IsAllowImagesPDFViewer, chkImageOpen.Checked)
             objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.EnableSpellCheck, chkSpellCheck.Checked)
-            objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.ResultGridRowEven, If(chkRowColor.Checked AndAlso chkEvenRows.Checked, "Y", ""))
-            objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.ResultGridRowOdd, If(chkRowColor.Checked AndAlso chkOddRows.Checked, "Y", ""))
+            objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.ResultGridRowEven, chkRowColor.Checked AndAlso chkEvenRows.Checked)
+            objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.ResultGridRowOdd, chkRowColor.Checked AndAlso chkOddRows.Checked)
             If popUpConThemes.Text <> "" Then objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.SkinName, popUpConThemes.Text)
             Dim run As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
             If cbxStartMelranex.Checked Then
@@ -197,7 +197,7 @@ Partial Public Class frmOptions
             objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.CheckoutOpenSubFolder, chkInclFlder.Checked)
             objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.ShowCheckoutPopup, chkShowDlg.Checked)
             objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.AllowSendToEditor, If(chkpdfeditor.Checked, "1", "0"))
-            objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.OpenWhileCheckout, chkDblClickCheckout.Checked)
+            objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.OpenWhileCheckout, If(chkDblClickCheckout.Checked, 1, 0))
             objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.lockpdfonFileOpen, If(rdoOption.SelectedIndex = 1, txtExtension.Text.Trim, ""))
             objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.NewVersionSelect, chkNewVer.Checked)
             objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.KeepCheckoutSelect, chkKeepFilesChkOut.Checked)

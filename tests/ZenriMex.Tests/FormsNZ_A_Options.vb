@@ -23,7 +23,7 @@ Public Class FormsNZ_A_Options
                 frm.cmdOk.PerformClick()
                 Assert.Equal(DialogResult.OK, frm.DialogResult)
             End Using
-            Assert.Equal({DVCommon.ModMain.Message("A167")}, Messages.ToArray)
+            Assert.Equal({DVCommon.ModMain.Message("OP1")}, Messages.ToArray)
             Dim saved As New MelranexBL.MelranexUserSettings.UserSettings("UR0001", MelranexBL.MelranexUserSettings.UserSettings.UseAt.BL)
             Assert.Equal(strPath, CStr(saved.GetTagCodeValue(co, "")))
             Assert.Equal(Not CBool(oldPdf), CBool(saved.GetTagCodeValue(us, False)))

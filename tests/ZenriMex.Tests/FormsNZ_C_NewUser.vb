@@ -2,8 +2,32 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ' What a new user (the seeded settings, no settings file of the client) gets from the main window:
-' View of a PDF hands the copy on (J-018-N21).
+' View of a PDF hands the copy on (J-018-N21); after Tools > Options' OK a document is checked out
+' and the Filling Area shows the rows' colours (N12).
 Public Class FormsNZ_C_NewUser
+    ''' <summary>Runs act with the administrator's settings put back after it (Options' OK stores them).</summary>
+    Private Shared Sub KeepingSettings(ByVal act As Action)
+        Dim oldXml As Object = ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT USERSETTING_XML FROM USERMASTER WHERE USERID = 'UR0001'", Nothing, Nothing, True)
+        Try
+            act()
+        Finally
+            Exec("UPDATE USERMASTER SET USERSETTING_XML = @X WHERE USERID = 'UR0001'", "X", oldXml)
+            ZenriMex.MainModule.objUserDefaults = New MelranexBL.MelranexUserSettings.UserSettings("UR0001", MelranexBL.MelranexUserSettings.UserSettings.UseAt.BL)
+        End Try
+    End Sub
+
+    ''' <summary>Tools > Options, then OK (the check-out folder a new one, as the user types it; rows coloured when asked).</summary>
+    Private Shared Sub OptionsOk(ByVal frm As ZenriMex.frmMain, ByVal blnEvenRows As Boolean)
+        OnDialog("frmOptions") = Sub(f) f.BeginInvoke(Sub()
+                                                          Dim dlg As ZenriMex.frmOptions = CType(f, ZenriMex.frmOptions)
+                                                          dlg.txtChkFld.Text = IO.Path.Combine(IO.Path.GetTempPath(), "nzc" & Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+                                                          dlg.chkRowColor.Checked = blnEvenRows
+                                                          dlg.chkEvenRows.Checked = blnEvenRows
+                                                          dlg.cmdOk.PerformClick()
+                                                      End Sub)
+        frm.mnuOptions.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub ViewOfAPdfHandsTheCopyOnWithoutASettingsFile()
         Using w As New MainBWindow("View new user")
@@ -19,5 +43,39 @@ Public Class FormsNZ_C_NewUser
             Assert.Contains(strId, ZenriMex.MainModule.HashOpenDocuments.Values.Cast(Of Object).Select(Function(o) CStr(o)))
             Assert.DoesNotContain("InvalidCastException", strLogged)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub AfterOptionsOkADocumentIsCheckedOut()
+        KeepingSettings(Sub()
+                            Using w As New MainBWindow("Options then out")
+                                Dim strId As String = w.AddDocument(Unique("Plan") & ".txt", Text.Encoding.ASCII.GetBytes("plan"))
+                                OptionsOk(w.Frm, False)
+                                w.ShowCabinet(1)
+                                w.SelectDocument(strId)
+                                OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+                                w.Frm.popCheckOutGrid.PerformClick()
+                                Assert.Equal("1|UR0001", Scalar("SELECT CHECKOUTFLG || '|' || CHECKOUTBY FROM CONTAINER WHERE FILEID = @I", "I", strId))
+                            End Using
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheFilingAreaShowsTheRowColoursChosenInOptions()
+        KeepingSettings(Sub()
+                            Using w As New MainBWindow("Options then filing")
+                                OptionsOk(w.Frm, True)
+                                w.Frm.tbtnFillingArea.PerformClick()
+                                Dim frm As ZenriMex.frmWatchFolderFiling = Application.OpenForms.OfType(Of ZenriMex.frmWatchFolderFiling).Single
+                                Try
+                                    ' the even rows' setting read (the filing list takes it for its other rows), the settings after it too
+                                    Assert.True(frm.gvFiledata.OptionsView.EnableAppearanceOddRow)
+                                    Assert.Equal(-1, frm.gvFiledata.Columns("ID").VisibleIndex)
+                                Finally
+                                    frm.Close()
+                                    frm.Dispose()
+                                End Try
+                            End Using
+                        End Sub)
     End Sub
 End Class
