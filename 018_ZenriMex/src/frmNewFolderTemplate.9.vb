@@ -957,10 +957,11 @@ Partial Public Class frmNewFolderTemplate
             LastUpdatedID = TemplateID
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Catch ex As Exception
-            ' Any failure rolls back every write of this save and leaves the dialog open. The full
-            ' exception text is shown only when show_error is set.
+            ' A failure once the transaction is open rolls back every write of this save; any
+            ' failure leaves the dialog open. The full exception text is shown only when show_error
+            ' is set.
             WriteLog(ex.ToString())
-            objDB.RollbackTran()
+            If objDB.blnTran Then objDB.RollbackTran()
             If show_error Then
                 MessageBox.Show(ex.ToString())
             End If

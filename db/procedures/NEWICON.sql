@@ -1,5 +1,5 @@
--- NEWICON(ICONIMAGE, ICONTYPE, ICONID): adds an icon (the picture's bytes; ICONTYPE 'D' for cabinets
--- and folders, 'F' for files) with the next id, given back as ICONID.
+-- NEWICON(ICONIMAGE, ICONTYPE, ICONID): adds an icon (the picture's bytes; ICONTYPE 'D' for cabinets,
+-- 'F' for folders) with the next id, given back as ICONID.
 SET TERM ^ ;
 CREATE OR ALTER PROCEDURE NEWICON (
     ICONIMAGE BLOB SUB_TYPE BINARY,

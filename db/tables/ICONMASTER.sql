@@ -1,4 +1,4 @@
--- The icons users give cabinets and folders (ICONTYPE 'D') or files ('F'): the picture's bytes.
+-- The icons users give cabinets (ICONTYPE 'D') or folders ('F'): the picture's bytes.
 CREATE TABLE ICONMASTER (
     ICONID   INTEGER NOT NULL PRIMARY KEY,
     ICON     BLOB,
