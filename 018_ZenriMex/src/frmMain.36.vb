@@ -12,7 +12,10 @@ Partial Public Class frmMain
     Private dtFolderSearch As DataTable
 
 #Region " Searches "
-    ''' <summary>While a search runs, the search commands and trees are off.</summary>
+    ''' <summary>
+    ''' While a search runs, the search commands and trees are off; when it is over (the search
+    ''' window closed) they and the menus the search turned off (frmSearch.SearchMenuDisable) are on.
+    ''' </summary>
     Public Sub enable_disableonsearch(ByVal blnEnable As Boolean)
         trvSearch.Enabled = blnEnable
         tbtnSearchMain.Enabled = blnEnable
@@ -21,6 +24,11 @@ Partial Public Class frmMain
         mnuSearch.Enabled = blnEnable
         cmdSaveSearch.Enabled = blnEnable
         cmdRefineSrch.Enabled = blnEnable
+        barFile.Enabled = blnEnable
+        barEdit.Enabled = blnEnable
+        barView.Enabled = blnEnable
+        barTool.Enabled = blnEnable
+        barHelp.Enabled = blnEnable
     End Sub
 
     ''' <summary>

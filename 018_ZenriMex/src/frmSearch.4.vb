@@ -4,8 +4,8 @@ Partial Public Class frmSearch
     Inherits DevExpress.XtraEditors.XtraForm
 
     ''' <summary>
-    ''' Turns off the menu bars and toolbar buttons on objMain while a search runs; nothing here
-    ''' turns them back on.
+    ''' Turns off the menu bars and toolbar buttons on objMain while a search runs; the menu bars
+    ''' come back with the search commands when the search window closes (enable_disableonsearch).
     ''' </summary>
     Private Sub SearchMenuDisable()
         Try

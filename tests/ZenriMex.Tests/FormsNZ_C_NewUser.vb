@@ -3,7 +3,8 @@ Imports Xunit
 
 ' What a new user (the seeded settings, no settings file of the client) gets from the main window:
 ' View of a PDF hands the copy on (J-018-N21); after Tools > Options' OK a document is checked out
-' and the Filling Area shows the rows' colours (N12).
+' and the Filling Area shows the rows' colours (N12); the menus come back after a search (N27,
+' N28).
 Public Class FormsNZ_C_NewUser
     ''' <summary>Runs act with the administrator's settings put back after it (Options' OK stores them).</summary>
     Private Shared Sub KeepingSettings(ByVal act As Action)
@@ -77,5 +78,20 @@ Public Class FormsNZ_C_NewUser
                                 End Try
                             End Using
                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheMenusComeBackAfterASearch()
+        Using w As New MainBWindow("Menus after search")
+            Dim strWord As String = "Zm" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strHit As String = w.AddDocument("Note " & strWord & ".txt", Text.Encoding.ASCII.GetBytes("note"))
+            w.Frm.tbtnSearchMain.EditValue = strWord
+            GetType(ZenriMex.frmMain).GetMethod("repmruSearch_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.Frm, {Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(w.Frm.repmruSearch.Buttons(0))})
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView.RowCount > 0)
+            Assert.Equal(strHit, CStr(w.Frm.gvActiveView.GetRowCellValue(0, "ID")).Trim)
+            For Each bar As DevExpress.XtraBars.BarItem In {w.Frm.barFile, w.Frm.barEdit, w.Frm.barView, w.Frm.barTool, w.Frm.barHelp}
+                Assert.True(bar.Enabled, bar.Name)
+            Next
+        End Using
     End Sub
 End Class
