@@ -4,7 +4,7 @@ Imports Xunit
 ' What a new user (the seeded settings, no settings file of the client) gets from the main window:
 ' View of a PDF hands the copy on (J-018-N21); after Tools > Options' OK a document is checked out
 ' and the Filling Area shows the rows' colours (N12); the menus come back after a search (N27,
-' N28).
+' N28); Search Options opens (N29).
 Public Class FormsNZ_C_NewUser
     ''' <summary>Runs act with the administrator's settings put back after it (Options' OK stores them).</summary>
     Private Shared Sub KeepingSettings(ByVal act As Action)
@@ -92,6 +92,22 @@ Public Class FormsNZ_C_NewUser
             For Each bar As DevExpress.XtraBars.BarItem In {w.Frm.barFile, w.Frm.barEdit, w.Frm.barView, w.Frm.barTool, w.Frm.barHelp}
                 Assert.True(bar.Enabled, bar.Name)
             Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SearchOptionsOpensWithTheFieldsOfANewUser()
+        Using w As New MainBWindow("Search options")
+            Dim strFields As String = Nothing
+            OnDialog("XtraForm") = Sub(f)
+                                       Dim ctl As ZenriMex.SearchinTab = Inside(Of ZenriMex.SearchinTab)(f).Single
+                                       strFields = ctl.chkName.Checked & "," & ctl.chkTextinFile.Checked & "," & ctl.chkIndex.Checked
+                                       f.Close()
+                                   End Sub
+            w.Frm.tbtnSearchOptions.PerformClick()
+            ' the name and the text in the files looked in, as a fresh install has it
+            Assert.Equal("True,True,False", strFields)
+            Assert.False(w.Frm.IsDisposed)
         End Using
     End Sub
 End Class
