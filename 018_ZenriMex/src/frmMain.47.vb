@@ -382,11 +382,66 @@ Partial Public Class frmMain
         End Using
     End Sub
 
-    ''' <summary>The report menu: the administrator's reports only for an administrator.</summary>
+    ''' <summary>The saved custom reports' items of the report menu (under Custom), made anew as it opens.</summary>
+    Private lstCustomReports As New List(Of BarItem)
+
+    ''' <summary>
+    ''' The report menu: the administrator's reports only for an administrator; under Custom the
+    ''' saved reports the user may run (the public ones and the user's own).
+    ''' </summary>
     Private Sub popupReport_BeforePopup(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles popupReport.BeforePopup
         For Each item As BarItem In New BarItem() {popFilesbyuser, popFilescheckoutuser, popOwner_List, popUserListbyGroup_List, popFilesaddedbyUser, popAddEditReport}
             item.Enabled = blnIsAdmin
         Next
+        For Each item As BarItem In lstCustomReports
+            popupReport.ItemLinks.Remove(item)
+        Next
+        lstCustomReports.Clear()
+        For Each dr As DataRow In objDB.cmdDataTable("SELECT REPORTID, REPORTNAME FROM REPORTMASTER WHERE PUBLICPRIVATE = 0 OR OWNERID = @U ORDER BY REPORTNAME", New ArrayList From {"U"}, New ArrayList From {strUserId}).Rows
+            Dim item As New BarButtonItem With {.Caption = CStr(dr("REPORTNAME")).Replace("&", "&&"), .Tag = CStr(dr("REPORTID")).Trim}
+            AddHandler item.ItemClick, AddressOf CustomReport_ItemClick
+            ' before Add/Edit Report, the menu's last item
+            popupReport.ItemLinks.Insert(popupReport.ItemLinks.Count - 1, item)
+            lstCustomReports.Add(item)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A saved custom report: its search (REPORTMASTER's criteria as a saved search keeps them, its
+    ''' index conditions) run by the search window in report mode, which shows what it finds.
+    ''' </summary>
+    Private Sub CustomReport_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
+        Try
+            Dim ds As New DataSet
+            Dim arrID As New ArrayList From {"ID"}, arrValue As New ArrayList From {CStr(e.Item.Tag)}
+            ds.Tables.Add(objDB.cmdDataTable("SELECT CONDFLG, IIF(SFNAME = 1, 'Y', 'N') AS SFNAME, IIF(SDESC = 1, 'Y', 'N') AS SDESC, IIF(SCONT = 1, 'Y', 'N') AS SCONT, IIF(SVERSION = 1, 'Y', 'N') AS SVERSION, " &
+                                             "IIF(SNOTE = 1, 'Y', 'N') AS SNOTE, VERSIONOPT AS VERSION, SEARCHTEXT, SPATH, CURRENTFOLDER AS SRCH_IN_CURNT_FOLDER, ARCHIVED, CHECKEDBY, SOWNERID AS OWNERID, " &
+                                             "SEARCHFOR AS SFOLDERFILE, IIF(SDATE = 1, FILEMODE, '') AS FILEMODE, IIF(DATEOPT = 1, DAYS, -1) AS DAYS, FROM_DT, THROUGH_DT, IIF(SSIZE = 1, SIZEMODE, '') AS SIZEMODE, FSIZE, " &
+                                             "IIF(SFLAG = 1, FLAGNAME, '') AS FLAGNAME, SPROFILE FROM REPORTMASTER WHERE REPORTID = @ID", arrID, arrValue))
+            ds.Tables.Add(objDB.cmdDataTable("SELECT PROFILEID, PROPERTYID, PROPERTYVALUE, CRITERIA, CONDITION AS WITHABOVE FROM REPORTPROFILESEARCH WHERE REPORTID = @ID ORDER BY SEQ", arrID, arrValue))
+            Dim frm As New frmSearch(">", False, False)
+            frm.blnFromReport = True
+            frm.strreportid = CStr(e.Item.Tag)
+            SetSearchCriteria(ds, frm, False)
+            frm.cmdSearch_Click(sender, e)
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            If show_error Then MessageBox.Show(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>A custom report's rows (its search's) in the report window, with its columns (REPORTCOLUMNS) and first sort.</summary>
+    Friend Sub ShowCustomReport(ByVal strReportId As String, ByVal dt As DataTable)
+        Dim arrID As New ArrayList From {"ID"}, arrValue As New ArrayList From {strReportId}
+        Dim rep As New MelranexBL.Report_Master
+        For Each dr As DataRow In objDB.cmdDataTable("SELECT PROPERTYID, ORDERID, COLUMN_SIZE, DATATYPE FROM REPORTCOLUMNS WHERE REPORTID = @ID ORDER BY ORDERID", arrID, arrValue).Rows
+            rep.COLUMNDETAILS.Add(New MelranexBL.Report_columns With {.PROPERTYID = CStr(dr("PROPERTYID")).Trim, .ORDERID = CInt(dr("ORDERID")), .COLUMN_SIZE = CInt(dr("COLUMN_SIZE")), .DATATYPE = CStr(dr("DATATYPE") & "")})
+        Next
+        Dim drRep As DataRow = objDB.cmdDataTable("SELECT REPORTNAME, SORTCOLUMN1, SORTORDER1 FROM REPORTMASTER WHERE REPORTID = @ID", arrID, arrValue).Rows(0)
+        If CStr(drRep("SORTCOLUMN1") & "").Trim <> "" Then rep.SORTORDER = CStr(drRep("SORTCOLUMN1")).Trim & If(CStr(drRep("SORTORDER1") & "").StartsWith("Desc"), " DESC", " ASC")
+        Using frmReport As New frmReportDisplay(rep, dt, CStr(drRep("REPORTNAME")))
+            frmReport.ShowDialog(Me)
+        End Using
     End Sub
 
     ''' <summary>Print: the list the grid shows, in the print preview (printed or written as PDF there).</summary>

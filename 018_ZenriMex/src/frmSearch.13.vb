@@ -199,6 +199,10 @@ Partial Public Class frmSearch
                 objMain.pnlsearchBottom.Visible = True
                 objMain.pnlSpiltSearchBottom.Visible = True
                 Me.Close()
+            Else
+                ' A custom report's search (strreportid): the rows found, in the report's layout.
+                objMain.ShowCustomReport(strreportid, dtSearchTab)
+                Me.Close()
             End If
             ' This is reached only on success, so blnSaveSearchExecute keeps its value when an
             ' exception is thrown.

@@ -188,8 +188,8 @@ Partial Public Class frmSearch
 
             For ism = 0 To j - 1
                 ' blnSearchThread True here means the search was stopped; rows added so far stay
-                ' in the grid.
-                If blnSearchThread = True Then
+                ' in the grid. A report's search (no wait window to stop it) starts with it True.
+                If blnSearchThread = True AndAlso Not blnFromReport Then
                     blnabortsrch = True
                     Exit Function
                 End If

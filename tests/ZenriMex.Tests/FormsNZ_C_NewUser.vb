@@ -4,7 +4,8 @@ Imports Xunit
 ' What a new user (the seeded settings, no settings file of the client) gets from the main window:
 ' View of a PDF hands the copy on (J-018-N21); after Tools > Options' OK a document is checked out
 ' and the Filling Area shows the rows' colours (N12); the menus come back after a search (N27,
-' N28); Search Options opens (N29).
+' N28); Search Options opens (N29); a custom report made with Add/Edit Report is listed in the
+' report menu and shows what its search finds (N33).
 Public Class FormsNZ_C_NewUser
     ''' <summary>Runs act with the administrator's settings put back after it (Options' OK stores them).</summary>
     Private Shared Sub KeepingSettings(ByVal act As Action)
@@ -108,6 +109,44 @@ Public Class FormsNZ_C_NewUser
             ' the name and the text in the files looked in, as a fresh install has it
             Assert.Equal("True,True,False", strFields)
             Assert.False(w.Frm.IsDisposed)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ACustomReportIsListedInTheReportMenuAndShowsWhatItFinds()
+        Using w As New MainBWindow("Custom report")
+            Dim strWord As String = "Zr" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            w.AddDocument("Invoice " & strWord & ".txt", Text.Encoding.ASCII.GetBytes("invoice"))
+            w.AddDocument(Unique("Memo") & ".txt", Text.Encoding.ASCII.GetBytes("memo"))
+            Dim strName As String = Unique("Invoices")
+            ' Add/Edit Report: the name, the word looked for in names, the first document detail as its column, Finish
+            OnDialog("frmReportWizard") = Sub(f) f.BeginInvoke(Sub()
+                                                                   Dim frm As ZenriMex.frmReportWizard = CType(f, ZenriMex.frmReportWizard)
+                                                                   frm.txtReportname.Text = strName
+                                                                   frm.txtsearch.Text = strWord
+                                                                   While Not frm.cmdAddProperty.Visible AndAlso frm.btnNext.Enabled
+                                                                       frm.btnNext.PerformClick()
+                                                                   End While
+                                                                   frm.gvDefCol.FocusedRowHandle = 0
+                                                                   frm.gvDefCol.SelectRow(0)
+                                                                   GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.gdDefCol, {EventArgs.Empty})
+                                                                   frm.cmdAddProperty.PerformClick()
+                                                                   frm.btnfinish.PerformClick()
+                                                               End Sub)
+            w.Frm.popAddEditReport.PerformClick()
+            ' the report menu opened, the report chosen under Custom
+            Dim rows As List(Of String) = Nothing
+            OnDialog("frmReportDisplay") = Sub(f)
+                                               Dim view As DevExpress.XtraGrid.Views.Grid.GridView = CType(f, ZenriMex.frmReportDisplay).gvReport
+                                               rows = Enumerable.Range(0, view.RowCount).Select(Function(i) CStr(view.GetRowCellValue(i, "NAME"))).ToList
+                                               f.Close()
+                                           End Sub
+            w.Frm.popupReport.ShowPopup(New Drawing.Point(10, 10))
+            Dim item As DevExpress.XtraBars.BarItem = w.Frm.popupReport.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).Single(Function(i) i.Caption = strName)
+            w.Frm.popupReport.Close()
+            CType(item, DevExpress.XtraBars.BarButtonItem).PerformClick()
+            MainBWindow.WaitFor(Function() rows IsNot Nothing)
+            Assert.Equal({"Invoice " & strWord & ".txt"}, rows)
         End Using
     End Sub
 End Class
