@@ -487,7 +487,7 @@ Partial Public Class frmMain
                 ' Example: report.pdf exported to Word lands at FilePath +
                 ' "Docsvault\<guid>\report.docx".
                 Dim newFileFolder As String = Guid.NewGuid.ToString
-                System.IO.Directory.CreateDirectory(filePath_ + "\" + newFileFolder)
+                System.IO.Directory.CreateDirectory(IO.Path.Combine(filePath_, newFileFolder))
                 WaitDialogFrm(Nothing, Nothing)
                 ' Converters are matched on their exact ID together with documentType, and the
                 ' first match converts and leaves the loop. If none matches, strConvertedDocPath

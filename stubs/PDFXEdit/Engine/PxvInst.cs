@@ -1,6 +1,6 @@
 // Stand-in for the PDF-XChange editor instance (PXV_Inst): ids of names, its extensions (AFS, AUX, PXC, UIX),
-// the structure extension (PXS), its window, operations and the save dialog. It has no format converters and loads no plug-ins; the licence
-// key given to Init is accepted and does nothing.
+// the structure extension (PXS), its window, operations, the save dialog and the export converters to Word, Excel and
+// PowerPoint (ExportConverter). It loads no plug-ins; the licence key given to Init is accepted and does nothing.
 using System;
 using System.Windows.Forms;
 using PDFXEdit;
@@ -15,6 +15,7 @@ namespace PDFXEditStandIn
         private readonly Aux aux = new Aux();
         private readonly PxcInst pxc = new PxcInst();
         private readonly Pxs pxs;
+        private readonly ExportConverter[] converters = { new ExportConverter("conv.exp.office.docx"), new ExportConverter("conv.exp.office.xlsx"), new ExportConverter("conv.exp.office.pptx") };
 
         public PxvInst() : this(new EditorHost()) { }
 
@@ -46,8 +47,8 @@ namespace PDFXEditStandIn
         public void AddPluginFromFile(string path) { }
         public void StartLoadingPlugins() { }
         public void FinishLoadingPlugins() { }
-        public int ExportConvertersCount { get { return 0; } }
-        public IPXV_ExportConverter ExportConverter(int index) { throw new ArgumentOutOfRangeException("index", "This editor has no export converters."); }
+        public int ExportConvertersCount { get { return converters.Length; } }
+        public IPXV_ExportConverter ExportConverter(int index) { return converters[index]; }
         public ICab GetFormatConverterParams(bool import, string id) { return new Cab(); }
         public IOperation CreateOp(int id) { return new Operation(Host.NameOf(id)); }
         public IPXV_MainFrame MainFrm(int index) { return view; }
