@@ -516,9 +516,19 @@ Partial Module MainModule
         End Try
     End Sub
 
-    ''' <summary>The attachments' entry and store ids of the dropped mail (see ReadOutlookItems).</summary>
+    ''' <summary>
+    ''' Attachments dropped from Outlook (already written to paths): each path gets "entry id♠store id"
+    ''' of the mail selected in Outlook, whose attachments they are, in entries.
+    ''' </summary>
     Public Sub ReadEntryIdStoreIdForOutlookAttachments(ByVal paths As Object, ByVal entries As Object)
-        ReadOutlookItems(paths, entries)
+        Try
+            Dim item As Object = CreateObject("Outlook.Application").ActiveExplorer.Selection.Item(1)
+            For Each strFile As String In paths
+                entries(strFile) = CStr(item.EntryID) & "♠" & CStr(item.Parent.StoreID)
+            Next
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+        End Try
     End Sub
 
     ''' <summary>Finds a mail by its entry and store ids and saves it (blnMessage) or its attachments to strPath.</summary>

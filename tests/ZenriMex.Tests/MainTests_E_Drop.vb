@@ -16,7 +16,7 @@ Public Class MainTests_E_Drop
     ''' chosen, the folder strIdPath picked through the folder button's vault picker, Import.
     ''' (Run from the dialog's own message loop, so the picker it opens is answered too.)
     ''' </summary>
-    Private Shared Sub OnImportDialog(ByVal strIdPath As String, ByVal strName As String, ByVal listed As List(Of String))
+    Friend Shared Sub OnImportDialog(ByVal strIdPath As String, ByVal strName As String, ByVal listed As List(Of String))
         OnDialog("frmAddFileFolder") = Sub(f)
                                            f.BeginInvoke(Sub()
                                                              Dim dlg As ZenriMex.frmAddFileFolder = CType(f, ZenriMex.frmAddFileFolder)

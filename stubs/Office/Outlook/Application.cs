@@ -4,15 +4,35 @@
 // NewMail, as a mail arriving; MailItem.Send raises ItemSend. ShowItemContextMenu and
 // ShowAttachmentContextMenu are the user's right-click (the add-ins add to the menu in the
 // ...ContextMenuDisplay events); ClickContextMenu closes the menu (ContextMenuClose, raised before
-// the click is handled, as Outlook does) and runs the entry.
+// the click is handled, as Outlook does) and runs the entry. A program's CreateObject("Outlook.Application")
+// (its ProgId) gives the Outlook running in the process (Outlook runs once per user), else starts one;
+// CreateItem makes a new mail.
+using System;
 using System.IO;
+using System.Runtime.InteropServices;
 using Microsoft.Office.Core;
 
 namespace Microsoft.Office.Interop.Outlook
 {
+    [ProgId("Outlook.Application")]
     public class Application
     {
         private readonly Explorer explorer;
+
+        /// <summary>
+        /// Outlook as a program's CreateObject gets it: the one running in this process (its store, session,
+        /// explorer and inspectors), else Outlook started on the user's default store (the folder Outlook in the
+        /// user's documents) for the user signed in to the machine.
+        /// </summary>
+        public Application()
+        {
+            Application running = Current ?? new Application(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Outlook"), Environment.UserName, "");
+            StoreDirectory = running.StoreDirectory;
+            Version = running.Version;
+            Session = running.Session;
+            Inspectors = running.Inspectors;
+            explorer = running.explorer;
+        }
 
         public Application(string storeDirectory, string userName, string userAddress, string version = "16.0.0.0")
         {
@@ -66,6 +86,13 @@ namespace Microsoft.Office.Interop.Outlook
         }
 
         public NameSpace GetNamespace(string Type) => Session;
+
+        /// <summary>A new item (a mail only here) in the Drafts folder, kept in memory only.</summary>
+        public object CreateItem(OlItemType ItemType)
+        {
+            if (ItemType != OlItemType.olMailItem) throw new NotSupportedException("Only new mails are made here.");
+            return new MailItem(Session.GetDefaultFolder(OlDefaultFolders.olFolderDrafts));
+        }
 
         public Explorer ActiveExplorer() => explorer;
 

@@ -5,6 +5,9 @@ namespace Microsoft.Office.Interop.Outlook
     {
         public MailItem(string path, MAPIFolder parent) : base(path, parent) { }
 
+        /// <summary>A new mail (Application.CreateItem), kept in memory only (no file).</summary>
+        internal MailItem(MAPIFolder parent) : base(parent) { }
+
         /// <summary>Sends the mail: ItemSend is raised, and unless a handler cancels, the file moves to Sent Items.</summary>
         public void Send()
         {

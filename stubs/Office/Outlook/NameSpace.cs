@@ -1,5 +1,5 @@
-// Stand-in for Microsoft.Office.Interop.Outlook.NameSpace: the MAPI session: its current user and
-// the store's default folders (subdirectories of the store's directory).
+// Stand-in for Microsoft.Office.Interop.Outlook.NameSpace: the MAPI session: its current user, the
+// store's default folders (subdirectories of the store's directory) and its items by entry id.
 using System.Collections.Generic;
 using System.IO;
 
@@ -17,6 +17,9 @@ namespace Microsoft.Office.Interop.Outlook
         }
 
         public Recipient CurrentUser { get; }
+
+        /// <summary>The item of that entry id (its file's full path; one store here, so the store id is not needed).</summary>
+        public object GetItemFromID(string EntryIDItem, object EntryIDStore = null) => OutlookItem.Open(EntryIDItem);
 
         public MAPIFolder GetDefaultFolder(OlDefaultFolders FolderType)
         {

@@ -1,7 +1,7 @@
 // Part of the Outlook stand-in (no such type in Outlook's object model): what every item kind
-// shares. An item is a .msg file in its folder's directory; its properties are read from the file
-// (MsgReader), EntryID is the file's full path, SaveAs copies the file and Display opens it in an
-// inspector.
+// shares. An item is a .msg file in its folder's directory (a new one is in memory only); its
+// properties are read from the file (MsgReader), EntryID is the file's full path, SaveAs copies the
+// file and Display opens it in an inspector.
 using System;
 using System.IO;
 using MsgReader.Outlook;
@@ -10,6 +10,14 @@ namespace Microsoft.Office.Interop.Outlook
 {
     public abstract class OutlookItem
     {
+        /// <summary>A new item, with no file yet.</summary>
+        protected OutlookItem(MAPIFolder parent)
+        {
+            Parent = parent;
+            Attachments = new Attachments();
+            Subject = Body = To = CC = "";
+        }
+
         protected OutlookItem(string path, MAPIFolder parent)
         {
             FilePath = path;
@@ -19,6 +27,7 @@ namespace Microsoft.Office.Interop.Outlook
             {
                 Subject = msg.Subject ?? "";
                 Body = msg.BodyText ?? "";
+                HTMLBody = msg.BodyHtml ?? "";
                 if (msg.Sender != null)
                 {
                     SenderName = msg.Sender.DisplayName ?? msg.Sender.Email ?? "";
@@ -63,6 +72,7 @@ namespace Microsoft.Office.Interop.Outlook
         public MAPIFolder Parent { get; internal set; }
         public string Subject { get; set; }
         public string Body { get; set; }
+        public string HTMLBody { get; set; } = "";
         public string To { get; set; }
         public string CC { get; set; }
         public string SenderName { get; set; } = "";
