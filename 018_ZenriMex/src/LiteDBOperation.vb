@@ -33,7 +33,7 @@ Public Class LiteDBOperation
             Using db As LiteDatabase = Open()
                 Dim col As ILiteCollection(Of FileProcess) = Files(db)
                 Dim strPath As String = objFile.FilePath
-                Dim existing As FileProcess = col.FindOne(Function(f) f.FilePath = strPath)
+                Dim existing As FileProcess = col.FindOne(Query.EQ("FilePath", strPath))
                 If existing IsNot Nothing Then
                     objFile.Id = existing.Id
                     col.Update(objFile)
@@ -49,7 +49,7 @@ Public Class LiteDBOperation
     Public Function GetByFilePath(ByVal strFilePath As String) As FileProcess
         SyncLock objLock
             Using db As LiteDatabase = Open()
-                Return Files(db).FindOne(Function(f) f.FilePath = strFilePath)
+                Return Files(db).FindOne(Query.EQ("FilePath", strFilePath))
             End Using
         End SyncLock
     End Function
@@ -58,7 +58,7 @@ Public Class LiteDBOperation
     Public Sub DeleteByFilePath(ByVal strFilePath As String)
         SyncLock objLock
             Using db As LiteDatabase = Open()
-                Files(db).DeleteMany(Function(f) f.FilePath = strFilePath)
+                Files(db).DeleteMany(Query.EQ("FilePath", strFilePath))
             End Using
         End SyncLock
     End Sub

@@ -458,9 +458,10 @@ Public Module ModMain
         End Try
     End Sub
 
-    ' The local copies of vault documents are listed in two files under the user's application
-    ' data: the checked-out ones and the ones opened to view. Each entry pairs the document id
-    ' with its local path: <FILES><FILE ID="..." PATH="..."/></FILES>.
+    ' The local copies of vault documents are listed in files under the user's application data.
+    ' The ones opened to view pair the document id with its local path: <FILES><FILE ID="..."
+    ' PATH="..."/></FILES>. The checked-out ones are in COStatusSB.XML, as the client's auto-save
+    ' (clsHandleFileEvent) reads it: an element named by the document id, its text the local path.
     Private Function ListFile(ByVal strName As String) As String
         Return Path.Combine(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Melranex"), strName)
     End Function
@@ -522,20 +523,31 @@ Public Module ModMain
 
     ''' <summary>Records a document checked out to a local path.</summary>
     Public Sub AddCheckOutXML(ByVal strFileId As String, ByVal strLocalPath As String)
-        AddToList(ListFile("CheckOutFiles.xml"), strFileId, strLocalPath)
+        RemoveCheckOutXML(strFileId)
+        Try
+            SyncLock GetType(ModMain)
+                Dim strFile As String = ListFile("COStatusSB.XML")
+                Dim doc As XmlDocument = LoadList(strFile)
+                doc.DocumentElement.AppendChild(doc.CreateElement(strFileId)).InnerText = strLocalPath
+                SaveList(doc, strFile)
+            End SyncLock
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            If show_error Then
+                MsgBox(ex.ToString)
+            End If
+        End Try
     End Sub
 
     ''' <summary>Forgets the checked-out copy of a document (after check-in or undo checkout).</summary>
     Public Sub RemoveCheckOutXML(ByVal strFileId As String)
         Try
             SyncLock GetType(ModMain)
-                Dim strFile As String = ListFile("CheckOutFiles.xml")
+                Dim strFile As String = ListFile("COStatusSB.XML")
                 If Not File.Exists(strFile) Then Exit Sub
                 Dim doc As XmlDocument = LoadList(strFile)
-                For Each node As XmlElement In doc.DocumentElement.SelectNodes("FILE")
-                    If node.GetAttribute("ID") = strFileId Then
-                        doc.DocumentElement.RemoveChild(node)
-                    End If
+                For Each node As XmlNode In doc.DocumentElement.SelectNodes(strFileId)
+                    doc.DocumentElement.RemoveChild(node)
                 Next
                 SaveList(doc, strFile)
             End SyncLock
@@ -554,7 +566,21 @@ Public Module ModMain
 
     ''' <summary>The id of the document checked out to this local path; Nothing when it is not one.</summary>
     Public Function FindXMlText(ByVal strLocalPath As String) As String
-        Return FindInList(ListFile("CheckOutFiles.xml"), strLocalPath)
+        Try
+            Dim strFile As String = ListFile("COStatusSB.XML")
+            If Not File.Exists(strFile) Then Return Nothing
+            SyncLock GetType(ModMain)
+                For Each node As XmlNode In LoadList(strFile).DocumentElement.ChildNodes
+                    If String.Equals(node.InnerText, strLocalPath, StringComparison.OrdinalIgnoreCase) OrElse
+                       String.Equals(node.InnerText, RemovePeriodFromFolderName(strLocalPath), StringComparison.OrdinalIgnoreCase) Then
+                        Return node.Name
+                    End If
+                Next
+            End SyncLock
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+        End Try
+        Return Nothing
     End Function
 
     ''' <summary>The id of the document viewed at this local path; Nothing when it is not one.</summary>

@@ -1,8 +1,10 @@
 // Stand-in for the client's file-monitor helper dvCIHelper.exe (started as: dvCIHelper "START" userId clientProcessId).
 // It serves the named pipe "MelranexPipe" and reads the client's lines: "START|sid", "CHECKOUTPATH|folder|session"
-// (from then on the folder and its subfolders are watched) and "STOP" (the helper ends). For every file written
-// or renamed in the watched folder it sends "FILEDETAILS|path|0" (which program wrote it cannot be told here, so
-// the process id is 0). It also ends when the client process ends.
+// (from then on the folder and its subfolders are watched) and "STOP" (the watching ends; the pipe stays open, as the
+// client's listener takes a lost pipe for a failed helper). For every file written or renamed in the watched folder
+// it sends "FILEDETAILS|path|0", the path under the folder as the client named it, with "\" between the names, as the
+// client wrote it down at the check-out (which program wrote it cannot be told here, so the process id is 0). It
+// ends when the client process ends.
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;
@@ -19,14 +21,14 @@ namespace dvCIHelper
         private static readonly Dictionary<string, DateTime> lastSent = new Dictionary<string, DateTime>(StringComparer.OrdinalIgnoreCase);
         private static StreamWriter writer;
         private static FileSystemWatcher watcher;
-        private static volatile bool stop;
+        private static string clientFolder;
 
         public static int Main(string[] args)
         {
             int clientId;
             if (args.Length >= 3 && int.TryParse(args[2], out clientId))
                 new Thread(() => WatchClient(clientId)) { IsBackground = true }.Start();
-            while (!stop)
+            while (true)
             {
                 using (var pipe = new NamedPipeServerStream("MelranexPipe", PipeDirection.InOut, 1, PipeTransmissionMode.Byte, PipeOptions.Asynchronous))
                 {
@@ -37,7 +39,7 @@ namespace dvCIHelper
                     string line;
                     try
                     {
-                        while (!stop && (line = reader.ReadLine()) != null)
+                        while ((line = reader.ReadLine()) != null)
                             Handle(line.TrimStart('\uFEFF'));
                     }
                     catch (IOException)
@@ -48,7 +50,6 @@ namespace dvCIHelper
                         writer = null;
                 }
             }
-            return 0;
         }
 
         private static void Handle(string line)
@@ -61,27 +62,29 @@ namespace dvCIHelper
                         Watch(parts[1]);
                     break;
                 case "STOP":
-                    stop = true;
+                    if (watcher != null)
+                        watcher.EnableRaisingEvents = false;
                     break;
             }
         }
 
         private static void Watch(string folder)
         {
-            folder = folder.Replace('\\', Path.DirectorySeparatorChar);
-            if (!Directory.Exists(folder))
+            string watched = folder.Replace('\\', Path.DirectorySeparatorChar);
+            if (!Directory.Exists(watched))
                 return;
             if (watcher != null)
                 watcher.Dispose();
-            watcher = new FileSystemWatcher(folder) { IncludeSubdirectories = true, NotifyFilter = NotifyFilters.FileName | NotifyFilters.LastWrite | NotifyFilters.Size };
-            watcher.Changed += (s, e) => Report(e.FullPath);
-            watcher.Created += (s, e) => Report(e.FullPath);
-            watcher.Renamed += (s, e) => Report(e.FullPath);
+            clientFolder = folder;
+            watcher = new FileSystemWatcher(watched) { IncludeSubdirectories = true, NotifyFilter = NotifyFilters.FileName | NotifyFilters.LastWrite | NotifyFilters.Size };
+            watcher.Changed += (s, e) => Report(e.FullPath, e.Name);
+            watcher.Created += (s, e) => Report(e.FullPath, e.Name);
+            watcher.Renamed += (s, e) => Report(e.FullPath, e.Name);
             watcher.EnableRaisingEvents = true;
         }
 
         /// <summary>Tells the client of a changed file (once per second at most for the same file).</summary>
-        private static void Report(string path)
+        private static void Report(string path, string name)
         {
             if (Directory.Exists(path))
                 return;
@@ -94,7 +97,7 @@ namespace dvCIHelper
                 try
                 {
                     if (writer != null)
-                        writer.WriteLine("FILEDETAILS|" + path + "|0");
+                        writer.WriteLine("FILEDETAILS|" + clientFolder + "\\" + name.Replace(Path.DirectorySeparatorChar, '\\') + "|0");
                 }
                 catch (IOException)
                 {

@@ -75,6 +75,51 @@ Public Class MainTests_A_CheckInOut
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The auto-save of the edited copy (J-018m-71), the file monitor started as the client's start
+    ''' does it (My.MyApplication): the saved copy is found in the check-out's record and its document
+    ''' is taken out again (CHECKOUT_FILEFOLDER), then AddProcessList stops at Mono's
+    ''' WindowsIdentity.GetCurrent().User, so the record the upload (AUTOSAVEDOCUMENT) needs is never kept.
+    ''' </summary>
+    <Fact>
+    Public Sub AutoSaveTakesTheSavedCopyAsFarAsMonoGoes()
+        Dim strDoc As String = Nothing, strId As String = Nothing
+        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId)
+        Dim strLog As String = DVCommon.ModMain.LogFilePath(DVCommon.ModMain.LogLocation.Client)
+        Dim intLog As Integer = IO.File.ReadAllText(strLog).Length
+        Dim strAccessed As String = Scalar("SELECT FILEACCESSEDDATE FROM CONTAINER WHERE FILEID = @I", "I", strId)
+        Dim tracing As New ZenriMex.FileTracingHandler
+        Try
+            tracing.SendCommand("START")
+            ' The check-out folder reaches the monitor (the listener's reconnect; Mono cannot wait for the pipe to drain).
+            WaitUntil(Function() IO.File.ReadAllText(strLog).Substring(intLog).Contains("Command Name: CHECKOUTPATH"))
+            IO.File.WriteAllText(LocalCopy(strDoc), "second plan")
+            WaitUntil(Function() IO.File.ReadAllText(strLog).Substring(intLog).Contains("at ZenriMex.clsHandleFileEvent.AddProcessList"))
+            Assert.Matches("NotImplementedException[^\n]*\n\s*at ZenriMex.clsHandleFileEvent.AddProcessList", IO.File.ReadAllText(strLog).Substring(intLog))
+            Assert.NotEqual(strAccessed, Scalar("SELECT FILEACCESSEDDATE FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Assert.Equal("1|1|first plan", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
+        Finally
+            tracing.SendCommand("STOP")
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    ''' <summary>AUTOSAVEDOCUMENT as the auto-save's upload calls it: the saved copy is the new version, the old one kept, the document still out.</summary>
+    <Fact>
+    Public Sub AutoSaveDocumentMakesTheSavedCopyTheNewVersion()
+        Dim strDoc As String = Nothing, strId As String = Nothing
+        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId)
+        Try
+            IO.File.WriteAllText(LocalCopy(strDoc), "second plan")
+            Dim data() As Byte = IO.File.ReadAllBytes(LocalCopy(strDoc))
+            ZenriMex.MainModule.objDB.storeProcedureNonQuery("AUTOSAVEDOCUMENT", New ArrayList From {"FID", "DOCUMENT", "HASCODEB"}, New ArrayList From {strId, data, DVCommon.ModMain.GetHash(data)})
+            Assert.Equal("1|2|11|second plan", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || FILESIZE || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Assert.Equal("first plan", Scalar("SELECT CAST(DOCUMENT AS VARCHAR(100)) FROM FILEVERSION WHERE FILEID = @I", "I", strId & "V0001"))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub RequestCheckInAsksTheUserWhoHasTheDocumentOutAsATask()
         Dim frm As ZenriMex.frmMain = OpenMain()

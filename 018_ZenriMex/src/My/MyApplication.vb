@@ -8,6 +8,9 @@ Namespace My
     ''' </summary>
     Partial Friend Class MyApplication
 
+        ''' <summary>The auto-save of edited checked-out files, started with the session and stopped at exit.</summary>
+        Private objFileTracing As FileTracingHandler
+
         Protected Overrides Function OnStartup(ByVal eventArgs As Global.Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) As Boolean
             Dim strRefusal As String = Nothing
             If Not ConnectServer() Then
@@ -34,9 +37,12 @@ Namespace My
         Protected Overrides Sub OnCreateMainForm()
             objMain = New frmMain
             Me.MainForm = objMain
+            objFileTracing = New FileTracingHandler
+            objFileTracing.SendCommand("START")
         End Sub
 
         Protected Overrides Sub OnShutdown()
+            objFileTracing.SendCommand("STOP")
             EndSession()
             MyBase.OnShutdown()
         End Sub

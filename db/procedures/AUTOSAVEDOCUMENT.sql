@@ -1,0 +1,40 @@
+-- AUTOSAVEDOCUMENT(FID, DOCUMENT, HASCODEB): the client's auto-save of a checked-out file (FID, a
+-- shortcut's target when it is a shortcut) whose local copy was saved: DOCUMENT becomes its newest
+-- version. The content it had is kept as a version (FILEVERSION: FILEID, 'V' and the version number in
+-- four digits, with its name, size, note, author and date), VERSIONS counts up, and the file takes the
+-- new content and its size, by the user who has it checked out, and is indexed again; it stays checked
+-- out. HASCODEB, the client's hash of DOCUMENT, is taken and not kept: no table of the vault holds one.
+SET TERM ^ ;
+CREATE OR ALTER PROCEDURE AUTOSAVEDOCUMENT (
+    FID      VARCHAR(20),
+    DOCUMENT BLOB SUB_TYPE BINARY,
+    HASCODEB VARCHAR(32) CHARACTER SET OCTETS)
+AS
+DECLARE VARIABLE ID CHAR(10);
+DECLARE VARIABLE TARGET CHAR(10);
+DECLARE VARIABLE VER INTEGER;
+BEGIN
+    ID = SUBSTRING(TRIM(FID) FROM 1 FOR 10);
+    TARGET = NULL;
+    SELECT NULLIF(TRIM(LINKTO), '') FROM CONTAINER WHERE FILEID = :ID INTO :TARGET;
+    IF (TARGET IS NOT NULL) THEN ID = TARGET;
+    VER = NULL;
+    SELECT COALESCE(VERSIONS, 1) FROM CONTAINER WHERE FILEID = :ID INTO :VER;
+    IF (VER IS NULL) THEN EXIT;
+    INSERT INTO FILEVERSION (FILEID, VERSION, FILESIZE, VERSIONNOTE, USERID, FILECREATEDATE, INDEXFLG, SAVEASEXTNAME, DOCUMENT)
+        SELECT TRIM(FILEID) || 'V' || LPAD(CAST(:VER AS VARCHAR(4)), 4, '0'), :VER, FILESIZE, VERSIONNOTE,
+               COALESCE(VERSIONOWNER, OWNERID), COALESCE(FILEMODIFIEDDATE, FILECREATEDDATE), 'N', FILENAME, DOCUMENT
+          FROM CONTAINER WHERE FILEID = :ID;
+    UPDATE CONTAINER SET
+        VERSIONS = :VER + 1,
+        VERSIONNOTE = NULL,
+        VERSIONOWNER = COALESCE(CHECKOUTBY, VERSIONOWNER),
+        DOCUMENT = :DOCUMENT,
+        FILESIZE = OCTET_LENGTH(:DOCUMENT),
+        FILEMODIFIEDDATE = CURRENT_TIMESTAMP,
+        FILEACCESSEDDATE = CURRENT_TIMESTAMP,
+        INDEXFLG = 'N'
+        WHERE FILEID = :ID;
+END^
+SET TERM ; ^
+COMMIT;
