@@ -4,8 +4,8 @@ Imports DevExpress.XtraTreeList.Nodes
 
 ''' <summary>
 ''' The main window's cabinet tree (trvExplorer). Its roots are the vault (tag DV) with the cabinets
-''' the user may list (tag DR, PATH the cabinet's id) and their folders (tag and PATH the id path,
-''' "FD..\FD.."); the workflow views (WORKFLOW: WFLOWATM, WFLOWPBM, WFLOWMW); the user's workspace (MW:
+''' the user may list (tag DR, PATH the cabinet's id) and their folders (tag the folder's id, PATH
+''' the id path "FD..\FD.."); the workflow views (WORKFLOW: WFLOWATM, WFLOWPBM, WFLOWMW); the user's workspace (MW:
 ''' favourites, share and request links, sign requests, recent documents, checked-out documents,
 ''' calendar); and the shared spaces (SHAREDSPACE). A folder's children are read when it is first
 ''' opened (a placeholder child shows it can be); the columns are FOLDER, PATH, NOTES, SEID, OWNERID,
@@ -113,7 +113,7 @@ Public Class clsTree
                     child = AddNode(node, CStr(dr("FNAME") & ""), strId, "DR", intImage, dr)
                 Else
                     Dim strChildPath As String = strPath & "\" & strId
-                    child = AddNode(node, CStr(dr("FNAME") & ""), strChildPath, strChildPath, intImage, dr)
+                    child = AddNode(node, CStr(dr("FNAME") & ""), strChildPath, strId, intImage, dr)
                 End If
                 If HasSubfolders(strId) Then AddNode(child, "", Placeholder, Placeholder, -1)
             Next

@@ -1,6 +1,7 @@
 Imports Xunit
 
-' frmEditCabinetFolder: the properties of a cabinet saved with OK.
+' frmEditCabinetFolder: the properties of a cabinet saved with OK; those of a folder chosen in the tree
+' shown by the tree's Properties.
 Public Class FormsAMTests_EditCabinetFolder
     Private Shared Function Open(ByVal strID As String, ByVal strName As String) As ZenriMex.frmEditCabinetFolder
         Dim dt As New DataTable
@@ -46,5 +47,20 @@ Public Class FormsAMTests_EditCabinetFolder
         End Using
         Assert.Equal(strName, Scalar("SELECT FOLDERNAME FROM FOLDERSTRUCTURE WHERE FOLDERID = @ID", "ID", strID))
         Assert.Single(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub PropertiesOfAFolderChosenInTheTreeShowTheFolder()
+        Dim frmMain As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strFolder As String = NewSubfolder(NewCabinet(Unique("Leases")), "2026")
+            ShowFolder(frmMain, Scalar("SELECT FOLDERHEADER FROM FOLDERSTRUCTURE WHERE FOLDERID = @ID", "ID", strFolder).Trim & "\" & strFolder)
+            frmMain.popPropertiesTree.PerformClick()
+            Dim frm As ZenriMex.frmEditCabinetFolder = Application.OpenForms.OfType(Of ZenriMex.frmEditCabinetFolder).Single
+            Assert.Equal("2026", frm.txtName.Text)
+            frm.Close()
+        Finally
+            CloseMain(frmMain)
+        End Try
     End Sub
 End Class
