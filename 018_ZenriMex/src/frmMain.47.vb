@@ -431,6 +431,28 @@ Partial Public Class frmMain
             If show_error Then MessageBox.Show(ex.ToString)
         End Try
     End Sub
+
+    ''' <summary>Burn to CD/DVD: the burner's window for the selected documents and folders (their id paths and sizes).</summary>
+    Private Sub mnuBurnToCDDVD_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles mnuBurnToCDDVD.ItemClick, popBurnCDGrid.ItemClick, popBurnCDTree.ItemClick
+        Try
+            Dim dt As New DataTable
+            dt.Columns.Add("PATH") : dt.Columns.Add("SIZE", GetType(Double))
+            If CommandOnTree(e, New BarItem() {popBurnCDTree}, New BarItem() {popBurnCDGrid}) Then
+                If TreeNodeId(trvExplorer.FocusedNode) <> "" Then dt.Rows.Add(trvExplorer.FocusedNode("PATH"), 0)
+            Else
+                For Each dr As DataRow In SelectedGridRows()
+                    dt.Rows.Add(dr("PATH"), dr("SIZE"))
+                Next
+            End If
+            If dt.Rows.Count = 0 Then Exit Sub
+            Using frm As New frmBurnToCD(dt, False)
+                frm.ShowDialog(Me)
+            End Using
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            If show_error Then MessageBox.Show(ex.ToString)
+        End Try
+    End Sub
 #End Region
 
 #Region " Archive and retention "
