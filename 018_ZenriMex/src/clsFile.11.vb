@@ -237,10 +237,10 @@ Partial Public Class clsFile
             strMaxFileID = GETMAXNO("CONTAINER", "FL", 10)
             strMaxFileName = CStr(dr("FILENAME"))
             Dim strFolder As String = Path.GetFileName(CStr(dr("DESTINATIONFILEPATH")))
-            objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, FILEDESC, OWNERID, FILECREATEDDATE, FILEMODIFIEDDATE, FILEACCESSEDDATE, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, SECURITYID) " &
-                                     "SELECT @FILEID, @FILENAME, FOLDERID, @FILEDESC, @OWNERID, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, @FILESIZE, 1, @DOCUMENT, 0, SECURITYID FROM FOLDERSTRUCTURE WHERE FOLDERID=@FOLDERID",
-                                     New ArrayList From {"FILEID", "FILENAME", "FILEDESC", "OWNERID", "FILESIZE", "DOCUMENT", "FOLDERID"},
-                                     New ArrayList From {strMaxFileID, strMaxFileName, If(dr.Table.Columns.Contains("FILEDESC"), dr("FILEDESC"), DBNull.Value), strUserId, data.Length, data, strFolder})
+            objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, FILEDESC, VERSIONNOTE, OWNERID, FILECREATEDDATE, FILEMODIFIEDDATE, FILEACCESSEDDATE, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, SECURITYID) " &
+                                     "SELECT @FILEID, @FILENAME, FOLDERID, @FILEDESC, @VERSIONNOTE, @OWNERID, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, @FILESIZE, 1, @DOCUMENT, 0, SECURITYID FROM FOLDERSTRUCTURE WHERE FOLDERID=@FOLDERID",
+                                     New ArrayList From {"FILEID", "FILENAME", "FILEDESC", "VERSIONNOTE", "OWNERID", "FILESIZE", "DOCUMENT", "FOLDERID"},
+                                     New ArrayList From {strMaxFileID, strMaxFileName, If(dr.Table.Columns.Contains("FILEDESC"), dr("FILEDESC"), DBNull.Value), If(dr.Table.Columns.Contains("VERSIONNOTE"), dr("VERSIONNOTE") & "", ""), strUserId, data.Length, data, strFolder})
             AddEvent(strMaxFileID, AuditEvent.Import, "", AuditAccess.Access)
             Return True
         Catch ex As Exception

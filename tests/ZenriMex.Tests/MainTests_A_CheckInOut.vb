@@ -67,6 +67,51 @@ Public Class MainTests_A_CheckInOut
     End Sub
 
     <Fact>
+    Public Sub CheckInOfImportedDocumentsKeepsTheNoteOfEach()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim oldSetting As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(Setting)
+        Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "MainTestsA", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
+        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(Setting, strFolder)
+        Try
+            Dim strCab As String = NewCabinet(Unique("Contracts"))
+            Dim strSub As String = NewSubfolder(strCab, "2026")
+            Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "MainTestsA", Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(strDir)
+            Dim files As New ArrayList
+            For Each strName As String In {"lease.txt", "offer.txt"}
+                files.Add(IO.Path.Combine(strDir, strName))
+                IO.File.WriteAllText(IO.Path.Combine(strDir, strName), "draft")
+            Next
+            ShowFolder(frm, strCab & "\" & strSub)
+            OnDialog("frmAddFileFolder") = Sub(f)
+                                               Dim dlg As ZenriMex.frmAddFileFolder = CType(f, ZenriMex.frmAddFileFolder)
+                                               dlg.AddFileFolder(files)
+                                               dlg.arrImpFilesFolders.AddRange(files)
+                                               dlg.cmdImport.PerformClick()
+                                           End Sub
+            frm.tbtnImport.PerformClick()
+            SelectRows(frm, "lease.txt", "offer.txt")
+            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+            frm.popCheckOutGrid.PerformClick()
+            For Each strName As String In {"lease.txt", "offer.txt"}
+                IO.File.WriteAllText(LocalCopy(strFolder, strName), "signed")
+            Next
+            SelectRows(frm, "lease.txt", "offer.txt")
+            OnDialog("frmCheckin_new") = Sub(f)
+                                             Dim dlg As ZenriMex.frmCheckin_new = CType(f, ZenriMex.frmCheckin_new)
+                                             dlg.txtNotes.Text = "signed by both parties"
+                                             dlg.btnOk.PerformClick()
+                                         End Sub
+            frm.popCheckInGrid.PerformClick()
+            For Each strName As String In {"lease.txt", "offer.txt"}
+                Assert.Equal("0|signed by both parties|signed", Scalar("SELECT CHECKOUTFLG || '|' || NOTES || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", strSub, "N", strName))
+            Next
+        Finally
+            Finish(frm, oldSetting)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UndoCheckOutKeepsTheVaultsContentAndEndsTheCheckOut()
         Dim strDoc As String = Nothing, strId As String = Nothing, strFolder As String = Nothing, oldSetting As Object = Nothing
         Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId, strFolder, oldSetting)
