@@ -182,8 +182,9 @@ Partial Public Class frmgdpict_scanner
 
     ''' <summary>
     ''' Walks the path prefix by prefix: "A\B\C" tries "A", then "A\B", then "A\B\C", and focuses
-    ''' each node that is found. A missing prefix moves focus to the next node. On the last segment,
-    ''' the full path is looked up again.
+    ''' each node that is found, opening it so that its folders are read for the next prefix. A
+    ''' missing prefix moves focus to the next node. On the last segment, the full path is looked up
+    ''' again.
     ''' </summary>
     Private Sub setTreeFocusNode(ByVal Strnode As String)
         Try
@@ -212,6 +213,7 @@ Partial Public Class frmgdpict_scanner
                         End If
                     Else
                         trvBatLocation.FocusedNode = objnode
+                        objnode.Expanded = True
                     End If
                 Next
             Else

@@ -1,32 +1,32 @@
 Imports System.IO
-Imports Microsoft.Win32
 Imports Xunit
 
 ' The scanner window (frmgdpict_scanner) in batch mode, as the main window's Scan opens it on the
 ' folder chosen in the tree: Batch scan chosen, its Scan acquires the pages of the folder scanner (the
-' image files of the folder that HKCU Software\Melranex\DVSB\Scanner "Folder" names), "scan more?" is
+' image files of its default folder, the Scans folder of the user's documents), "scan more?" is
 ' answered Done, and Import all files the scanned documents into the folder (J-018-AM19, AM22, AM24).
 Public Class FormsAMTests_Scan5
 
-    ''' <summary>A folder of page pictures for the folder scanner, named in page order.</summary>
-    Private Shared Function ScanPages(ByVal intPages As Integer) As String
-        Dim strDir As String = Path.Combine(Path.GetTempPath(), "FormsAMTests_Scan5", Guid.NewGuid.ToString("N"))
+    ''' <summary>Page pictures laid in the folder scanner (its folder, as README names it), named in page order.</summary>
+    Private Shared Function ScanPages(ByVal intPages As Integer) As String()
+        Dim strDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Scans")
         Directory.CreateDirectory(strDir)
+        Dim files(intPages - 1) As String
         For i As Integer = 0 To intPages - 1
+            files(i) = Path.Combine(strDir, "page" & i & ".png")
             Using bmp As New Drawing.Bitmap(300, 400), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
                 g.Clear(Drawing.Color.White)
                 g.FillRectangle(Drawing.Brushes.Black, 10, 10, 100, 100)
-                bmp.Save(Path.Combine(strDir, "page" & i & ".png"), Drawing.Imaging.ImageFormat.Png)
+                bmp.Save(files(i), Drawing.Imaging.ImageFormat.Png)
             End Using
         Next
-        Return strDir
+        Return files
     End Function
 
-    ''' <summary>The page picture of strDir named strName with a Code 39 barcode of strText printed on it.</summary>
-    Private Shared Sub PrintBarcode(ByVal strDir As String, ByVal strName As String, ByVal strText As String)
+    ''' <summary>The page picture strFile with a Code 39 barcode of strText printed on it.</summary>
+    Private Shared Sub PrintBarcode(ByVal strFile As String, ByVal strText As String)
         Dim writer As New ZXing.BarcodeWriter With {.Format = ZXing.BarcodeFormat.CODE_39,
                                                     .Options = New ZXing.Common.EncodingOptions With {.Width = 240, .Height = 80, .Margin = 10}}
-        Dim strFile As String = Path.Combine(strDir, strName)
         Dim page As New Drawing.Bitmap(strFile)
         Using bmp As New Drawing.Bitmap(page), code As Drawing.Bitmap = writer.Write(strText), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
             page.Dispose()
@@ -36,32 +36,23 @@ Public Class FormsAMTests_Scan5
     End Sub
 
     ''' <summary>
-    ''' The main window's Scan on the cabinet with the folder scanner on strDir; in the scanner window
+    ''' The main window's Scan on the folder (its id path) chosen in the tree; in the scanner window
     ''' act (the user's part), then the window closed. "Scan more?" is answered Done.
     ''' </summary>
-    Private Shared Sub ScanInWindow(ByVal frm As ZenriMex.frmMain, ByVal strCab As String, ByVal strDir As String,
-                                    ByVal act As Action(Of ZenriMex.frmgdpict_scanner))
-        ShowFolder(frm, strCab)
-        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB\Scanner")
-            Dim old As Object = key.GetValue("Folder")
-            key.SetValue("Folder", strDir)
-            Try
-                OnDialog("frmgdpict_scanner") = Sub(f)
-                                                    f.BeginInvoke(Sub()
-                                                                      Dim scanner As ZenriMex.frmgdpict_scanner = CType(f, ZenriMex.frmgdpict_scanner)
-                                                                      OnDialog("frmdialogscan") = Sub(d) CType(d, ZenriMex.frmdialogscan).btnDone.PerformClick()
-                                                                      Try
-                                                                          act(scanner)
-                                                                      Finally
-                                                                          If Not scanner.IsDisposed AndAlso scanner.Visible Then scanner.Close()
-                                                                      End Try
-                                                                  End Sub)
-                                                End Sub
-                frm.tbtnScan.PerformClick()
-            Finally
-                If old Is Nothing Then key.DeleteValue("Folder", False) Else key.SetValue("Folder", old)
-            End Try
-        End Using
+    Private Shared Sub ScanInWindow(ByVal frm As ZenriMex.frmMain, ByVal strIdPath As String, ByVal act As Action(Of ZenriMex.frmgdpict_scanner))
+        ShowFolder(frm, strIdPath)
+        OnDialog("frmgdpict_scanner") = Sub(f)
+                                            f.BeginInvoke(Sub()
+                                                              Dim scanner As ZenriMex.frmgdpict_scanner = CType(f, ZenriMex.frmgdpict_scanner)
+                                                              OnDialog("frmdialogscan") = Sub(d) CType(d, ZenriMex.frmdialogscan).btnDone.PerformClick()
+                                                              Try
+                                                                  act(scanner)
+                                                              Finally
+                                                                  If Not scanner.IsDisposed AndAlso scanner.Visible Then scanner.Close()
+                                                              End Try
+                                                          End Sub)
+                                        End Sub
+        frm.tbtnScan.PerformClick()
     End Sub
 
     ''' <summary>The number of pages of each PDF stored in the cabinet, by name.</summary>
@@ -97,13 +88,14 @@ Public Class FormsAMTests_Scan5
 
     <Fact>
     Public Sub BatchScanFilesTheScannedPagesIntoTheChosenFolder()
-        Dim strDir As String = ScanPages(2)
+        Dim pages() As String = ScanPages(2)
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
             Dim strCab As String = NewCabinet(Unique("Batch"))
+            Dim strFolder As String = NewSubfolder(strCab, "2026")
             Dim intPages As Integer = -1
             Dim blnScanShown As Boolean = False
-            KeepingSettings(Sub() ScanInWindow(frm, strCab, strDir, Sub(scanner)
+            KeepingSettings(Sub() ScanInWindow(frm, strCab & "\" & strFolder, Sub(scanner)
                                                                     scanner.rdgScanner.SelectedIndex = 1 ' Batch scan
                                                                     blnScanShown = scanner.btnScan.Visible
                                                                     scanner.btnScan.PerformClick()
@@ -112,20 +104,20 @@ Public Class FormsAMTests_Scan5
                                                                 End Sub))
             Assert.True(blnScanShown)
             Assert.Equal(2, intPages)
-            Dim pages As List(Of String) = StoredPages(strCab)
-            Assert.Equal(1, pages.Count)
-            Assert.EndsWith(".pdf:2", pages(0))
+            Dim stored As List(Of String) = StoredPages(strFolder)
+            Assert.Equal(1, stored.Count)
+            Assert.EndsWith(".pdf:2", stored(0))
         Finally
             CloseMain(frm)
-            Directory.Delete(strDir, True)
+            Array.ForEach(pages, AddressOf File.Delete)
         End Try
     End Sub
 
     <Fact>
     Public Sub BatchScanStartsANewDocumentAtEachPageWithTheChosenBarcode()
         ' three pages, the second with a Code 39 barcode; a scan setting that separates at Code 39 (32)
-        Dim strDir As String = ScanPages(3)
-        PrintBarcode(strDir, "page1.png", "NEXT-DOC")
+        Dim pages() As String = ScanPages(3)
+        PrintBarcode(pages(1), "NEXT-DOC")
         Dim strSetting As String = NewId("SC")
         Dim frm As ZenriMex.frmMain = OpenMain()
         Exec("INSERT INTO SCAN_SETTING (SCAN_SETTING_ID, SCANSETTINGNAME, SCANMODE, QUALITY, PAPERSIZE, FILEFORMAT, FEEDER, SKIPBLANKPAGETHRESH, AUTODESKEW, " &
@@ -139,7 +131,7 @@ Public Class FormsAMTests_Scan5
                                 ' the user's last choice in the scanner window: batch scan with that setting
                                 ZenriMex.MainModule.editXml("ScanType", "1")
                                 ZenriMex.MainModule.editXml("ScanSettingID", strSetting)
-                                ScanInWindow(frm, strCab, strDir, Sub(scanner)
+                                ScanInWindow(frm, strCab, Sub(scanner)
                                                                       scanner.btnScan.PerformClick()
                                                                       BatchButton(scanner, "btnBatImport").PerformClick() ' Import all
                                                                   End Sub)
@@ -147,7 +139,7 @@ Public Class FormsAMTests_Scan5
             Assert.Equal({1, 2}, StoredPages(strCab).Select(Function(p) CInt(p.Substring(p.LastIndexOf(":"c) + 1))).ToArray)
         Finally
             CloseMain(frm)
-            Directory.Delete(strDir, True)
+            Array.ForEach(pages, AddressOf File.Delete)
             Exec("DELETE FROM SCAN_SETTING WHERE SCAN_SETTING_ID = @I", "I", strSetting)
         End Try
     End Sub
