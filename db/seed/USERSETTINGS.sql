@@ -1,6 +1,8 @@
 -- The user settings a new user starts from (SETTING.USERSETTING_XML, row 1; the server manager's
 -- Reset copies them to a user): tag 301, the left panel nodes shown and listed among favorites;
--- tag 276, the PDF viewer's side panels (docked, with profile, notes and description shown).
-UPDATE SETTING SET USERSETTING_XML = '<USERSETTINGS><TAG CODE="301" TYPE="TABLE"><ITEM KEY="My Workspace">True</ITEM><ITEM KEY="Workflow">True</ITEM><ITEM KEY="Documents">True</ITEM><ITEM KEY="Shared Space">True</ITEM></TAG><TAG CODE="276">0,True,True,True</TAG></USERSETTINGS>'
+-- tag 276, the PDF viewer's side panels (docked, with profile, notes and description shown);
+-- tag 203, the conflict check's options (all words in any order, searched in the documents'
+-- contents, file names, descriptions and notes).
+UPDATE SETTING SET USERSETTING_XML = '<USERSETTINGS><TAG CODE="301" TYPE="TABLE"><ITEM KEY="My Workspace">True</ITEM><ITEM KEY="Workflow">True</ITEM><ITEM KEY="Documents">True</ITEM><ITEM KEY="Shared Space">True</ITEM></TAG><TAG CODE="276">0,True,True,True</TAG><TAG CODE="203">{"IncludeSearch":false,"Match":0,"OrderWithin":5,"SearchFields":"True♠True♠True♠True","SearchFor":"","WordOrder":2}</TAG></USERSETTINGS>'
     WHERE SR_NO = 1;
 COMMIT;

@@ -2,7 +2,8 @@ Imports System.IO
 Imports Xunit
 
 ' frmCOISearch (the main window's Conflict Check): each line searched, the documents found printed in the
-' report's preview; the options kept for the next check; no text, no search.
+' report's preview; the options kept for the next check; no text, no search; a new user's first check
+' (the options and report settings a fresh install gives) finds a document by its file name.
 Public Class FormsAMTests_B_COISearch
     <Fact>
     Public Sub EachLineIsSearchedAndTheDocumentsFoundAreReported()
@@ -48,5 +49,38 @@ Public Class FormsAMTests_B_COISearch
             Assert.True(frm.chkFilename.Checked)
             Assert.False(frm.chkDocContent.Checked)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ANewUsersFirstCheckFindsADocumentByItsFileName()
+        Start()
+        Dim strWord As String = "zq" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim strCab As String = NewCabinet(Unique("Matters"))
+        NewDocument(strCab, strWord & " lease.txt", "lease")
+        ' a new user of the administrators' group, signed in
+        Dim strUser As String = NewUser("Conflict Clerk")
+        Exec("INSERT INTO USERGROUP (USERID, GROUPID) VALUES (@U, 'GR0001')", "U", strUser)
+        ZenriMex.ClientStart.StartSession(ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM USERMASTER WHERE USERID = '" & strUser & "'").Rows(0))
+        MainWindow()
+        Dim strText As String = Nothing
+        Dim strOut As String = Path.Combine(Path.GetTempPath(), Unique("coi").Replace(" ", "_") & ".txt")
+        OnDialog("PrintPreviewFormEx") = Sub(p)
+                                             CType(p, DevExpress.XtraPrinting.Preview.PrintPreviewFormEx).PrintingSystem.ExportToText(strOut)
+                                             strText = File.ReadAllText(strOut)
+                                             p.Close()
+                                         End Sub
+        OnDialog("frmCOISearch") = Sub(f) f.BeginInvoke(Sub()
+                                                            Dim frm As ZenriMex.frmCOISearch = CType(f, ZenriMex.frmCOISearch)
+                                                            frm.txtSearchFor.Text = strWord
+                                                            frm.cmdRunSearch.PerformClick()
+                                                            WaitUntil(Function() strText IsNot Nothing)
+                                                            frm.Close()
+                                                        End Sub)
+        Try
+            ZenriMex.MainModule.objMain.tbtnConflictCheck.PerformClick()
+        Finally
+            File.Delete(strOut)
+        End Try
+        Assert.Contains(strWord & " lease.txt", strText)
     End Sub
 End Class
