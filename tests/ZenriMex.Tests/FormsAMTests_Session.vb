@@ -25,9 +25,11 @@ Friend Module FormsAMSession
         ZenriMex.MainModule.dbPwd = DVCommon.ModMain.EncryptString(Pwd)
         DVCommon.ModMain.dbUserName = "DVSBSA"
         DVCommon.ModMain.show_error = False
-        ' The language the client's installer leaves (the PDF viewer's and signing window's loads read it).
+        ' The language and the version the client's installer leaves (as 018_ZenriMex/start writes them;
+        ' About, the PDF viewer's and signing window's loads read them).
         Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\MELRANEX\DVSB")
             If key.GetValue("LNCULTURE") Is Nothing Then key.SetValue("LNCULTURE", "en-US")
+            If key.GetValue("Version") Is Nothing Then key.SetValue("Version", GetType(ZenriMex.frmAbout).Assembly.GetName.Version.ToString)
         End Using
         ' The clipboard this process answers: an earlier test assembly's owner no longer does, and the
         ' main window's paste menu asks the clipboard on every focus change.
