@@ -291,8 +291,9 @@ Public Module MainModule
     Public iScan_OCR_apnd As Integer = -1
     Public ScannerSize As String = ""
     Public Scan_ThumbnailSize As Integer = 100
-    Public iScanner_LeftPanel_WD As Integer = 0
-    Public iScanner_RightPanel_WD As Integer = 0
+    ' The scanner window's side panels start at the widths of its layout (a width of 0 hid them and their buttons).
+    Public iScanner_LeftPanel_WD As Integer = 280
+    Public iScanner_RightPanel_WD As Integer = 360
 #End Region
 
 #Region " Enums "

@@ -97,7 +97,7 @@ Public Class FormsAMTests_Scan5
             Dim blnScanShown As Boolean = False
             KeepingSettings(Sub() ScanInWindow(frm, strCab & "\" & strFolder, Sub(scanner)
                                                                     scanner.rdgScanner.SelectedIndex = 1 ' Batch scan
-                                                                    blnScanShown = scanner.btnScan.Visible
+                                                                    blnScanShown = scanner.btnScan.Visible AndAlso scanner.DockPanel2.Width > 0 ' (its panel as wide as the layout makes it)
                                                                     scanner.btnScan.PerformClick()
                                                                     intPages = scanner.dvScan.GetFocusedDocumentPageCount
                                                                     BatchButton(scanner, "btnBatImport").PerformClick() ' Import all
