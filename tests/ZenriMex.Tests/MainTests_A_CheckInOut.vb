@@ -60,6 +60,49 @@ Public Class MainTests_A_CheckInOut
     End Sub
 
     <Fact>
+    Public Sub CheckInOfImportedDocumentsKeepsTheNoteOfEach()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Contracts"))
+            Dim strSub As String = NewSubfolder(strCab, "2026")
+            Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "MainTestsA", Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(strDir)
+            Dim files As New ArrayList
+            Dim strNames As String() = {Unique("lease") & ".txt", Unique("offer") & ".txt"}
+            For Each strName As String In strNames
+                files.Add(IO.Path.Combine(strDir, strName))
+                IO.File.WriteAllText(IO.Path.Combine(strDir, strName), "draft")
+            Next
+            ShowFolder(frm, strCab & "\" & strSub)
+            OnDialog("frmAddFileFolder") = Sub(f)
+                                               Dim dlg As ZenriMex.frmAddFileFolder = CType(f, ZenriMex.frmAddFileFolder)
+                                               dlg.AddFileFolder(files)
+                                               dlg.arrImpFilesFolders.AddRange(files)
+                                               dlg.cmdImport.PerformClick()
+                                           End Sub
+            frm.tbtnImport.PerformClick()
+            SelectRows(frm, strNames)
+            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+            frm.popCheckOutGrid.PerformClick()
+            For Each strName As String In strNames
+                IO.File.WriteAllText(LocalCopy(strName), "signed")
+            Next
+            SelectRows(frm, strNames)
+            OnDialog("frmCheckin_new") = Sub(f)
+                                             Dim dlg As ZenriMex.frmCheckin_new = CType(f, ZenriMex.frmCheckin_new)
+                                             dlg.txtNotes.Text = "signed by both parties"
+                                             dlg.btnOk.PerformClick()
+                                         End Sub
+            frm.popCheckInGrid.PerformClick()
+            For Each strName As String In strNames
+                Assert.Equal("0|signed by both parties|signed", Scalar("SELECT CHECKOUTFLG || '|' || NOTES || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", strSub, "N", strName))
+            Next
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UndoCheckOutKeepsTheVaultsContentAndEndsTheCheckOut()
         Dim strDoc As String = Nothing, strId As String = Nothing
         Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId)
