@@ -121,7 +121,7 @@ uint32_t MAPISendMail(void *session, void *hwnd, MapiMessage *m, uint32_t flags,
     (void)session; (void)hwnd; (void)flags; (void)reserved;
 
     if (!folder) {
-        snprintf(path, sizeof path, "%s/Documents/MailOutbox", getenv("HOME") ? getenv("HOME") : ".");
+        snprintf(path, sizeof path, "%s/MailOutbox", getenv("HOME") ? getenv("HOME") : ".");
         folder = strdup(path);
     }
     make_folders(folder);
