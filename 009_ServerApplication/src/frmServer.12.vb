@@ -232,8 +232,9 @@ Partial Public Class frmServer
         End Try
     End Sub
 
+    ''' <summary>Logged off the tree keeps the Services node and its group, Server (a hidden group hides its nodes).</summary>
     Private Sub EnableNode(ByVal node As DevExpress.XtraTreeList.Nodes.TreeListNode, ByVal blnShow As Boolean)
-        If CStr(node.Tag) <> "SERVICE" Then node.Visible = blnShow
+        If CStr(node.Tag) <> "SERVICE" AndAlso CStr(node.Tag) <> "SERVER" Then node.Visible = blnShow
         For Each child As DevExpress.XtraTreeList.Nodes.TreeListNode In node.Nodes
             EnableNode(child, blnShow)
         Next

@@ -30,6 +30,7 @@ Public Class ServerPagesTests
 
     <Fact>
     Public Sub ServicesGridListsTheServerServices()
+        DVCommon.blnSQLhandleByUS = False ' a database server the suite did not install (no InstallDBbyUs)
         frm.ServiceControll()
         Assert.Equal({"SERVER", "OCR", "MISC", "ALERT"}, Enumerable.Range(0, frm.gvServices.RowCount).Select(Function(i) CStr(frm.gvServices.GetRowCellValue(i, "Tag"))))
     End Sub

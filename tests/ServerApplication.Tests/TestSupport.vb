@@ -24,6 +24,47 @@ Public Module TestSupport
         DVCommon.objDB.cmdExecuteNonQuery(strSql)
     End Sub
 
+    ''' <summary>
+    ''' The console as 009_ServerApplication/start makes it: the server key the start writes (the data
+    ''' folder strStore, the database strDb), the database opened, frmServer shown; its login is
+    ''' answered with the administrator's name and each password in turn, each refusal box first
+    ''' handed to onRefusal (then OK), a password of Nothing cancels the login.
+    ''' </summary>
+    Public Function StartConsole(ByVal strStore As String, ByVal strDb As String, ByVal passwords() As String, Optional ByVal onRefusal As Action(Of Form) = Nothing) As Server_Application.frmServer
+        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server")
+        key.SetValue("Server", "127.0.0.1") : key.SetValue("DBName", strDb) : key.SetValue("DBUser", "DVSBSA")
+        key.SetValue("DBpwd", DVCommon.EncryptString(Pwd)) : key.SetValue("DocsLocation", strStore) : key.SetValue("InstallDBbyUs", "True")
+        Server_Application.frmServer.ReadServerKey()
+        DVCommon.objDB = New DBOperation.clsSQLDBOperation(DVCommon.connectionString)
+        Dim frm As New Server_Application.frmServer
+        Dim n As Integer
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                       If Not f.Modal OrElse Not f.Visible Then Continue For
+                                       Dim login As Server_Application.frmUserInformation = TryCast(f, Server_Application.frmUserInformation)
+                                       If login IsNot Nothing Then
+                                           login.txtUserName.Text = "admin"
+                                           login.txtPassword.Text = passwords(n)
+                                           login.DialogResult = If(passwords(n) Is Nothing, DialogResult.Cancel, DialogResult.OK)
+                                           n += 1
+                                       ElseIf onRefusal IsNot Nothing AndAlso f.Tag Is Nothing Then
+                                           f.Tag = True
+                                           onRefusal(f)
+                                       Else
+                                           f.DialogResult = DialogResult.OK
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            frm.Show()
+        Finally
+            timer.Dispose()
+        End Try
+        Return frm
+    End Function
+
     ''' <summary>Calls a form's own (private) handler or routine by name.</summary>
     Public Function Invoke(ByVal target As Object, ByVal strName As String, ParamArray args() As Object) As Object
         Dim m As MethodInfo = target.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).

@@ -8,6 +8,11 @@ namespace DevExpress.XtraEditors
     /// <summary>Message boxes: shown as real WinForms message boxes; the button pressed is returned.</summary>
     public static class XtraMessageBox
     {
+        static XtraMessageBox()
+        {
+            Application.AddMessageFilter(new MessageBoxCharFilter());
+        }
+
         public static DefaultBoolean AllowHtmlText { get; set; }
 
         static string Plain(string text) => HtmlText.ToPlain(text ?? "");
