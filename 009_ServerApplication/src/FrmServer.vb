@@ -231,7 +231,7 @@ Partial Public Class frmServer
         End Try
     End Sub
 
-    Private Sub popExit_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles popExit.ItemClick
+    Private Sub popExit_ItemClick(ByVal sender As System.Object, ByVal e As EventArgs) Handles popExit.ItemClick, btnExit.Click
 
         Try
             dvpNotifyIcon.Icon = Nothing

@@ -343,7 +343,7 @@ Partial Public Class frmServer
     ''' <summary>
     ''' Unlike the tray menu log-out, this does not change strConnectMode.
     ''' </summary>
-    Private Sub hlnkLogOut_OpenLink(ByVal sender As System.Object, ByVal e As OpenLinkEventArgs) Handles hlnkLogOut.OpenLink
+    Private Sub hlnkLogOut_OpenLink(ByVal sender As System.Object, ByVal e As EventArgs) Handles hlnkLogOut.OpenLink, btnLogout.Click
         Try
             Me.Visible = False
             Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True).SetValue("RemPass", "False")

@@ -1,7 +1,7 @@
 Imports Server_Application
 
-' The console as the start makes it: the administrator's login (refused, cancelled) and the page tree it
-' leaves.
+' The console as the start makes it: the administrator's login (refused, cancelled), the page tree it
+' leaves, and the services page's Log Out and Exit.
 Public Class ConsoleTests
     Private Shared ReadOnly strStore As String = IO.Path.GetTempPath()
 
@@ -30,6 +30,35 @@ Public Class ConsoleTests
         Using frm As frmServer = StartConsole(strStore, Db, {Nothing})
             Assert.Equal({"Server", "Services"}, TreeShows(frm))
             Assert.Same(frm.tpService, frm.tcServer.SelectedTabPage)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LogOutHidesTheConsoleToTheTray()
+        Using frm As frmServer = StartConsole(strStore, Db, {"Admin@2026"})
+            frm.btnLogout.PerformClick()
+            Assert.False(frm.Visible)
+            Assert.Equal(Server_Application.My.Resources.DVSB_LogOff, frm.dvpNotifyIcon.Text)
+        End Using
+    End Sub
+
+    ' Exit ends the program, so it is pressed in a second run of this test (a process of its own).
+    <Fact>
+    Public Sub ExitEndsTheConsole()
+        If Environment.GetEnvironmentVariable("CONSOLE_EXIT_RUN") IsNot Nothing Then
+            StartConsole(strStore, Db, {"Admin@2026"}).btnExit.PerformClick()
+            Throw New Exception("Exit left the console running")
+        End If
+        Dim start As New ProcessStartInfo(Process.GetCurrentProcess().MainModule.FileName,
+            String.Join(" ", {Environment.GetCommandLineArgs()(0), GetType(ConsoleTests).Assembly.Location, "-method", GetType(ConsoleTests).FullName & ".ExitEndsTheConsole", "-noshadow"}.Select(Function(a) """" & a & """"))) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True}
+        start.EnvironmentVariables("CONSOLE_EXIT_RUN") = "1"
+        Using p As Process = Process.Start(start)
+            Dim strOut As String = p.StandardOutput.ReadToEnd()
+            Assert.True(p.WaitForExit(120000))
+            Assert.Equal(0, p.ExitCode)
+            Assert.Contains("Starting:", strOut)
+            Assert.DoesNotContain("Finished:", strOut)
         End Using
     End Sub
 End Class
