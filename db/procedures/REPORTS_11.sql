@@ -1,7 +1,7 @@
 -- REPORTS 11 (REPORTS(REPORTTYPE, CONDITION) for REPORTTYPE 11): the documents added to each cabinet
--- (a top folder, with everything below it) in a date range. CONDITION is "from♠to", both m/d/yyyy,
--- the last day included. The number and the count are unnamed on SQL Server, so the callers read
--- them as Column1 and Column2.
+-- (a top folder, with everything below it) in a date range. CONDITION is "from♠to", both m/d/yyyy
+-- (an empty one is 1900-01-01, as T-SQL converts ''), the last day included. The number and the
+-- count are unnamed on SQL Server, so the callers read them as Column1 and Column2.
 SET TERM ^ ;
 CREATE OR ALTER PROCEDURE REPORTS_11 (
     REPORTTYPE INTEGER,
@@ -14,8 +14,8 @@ AS
 DECLARE VARIABLE FROMDATE DATE;
 DECLARE VARIABLE TODATE DATE;
 BEGIN
-    FROMDATE = CAST(TRIM(SUBSTRING(CONDITION FROM 1 FOR POSITION('♠' IN CONDITION) - 1)) AS DATE);
-    TODATE = CAST(TRIM(SUBSTRING(CONDITION FROM POSITION('♠' IN CONDITION) + 1)) AS DATE);
+    FROMDATE = CAST(COALESCE(NULLIF(TRIM(SUBSTRING(CONDITION FROM 1 FOR POSITION('♠' IN CONDITION) - 1)), ''), '1900-01-01') AS DATE);
+    TODATE = CAST(COALESCE(NULLIF(TRIM(SUBSTRING(CONDITION FROM POSITION('♠' IN CONDITION) + 1)), ''), '1900-01-01') AS DATE);
     "Column1" = 0;
     FOR WITH RECURSIVE T (FOLDERID, ROOTID, ROOTNAME) AS (
             SELECT FOLDERID, FOLDERID, FOLDERNAME FROM FOLDERSTRUCTURE WHERE FOLDERHEADER IS NULL

@@ -1,6 +1,7 @@
 -- REPORTS 12 (REPORTS(REPORTTYPE, CONDITION) for REPORTTYPE 12): the documents each user added in a
--- date range, per profile. CONDITION is "from♠to", both m/d/yyyy, the last day included. The count
--- is unnamed on SQL Server, so the callers read it as Column1.
+-- date range, per profile. CONDITION is "from♠to", both m/d/yyyy (an empty one is 1900-01-01, as
+-- T-SQL converts ''), the last day included. The count is unnamed on SQL Server, so the callers
+-- read it as Column1.
 SET TERM ^ ;
 CREATE OR ALTER PROCEDURE REPORTS_12 (
     REPORTTYPE INTEGER,
@@ -13,8 +14,8 @@ AS
 DECLARE VARIABLE FROMDATE DATE;
 DECLARE VARIABLE TODATE DATE;
 BEGIN
-    FROMDATE = CAST(TRIM(SUBSTRING(CONDITION FROM 1 FOR POSITION('♠' IN CONDITION) - 1)) AS DATE);
-    TODATE = CAST(TRIM(SUBSTRING(CONDITION FROM POSITION('♠' IN CONDITION) + 1)) AS DATE);
+    FROMDATE = CAST(COALESCE(NULLIF(TRIM(SUBSTRING(CONDITION FROM 1 FOR POSITION('♠' IN CONDITION) - 1)), ''), '1900-01-01') AS DATE);
+    TODATE = CAST(COALESCE(NULLIF(TRIM(SUBSTRING(CONDITION FROM POSITION('♠' IN CONDITION) + 1)), ''), '1900-01-01') AS DATE);
     FOR SELECT COALESCE(NULLIF(U.FULLNAME, ''), U.USERNAME), P.PROFILENAME, COUNT(*) FROM CONTAINER C
         INNER JOIN USERMASTER U ON U.USERID = C.OWNERID
         LEFT JOIN PROFILE P ON P.PROFILEID = C.PROFID

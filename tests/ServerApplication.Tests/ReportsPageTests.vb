@@ -40,6 +40,14 @@ Public Class ReportsPageTests
         Assert.Equal(2, frm.gvReport.GetRowCellValue(Row("PROFILENAME", "Test Receipts"), "Column1"))
     End Sub
 
+    ' No range chosen: both dates are empty, which the report reads as T-SQL converts '', 1900-01-01.
+    <Fact>
+    Public Sub NewFilesPerUserWithNoRangeIsTheFirstDay()
+        Exec("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, PROFID, FILECREATEDDATE, FILEDELETEFLAG) VALUES ('FLR0000003', 'r3.pdf', 'FDR0000001', 'UR0001', 'PFR001', '1900-01-01 10:00', 'N')")
+        Answering(Sub() Invoke(frm, "btnNewFilesUser_Click", Nothing, EventArgs.Empty), DialogResult.OK)
+        Assert.Equal(1, frm.gvReport.GetRowCellValue(Row("PROFILENAME", "Test Receipts"), "Column1"))
+    End Sub
+
     <Fact>
     Public Sub NewFilesPerCabinetInTheRange()
         frm.cmbRange.SelectedIndex = 8
