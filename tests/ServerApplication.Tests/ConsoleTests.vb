@@ -1,7 +1,7 @@
 Imports Server_Application
 
 ' The console as the start makes it: the administrator's login (refused, cancelled), the page tree it
-' leaves, and the services page's Log Out and Exit.
+' leaves, the services page's Log Out and Exit, and the Active Directory page.
 Public Class ConsoleTests
     Private Shared ReadOnly strStore As String = IO.Path.GetTempPath()
 
@@ -59,6 +59,20 @@ Public Class ConsoleTests
             Assert.Equal(0, p.ExitCode)
             Assert.Contains("Starting:", strOut)
             Assert.DoesNotContain("Finished:", strOut)
+        End Using
+    End Sub
+
+    ' Save with the Domain box left empty (as on a new install) asks for the domain; with it filled,
+    ' for the server.
+    <Fact>
+    Public Sub ActiveDirectorySaveAsksForTheEmptyBox()
+        Using frm As frmServer = StartConsole(strStore, Db, {"Admin@2026"})
+            OpenPage(frm, "AD")
+            Dim boxes As Control.ControlCollection = frm.AdConfigUserControl1.Controls(0).Controls
+            Dim save As Button = boxes.OfType(Of Button).Single
+            Assert.EndsWith("Please enter the domain name.", Assert.Single(Answering(AddressOf save.PerformClick, DialogResult.OK)))
+            boxes.OfType(Of DevExpress.XtraEditors.TextEdit).First.Text = "example.local"
+            Assert.EndsWith("Please enter the server name.", Assert.Single(Answering(AddressOf save.PerformClick, DialogResult.OK)))
         End Using
     End Sub
 End Class

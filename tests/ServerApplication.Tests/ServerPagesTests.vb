@@ -58,7 +58,7 @@ Public Class ServerPagesTests
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server").Close()
         Dim strCount As String = Scalar("SELECT COUNT(*) FROM USERMASTER")
         For Each strHandler As String In {"btnConcNew_Click", "btnConcActAdd_Click"}
-            Assert.Equal("OK " & DVCommon.strDVTitleServer, Assert.Single(Answering(Sub() Invoke(frm, strHandler, Nothing, EventArgs.Empty), DialogResult.OK)))
+            Assert.StartsWith("OK " & DVCommon.strDVTitleServer & " ", Assert.Single(Answering(Sub() Invoke(frm, strHandler, Nothing, EventArgs.Empty), DialogResult.OK)))
         Next
         Assert.Equal(strCount, Scalar("SELECT COUNT(*) FROM USERMASTER"))
     End Sub

@@ -65,6 +65,15 @@ Public Module TestSupport
         Return frm
     End Function
 
+    ''' <summary>Opens a page of the started console as a click on its node in the page tree does.</summary>
+    Public Sub OpenPage(ByVal frm As Server_Application.frmServer, ByVal strTag As String)
+        For Each group As DevExpress.XtraTreeList.Nodes.TreeListNode In frm.trvleft.Nodes
+            For Each node As DevExpress.XtraTreeList.Nodes.TreeListNode In group.Nodes
+                If CStr(node.Tag) = strTag Then frm.trvleft.FocusedNode = node
+            Next
+        Next
+    End Sub
+
     ''' <summary>Calls a form's own (private) handler or routine by name.</summary>
     Public Function Invoke(ByVal target As Object, ByVal strName As String, ParamArray args() As Object) As Object
         Dim m As MethodInfo = target.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
@@ -73,7 +82,8 @@ Public Module TestSupport
     End Function
 
     ''' <summary>Runs an action; each modal window it opens (message boxes, dialogs) is closed with the
-    ''' given answers in turn (the last one for any further window). The windows' texts are returned.</summary>
+    ''' given answers in turn (the last one for any further window). The windows' texts are returned
+    ''' (a message box's own text, which Mono's box draws, last).</summary>
     Public Function Answering(ByVal action As Action, ParamArray answers() As DialogResult) As List(Of String)
         Dim seen As New List(Of String)
         Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
@@ -82,7 +92,8 @@ Public Module TestSupport
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                                        If before.Contains(f) OrElse Not f.Modal Then Continue For
-                                       seen.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text)
+                                       Dim message As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                       seen.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text & If(message Is Nothing, "", " " & CStr(message.GetValue(f))))
                                        f.DialogResult = answers(Math.Min(n, answers.Length - 1))
                                        n += 1
                                    Next
