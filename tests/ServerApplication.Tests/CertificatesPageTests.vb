@@ -1,28 +1,64 @@
 Imports Server_Application
+Imports ICSharpCode.SharpZipLib.Zip
 
-' The certificate pages: a user certificate issued from the company CA (openssl) and listed among
-' the current certificates, through the dialog and frmServer's loader.
+' The certificate pages of the started console: the company CA imported from its zip on the
+' Company Certificate page, then a user certificate issued from it with New Certificate and listed
+' among the current certificates.
 Public Class CertificatesPageTests
+    Private Shared Sub OpenSsl(ByVal strDir As String, ByVal strArgs As String)
+        Using p As Process = Process.Start(New ProcessStartInfo("openssl", strArgs) With {.WorkingDirectory = strDir, .UseShellExecute = False, .RedirectStandardError = True})
+            p.StandardError.ReadToEnd()
+            p.WaitForExit()
+        End Using
+    End Sub
+
+    ' The windows the link and the button open: the file dialog picks the zip, the certificate
+    ' dialog is given the user and its Create pressed.
+    Private Shared Sub Answer(ByVal f As Form, ByVal strZip As String)
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim dlg As FileDialog = TryCast(f.GetType.GetField("owner", flags)?.GetValue(f), FileDialog)
+        If dlg IsNot Nothing Then
+            CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = strZip
+            CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
+        ElseIf TypeOf f Is frmAddDigCert Then
+            CType(f, frmAddDigCert).cmbUser.EditValue = "admin"
+            CType(f, frmAddDigCert).btncreate.PerformClick()
+        End If
+    End Sub
+
     <Fact>
-    Public Sub IssuedUserCertificateIsListedAsCurrent()
+    Public Sub UserCertificateIsIssuedFromTheImportedCompanyCertificate()
         Connect()
         Exec("DELETE FROM CERTIFICATES")
         Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.CA", Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(strDir)
-        Using p As Process = Process.Start(New ProcessStartInfo("openssl", "req -x509 -newkey rsa:2048 -nodes -keyout CoCA.key -out CoCA.crt -days 30 -subj /CN=TestCA") With {.WorkingDirectory = strDir, .UseShellExecute = False, .RedirectStandardError = True})
-            p.StandardError.ReadToEnd()
-            p.WaitForExit()
+        OpenSsl(strDir, "req -x509 -newkey rsa:2048 -nodes -keyout CoCA.key -out CoCA.crt -days 30 -subj /CN=TestCA")
+        OpenSsl(strDir, "pkcs12 -export -legacy -in CoCA.crt -inkey CoCA.key -out CoCA.pfx -passout pass:")
+        Dim strZip As String = IO.Path.Combine(strDir, "CoCA.zip")
+        Using zip As ZipFile = ZipFile.Create(strZip)
+            zip.Password = "DVCHA0602" ' the password the import opens the company's zip with
+            zip.BeginUpdate()
+            For Each strFile As String In {"CoCA.crt", "CoCA.pfx", "CoCA.key"}
+                zip.Add(IO.Path.Combine(strDir, strFile), strFile)
+            Next
+            zip.CommitUpdate()
         End Using
-        DVCommon.objDB.storeProcedureNonQuery("ADDCERTIFICATE", New ArrayList From {"UID", "CRTNO", "CRTFILE", "EXPIRY", "COMMONNAME", "STATUS", "DOTKEY"},
-            New ArrayList From {"UR0000", "1", IO.File.ReadAllBytes(IO.Path.Combine(strDir, "CoCA.crt")), Today.AddDays(30), "TestCA", 0, IO.File.ReadAllBytes(IO.Path.Combine(strDir, "CoCA.key"))})
-        Using dlg As New frmAddDigCert
-            dlg.cmbUser.EditValue = "admin"
-            dlg.btncreate_Click(Nothing, EventArgs.Empty)
-            Assert.True(dlg.blnCertSaved)
-        End Using
-        Using frm As New frmServer
-            Invoke(frm, "displaydigi_cert_current")
-            Assert.Equal("admin", frm.gvDigCert_Current.GetRowCellValue(0, "USERNAME"))
-        End Using
+        Dim ca As New Security.Cryptography.X509Certificates.X509Certificate2(IO.Path.Combine(strDir, "CoCA.crt"))
+        Dim store As New Security.Cryptography.X509Certificates.X509Store(Security.Cryptography.X509Certificates.StoreName.CertificateAuthority, Security.Cryptography.X509Certificates.StoreLocation.LocalMachine)
+        Try
+            Using frm As frmServer = StartConsole(IO.Path.GetTempPath(), Db, {"Admin@2026"})
+                OpenPage(frm, "DIGITALCERTIFICATE")
+                Handling(AddressOf frm.hypAddcompca.ShowBrowser, Sub(f) Answer(f, strZip))
+                Assert.StartsWith("TestCA (", frm.lblCompanyCA.Text)
+                OpenPage(frm, "DIGITALCERT_CURRENT")
+                Handling(AddressOf frm.btnnewcertificate.PerformClick, Sub(f) Answer(f, strZip))
+                Assert.Equal("admin", frm.gvDigCert_Current.GetRowCellValue(0, "USERNAME"))
+            End Using
+        Finally
+            ' The import puts the company CA into the machine's store of authorities.
+            store.Open(Security.Cryptography.X509Certificates.OpenFlags.ReadWrite)
+            store.Remove(ca)
+            store.Close()
+        End Try
     End Sub
 End Class

@@ -74,6 +74,23 @@ Public Module TestSupport
         Next
     End Sub
 
+    ''' <summary>Runs an action; each modal window it opens is handed once to the handler, which answers it as a user would.</summary>
+    Public Sub Handling(ByVal action As Action, ByVal handler As Action(Of Form))
+        Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                       If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then handler(f)
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>Calls a form's own (private) handler or routine by name.</summary>
     Public Function Invoke(ByVal target As Object, ByVal strName As String, ParamArray args() As Object) As Object
         Dim m As MethodInfo = target.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
