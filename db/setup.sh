@@ -2,7 +2,8 @@
 # Starts the local Firebird 3 server if it is not running, sets the known SYSDBA password, makes
 # the DVSBSA login (the SQL Server login the code connects with) with the same password, registers
 # the database aliases and creates the databases from the schema in this folder:
-#   DVSB (alias ZenriMex too): the suite's database, created when missing (re-created with --fresh);
+#   DVSB (alias ZenriMex too): the suite's database, created when missing (re-created with --fresh),
+#     in Firebird's data folder or where its aliases point (the server manager's data folder);
 #   DVSBTEST: the tests' database, re-created on every run.
 # Needs root (it writes /etc/firebird/3.0). DB_PASSWORD overrides the password (default masterkey).
 set -euo pipefail
@@ -60,6 +61,7 @@ run_files() {
 
 create() {
   local alias=$1 file=$2
+  mkdir -p "$(dirname "$file")"
   rm -f "$file"
   echo "CREATE DATABASE 'localhost:$file' USER 'DVSBSA' PASSWORD '$pw' PAGE_SIZE 16384 DEFAULT CHARACTER SET UTF8 COLLATION UNICODE_CI;" \
     | isql-fb -q -bail
@@ -71,6 +73,8 @@ create() {
   shopt -u nullglob
 }
 
-if [ $fresh = 1 ] || [ ! -f "$data/dvsb.fdb" ]; then create DVSB "$data/dvsb.fdb"; fi
+# DVSB is the file its alias names: the server manager's start moves it into its data folder's Tab.
+dvsb=$(sed -n 's/^DVSB *= *//p' "$conf/databases.conf")
+if [ $fresh = 1 ] || [ ! -f "$dvsb" ]; then create DVSB "$dvsb"; fi
 create DVSBTEST "$data/dvsbtest.fdb"
 echo "setup.sh: Firebird on localhost:3050, databases DVSB (ZenriMex) and DVSBTEST, logins SYSDBA and DVSBSA"

@@ -569,7 +569,8 @@ Partial Public Class frmBackupRestore
             FbRestoreFlags.Replace Or
             FbRestoreFlags.Create
 
-            fbr.PageSize = 8192
+            ' The page size is the backup's: some of the database's UTF-8 keys (a 500-character
+            ' site address) are too long for the indexes of 8 KB pages.
 
             If strRestoreSubDirectory.StartsWith("\\") = False Then
 

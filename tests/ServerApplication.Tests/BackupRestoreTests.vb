@@ -1,25 +1,31 @@
 Imports Server_Application
 Imports FirebirdSql.Data.FirebirdClient
+Imports FirebirdSql.Data.Services
 
-' The backup wizard: a full local backup of the database (Firebird services API), the index and the
-' documents, and the restore of that backup over later changes.
+' The backup wizard of the started console on its data folder as the server setup leaves it: the
+' database in Tab as DVSB.fdb (here the test database copied there, as the start copies it), the
+' documents in Docs. A full local backup from the Backup page; then, the database lost, the restore
+' of the repair window's wizard brings back the database and the documents of the backup.
 Public Class BackupRestoreTests
     Private ReadOnly strRoot As String = IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.Backup", Guid.NewGuid().ToString("N"))
     Private ReadOnly strData As String = IO.Path.Combine(strRoot, "Data") & IO.Path.DirectorySeparatorChar
-    Private ReadOnly cs As FbConnectionStringBuilder
+    Private ReadOnly strDb As String = IO.Path.Combine(strData, "Tab", "DVSB.fdb")
+    Private ReadOnly cs As New FbConnectionStringBuilder With {.DataSource = "localhost", .UserID = "SYSDBA", .Password = Pwd}
 
     Public Sub New()
         IO.Directory.CreateDirectory(IO.Path.Combine(strData, "Tab"))
         IO.Directory.CreateDirectory(IO.Path.Combine(strData, "Idx Data"))
         IO.Directory.CreateDirectory(IO.Path.Combine(strData, "Docs", "FD001"))
         IO.File.WriteAllText(IO.Path.Combine(strData, "Docs", "FD001", "a.txt"), "first version")
-        cs = New FbConnectionStringBuilder With {.DataSource = "localhost", .Database = IO.Path.Combine(strData, "Tab", "DVSB.fdb"), .UserID = "SYSDBA", .Password = Pwd}
-        FbConnection.CreateDatabase(cs.ToString)
-        Sql("CREATE TABLE T (X INTEGER)")
-        DVCommon.strDocsLocation = strData & "Docs"
-        DVCommon.connectionString = "Data Source=localhost;Initial Catalog=" & cs.Database & ";User ID=SYSDBA;Password=" & Pwd
-        DVCommon.strSoftVersion = "3.5"
-        DVCommon.strDBVersion = "3.5"
+        Dim strGbk As String = IO.Path.Combine(strRoot, "copy.gbk")
+        cs.Database = Db
+        Dim backup As New FbBackup With {.ConnectionString = cs.ToString, .Verbose = True}
+        backup.BackupFiles.Add(New FbBackupFile(strGbk))
+        backup.Execute()
+        Dim restore As New FbRestore With {.ConnectionString = New FbConnectionStringBuilder With {.DataSource = "localhost", .Database = strDb, .UserID = "DVSBSA", .Password = Pwd}.ToString, .Verbose = True}
+        restore.BackupFiles.Add(New FbBackupFile(strGbk))
+        restore.Execute()
+        cs.Database = strDb
     End Sub
 
     Private Function Sql(ByVal strSql As String) As Object
@@ -31,42 +37,56 @@ Public Class BackupRestoreTests
         End Using
     End Function
 
-    ' Shows the wizard, runs an action (answering its questions) and waits for the wizard's worker.
-    Private Shared Sub RunWizard(ByVal frm As frmBackupRestore, ByVal action As Action, ParamArray answers() As DialogResult)
-        Answering(Sub()
-                      action()
-                      Dim worker As Threading.Thread = CType(GetType(frmBackupRestore).GetField("thread", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), Threading.Thread)
-                      While worker IsNot Nothing AndAlso worker.IsAlive
-                          Application.DoEvents()
-                          Threading.Thread.Sleep(50)
-                      End While
-                  End Sub, answers)
-    End Sub
+    ' The wizard filled in (setup), started with Next (pressed twice for a backup), its questions
+    ' answered with their first button, and closed once its worker is done; its last message.
+    Private Shared Function RunWizard(ByVal f As Form, ByVal intNext As Integer, ByVal setup As Action(Of frmBackupRestore)) As String
+        Dim wizard As frmBackupRestore = TryCast(f, frmBackupRestore)
+        If wizard Is Nothing Then
+            CType(f.AcceptButton, Button).PerformClick()
+            Return Nothing
+        End If
+        setup(wizard)
+        For i As Integer = 1 To intNext
+            wizard.cmdNext.PerformClick()
+        Next
+        Dim worker As Threading.Thread = CType(GetType(frmBackupRestore).GetField("thread", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(wizard), Threading.Thread)
+        While worker IsNot Nothing AndAlso worker.IsAlive
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Application.DoEvents()
+        Dim strMessage As String = wizard.lblMessage.Text
+        wizard.cmdCancel.PerformClick()
+        Return strMessage
+    End Function
 
     <Fact>
-    Public Sub FullBackupIsRestoredOverLaterChanges()
-        Using frm As New frmBackupRestore(True)
-            frm.Show()
-            frm.txtBackupLocation.Text = IO.Path.Combine(strRoot, "Backups")
-            frm.txtLocalBackupFileName.Text = "Test Backup"
-            Invoke(frm, "cmdNext_Click", Nothing, EventArgs.Empty)
-            RunWizard(frm, Sub() Invoke(frm, "cmdNext_Click", Nothing, EventArgs.Empty), DialogResult.OK)
-            Assert.Equal("Backup completed successfully.", frm.lblMessage.Text)
+    Public Sub FullBackupIsRestoredAfterTheDatabaseIsLost()
+        Dim strMessage As String = Nothing
+        Using frm As frmServer = StartConsole(strData, strDb, {"Admin@2026"})
+            OpenPage(frm, "BR")
+            Handling(AddressOf frm.btnFullbackup.PerformClick,
+                     Sub(f) strMessage = If(RunWizard(f, 2, Sub(w)
+                                                                w.txtBackupLocation.Text = IO.Path.Combine(strRoot, "Backups")
+                                                                w.txtLocalBackupFileName.Text = "Test Backup"
+                                                            End Sub), strMessage))
         End Using
+        Assert.Equal("Backup completed successfully.", strMessage)
         Dim strSet As String = IO.Path.Combine(strRoot, "Backups", "Test Backup")
         Assert.Single(IO.Directory.GetFiles(strSet, "DVSB.gbk", IO.SearchOption.AllDirectories))
         Assert.Single(IO.Directory.GetFiles(strSet, "a.txt.zip", IO.SearchOption.AllDirectories))
 
-        Sql("INSERT INTO T (X) VALUES (1)")
+        Sql("INSERT INTO SETTING (SR_NO) VALUES (99)")
         IO.File.Delete(IO.Path.Combine(strData, "Docs", "FD001", "a.txt"))
+        DVCommon.objDB.closeConnection()
         FbConnection.ClearAllPools()
-        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server").SetValue("RestoreLocation", strSet)
-        Using frm As New frmBackupRestore(False)
+        IO.File.Delete(strDb)
+        Using frm As New frmDBCorruptForm
             frm.Show()
-            frm.cmbBackupIncrements.SelectedIndex = 0
-            RunWizard(frm, Sub() Invoke(frm, "cmdNext_Click", Nothing, EventArgs.Empty), DialogResult.OK, DialogResult.Yes, DialogResult.OK)
+            Handling(AddressOf frm.btnRestore.PerformClick, Sub(f) strMessage = If(RunWizard(f, 1, Sub(w) w.cmbBackupIncrements.SelectedIndex = 0), strMessage))
         End Using
-        Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM T")))
+        Assert.Equal("Restore completed successfully.", strMessage)
+        Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM SETTING WHERE SR_NO = 99")))
         Assert.Equal("first version", IO.File.ReadAllText(IO.Path.Combine(strData, "Docs", "FD001", "a.txt")))
     End Sub
 End Class

@@ -74,13 +74,17 @@ Public Module TestSupport
         Next
     End Sub
 
-    ''' <summary>Runs an action; each modal window it opens is handed once to the handler, which answers it as a user would.</summary>
+    ''' <summary>
+    ''' Runs an action; each modal window it opens is handed once to the handler, which answers it as
+    ''' a user would (from the window's own message loop, so the windows it opens in turn are handed
+    ''' on too).
+    ''' </summary>
     Public Sub Handling(ByVal action As Action, ByVal handler As Action(Of Form))
         Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                       If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then handler(f)
+                                       If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then f.BeginInvoke(handler, f)
                                    Next
                                End Sub
         timer.Start()
