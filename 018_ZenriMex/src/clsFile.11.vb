@@ -225,8 +225,9 @@ Partial Public Class clsFile
     End Sub
 
     ''' <summary>
-    ''' Adds the row iIndex of the paste or import table (dsFile CONTAINER: a local file, SFILEPATH,
-    ''' going to the folder DESTINATIONFILEPATH ends in) to the vault as a new file; its id is kept
+    ''' Adds the row iIndex of the paste or import table (dsFile CONTAINER: a local file, SFILEPATH)
+    ''' to the vault as a new file, in the folder InsertFolder made ready for the row (strDestPath:
+    ''' the destination, or the folder made below it for a file of a copied folder); its id is kept
     ''' in strMaxFileID.
     ''' </summary>
     Private Shared Function InsertFile(ByVal iIndex As Integer) As Boolean
@@ -236,7 +237,7 @@ Partial Public Class clsFile
             If data Is Nothing Then Return False
             strMaxFileID = GETMAXNO("CONTAINER", "FL", 10)
             strMaxFileName = CStr(dr("FILENAME"))
-            Dim strFolder As String = Path.GetFileName(CStr(dr("DESTINATIONFILEPATH")))
+            Dim strFolder As String = Path.GetFileName(strDestPath)
             objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, FILEDESC, OWNERID, FILECREATEDDATE, FILEMODIFIEDDATE, FILEACCESSEDDATE, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, SECURITYID) " &
                                      "SELECT @FILEID, @FILENAME, FOLDERID, @FILEDESC, @OWNERID, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, @FILESIZE, 1, @DOCUMENT, 0, SECURITYID FROM FOLDERSTRUCTURE WHERE FOLDERID=@FOLDERID",
                                      New ArrayList From {"FILEID", "FILENAME", "FILEDESC", "OWNERID", "FILESIZE", "DOCUMENT", "FOLDERID"},

@@ -84,7 +84,7 @@ Partial Public Class clsFile
         Dim dtFolder As DataTable = DbTable("SELECT FOLDERNAME, FOLDERDESC, SECTIONID, PROFID, FLAGID, NOTES FROM FOLDERSTRUCTURE WHERE FOLDERID=@P0 AND FOLDERDELETEFLAG='N'", strFolderID)
         If dtFolder.Rows.Count = 0 Then Exit Sub
         Dim drFolder As DataRow = dsFile.Tables("FOLDERSTRUCTURE").NewRow
-        drFolder("FOLDERID") = dsFile.Tables("FOLDERSTRUCTURE").Rows.Count
+        drFolder("FOLDERID") = strFolderID
         drFolder("FOLDERNAME") = dtFolder.Rows(0)("FOLDERNAME")
         For Each strCol As String In New String() {"FOLDERDESC", "SECTIONID", "PROFID", "FLAGID", "NOTES"}
             If drFolder.Table.Columns.Contains(strCol) Then drFolder(strCol) = dtFolder.Rows(0)(strCol)

@@ -187,6 +187,8 @@ Partial Public Class frmMain
                 Next
             End If
             TrvTop.EndUnboundLoad()
+            ' Docked after the search box above it (the last docked fills what is left), so no result lies under the box.
+            TrvTop.BringToFront()
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then MessageBox.Show(ex.ToString)

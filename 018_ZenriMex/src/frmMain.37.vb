@@ -198,7 +198,7 @@ Partial Public Class frmMain
                 Exit Sub
             End If
             If IsCheckOut(strTargetId) Then
-                DevExpress.XtraEditors.XtraMessageBox.Show(Me, Message("A65"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                DevExpress.XtraEditors.XtraMessageBox.Show(Me, Message("A590"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
             Dim strTargetName As String = CStr(DbScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID=@P0", strTargetId))

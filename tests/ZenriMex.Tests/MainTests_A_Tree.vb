@@ -1,11 +1,25 @@
 Imports Xunit
 
 ' frmMain's tree tools: the folder search of the tree's box (J-018m-14), a found folder opened with
-' Enter; Folder Usage of the tree's folder (J-018m-36); a folder dragged onto another (J-018m-16).
+' Enter; Folder Usage of the tree's folder (J-018m-36); a folder dragged onto another, moved or
+' copied with Ctrl (J-018m-16).
 Public Class MainTests_A_Tree
 
     Private Shared Sub KeyUp(ByVal ctl As Control, ByVal key As Keys)
         GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {New KeyEventArgs(key)})
+    End Sub
+
+    ''' <summary>The drop the tree raises for a folder of it dragged onto another (Ctrl held: a copy).</summary>
+    Private Shared Sub DropFolder(ByVal frm As ZenriMex.frmMain, ByVal strDragPath As String, ByVal strTargetPath As String, ByVal effect As DragDropEffects)
+        Dim nodDrag As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strDragPath)
+        Dim nodTarget As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strTargetPath)
+        nodTarget.EnsureVisible()
+        Application.DoEvents()
+        Dim pt As Drawing.Point = frm.trvExplorer.PointToScreen(New Drawing.Point(nodTarget.Bounds.Left + 5, nodTarget.Bounds.Top + nodTarget.Bounds.Height \ 2))
+        Dim data As New DataObject
+        data.SetData(GetType(DevExpress.XtraTreeList.Nodes.TreeListNode), nodDrag)
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.trvExplorer,
+            {New DragEventArgs(data, If(effect = DragDropEffects.Copy, 8, 0), pt.X, pt.Y, DragDropEffects.Move Or DragDropEffects.Copy, effect)})
     End Sub
 
     <Fact>
@@ -19,10 +33,13 @@ Public Class MainTests_A_Tree
             NewDocument(strSub, strDoc, "q1")
             frm.RefreshTree(frm.Getnode("DV"))
             frm.mruSrchFldr.Text = strName.Substring(strName.Length - 9)
-            frm.mruSrchFldr.PerformClick(frm.mruSrchFldr.Properties.Buttons(0))
+            ' Enter in the box runs the search
+            GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.mruSrchFldr, {New KeyPressEventArgs(ChrW(Keys.Enter))})
             Assert.True(frm.TrvTop.Visible)
             Dim found As DevExpress.XtraTreeList.Nodes.TreeListNode = frm.TrvTop.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Single
             Assert.Equal(strSub, CStr(found.Tag))
+            ' the result shows below the box, not under it
+            Assert.True(frm.TrvTop.Top >= frm.mruSrchFldr.Bottom)
             frm.TrvTop.SetFocusedNode(found)
             KeyUp(frm.TrvTop, Keys.Enter)
             Assert.False(frm.TrvTop.Visible)
@@ -62,19 +79,32 @@ Public Class MainTests_A_Tree
             Dim strInto As String = NewSubfolder(strCab, "Into")
             ShowFolder(frm, strCab)
             frm.trvExplorer.FocusedNode.Expanded = True
-            Dim nodDrag As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strCab & "\" & strMoved)
-            Dim nodTarget As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strCab & "\" & strInto)
-            nodTarget.EnsureVisible()
-            Application.DoEvents()
-            Dim pt As Drawing.Point = frm.trvExplorer.PointToScreen(New Drawing.Point(nodTarget.Bounds.Left + 5, nodTarget.Bounds.Top + nodTarget.Bounds.Height \ 2))
-            Dim data As New DataObject
-            data.SetData(GetType(DevExpress.XtraTreeList.Nodes.TreeListNode), nodDrag)
             Answers.Enqueue(DialogResult.Yes)
-            ' The drop as the tree raises it: a move of the dragged folder onto the other one.
-            GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.trvExplorer,
-                {New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Move Or DragDropEffects.Copy, DragDropEffects.Move)})
+            DropFolder(frm, strCab & "\" & strMoved, strCab & "\" & strInto, DragDropEffects.Move)
             Assert.Equal(strInto, Scalar("SELECT FOLDERHEADER FROM FOLDERSTRUCTURE WHERE FOLDERID = @I", "I", strMoved))
             Assert.NotNull(FolderNode(frm, strCab & "\" & strInto & "\" & strMoved))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DraggingAFolderOntoAnotherWithCtrlCopiesItWithItsDocument()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Copy"))
+            Dim strCopied As String = NewSubfolder(strCab, "Copied")
+            Dim strInto As String = NewSubfolder(strCab, "Into")
+            NewDocument(strCopied, "inner.txt", "inner")
+            ShowFolder(frm, strCab)
+            frm.trvExplorer.FocusedNode.Expanded = True
+            DropFolder(frm, strCab & "\" & strCopied, strCab & "\" & strInto, DragDropEffects.Copy)
+            Dim strCopy As String = Scalar("SELECT FOLDERID FROM FOLDERSTRUCTURE WHERE FOLDERHEADER = @P AND FOLDERNAME = 'Copied'", "P", strInto).Trim
+            Assert.NotEqual("", strCopy)
+            Assert.Equal("inner.txt", Scalar("SELECT FILENAME FROM CONTAINER WHERE FOLDERID = @F", "F", strCopy))
+            Assert.Equal("inner", Text.Encoding.UTF8.GetString(CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FOLDERID = @F", New ArrayList From {"F"}, New ArrayList From {strCopy}, True), Byte())))
+            ' the original stays where it was
+            Assert.Equal(strCab, Scalar("SELECT FOLDERHEADER FROM FOLDERSTRUCTURE WHERE FOLDERID = @I", "I", strCopied).Trim)
         Finally
             CloseMain(frm)
         End Try

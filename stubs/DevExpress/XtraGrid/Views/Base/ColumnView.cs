@@ -900,6 +900,13 @@ namespace DevExpress.XtraGrid.Views.Base
             GridColumn column = GridControl.Columns[e.ColumnIndex] as GridColumn;
             if (column == null) return;
             if (!IsBound(column)) e.Value = GetRowCellValue(e.RowIndex, column);
+            if (GridControl.Columns[e.ColumnIndex].CellTemplate is DataGridViewImageCell)
+            {
+                // A picture cell shows an image or the picture its bytes hold; any other value (none, text) as no picture.
+                e.Value = RepositoryItemPictureEdit.ToImage(e.Value);
+                e.FormattingApplied = true;
+                return;
+            }
             if (!(GridControl.Columns[e.ColumnIndex].CellTemplate is DataGridViewTextBoxCell)) return;
             e.Value = DisplayText(e.RowIndex, column, e.Value);
             e.FormattingApplied = true;

@@ -1,0 +1,109 @@
+Imports DevExpress.XtraBars
+Imports Xunit
+
+' frmMain's jobs reached through its own menus: Archive and Reinstate of the tree's menu into the
+' archive cabinet a fresh install has (J-018m-62), the thumbnail column chosen under View >
+' Customize (J-018m-68), Append PDF (J-018m-41).
+Public Class MainTests_H_Menus
+
+    ''' <summary>The entry the item shows in an open menu (in that menu, when one is given).</summary>
+    Private Shared Function Entry(ByVal item As BarItem, Optional ByVal menu As ToolStrip = Nothing) As ToolStripMenuItem
+        Dim shown As Reflection.FieldInfo = GetType(BarItemLink).GetField("Shown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Return item.Links.SelectMany(Function(l) CType(shown.GetValue(l), IEnumerable(Of ToolStripItem))).OfType(Of ToolStripMenuItem).First(Function(t) menu Is Nothing OrElse t.Owner Is menu)
+    End Function
+
+    ''' <summary>The tree's menu opened on the tree's focused folder, and the item chosen in it.</summary>
+    Private Shared Sub TreeMenu(ByVal frm As ZenriMex.frmMain, ByVal item As BarItem)
+        frm.PopupTreeList.ShowPopup(frm.trvExplorer.PointToScreen(Drawing.Point.Empty))
+        Try
+            Entry(item, frm.PopupTreeList).PerformClick()
+        Finally
+            frm.PopupTreeList.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TreeArchiveMovesTheFolderIntoTheArchiveCabinetAndReinstateBringsItBack()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Archive"))
+            Dim strOld As String = NewSubfolder(strCab, "Old letters")
+            ShowFolder(frm, strCab & "\" & strOld)
+            Answers.Enqueue(DialogResult.Yes)
+            TreeMenu(frm, frm.popTreeArchive)
+            Assert.Equal("FD99999998|" & strCab, Scalar("SELECT TRIM(F.FOLDERHEADER) || '|' || TRIM(A.ORIGINALFOLDERID) FROM FOLDERSTRUCTURE F JOIN ARCHIVEDFILEFOLDER A ON A.FFID = F.FOLDERID WHERE F.FOLDERID = @I", "I", strOld))
+            ' the archive cabinet read again (the tree's Refresh), the folder chosen in it
+            ShowFolder(frm, "FD99999998")
+            TreeMenu(frm, frm.popRefreshTree)
+            ShowFolder(frm, "FD99999998\" & strOld)
+            TreeMenu(frm, frm.popTreeUnarchive)
+            Assert.Equal(strCab & "|0", Scalar("SELECT TRIM(FOLDERHEADER) || '|' || (SELECT COUNT(*) FROM ARCHIVEDFILEFOLDER WHERE FFID = @I) FROM FOLDERSTRUCTURE WHERE FOLDERID = @I", "I", strOld))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThumbnailColumnChosenInCustomizeIsDrawnForFoldersAndDocuments()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Thumbs"))
+            NewSubfolder(strCab, "Inner")
+            NewDocument(strCab, Unique("note") & ".txt", "note")
+            ShowFolder(frm, strCab)
+            frm.popCustomizeGridBlank.PerformClick()
+            Dim custom As Form = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Text = "Customization")
+            Dim list As CheckedListBox = custom.Controls.OfType(Of CheckedListBox).Single
+            list.SetItemChecked(list.Items.IndexOf("THUMBNAIL"), True)
+            custom.Close()
+            Dim column As DataGridViewColumn = frm.gvActiveView.Columns("THUMBNAIL")
+            Assert.True(column.Visible)
+            Assert.Equal(2, column.DataGridView.Rows.Count)
+            ' the picture cells as the grid paints them: no picture in the detail view
+            For Each row As DataGridViewRow In column.DataGridView.Rows
+                Assert.Null(row.Cells(column.Index).FormattedValue)
+            Next
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AppendPdfAddsThePickedPdfAsANewVersionButNotToACheckedOutPdf()
+        Using w As New MainBWindow("Append")
+            Dim strName As String = Unique("offer").Replace(" ", "_")
+            Dim strTarget As String = w.AddDocument(strName & "_a.pdf", IO.File.ReadAllBytes(NewPdf("one", "two")))
+            Dim strSource As String = w.AddDocument(strName & "_b.pdf", IO.File.ReadAllBytes(NewPdf("three")))
+            w.ShowCabinet(2)
+            w.SelectDocument(strTarget)
+            OnDialog("frmOpenvault") = Sub(f)
+                                           Dim v As Object = f
+                                           v.arrIDPath.Add("\" & w.CabinetId & "\" & strSource)
+                                           v.arrNamePath.Add(strName & "_b.pdf")
+                                           v.DialogResult = DialogResult.OK
+                                       End Sub
+            w.Frm.popmnuApndPdf.PerformClick()
+            Assert.Equal("2", Scalar("SELECT VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", strTarget))
+            Dim data As Byte() = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FILEID = '" & strTarget & "'", False), Byte())
+            Using doc As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(New IO.MemoryStream(data), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                Assert.Equal(3, doc.PageCount)
+            End Using
+            ' checked out (the grid's Check Out; its menu then offers no Append), the other PDF
+            ' dragged onto it in the grid is not appended beneath the user's copy
+            w.SelectDocument(strTarget)
+            w.Frm.popCheckOutGrid.PerformClick()
+            Dim grid As DataGridView = w.Frm.gvActiveView.GridControl
+            Dim intName As Integer = w.Frm.gvActiveView.Columns("NAME").Index
+            grid.CurrentCell = grid(intName, 1) ' the row dragged (a click on it)
+            Dim cell As Drawing.Rectangle = grid.GetCellDisplayRectangle(intName, 0, False)
+            Dim pt As Drawing.Point = grid.PointToScreen(New Drawing.Point(cell.X + 5, cell.Y + cell.Height \ 2))
+            Dim drag As New DataObject
+            drag.SetData("MelranexFormat", True)
+            drag.SetData(DataFormats.FileDrop, New String() {})
+            Messages.Clear()
+            GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {New DragEventArgs(drag, 0, pt.X, pt.Y, DragDropEffects.Copy Or DragDropEffects.Move, DragDropEffects.Move)})
+            Assert.Equal("This file is checked out, so a new version cannot be added.", Messages.Single)
+            Assert.Equal("2", Scalar("SELECT VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", strTarget))
+        End Using
+    End Sub
+End Class
