@@ -110,9 +110,9 @@ Partial Public Class clsFile
                     strSourcePath = arr(i).ToString
                 ElseIf blnClickOnGrid = False Then
                     strSourcePath = objMain.trvExplorer.FocusedNode(1)
-                    If objMain.trvExplorer.FocusedNode(1).Item(objMain.trvExplorer.Columns("SEID")).ToString IsNot Nothing Then
-                        strSeid = objMain.trvExplorer.FocusedNode(1).Item(objMain.trvExplorer.Columns("SEID")).ToString
-                        strFileOwnerID = objMain.trvExplorer.FocusedNode(1).Item(objMain.trvExplorer.Columns("OWNERID")).ToString
+                    If objMain.trvExplorer.FocusedNode.Item(objMain.trvExplorer.Columns("SEID")).ToString IsNot Nothing Then
+                        strSeid = objMain.trvExplorer.FocusedNode.Item(objMain.trvExplorer.Columns("SEID")).ToString
+                        strFileOwnerID = objMain.trvExplorer.FocusedNode.Item(objMain.trvExplorer.Columns("OWNERID")).ToString
                     Else
                         strSeid = Nothing
                     End If
@@ -371,9 +371,9 @@ Partial Public Class clsFile
                                                             Dim strSubFileName As String = strFirst(1).ToString
                                                             Dim strFileID As String = strFirst(0).ToString
                                                             Dim strVersion As String = dt.Rows(id)("VERSIONS").ToString
-                                                            extstrDestinationFilePath = objMain.folDlg.SelectedPath & "\" & Path.GetDirectoryName(strSubFileName) & "\" & Path.GetFileNameWithoutExtension(strSubFileName) & "-" & Path.GetFileName(strFileID) & "-v" & IIf(strVersion = "", 1, strVersion) & Path.GetExtension(strSubFileName)
+                                                            extstrDestinationFilePath = ds.SelectedPath & "\" & Path.GetDirectoryName(strSubFileName) & "\" & Path.GetFileNameWithoutExtension(strSubFileName) & "-" & Path.GetFileName(strFileID) & "-v" & IIf(strVersion = "", 1, strVersion) & Path.GetExtension(strSubFileName)
                                                         Else
-                                                            extstrDestinationFilePath = objMain.folDlg.SelectedPath & "\" & strFirst(1).ToString
+                                                            extstrDestinationFilePath = ds.SelectedPath & "\" & strFirst(1).ToString
                                                         End If
                                                         If Not DownloadFile(extstrDestinationFilePath, Path.GetFileNameWithoutExtension(strFirst(0)), True, True, Nothing, False, False) Then
                                                             blnExportQueue = True

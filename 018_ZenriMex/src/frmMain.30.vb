@@ -146,7 +146,7 @@ Partial Public Class frmMain
         End Try
     End Function
 
-    Private Sub tbtnStaticList_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbtnStaticList.ItemClick
+    Private Sub tbtnStaticList_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbtnStaticList.ItemClick, mnuAddStaticWF.ItemClick, mnuViewStaticWF.ItemClick
         Try
             Dim frm As frmStaticListEdit = New frmStaticListEdit()
             ' Shown modeless, so the main window stays usable while lists are edited.
@@ -156,7 +156,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub tbtnConflictCheck_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbtnConflictCheck.ItemClick
+    Private Sub tbtnConflictCheck_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbtnConflictCheck.ItemClick, mnuCOISearch.ItemClick
         Try
             Dim frm As frmCOISearch
             frm = New frmCOISearch

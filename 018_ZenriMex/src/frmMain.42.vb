@@ -427,7 +427,7 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>Customize Flags: the flags' names and pictures (frmFlag); the administrator's menu too.</summary>
-    Private Sub popCustomiseFlag_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popCustomiseFlag.ItemClick, popCustomizeFlag.ItemClick
+    Private Sub popCustomiseFlag_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popCustomiseFlag.ItemClick, popCustomizeFlag.ItemClick, mnuCustomizeFlag.ItemClick
         Using frm As New frmFlag
             frm.ShowDialog(Me)
         End Using
@@ -435,17 +435,18 @@ Partial Public Class frmMain
 #End Region
 
 #Region " Compare "
-    ''' <summary>The Compare menu of a document: its older versions, then Browse (another document of the vault).</summary>
-    Private Sub popCompareGrid_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles popCompareGrid.Popup
+    ''' <summary>The Compare menu of a document (also of its Versions tab): its older versions, then Browse (another document of the vault).</summary>
+    Private Sub popCompareGrid_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles popCompareGrid.Popup, popbtmCompare.Popup
         Try
-            popCompareGrid.ItemLinks.Clear()
+            Dim menu As BarSubItem = CType(sender, BarSubItem)
+            menu.ItemLinks.Clear()
             Dim strId As String = GridRowId(gvActiveView.GetFocusedDataRow())
             For Each dr As DataRow In DbTable("SELECT FILEID, VERSION, SAVEASEXTNAME FROM FILEVERSION WHERE FILEID STARTING WITH @P0 AND FILEID<>@P0 ORDER BY VERSION DESC", strId).Rows
                 Dim item As New BarButtonItem With {.Caption = CStr(dr("SAVEASEXTNAME") & "") & " (" & CStr(dr("VERSION") & "") & ")", .Tag = CStr(dr("FILEID")).Trim}
                 AddHandler item.ItemClick, AddressOf CompareItem_ItemClick
-                popCompareGrid.AddItem(item)
+                menu.AddItem(item)
             Next
-            popCompareGrid.AddItem(popBrowseCompare).BeginGroup = popCompareGrid.ItemLinks.Count > 0
+            menu.AddItem(popBrowseCompare).BeginGroup = menu.ItemLinks.Count > 0
         Catch ex As Exception
             WriteLog(ex.ToString)
         End Try

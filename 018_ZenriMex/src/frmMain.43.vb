@@ -41,7 +41,7 @@ Partial Public Class frmMain
         Dim blnShort As Boolean = strTab = "TPSHORTCUTS"
         Dim vis As Func(Of Boolean, BarItemVisibility) = Function(b) If(b, BarItemVisibility.Always, BarItemVisibility.Never)
         popbtmview.Visibility = vis(True)
-        popbtmCompare.Visibility = vis(blnVer)
+        popbtmCompare.Visibility = vis(blnVer AndAlso blnEnterpriseEdition)
         popbtmMkCrnt.Visibility = vis(blnVer)
         popbtmCopyVer.Visibility = vis(blnVer)
         popbtmEditVerNt.Visibility = vis(blnVer)

@@ -259,12 +259,15 @@ Partial Public Class frmMain
 #End Region
 
 #Region " Menus that fill as they open "
-    ''' <summary>The skin menu: the skin in use is ticked; choosing one applies it and keeps it for the user.</summary>
+    ''' <summary>The skin menu: the skins (those of the hidden Skins menu) listed, the one in use ticked; choosing one applies it and keeps it for the user.</summary>
     Private Sub BarSubItemTheme_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles BarSubItemTheme.Popup
         Dim skins() As BarCheckItem = {chkCaramel, chkMoneyTwins, chkLilian, chkAsphalt, chkiMaginary, chkCoffee, chkLiquidSky, chkLondonLiqSky, chkGlassOceans, chkStardust}
         For Each chk As BarCheckItem In skins
             chk.Checked = String.Equals(ConvertSkinName(chk.Caption), ConvertSkinName(strSkinName), StringComparison.OrdinalIgnoreCase)
-            If Not blnSkinItemsJoined Then AddHandler chk.ItemClick, AddressOf SkinItem_ItemClick
+            If Not blnSkinItemsJoined Then
+                AddHandler chk.ItemClick, AddressOf SkinItem_ItemClick
+                BarSubItemTheme.AddItem(chk)
+            End If
         Next
         blnSkinItemsJoined = True
     End Sub
@@ -295,6 +298,8 @@ Partial Public Class frmMain
 
     ''' <summary>Export To: the folder export, the burner and e-mail as attachment, as the rights of the selection allow.</summary>
     Private Sub mnuSubExport_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSubExport.Popup
+        ' Its items are those of its twin, the grid's Export To (popExportToGrid); the designer links none to it.
+        If mnuSubExport.ItemLinks.Count = 0 Then mnuSubExport.AddItems(New BarItem() {popFolder, popEmailasAttchment})
         Dim items As List(Of String()) = SelectedItems(Not blnClickOnGrid)
         Dim blnExport As Boolean = items.Count > 0 AndAlso items.TrueForAll(Function(i) FileFolderRight(i(1), MainModule.RIGHT.EXPORT))
         popFolder.Enabled = blnExport

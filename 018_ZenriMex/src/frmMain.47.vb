@@ -22,7 +22,7 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>Cancel Workflow: the focused workflow run, after the user gives the reason.</summary>
-    Private Sub popupWFcancel_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popupWFcancel.ItemClick, tbWFCancel.ItemClick
+    Private Sub popupWFcancel_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popupWFcancel.ItemClick, tbWFCancel.ItemClick, popCancelWF.ItemClick
         Try
             Dim intId As Integer = FocusedWFRun()
             If intId = 0 Then Exit Sub
@@ -58,12 +58,22 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>Delegate: the run's current step handed to another user or group (frmWFDelegateTask).</summary>
-    Private Sub miDelegateWF_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles miDelegateWF.ItemClick, tbWFDelegateTask.ItemClick
+    Private Sub miDelegateWF_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles miDelegateWF.ItemClick, tbWFDelegateTask.ItemClick, popDelegateWF.ItemClick
         Dim intId As Integer = FocusedWFRun()
         If intId = 0 Then Exit Sub
         Using frm As New frmWFDelegateTask(intId)
             If frm.ShowDialog(Me) = DialogResult.OK Then mnuRefresh_ItemClick(Nothing, Nothing)
         End Using
+    End Sub
+
+    ''' <summary>Current Step of a document's workflow menu: the step its run waits at (frmWFProcessEx).</summary>
+    Private Sub popCurrentStepWF_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popCurrentStepWF.ItemClick
+        Dim intId As Integer = FocusedWFRun()
+        If intId = 0 Then Exit Sub
+        Using frm As New frmWFProcessEx(intId, Nothing)
+            frm.ShowDialog(Me)
+        End Using
+        mnuRefresh_ItemClick(Nothing, Nothing)
     End Sub
 
     ''' <summary>Priority: the run's priority, high and normal in turn.</summary>
@@ -415,7 +425,7 @@ Partial Public Class frmMain
 
 #Region " Export and the burner "
     ''' <summary>Export to a folder (also Send to Folder): the selection written into a folder of the computer the user picks.</summary>
-    Private Sub popFolder_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popFolder.ItemClick, popSendtoFolder.ItemClick
+    Private Sub popFolder_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popFolder.ItemClick, popSendtoFolder.ItemClick, popExporttoTree.ItemClick
         Try
             Dim items As List(Of String()) = SelectedItems(Not blnClickOnGrid)
             If items.Count = 0 Then Exit Sub

@@ -43,7 +43,7 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>Edit PDF (and Reorder): the focused PDF, checked out, in the client's PDF editor; Reorder opens the editor's page order at once.</summary>
-    Private Sub popEditpdfgrid_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popEditpdfgrid.ItemClick, popReorderGrid.ItemClick
+    Private Sub popEditpdfgrid_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popEditpdfgrid.ItemClick, popReorderGrid.ItemClick, tbtnsubReorderPages.ItemClick
         Try
             Dim dr As DataRow = FocusedPdfRow()
             If dr Is Nothing Then Exit Sub
@@ -59,7 +59,7 @@ Partial Public Class frmMain
                 hstfrmPdfEditor(strId) = frm
                 frm.Show()
             End If
-            If e IsNot Nothing AndAlso e.Item Is popReorderGrid Then frm.tbtnReorder.PerformClick()
+            If e IsNot Nothing AndAlso (e.Item Is popReorderGrid OrElse e.Item Is tbtnsubReorderPages) Then frm.tbtnReorder.PerformClick()
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then MessageBox.Show(ex.ToString)
@@ -99,7 +99,7 @@ Partial Public Class frmMain
 
 #Region " Append, merge, split, separate "
     ''' <summary>Append PDF: another PDF of the vault, picked, is added at the end of the focused one (a new version of it).</summary>
-    Private Sub popmnuApndPdf_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popmnuApndPdf.ItemClick
+    Private Sub popmnuApndPdf_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popmnuApndPdf.ItemClick, tbtnsubAppendFile.ItemClick
         Try
             Dim dr As DataRow = FocusedPdfRow()
             If dr Is Nothing Then Exit Sub
@@ -150,7 +150,7 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>Split PDF: the focused PDF split at a page, or every N pages, into new documents of its folder; the original stays.</summary>
-    Private Sub popmnuSplitPdf_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popmnuSplitPdf.ItemClick
+    Private Sub popmnuSplitPdf_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popmnuSplitPdf.ItemClick, tbtnsubSpiltExtPages.ItemClick
         SplitFocusedPdf(False)
     End Sub
 

@@ -3,7 +3,9 @@ Imports Xunit
 
 ' frmMain's jobs reached through its own menus: Archive and Reinstate of the tree's menu into the
 ' archive cabinet a fresh install has (J-018m-62), the thumbnail column chosen under View >
-' Customize (J-018m-68), Append PDF (J-018m-41).
+' Customize (J-018m-68), Append PDF (J-018m-41), the skins of View > Item Theme (J-018m-06), Export
+' To of the tree's menu (J-018m-34); and the enterprise items the basic edition hides there (compare
+' on the Versions tab, J-018m-30; the workflow menu, J-018m-55).
 Public Class MainTests_H_Menus
 
     ''' <summary>The entry the item shows in an open menu (in that menu, when one is given).</summary>
@@ -105,5 +107,74 @@ Public Class MainTests_H_Menus
             Assert.Equal("This file is checked out, so a new version cannot be added.", Messages.Single)
             Assert.Equal("2", Scalar("SELECT VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", strTarget))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ItemThemeListsTheSkinsAndTheOneChosenIsKeptForTheUser()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim view As ToolStripMenuItem = Entry(frm.barView)
+            view.ShowDropDown()
+            Dim theme As ToolStripMenuItem = Entry(frm.BarSubItemTheme, view.DropDown)
+            theme.PerformClick()
+            Dim skins As List(Of ToolStripMenuItem) = theme.DropDownItems.OfType(Of ToolStripMenuItem).ToList
+            view.HideDropDown()
+            Assert.Equal(10, skins.Count)
+            skins.Single(Function(s) s.Text = "Coffee").PerformClick()
+            Assert.Equal("Coffee", CStr(DVCommon.ModMain.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.SkinName)))
+            Assert.Equal("Coffee", frm.DefaultLookAndFeel_Skins.LookAndFeel.SkinName)
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TreeExportToFolderWritesTheFolderWithItsDocument()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Export"))
+            Dim strSub As String = NewSubfolder(strCab, "Minutes")
+            Dim strDoc As String = Unique("minutes") & ".txt"
+            NewDocument(strSub, strDoc, "minutes of the meeting")
+            ShowFolder(frm, strCab & "\" & strSub)
+            Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "MainTestsH", Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(strDir)
+            PickFolder(strDir)
+            frm.PopupTreeList.ShowPopup(frm.trvExplorer.PointToScreen(Drawing.Point.Empty))
+            Try
+                Dim export As ToolStripMenuItem = Entry(frm.mnuSubExport, frm.PopupTreeList)
+                export.PerformClick()
+                Entry(frm.popFolder, export.DropDown).PerformClick()
+            Finally
+                frm.PopupTreeList.Close()
+            End Try
+            Dim strFile As String = IO.Directory.GetFiles(strDir, strDoc, IO.SearchOption.AllDirectories).Single
+            Assert.Equal("Minutes", IO.Path.GetFileName(IO.Path.GetDirectoryName(strFile)))
+            Assert.Equal("minutes of the meeting", IO.File.ReadAllText(strFile))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BasicEditionHidesCompareOnTheVersionsTabAndWorkflowOnTheTreesMenu()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Basic"))
+            Dim strDoc As String = Unique("plan") & ".txt"
+            NewDocument(strCab, strDoc, "plan")
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strDoc)
+            frm.mnuVersionHistory.PerformClick()
+            GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.TabInfo, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+            frm.popbtmpnl.Close()
+            Assert.Equal(BarItemVisibility.Always, frm.popbtmMkCrnt.Visibility)
+            Assert.Equal(BarItemVisibility.Never, frm.popbtmCompare.Visibility)
+            frm.PopupTreeList.ShowPopup(frm.trvExplorer.PointToScreen(Drawing.Point.Empty))
+            frm.PopupTreeList.Close()
+            Assert.Equal(BarItemVisibility.Never, frm.popWorkflow.Visibility)
+        Finally
+            CloseMain(frm)
+        End Try
     End Sub
 End Class
