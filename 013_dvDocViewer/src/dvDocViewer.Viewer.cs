@@ -209,8 +209,9 @@ namespace dvDocViewer
                     case ModMain.ViewerType.Office:
                         if (!LoadText(data, extension))
                             return ShowMessage(DocumentLoadStatus.NoPreview);
-                        HighlightSearchText(searchText);
+                        // Shown first: a rich text box made visible the first time gives up the marks set before.
                         ShowView(richEdit);
+                        HighlightSearchText(searchText);
                         break;
                     case ModMain.ViewerType.OtherImages:
                         LoadImagePages(data);
@@ -349,7 +350,11 @@ namespace dvDocViewer
                     int found = richEdit.Find(word, start, RichTextBoxFinds.None);
                     if (found < 0)
                         break;
-                    richEdit.SelectionBackColor = Color.Yellow;
+                    // Mono's rich text box neither selects what Find finds nor draws a background colour per range:
+                    // the word is selected and marked by its own colour and weight.
+                    richEdit.Select(found, word.Length);
+                    richEdit.SelectionColor = Color.Red;
+                    richEdit.SelectionFont = new Font(richEdit.SelectionFont ?? richEdit.Font, FontStyle.Bold);
                     start = found + word.Length;
                 }
             }
