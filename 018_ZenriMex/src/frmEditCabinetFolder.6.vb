@@ -364,7 +364,7 @@ Partial Public Class frmEditCabinetFolder
 #End Region
 
 #Region "Owner, links, document id"
-    Private Sub HypChangeOwner_OpenLink(sender As Object, e As OpenLinkEventArgs) Handles HypChangeOwner.OpenLink, HypChangeOwnership.OpenLink
+    Private Sub HypChangeOwner_OpenLink(sender As Object, e As OpenLinkEventArgs) Handles HypChangeOwner.OpenLink
         e.Handled = True
         Try
             frmobjchown = New frmChangeOwner(strOwnerID, strFileFolderID)
@@ -380,6 +380,14 @@ Partial Public Class frmEditCabinetFolder
             WriteLog(ex.ToString)
             If show_error Then MsgBox(ex.ToString)
         End Try
+    End Sub
+
+    ''' <summary>The folder's ownership override (FOLDEROWNERSHIP): who owns what is put into it, shown beside the link.</summary>
+    Private Sub HypChangeOwnership_OpenLink(sender As Object, e As OpenLinkEventArgs) Handles HypChangeOwnership.OpenLink
+        e.Handled = True
+        Using frm As New FrmOwnership(strFileFolderID, objDB.cmdExecuteScalar("SELECT OWNERID FROM FOLDEROWNERSHIP WHERE FOLDERID = @ID", New ArrayList From {"ID"}, New ArrayList From {strFileFolderID}, True))
+            If frm.ShowDialog(Me) = DialogResult.OK Then lblOwnershipText.Text = frm.strOwnershipName
+        End Using
     End Sub
 
     ''' <summary>The owner's name and the ownership text wrap: the link follows their width.</summary>
