@@ -8,8 +8,8 @@ Module CustomFont_selectSign
 
     ''' <summary>
     ''' Returns the first family, in Families order, whose upper-cased name starts with the
-    ''' upper-cased fontname. A family named "Daniel" matches "dan". Returns Nothing when no family
-    ''' matches.
+    ''' upper-cased fontname. A family named "Daniel" matches "dan". When no family matches (the
+    ''' handwriting fonts' resources are empty in this checkout), a serif italic of that size.
     ''' </summary>
     Public ReadOnly Property GetInstance(fontname As String, Size As Single, style As FontStyle) As Font
         Get
@@ -26,7 +26,7 @@ Module CustomFont_selectSign
                     Exit For
                 End If
             Next
-            Return _myfont
+            Return If(_myfont, New Font(FontFamily.GenericSerif, Size, FontStyle.Italic))
         End Get
     End Property
 

@@ -145,13 +145,14 @@ Public Class frmSelectSign
                     gr.Dispose()
                     Return text_image
                 Else
-                    ' With no text, the field bitmap is returned with a faint background and the
-                    ' placeholder word instead of a cropped text image.
+                    ' With no text, a copy of the field bitmap is returned with a faint background and
+                    ' the placeholder word instead of a cropped text image (the next call disposes the
+                    ' field's bitmap while a grid row still shows what this one returned).
                     gr.Clear(Color.FromArgb(50, 255, 255, 255))
                     gr.DrawString("Initials", sfont, Brushes.Black, 0, 0)
                     gr.Flush()
                     gr.Dispose()
-                    Return main_bmp_initials
+                    Return New Bitmap(main_bmp_initials)
                 End If
             ElseIf type = "Signatures" Then
                 If main_bmp_signatures IsNot Nothing Then main_bmp_signatures.Dispose()
@@ -189,7 +190,7 @@ Public Class frmSelectSign
                     gr.DrawString("Signature", sfont, Brushes.Black, 0, 0)
                     gr.Flush()
                     gr.Dispose()
-                    Return main_bmp_signatures
+                    Return New Bitmap(main_bmp_signatures)
                 End If
             End If
         Catch ex As Exception

@@ -174,10 +174,11 @@ Partial Public Class frmSignDocument
                 ' Apostrophes in the user id are doubled so the value stays inside the SQL
                 ' literal. Only the WEB_SIGNATURE and WEB_INITIALS rows are read.
                 dtsignatures = objDB.cmdDataTable("SELECT  SIGNID ,SIGNATURE.USERID, SIGNNAME, IMAGE_OR_TEXT, TIMESTAMP, TIMESTAMP_FORMAT, IMAGEFILE, SIGN_TEXT, FONT, USEDFOR, DESIGNATION, SIGN_VISIBLE,  CONTACTINFO, COMPANYNAME, CUSTOMTEXT, NAME, DEFAULTSIGN, EMAILID, FINALIMAGE FROM  SIGNATURE, USERMASTER  WHERE SIGNATURE.USERID= '" & Replace(MainModule.strUserId, "'", "''") & "' AND SIGNATURE.USERID=USERMASTER.USERID AND (SIGNATURE.SIGNNAME='WEB_SIGNATURE' OR SIGNATURE.SIGNNAME='WEB_INITIALS')")
-                If dtsignatures.Rows.Count = 0 Then
+                If dtsignatures.Rows.Count = 0 OrElse IsDBNull(dtsignatures.Rows(0)("NAME")) Then
                     'Checking whether the user full name is available or not not available
                     struserfullname_SI = MainModule.strUserFullName
-                    ' With no saved signature, the defaults come from the full name. "A B C" gives
+                    ' With no saved signature, or one without the signer's details (the pair Manage
+                    ' Sign saves), the defaults come from the full name. "A B C" gives
                     ' first name "A" and last name "B", and the remaining words are dropped. A
                     ' single word becomes the first name, and the last name is empty.
                     If MainModule.strUserFullName.Split(" ").Count >= 2 Then

@@ -176,11 +176,43 @@ Partial Public Class frmSignDocument
         blncustomtext_Name = True
     End Sub
 
-    ''' <summary>The signatures and initials the user keeps (SIGNATURE) are added or changed in the signature dialog.</summary>
+    ''' <summary>
+    ''' The user's signature and initials placed on documents (SIGNATURE WEB_SIGNATURE and WEB_INITIALS,
+    ''' read on Load): drawn, typed or uploaded in the dialog picked from the button's menu.
+    ''' </summary>
     Private Sub btnManageSign_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnManageSign.Click
+        If btnManageSign.ContextMenuStrip Is Nothing Then
+            btnManageSign.ContextMenuStrip = New ContextMenuStrip
+            For Each make As Func(Of Form) In New Func(Of Form)() {Function() New frmDrawSign, Function() New frmSelectSign, Function() New frmUploadSign}
+                Using frm As Form = make()
+                    btnManageSign.ContextMenuStrip.Items.Add(frm.Text, Nothing, Sub() SaveSignPair(make()))
+                End Using
+            Next
+        End If
+        btnManageSign.ContextMenuStrip.Show(btnManageSign, New Point(0, btnManageSign.Height))
+    End Sub
+
+    ''' <summary>The pair made in the dialog is saved in place of the one kept, and read again.</summary>
+    Private Sub SaveSignPair(ByVal frm As Form)
         Try
-            Using frm As New frmAddSignature()
-                frm.ShowDialog(Me)
+            Using frm
+                If frm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                Dim pair() As Image
+                If TypeOf frm Is frmDrawSign Then
+                    pair = {CType(frm, frmDrawSign).picSignature.Image, CType(frm, frmDrawSign).picInitials.Image}
+                Else
+                    ' frmSelectSign and frmUploadSign keep the pair in fields of the same names.
+                    Dim dlg As Object = frm
+                    pair = {dlg.imgsign, dlg.imginitial}
+                End If
+                For i As Integer = 0 To 1
+                    Dim strName As String = {"WEB_SIGNATURE", "WEB_INITIALS"}(i)
+                    Using ms As New MemoryStream
+                        pair(i).Save(ms, Imaging.ImageFormat.Png)
+                        objDB.storeProcedureNonQuery("ADDSIGNATURE", New ArrayList From {"USERID", "SIGNNAME", "IMAGEFILE", "SIGNID"}, New ArrayList From {strUserId, strName, ms.ToArray,
+                            If(DbScalarOrNothing("SELECT SIGNID FROM SIGNATURE WHERE USERID = @P0 AND SIGNNAME = @P1", strUserId, strName), "-1")})
+                    End Using
+                Next
             End Using
             dtsignatures = objDB.cmdDataTable("SELECT SIGNID, SIGNATURE.USERID, SIGNNAME, IMAGE_OR_TEXT, TIMESTAMP, TIMESTAMP_FORMAT, IMAGEFILE, SIGN_TEXT, FONT, USEDFOR, DESIGNATION, SIGN_VISIBLE, CONTACTINFO, COMPANYNAME, CUSTOMTEXT, NAME, DEFAULTSIGN, EMAILID, FINALIMAGE FROM SIGNATURE, USERMASTER WHERE SIGNATURE.USERID = @UID AND SIGNATURE.USERID = USERMASTER.USERID AND (SIGNATURE.SIGNNAME = 'WEB_SIGNATURE' OR SIGNATURE.SIGNNAME = 'WEB_INITIALS')",
                                               New ArrayList From {"UID"}, New ArrayList From {strUserId})
