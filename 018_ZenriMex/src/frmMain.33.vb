@@ -89,6 +89,10 @@ Partial Public Class frmMain
 
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         Try
+            If Not blnLoggedOut AndAlso Not LeaveWithCheckedOut() Then
+                e.Cancel = True
+                Exit Sub
+            End If
             StartStopTimer(False)
             dvNotify.Visible = False
             TaskNotify.Visible = False

@@ -122,6 +122,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub mnuLogOutIn_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles mnuLogOutIn.ItemClick, tbtnLogout.ItemClick, popLogOut.ItemClick
         Try
+            If Not LeaveWithCheckedOut() Then Exit Sub
             StartStopTimer(False)
             EndSession()
             Me.Hide()
@@ -132,6 +133,7 @@ Partial Public Class frmMain
                 blnLogin = frm.ShowDialog() = DialogResult.OK
             End Using
             If Not blnLogin Then
+                blnLoggedOut = True
                 Me.Close()
                 Exit Sub
             End If
@@ -167,6 +169,22 @@ Partial Public Class frmMain
         CheckNotifyIcon()
         StartStopTimer(True)
     End Sub
+
+    ''' <summary>Log Out has ended the session (and asked about checked-out documents) when the login is given up.</summary>
+    Private blnLoggedOut As Boolean
+
+    ''' <summary>
+    ''' With documents still checked out to the user, and the reminder not turned off (the user
+    ''' setting UPNotifyCheckedOut, which frmNotifyco keeps), the user is asked whether to go on:
+    ''' False when he answers No.
+    ''' </summary>
+    Private Function LeaveWithCheckedOut() As Boolean
+        If Not CBool(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UPNotifyCheckedOut, True)) OrElse
+           CInt(DbScalar("SELECT COUNT(*) FROM CONTAINER WHERE CHECKOUTFLG = 1 AND CHECKOUTBY = @P0", strUserId)) = 0 Then Return True
+        Using frm As New frmNotifyco
+            Return frm.ShowDialog(Me) = DialogResult.Yes
+        End Using
+    End Function
 
     ''' <summary>Exit: the client closes (the session ends as the window closes).</summary>
     Private Sub mnuExit_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles mnuExit.ItemClick, popExit.ItemClick

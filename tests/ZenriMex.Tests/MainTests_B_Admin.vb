@@ -71,6 +71,8 @@ Public Class MainTests_B_Admin
                                                                       If frm.Visible Then frm.Close()
                                                                   End Sub))
                                    End Sub
+            ' documents other tests left checked out to the user are asked about first: Yes, log out
+            OnDialog("frmNotifyco") = Sub(f) CType(f, ZenriMex.frmNotifyco).btnYes.PerformClick()
             w.Frm.mnuLogOutIn.PerformClick()
             Assert.False(CBool(strLoginDuring))
             Assert.True(blnHidden)
