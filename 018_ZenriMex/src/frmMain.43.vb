@@ -383,6 +383,19 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    ''' <summary>The viewer's Full Screen: the document it shows in a window of its own (frmPreview, maximized).</summary>
+    Private Sub DvDocViewer_ShowFullScreen(ByVal e As DVCommon.Events.DocumentCheckoutArg) Handles DvDocViewer.ShowFullScreen
+        Try
+            If DvDocViewer.FileID Is Nothing Then Exit Sub
+            Using frm As New frmPreview(CStr(DbScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID=@P0", DvDocViewer.FileID)), DvDocViewer.FileID)
+                frm.ShowDialog(Me)
+            End Using
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+            If show_error Then MessageBox.Show(ex.ToString)
+        End Try
+    End Sub
+
     ''' <summary>The viewer's close button: the document viewer beside the grid is switched off.</summary>
     Private Sub DvDocViewer_ControlClosed() Handles DvDocViewer.ControlClosed, DvPDFViewer1.ControlClosed
         mnuShowDocViewer.Checked = False
