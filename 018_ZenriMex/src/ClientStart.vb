@@ -53,6 +53,19 @@ Public Module ClientStart
     End Function
 
     ''' <summary>
+    ''' The database not opened: the SQL Server instance is asked (frmSQLconnect) and the database
+    ''' tried again on each OK. False when the user gives up.
+    ''' </summary>
+    Public Function AskDatabase() As Boolean
+        Do
+            Using frm As New frmSQLconnect
+                If frm.ShowDialog() <> DialogResult.OK Then Return False
+            End Using
+        Loop Until OpenDatabase()
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Asks the document server what the licence allows (WEBCONN: "enterprise@ultimate@web
     ''' access"; KEYCOUNT: bar codes) and sets the edition flags from it: each stays off unless
     ''' the server says otherwise, so an unlicensed server leaves the client in its basic edition.

@@ -348,7 +348,8 @@ Public Class clsClientSocket
                     serverinfo = servermessage.Substring(4)
                     Dim strUserInfo As String() = serverinfo.Split(">"c)
                     Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("DBName", strUserInfo(0))
-                    Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("SQLInstanceName", strUserInfo(1))
+                    ' The instance the user chose and asked to keep (frmSQLconnect) stays.
+                    If CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB").GetValue("remUsrSQLsrv")) <> "True" Then Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("SQLInstanceName", strUserInfo(1))
                     Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("DBpwd", strUserInfo(2))
                     Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("AD", strUserInfo(3))
                     Return True

@@ -26,7 +26,7 @@ Public Class frmSQLconnect
             ' If this key does not exist, OpenSubKey returns Nothing and SetValue throws; the
             ' Catch then leaves DialogResult unset, so the dialog stays open. The server name is
             ' written before the flag, so a failure on the flag write keeps the new name.
-            CType(Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True), Microsoft.Win32.RegistryKey).SetValue("sqlinstanceName", Me.txtSQLServer.Text.Trim)
+            CType(Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True), Microsoft.Win32.RegistryKey).SetValue("SQLInstanceName", Me.txtSQLServer.Text.Trim)
             If chkRemSQL.CheckState = CheckState.Checked Then
                 ' A Boolean is stored through ToString as the string "True" or "False", not as a
                 ' number.

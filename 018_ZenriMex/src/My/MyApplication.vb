@@ -3,7 +3,8 @@ Namespace My
     ''' <summary>
     ''' The client's start. While the splash shows, the client links to the document server,
     ''' opens the database and asks what the licence allows; then the user logs in, and only then
-    ''' is the main window made (it reads the user's settings as it is made). When the server or the
+    ''' is the main window made (it reads the user's settings as it is made). When the database
+    ''' cannot be opened, the SQL Server instance is asked for (AskDatabase). When the server or the
     ''' database cannot be reached, or the login is given up, the client ends without a main window.
     ''' </summary>
     Partial Friend Class MyApplication
@@ -13,7 +14,8 @@ Namespace My
             If Not ConnectServer() Then
                 strRefusal = String.Format(My.Resources.Login_NoServer, strServerName)
             ElseIf Not OpenDatabase() Then
-                strRefusal = My.Resources.Login_NoDatabase
+                Me.HideSplashScreen()
+                If Not AskDatabase() Then strRefusal = My.Resources.Login_NoDatabase
             End If
             Me.HideSplashScreen()
             If strRefusal IsNot Nothing Then
