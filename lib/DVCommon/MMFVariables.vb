@@ -11,7 +11,7 @@ Public Class MMFVariables
     Public VERIFYDATA As String = "TRUE"
     Public SHOWCDFORM As String = "TRUE"
     Public PDFEDITORSIZE As String = ""
-    Public PDFEDITPROFILE As String = ""
+    Public PDFEDITPROFILE As String = "V11"
     Public PRINTOPTIONS As String = "False"
     Public KEEPCHECKOUT As String = "False"
     Public ONDBLCLICKCHECKOUTFILE As String = "False"

@@ -25,6 +25,8 @@ Public Class FormsNZ_Pdf_PdfEditor
             Dim editor As ZenriMex.frmPdfEditor = Application.OpenForms.OfType(Of ZenriMex.frmPdfEditor).Single
             Try
                 Assert.Equal("1|UR0001", Scalar("SELECT CHECKOUTFLG || '|' || CHECKOUTBY FROM CONTAINER WHERE FILEID = @I", "I", strId))
+                ' the load went on past the side panels' layout (a new user has none kept) to the notes
+                Assert.Equal(strId, editor.DocNotesWindow.FileFolderId)
                 editor.tbtnrotateright.PerformClick()
                 editor.tbtnCheck_In.PerformClick()
                 Assert.True(editor.IsDisposed)
