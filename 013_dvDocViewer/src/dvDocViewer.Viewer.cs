@@ -350,11 +350,10 @@ namespace dvDocViewer
                     int found = richEdit.Find(word, start, RichTextBoxFinds.None);
                     if (found < 0)
                         break;
-                    // Mono's rich text box neither selects what Find finds nor draws a background colour per range:
-                    // the word is selected and marked by its own colour and weight.
+                    // Mono's rich text box neither selects what Find finds nor draws a background colour per range
+                    // (and lays a bold run out over its neighbours): the word is selected and marked by its colour.
                     richEdit.Select(found, word.Length);
                     richEdit.SelectionColor = Color.Red;
-                    richEdit.SelectionFont = new Font(richEdit.SelectionFont ?? richEdit.Font, FontStyle.Bold);
                     start = found + word.Length;
                 }
             }

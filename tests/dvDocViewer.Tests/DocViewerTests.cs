@@ -60,9 +60,9 @@ public class DocViewerTests : IDisposable
         Assert.Equal(Viewer.DocumentLoadStatus.Success, viewer.PreviewDocument("FL990001", "notes.txt", "invoice", "UR0001"));
         var text = Part<RichTextBox>("richEdit");
         text.Select(text.Text.IndexOf("invoice"), 7);
-        Assert.Equal((Color.Red.ToArgb(), true), (text.SelectionColor.ToArgb(), text.SelectionFont.Bold));
+        Assert.Equal(Color.Red.ToArgb(), text.SelectionColor.ToArgb());
         text.Select(text.Text.IndexOf("total"), 5);
-        Assert.Equal((text.ForeColor.ToArgb(), false), (text.SelectionColor.ToArgb(), text.SelectionFont.Bold));
+        Assert.Equal(text.ForeColor.ToArgb(), text.SelectionColor.ToArgb());
         Assert.Equal(Viewer.DocumentLoadStatus.NoPreview, viewer.PreviewDocument("FL990002", "gone.txt", null, "UR0001"));
     }
 
