@@ -89,7 +89,8 @@ Partial Public Class frmMain
 
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         Try
-            If Not blnLoggedOut AndAlso Not LeaveWithCheckedOut() Then
+            ' Asked when the user closes the window, not when the application ends otherwise.
+            If e.CloseReason = CloseReason.UserClosing AndAlso Not blnLoggedOut AndAlso Not LeaveWithCheckedOut() Then
                 e.Cancel = True
                 Exit Sub
             End If
