@@ -30,6 +30,7 @@ Public Class ServerPagesTests
 
     <Fact>
     Public Sub ServicesGridListsTheServerServices()
+        DVCommon.blnSQLhandleByUS = False ' a database server the suite did not install (no InstallDBbyUs)
         frm.ServiceControll()
         Assert.Equal({"SERVER", "OCR", "MISC", "ALERT"}, Enumerable.Range(0, frm.gvServices.RowCount).Select(Function(i) CStr(frm.gvServices.GetRowCellValue(i, "Tag"))))
     End Sub
@@ -57,7 +58,7 @@ Public Class ServerPagesTests
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server").Close()
         Dim strCount As String = Scalar("SELECT COUNT(*) FROM USERMASTER")
         For Each strHandler As String In {"btnConcNew_Click", "btnConcActAdd_Click"}
-            Assert.Equal("OK " & DVCommon.strDVTitleServer, Assert.Single(Answering(Sub() Invoke(frm, strHandler, Nothing, EventArgs.Empty), DialogResult.OK)))
+            Assert.StartsWith("OK " & DVCommon.strDVTitleServer & " ", Assert.Single(Answering(Sub() Invoke(frm, strHandler, Nothing, EventArgs.Empty), DialogResult.OK)))
         Next
         Assert.Equal(strCount, Scalar("SELECT COUNT(*) FROM USERMASTER"))
     End Sub

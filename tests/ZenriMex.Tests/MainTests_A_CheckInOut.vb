@@ -60,6 +60,49 @@ Public Class MainTests_A_CheckInOut
     End Sub
 
     <Fact>
+    Public Sub CheckInOfImportedDocumentsKeepsTheNoteOfEach()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Contracts"))
+            Dim strSub As String = NewSubfolder(strCab, "2026")
+            Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "MainTestsA", Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(strDir)
+            Dim files As New ArrayList
+            Dim strNames As String() = {Unique("lease") & ".txt", Unique("offer") & ".txt"}
+            For Each strName As String In strNames
+                files.Add(IO.Path.Combine(strDir, strName))
+                IO.File.WriteAllText(IO.Path.Combine(strDir, strName), "draft")
+            Next
+            ShowFolder(frm, strCab & "\" & strSub)
+            OnDialog("frmAddFileFolder") = Sub(f)
+                                               Dim dlg As ZenriMex.frmAddFileFolder = CType(f, ZenriMex.frmAddFileFolder)
+                                               dlg.AddFileFolder(files)
+                                               dlg.arrImpFilesFolders.AddRange(files)
+                                               dlg.cmdImport.PerformClick()
+                                           End Sub
+            frm.tbtnImport.PerformClick()
+            SelectRows(frm, strNames)
+            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+            frm.popCheckOutGrid.PerformClick()
+            For Each strName As String In strNames
+                IO.File.WriteAllText(LocalCopy(strName), "signed")
+            Next
+            SelectRows(frm, strNames)
+            OnDialog("frmCheckin_new") = Sub(f)
+                                             Dim dlg As ZenriMex.frmCheckin_new = CType(f, ZenriMex.frmCheckin_new)
+                                             dlg.txtNotes.Text = "signed by both parties"
+                                             dlg.btnOk.PerformClick()
+                                         End Sub
+            frm.popCheckInGrid.PerformClick()
+            For Each strName As String In strNames
+                Assert.Equal("0|signed by both parties|signed", Scalar("SELECT CHECKOUTFLG || '|' || NOTES || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", strSub, "N", strName))
+            Next
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UndoCheckOutKeepsTheVaultsContentAndEndsTheCheckOut()
         Dim strDoc As String = Nothing, strId As String = Nothing
         Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId)
@@ -70,6 +113,51 @@ Public Class MainTests_A_CheckInOut
             frm.popUndoCheckOutGrid.PerformClick()
             Assert.Equal("0|1|first plan", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
             Assert.Equal("0", Scalar("SELECT COUNT(*) FROM FILEVERSION WHERE FILEID STARTING WITH @I", "I", strId))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The auto-save of the edited copy (J-018m-71), the file monitor started as the client's start
+    ''' does it (My.MyApplication): the saved copy is found in the check-out's record and its document
+    ''' is taken out again (CHECKOUT_FILEFOLDER), then AddProcessList stops at Mono's
+    ''' WindowsIdentity.GetCurrent().User, so the record the upload (AUTOSAVEDOCUMENT) needs is never kept.
+    ''' </summary>
+    <Fact>
+    Public Sub AutoSaveTakesTheSavedCopyAsFarAsMonoGoes()
+        Dim strDoc As String = Nothing, strId As String = Nothing
+        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId)
+        Dim strLog As String = DVCommon.ModMain.LogFilePath(DVCommon.ModMain.LogLocation.Client)
+        Dim intLog As Integer = IO.File.ReadAllText(strLog).Length
+        Dim strAccessed As String = Scalar("SELECT FILEACCESSEDDATE FROM CONTAINER WHERE FILEID = @I", "I", strId)
+        Dim tracing As New ZenriMex.FileTracingHandler
+        Try
+            tracing.SendCommand("START")
+            ' The check-out folder reaches the monitor (the listener's reconnect; Mono cannot wait for the pipe to drain).
+            WaitUntil(Function() IO.File.ReadAllText(strLog).Substring(intLog).Contains("Command Name: CHECKOUTPATH"))
+            IO.File.WriteAllText(LocalCopy(strDoc), "second plan")
+            WaitUntil(Function() IO.File.ReadAllText(strLog).Substring(intLog).Contains("at ZenriMex.clsHandleFileEvent.AddProcessList"))
+            Assert.Matches("NotImplementedException[^\n]*\n\s*at ZenriMex.clsHandleFileEvent.AddProcessList", IO.File.ReadAllText(strLog).Substring(intLog))
+            Assert.NotEqual(strAccessed, Scalar("SELECT FILEACCESSEDDATE FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Assert.Equal("1|1|first plan", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
+        Finally
+            tracing.SendCommand("STOP")
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    ''' <summary>AUTOSAVEDOCUMENT as the auto-save's upload calls it: the saved copy is the new version, the old one kept, the document still out.</summary>
+    <Fact>
+    Public Sub AutoSaveDocumentMakesTheSavedCopyTheNewVersion()
+        Dim strDoc As String = Nothing, strId As String = Nothing
+        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId)
+        Try
+            IO.File.WriteAllText(LocalCopy(strDoc), "second plan")
+            Dim data() As Byte = IO.File.ReadAllBytes(LocalCopy(strDoc))
+            ZenriMex.MainModule.objDB.storeProcedureNonQuery("AUTOSAVEDOCUMENT", New ArrayList From {"FID", "DOCUMENT", "HASCODEB"}, New ArrayList From {strId, data, DVCommon.ModMain.GetHash(data)})
+            Assert.Equal("1|2|11|second plan", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || FILESIZE || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Assert.Equal("first plan", Scalar("SELECT CAST(DOCUMENT AS VARCHAR(100)) FROM FILEVERSION WHERE FILEID = @I", "I", strId & "V0001"))
         Finally
             CloseMain(frm)
         End Try
