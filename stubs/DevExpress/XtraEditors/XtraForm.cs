@@ -19,6 +19,7 @@ namespace DevExpress.XtraEditors
         {
             lookAndFeel = new UserLookAndFeel(this);
             appearance.Changed += (s, e) => ApplyAppearance();
+            if (XtraMessageBox.UiContext == null) XtraMessageBox.UiContext = System.Threading.SynchronizationContext.Current;
         }
 
         public AppearanceObject Appearance => appearance;

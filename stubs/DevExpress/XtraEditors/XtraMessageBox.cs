@@ -1,4 +1,6 @@
 // Stand-in for the DevExpress WinForms suite (not served by any registry): XtraMessageBox.
+using System;
+using System.Threading;
 using System.Windows.Forms;
 using DevExpress.LookAndFeel;
 using DevExpress.Utils;
@@ -17,19 +19,33 @@ namespace DevExpress.XtraEditors
 
         static string Plain(string text) => HtmlText.ToPlain(text ?? "");
 
-        public static DialogResult Show(string text) => MessageBox.Show(Plain(text));
-        public static DialogResult Show(string text, string caption) => MessageBox.Show(Plain(text), caption ?? "");
-        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons) => MessageBox.Show(Plain(text), caption ?? "", buttons);
-        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) => MessageBox.Show(Plain(text), caption ?? "", buttons, icon);
-        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon, MessageBoxDefaultButton defaultButton) => MessageBox.Show(Plain(text), caption ?? "", buttons, icon, defaultButton);
-        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon, DefaultBoolean allowHtmlText) => MessageBox.Show(Plain(text), caption ?? "", buttons, icon);
-        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon, MessageBoxDefaultButton defaultButton, DefaultBoolean allowHtmlText) => MessageBox.Show(Plain(text), caption ?? "", buttons, icon, defaultButton);
+        /// <summary>The UI thread's context, noted by the first XtraForm made.</summary>
+        internal static SynchronizationContext UiContext;
 
-        public static DialogResult Show(IWin32Window owner, string text) => MessageBox.Show(owner, Plain(text));
-        public static DialogResult Show(IWin32Window owner, string text, string caption) => MessageBox.Show(owner, Plain(text), caption ?? "");
-        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons) => MessageBox.Show(owner, Plain(text), caption ?? "", buttons);
-        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) => MessageBox.Show(owner, Plain(text), caption ?? "", buttons, icon);
-        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon, MessageBoxDefaultButton defaultButton) => MessageBox.Show(owner, Plain(text), caption ?? "", buttons, icon, defaultButton);
+        // Mono's WinForms shares one X connection between threads: a box shown from a worker thread runs a
+        // second message loop that takes the UI thread's events and hangs it, so the box is shown on the UI thread.
+        static DialogResult OnUiThread(Func<DialogResult> show)
+        {
+            var ui = UiContext;
+            if (ui == null || ui == SynchronizationContext.Current) return show();
+            var result = DialogResult.None;
+            ui.Send(_ => result = show(), null);
+            return result;
+        }
+
+        public static DialogResult Show(string text) => OnUiThread(() => MessageBox.Show(Plain(text)));
+        public static DialogResult Show(string text, string caption) => OnUiThread(() => MessageBox.Show(Plain(text), caption ?? ""));
+        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons) => OnUiThread(() => MessageBox.Show(Plain(text), caption ?? "", buttons));
+        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) => OnUiThread(() => MessageBox.Show(Plain(text), caption ?? "", buttons, icon));
+        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon, MessageBoxDefaultButton defaultButton) => OnUiThread(() => MessageBox.Show(Plain(text), caption ?? "", buttons, icon, defaultButton));
+        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon, DefaultBoolean allowHtmlText) => OnUiThread(() => MessageBox.Show(Plain(text), caption ?? "", buttons, icon));
+        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon, MessageBoxDefaultButton defaultButton, DefaultBoolean allowHtmlText) => OnUiThread(() => MessageBox.Show(Plain(text), caption ?? "", buttons, icon, defaultButton));
+
+        public static DialogResult Show(IWin32Window owner, string text) => OnUiThread(() => MessageBox.Show(owner, Plain(text)));
+        public static DialogResult Show(IWin32Window owner, string text, string caption) => OnUiThread(() => MessageBox.Show(owner, Plain(text), caption ?? ""));
+        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons) => OnUiThread(() => MessageBox.Show(owner, Plain(text), caption ?? "", buttons));
+        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) => OnUiThread(() => MessageBox.Show(owner, Plain(text), caption ?? "", buttons, icon));
+        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon, MessageBoxDefaultButton defaultButton) => OnUiThread(() => MessageBox.Show(owner, Plain(text), caption ?? "", buttons, icon, defaultButton));
 
         public static DialogResult Show(UserLookAndFeel lookAndFeel, string text) => Show(text);
         public static DialogResult Show(UserLookAndFeel lookAndFeel, string text, string caption) => Show(text, caption);
