@@ -1,8 +1,8 @@
 Imports Xunit
 
 ' frmMain's browsing (J-018m-01 a folder chosen in the tree fills the grid, J-018m-03 a folder row
-' opened in a new tab, J-018m-04 up one folder) on a cabinet with a subfolder and documents made for
-' the test.
+' opened in a new tab, J-018m-04 up one folder, a folder row double-clicked, a column sorted) on a
+' cabinet with a subfolder and documents made for the test.
 Public Class MainTests_A_Browse
 
     <Fact>
@@ -77,6 +77,71 @@ Public Class MainTests_A_Browse
             Assert.Equal({strInner}, GridNames(frm).ToArray)
             Assert.Equal(strCab, pageFirst.Text)
             Assert.True(frm.tcmain.TabPages.Contains(pageFirst))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    ''' <summary>The grid's protected mouse handler called as a click at the middle of a cell (row -1: the column header) does it.</summary>
+    Private Sub MouseOn(ByVal view As DevExpress.XtraGrid.Views.Base.ColumnView, ByVal strHandler As String, ByVal intRow As Integer, ByVal strField As String, ByVal intClicks As Integer)
+        Dim grid As DevExpress.XtraGrid.GridControl = view.GridControl
+        Dim intColumn As Integer = view.Columns(strField).Index
+        Dim r As Drawing.Rectangle = grid.GetCellDisplayRectangle(intColumn, intRow, False)
+        Dim pt As New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2)
+        Cursor.Position = grid.PointToScreen(pt)
+        Dim args As Object = New MouseEventArgs(MouseButtons.Left, intClicks, pt.X, pt.Y, 0)
+        If strHandler = "OnColumnHeaderMouseClick" Then args = New DataGridViewCellMouseEventArgs(intColumn, -1, 5, 5, CType(args, MouseEventArgs))
+        GetType(DataGridView).GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {args.GetType}, Nothing).Invoke(grid, {args})
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub ADoubleClickedFolderRowOpensTheFolderAndTheClientRunsOn()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCabId As String = NewCabinet(Unique("Double"))
+            Dim strSub As String = NewSubfolder(strCabId, "Minutes")
+            Dim strInner As String = Unique("inner") & ".txt"
+            NewDocument(strSub, strInner, "inner")
+            NewDocument(strCabId, Unique("top") & ".txt", "top")
+            ShowFolder(frm, strCabId)
+            SelectRows(frm, "Minutes")
+            Dim view = frm.gvActiveView
+            MouseOn(view, "OnMouseDown", view.FocusedRowHandle, "NAME", 2)
+            MouseOn(view, "OnDoubleClick", view.FocusedRowHandle, "NAME", 2)
+            WaitUntil(Function() GridNames(frm).Contains(strInner))
+            Assert.Equal({strInner}, GridNames(frm).ToArray)
+            Assert.False(frm.IsDisposed)
+            Assert.Equal(strCabId & "\" & strSub, CStr(frm.trvExplorer.FocusedNode("PATH")))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AfterSortingTheFocusedRowIsTheOneShownFocused()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCabId As String = NewCabinet(Unique("Sorted"))
+            For Each strName As String In {"apple.txt", "banana.txt", "cherry.txt", "damson.txt"}
+                NewDocument(strCabId, strName, strName)
+            Next
+            ShowFolder(frm, strCabId)
+            SelectRows(frm, "banana.txt")
+            Dim view = frm.gvActiveView
+            Dim grid As DevExpress.XtraGrid.GridControl = view.GridControl
+            ' the Name header clicked twice: descending
+            For i As Integer = 1 To 2
+                MouseOn(view, "OnMouseDown", -1, "NAME", 1)
+                MouseOn(view, "OnMouseUp", -1, "NAME", 1)
+                MouseOn(view, "OnColumnHeaderMouseClick", -1, "NAME", 1)
+            Next
+            Assert.Equal({"damson.txt", "cherry.txt", "banana.txt", "apple.txt"}, GridNames(frm).ToArray)
+            Dim intShown As Integer = grid.CurrentCell.RowIndex
+            Assert.Equal("banana.txt", CStr(grid.Rows(intShown).Cells(view.Columns("NAME").Index).Value))
+            Assert.Equal("banana.txt", CStr(view.GetFocusedDataRow()("NAME")))
+            Assert.Equal({intShown}, view.GetSelectedRows)
+            Assert.Equal({intShown}, grid.SelectedRows.Cast(Of DataGridViewRow).Select(Function(r) r.Index).ToArray)
         Finally
             CloseMain(frm)
         End Try

@@ -6,8 +6,9 @@ Imports Xunit
 ' tab's tip; Refine shows its criteria in the search dialog to be run anew; Edit saves the dialog's
 ' changed criteria over it; Delete takes it out of the database and the tree. After a quick search
 ' another tab can be chosen again. The profile search panel's date index picked "between" two dates
-' lists only the documents whose date lies in that range, and a created date "in" the last days
-' only the documents created since.
+' lists only the documents whose date lies in that range, a date picked in the date index's own cell
+' editor only the documents of that date, and a created date "in" the last days only the documents
+' created since.
 Public Class MainTests_E_Search
     Private Shared Function GridIds(ByVal frm As ZenriMex.frmMain) As List(Of String)
         Dim ids As New List(Of String)
@@ -239,6 +240,44 @@ Public Class MainTests_E_Search
             Assert.Null(strError)
             Assert.Contains(strNew, GridIds(w.Frm))
             Assert.DoesNotContain(strOld, GridIds(w.Frm))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProfileSearchDateCellPicksTheDateInItsOwnPicker()
+        Using w As New MainBWindow("Profile search date cell")
+            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
+            Dim ids As List(Of String) = DatedDocuments(w, k, "03/10/2026", "04/02/2026")
+            Dim strError As String = Nothing, strEditor As String = Nothing, strCriteria As String = Nothing
+            OnDialog("frmProfileSearch") = Sub(f)
+                                               Try
+                                                   Dim frm As ZenriMex.frmProfileSearch = CType(f, ZenriMex.frmProfileSearch)
+                                                   frm.lkpProfile.EditValue = "PFD" & k
+                                                   ' the Due value's cell edited: its drop-down button opens the date picker, = 03/10/2026, OK
+                                                   frm.gvProfile.FocusedRowHandle = 0
+                                                   frm.gvProfile.FocusedColumn = frm.gvProfile.Columns("PROPERTYVALUE")
+                                                   frm.gvProfile.ShowEditor()
+                                                   Dim edit As DevExpress.XtraEditors.PopupContainerEdit = CType(frm.gvProfile.ActiveEditor, DevExpress.XtraEditors.PopupContainerEdit)
+                                                   strEditor = edit.GetType.Name
+                                                   edit.PerformClick(edit.Properties.Buttons(0))
+                                                   Field(Of DevExpress.XtraEditors.LookUpEdit)(frm, "lkpdatecriteria").EditValue = "="
+                                                   Field(Of DevExpress.XtraEditors.DateEdit)(frm, "dtDateEdit").EditValue = New Date(2026, 3, 10)
+                                                   Field(Of DevExpress.XtraEditors.SimpleButton)(frm, "btnDateOK").PerformClick()
+                                                   strCriteria = CStr(frm.gvProfile.GetRowCellValue(0, "CRITERIA")) & " " & CStr(frm.gvProfile.GetRowCellValue(0, "PROPERTYVALUE1"))
+                                                   frm.btnSearch.PerformClick()
+                                               Catch ex As Exception
+                                                   strError = ex.ToString
+                                               End Try
+                                               If f.Visible Then f.Close()
+                                           End Sub
+            w.Frm.tbtnProfileSearchs.PerformClick()
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso GridIds(w.Frm).Contains(ids(0)), 20)
+
+            Assert.Null(strError)
+            Assert.Equal("PopupContainerEdit", strEditor)
+            Assert.Equal("= 03/10/2026", strCriteria)
+            Assert.Contains(ids(0), GridIds(w.Frm))
+            Assert.DoesNotContain(ids(1), GridIds(w.Frm))
         End Using
     End Sub
 End Class

@@ -167,6 +167,14 @@ namespace DevExpress.XtraGrid
             if (view != null) view.RefreshData();
         }
 
+        // The handlers of a double-click may close this grid (a folder opened replaces it): the DataGridView's own
+        // cell double-click, which follows them, is then left out.
+        protected override void OnDoubleClick(EventArgs e)
+        {
+            try { base.OnDoubleClick(e); }
+            catch (ObjectDisposedException) when (IsDisposed) { }
+        }
+
         // The view shown at a point of the grid (its main view, the only one shown).
         public BaseView GetViewAt(Point point)
         {

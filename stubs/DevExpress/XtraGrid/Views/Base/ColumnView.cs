@@ -34,6 +34,10 @@ namespace DevExpress.XtraGrid.Views.Base
         private int sortLock;
         private bool syncing;
         private bool findPanelVisible;
+        private DevExpress.XtraEditors.BaseEdit cellEditor;
+        private int cellEditorRow;
+        private GridColumn cellEditorColumn;
+        private bool cellEditorModified;
 
         public ColumnView()
         {
@@ -246,12 +250,18 @@ namespace DevExpress.XtraGrid.Views.Base
 
         public void CloseEditor()
         {
+            HideCellEditor(true);
             if (IsShown && GridControl.IsCurrentCellInEditMode) GridControl.EndEdit();
         }
 
         // Writes the value being edited in the focused cell to the data source, the editor staying open.
         public bool PostEditor()
         {
+            if (cellEditor != null && cellEditorModified)
+            {
+                cellEditorModified = false;
+                SetRowCellValue(cellEditorRow, cellEditorColumn, cellEditor.EditValue);
+            }
             if (IsShown && GridControl.IsCurrentCellInEditMode) return GridControl.CommitEdit(System.Windows.Forms.DataGridViewDataErrorContexts.Commit);
             return true;
         }
@@ -261,10 +271,56 @@ namespace DevExpress.XtraGrid.Views.Base
             if (IsShown && GridControl.CurrentCell != null) GridControl.BeginEdit(true);
         }
 
-        // The in-place editor; the grid edits its cells with DataGridView editing controls, so there is none.
+        // The in-place editor: a repository item's editor shown over its cell (cells of text and check boxes edit with
+        // DataGridView editing controls, then there is none).
         public DevExpress.XtraEditors.BaseEdit ActiveEditor
         {
-            get { return null; }
+            get { return cellEditor; }
+        }
+
+        // Shows a repository item's own editor over a cell, with the cell's value. Enter, or leaving it (its drop-down
+        // closed), writes a value changed in it to the cell; Escape drops it.
+        internal void ShowCellEditor(int rowHandle, GridColumn column, RepositoryItem item)
+        {
+            HideCellEditor(false);
+            DevExpress.XtraEditors.BaseEdit editor = item.CreateEditor();
+            editor.Properties.LockEvents();
+            editor.EditValue = GetRowCellValue(rowHandle, column);
+            editor.Properties.UnLockEvents();
+            editor.Bounds = GridControl.GetCellDisplayRectangle(column.Index, rowHandle, false);
+            editor.EditValueChanged += delegate
+            {
+                cellEditorModified = true;
+                CellValueChanging?.Invoke(this, new CellValueChangedEventArgs(rowHandle, column, editor.EditValue));
+            };
+            editor.KeyDown += (s, e) =>
+            {
+                if (e.KeyCode != Keys.Enter && e.KeyCode != Keys.Escape) return;
+                e.Handled = true;
+                HideCellEditor(e.KeyCode == Keys.Enter);
+                if (IsShown) GridControl.Focus();
+            };
+            editor.Leave += delegate
+            {
+                DevExpress.XtraEditors.PopupBaseEdit popup = editor as DevExpress.XtraEditors.PopupBaseEdit;
+                if (editor == cellEditor && (popup == null || !popup.IsPopupOpen)) HideCellEditor(true);
+            };
+            cellEditor = editor;
+            cellEditorRow = rowHandle;
+            cellEditorColumn = column;
+            cellEditorModified = false;
+            GridControl.Controls.Add(editor);
+            editor.Focus();
+        }
+
+        private void HideCellEditor(bool post)
+        {
+            DevExpress.XtraEditors.BaseEdit editor = cellEditor;
+            if (editor == null) return;
+            if (post) PostEditor();
+            cellEditor = null;
+            if (editor.Parent != null) editor.Parent.Controls.Remove(editor);
+            editor.Dispose();
         }
 
         public void RefreshRow(int rowHandle)

@@ -1,12 +1,13 @@
 // Stands in for the DevExpress WinForms suite: DevExpress.XtraGrid.Views.Grid.GridView, the table view of a grid
 // control. Its options and appearances are put on the DataGridView; RowCellStyle, RowStyle and CustomDrawCell are raised
-// for every cell drawn and their changes are drawn; RowClick is raised for clicks on rows; CalcHitInfo tells what lies
-// under a point.
+// for every cell drawn and their changes are drawn; RowClick is raised for clicks on rows; a cell edits with its own
+// editor (the column's ColumnEdit, or the one CustomRowCellEdit picks); CalcHitInfo tells what lies under a point.
 using System;
 using System.Drawing;
 using System.Linq;
 using System.Windows.Forms;
 using DevExpress.Utils;
+using DevExpress.XtraEditors.Repository;
 using DevExpress.XtraGrid.Columns;
 using DevExpress.XtraGrid.Views.Base;
 using DevExpress.XtraGrid.Views.Grid.ViewInfo;
@@ -320,14 +321,13 @@ namespace DevExpress.XtraGrid.Views.Grid
         }
 
         // A click on an editable cell whose editor is a picture or a link (the column's, or the one CustomRowCellEdit
-        // picks) is a click on that editor.
+        // picks) is a click on that editor; on the current cell with another editor of its own it shows that editor.
         internal void ClickCellEditor(int rowHandle, GridColumn column)
         {
             if (column == null || !column.OptionsColumn.AllowEdit) return;
-            CustomRowCellEditEventArgs args = new CustomRowCellEditEventArgs(rowHandle, column, column.ColumnEdit);
-            CustomRowCellEdit?.Invoke(this, args);
-            if (args.RepositoryItem is DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit picture) picture.RaiseClick(this, EventArgs.Empty);
-            else if (args.RepositoryItem is DevExpress.XtraEditors.Repository.RepositoryItemHyperLinkEdit link)
+            RepositoryItem item = CellEdit(rowHandle, column, false);
+            if (item is RepositoryItemPictureEdit picture) picture.RaiseClick(this, EventArgs.Empty);
+            else if (item is RepositoryItemHyperLinkEdit link)
             {
                 // A link cell is clicked through its editor, shown in the cell on the grid while the click runs.
                 var editor = new DevExpress.XtraEditors.HyperLinkEdit { EditValue = GetRowCellValue(rowHandle, column) };
@@ -337,16 +337,35 @@ namespace DevExpress.XtraGrid.Views.Grid
                 try { link.RaiseClick(editor, EventArgs.Empty); }
                 finally { GridControl.Controls.Remove(editor); editor.Dispose(); }
             }
+            else if (ShownOverCell(item) && GridControl.CurrentCell != null && GridControl.CurrentCell.RowIndex == rowHandle && GridControl.CurrentCell.ColumnIndex == column.Index)
+                GridControl.BeginEdit(true);
         }
 
-        // Lets CustomRowCellEdit choose a cell's editor (remembered: cells edit with the column's DataGridView cell).
+        // A cell's editor: the column's, or the one CustomRowCellEdit (and, to edit it, CustomRowCellEditForEditing) picks.
+        private RepositoryItem CellEdit(int rowHandle, GridColumn column, bool editing)
+        {
+            CustomRowCellEditEventArgs args = new CustomRowCellEditEventArgs(rowHandle, column, column.ColumnEdit);
+            CustomRowCellEdit?.Invoke(this, args);
+            if (editing) CustomRowCellEditForEditing?.Invoke(this, args);
+            return args.RepositoryItem;
+        }
+
+        // Plain text, check boxes, pictures and links edit in the DataGridView's own cells; other editors over the cell.
+        private static bool ShownOverCell(RepositoryItem item)
+        {
+            return item != null && item.GetType() != typeof(RepositoryItemTextEdit) && !(item is RepositoryItemCheckEdit)
+                && !(item is RepositoryItemPictureEdit) && !(item is RepositoryItemHyperLinkEdit);
+        }
+
+        // A cell about to be edited gets its own editor (unless ShowingEditor cancelled the edit).
         private void OnGridCellBeginEdit(object sender, DataGridViewCellCancelEventArgs e)
         {
             GridColumn column = e.ColumnIndex >= 0 ? GridControl.Columns[e.ColumnIndex] as GridColumn : null;
-            if (column == null) return;
-            CustomRowCellEditEventArgs args = new CustomRowCellEditEventArgs(e.RowIndex, column, column.ColumnEdit);
-            CustomRowCellEdit?.Invoke(this, args);
-            CustomRowCellEditForEditing?.Invoke(this, args);
+            if (column == null || e.Cancel) return;
+            RepositoryItem item = CellEdit(e.RowIndex, column, true);
+            if (!ShownOverCell(item)) return;
+            e.Cancel = true;
+            ShowCellEditor(e.RowIndex, column, item);
         }
     }
 }
