@@ -127,14 +127,15 @@ Public Class MainTests_A_Browse
                 NewDocument(strCabId, strName, strName)
             Next
             ShowFolder(frm, strCabId)
-            SelectRows(frm, "banana.txt")
             Dim view = frm.gvActiveView
             Dim grid As DevExpress.XtraGrid.GridControl = view.GridControl
-            ' the Name header clicked twice: descending
-            For i As Integer = 1 To 2
-                MouseOn(view, "OnMouseDown", -1, "NAME", 1)
-                MouseOn(view, "OnMouseUp", -1, "NAME", 1)
-                MouseOn(view, "OnColumnHeaderMouseClick", -1, "NAME", 1)
+            ' banana's row clicked, then the Modified header once and the Name header twice: by name descending
+            MouseOn(view, "OnMouseDown", GridNames(frm).IndexOf("banana.txt"), "NAME", 1)
+            MouseOn(view, "OnMouseUp", GridNames(frm).IndexOf("banana.txt"), "NAME", 1)
+            For Each strField As String In {"MODIFIED DATE", "NAME", "NAME"}
+                MouseOn(view, "OnMouseDown", -1, strField, 1)
+                MouseOn(view, "OnMouseUp", -1, strField, 1)
+                MouseOn(view, "OnColumnHeaderMouseClick", -1, strField, 1)
             Next
             Assert.Equal({"damson.txt", "cherry.txt", "banana.txt", "apple.txt"}, GridNames(frm).ToArray)
             Dim intShown As Integer = grid.CurrentCell.RowIndex
