@@ -322,7 +322,7 @@ Public Class clsIPC
                         strAppId = (strTemp(3))
                     End If
                     dr("NAME") = IO.Path.GetFileName(strTemp(4))
-                    strpath = objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultCheckOutdir) & strTemp(4).Replace(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir) & "Docsvault\", "")
+                    strpath = objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultCheckOutdir) & strTemp(4).Replace(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir, IO.Path.GetTempPath) & "Docsvault\", "")
 
 
                     Dim objCheckInCheckOut As New CLSCHECKINCHECKOUT(False)
@@ -401,7 +401,7 @@ Public Class clsIPC
                         strAppId = strAppId.Substring(strAppId.LastIndexOf("\") + 1, 10)
                     End If
 
-                    Dim strCheckOutFoldrPath As String = objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir)
+                    Dim strCheckOutFoldrPath As String = objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir, IO.Path.GetTempPath)
                     If Not System.IO.Directory.Exists(strCheckOutFoldrPath & "\Docsvault") Then
                         System.IO.Directory.CreateDirectory(strCheckOutFoldrPath & "\Docsvault")
                     End If
@@ -413,7 +413,7 @@ Public Class clsIPC
                         Return
                     End If
 
-                    If clsFile.FileOpen(False, strAppId) Then
+                    If clsFile.FileOpen(False, strAppId) AndAlso DownloadFile(RemovePeriodFromFolderName(strFoldPath), strAppId.Substring(0, 10)) Then
                         If strAppId.EndsWith("INUSE") Then
                             strAppId = strAppId.Substring(0, 10)
                             ReturnMessage("DVVF|1|" & strFoldPath & "|" & strAppId & "|" & "INUSE", strTemp(3))
@@ -443,7 +443,7 @@ Public Class clsIPC
                 DefaultCursorSB()
                 If openDLGSMB.ShowDialog() = DialogResult.OK Then
                     Dim blnfileversion As Boolean = CBool(objDB.cmdExecuteScalar("SELECT TAGVAL FROM SERVERSETTINGS WHERE TAGNAME='FILENAMEWITHVER'"))
-                    EmailProfServerPath = (objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir)) + "Docsvault\Addins\Email\"
+                    EmailProfServerPath = (objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir, IO.Path.GetTempPath)) + "Docsvault\Addins\Email\"
                     For intFolderIndex As Integer = 0 To openDLGSMB.arrIDPath.Count - 1
                         If Not IsFileFolderExist(IO.Path.GetFileName(openDLGSMB.arrIDPath.Item(intFolderIndex).ToString.Trim)) Then
                             XtraMessageBox.Show((Message("A44")), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -765,7 +765,7 @@ Public Class clsIPC
                     ''Copy File From Arhive To Temp  checkout directory
                     Dim strTempFolder As String
                     Dim IntCount As Short = 0
-                    strTempFolder = objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultCheckOutdir)
+                    strTempFolder = SetChekoutPath(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultCheckOutdir))
                     If strTempFolder = "" Then
                         objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.UP_DefaultCheckOutdir, "%Userprofile%\Docsvault Checkout Folder\")
                     End If
@@ -792,9 +792,9 @@ Public Class clsIPC
                             If IntCount > 3000 Then Exit Do
                         End Try
                     Loop
-                    IO.Directory.CreateDirectory(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir) & "Docsvault\TempWCD")
+                    IO.Directory.CreateDirectory(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir, IO.Path.GetTempPath) & "Docsvault\TempWCD")
 
-                    Dim strTempCopyFile As String = objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir) & "Docsvault\TempWCD\" & System.IO.Path.GetFileName(strTemp(2))
+                    Dim strTempCopyFile As String = objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir, IO.Path.GetTempPath) & "Docsvault\TempWCD\" & System.IO.Path.GetFileName(strTemp(2))
                     IntCount = 0
                     Dim strNewDir As String = ""
 
@@ -874,7 +874,7 @@ Public Class clsIPC
                     DefaultCursorSB()
                     frmImport.Dispose()
 
-                    SHFileOperation.DeletePermanentNomessage(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir) & "Docsvault\TempWCD")
+                    SHFileOperation.DeletePermanentNomessage(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir, IO.Path.GetTempPath) & "Docsvault\TempWCD")
                     If IO.File.Exists(IO.Path.GetDirectoryName(strTempFolder + strTemp(2)) & "\profiledata.xml") Then
                         IO.File.Delete(IO.Path.GetDirectoryName(strTempFolder + strTemp(2)) & "\profiledata.xml")
                         Application.DoEvents()

@@ -21,7 +21,7 @@ Public Class CabinetItem
 
     ''' <summary>
     ''' The check-out folder of the user's settings (UP_DefaultCheckOutdir), read once after the
-    ''' database is connected, with a trailing "\". Without one it is "&lt;profile&gt;\ZenriMex
+    ''' database is connected (%UserProfile% and other variables expanded), with a trailing "\". Without one it is "&lt;profile&gt;\ZenriMex
     ''' Checkout Folder\".
     ''' </summary>
     Friend Shared ReadOnly Property basePath() As String
@@ -36,7 +36,7 @@ Public Class CabinetItem
                     If strPath = "" Then
                         strPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), strDVTitleClient & " Checkout Folder")
                     End If
-                    strBasePath = Environment.ExpandEnvironmentVariables(strPath).TrimEnd("\"c, "/"c) & "\"
+                    strBasePath = Environment.ExpandEnvironmentVariables(Text.RegularExpressions.Regex.Replace(strPath, "%userprofile%", Environment.GetFolderPath(Environment.SpecialFolder.UserProfile).Replace("$", "$$"), Text.RegularExpressions.RegexOptions.IgnoreCase)).TrimEnd("\"c, "/"c) & "\"
                 End If
             Catch ex As Exception
                 WriteLog(ex.ToString)

@@ -238,10 +238,12 @@ Partial Public Class clsFile
             strMaxFileID = GETMAXNO("CONTAINER", "FL", 10)
             strMaxFileName = CStr(dr("FILENAME"))
             Dim strFolder As String = Path.GetFileName(strDestPath)
-            objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, FILEDESC, VERSIONNOTE, OWNERID, FILECREATEDDATE, FILEMODIFIEDDATE, FILEACCESSEDDATE, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, SECURITYID) " &
-                                     "SELECT @FILEID, @FILENAME, FOLDERID, @FILEDESC, @VERSIONNOTE, @OWNERID, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, @FILESIZE, 1, @DOCUMENT, 0, SECURITYID FROM FOLDERSTRUCTURE WHERE FOLDERID=@FOLDERID",
-                                     New ArrayList From {"FILEID", "FILENAME", "FILEDESC", "VERSIONNOTE", "OWNERID", "FILESIZE", "DOCUMENT", "FOLDERID"},
-                                     New ArrayList From {strMaxFileID, strMaxFileName, If(dr.Table.Columns.Contains("FILEDESC"), dr("FILEDESC"), DBNull.Value), If(dr.Table.Columns.Contains("VERSIONNOTE"), dr("VERSIONNOTE") & "", ""), strUserId, data.Length, data, strFolder})
+            objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, FILEDESC, VERSIONNOTE, OWNERID, FILECREATEDDATE, FILEMODIFIEDDATE, FILEACCESSEDDATE, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, SECURITYID, PROFID) " &
+                                     "SELECT @FILEID, @FILENAME, FOLDERID, @FILEDESC, @VERSIONNOTE, @OWNERID, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, @FILESIZE, 1, @DOCUMENT, 0, SECURITYID, @PROFID FROM FOLDERSTRUCTURE WHERE FOLDERID=@FOLDERID",
+                                     New ArrayList From {"FILEID", "FILENAME", "FILEDESC", "VERSIONNOTE", "OWNERID", "FILESIZE", "DOCUMENT", "FOLDERID", "PROFID"},
+                                     New ArrayList From {strMaxFileID, strMaxFileName, If(dr.Table.Columns.Contains("FILEDESC"), dr("FILEDESC"), DBNull.Value), If(dr.Table.Columns.Contains("VERSIONNOTE"), dr("VERSIONNOTE") & "", ""), strUserId, data.Length, data, strFolder, If(dr.Table.Columns.Contains("PROFID"), dr("PROFID"), DBNull.Value)})
+            ' The index values the import kept for this file (FillProperty: FILEPROPERTIES by SFILEPATH).
+            If dsFile.Tables.Contains("FILEPROPERTIES") Then save_propval_column(strMaxFileID, New DataView(dsFile.Tables("FILEPROPERTIES"), "SFILEPATH='" & CStr(dr("SFILEPATH")).Replace("'", "''") & "'", "", DataViewRowState.CurrentRows).ToTable())
             AddEvent(strMaxFileID, AuditEvent.Import, "", AuditAccess.Access)
             Return True
         Catch ex As Exception

@@ -15,7 +15,7 @@ Friend Class AddInSession
     ''' <summary>What the vault picker gets: folders and document name with "\" between.</summary>
     Public Pick As String
 
-    ''' <summary>The registry values and the user's folders.</summary>
+    ''' <summary>The registry values and the work folder.</summary>
     Friend Shared Sub Prepare(ByVal strWork As String)
         Directory.CreateDirectory(strWork)
         Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB")
@@ -25,7 +25,6 @@ Friend Class AddInSession
         key.SetValue("SYSLG", "UR0001")
         key.SetValue("LIn", "True")
         DVImport.MainModule.Main(New String(0) {})
-        DVCommon.ModMain.objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.UP_DefaultAutosavedir, strWork & Path.DirectorySeparatorChar)
     End Sub
 
     ''' <summary>Prepares strWork, starts the client's placeholder and answers dialogs; a check-in gets strVersionNote.</summary>

@@ -34,4 +34,15 @@ Partial Public Class ExcelAddInTests
         Dim old As Object = DVCommon.ModMain.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = 'FLX5000001V0001'")
         Assert.Equal("Budget of 2024", Text.Encoding.UTF8.GetString(CType(old, Byte())))
     End Sub
+
+    ' J-005-06: View with the vault's workbook picked opens a read-only copy of it in Excel.
+    <Fact>
+    Public Sub View_OpensTheVaultWorkbookReadOnly()
+        session.Pick = "Excel05 Files\Sheets\Budget.xlsx"
+        Press("btnView")
+        Dim workbook As Microsoft.Office.Interop.Excel.Workbook = app.ActiveWorkbook
+        Assert.Equal("Budget.xlsx", workbook.Name)
+        Assert.Equal("Budget of 2024", IO.File.ReadAllText(workbook.FullName))
+        Assert.True(IO.File.GetAttributes(workbook.FullName).HasFlag(FileAttributes.ReadOnly))
+    End Sub
 End Class

@@ -34,4 +34,15 @@ Partial Public Class PowerpointAddInTests
         Dim old As Object = DVCommon.ModMain.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = 'FLP7000001V0001'")
         Assert.Equal("Roadmap 2024", Text.Encoding.UTF8.GetString(CType(old, Byte())))
     End Sub
+
+    ' J-007-06: View with the vault's presentation picked opens a read-only copy of it in PowerPoint.
+    <Fact>
+    Public Sub View_OpensTheVaultPresentationReadOnly()
+        session.Pick = "Powerpoint07 Files\Decks\Roadmap.pptx"
+        Press("btnView")
+        Dim deck As Microsoft.Office.Interop.PowerPoint.Presentation = app.ActivePresentation
+        Assert.Equal("Roadmap.pptx", deck.Name)
+        Assert.Equal("Roadmap 2024", IO.File.ReadAllText(deck.FullName))
+        Assert.True(IO.File.GetAttributes(deck.FullName).HasFlag(FileAttributes.ReadOnly))
+    End Sub
 End Class

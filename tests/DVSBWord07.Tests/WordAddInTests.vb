@@ -34,4 +34,15 @@ Partial Public Class WordAddInTests
         Dim old As Object = DVCommon.ModMain.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = 'FLW8000001V0001'")
         Assert.Equal("Contract 2024", Text.Encoding.UTF8.GetString(CType(old, Byte())))
     End Sub
+
+    ' J-008-06: View with the vault's document picked opens it read-only in Word.
+    <Fact>
+    Public Sub View_OpensTheVaultDocumentReadOnly()
+        session.Pick = "Word08 Files\Letters\Contract.docx"
+        Press("btnView")
+        Dim doc As Microsoft.Office.Interop.Word.Document = app.ActiveDocument
+        Assert.Equal("Contract.docx", doc.Name)
+        Assert.Equal("Contract 2024", IO.File.ReadAllText(doc.FullName))
+        Assert.True(doc.ReadOnly)
+    End Sub
 End Class
