@@ -8,6 +8,7 @@ Imports Outlook = Microsoft.Office.Interop.Outlook
 ' their own vault folder and rule there and take them away again. Dialogs are answered as a user
 ' would: Yes/OK, and the vault picker gets the test folder.
 Public Class DalviNorTests
+    Implements IDisposable
     Shared ReadOnly Pwd As String = If(Environment.GetEnvironmentVariable("DB_PASSWORD"), "masterkey")
     Shared ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "DalviNorTests")
     Shared ReadOnly Key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Melranex\DVSB")
@@ -30,6 +31,11 @@ Public Class DalviNorTests
         Sql("UPDATE OR INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, FOLDERDELETEFLAG) VALUES ('FDTS000001', 'Tests016', NULL, 'N') MATCHING (FOLDERID)",
             "UPDATE OR INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, FOLDERDELETEFLAG) VALUES ('FDTS000002', 'Mail', 'FDTS000001', 'N') MATCHING (FOLDERID)")
         AddHandler Application.Idle, AddressOf AnswerDialogs
+    End Sub
+
+    ''' <summary>The user of this test stops answering (each test has its own list of dialogs).</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        RemoveHandler Application.Idle, AddressOf AnswerDialogs
     End Sub
 
     Private Shared Sub Sql(ByVal ParamArray statements() As String)
@@ -147,6 +153,26 @@ Public Class DalviNorTests
         Assert.False(Directory.Exists(Path.Combine(tempRoot, "OLMail")))
         Sql("DELETE FROM RULECON WHERE RULEID = 9016", "DELETE FROM RULEACTION WHERE RULEID = 9016", "DELETE FROM RULEMASTER WHERE RULEID = 9016",
             "DELETE FROM OUTLOOKUSERMASTER WHERE USERNAME = 'Rule Tester'")
+    End Sub
+
+    ' J-016-04: Save Items on the selected mail checks for the client (user32 through stubs/User32:
+    ' no client window here, so it is started with "A"), opens the vault picker and saves the mail
+    ' as a file for the client to file, then hands it over.
+    <Fact>
+    Public Sub SaveItems_SavesTheSelectedMailForFiling()
+        Dim store As String = Path.Combine(Work, "Store")
+        If Directory.Exists(store) Then Directory.Delete(store, True)
+        If IO.File.Exists(Path.Combine(Work, "client", "started.txt")) Then IO.File.Delete(Path.Combine(Work, "client", "started.txt"))
+        Dim app As New Outlook.Application(store, "Rule Tester", "rule.tester@example.com")
+        Connect(app)
+        Dim mail As Outlook.MailItem = app.Deliver(NewMail("Minutes of May", "minutes.pdf"))
+        app.ActiveExplorer().AddToSelection(mail)
+        Dim menu As Microsoft.Office.Core.CommandBarPopup = app.ActiveExplorer().CommandBars.FindControl(Id:=30002)
+        CType(menu.Controls("ZenriMex"), Microsoft.Office.Core.CommandBarPopup).Controls.Cast(Of Microsoft.Office.Core.CommandBarControl)().First(Function(c) c.Caption = "Save &Items").Execute()
+        Assert.Contains("frmOpenvault", dialogs)
+        Assert.Equal("A", IO.File.ReadAllText(Path.Combine(Work, "client", "started.txt")).Trim())
+        Dim saved As String = Directory.GetDirectories(Path.GetTempPath()).Select(Function(d) Path.Combine(d, "outlook", "Minutes of May.msg")).Single(AddressOf IO.File.Exists)
+        Assert.True(New FileInfo(saved).Length > 0)
     End Sub
 
     ' J-016-09: each box of the Outlook options page saves its own setting at once.
