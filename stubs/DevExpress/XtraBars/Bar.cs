@@ -127,6 +127,28 @@ namespace DevExpress.XtraBars
             if (host != null) host.FitBars();
         }
 
+        // Mono's overflow can lay out an entry that has come back to the bar as one of its own rows, so it would be drawn
+        // (and clicked) over the bar's first entries; the bar then lays its entries out again before it is drawn.
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            if (Misplaced()) PerformLayout();
+            base.OnPaint(e);
+        }
+
+        // True where an entry shown in the bar does not stand after the one before it.
+        private bool Misplaced()
+        {
+            if (Orientation != Orientation.Horizontal) return false;
+            int right = 0;
+            foreach (ToolStripItem item in Items)
+            {
+                if (item.Placement != ToolStripItemPlacement.Main || !item.Available || item.Alignment != ToolStripItemAlignment.Left) continue;
+                if (item.Bounds.X < right) return true;
+                right = item.Bounds.Right;
+            }
+            return false;
+        }
+
         private void OnLinksChanged()
         {
             dirty = true;
