@@ -11,6 +11,7 @@ Partial Public Class frmMain
     Private Sub InitializeComponentPart3()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
         CType(Me.barEdit, DevExpress.XtraBars.BarLinkContainerItem).LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.mnuCut), New DevExpress.XtraBars.LinkPersistInfo(Me.mnucopy), New DevExpress.XtraBars.LinkPersistInfo(Me.mnuPaste), New DevExpress.XtraBars.LinkPersistInfo(Me.mnuDelete, True), New DevExpress.XtraBars.LinkPersistInfo(Me.mnuRename), New DevExpress.XtraBars.LinkPersistInfo(Me.mnuSelectAll, True), New DevExpress.XtraBars.LinkPersistInfo(Me.mnuProperties), New DevExpress.XtraBars.LinkPersistInfo(Me.mnuEditDesc), New DevExpress.XtraBars.LinkPersistInfo(Me.mnuChangeProfile)})
+        resources.ApplyResources(Me.barEdit, "barEdit")
         Me.barEdit.Name = "barEdit"
         resources.ApplyResources(Me.mnuCut, "mnuCut")
         Me.mnuCut.Id = 104
