@@ -261,7 +261,7 @@ Public Class MainTests_E_Search
                                                    strEditor = edit.GetType.Name
                                                    edit.PerformClick(edit.Properties.Buttons(0))
                                                    Field(Of DevExpress.XtraEditors.LookUpEdit)(frm, "lkpdatecriteria").EditValue = "="
-                                                   Field(Of DevExpress.XtraEditors.DateEdit)(frm, "dtDateEdit").EditValue = New Date(2026, 3, 10)
+                                                   ClickDay(Field(Of DevExpress.XtraEditors.DateEdit)(frm, "dtDateEdit"), New Date(2026, 3, 10))
                                                    Field(Of DevExpress.XtraEditors.SimpleButton)(frm, "btnDateOK").PerformClick()
                                                    strCriteria = CStr(frm.gvProfile.GetRowCellValue(0, "CRITERIA")) & " " & CStr(frm.gvProfile.GetRowCellValue(0, "PROPERTYVALUE1"))
                                                    frm.btnSearch.PerformClick()
@@ -279,5 +279,22 @@ Public Class MainTests_E_Search
             Assert.Contains(ids(0), GridIds(w.Frm))
             Assert.DoesNotContain(ids(1), GridIds(w.Frm))
         End Using
+    End Sub
+
+    ''' <summary>The date box's drop-down button pressed, its calendar turned to the day's month and the day clicked.</summary>
+    Private Shared Sub ClickDay(ByVal edit As DevExpress.XtraEditors.DateEdit, ByVal dtDay As Date)
+        edit.PerformClick(edit.Properties.Buttons(0))
+        Dim cal As MonthCalendar = CType(CType(edit.PopupWindow.Items(0), ToolStripControlHost).Control, MonthCalendar)
+        cal.SetDate(dtDay)
+        For x As Integer = 0 To cal.Width - 1 Step 3
+            For y As Integer = 0 To cal.Height - 1 Step 3
+                If cal.HitTest(x, y).HitArea <> MonthCalendar.HitArea.Date OrElse cal.HitTest(x, y).Time <> dtDay Then Continue For
+                For Each strHandler As String In {"OnMouseDown", "OnMouseUp"}
+                    GetType(Control).GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cal, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+                Next
+                Application.DoEvents()
+                Exit Sub
+            Next
+        Next
     End Sub
 End Class

@@ -75,7 +75,7 @@ namespace DevExpress.XtraEditors
             var r = ClientRectangle;
             foreach (Control c in Controls)
             {
-                if (c == inner || !c.Visible) continue;
+                if (c == inner || c.Width == 0) continue; // (not Visible: that reads false while a parent is hidden)
                 if (c.Dock == DockStyle.Left) { r.X += c.Width; r.Width -= c.Width; }
                 else if (c.Dock == DockStyle.Right) r.Width -= c.Width;
             }

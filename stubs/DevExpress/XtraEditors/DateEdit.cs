@@ -1,27 +1,21 @@
 // Stand-in for the DevExpress WinForms suite (not served by any registry): DateEdit.
 using System;
 using System.ComponentModel;
+using System.Globalization;
 using System.Windows.Forms;
+using DevExpress.XtraEditors.Popup;
+using DevExpress.XtraEditors.PopupForm;
 using DevExpress.XtraEditors.Repository;
 
 namespace DevExpress.XtraEditors
 {
-    /// <summary>A date editor: a real DateTimePicker. EditValue is a DateTime or null (shown blank; Delete clears it).</summary>
+    /// <summary>A date editor: a text box (a date typed in the shown format becomes the value) whose drop-down is a real
+    /// MonthCalendar (the day clicked becomes the value). EditValue is a DateTime or null (shown blank).</summary>
     public class DateEdit : PopupBaseEdit
     {
-        public DateEdit()
-        {
-            var dp = Picker;
-            dp.ValueChanged += (s, e) => { if (!UpdatingInner) SetEditValue(dp.Value, false); };
-            dp.CloseUp += (s, e) => { if (!UpdatingInner && (EditValue == null || EditValue is DBNull)) SetEditValue(dp.Value, false); };
-            dp.KeyDown += (s, e) =>
-            {
-                if ((e.KeyCode == Keys.Delete || e.KeyCode == Keys.Back) && !Properties.ReadOnly && Properties.AllowNullInput != DevExpress.Utils.DefaultBoolean.False) { EditValue = null; e.Handled = true; }
-            };
-        }
-
-        protected override Control CreateInner() => new DateTimePicker { Format = DateTimePickerFormat.Custom };
-        DateTimePicker Picker => (DateTimePicker)InnerControl;
+        PopupBaseForm window;
+        MonthCalendar calendar;
+        public override PopupBaseForm PopupWindow => IsPopupOpen ? window : null;
 
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemDateEdit();
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
@@ -41,7 +35,13 @@ namespace DevExpress.XtraEditors
             set => EditValue = value;
         }
 
-        protected override void OnInnerTextChanged() { }
+        protected override void OnInnerTextChanged()
+        {
+            if (UpdatingInner) return;
+            var text = InnerControl.Text.Trim();
+            if (text.Length == 0) SetEditValue(null, false);
+            else if (DateTime.TryParseExact(text, Properties.DateFormat, CultureInfo.CurrentCulture, DateTimeStyles.None, out var d)) SetEditValue(d, false);
+        }
 
         public override object EditValue
         {
@@ -63,28 +63,27 @@ namespace DevExpress.XtraEditors
             set => EditValue = value;
         }
 
-        protected override void ApplyProperties()
+        protected override void OpenPopupWindow()
         {
-            base.ApplyProperties();
-            if (!(InnerControl is DateTimePicker dp)) return;
-            var p = Properties;
-            dp.Enabled = Enabled && !p.ReadOnly && p.Enabled;
-            dp.MinDate = p.MinValue > DateTimePicker.MinimumDateTime ? p.MinValue : DateTimePicker.MinimumDateTime;
-            dp.MaxDate = p.MaxValue > DateTimePicker.MinimumDateTime && p.MaxValue > dp.MinDate ? p.MaxValue : DateTimePicker.MaximumDateTime;
+            if (window == null)
+            {
+                calendar = new MonthCalendar { MaxSelectionCount = 1, Font = Font };
+                calendar.DateSelected += (s, e) => { EditValue = e.Start; ClosePopup(); };
+                window = new PopupBaseForm(calendar);
+                window.PopupClosed += (s, e) => OnPopupWindowClosed(PopupCloseMode.Normal, true);
+            }
+            if (Properties.MinValue > calendar.MinDate) calendar.MinDate = Properties.MinValue;
+            var day = DateTime == DateTime.MinValue ? DateTime.Today : DateTime;
+            calendar.SetDate(day < calendar.MinDate ? calendar.MinDate : day);
+            window.ShowUnder(this, calendar.Size);
         }
 
-        protected override void UpdateInnerControl()
+        protected override void Dispose(bool disposing)
         {
-            var dp = Picker;
-            var v = EditValue;
-            if (v is DateTime d && d != DateTime.MinValue)
-            {
-                dp.CustomFormat = Properties.DateFormat;
-                if (d < dp.MinDate) d = dp.MinDate;
-                if (d > dp.MaxDate) d = dp.MaxDate;
-                if (dp.Value != d) dp.Value = d;
-            }
-            else dp.CustomFormat = " ";
+            if (disposing) window?.Dispose();
+            base.Dispose(disposing);
         }
+
+        protected override void ClosePopupWindow(PopupCloseMode mode) { window?.Close(); }
     }
 }

@@ -8,7 +8,7 @@ using DevExpress.XtraEditors.Repository;
 
 namespace DevExpress.XtraEditors
 {
-    /// <summary>An editor with a drop-down. Editors whose inner control is a ComboBox or DateTimePicker use its own drop-down;
+    /// <summary>An editor with a drop-down. Editors whose inner control is a ComboBox use its own drop-down;
     /// QueryPopUp/Popup/QueryCloseUp/CloseUp/Closed are raised around it.</summary>
     public class PopupBaseEdit : ButtonEdit, DevExpress.Utils.Win.IPopupControl
     {
@@ -21,18 +21,13 @@ namespace DevExpress.XtraEditors
                 cb.DropDown += (s, e) => { popupOpen = true; Properties.RaisePopup(this); };
                 cb.DropDownClosed += (s, e) => OnInnerClosed();
             }
-            else if (InnerControl is DateTimePicker dp)
-            {
-                dp.DropDown += (s, e) => { popupOpen = true; Properties.RaisePopup(this); };
-                dp.CloseUp += (s, e) => OnInnerClosed();
-            }
         }
 
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemPopupBase();
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public new RepositoryItemPopupBase Properties => (RepositoryItemPopupBase)base.Properties;
         public override string EditorTypeName => "PopupBaseEdit";
-        protected override bool HasOwnDropDownButton => InnerControl is ComboBox || InnerControl is DateTimePicker;
+        protected override bool HasOwnDropDownButton => InnerControl is ComboBox;
 
         public event EventHandler BeforePopup { add => Properties.BeforePopup += value; remove => Properties.BeforePopup -= value; }
         public event CancelEventHandler QueryPopUp { add => Properties.QueryPopUp += value; remove => Properties.QueryPopUp -= value; }
@@ -62,7 +57,6 @@ namespace DevExpress.XtraEditors
         {
             if (Properties.ReadOnly || !Properties.RaiseQueryPopUp(this)) return;
             if (InnerControl is ComboBox cb) { cb.Focus(); cb.DroppedDown = true; }
-            else if (InnerControl is DateTimePicker dp) { dp.Focus(); SendKeys.Send("%{DOWN}"); }
             else { popupOpen = true; OpenPopupWindow(); if (popupOpen) Properties.RaisePopup(this); }
         }
 

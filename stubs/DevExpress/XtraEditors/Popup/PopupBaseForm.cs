@@ -35,6 +35,8 @@ namespace DevExpress.XtraEditors.Popup
         protected override void OnClosed(ToolStripDropDownClosedEventArgs e)
         {
             base.OnClosed(e);
+            // Mono keeps a closed drop-down as the one that takes the next click (disposed or not); an item click lets it go.
+            OnItemClicked(new ToolStripItemClickedEventArgs(host));
             PopupClosed?.Invoke(this, EventArgs.Empty);
         }
 

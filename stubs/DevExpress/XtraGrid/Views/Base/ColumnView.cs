@@ -323,8 +323,15 @@ namespace DevExpress.XtraGrid.Views.Base
             editor.Dispose();
         }
 
+        // Shows the row's values again (also in its open editor, when nothing was typed there).
         public void RefreshRow(int rowHandle)
         {
+            if (cellEditor != null && cellEditorRow == rowHandle && !cellEditorModified)
+            {
+                cellEditor.Properties.LockEvents();
+                cellEditor.EditValue = GetRowCellValue(rowHandle, cellEditorColumn);
+                cellEditor.Properties.UnLockEvents();
+            }
             if (IsShown && IsValidRowHandle(rowHandle)) GridControl.InvalidateRow(rowHandle);
         }
 
