@@ -36,7 +36,7 @@ Public Class CabinetItem
                     If strPath = "" Then
                         strPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), strDVTitleClient & " Checkout Folder")
                     End If
-                    strBasePath = Environment.ExpandEnvironmentVariables(Text.RegularExpressions.Regex.Replace(strPath, "%userprofile%", Environment.GetFolderPath(Environment.SpecialFolder.UserProfile).Replace("$", "$$"), Text.RegularExpressions.RegexOptions.IgnoreCase)).TrimEnd("\"c, "/"c) & "\"
+                    strBasePath = ExpandUserFolder(strPath).TrimEnd("\"c, "/"c) & "\"
                 End If
             Catch ex As Exception
                 WriteLog(ex.ToString)

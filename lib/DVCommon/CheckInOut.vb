@@ -16,8 +16,7 @@ Partial Module ModMain
         Try
             Dim strFolder As String = If(strPath Is Nothing OrElse IsDBNull(strPath), "", CStr(strPath).Trim())
             If strFolder = "" Then Return ""
-            strFolder = System.Text.RegularExpressions.Regex.Replace(strFolder, "%userprofile%", Environment.GetFolderPath(Environment.SpecialFolder.UserProfile).Replace("$", "$$"), System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-            strFolder = Environment.ExpandEnvironmentVariables(strFolder)
+            strFolder = ExpandUserFolder(strFolder)
             If Not strFolder.EndsWith("\") AndAlso Not strFolder.EndsWith("/") Then strFolder &= Path.DirectorySeparatorChar
             Directory.CreateDirectory(strFolder)
             If strFolder <> CStr(strPath) Then objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, strFolder)
@@ -29,6 +28,11 @@ Partial Module ModMain
             End If
             Return ""
         End Try
+    End Function
+
+    ''' <summary>A folder named in a user setting with its environment variables expanded (%UserProfile% for the user's home also where the system has no such variable).</summary>
+    Public Function ExpandUserFolder(ByVal strFolder As String) As String
+        Return Environment.ExpandEnvironmentVariables(System.Text.RegularExpressions.Regex.Replace(strFolder, "%userprofile%", Environment.GetFolderPath(Environment.SpecialFolder.UserProfile).Replace("$", "$$"), System.Text.RegularExpressions.RegexOptions.IgnoreCase))
     End Function
 
     ''' <summary>Records a read-only copy of a document, to be deleted by CleanReadOnlyFiles once it is closed.</summary>
