@@ -5,9 +5,9 @@ Imports DevExpress.XtraTreeList.Nodes
 ' made for the test, the tree's node focused and the grid's rows selected as the user does it.
 Friend Module MainTestsA
 
-    ''' <summary>Runs the window's messages until cond holds (or about 10 seconds pass).</summary>
-    Friend Function WaitUntil(ByVal cond As Func(Of Boolean)) As Boolean
-        For i As Integer = 1 To 200
+    ''' <summary>Runs the window's messages until cond holds (or about intSeconds seconds pass).</summary>
+    Friend Function WaitUntil(ByVal cond As Func(Of Boolean), Optional ByVal intSeconds As Integer = 10) As Boolean
+        For i As Integer = 1 To intSeconds * 20
             Application.DoEvents()
             If cond() Then Return True
             Threading.Thread.Sleep(50)
