@@ -215,6 +215,7 @@ Partial Public Class frmServer
                     p.EnableRaisingEvents = True
                     p.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                     p.StartInfo.FileName = """" & Application.StartupPath & "\DVCERTS\openssl.exe" & """"
+                    If Not File.Exists(Application.StartupPath & "\DVCERTS\openssl.exe") Then p.StartInfo.FileName = "openssl"
                     p.StartInfo.Arguments = "ca -keyfile """ & Application.StartupPath & "\DVCERTS\CoCA.key""" & " -cert """ & Application.StartupPath & "\DVCERTS\CoCA.crt""" & " -revoke """ & Application.StartupPath & "\DVCERTS\eu.crt""" & " -config """ & Application.StartupPath & "\DVCERTS\EndUserConfig.txt"""
                     WriteLogServer("From Process: " & p.StartInfo.Arguments)
                     ' Must be False for the standard output and error streams to be redirected.

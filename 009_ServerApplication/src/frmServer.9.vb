@@ -87,6 +87,7 @@ Partial Public Class frmServer
                 p.EnableRaisingEvents = True
                 p.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                 p.StartInfo.FileName = Chr(34) & Application.StartupPath & "\DVCERTS\openssl.exe" & Chr(34)
+                If Not File.Exists(Application.StartupPath & "\DVCERTS\openssl.exe") Then p.StartInfo.FileName = "openssl"
 
                 p.StartInfo.Arguments = "ca -keyfile " & Chr(34) & Application.StartupPath & "\DVCERTS\CoCA.key" & Chr(34) & " -cert " & Chr(34) & Application.StartupPath & "\DVCERTS\CoCA.crt" & Chr(34) & " -revoke " & Chr(34) & Application.StartupPath & "\DVCERTS\eu.crt" & Chr(34) & " -config " & Chr(34) & Application.StartupPath & "\DVCERTS\EndUserConfig.txt" & Chr(34)
                 WriteLogServer("From Process: " & p.StartInfo.Arguments)

@@ -26,8 +26,10 @@ Public Class CertificatesPageTests
         End If
     End Sub
 
-    <Fact>
-    Public Sub UserCertificateIsIssuedFromTheImportedCompanyCertificate()
+    ' The company CA's zip made with openssl, the console started and the zip imported on the
+    ' Company Certificate page, then the current certificates' page opened for the action; the CA
+    ' is taken out of the machine's store again, where the import puts it.
+    Private Shared Sub WithCompanyCA(ByVal action As Action(Of frmServer, String))
         Connect()
         Exec("DELETE FROM CERTIFICATES")
         Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.CA", Guid.NewGuid().ToString("N"))
@@ -51,14 +53,37 @@ Public Class CertificatesPageTests
                 Handling(AddressOf frm.hypAddcompca.ShowBrowser, Sub(f) Answer(f, strZip))
                 Assert.StartsWith("TestCA (", frm.lblCompanyCA.Text)
                 OpenPage(frm, "DIGITALCERT_CURRENT")
-                Handling(AddressOf frm.btnnewcertificate.PerformClick, Sub(f) Answer(f, strZip))
-                Assert.Equal("admin", frm.gvDigCert_Current.GetRowCellValue(0, "USERNAME"))
+                action(frm, strZip)
             End Using
         Finally
-            ' The import puts the company CA into the machine's store of authorities.
             store.Open(Security.Cryptography.X509Certificates.OpenFlags.ReadWrite)
             store.Remove(ca)
             store.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub UserCertificateIsIssuedFromTheImportedCompanyCertificate()
+        WithCompanyCA(Sub(frm, strZip)
+                          Handling(AddressOf frm.btnnewcertificate.PerformClick, Sub(f) Answer(f, strZip))
+                          Assert.Equal("admin", frm.gvDigCert_Current.GetRowCellValue(0, "USERNAME"))
+                      End Sub)
+    End Sub
+
+    ' Two certificates issued, the first one revoked (Revoke, Yes): its row is marked revoked and
+    ' leaves the list, the other stays valid.
+    <Fact>
+    Public Sub RevokedCertificateLeavesTheOtherValid()
+        WithCompanyCA(Sub(frm, strZip)
+                          Handling(AddressOf frm.btnnewcertificate.PerformClick, Sub(f) Answer(f, strZip))
+                          Handling(AddressOf frm.btnnewcertificate.PerformClick, Sub(f) Answer(f, strZip))
+                          Dim strRevoked As String = frm.gvDigCert_Current.GetRowCellValue(0, "CRID"), strKept As String = frm.gvDigCert_Current.GetRowCellValue(1, "CRID")
+                          frm.gvDigCert_Current.FocusedRowHandle = 0
+                          Answering(AddressOf frm.btnRevokeCert.PerformClick, DialogResult.Yes)
+                          Assert.Equal("2", Scalar("SELECT STATUS FROM CERTIFICATES WHERE CRID='" & strRevoked & "'"))
+                          Assert.Equal("0", Scalar("SELECT STATUS FROM CERTIFICATES WHERE CRID='" & strKept & "'"))
+                          Assert.Equal(1, frm.gvDigCert_Current.RowCount)
+                          Assert.Equal(strKept, frm.gvDigCert_Current.GetRowCellValue(0, "CRID"))
+                      End Sub)
     End Sub
 End Class
