@@ -52,7 +52,7 @@ Partial Public Class frmCabinetWizard
             cmdPrev.Enabled = False
             ' IndexOf returns -1 for a missing key, which makes Images throw and ends the rest of
             ' the setup.
-            PictIcon.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM2"))
+            If objMain IsNot Nothing Then PictIcon.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM2"))
             ' Tag is set with the image so the number stays paired with the "AUM2" icon.
             PictIcon.Tag = 2
             pnlIcon.Visible = False
@@ -67,7 +67,7 @@ Partial Public Class frmCabinetWizard
                 pnlDocID.Visible = False
                 GroupControl1.Location = pnlDocID.Location
             End If
-            PictIconFolder.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM1"))
+            If objMain IsNot Nothing Then PictIconFolder.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM1"))
             PictIconFolder.Tag = 1
             LoadProfile()
             gvProfile.OptionsBehavior.Editable = True

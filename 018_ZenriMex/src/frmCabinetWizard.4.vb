@@ -423,7 +423,7 @@ Partial Public Class frmCabinetWizard
                 objDB.CommitTran()
             End If
             ' When blnwf is True, the explorer tree and tab page are left untouched.
-            If blnwf = False Then
+            If blnwf = False AndAlso objMain IsNot Nothing Then
                 objMain.RefreshTree(objMain.trvExplorer.FocusedNode)
                 ' The new cabinet is found among the focused node's children by comparing each Tag
                 ' with the returned folder ID.
@@ -440,7 +440,7 @@ Partial Public Class frmCabinetWizard
 
             EditHashTable("DV", True)
 
-            If blnwf = False Then
+            If blnwf = False AndAlso objMain IsNot Nothing Then
                 If objMain.strModule <> "Search" Then
                     objMain.FillTabPage()
                 End If

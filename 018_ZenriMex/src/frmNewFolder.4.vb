@@ -475,11 +475,11 @@ Partial Public Class frmNewfolder
 
 
             ' When blnwf is set, the tree and tab page are not refreshed.
-            If Not blnwf Then
+            If Not blnwf AndAlso objMain IsNot Nothing Then
                 objMain.RefreshTree(objMain.trvExplorer.FocusedNode)
             End If
             EditHashTable(StrFolderheadr, True)
-            If Not blnwf Then
+            If Not blnwf AndAlso objMain IsNot Nothing Then
                 If Not objMain.strModule = "Search" Then
                     objMain.FillTabPage()
                 End If

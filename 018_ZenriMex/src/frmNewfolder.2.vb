@@ -37,7 +37,7 @@ Partial Public Class frmNewfolder
         strFullParentIDPath = strpid
         Me.blnwf = blnwf
         Me.strsection = strsection
-        PropProf.ScaleFactor = objMain.scaleFactor
+        If objMain IsNot Nothing Then PropProf.ScaleFactor = objMain.scaleFactor
         If (NewFolderCSV) Then
             pnlFoder.Visible = False
             pnlFolderCSV.Visible = True
@@ -149,14 +149,14 @@ Partial Public Class frmNewfolder
                 ' A template without an icon falls back to icon 1 and keeps the change-icon links.
                 ' A template icon hides them so the icon cannot be changed.
                 If IsDBNull(dtTemplate.Rows(0)("ICONID")) Then
-                    PictIcon.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM1"))
+                    If objMain IsNot Nothing Then PictIcon.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM1"))
                     PictIcon.Tag = 1
-                    PictIconCSV.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM1"))
+                    If objMain IsNot Nothing Then PictIconCSV.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM1"))
                     PictIconCSV.Tag = 1
                 Else
-                    PictIcon.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM" & dtTemplate.Rows(0)("ICONID").ToString))
+                    If objMain IsNot Nothing Then PictIcon.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM" & dtTemplate.Rows(0)("ICONID").ToString))
                     PictIcon.Tag = dtTemplate.Rows(0)("ICONID").ToString
-                    PictIconCSV.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM" & dtTemplate.Rows(0)("ICONID").ToString))
+                    If objMain IsNot Nothing Then PictIconCSV.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM" & dtTemplate.Rows(0)("ICONID").ToString))
                     PictIconCSV.Tag = dtTemplate.Rows(0)("ICONID").ToString
                     HypChangeIcon.Visible = False
                     HypChangeIconCSV.Visible = False
@@ -168,9 +168,9 @@ Partial Public Class frmNewfolder
                     rdoTemplate.SelectedIndex = -1
                     rdoNormal.SelectedIndex = 0
                 End If
-                PictIcon.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM1"))
+                If objMain IsNot Nothing Then PictIcon.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM1"))
                 PictIcon.Tag = 1
-                PictIconCSV.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM1"))
+                If objMain IsNot Nothing Then PictIconCSV.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf("AUM1"))
                 PictIconCSV.Tag = 1
             End If
             dtTemplate.Dispose()

@@ -229,7 +229,7 @@ Partial Public Class frmNewfolder
                 PictIcon.Tag = dsFolderTem.Tables("FOLDERTEMPLATE").Rows(0).Item("ACTUALICON")
                 ' The icon is looked up in the main image list by the key "AUM" plus the
                 ' template's icon ID.
-                PictIcon.Image = objMain.imglstmain.Images.Item(GetIconIDX("AUM" & dsFolderTem.Tables("FOLDERTEMPLATE").Rows(0).Item("ACTUALICON")))
+                If objMain IsNot Nothing Then PictIcon.Image = objMain.imglstmain.Images.Item(GetIconIDX("AUM" & dsFolderTem.Tables("FOLDERTEMPLATE").Rows(0).Item("ACTUALICON")))
                 dsFolderTem.Dispose()
             End If
         Catch ex As Exception

@@ -88,28 +88,33 @@ Public Class OpenvaultTests
         End Using
     End Sub
 
-    ' J-002-16, J-002-08: the drop folder's picker (SCAN) asks the host for a new folder under the
-    ' chosen one, reads the vault again and gives the new folder as the place to file into.
+    ' J-002-16, J-002-08: the drop folder's picker (SCAN) asks the host, the import library (no
+    ' client window in its process), for a new cabinet and a new folder in it, which the client's
+    ' cabinet wizard and new-folder dialog make; the picker reads the vault again and gives the new
+    ' folder as the place to file into.
     <Fact>
-    Public Sub Picker_NewFolder_AsksTheHostAndOffersTheNewFolder()
+    Public Sub Picker_NewCabinetAndFolder_MadeByTheClientsDialogs()
+        Dim strCabinet As String = "Import10 " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim answered As New HashSet(Of Form)
+        Dim answer As EventHandler = Sub(s, e)
+                                         For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso (TypeOf x Is ZenriMex.frmNewfolder OrElse TypeOf x Is ZenriMex.frmCabinetWizard)).ToArray()
+                                             If Not answered.Add(f) Then Continue For
+                                             f.Controls.Find("txtName", True)(0).Text = If(TypeOf f Is ZenriMex.frmNewfolder, "Scans", strCabinet)
+                                             CType(f.Controls.Find(If(TypeOf f Is ZenriMex.frmNewfolder, "cmdSave", "cmdFinish"), True)(0), Button).PerformClick()
+                                         Next
+                                     End Sub
+        AddHandler Application.Idle, answer
         Using dlg As New Openvault.frmOpenvault(DVCommon.ModMain.strUserId, "SCAN", "", False, "*.msg")
-            Dim asked As String = Nothing
-            Dim intBefore As Integer = -1
-            AddHandler dlg.NewCabinetFolder, Sub(blnIsFolder, strPath)
-                                                 asked = blnIsFolder & " " & strPath
-                                                 DVCommon.ModMain.objDB.cmdExecuteNonQuery("INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, FOLDERDELETEFLAG) VALUES ('FDI1000003', 'Scans', 'FDI1000002', 'N')")
-                                             End Sub
+            AddHandler dlg.NewCabinetFolder, AddressOf MainModule.NewCabinetFolder
             Dim result As DialogResult = Pick(dlg, Sub(tree)
-                                                        intBefore = Reports(tree).Nodes.Count
-                                                        tree.SelectedNode = Reports(tree)
+                                                        dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "New cabinet").PerformClick()
+                                                        tree.SelectedNode = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = strCabinet)
                                                         dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "New folder").PerformClick()
                                                         tree.SelectedNode = tree.SelectedNode.Nodes(0)
                                                     End Sub)
+            RemoveHandler Application.Idle, answer
             Assert.Equal(DialogResult.OK, result)
-            Assert.Equal(0, intBefore)
-            Assert.Equal("True FDI1000001\FDI1000002", asked)
-            Assert.Equal("\FDI1000001\FDI1000002\FDI1000003", dlg.arrIDPath(0))
-            Assert.Equal("ZenriMex\Import10 Cabinet\Reports\Scans", dlg.arrNamePath(0))
+            Assert.Equal("ZenriMex\" & strCabinet & "\Scans", dlg.arrNamePath(0))
         End Using
     End Sub
 
