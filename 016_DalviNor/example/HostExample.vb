@@ -10,7 +10,7 @@ Imports Outlook = Microsoft.Office.Interop.Outlook
 ''' PowerPoint it opens a document, connects the add-in and presses its File-menu "Save to" button;
 ''' for Outlook it connects the add-in, lets a mail arrive (NewMail), selects it and presses "Save
 ''' Items" and "Save Attachments", opens it and presses the inspector's "Save Item", sends a draft
-''' (ItemSend); then it shows the Outlook options page and clicks its two boxes. The dialogs the
+''' (ItemSend); then it opens Outlook's options and clicks the two boxes of the add-in's page. The dialogs the
 ''' add-in opens are answered as a user would (Yes, OK, the vault folder given on the command line).
 ''' Usage: DalviNorExample.exe [work folder] [vault folder, e.g. "Examples\Office"]
 ''' </summary>
@@ -76,18 +76,16 @@ Module HostExample
             Next
         Next
 
-        Using page As New DalviNor.DVSBProppage()
-            Dim form As New Form()
-            form.Controls.Add(page)
-            form.Show()
-            For Each box As CheckBox In page.Controls.OfType(Of CheckBox)()
-                box.Checked = Not box.Checked
-                Console.WriteLine("Options page: '" & box.Text.Trim() & "' " & If(box.Checked, "checked", "cleared"))
-            Next
-            Console.WriteLine("Options page: LoadBehavior = " & Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\outlook\Addins\ZenriMex_Addins.Connect").GetValue("LoadBehavior") &
-                              ", ShowOpenDV = " & Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB").GetValue("ShowOpenDV"))
-            form.Close()
-        End Using
+        Dim options As Form = outApp.ShowOptions()
+        Dim tab As TabPage = options.Controls.OfType(Of TabControl)().First().TabPages.Cast(Of TabPage)().First(Function(t) t.Text = "ZenriMex")
+        Console.WriteLine("Outlook: Options opened, page '" & tab.Text & "' of the add-in")
+        For Each box As CheckBox In tab.Controls(0).Controls.OfType(Of CheckBox)()
+            box.Checked = Not box.Checked
+            Console.WriteLine("Options page: '" & box.Text.Trim() & "' " & If(box.Checked, "checked", "cleared"))
+        Next
+        Console.WriteLine("Options page: LoadBehavior = " & Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\outlook\Addins\ZenriMex_Addins.Connect").GetValue("LoadBehavior") &
+                          ", ShowOpenDV = " & Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB").GetValue("ShowOpenDV"))
+        options.AcceptButton.PerformClick()
         Disconnect(olAddin)
     End Sub
 

@@ -899,6 +899,17 @@ Public Class Connect
         End Try
     End Sub
 
+    Private Sub outApp_OptionsPagesAdd(ByVal Pages As Outlook.PropertyPages) Handles outApp.OptionsPagesAdd
+        Try
+            Pages.Add(New DVSBProppage, "ZenriMex")
+        Catch ex As Exception
+            Main.WriteLog(ex.ToString)
+            If Main.show_error = True Then
+                MsgBox(ex.ToString)
+            End If
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Loads the current user's active rules for the direction in filterSendReceive (createDS);
     ''' noRuleToFilter tells when there is none. With blnFilterInbox the Inbox mails received after

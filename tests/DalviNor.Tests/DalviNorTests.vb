@@ -175,12 +175,18 @@ Public Class DalviNorTests
         Assert.True(New FileInfo(saved).Length > 0)
     End Sub
 
-    ' J-016-09: each box of the Outlook options page saves its own setting at once.
+    ' J-016-09: Outlook's options, opened with the add-in connected, show the add-in's page; each of
+    ' its boxes saves its own setting at once.
     <Fact>
     Public Sub OptionsPage_SavesEachBoxToItsOwnSetting()
         Dim addinKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Office\outlook\Addins\ZenriMex_Addins.Connect")
         addinKey.SetValue("LoadBehavior", 0)
-        Using page As New DalviNor.DVSBProppage()
+        Dim store As String = Path.Combine(Work, "Store")
+        If Directory.Exists(store) Then Directory.Delete(store, True)
+        Dim app As New Outlook.Application(store, "Rule Tester", "rule.tester@example.com")
+        Connect(app)
+        Using options As Form = app.ShowOptions()
+            Dim page As Control = options.Controls.OfType(Of TabControl)().Single().TabPages.Cast(Of TabPage)().Single(Function(t) t.Text = "ZenriMex").Controls(0)
             Dim chkShowOpen As CheckBox = page.Controls.OfType(Of CheckBox)().First(Function(c) c.Name = "chkShowOpen")
             Dim chkOutlook As CheckBox = page.Controls.OfType(Of CheckBox)().First(Function(c) c.Name = "chkOutlook")
             chkShowOpen.Checked = True

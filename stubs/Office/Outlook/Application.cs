@@ -4,7 +4,8 @@
 // NewMail, as a mail arriving; MailItem.Send raises ItemSend. ShowItemContextMenu and
 // ShowAttachmentContextMenu are the user's right-click (the add-ins add to the menu in the
 // ...ContextMenuDisplay events); ClickContextMenu closes the menu (ContextMenuClose, raised before
-// the click is handled, as Outlook does) and runs the entry. A program's CreateObject("Outlook.Application")
+// the click is handled, as Outlook does) and runs the entry. ShowOptions is the user opening Tools >
+// Options: the add-ins add their pages (OptionsPagesAdd), each shown on its own tab. A program's CreateObject("Outlook.Application")
 // (its ProgId) gives the Outlook running in the process (Outlook runs once per user), else starts one;
 // CreateItem makes a new mail.
 using System;
@@ -57,6 +58,7 @@ namespace Microsoft.Office.Interop.Outlook
         public event ApplicationEvents_11_ItemContextMenuDisplayEventHandler ItemContextMenuDisplay;
         public event ApplicationEvents_11_AttachmentContextMenuDisplayEventHandler AttachmentContextMenuDisplay;
         public event ApplicationEvents_11_ContextMenuCloseEventHandler ContextMenuClose;
+        public event ApplicationEvents_11_OptionsPagesAddEventHandler OptionsPagesAdd;
 
         private OlContextMenu shownMenu;
 
@@ -83,6 +85,36 @@ namespace Microsoft.Office.Interop.Outlook
         {
             HostEvents.Raise(ContextMenuClose, shownMenu);
             control.Execute();
+        }
+
+        /// <summary>
+        /// The user opens Tools > Options: the add-ins add their pages (OptionsPagesAdd), the dialog shows
+        /// each on a tab of its title; OK applies the pages with changes (Apply) and closes it. Gives the dialog shown.
+        /// </summary>
+        public System.Windows.Forms.Form ShowOptions()
+        {
+            var pages = new PropertyPages();
+            HostEvents.Raise(OptionsPagesAdd, pages);
+            var dialog = new System.Windows.Forms.Form { Text = "Options", ClientSize = new System.Drawing.Size(480, 360) };
+            var tabs = new System.Windows.Forms.TabControl { Dock = System.Windows.Forms.DockStyle.Fill };
+            foreach (var page in pages.Pages)
+            {
+                var tab = new System.Windows.Forms.TabPage(page.Value);
+                tab.Controls.Add(page.Key);
+                tabs.TabPages.Add(tab);
+            }
+            var ok = new System.Windows.Forms.Button { Text = "OK", Dock = System.Windows.Forms.DockStyle.Bottom };
+            ok.Click += (s, e) =>
+            {
+                foreach (var page in pages.Pages)
+                    if (page.Key is PropertyPage p && p.Dirty) p.Apply();
+                dialog.Close();
+            };
+            dialog.Controls.Add(tabs);
+            dialog.Controls.Add(ok);
+            dialog.AcceptButton = ok;
+            dialog.Show();
+            return dialog;
         }
 
         public NameSpace GetNamespace(string Type) => Session;
