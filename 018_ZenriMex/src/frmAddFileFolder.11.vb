@@ -121,7 +121,7 @@ Partial Public Class frmAddFileFolder
             If PropProf.dsFl_Prof Is Nothing OrElse PropProf.dsFl_Prof.Tables.Count = 0 Then PropProf.createDSFl_prof()
             If PropProf.lkpProfile.Properties.DataSource Is Nothing Then PropProf.GetLookupData(strFolderHeader, False, False)
             If strFolderHeader <> "" Then
-                Dim strPath As String = GetPath(strFolderHeader, "N").Split(">"c)(0)
+                Dim strPath As String = GetPath(strFolderHeader, "N").Split(">"c)(1)
                 cmdPath.Text = strPath
                 cmdPath.ToolTip = strPath
                 cmdPath.Tag = strFullParentIDPath
