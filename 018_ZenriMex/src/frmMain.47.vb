@@ -561,7 +561,9 @@ Partial Public Class frmMain
     ''' <summary>Reinstate: archived items go back to the folders they came from.</summary>
     Private Sub popUnachiveGrid_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popUnachiveGrid.ItemClick, popTreeUnarchive.ItemClick
         Try
-            Dim items As List(Of String()) = SelectedItems(CommandOnTree(e, New BarItem() {popTreeUnarchive}, New BarItem() {popUnachiveGrid}))
+            Dim blnTree As Boolean = CommandOnTree(e, New BarItem() {popTreeUnarchive}, New BarItem() {popUnachiveGrid})
+            Dim items As List(Of String()) = SelectedItems(blnTree)
+            If items.Count = 0 OrElse XtraMessageBox.Show(Message("A332"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
             For Each item As String() In items
                 Dim strFrom As String = CStr(DbScalarOrNothing("SELECT FIRST 1 ORIGINALFOLDERID FROM ARCHIVEDFILEFOLDER WHERE FFID=@P0 ORDER BY ARCHIVEDDATE DESC", item(1)) & "").Trim
                 If strFrom = "" OrElse Not IsFileFolderExist(strFrom) Then
@@ -578,6 +580,8 @@ Partial Public Class frmMain
                 EditHashTable(strFrom, True)
             Next
             EditHashTable(ArchiveFolderId, True)
+            ' The tree's folder is shown back in its place (the cabinets read again, its path opened).
+            If blnTree Then RefreshTree(Getnode("DV")) : OpenLocation(items(0)(1))
             RefreshTree(trvExplorer.FocusedNode)
             mnuRefresh_ItemClick(Nothing, Nothing)
         Catch ex As Exception

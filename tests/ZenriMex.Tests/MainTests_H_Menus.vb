@@ -2,7 +2,7 @@ Imports DevExpress.XtraBars
 Imports Xunit
 
 ' frmMain's jobs reached through its own menus: Archive and Reinstate of the tree's menu into the
-' archive cabinet a fresh install has (J-018m-62), the thumbnail column chosen under View >
+' archive cabinet a fresh install has (J-018m-62; Reinstate asks first and shows the folder back in place, issue 46), the thumbnail column chosen under View >
 ' Customize (J-018m-68), Append PDF (J-018m-41), the skins of View > Item Theme (J-018m-06), Export
 ' To of the tree's menu (J-018m-34); and the enterprise items the basic edition hides there (compare
 ' on the Versions tab, J-018m-30; the workflow menu, J-018m-55).
@@ -38,8 +38,13 @@ Public Class MainTests_H_Menus
             ShowFolder(frm, "FD99999998")
             TreeMenu(frm, frm.popRefreshTree)
             ShowFolder(frm, "FD99999998\" & strOld)
+            Answers.Enqueue(DialogResult.Yes)
             TreeMenu(frm, frm.popTreeUnarchive)
             Assert.Equal(strCab & "|0", Scalar("SELECT TRIM(FOLDERHEADER) || '|' || (SELECT COUNT(*) FROM ARCHIVEDFILEFOLDER WHERE FFID = @I) FROM FOLDERSTRUCTURE WHERE FOLDERID = @I", "I", strOld))
+            ' asked as the archive asks; the tree shows the folder back in its cabinet, no longer in the archive
+            Assert.Equal(2, Messages.FindAll(Function(m) m = DVCommon.ModMain.Message("A332")).Count)
+            Assert.Equal(strCab & "\" & strOld, CStr(frm.trvExplorer.FocusedNode("PATH")))
+            Assert.Null(frm.trvExplorer.FindNodeByFieldValue("PATH", "FD99999998\" & strOld))
         Finally
             CloseMain(frm)
         End Try
