@@ -30,7 +30,7 @@ Partial Public Class clsGrid
         End Try
     End Sub
 
-    ''' <summary>The menus follow the rows selected; a right click shows the rows' menu, or the empty area's.</summary>
+    ''' <summary>The menus and the preview follow the row clicked; a right click shows the rows' menu, or the empty area's.</summary>
     Private Sub gvExplorer_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles gvExplorer.MouseUp, lvexplorer.MouseUp
         Try
             ptDragStart = Point.Empty
@@ -45,6 +45,7 @@ Partial Public Class clsGrid
             If intRow < 0 Then view.ClearSelection()
             objMain.GridSelectionMenu(e.Button = MouseButtons.Right, If(objMain.tcmain.SelectedTabPage.Tag = "<Search>", "F", "E"), "N", False)
             StatusbarDisplay()
+            If intRow >= 0 Then objMain.ShowDocumentViewer("")
             If e.Button <> MouseButtons.Right Then Exit Sub
             If intRow >= 0 Then
                 objMain.PopupGridFileFolder.ShowPopup(gdExplorer.PointToScreen(e.Location))

@@ -310,10 +310,10 @@ Partial Public Class frmMain
             WaitCursor()
             blnClickOnGrid = False
             objtree.FillChildrenOnce(e.Node)
-            ' The calendar's node opens the calendar (as its favourite does); leaving it, the tree is the explorer's again.
+            ' The calendar's node opens the calendar (as its favourite does); leaving it or a search, the tree is the explorer's again.
             If CStr(e.Node.Tag) = "Calendar" Then
                 setModuleContext("Calendar")
-            ElseIf strModule = "Calendar" Then
+            ElseIf strModule = "Calendar" OrElse strModule = "Search" Then
                 setModuleContext("Explorer")
             End If
             FillTabPage()

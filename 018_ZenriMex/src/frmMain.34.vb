@@ -242,20 +242,22 @@ Partial Public Class frmMain
                 Return True
             End If
             Dim strName As String = CStr(dt.Rows(0)("FILENAME"))
+            ' A search tab's preview marks the words its search looked for inside the files.
+            Dim strWords As String = If(CStr(tcmain.SelectedTabPage.Tag & "") = "<Search>", strsearchText, "")
             If strName.ToUpperInvariant.EndsWith(".PDF") Then
                 DvDocViewer.Visible = False
                 DvDocViewer.SetNoPreview(False)
                 DvPDFViewer1.ConnectionString = connectionString
                 DvPDFViewer1.DocumentLoadType = DVDevPDFViewer.PDFViewer.DocLoadType.Connection
                 DvPDFViewer1.Visible = True
-                DvPDFViewer1.LoadDocument(strId, strName, "", strUserId, False)
+                DvPDFViewer1.LoadDocument(strId, strName, strWords, strUserId, False)
             Else
                 DvPDFViewer1.Visible = False
                 DvPDFViewer1.setnopreview(False)
                 DvDocViewer.ConnectionString = connectionString
                 DvDocViewer.DocumentLoadType = DVCommon.ModMain.DocLoadType.Connection
                 DvDocViewer.Visible = True
-                DvDocViewer.PreviewDocument(strId, strName, "", strUserId)
+                DvDocViewer.PreviewDocument(strId, strName, strWords, strUserId)
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -331,8 +333,14 @@ Partial Public Class frmMain
         tbtnUpfolder.Visibility = visNav
         tbtnNewFolder.Visibility = visNav
         tbtnSaveSearch.Visibility = If(blnSearch, BarItemVisibility.Always, BarItemVisibility.Never)
+        tbsubSaveSearch.Visibility = visNav
         pnlsearchBottom.Visible = blnSearch
         pnlSpiltSearchBottom.Visible = blnSearch
+        If blnSearch Then Exit Sub
+        ' The explorer's panels a search tab put aside: the task and saved search trees, the folder search box (height 0).
+        trvTask.Visible = True
+        trvSearch.Visible = True
+        If pnlTreeTop.Height = 0 Then CloseFolderSearchTree()
     End Sub
 #End Region
 

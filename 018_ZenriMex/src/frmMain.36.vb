@@ -29,6 +29,10 @@ Partial Public Class frmMain
         barView.Enabled = blnEnable
         barTool.Enabled = blnEnable
         barHelp.Enabled = blnEnable
+        tbtnRecycleBin.Enabled = blnEnable
+        tbtnTask.Enabled = blnEnable
+        tbtnLogout.Enabled = blnEnable
+        tbtnExplorer.Enabled = blnEnable
     End Sub
 
     ''' <summary>

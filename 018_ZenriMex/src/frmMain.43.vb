@@ -387,7 +387,7 @@ Partial Public Class frmMain
     Private Sub DvDocViewer_ShowFullScreen(ByVal e As DVCommon.Events.DocumentCheckoutArg) Handles DvDocViewer.ShowFullScreen
         Try
             If DvDocViewer.FileID Is Nothing Then Exit Sub
-            Using frm As New frmPreview(CStr(DbScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID=@P0", DvDocViewer.FileID)), DvDocViewer.FileID)
+            Using frm As New frmPreview(CStr(DbScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID=@P0", DvDocViewer.FileID)), DvDocViewer.FileID, If(CStr(tcmain.SelectedTabPage.Tag & "") = "<Search>", strsearchText, ""))
                 frm.ShowDialog(Me)
             End Using
         Catch ex As Exception

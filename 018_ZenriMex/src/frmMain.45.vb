@@ -36,6 +36,8 @@ Partial Public Class frmMain
         ElseIf e.Button = MouseButtons.Left Then
             nodDragStart = hi.Node
             ptTreeDown = e.Location
+            ' The node shown before another tab (a search's) was chosen: chosen again, its place is shown again.
+            If hi.Node Is trvExplorer.FocusedNode AndAlso CStr(tcmain.SelectedTabPage.Tag & "") <> CStr(hi.Node("PATH")) Then FillTabPage()
         End If
     End Sub
 

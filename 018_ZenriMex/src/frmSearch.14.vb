@@ -57,6 +57,7 @@ Partial Public Class frmSearch
         objclssearch.VERSION = If(cbkversionnote.Checked AndAlso rdoVersion.SelectedIndex <> 0, 1, 0)
         objclssearch.FLAGNAME = If(cbkflag.Checked, strFlagName, "")
         objclssearch.SEARCHTEXT = mruSearchText.Text.Trim
+        If cbkInsideFile.Checked Then strsearchText = objclssearch.SEARCHTEXT
         objclssearch.TYPEOFSEARCH = If(blnFromProfileSearch, "2", If(blnFromNewTabSearch, "3", "1"))
         objclssearch.PS_TEXTINFILE = If(PS_TEXTINFILE, "")
         objclssearch.PS_DOCID = If(PS_DOCID, "")
