@@ -14,8 +14,8 @@ Partial Module MainModule
     ''' </summary>
     Public Sub setModuleContext(ByVal strContext As String)
         If objMain Is Nothing Then Exit Sub
-        ' Out of a search into the explorer: its tool bar and panels come back.
-        If objMain.strModule = "Search" AndAlso strContext = "Explorer" Then objMain.setToolBar(strContext)
+        ' The explorer: its tool bar and panels (also out of a search or the tasks).
+        If strContext = "Explorer" Then objMain.setToolBar(strContext)
         objMain.strModule = strContext
         objMain.Bar2.Visible = String.Equals(strContext, "Calendar", StringComparison.OrdinalIgnoreCase)
     End Sub

@@ -337,10 +337,12 @@ Partial Public Class frmMain
         pnlsearchBottom.Visible = blnSearch
         pnlSpiltSearchBottom.Visible = blnSearch
         If blnSearch Then Exit Sub
-        ' The explorer's panels a search tab put aside: the task and saved search trees, the folder search box (height 0).
+        ' The explorer's panels a search tab put aside: the task and saved search trees, the folder search box (height 0);
+        ' and the folder's menus for its own (the search tab's are the vault's).
         trvTask.Visible = True
         trvSearch.Visible = True
         If pnlTreeTop.Height = 0 Then CloseFolderSearchTree()
+        MenuOnKeyUp(trvExplorer.FocusedNode, "E")
     End Sub
 #End Region
 
