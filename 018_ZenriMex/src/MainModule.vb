@@ -292,7 +292,7 @@ Public Module MainModule
     Public ScannerSize As String = ""
     Public Scan_ThumbnailSize As Integer = 100
     ' The scanner window's side panels start at the widths of its layout (a width of 0 hid them and their buttons).
-    Public iScanner_LeftPanel_WD As Integer = 280
+    Public iScanner_LeftPanel_WD As Integer = 360
     Public iScanner_RightPanel_WD As Integer = 360
 #End Region
 

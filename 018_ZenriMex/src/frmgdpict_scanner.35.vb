@@ -9,10 +9,13 @@ Partial Public Class frmgdpict_scanner
     Inherits DevExpress.XtraEditors.XtraForm
 
     ' The scanner window's controls and their layout: the ribbon of page and document tools, the
-    ' thumbnails (dvScan) and the page view (GdViewer1) in the middle, the scan panel on the right
-    ' (simple or batch scan with the scanner, its settings, the name, place and profile of what is
-    ' scanned) and the advanced scan options on the left. The pieces declare the controls; each one
-    ' still empty here is made first, through its property so that its Handles methods are joined.
+    ' thumbnails (dvScan) and the page view (GdViewer1) in the middle, the scan panel on the left
+    ' (DockPanel1: simple or batch scan with the scanner, its settings, the name, place and profile
+    ' of a simple scan), shown while pages are scanned and edited, and the batch filing panel on the
+    ' right (DockPanel2: place, names and profiles of the batch's documents), which "File
+    ' documents..." shows in its stead; the advanced scan options slide out over the scan panel.
+    ' The pieces declare the controls; each one still empty here is made first, through its
+    ' property so that its Handles methods are joined.
 
     Private Sub InitializeComponent()
         components = New Container
@@ -34,8 +37,9 @@ Partial Public Class frmgdpict_scanner
         ICGroup(rpgClarity, "Clarity", ttbarbrightness, ttBarContrast, ttbarGamma)
         ICGroup(rpgColor, "Colour", tbtnBnW, tbtnGrayS, tbtnRGB, ttbarRed, ttbargreen, ttbarblue)
         ICGroup(rpgHighlight, "Mark", tbtnHighlight, tbClrHigh, tbtnStamp, tbtnErase, tbtnSelectionErase)
-        ICGroup(rpgEdit, "Edit", tbtnCut, tbtnCopy, tbtnPaste)
-        ICGroup(rpgDelete, "Delete", tbtnDelPg, tbtnPgViewDelPg, tbtnDeleteDoc, tbtnDeletetillend, tbtnDeleteBlnkPg)
+        ' the thumbnails' deletes (enabled with the ribbon) with Edit; Delete is the page view's (its groups show there)
+        ICGroup(rpgEdit, "Edit", tbtnCut, tbtnCopy, tbtnPaste, tbtnDelPg, tbtnDeleteDoc, tbtnDeletetillend, tbtnDeleteBlnkPg)
+        ICGroup(rpgDelete, "Delete", tbtnPgViewDelPg)
         ICGroup(rpgMerge, "Documents", tbtnPrevDoc, tbtnNextDoc, tbtnMrgPrev, tbtnMrgNext, tbtnSplit)
         ICGroup(rpgSplitPgview, "Split", tbtnSplitPgView)
         ICGroup(rpgRescan, "Rescan", tbtnInsertRescan, tbtnReplaceRescan, tbtnReplaceSelRescan)
@@ -133,16 +137,24 @@ Partial Public Class frmgdpict_scanner
         gdUndo.MainView = gvUndo
         PopContlCntrUndo.Controls.Add(gdUndo)
         PopContlCntrUndo.Ribbon = RibbonControlScanner
-        PopupControlContainer1.Size = New Size(200, 120)
+        ' the page popup (a right click on a page): a bar of the page commands in its container
+        PopupControlContainer1.Size = New Size(180, 150)
         PopupControlContainer1.Ribbon = RibbonControlScanner
+        StandaloneBarDockControl2.Dock = DockStyle.Fill
+        StandaloneBarDockControl2.IsVertical = True
+        PopupControlContainer1.Controls.Add(StandaloneBarDockControl2)
+        Bar4.DockStyle = BarDockStyle.Standalone
+        Bar4.StandaloneBarDockControl = StandaloneBarDockControl2
+        Bar4.AddItems(New BarItem() {poptbtncut, poptbtncopy, poptbtnPaste, tbtnDelPg, tbtnDeletetillend, poptbtnSplit})
+        BarManager1.Bars.Add(Bar4)
 
-        ' ---- right: the scan panel ----
+        ' ---- left: the scan panel ----
         DockManager1.Form = Me
-        DockPanel2.Text = "Scan"
-        DockPanel2.Dock = DockingStyle.Right
-        DockPanel2.Width = 360
-        DockPanel2.Controls.Add(DockPanel2_Container)
-        DockPanel2_Container.Dock = DockStyle.Fill
+        DockPanel1.Text = "Scan"
+        DockPanel1.Dock = DockingStyle.Left
+        DockPanel1.Width = 360
+        DockPanel1.Controls.Add(DockPanel1_Container)
+        DockPanel1_Container.Dock = DockStyle.Fill
         pnlRadiogrpscanner.Dock = DockStyle.Top
         pnlRadiogrpscanner.Height = 34
         rdgScanner.Properties.Items.AddRange(New DevExpress.XtraEditors.Controls.RadioGroupItem() {
@@ -151,7 +163,7 @@ Partial Public Class frmgdpict_scanner
         ICPlace(rdgScanner, pnlRadiogrpscanner, 6, 4, 330, 26)
         pnlSimpleScan.Dock = DockStyle.Fill
         pnlbatchscan.Dock = DockStyle.Fill
-        DockPanel2_Container.Controls.AddRange(New Control() {pnlSimpleScan, pnlbatchscan, pnlsavebtn, pnlRadiogrpscanner})
+        DockPanel1_Container.Controls.AddRange(New Control() {pnlSimpleScan, pnlbatchscan, pnlsavebtn, pnlRadiogrpscanner})
 
         ' simple scan
         GroupControl1.Text = "Scanner"
@@ -181,7 +193,7 @@ Partial Public Class frmgdpict_scanner
         PropProfSim.Dock = DockStyle.Fill
         grpsimprofile.Controls.Add(PropProfSim)
         ' Scan, Import and Close below both scan panels: Scan and Close serve the batch scan too (its
-        ' Import is its own panel's; the mode change hides the simple Import)
+        ' imports are the filing panel's; the mode change hides the simple Import)
         pnlsavebtn.Dock = DockStyle.Bottom
         pnlsavebtn.Height = 36
         ICPlace(btnScan, pnlsavebtn, 8, 6, 100, 24, "&Scan")
@@ -197,13 +209,23 @@ Partial Public Class frmgdpict_scanner
         ' batch scan
         GroupControl3.Text = "Scanner"
         GroupControl3.Dock = DockStyle.Top
-        GroupControl3.Height = 104
+        GroupControl3.Height = 128
         ICPlace(lblBatScannerName, GroupControl3, 8, 28, 220, 16, "")
         ICPlace(hypbatChngScan, GroupControl3, 236, 26, 100, 18, "Change")
         ICPlace(Label6, GroupControl3, 8, 54, 70, 16, "Settings:")
         ICPlace(lkpBatScanSettings, GroupControl3, 80, 51, 180, 20)
         ICPlace(hypAddEditScanSetting, GroupControl3, 266, 53, 80, 18, "Add/edit")
         ICPlace(chkBatUI, GroupControl3, 6, 78, 330, 19, "Show the scanner's own window")
+        ICPlace(btnOptBatch, GroupControl3, 8, 100, 90, 24, "Options...")
+        pnlbatchscan.Controls.Add(GroupControl3)
+        pnlbatchscan.Visible = False
+
+        ' ---- right: the batch filing panel ----
+        DockPanel2.Text = "File documents"
+        DockPanel2.Dock = DockingStyle.Right
+        DockPanel2.Width = 360
+        DockPanel2.Controls.Add(DockPanel2_Container)
+        DockPanel2_Container.Dock = DockStyle.Fill
         grpTreeSection.Text = "Location"
         grpTreeSection.Dock = DockStyle.Top
         grpTreeSection.Height = 170
@@ -231,23 +253,18 @@ Partial Public Class frmgdpict_scanner
         ICPlace(txtBatFlSep, grpBatDocOpt, 236, 79, 104, 20)
         grpbatProfile.Text = "Profile"
         grpbatProfile.Dock = DockStyle.Fill
-        pnlbatchscan.Controls.Add(grpbatProfile)
-        Dim pnlBatButtons As New PanelControl With {.Dock = DockStyle.Bottom, .Height = 64}
+        Dim pnlBatButtons As New PanelControl With {.Dock = DockStyle.Bottom, .Height = 36}
         ICPlace(btnBatImport, pnlBatButtons, 8, 6, 110, 24, "Import &all")
         ICPlace(btnBatImportSel, pnlBatButtons, 124, 6, 110, 24, "Import &selected")
         ICPlace(btnApplyToAll, pnlBatButtons, 240, 6, 100, 24, "Apply to all")
-        ICPlace(btnOptBatch, pnlBatButtons, 8, 34, 110, 24, "Options...")
-        pnlbatchscan.Controls.AddRange(New Control() {pnlBatButtons, grpBatDocOpt, grpTreeSection, GroupControl3})
-        pnlbatchscan.Visible = False
+        DockPanel2_Container.Controls.AddRange(New Control() {grpbatProfile, pnlBatButtons, grpBatDocOpt, grpTreeSection})
 
-        ' ---- left: advanced scan options ----
-        DockPanel1.Text = "Scan options"
-        DockPanel1.Dock = DockingStyle.Left
-        DockPanel1.Width = 280
-        DockPanel1.Controls.Add(DockPanel1_Container)
-        DockPanel1_Container.Dock = DockStyle.Fill
+        ' ---- advanced scan options, slid out over the scan panel by Options... ----
         grpAdvancedOptions.Text = "Advanced options"
-        ICPlace(grpAdvancedOptions, DockPanel1_Container, 0, 0, 276, 420)
+        ICPlace(grpAdvancedOptions, Me, 0, 220, 276, 420)
+        grpAdvancedOptions.Visible = False
+        btnsimopt.Tag = "OTHER OPTIONS>>"
+        btnOptBatch.Tag = "OTHER OPTIONS>>"
         Dim y As Integer = 28
         For Each pair As Tuple(Of String, Control) In {Tuple.Create("Mode:", CType(cmbScanMode, Control)), Tuple.Create("Quality:", CType(cmbQuality, Control)),
                                                        Tuple.Create("Paper:", CType(cmbPaperSize, Control)), Tuple.Create("File format:", CType(cmbFileFormat, Control)),
@@ -275,11 +292,12 @@ Partial Public Class frmgdpict_scanner
         spnBrig.Properties.MinValue = -100 : spnBrig.Properties.MaxValue = 100
         spnContrast.Properties.MinValue = -100 : spnContrast.Properties.MaxValue = 100
         spnThres.Properties.MaxValue = 255
-        DockPanel1.Visibility = DockVisibility.Hidden
+        DockPanel2.Visibility = DockVisibility.Hidden
         DockManager1.RootPanels.AddRange(New DockPanel() {DockPanel2, DockPanel1})
 
         Controls.AddRange(New Control() {pnlMiddle, RibbonControlScanner, barDockControlLeft, barDockControlRight, barDockControlBottom, barDockControlTop})
         DockManager1.TopZIndexControls.AddRange(New String() {"barDockControlTop", "barDockControlBottom", "barDockControlLeft", "barDockControlRight", "RibbonControlScanner"})
+        pnlMiddle.BringToFront() ' docked last: the pages fill what the panels leave
 
         ' ---- handlers no Handles clause joins ----
         AddHandler btnScan.Click, AddressOf btnScan_Click

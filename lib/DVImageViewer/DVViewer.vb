@@ -860,16 +860,22 @@ Public Class DVViewer
         If TypeOf hit Is PageDetails Then
             Dim page = DirectCast(hit, PageDetails)
             If e.Button = MouseButtons.Left OrElse Not selPages.Contains(page.PageId) Then FocusTo(page.DocId, page.PageId, extend, range)
-            If e.Button = MouseButtons.Right Then RaiseEvent PerformPageRightClick(e)
+            If e.Button = MouseButtons.Right Then RaiseEvent PerformPageRightClick(OnScreen(e))
         ElseIf TypeOf hit Is DocDetails Then
             Dim doc = DirectCast(hit, DocDetails)
             If e.Button = MouseButtons.Left OrElse Not selDocs.Contains(doc.DocId) Then FocusTo(doc.DocId, -1, extend)
-            If e.Button = MouseButtons.Right Then RaiseEvent PerformDocumentRightClick(e)
+            If e.Button = MouseButtons.Right Then RaiseEvent PerformDocumentRightClick(OnScreen(e))
         ElseIf e.Button = MouseButtons.Left Then
             FocusTo(-1, -1)
         End If
         OnMouseDown(e)
     End Sub
+
+    ''' <summary>A right click as the right-click events give it: at its point on the screen, where the host opens its menu.</summary>
+    Private Function OnScreen(ByVal e As MouseEventArgs) As MouseEventArgs
+        Dim p = canvas.PointToScreen(e.Location)
+        Return New MouseEventArgs(e.Button, e.Clicks, p.X, p.Y, e.Delta)
+    End Function
 
     Private Sub CanvasDoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs)
         Dim hit = HitTest(e.Location)

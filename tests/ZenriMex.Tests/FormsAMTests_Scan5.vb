@@ -4,7 +4,8 @@ Imports Xunit
 ' The scanner window (frmgdpict_scanner) in batch mode, as the main window's Scan opens it on the
 ' folder chosen in the tree: Batch scan chosen, its Scan acquires the pages of the folder scanner (the
 ' image files of its default folder, the Scans folder of the user's documents), "scan more?" is
-' answered Done, and Import all files the scanned documents into the folder (J-018-AM19, AM22, AM24).
+' answered Done, and File documents' Import all files the scanned documents into the folder
+' (J-018-AM19, AM22, AM24).
 Public Class FormsAMTests_Scan5
 
     ''' <summary>Page pictures laid in the folder scanner (its folder, as README names it), named in page order.</summary>
@@ -94,16 +95,20 @@ Public Class FormsAMTests_Scan5
             Dim strCab As String = NewCabinet(Unique("Batch"))
             Dim strFolder As String = NewSubfolder(strCab, "2026")
             Dim intPages As Integer = -1
-            Dim blnScanShown As Boolean = False
+            Dim intAgain As Integer = -1
             KeepingSettings(Sub() ScanInWindow(frm, strCab & "\" & strFolder, Sub(scanner)
                                                                     scanner.rdgScanner.SelectedIndex = 1 ' Batch scan
-                                                                    blnScanShown = scanner.btnScan.Visible AndAlso scanner.DockPanel2.Width > 0 ' (its panel as wide as the layout makes it)
                                                                     scanner.btnScan.PerformClick()
                                                                     intPages = scanner.dvScan.GetFocusedDocumentPageCount
+                                                                    scanner.btnFileDocs.PerformClick()
                                                                     BatchButton(scanner, "btnBatImport").PerformClick() ' Import all
+                                                                    ' the scan panel is back with its Scan: the next batch
+                                                                    OnDialog("frmdialogscan") = Sub(d) CType(d, ZenriMex.frmdialogscan).btnDone.PerformClick()
+                                                                    scanner.btnScan.PerformClick()
+                                                                    intAgain = scanner.dvScan.GetFocusedDocumentPageCount
                                                                 End Sub))
-            Assert.True(blnScanShown)
             Assert.Equal(2, intPages)
+            Assert.Equal(2, intAgain)
             Dim stored As List(Of String) = StoredPages(strFolder)
             Assert.Equal(1, stored.Count)
             Assert.EndsWith(".pdf:2", stored(0))
@@ -133,6 +138,7 @@ Public Class FormsAMTests_Scan5
                                 ZenriMex.MainModule.editXml("ScanSettingID", strSetting)
                                 ScanInWindow(frm, strCab, Sub(scanner)
                                                                       scanner.btnScan.PerformClick()
+                                                                      scanner.btnFileDocs.PerformClick()
                                                                       BatchButton(scanner, "btnBatImport").PerformClick() ' Import all
                                                                   End Sub)
                             End Sub)

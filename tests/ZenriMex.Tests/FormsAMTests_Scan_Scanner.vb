@@ -90,6 +90,74 @@ Public Class FormsAMTests_Scan_Scanner
         scanner.dvScan.MovePosition(DVImageViewer.DVViewer.MoveTo.First)
     End Sub
 
+    ''' <summary>The entry a click at the middle of this entry lands on; the middle lies inside the window.</summary>
+    Private Shared Function Hit(ByVal scanner As Form, ByVal entry As ToolStripItem) As ToolStripItem
+        Dim pt As New Drawing.Point(entry.Bounds.X + entry.Bounds.Width \ 2, entry.Bounds.Y + entry.Bounds.Height \ 2)
+        Assert.True(scanner.Bounds.Contains(entry.Owner.PointToScreen(pt)), entry.Text & " is drawn outside the window")
+        Return entry.Owner.GetItemAt(pt)
+    End Function
+
+    ''' <summary>The tool strips shown in a control.</summary>
+    Private Shared Function Strips(ByVal ctl As Control) As IEnumerable(Of ToolStrip)
+        Return ctl.Controls.Cast(Of Control).Where(Function(c) c.Visible).SelectMany(Function(c) If(TypeOf c Is ToolStrip, {CType(c, ToolStrip)}, Strips(c)))
+    End Function
+
+    ''' <summary>Clicks the enabled entry of that caption where it is drawn among the strips (a group collapsed into its button: in its drop-down).</summary>
+    Private Shared Sub ClickEntry(ByVal scanner As Form, ByVal ctl As Control, ByVal strCaption As String)
+        Dim entry As ToolStripItem = Hit(scanner, Strips(ctl).SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)).First(Function(i) i.Available AndAlso i.Text = strCaption))
+        If TypeOf entry Is ToolStripDropDownButton Then
+            CType(entry, ToolStripDropDownButton).ShowDropDown()
+            entry = Hit(scanner, CType(entry, ToolStripDropDownButton).DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = strCaption))
+        End If
+        Assert.True(entry.Enabled, strCaption)
+        entry.PerformClick()
+    End Sub
+
+    ''' <summary>A mouse event of that name on the thumbnails, at the middle of the first page drawn.</summary>
+    Private Shared Sub OnFirstPage(ByVal scanner As ZenriMex.frmgdpict_scanner, ByVal strEvent As String, ByVal button As MouseButtons)
+        Dim canvas As Control = scanner.dvScan.Controls(0)
+        Dim tiles = CType(GetType(DVImageViewer.DVViewer).GetField("tiles", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(scanner.dvScan), List(Of KeyValuePair(Of Drawing.Rectangle, Object)))
+        Dim r As Drawing.Rectangle = tiles.First(Function(t) TypeOf t.Value Is DVImageViewer.DVViewer.PageDetails).Key
+        GetType(Control).GetMethod(strEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(canvas, {New MouseEventArgs(button, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub ScannedPagesAreEditedFromTheRibbonAndThePagePopupWhereDrawn()
+        Dim strDir As String = ScanPages(New Drawing.Size(300, 400), New Drawing.Size(300, 400))
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim counts As New List(Of Integer)
+            Dim files As New List(Of String)
+            Dim strName As String = "edited" & Guid.NewGuid.ToString("N").Substring(0, 6)
+            Dim pages As List(Of String) = ScanAndImport(frm, NewCabinet(Unique("Scanned")), strDir, strName,
+                                                         Sub(scanner)
+                                                             ' thumbnails: a right click on the first page, Delete page in its popup; Undo
+                                                             OnFirstPage(scanner, "OnMouseDown", MouseButtons.Right)
+                                                             Assert.True(scanner.PopupControlContainer1.Visible)
+                                                             Answers.Enqueue(DialogResult.Yes) ' delete the selected page?
+                                                             ClickEntry(scanner, scanner.PopupControlContainer1, "Delete page")
+                                                             counts.Add(scanner.dvScan.GetFocusedDocumentPageCount)
+                                                             ClickEntry(scanner, scanner.RibbonControlScanner, "Undo")
+                                                             counts.Add(scanner.dvScan.GetFocusedDocumentPageCount)
+                                                             ' page view of the first page: Rotate left, Despeckle, Undo (the despeckled file back to the turned one)
+                                                             OnFirstPage(scanner, "OnMouseDoubleClick", MouseButtons.Left)
+                                                             ClickEntry(scanner, scanner.RibbonControlScanner, "Rotate left")
+                                                             files.Add(scanner.dvScan.GetFocusedPageInfo.FileName)
+                                                             ClickEntry(scanner, scanner.RibbonControlScanner, "Despeckle")
+                                                             files.Add(scanner.dvScan.GetFocusedPageInfo.FileName)
+                                                             ClickEntry(scanner, scanner.RibbonControlScanner, "Undo")
+                                                             files.Add(scanner.dvScan.GetFocusedPageInfo.FileName)
+                                                         End Sub)
+            Assert.Equal({1, 2}, counts)
+            Assert.NotEqual(files(0), files(1))
+            Assert.Equal(files(0), files(2))
+            Assert.Equal({"wide", "tall"}, pages)
+        Finally
+            CloseMain(frm)
+            Directory.Delete(strDir, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ScanFromTheMainWindowFilesTheScannedPagesIntoTheChosenFolder()
         Dim strDir As String = ScanPages(New Drawing.Size(300, 400), New Drawing.Size(400, 300))
