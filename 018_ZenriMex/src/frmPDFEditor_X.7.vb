@@ -31,6 +31,7 @@ Partial Public Class frmPDFEditor_X
         uiInst = CType(pdfctrl.Inst.GetExtension("UIX"), PDFXEdit.IUIX_Inst)
         fsInst = CType(pdfctrl.Inst.GetExtension("AFS"), PDFXEdit.IAFS_Inst)
         auxInst = CType(pdfctrl.Inst.GetExtension("AUX"), PDFXEdit.IAUX_Inst)
+        pxcInst = CType(pdfctrl.Inst.GetExtension("PXC"), PDFXEdit.IPXC_Inst)
         nIDS = PdfXChangeIDs(pdfctrl.Inst)
         AddHandler Me.Activated, AddressOf frmPDFEditor_X_Activated
         AddHandler Me.FormClosing, AddressOf frmPDFEditor_X_FormClosing
@@ -48,6 +49,8 @@ Partial Public Class frmPDFEditor_X
                 pdfctrl.OpenDocFromPath(strfladrs)
             End If
             If PdfEditorCommandHandlerobj Is Nothing Then PdfEditorCommandHandlerobj = New PdfEditorCommandHandler
+            ' the window the commands' handler acts on (its activation sets it too; a window shown without a window manager is not activated)
+            frmobjpdfeditor = Me
             ' A checked-out document gets the check-in and undo commands; every document the
             ' import and the save-as commands.
             If strmode = "EDIT" Then
@@ -57,6 +60,11 @@ Partial Public Class frmPDFEditor_X
                 CreateMenuCommand(pdfctrl.Inst.Str2ID("cmd.import", True), "import")
             End If
             CreateDropDownMenu()
+            ' and the conversions to Word, Excel and PowerPoint and OCR (by the ids their commands are found by)
+            CreateMenuCommand(pdfctrl.Inst.Str2ID("cmd.SavePDFasDoc", True), "savepdfasdoc")
+            CreateMenuCommand(pdfctrl.Inst.Str2ID("cmd.SavePDFasXlsx", True), "savepdfasxlsx")
+            CreateMenuCommand(pdfctrl.Inst.Str2ID("cmd.SavePDFasPptx", True), "savepdfaspptx")
+            CreateMenuCommand(pdfctrl.Inst.Str2ID("cmd.OCRDocument", True), "OCRDocument")
             If strmode = "EDIT" AndAlso FileID <> "" Then
                 Dim dtSec As DataTable = objDB.cmdDataTable("SELECT SECURITYID, OWNERID, NOTES, FILEDESC, FOLDERID FROM CONTAINER WHERE FILEID='" & Replace(FileID, "'", "''") & "'")
                 If dtSec.Rows.Count > 0 Then

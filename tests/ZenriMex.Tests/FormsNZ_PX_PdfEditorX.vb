@@ -3,7 +3,8 @@
 ' The full PDF editor frmPDFEditor_X (J-018-N18): the grid's PDF opened from the main window's
 ' Advanced Edit (checked out into the user's check-out folder), its stamp put on the first page, then
 ' the editor closed, which checks it in (the check-in dialog, a new version chosen): the document
-' becomes version 2 whose content is the stamped PDF, and the content replaced is kept as version 1.
+' becomes version 2 whose content is the stamped PDF, and the content replaced is kept as version 1;
+' its Convert to Word writes the PDF's pages into the check-out folder's Docsvault.
 Public Class FormsNZ_PX_PdfEditorX
     ''' <summary>The text of page intPage of a stored PDF holds strText.</summary>
     Private Shared Function PageHolds(ByVal data() As Byte, ByVal intPage As Integer, ByVal strText As String) As Boolean
@@ -19,6 +20,47 @@ Public Class FormsNZ_PX_PdfEditorX
             IO.File.Delete(strFile)
         End Try
     End Function
+
+    <Fact>
+    Public Sub ConvertToWordOnTheEditorsToolBarWritesBothPages()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim strOut As String = CStr(ZenriMex.MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CheckOutPath, Nothing)) & "Docsvault"
+        Dim before As String() = If(IO.Directory.Exists(strOut), IO.Directory.GetDirectories(strOut), New String() {})
+        Try
+            Dim original() As Byte = Nothing
+            FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "convert", original)
+            ' the icons of the editor's commands lie beside the program, as its install leaves them (here the test runner)
+            For Each strIcon As String In IO.Directory.GetFiles(IO.Path.GetDirectoryName(GetType(ZenriMex.frmMain).Assembly.Location), "*32*.png")
+                If Not IO.File.Exists(IO.Path.Combine(Application.StartupPath, IO.Path.GetFileName(strIcon))) Then IO.File.Copy(strIcon, IO.Path.Combine(Application.StartupPath, IO.Path.GetFileName(strIcon)))
+            Next
+            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+            frm.tbtnsubAdvanceEdit.PerformClick()
+            Dim editor As ZenriMex.frmPDFEditor_X = Application.OpenForms.OfType(Of ZenriMex.frmPDFEditor_X).Single
+            Try
+                Dim tools As ToolStrip = editor.pdfctrl.Controls.OfType(Of ToolStrip).First(Function(t) Not TypeOf t Is StatusStrip)
+                ' Save As drops down the editor's copy commands; Convert to Word is clicked where it is drawn
+                Assert.Contains("Save Copy To Melranex", tools.Items.OfType(Of ToolStripSplitButton).Single(Function(i) i.Text = "Save As").DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
+                Dim entry As ToolStripItem = tools.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Convert to Word")
+                Dim shown As ToolStrip = tools
+                If entry.Placement = ToolStripItemPlacement.Overflow Then
+                    tools.OverflowButton.ShowDropDown() ' (the bar's chevron)
+                    shown = tools.OverflowButton.DropDown
+                End If
+                shown.GetItemAt(entry.Bounds.X + entry.Bounds.Width \ 2, entry.Bounds.Y + entry.Bounds.Height \ 2).PerformClick()
+            Finally
+                editor.Dispose()
+            End Try
+            Dim strDocx As String = IO.Directory.GetDirectories(strOut).Except(before).SelectMany(Function(d) IO.Directory.GetFiles(d, "*.docx")).Single
+            Using zip As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(strDocx)
+                Assert.Equal({"alpha", "bravo"}, Xml.Linq.XDocument.Load(zip.GetEntry("word/document.xml").Open()).Descendants().Where(Function(x) x.Name.LocalName = "t").Select(Function(x) x.Value))
+            End Using
+        Finally
+            For Each strDir As String In If(IO.Directory.Exists(strOut), IO.Directory.GetDirectories(strOut).Except(before), Enumerable.Empty(Of String))
+                IO.Directory.Delete(strDir, True)
+            Next
+            CloseMain(frm)
+        End Try
+    End Sub
 
     <Fact>
     Public Sub ClosingTheEditorChecksThePdfInAsVersionTwo()

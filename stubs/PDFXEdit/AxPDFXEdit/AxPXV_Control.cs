@@ -34,6 +34,7 @@ namespace AxPDFXEdit
             inst = new PxvInst(host);
             host.BarsChanged += BuildToolbar;
             host.RunBuiltIn = RunBuiltIn;
+            host.DocumentChanged = () => ShowPage(page);
             view.Controls.Add(picture);
             var previous = new ToolStripButton("<", null, (s, e) => ShowPage(page - 1));
             var next = new ToolStripButton(">", null, (s, e) => ShowPage(page + 1));
@@ -138,6 +139,7 @@ namespace AxPDFXEdit
                     Save(null);
                     break;
                 case "cmd.Save_As":
+                case "cmd.Save_As_Editor":
                     using (var dialog = new SaveFileDialog { Filter = "PDF Documents (*.pdf)|*.pdf", FileName = Path.GetFileName(document.Path ?? "") })
                         if (dialog.ShowDialog(this) == DialogResult.OK)
                         {
@@ -199,7 +201,10 @@ namespace AxPDFXEdit
             return shown ? UIX_CmdItemVisibility.uixItemVisibilityVisible : UIX_CmdItemVisibility.uixItemVisibilityHidden;
         }
 
-        /// <summary>Every visible bar's items as buttons: the editor's own commands run here, the client's call its handler.</summary>
+        /// <summary>
+        /// Every visible bar's items as buttons (an item with a menu under it as a split button with the menu's items): the
+        /// editor's own commands run here, the client's call its handler.
+        /// </summary>
         private void BuildToolbar()
         {
             tools.Items.Clear();
@@ -211,23 +216,44 @@ namespace AxPDFXEdit
                     tools.Items.Add(new ToolStripSeparator());
                 foreach (UiCmdItem item in bar.Items)
                 {
-                    var cmd = (UiCmd)item.Cmd;
-                    if (cmd.Hidden)
+                    ToolStripItem button = Entry(item, item.SubMenu is UiCmdBar ? (ToolStripItem)new ToolStripSplitButton() : new ToolStripButton());
+                    if (button == null)
                         continue;
-                    var button = new ToolStripButton(cmd.Title ?? cmd.Name) { ToolTipText = cmd.Tip, Enabled = !cmd.Offline };
-                    if (cmd.Icon is UiIcon)
-                        button.Image = ((UiIcon)cmd.Icon).Image;
-                    UiCmdItem clicked = item;
-                    button.Click += (s, e) =>
-                    {
-                        if (cmd.Handler != null)
-                            cmd.Handler.OnNotify(1, cmd, clicked, null, 0);
-                        else
-                            RunBuiltIn(cmd.Name);
-                    };
+                    if (button is ToolStripSplitButton)
+                        foreach (UiCmdItem sub in ((UiCmdBar)item.SubMenu).Items)
+                        {
+                            ToolStripItem entry = Entry(sub, new ToolStripMenuItem());
+                            if (entry != null)
+                                ((ToolStripSplitButton)button).DropDownItems.Add(entry);
+                        }
                     tools.Items.Add(button);
                 }
             }
+        }
+
+        /// <summary>The entry given, showing the item's command and running it when clicked; null for a hidden command.</summary>
+        private ToolStripItem Entry(UiCmdItem item, ToolStripItem entry)
+        {
+            var cmd = (UiCmd)item.Cmd;
+            if (cmd.Hidden)
+                return null;
+            entry.Text = cmd.Title ?? cmd.Name;
+            entry.ToolTipText = cmd.Tip;
+            entry.Enabled = !cmd.Offline;
+            if (cmd.Icon is UiIcon)
+                entry.Image = ((UiIcon)cmd.Icon).Image;
+            EventHandler run = (s, e) =>
+            {
+                if (cmd.Handler != null)
+                    cmd.Handler.OnNotify(1, cmd, item, null, 0);
+                else
+                    RunBuiltIn(cmd.Name);
+            };
+            if (entry is ToolStripSplitButton)
+                ((ToolStripSplitButton)entry).ButtonClick += run;
+            else
+                entry.Click += run;
+            return entry;
         }
 
         protected override void OnResize(EventArgs e)

@@ -22,6 +22,8 @@ namespace PDFXEditStandIn
         public Func<int, bool> RaiseEvent;
         /// <summary>Runs one of the editor's own commands (save, save as ...).</summary>
         public Action<string> RunBuiltIn;
+        /// <summary>Shows the document again (an operation changed its pages).</summary>
+        public Action DocumentChanged;
 
         public EditorHost()
         {
@@ -29,7 +31,7 @@ namespace PDFXEditStandIn
             Ui = new UiInst(this);
             // The editor's own commands on its file bar.
             // The operations this editor runs (see Operation) are known by name, as the editor's own are.
-            foreach (string operation in new[] { "op.document.optimize", "op.annots.addNew" })
+            foreach (string operation in new[] { "op.document.optimize", "op.annots.addNew", "op.document.OCRPages2" })
                 Str2ID(operation, true);
             UiCmdBar file = Bar("cmdbar.file");
             foreach (string builtIn in new[] { "cmd.save", "cmd.Save_As" })
@@ -38,6 +40,8 @@ namespace PDFXEditStandIn
                 cmd.Title = builtIn == "cmd.save" ? "Save" : "Save As";
                 file.InsertItem(cmd);
             }
+            // Save As as a drop-down, which the client puts on a bar with its own menu under it.
+            Cmds.Add(Str2ID("cmd.Save_As_Editor", true), null).Title = "Save As";
         }
 
         public int Str2ID(string name, bool create)

@@ -1,6 +1,7 @@
 // Stand-in for a PDF-XChange editor operation (IOperation). "op.document.optimize" writes the input documents
-// again with compressed streams (PDFsharp); "op.annots.addNew" has nothing left to do (InsertNewAnnot already put
-// the annotation on its page); other operations (OCR) belong to plug-ins this host does not have.
+// again with compressed streams (PDFsharp); "op.annots.addNew" shows the page again (InsertNewAnnot already put
+// the annotation on it); other operations (OCR, op.document.OCRPages2) belong to plug-ins this host does not
+// have: they fail, naming the operation.
 using System;
 using PDFXEdit;
 
@@ -9,9 +10,14 @@ namespace PDFXEditStandIn
     public sealed class Operation : IOperation
     {
         private readonly string name;
+        private readonly EditorHost host;
         private readonly Cab parameters = new Cab();
 
-        public Operation(string name) { this.name = name; }
+        public Operation(string name, EditorHost host = null)
+        {
+            this.name = name;
+            this.host = host;
+        }
 
         public ICab Params { get { return parameters; } }
 
@@ -26,6 +32,8 @@ namespace PDFXEditStandIn
                             ((PxcDocument)item.v).Compress();
                     break;
                 case "op.annots.addNew":
+                    if (host != null && host.DocumentChanged != null)
+                        host.DocumentChanged();
                     break;
                 default:
                     throw new NotSupportedException("The operation " + name + " needs a plug-in this editor does not have.");

@@ -30,6 +30,10 @@ namespace PDFXEditStandIn
                 var text = value as FreeTextData;
                 if (text == null || string.IsNullOrEmpty(text.Contents))
                     return;
+                // PDFsharp looks for a font's file by its name; where this system has none and the host set no font resolver,
+                // its fail-safe fonts draw the text.
+                if (PdfSharp.Fonts.GlobalFontSettings.FontResolver == null && PdfSharp.Fonts.GlobalFontSettings.FallbackFontResolver == null)
+                    PdfSharp.Fonts.GlobalFontSettings.FallbackFontResolver = new PdfSharp.Snippets.Font.FailsafeFontResolver();
                 using (PdfDocument document = page.Document.Open())
                 {
                     PdfPage target = document.Pages[page.Index];

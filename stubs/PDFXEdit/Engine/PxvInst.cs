@@ -50,7 +50,7 @@ namespace PDFXEditStandIn
         public int ExportConvertersCount { get { return converters.Length; } }
         public IPXV_ExportConverter ExportConverter(int index) { return converters[index]; }
         public ICab GetFormatConverterParams(bool import, string id) { return new Cab(); }
-        public IOperation CreateOp(int id) { return new Operation(Host.NameOf(id)); }
+        public IOperation CreateOp(int id) { return new Operation(Host.NameOf(id), Host); }
         public IPXV_MainFrame MainFrm(int index) { return view; }
         public IPXV_MainFrame ActiveMainFrm { get { return view; } }
         public IPXV_MainView ActiveMainView { get { return view; } }
