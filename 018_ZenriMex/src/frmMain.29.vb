@@ -171,7 +171,7 @@ Partial Public Class frmMain
             ' The FilePath setting is joined without a separator, so it must end with a backslash.
             ' Only the base name is kept, so report.docx and report.xlsx both convert to
             ' Docsvault\report.pdf, and the second overwrites the first.
-            Dim strPDFPath As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.FilePath, Nothing) + "Docsvault\" + System.IO.Path.GetFileNameWithoutExtension(Arr(1)) + ".pdf"
+            Dim strPDFPath As String = ExpandUserFolder(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.FilePath, Nothing) + "Docsvault\") + System.IO.Path.GetFileNameWithoutExtension(Arr(1)) + ".pdf"
             Dim memstreamObj As New System.IO.MemoryStream
             If DownloadFile(Arr(1), IO.Path.GetFileName(strFileFoldrId), False, False, memstreamObj, False, False) Then
                 ConvertToPDFDocument(ConverterToPDFType, openType, String.Empty, strPDFPath, memstreamObj, Nothing)
@@ -218,7 +218,7 @@ Partial Public Class frmMain
             openType = System.IO.Path.GetExtension(Arr(1)).ToUpper(Cl_En)
             ' Same path rule as the password-protect conversion: source names that differ only in
             ' extension share one PDF.
-            Dim strPDFPath As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.FilePath, Nothing) + "Docsvault\" + System.IO.Path.GetFileNameWithoutExtension(Arr(1)) + ".pdf"
+            Dim strPDFPath As String = ExpandUserFolder(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.FilePath, Nothing) + "Docsvault\") + System.IO.Path.GetFileNameWithoutExtension(Arr(1)) + ".pdf"
             Dim memstreamObj As New System.IO.MemoryStream
             If DownloadFile(Arr(1), IO.Path.GetFileName(strFileFoldrId), False, False, memstreamObj, False, False) Then
                 ConvertToPDFDocument(ConverterToPDFType, openType, String.Empty, strPDFPath, memstreamObj, Nothing)
@@ -481,7 +481,7 @@ Partial Public Class frmMain
                 Dim auth As New AuthCallback
                 m_doc = m_pxcInst.OpenDocumentFromFile(filepath, auth)
 
-                Dim filePath_ As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.FilePath, Nothing) + "Docsvault"
+                Dim filePath_ As String = ExpandUserFolder(objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.FilePath, Nothing) + "Docsvault")
                 ' Each export gets a new GUID folder, so converting the same PDF twice never
                 ' overwrites an earlier result, while the output file keeps the PDF's base name.
                 ' Example: report.pdf exported to Word lands at FilePath +

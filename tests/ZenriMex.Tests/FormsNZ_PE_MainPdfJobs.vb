@@ -30,34 +30,29 @@ Public Class FormsNZ_PE_MainPdfJobs
 
     <Fact>
     Public Sub ConvertToPdfAndWatermarkOfATextDocument()
-        Dim fileSetting As Object = MelranexBL.MelranexUserSettings.UserSettings.UserProperty.FilePath
         Using w As New MainBWindow("Convert")
-            Dim oldPath As Object = DVCommon.ModMain.objUserDefaults.GetTagCodeValue(fileSetting)
-            Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "nzpe", Guid.NewGuid.ToString("N")) & IO.Path.DirectorySeparatorChar
-            Try
-                DVCommon.ModMain.objUserDefaults.SetTagCodeValue(fileSetting, strFolder)
-                Dim strName As String = Unique("Memo").Replace(" ", "_")
-                Dim strId As String = w.AddDocument(strName & ".txt", Text.Encoding.UTF8.GetBytes("Quarterly figures"))
-                w.ShowCabinet(1)
-                w.SelectDocument(strId)
-                OnDialog("frmWatermarkPDF") =
-                    Sub(f)
-                        Dim frm As ZenriMex.frmWatermarkPDF = CType(f, ZenriMex.frmWatermarkPDF)
-                        frm.txtWatermark.Text = "DRAFT COPY"
-                        OnDialog("DialogForm") = Sub(d) d.DialogResult = DialogResult.Cancel
-                        frm.BeginInvoke(New Action(Sub() frm.btnSaveAs.PerformClick()))
-                    End Sub
-                w.Frm.popCnvrtPDFWatermark.PerformClick()
-                Dim strPdf As String = IO.Directory.GetFiles(strFolder, strName & ".pdf", IO.SearchOption.AllDirectories).Single()
-                Using viewer As New GdPicture.GdViewer
-                    viewer.DisplayFromFile(strPdf)
-                    Dim l, t, wd, h As Single
-                    Assert.True(viewer.PdfSearchText(1, "Quarterly", 1, False, l, t, wd, h))
-                    Assert.True(viewer.PdfSearchText(1, "DRAFT COPY", 1, False, l, t, wd, h))
-                End Using
-            Finally
-                DVCommon.ModMain.objUserDefaults.SetTagCodeValue(fileSetting, oldPath)
-            End Try
+            ' (a new user's file folder: the Documents folder of the user's home)
+            Dim strFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents", "Docsvault")
+            Dim strName As String = Unique("Memo").Replace(" ", "_")
+            Dim strId As String = w.AddDocument(strName & ".txt", Text.Encoding.UTF8.GetBytes("Quarterly figures"))
+            w.ShowCabinet(1)
+            w.SelectDocument(strId)
+            OnDialog("frmWatermarkPDF") =
+                Sub(f)
+                    Dim frm As ZenriMex.frmWatermarkPDF = CType(f, ZenriMex.frmWatermarkPDF)
+                    frm.txtWatermark.Text = "DRAFT COPY"
+                    OnDialog("DialogForm") = Sub(d) d.DialogResult = DialogResult.Cancel
+                    frm.BeginInvoke(New Action(Sub() frm.btnSaveAs.PerformClick()))
+                End Sub
+            w.Frm.popCnvrtPDFWatermark.PerformClick()
+            Dim strPdf As String = IO.Directory.GetFiles(strFolder, strName & ".pdf", IO.SearchOption.AllDirectories).Single()
+            Using viewer As New GdPicture.GdViewer
+                viewer.DisplayFromFile(strPdf)
+                Dim l, t, wd, h As Single
+                Assert.True(viewer.PdfSearchText(1, "Quarterly", 1, False, l, t, wd, h))
+                Assert.True(viewer.PdfSearchText(1, "DRAFT COPY", 1, False, l, t, wd, h))
+            End Using
+            IO.File.Delete(strPdf)
         End Using
     End Sub
 

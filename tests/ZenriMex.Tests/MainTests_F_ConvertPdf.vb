@@ -5,8 +5,8 @@ Imports Xunit
 
 ' The grid's Convert To Word, Excel and PowerPoint of a PDF (J-018m-40): the PDF editor's export
 ' converters write the PDF's text, page by page, into a new folder under the user's file folder
-' (Docsvault\<new id>\<name>.docx|xlsx|pptx; a new user has no file folder set, so it is the program's
-' working folder); no program is registered here to open the result.
+' (Docsvault\<new id>\<name>.docx|xlsx|pptx; a new user's file folder is the seeded Documents folder
+' of the user's home); no program is registered here to open the result.
 Public Class MainTests_F_ConvertPdf
 
     ''' <summary>The text of each entry of an Office file whose name starts with strPart, in name order.</summary>
@@ -20,7 +20,7 @@ Public Class MainTests_F_ConvertPdf
     <Fact>
     Public Sub ConvertToWordExcelAndPowerPointWriteThePagesText()
         Dim frm As ZenriMex.frmMain = OpenMain()
-        Dim strOut As String = Path.Combine(Environment.CurrentDirectory, "Docsvault")
+        Dim strOut As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents", "Docsvault")
         Dim blnOut As Boolean = Directory.Exists(strOut)
         Dim before As String() = If(blnOut, Directory.GetDirectories(strOut), New String() {})
         Try
