@@ -41,7 +41,7 @@ Public Class MainTests_I_Bars
         For Each link As BarItemLink In links
             Dim item As BarItem = link.Item
             If Not link.Visible OrElse item.Visibility = BarItemVisibility.Never OrElse TypeOf item Is BarStaticItem Then Continue For
-            If item.Name <> "" AndAlso (item.Caption.Trim = "" OrElse item.Caption.Replace(" ", "").Equals(item.Name, StringComparison.OrdinalIgnoreCase)) Then unreadable.Add(item.Name)
+            If item.Caption.Trim = "" OrElse (item.Name <> "" AndAlso item.Caption.Replace(" ", "").Equals(item.Name, StringComparison.OrdinalIgnoreCase)) Then unreadable.Add(item.Name)
             If TypeOf item Is BarLinkContainerItem Then Walk(CType(item, BarLinkContainerItem).ItemLinks, unreadable)
         Next
     End Sub
