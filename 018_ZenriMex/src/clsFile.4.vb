@@ -486,8 +486,8 @@ Partial Public Class clsFile
             strUPDecision = "1"
 
             If UploadFile() Then
-                ' The tab is not refilled on the search tab or while blnScan is set.
-                If objMain.tcmain.SelectedTabPage.Tag <> "<Search>" Then
+                ' The tab is not refilled on the search tab, while blnScan is set or without a main window (an add-in's import).
+                If objMain IsNot Nothing AndAlso objMain.tcmain.SelectedTabPage.Tag <> "<Search>" Then
                     If Not blnScan Then objMain.FillTabPage()
                 End If
                 Import = True
