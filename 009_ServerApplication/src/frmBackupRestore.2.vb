@@ -73,9 +73,9 @@ Partial Public Class frmBackupRestore
                 ' no comma, IndexOf gives -1 and the whole name is used.
                 cmbBackupDevice.Properties.Items.Add(MCDBurner.DeviceName(i).Substring(MCDBurner.DeviceName(i).IndexOf(",") + 1))
                 cmbRestoreDevice.Properties.Items.Add(MCDBurner.DeviceName(i).Substring(MCDBurner.DeviceName(i).IndexOf(",") + 1))
-                ' The first two characters of that text are kept per device, in the same order
+                ' The drive that text begins with (up to its first blank) is kept per device, in the same order
                 ' as the combo items, so a combo index also indexes rmDrives.
-                rmDrives.Add(MCDBurner.DeviceName(i).Substring(MCDBurner.DeviceName(i).IndexOf(",") + 1).Substring(0, 2))
+                rmDrives.Add(MCDBurner.DeviceName(i).Substring(MCDBurner.DeviceName(i).IndexOf(",") + 1).Split(" "c)(0))
             Next
 
             If blnBackup Then

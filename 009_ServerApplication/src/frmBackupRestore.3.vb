@@ -355,9 +355,9 @@ Partial Public Class frmBackupRestore
                 If rmFDlg.SelectedPath.Length Then
                     Dim i As Short
                     For i = 0 To rmDrives.Count - 1
-                        ' Only the first two characters, such as "C:", are compared with the
-                        ' entries in rmDrives.
-                        If rmFDlg.SelectedPath.Substring(0, 2) = rmDrives(i) Then
+                        ' A path beginning with a drive of rmDrives, such as "E:\", is
+                        ' refused.
+                        If rmFDlg.SelectedPath.StartsWith(rmDrives(i)) Then
                             XtraMessageBox.Show(Me, Message("BR1") & vbCrLf & Message("BR2"), strDVTitle)
                             Exit Sub
                         End If
@@ -376,8 +376,8 @@ Partial Public Class frmBackupRestore
                     ' The folder holding the .dvf file is the backup name, and its parent is the
                     ' location. For example, "E:\Bk\Mon\x.dvf" gives the name "Mon" and the
                     ' location "E:\Bk".
-                    txtLocalBackupFileName.Text = Path.GetDirectoryName(rmBRestoreDlg.FileName).Substring(Path.GetDirectoryName(rmBRestoreDlg.FileName).LastIndexOf("\") + 1)
-                    txtBackupLocation.Text = Path.GetDirectoryName(rmBRestoreDlg.FileName).Substring(0, Path.GetDirectoryName(rmBRestoreDlg.FileName).LastIndexOf("\"))
+                    txtLocalBackupFileName.Text = Path.GetDirectoryName(rmBRestoreDlg.FileName).Substring(Path.GetDirectoryName(rmBRestoreDlg.FileName).LastIndexOfAny({"\"c, "/"c}) + 1)
+                    txtBackupLocation.Text = Path.GetDirectoryName(rmBRestoreDlg.FileName).Substring(0, Path.GetDirectoryName(rmBRestoreDlg.FileName).LastIndexOfAny({"\"c, "/"c}))
                 End If
             End If
         Catch ex As Exception

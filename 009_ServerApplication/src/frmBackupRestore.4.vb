@@ -91,9 +91,9 @@ Partial Public Class frmBackupRestore
 
             Dim i As Int16
             For i = 0 To rmDrives.Count - 1
-                If ofd.FileName.Substring(0, 2) = rmDrives.Item(i) Then
+                If ofd.FileName.StartsWith(rmDrives.Item(i)) Then
                     ' A restore config on a drive listed in rmDrives is refused. The check
-                    ' compares the first two characters of the path, such as "E:".
+                    ' compares the start of the path with the drive, such as "E:\".
                     XtraMessageBox.Show(Me, Message("BR1") & vbCrLf & Message("BR9"), strDVTitle)
                     Exit Sub
                 End If

@@ -69,9 +69,9 @@ Partial Public Class frmBackupRestore
                 freeSpaceOnMedia = CLng(conf.ReadLine())
                 conf.Close()
             Else
-                ' The first three characters of the device entry are taken as the drive root, and
+                ' The device entry up to its first blank is taken as the drive root, and
                 ' the backup folder name is appended to it.
-                Dim RestoreLocation As String = cmbRestoreDevice.Text.Substring(0, 3).Trim() & cmbBackupFolder.Text & "\"
+                Dim RestoreLocation As String = cmbRestoreDevice.Text.Split(" "c)(0) & cmbBackupFolder.Text & "\"
                 conf = File.OpenText(RestoreLocation & "\DVbackconf.dvf")
                 conf.ReadLine()
                 conf.ReadLine()
@@ -120,9 +120,9 @@ Partial Public Class frmBackupRestore
                 Exit Sub
             End If
             For i = 0 To rmDrives.Count - 1
-                ' Only the first two characters are compared, so rmDrives entries must take the
-                ' "E:" form. Scheduled backups cannot target those drives.
-                If bfd.SelectedPath.Substring(0, 2) = rmDrives.Item(i) Then
+                ' A path beginning with a drive of rmDrives, such as "E:\", is refused:
+                ' scheduled backups cannot target those drives.
+                If bfd.SelectedPath.StartsWith(rmDrives.Item(i)) Then
                     XtraMessageBox.Show(Me, Message("BR1") + vbCrLf + Message("BR2"), strDVTitle)
                     Exit Sub
                 End If

@@ -12,8 +12,8 @@ Partial Public Class frmBackupRestore
     Public Delegate Sub DisplayDelegate()
     Private Delegate Sub UiCallback()
     Private Sub MediaRestore()
-        ' The first three characters of the device text, trimmed, are taken as the drive root.
-        strRestoreSubDirectory = cmbRestoreDevice.Text.Substring(0, 3).Trim & "\" & cmbBackupFolder.Text
+        ' The device text up to its first blank is taken as the drive root.
+        strRestoreSubDirectory = cmbRestoreDevice.Text.Split(" "c)(0) & "\" & cmbBackupFolder.Text
         Dim blnErrorOccurred As Boolean = False
         Try
             Call RestoreOptimization_StopService()
@@ -164,7 +164,7 @@ Partial Public Class frmBackupRestore
     Private Function LoadRestoreMedia() As Boolean
         ' These lines sit outside the Try, so a drive that cannot be listed throws to the caller
         ' instead of returning False.
-        Dim strMediaDrive As String = cmbRestoreDevice.Text.Substring(0, 3).Trim
+        Dim strMediaDrive As String = cmbRestoreDevice.Text.Split(" "c)(0)
         Dim dirInfo As New DirectoryInfo(strMediaDrive)
         Dim items As DirectoryInfo() = dirInfo.GetDirectories()
         Try

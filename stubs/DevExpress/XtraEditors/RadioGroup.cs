@@ -10,12 +10,12 @@ using DevExpress.XtraEditors.Repository;
 namespace DevExpress.XtraEditors
 {
     /// <summary>A group of real RadioButtons, one per Properties.Items entry. EditValue is the chosen item's Value;
-    /// SelectedIndex its index.</summary>
+    /// SelectedIndex its index (kept, so items of one value stay apart).</summary>
     public class RadioGroup : BaseEdit
     {
         readonly Panel panel = new Panel();
         readonly List<RadioButton> buttons = new List<RadioButton>();
-        int lastIndex = -1;
+        int lastIndex = -1, selectedIndex = -1; // selectedIndex: the item chosen (items may share a value, e.g. Nothing)
 
         public RadioGroup()
         {
@@ -42,8 +42,13 @@ namespace DevExpress.XtraEditors
 
         public int SelectedIndex
         {
-            get => Properties.Items.GetItemIndexByValue(EditValue);
-            set => EditValue = value >= 0 && value < Properties.Items.Count ? Properties.Items[value].Value : null;
+            get => selectedIndex >= 0 && selectedIndex < Properties.Items.Count && RadioGroupItemCollection.ValuesEqual(Properties.Items[selectedIndex].Value, EditValue) ? selectedIndex : Properties.Items.GetItemIndexByValue(EditValue);
+            set
+            {
+                selectedIndex = value >= 0 && value < Properties.Items.Count ? value : -1;
+                EditValue = selectedIndex >= 0 ? Properties.Items[selectedIndex].Value : null;
+                RaiseSelectedIndexChanged();
+            }
         }
 
         protected internal override void OnPropertiesChanged()
@@ -118,6 +123,11 @@ namespace DevExpress.XtraEditors
         protected override void OnEditValueChanged()
         {
             base.OnEditValueChanged();
+            RaiseSelectedIndexChanged();
+        }
+
+        void RaiseSelectedIndexChanged()
+        {
             RefreshInner();
             int sel = SelectedIndex;
             if (sel != lastIndex) { lastIndex = sel; Properties.RaiseSelectedIndexChanged(this); }

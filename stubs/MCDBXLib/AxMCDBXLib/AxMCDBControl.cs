@@ -2,7 +2,8 @@
 // "disc" is a folder. The settings (HKCU\Software\Melranex\DVSB\Burner) name the folder ("Folder", default
 // the DiscBurner folder under the user's documents) and the medium ("Media": "CD", the default, or "DVD").
 // Files and folders given to the control are staged; Burn copies them into the disc folder as a new session
-// (session1, session2 ...; a finalized disc takes no more); VerifyDisc compares the last session with its
+// (session1, session2 ...; a finalized disc takes no more), whose folder the device name gives as the drive the disc
+// is read from; VerifyDisc compares the last session with its
 // sources; EraseDisc empties the disc. Each of these runs in the background and ends with its event. The
 // authorization key and name are accepted and do nothing.
 using System;
@@ -74,8 +75,9 @@ namespace AxMCDBXLib
 
         public short DeviceCount { get { return 1; } }
 
-        /// <summary>"index,name" as a drive lists itself.</summary>
-        public string DeviceName(short index) { return "0," + (Dvd ? "Folder DVD burner" : "Folder CD burner") + " (" + Folder + ")"; }
+        /// <summary>"index,name" as a drive lists itself: the folder its disc is read from (the last session, which holds
+        /// the sessions it imported; the disc folder while blank) as the drive, then the burner.</summary>
+        public string DeviceName(short index) { return "0," + (Sessions.LastOrDefault() ?? Folder) + Path.DirectorySeparatorChar + (Dvd ? " Folder DVD burner" : " Folder CD burner"); }
 
         public void SelectDevice(int index)
         {
