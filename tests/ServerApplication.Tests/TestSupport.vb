@@ -95,6 +95,27 @@ Public Module TestSupport
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A left click at a point of a control (its client coordinates) as the mouse gives it: the
+    ''' control drawn there on its window (the innermost visible one) gets the press and the release.
+    ''' </summary>
+    Public Sub ClickAt(ByVal ctl As Control, ByVal pt As Point)
+        Dim target As Control = ctl.FindForm()
+        pt = target.PointToClient(ctl.PointToScreen(pt))
+        Dim child As Control = target.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        While child IsNot Nothing
+            pt = child.PointToClient(target.PointToScreen(pt))
+            target = child
+            child = target.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        End While
+        Dim swf As Assembly = GetType(Control).Assembly
+        Dim msg As Type = swf.GetType("System.Windows.Forms.Msg")
+        Dim post As MethodInfo = swf.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, &H201), New IntPtr(1), New IntPtr(pt.Y << 16 Or pt.X)})
+        post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, &H202), IntPtr.Zero, New IntPtr(pt.Y << 16 Or pt.X)})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Calls a form's own (private) handler or routine by name.</summary>
     Public Function Invoke(ByVal target As Object, ByVal strName As String, ParamArray args() As Object) As Object
         Dim m As MethodInfo = target.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).

@@ -1,9 +1,10 @@
 Imports System.IO
 Imports Xunit
 
-' frmCOISearch (the main window's Conflict Check): each line searched, the documents found printed in the
-' report's preview; the options kept for the next check; no text, no search; a new user's first check
-' (the options and report settings a fresh install gives) finds a document by its file name.
+' frmCOISearch (the main window's Conflict Check): each line searched (in any order of its words), the
+' documents found printed in the report's preview; the options kept for the next check; no text, no search;
+' a new user's first check (the report settings a fresh install gives) for any word of a line finds a
+' document by its file name. The options are clicked where they are drawn.
 Public Class FormsAMTests_B_COISearch
     <Fact>
     Public Sub EachLineIsSearchedAndTheDocumentsFoundAreReported()
@@ -30,10 +31,10 @@ Public Class FormsAMTests_B_COISearch
                 frm.Show()
                 frm.cmdRunSearch.PerformClick()
                 Assert.Equal({"Please enter search for."}, Messages.ToArray)
-                frm.txtSearchFor.Text = strWord & vbCrLf & "nothing" & strWord
+                frm.txtSearchFor.Text = "merger " & strWord & vbCrLf & "nothing" & strWord
                 frm.chkFilename.Checked = True
                 frm.chkDocContent.Checked = False
-                frm.rdWordOrder.SelectedIndex = 2
+                ChooseOption(frm.rdWordOrder, 2)
                 frm.cmdRunSearch.PerformClick()
                 WaitUntil(Function() strText IsNot Nothing)
             End Using
@@ -46,6 +47,7 @@ Public Class FormsAMTests_B_COISearch
         Assert.Contains("Cole & Partners", strText)
         Using frm As New ZenriMex.frmCOISearch
             frm.Show()
+            Assert.Equal(2, frm.rdWordOrder.SelectedIndex)
             Assert.True(frm.chkFilename.Checked)
             Assert.False(frm.chkDocContent.Checked)
         End Using
@@ -71,7 +73,8 @@ Public Class FormsAMTests_B_COISearch
                                          End Sub
         OnDialog("frmCOISearch") = Sub(f) f.BeginInvoke(Sub()
                                                             Dim frm As ZenriMex.frmCOISearch = CType(f, ZenriMex.frmCOISearch)
-                                                            frm.txtSearchFor.Text = strWord
+                                                            frm.txtSearchFor.Text = strWord & " retainer"
+                                                            ChooseOption(frm.rdMatch, 1)
                                                             frm.cmdRunSearch.PerformClick()
                                                             WaitUntil(Function() strText IsNot Nothing)
                                                             frm.Close()

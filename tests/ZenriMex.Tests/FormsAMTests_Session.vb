@@ -110,4 +110,24 @@ Friend Module FormsAMSession
     Friend Function Unique(ByVal strName As String) As String
         Return strName & " " & Guid.NewGuid.ToString("N").Substring(0, 6)
     End Function
+
+    ''' <summary>A click on an option of the group where it is drawn (its circle), as the mouse gives it: the
+    ''' control drawn there on its window (the innermost visible one) gets the press and the release.</summary>
+    Friend Sub ChooseOption(ByVal group As DevExpress.XtraEditors.RadioGroup, ByVal intItem As Integer)
+        Dim r As Drawing.Rectangle = group.GetItemRectangle(intItem)
+        Dim target As Control = group.FindForm()
+        Dim pt As Drawing.Point = target.PointToClient(group.PointToScreen(New Drawing.Point(r.X + 8, r.Y + r.Height \ 2)))
+        Dim child As Control = target.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        While child IsNot Nothing
+            pt = child.PointToClient(target.PointToScreen(pt))
+            target = child
+            child = target.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        End While
+        Dim swf As Reflection.Assembly = GetType(Control).Assembly
+        Dim msg As Type = swf.GetType("System.Windows.Forms.Msg")
+        Dim post As Reflection.MethodInfo = swf.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, &H201), New IntPtr(1), New IntPtr(pt.Y << 16 Or pt.X)})
+        post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, &H202), IntPtr.Zero, New IntPtr(pt.Y << 16 Or pt.X)})
+        Application.DoEvents()
+    End Sub
 End Module
