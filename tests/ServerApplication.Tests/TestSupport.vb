@@ -84,7 +84,7 @@ Public Module TestSupport
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                       If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then f.BeginInvoke(handler, f)
+                                       If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then f.BeginInvoke(Sub() Answer(f, handler))
                                    Next
                                End Sub
         timer.Start()
@@ -114,6 +114,16 @@ Public Module TestSupport
         post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, &H201), New IntPtr(1), New IntPtr(pt.Y << 16 Or pt.X)})
         post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, &H202), IntPtr.Zero, New IntPtr(pt.Y << 16 Or pt.X)})
         Application.DoEvents()
+    End Sub
+
+    ' Mono's file dialog makes thumbnails of the folder's pictures on a thread that calls back into this one;
+    ' closed while that runs, the two wait for each other: it is let finish first.
+    Private Sub Answer(ByVal f As Form, ByVal handler As Action(Of Form))
+        Dim dtEnd As Date = If(f.GetType.Name = "DialogForm", Now.AddSeconds(1), Now)
+        While Now < dtEnd
+            Application.DoEvents()
+        End While
+        handler(f)
     End Sub
 
     ''' <summary>Calls a form's own (private) handler or routine by name.</summary>

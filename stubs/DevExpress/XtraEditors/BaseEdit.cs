@@ -252,7 +252,7 @@ namespace DevExpress.XtraEditors
         protected override void OnGotFocus(EventArgs e)
         {
             base.OnGotFocus(e);
-            if (inner != null && !inner.Focused && inner.CanFocus) inner.Focus();
+            if (inner != null && !inner.ContainsFocus && inner.CanFocus) inner.Focus();
         }
 
         protected override void OnEnter(EventArgs e) { base.OnEnter(e); properties.RaiseEnter(this, e); }

@@ -45,6 +45,7 @@ namespace DevExpress.XtraEditors
             get => selectedIndex >= 0 && selectedIndex < Properties.Items.Count && RadioGroupItemCollection.ValuesEqual(Properties.Items[selectedIndex].Value, EditValue) ? selectedIndex : Properties.Items.GetItemIndexByValue(EditValue);
             set
             {
+                lastIndex = SelectedIndex;
                 selectedIndex = value >= 0 && value < Properties.Items.Count ? value : -1;
                 EditValue = selectedIndex >= 0 ? Properties.Items[selectedIndex].Value : null;
                 RaiseSelectedIndexChanged();
@@ -72,6 +73,7 @@ namespace DevExpress.XtraEditors
                 {
                     var rb = new RadioButton { AutoCheck = false, Text = items[i].Description, Tag = i, AutoEllipsis = true, TabStop = i == 0 };
                     rb.Click += (s, e) => { if (!Properties.ReadOnly) SelectedIndex = (int)((RadioButton)s).Tag; };
+                    rb.PreviewKeyDown += (s, e) => e.IsInputKey |= e.KeyCode >= Keys.Left && e.KeyCode <= Keys.Down; // the arrows choose (not move the focus)
                     rb.KeyDown += OnButtonKeyDown;
                     rb.GotFocus += (s, e) => OnGotFocus(e);
                     buttons.Add(rb);
