@@ -28,6 +28,7 @@ namespace DevExpress.XtraGrid
         private object dataSource;
         private string dataMember = string.Empty;
         private int initializing;
+        internal int ShowingColumns; // while a view's columns are taken out and put back (see OnPaint)
 
         public GridControl()
         {
@@ -173,6 +174,23 @@ namespace DevExpress.XtraGrid
         {
             try { base.OnDoubleClick(e); }
             catch (ObjectDisposedException) when (IsDisposed) { }
+        }
+
+        // While the columns are taken out and put back, Mono moves the current cell from column to column and the view
+        // raises its focus and selection events, whose handlers may let a paint run (pumping messages): it would draw a
+        // half-built column set, its first shown column (where a scroll left it) past the columns there, fail, and
+        // leave Mono's drawing broken. That paint waits until the columns stand.
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            if (ShowingColumns == 0) base.OnPaint(e);
+        }
+
+        // Once they stand: Mono's first shown column, which stays where a scroll left it (past the columns when they
+        // are fewer now: every paint would fail), is taken from the scroll bar again, as a resize does.
+        internal void ColumnsShown()
+        {
+            OnResize(EventArgs.Empty);
+            Invalidate();
         }
 
         // The view shown at a point of the grid (its main view, the only one shown).

@@ -734,14 +734,9 @@ namespace DevExpress.XtraGrid.Views.Base
         internal void OnColumnsChanged()
         {
             if (!IsShown || IsUpdating) return;
-            // While the columns are taken out and put back, Mono moves the grid's current cell from column to column
-            // (scrolling the grid): the view's focus and selection events wait, as their handlers could let the grid
-            // paint a half-built column set (Mono's first shown column past the columns left: its paint fails and
-            // leaves its drawing broken). The focus is put back once the columns stand.
-            syncing = true;
+            GridControl.ShowingColumns++;
             try { GridControl.ShowColumns(this); }
-            finally { syncing = false; }
-            PushFocus();
+            finally { GridControl.ShowingColumns--; GridControl.ColumnsShown(); }
         }
 
         internal override void OnEndUpdate()
@@ -881,7 +876,7 @@ namespace DevExpress.XtraGrid.Views.Base
                     return;
                 }
                 GridColumn column = FocusedColumn;
-                int cellIndex = column != null && column.DataGridView == GridControl && column.Visible && column.Displayed ? column.Index : FirstDisplayedColumn();
+                int cellIndex = column != null && column.DataGridView == GridControl && column.Displayed ? column.Index : FirstDisplayedColumn();
                 if (cellIndex >= 0) GridControl.CurrentCell = GridControl.Rows[focused].Cells[cellIndex];
             }
             catch (InvalidOperationException)
