@@ -84,7 +84,7 @@ Public Module TestSupport
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                       If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then f.BeginInvoke(handler, f)
+                                       If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then f.BeginInvoke(Sub() Answer(f, handler))
                                    Next
                                End Sub
         timer.Start()
@@ -93,6 +93,37 @@ Public Module TestSupport
         Finally
             timer.Dispose()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A left click at a point of a control (its client coordinates) as the mouse gives it: the
+    ''' control drawn there on its window (the innermost visible one) gets the press and the release.
+    ''' </summary>
+    Public Sub ClickAt(ByVal ctl As Control, ByVal pt As Point)
+        Dim target As Control = ctl.FindForm()
+        pt = target.PointToClient(ctl.PointToScreen(pt))
+        Dim child As Control = target.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        While child IsNot Nothing
+            pt = child.PointToClient(target.PointToScreen(pt))
+            target = child
+            child = target.GetChildAtPoint(pt, GetChildAtPointSkip.Invisible)
+        End While
+        Dim swf As Assembly = GetType(Control).Assembly
+        Dim msg As Type = swf.GetType("System.Windows.Forms.Msg")
+        Dim post As MethodInfo = swf.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, &H201), New IntPtr(1), New IntPtr(pt.Y << 16 Or pt.X)})
+        post.Invoke(Nothing, {target.Handle, [Enum].ToObject(msg, &H202), IntPtr.Zero, New IntPtr(pt.Y << 16 Or pt.X)})
+        Application.DoEvents()
+    End Sub
+
+    ' Mono's file dialog makes thumbnails of the folder's pictures on a thread that calls back into this one;
+    ' closed while that runs, the two wait for each other: it is let finish first.
+    Private Sub Answer(ByVal f As Form, ByVal handler As Action(Of Form))
+        Dim dtEnd As Date = If(f.GetType.Name = "DialogForm", Now.AddSeconds(1), Now)
+        While Now < dtEnd
+            Application.DoEvents()
+        End While
+        handler(f)
     End Sub
 
     ''' <summary>Calls a form's own (private) handler or routine by name.</summary>

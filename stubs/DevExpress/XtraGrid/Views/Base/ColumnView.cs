@@ -733,7 +733,10 @@ namespace DevExpress.XtraGrid.Views.Base
 
         internal void OnColumnsChanged()
         {
-            if (IsShown && !IsUpdating) GridControl.ShowColumns(this);
+            if (!IsShown || IsUpdating) return;
+            GridControl.ShowingColumns++;
+            try { GridControl.ShowColumns(this); }
+            finally { GridControl.ShowingColumns--; GridControl.ColumnsShown(); }
         }
 
         internal override void OnEndUpdate()
