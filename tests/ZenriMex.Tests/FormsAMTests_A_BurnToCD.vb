@@ -17,10 +17,11 @@ Public Class FormsAMTests_A_BurnToCD
             ShowFolder(frm, strCab & "\" & strFolder)
             SelectRows(frm, "march.txt")
             Assert.True(frm.mnuBurnToCDDVD.Enabled)
-            Dim strVerified As String = Nothing
+            Dim strVerified As String = Nothing, strSpeed As String = Nothing
             OnDialog("frmBurnToCD") = Sub(f)
                                           f.BeginInvoke(Sub()
                                                             Dim dlg As ZenriMex.frmBurnToCD = CType(f, ZenriMex.frmBurnToCD)
+                                                            strSpeed = dlg.cmbSpeed.Text
                                                             dlg.cmdBurn.PerformClick()
                                                             WaitUntil(Function() dlg.lblVerifyMessage.Text = ZenriMex.My.Resources.Burn_msg_verifySuccess)
                                                             strVerified = dlg.lblVerifyMessage.Text
@@ -29,6 +30,8 @@ Public Class FormsAMTests_A_BurnToCD
                                       End Sub
             frm.mnuBurnToCDDVD.PerformClick()
             Assert.Equal(ZenriMex.My.Resources.Burn_msg_verifySuccess, strVerified)
+            ' (the drive's speeds listed, the lowest chosen)
+            Assert.Equal("1x (150 KB/s)", strSpeed)
             Dim burnt() As String = Directory.GetFiles(strDisc, "*", SearchOption.AllDirectories)
             ' (the export keeps the document's place below its cabinet)
             Assert.Equal({Path.Combine(strDisc, "session1", "2026", "march.txt")}, burnt)

@@ -100,9 +100,14 @@ namespace AxMCDBXLib
 
         public bool Writable() { return TestUnitReady() && !IsFinalized; }
         public bool Erasable() { return TestUnitReady(); }
-        public short MaxWriteSpeed() { return (short)(Dvd ? 16 : 48); }
-        public short WriteSpeed() { return MaxWriteSpeed(); }
-        public void SetDeviceSpeed(int readSpeed, int writeSpeed) { }
+        // Speeds in KB/s, as the drive reports them: a CD's 1x is 176.46 KB/s, a DVD's eight times that; the
+        // drive writes CDs at up to 48x, DVDs at up to 16x, and takes the whole multiple nearest a speed asked for.
+        private double OneX { get { return Dvd ? 8 * 176.46 : 176.46; } }
+        private int MaxX { get { return Dvd ? 16 : 48; } }
+        private int speedX;
+        public short MaxWriteSpeed() { return (short)Math.Round(MaxX * OneX); }
+        public short WriteSpeed() { return (short)Math.Round((speedX > 0 ? speedX : MaxX) * OneX); }
+        public void SetDeviceSpeed(int readSpeed, int writeSpeed) { speedX = Math.Max(1, Math.Min(MaxX, (int)Math.Round(writeSpeed / OneX))); }
 
         private string[] Sessions
         {
