@@ -571,6 +571,7 @@ Partial Public Class frmCabinetWizard
             gvDefCol.PopulateColumns()
             gvDefCol.Columns("PROPERTYID").Visible = False
             gvDefCol.Columns("ORDERID").Visible = False
+            gvDefCol.Columns("PROPERTYNAME").Caption = My.Resources.Columns_Document
             dsAssgProp = New DataSet
             Dim dtAssg As New DataTable
             dtAssg.Columns.Add("PROPERTYID", GetType(String))
@@ -581,6 +582,7 @@ Partial Public Class frmCabinetWizard
             gvAssgProp.PopulateColumns()
             gvAssgProp.Columns("PROPERTYID").Visible = False
             gvAssgProp.Columns("ORDERID").Visible = False
+            gvAssgProp.Columns("PROPERTYNAME").Caption = My.Resources.Columns_Shown
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then MessageBox.Show(ex.ToString)

@@ -194,6 +194,18 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property Columns_Document() As String
+            Get
+                Return FormsAMResourceManager.GetString("Columns_Document", Culture)
+            End Get
+        End Property
+
+        Friend ReadOnly Property Columns_Shown() As String
+            Get
+                Return FormsAMResourceManager.GetString("Columns_Shown", Culture)
+            End Get
+        End Property
+
         Friend ReadOnly Property Create_Profile() As String
             Get
                 Return FormsAMResourceManager.GetString("Create_Profile", Culture)
