@@ -6,8 +6,9 @@ Imports Xunit
 ' a click at the place it is drawn lands on, so PDF Options, clicked where it stands, gives its menu,
 ' whose Advance Edit (clicked where it stands) opens the focused PDF in the full PDF editor; the
 ' items its menus show have readable captions, none blank or the item's name; and the windows its
-' commands open (Advanced Search, Burn to CD/DVD, New File from Template, the full PDF editor, Check
-' In) fit a 1600x1000 screen and show no caption that is blank or a control's name.
+' commands open (Advanced Search, Burn to CD/DVD, New File from Template, New Folder, the full PDF
+' editor, Check In, New > Cabinet's wizard) fit a 1600x1000 screen and show no caption that is blank
+' or a control's name.
 Public Class MainTests_I_Bars
 
     ''' <summary>The entry a click at the middle of this entry lands on.</summary>
@@ -83,7 +84,7 @@ Public Class MainTests_I_Bars
             Dim original() As Byte = Nothing
             Dim strId As String = FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "looks", original)
             Dim unreadable As New List(Of String)
-            For Each strForm As String In {"frmSearch", "frmBurnToCD", "frmCreateFileFromTemplate"}
+            For Each strForm As String In {"frmSearch", "frmBurnToCD", "frmCreateFileFromTemplate", "frmNewfolder"}
                 OnDialog(strForm) = Sub(f) f.BeginInvoke(Sub()
                                                              Look(f, unreadable)
                                                              f.Close()
@@ -92,6 +93,7 @@ Public Class MainTests_I_Bars
             frm.tbtnAdvSearch.PerformClick()
             frm.mnuBurnToCDDVD.PerformClick()
             frm.popupNewFile.PerformClick()
+            frm.tbtnNewFolder.PerformClick()
             frm.tbtnsubAdvanceEdit.PerformClick()
             Dim editor As Form = Application.OpenForms.OfType(Of ZenriMex.frmPDFEditor_X).Single
             Look(editor, unreadable)
@@ -107,6 +109,18 @@ Public Class MainTests_I_Bars
                                                               End Sub)
             SelectRows(frm, Scalar("SELECT FILENAME FROM CONTAINER WHERE FILEID = @I", "I", strId))
             frm.popCheckInGrid.PerformClick()
+            ' New > Cabinet on Documents: each page of the wizard, reached with Next
+            OnDialog("frmCabinetWizard") = Sub(f) f.BeginInvoke(Sub()
+                                                                    Dim wizard As ZenriMex.frmCabinetWizard = CType(f, ZenriMex.frmCabinetWizard)
+                                                                    Look(f, unreadable)
+                                                                    While wizard.cmdNext.Enabled
+                                                                        wizard.cmdNext.PerformClick()
+                                                                        Look(f, unreadable)
+                                                                    End While
+                                                                    f.Close()
+                                                                End Sub)
+            frm.trvExplorer.SetFocusedNode(frm.Getnode("DV"))
+            frm.popupNewCabFolder.PerformClick()
             Assert.Empty(OnDialog)
             Assert.Empty(unreadable)
         Finally
