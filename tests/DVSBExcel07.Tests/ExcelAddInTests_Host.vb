@@ -19,7 +19,7 @@ Partial Public Class ExcelAddInTests
         If addin Is Nothing AndAlso Directory.Exists(Work) Then Directory.Delete(Work, True)
         session = New AddInSession(Work, "revised in Excel")
         For Each strSql As String In {"DELETE FROM FILEVERSION WHERE FILEID STARTING WITH 'FLX5'", "DELETE FROM CONTAINER WHERE FOLDERID STARTING WITH 'FDX5'", "DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID STARTING WITH 'FDX5'",
-                                      "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDX5000001', 'Excel05 Files', NULL, 'UR0001', 'N')",
+                                      "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG, SECURITYID) VALUES ('FDX5000001', 'Excel05 Files', NULL, 'UR0001', 'N', 'SE00000000')",
                                       "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDX5000002', 'Sheets', 'FDX5000001', 'UR0001', 'N')"}
             DVCommon.ModMain.objDB.cmdExecuteNonQuery(strSql)
         Next

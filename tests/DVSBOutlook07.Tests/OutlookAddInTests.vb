@@ -19,7 +19,7 @@ Partial Public Class OutlookAddInTests
         If addin Is Nothing AndAlso Directory.Exists(Work) Then Directory.Delete(Work, True)
         AddInSession.Prepare(Work)
         For Each strSql As String In {"DELETE FROM CONTAINER WHERE FOLDERID STARTING WITH 'FDO6'", "DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID STARTING WITH 'FDO6'",
-                                      "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDO6000001', 'Outlook06 Files', NULL, 'UR0001', 'N')",
+                                      "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG, SECURITYID) VALUES ('FDO6000001', 'Outlook06 Files', NULL, 'UR0001', 'N', 'SE00000000')",
                                       "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDO6000002', 'Mail', 'FDO6000001', 'UR0001', 'N')"}
             DVCommon.ModMain.objDB.cmdExecuteNonQuery(strSql)
         Next

@@ -19,7 +19,7 @@ Partial Public Class PowerpointAddInTests
         If addin Is Nothing AndAlso Directory.Exists(Work) Then Directory.Delete(Work, True)
         session = New AddInSession(Work, "revised in PowerPoint")
         For Each strSql As String In {"DELETE FROM FILEVERSION WHERE FILEID STARTING WITH 'FLP7'", "DELETE FROM CONTAINER WHERE FOLDERID STARTING WITH 'FDP7'", "DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID STARTING WITH 'FDP7'",
-                                      "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDP7000001', 'Powerpoint07 Files', NULL, 'UR0001', 'N')",
+                                      "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG, SECURITYID) VALUES ('FDP7000001', 'Powerpoint07 Files', NULL, 'UR0001', 'N', 'SE00000000')",
                                       "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, FOLDERHEADER, OWNERID, FOLDERDELETEFLAG) VALUES ('FDP7000002', 'Decks', 'FDP7000001', 'UR0001', 'N')"}
             DVCommon.ModMain.objDB.cmdExecuteNonQuery(strSql)
         Next

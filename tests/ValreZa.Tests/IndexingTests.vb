@@ -48,7 +48,7 @@ Public Class IndexingTests
     Private Sub NewFile(ByVal n As Integer, ByVal text As String)
         Dim fd = "FD0000097" & n, fl = "FL0000097" & n
         Sql("DELETE FROM CONTAINER WHERE FILEID='" & fl & "'", "DELETE FROM FOLDERSTRUCTURE WHERE FOLDERID='" & fd & "'",
-            "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, OWNERID, FOLDERDELETEFLAG, INDEXFLG) VALUES ('" & fd & "', 'Harbour', 'UR0001', 'N', 'N')")
+            "INSERT INTO FOLDERSTRUCTURE (FOLDERID, FOLDERNAME, OWNERID, FOLDERDELETEFLAG, INDEXFLG, SECURITYID) VALUES ('" & fd & "', 'Harbour', 'UR0001', 'N', 'N', 'SE00000000')")
         Using objDB = TestDB()
             objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, FILEDELETEFLAG, INDEXFLG, OCR_FLAG, DOCUMENT) VALUES ('" & fl & "', 'minutes.txt', '" & fd & "', 'UR0001', 'N', 'N', 0, @DOC)",
                                      New ArrayList From {"@DOC"}, New ArrayList From {System.Text.Encoding.UTF8.GetBytes(text)})

@@ -78,9 +78,9 @@ Public Class FormsNZ_PS_ProfileSearch
             Dim found As List(Of String) = GridIds(w.Frm)
             Assert.Contains(ids(0), found)
             Assert.DoesNotContain(ids(1), found)
-            ' the search tab set up: its search icon, the explorer's button off while it shows
+            ' the search tab set up with its search icon; the explorer's button on again once the dialog closed
             Assert.NotNull(w.Frm.tcmain.SelectedTabPage.Image)
-            Assert.False(w.Frm.tbtnExplorer.Enabled)
+            Assert.True(w.Frm.tbtnExplorer.Enabled)
         End Using
     End Sub
 
