@@ -97,10 +97,18 @@ Partial Public Class clsFile
     ''' Checks in the grid's selected files the user has checked out: the local copy becomes the
     ''' document's new content, as a new version when blnNewVersion (the old content kept in
     ''' FILEVERSION), with the version note of
-    ''' strVersionNote; the file stays checked out when blnKeepCheckout. dtrESID and strRemarks are
-    ''' the e-signature rows and audit remark a caller may give.
+    ''' strVersionNote; the file stays checked out when blnKeepCheckout. A document row in dtrESID (the
+    ''' PDF editor's: ID, NAME, PATH) is checked in through the check-in dialog instead, blnKeepCheckout
+    ''' giving back the choice made there; strRemarks is the audit remark a caller may give.
     ''' </summary>
-    Public Shared Function CheckIn(ByVal blnNewVersion As Boolean, ByVal blnKeepCheckout As Boolean, ByVal dtrESID As Object, ByVal mode As OpenMode, ByVal strRemarks As String) As Boolean
+    Public Shared Function CheckIn(ByVal blnNewVersion As Boolean, ByRef blnKeepCheckout As Boolean, ByVal dtrESID As Object, ByVal mode As OpenMode, ByVal strRemarks As String) As Boolean
+        If TypeOf dtrESID Is DataRow Then
+            Using frm As New frmCheckin_new(CStr(dtrESID("ID")), frmCheckin_new.OpenMode.Addins)
+                If frm.ShowDialog() <> DialogResult.OK Then Return False
+                blnKeepCheckout = frm.blnKeepCheckout
+            End Using
+            Return True
+        End If
         Dim blnAny As Boolean = False
         For Each intRow As Integer In objMain.gvActiveView.GetSelectedRows()
             Dim strId As String = CStr(objMain.gvActiveView.GetRowCellValue(intRow, "ID"))

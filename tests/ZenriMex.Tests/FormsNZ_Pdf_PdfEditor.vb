@@ -1,7 +1,7 @@
 Imports Xunit
 
 ' frmPdfEditor's check-in (J-018-N17): the grid's PDF opened for editing from the main window's
-' Edit PDF (checked out into the user's check-out folder), a page rotated, then Check In.
+' PDF > Reorder (checked out into the user's check-out folder), a page rotated, then Check In.
 Public Class FormsNZ_Pdf_PdfEditor
     ''' <summary>A two-page PDF named strName in a new cabinet, shown and selected in the main window's grid; its id, and its content in original.</summary>
     Friend Shared Function SelectedPdf(ByVal frm As ZenriMex.frmMain, ByVal strName As String, ByRef original() As Byte) As String
@@ -17,32 +17,45 @@ Public Class FormsNZ_Pdf_PdfEditor
     <Fact>
     Public Sub CheckInStoresTheRotatedPdfAsANewVersion()
         Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim editors As New List(Of ZenriMex.frmPdfEditor)
         Try
-            Dim original() As Byte = Nothing
-            Dim strId As String = SelectedPdf(frm, "scan", original)
-            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
-            frm.popEditpdfgrid.PerformClick()
-            Dim editor As ZenriMex.frmPdfEditor = Application.OpenForms.OfType(Of ZenriMex.frmPdfEditor).Single
-            Try
-                Assert.Equal("1|UR0001", Scalar("SELECT CHECKOUTFLG || '|' || CHECKOUTBY FROM CONTAINER WHERE FILEID = @I", "I", strId))
-                ' the load went on past the side panels' layout (a new user has none kept) to the notes
-                Assert.Equal(strId, editor.DocNotesWindow.FileFolderId)
-                editor.tbtnrotateright.PerformClick()
-                editor.tbtnCheck_In.PerformClick()
-                Assert.True(editor.IsDisposed)
-            Finally
-                If Not editor.IsDisposed Then editor.Dispose()
-            End Try
-            Assert.Equal("0|2", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", strId))
-            Dim bytes() As Byte = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FILEID = '" & strId & "'", False), Byte())
-            Using doc As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(New IO.MemoryStream(bytes), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
-                Assert.Equal(2, doc.PageCount)
-                Assert.Equal(90, doc.Pages(0).Rotate)
-                Assert.Equal(0, doc.Pages(1).Rotate)
-            End Using
-            ' The content replaced is kept as version 1.
-            Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
+            ' two PDFs, each opened from the grid (PDF > Reorder, the order left as it is), a page rotated and saved
+            Dim originals As New List(Of Byte())
+            Dim ids As New List(Of String)
+            For Each strName As String In {"scan", "letter"}
+                Dim original() As Byte = Nothing
+                ids.Add(SelectedPdf(frm, strName, original))
+                originals.Add(original)
+                OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+                OnDialog("frmPDFReorderAdv") = Sub(f) f.DialogResult = DialogResult.Cancel
+                frm.popReorderGrid.PerformClick()
+                editors.Add(Application.OpenForms.OfType(Of ZenriMex.frmPdfEditor).Except(editors).Single)
+                Assert.Equal("1|UR0001", Scalar("SELECT CHECKOUTFLG || '|' || CHECKOUTBY FROM CONTAINER WHERE FILEID = @I", "I", ids.Last))
+                editors.Last.btnrotateright.PerformClick()
+                editors.Last.btnsave.PerformClick()
+            Next
+            ' each editor's Check In (the grid showing the second PDF): the check-in dialog, a new version chosen
+            For i As Integer = 0 To 1
+                OnDialog("frmCheckin_new") = Sub(f)
+                                                 CType(f, ZenriMex.frmCheckin_new).chkNewVersion.Checked = True
+                                                 CType(f, ZenriMex.frmCheckin_new).btnOk.PerformClick()
+                                             End Sub
+                editors(i).btnCheck_In.PerformClick()
+                Assert.True(editors(i).IsDisposed)
+                Assert.Equal("0|2", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", ids(i)))
+                Dim bytes() As Byte = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FILEID = '" & ids(i) & "'", False), Byte())
+                Using doc As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(New IO.MemoryStream(bytes), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                    Assert.Equal(2, doc.PageCount)
+                    Assert.Equal(90, doc.Pages(0).Rotate)
+                    Assert.Equal(0, doc.Pages(1).Rotate)
+                End Using
+                ' The content replaced is kept as version 1.
+                Assert.Equal(originals(i), CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & ids(i) & "V0001'", False), Byte()))
+            Next
         Finally
+            For Each editor As Form In editors
+                If Not editor.IsDisposed Then editor.Dispose()
+            Next
             CloseMain(frm)
         End Try
     End Sub
