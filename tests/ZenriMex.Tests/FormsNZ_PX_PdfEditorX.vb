@@ -4,7 +4,8 @@
 ' Advanced Edit (checked out into the user's check-out folder), its stamp put on the first page, then
 ' the editor closed, which checks it in (the check-in dialog, a new version chosen): the document
 ' becomes version 2 whose content is the stamped PDF, and the content replaced is kept as version 1;
-' its Convert to Word writes the PDF's pages into the check-out folder's Docsvault.
+' its Check in command does the same and the client runs on; its Convert to Word writes the PDF's
+' pages into the check-out folder's Docsvault.
 Public Class FormsNZ_PX_PdfEditorX
     ''' <summary>The text of page intPage of a stored PDF holds strText.</summary>
     Private Shared Function PageHolds(ByVal data() As Byte, ByVal intPage As Integer, ByVal strText As String) As Boolean
@@ -92,6 +93,37 @@ Public Class FormsNZ_PX_PdfEditorX
             Assert.False(PageHolds(original, 1, "Gallatra"))
             ' The content replaced is kept as version 1.
             Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CheckInOnTheEditorsToolBarMakesANewVersionAndTheClientRunsOn()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim original() As Byte = Nothing
+            Dim strId As String = FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "checkin", original)
+            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+            frm.tbtnsubAdvanceEdit.PerformClick()
+            Dim editor As ZenriMex.frmPDFEditor_X = Application.OpenForms.OfType(Of ZenriMex.frmPDFEditor_X).Single
+            Try
+                editor.Button1.PerformClick()
+                OnDialog("frmCheckin_new") = Sub(f)
+                                                 CType(f, ZenriMex.frmCheckin_new).chkNewVersion.Checked = True
+                                                 CType(f, ZenriMex.frmCheckin_new).btnOk.PerformClick()
+                                             End Sub
+                ' Check in, clicked where the editor's tool bar draws it
+                Dim tools As ToolStrip = editor.pdfctrl.Controls.OfType(Of ToolStrip).First(Function(t) Not TypeOf t Is StatusStrip)
+                Dim entry As ToolStripItem = tools.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Check in")
+                tools.GetItemAt(entry.Bounds.X + entry.Bounds.Width \ 2, entry.Bounds.Y + entry.Bounds.Height \ 2).PerformClick()
+                Assert.True(editor.IsDisposed)
+            Finally
+                If Not editor.IsDisposed Then editor.Dispose()
+            End Try
+            Assert.Equal("0|2", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", strId))
+            Assert.True(PageHolds(CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FILEID = '" & strId & "'", False), Byte()), 1, "Gallatra"))
+            Assert.False(frm.IsDisposed)
         Finally
             CloseMain(frm)
         End Try
