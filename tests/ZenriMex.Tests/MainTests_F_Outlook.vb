@@ -4,8 +4,8 @@ Imports Outlook = Microsoft.Office.Interop.Outlook
 
 ' The main window's Outlook jobs, with the user's Outlook running (the stand-in of stubs/Office, which
 ' the client's CreateObject("Outlook.Application") gives): mails selected in Outlook and dropped on the
-' grid are filed as .msg documents into the folder shown (J-018m-26); E-mail of a document (a new user
-' mails with Outlook) opens a new Outlook mail with the document attached (J-018m-50).
+' grid are filed as .msg documents into the folder shown (J-018m-26); E-mail of two documents (a new user
+' mails with Outlook) shows a new Outlook mail with both attached, kept in Outlook's Drafts (J-018m-50).
 Public Class MainTests_F_Outlook
 
     ''' <summary>Outlook running on a store of its own, with the user's mails.</summary>
@@ -102,24 +102,26 @@ Public Class MainTests_F_Outlook
     End Sub
 
     <Fact>
-    Public Sub EmailOfADocumentOpensAnOutlookMailWithTheDocumentAttached()
+    Public Sub EmailOfTwoDocumentsPutsOneOutlookDraftWithBothAttached()
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
             Dim app As Outlook.Application = StartOutlook()
             Dim strCab As String = NewCabinet(Unique("Mail"))
-            Dim strDoc As String = Unique("offer") & ".txt"
-            NewDocument(strCab, strDoc, "the offer")
+            Dim docs As String() = {Unique("offer") & ".txt", Unique("terms") & ".txt"}
+            For Each strDoc As String In docs
+                NewDocument(strCab, strDoc, "the " & strDoc)
+            Next
             ShowFolder(frm, strCab)
-            SelectRows(frm, strDoc)
+            SelectRows(frm, docs)
             ' Were the mail not handed to Outlook, the client's own mail window would open instead: closed, the test fails.
             OnDialog("frmEmailTemplate_Client") = Sub(f) f.Close()
             frm.mnuEmail.PerformClick()
-            Dim mail As Outlook.MailItem = CType(app.ActiveInspector().CurrentItem, Outlook.MailItem)
-            Assert.Equal(strDoc, mail.Subject)
-            Dim strSaved As String = Path.Combine(Path.GetTempPath(), "MainTestsF", Guid.NewGuid.ToString("N"))
-            Assert.Equal(strDoc, mail.Attachments(1).FileName)
-            mail.Attachments(1).SaveAsFile(strSaved)
-            Assert.Equal("the offer", File.ReadAllText(strSaved))
+            ' the mail shown is kept in Outlook's Drafts, where the user finds it
+            Dim strDraft As String = Directory.GetFiles(app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderDrafts).FolderPath, "*.eml").Single
+            Dim draft As MsgReader.Mime.Message = MsgReader.Mime.Message.Load(New FileInfo(strDraft))
+            Assert.Equal(String.Join(", ", docs), draft.Headers.Subject)
+            Assert.Equal(docs, draft.Attachments.Select(Function(a) a.FileName))
+            Assert.Equal(docs.Select(Function(d) "the " & d), draft.Attachments.Select(Function(a) Text.Encoding.UTF8.GetString(a.Body)))
         Finally
             CloseMain(frm)
         End Try

@@ -19,6 +19,7 @@ namespace Microsoft.Office.Interop.Outlook
         public string DisplayName => FileName;
         public int Index { get; }
         public int Size => data.Length;
+        internal byte[] Data => data;
 
         public void SaveAsFile(string Path)
         {

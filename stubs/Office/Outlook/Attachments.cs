@@ -11,12 +11,16 @@ namespace Microsoft.Office.Interop.Outlook
 
         internal void Add(Attachment a) { items.Add(a); }
 
+        /// <summary>Told when a file is attached (the item keeps its draft current).</summary>
+        internal System.Action Changed;
+
         /// <summary>Attaches a file (its content as it is now).</summary>
         public Attachment Add(object Source, object Type = null, object Position = null, object DisplayName = null)
         {
             string path = System.Convert.ToString(Source);
             var a = new Attachment(System.IO.Path.GetFileName(path), System.IO.File.ReadAllBytes(path), items.Count + 1);
             items.Add(a);
+            Changed?.Invoke();
             return a;
         }
 

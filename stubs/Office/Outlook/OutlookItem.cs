@@ -1,9 +1,11 @@
 // Part of the Outlook stand-in (no such type in Outlook's object model): what every item kind
 // shares. An item is a .msg file in its folder's directory (a new one is in memory only); its
 // properties are read from the file (MsgReader), EntryID is the file's full path, SaveAs copies the
-// file and Display opens it in an inspector.
+// file and Display opens it in an inspector; a new item shown is kept as a draft .eml file (MIME, the
+// attachments base64) in its folder's directory (Drafts), written again as it changes while shown.
 using System;
 using System.IO;
+using System.Text;
 using MsgReader.Outlook;
 
 namespace Microsoft.Office.Interop.Outlook
@@ -14,7 +16,7 @@ namespace Microsoft.Office.Interop.Outlook
         protected OutlookItem(MAPIFolder parent)
         {
             Parent = parent;
-            Attachments = new Attachments();
+            Attachments = new Attachments { Changed = WriteDraft };
             Subject = Body = To = CC = "";
         }
 
@@ -70,11 +72,12 @@ namespace Microsoft.Office.Interop.Outlook
 
         public string EntryID => FilePath;
         public MAPIFolder Parent { get; internal set; }
-        public string Subject { get; set; }
-        public string Body { get; set; }
-        public string HTMLBody { get; set; } = "";
-        public string To { get; set; }
-        public string CC { get; set; }
+        private string subject, body, htmlBody = "", to, cc;
+        public string Subject { get { return subject; } set { subject = value; WriteDraft(); } }
+        public string Body { get { return body; } set { body = value; WriteDraft(); } }
+        public string HTMLBody { get { return htmlBody; } set { htmlBody = value; WriteDraft(); } }
+        public string To { get { return to; } set { to = value; WriteDraft(); } }
+        public string CC { get { return cc; } set { cc = value; WriteDraft(); } }
         public string SenderName { get; set; } = "";
         public string SenderEmailAddress { get; set; } = "";
         public OlImportance Importance { get; set; } = OlImportance.olImportanceNormal;
@@ -101,6 +104,41 @@ namespace Microsoft.Office.Interop.Outlook
         {
             Application app = Parent?.Application ?? Application.Current;
             app.Inspectors.Open(this);
+            if (FilePath == null && draftFile == null)
+            {
+                draftFile = (Parent ?? app.Session.GetDefaultFolder(OlDefaultFolders.olFolderDrafts)).NewFileName(DateTime.Now.ToString("yyyyMMdd-HHmmss") + ".eml");
+                WriteDraft();
+            }
+        }
+
+        /// <summary>The draft file of a new item shown (Display), else null.</summary>
+        private string draftFile;
+
+        /// <summary>Writes a shown new item as its draft: headers, the body, the attachments (base64).</summary>
+        private void WriteDraft()
+        {
+            if (draftFile == null) return;
+            string boundary = "=_" + Guid.NewGuid().ToString("N");
+            var sb = new StringBuilder("X-Unsent: 1\r\nTo: " + Header(To) + "\r\n");
+            if (!string.IsNullOrEmpty(CC)) sb.Append("Cc: " + Header(CC) + "\r\n");
+            sb.Append("Subject: " + Header(Subject) + "\r\nMIME-Version: 1.0\r\nContent-Type: multipart/mixed; boundary=\"" + boundary + "\"\r\n");
+            sb.Append("\r\n--" + boundary + "\r\nContent-Type: " + (HTMLBody != "" ? "text/html" : "text/plain") + "; charset=utf-8\r\nContent-Transfer-Encoding: base64\r\n\r\n");
+            sb.Append(Convert.ToBase64String(Encoding.UTF8.GetBytes(HTMLBody != "" ? HTMLBody : Body ?? ""), Base64FormattingOptions.InsertLineBreaks) + "\r\n");
+            foreach (Attachment a in Attachments)
+            {
+                sb.Append("--" + boundary + "\r\nContent-Type: application/octet-stream; name=\"" + Header(a.FileName) + "\"\r\nContent-Disposition: attachment; filename=\"" + Header(a.FileName) + "\"\r\nContent-Transfer-Encoding: base64\r\n\r\n");
+                sb.Append(Convert.ToBase64String(a.Data, Base64FormattingOptions.InsertLineBreaks) + "\r\n");
+            }
+            File.WriteAllText(draftFile, sb.Append("--" + boundary + "--\r\n").ToString(), Encoding.ASCII);
+        }
+
+        /// <summary>A header's text, encoded (RFC 2047) where it is not plain ASCII.</summary>
+        private static string Header(string text)
+        {
+            text = text ?? "";
+            foreach (char c in text)
+                if (c > 126 || c < 32) return "=?utf-8?B?" + Convert.ToBase64String(Encoding.UTF8.GetBytes(text)) + "?=";
+            return text;
         }
     }
 }
