@@ -47,6 +47,9 @@ Partial Public Class frmWatchFolderFiling
                             ' In folder mode the profile is looked up from the focused node's PATH
                             ' without its extension.
                             ProfPropWF.GetLookupData(Path.GetFileNameWithoutExtension(trvFilingLoc.FocusedNode.Item("PATH")), False, False)
+                            ' The focused file's own name, which a profile's mapping below replaces.
+                            mruFlnmWF.Tag = gvFiledata.GetFocusedRowCellValue("NAME")
+                            mruFlnmWF.Text = Path.GetFileNameWithoutExtension(mruFlnmWF.Tag)
                         Else
                             ' Any other filing mode resolves the profile from "-1", and filing is
                             ' enabled only if that yields a profile.

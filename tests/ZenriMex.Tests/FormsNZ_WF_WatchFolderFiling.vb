@@ -1,20 +1,21 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmWatchFolderFiling (J-018-N62) as the main window's Filing Area opens it: a document waiting in
+' frmWatchFolderFiling (J-018-N62) as the main window's Filing Area opens it: two documents waiting in
 ' the user's local watch folder (one that deletes what it files), the watch folder clicked in its
-' tree, the document clicked in the list, the cabinet chosen as the location, File stores the
-' document in the cabinet and takes it out of the watch folder.
+' tree, the cabinet chosen as the location, each document clicked in the list and filed in turn: File
+' stores it in the cabinet under its own name and takes it out of the watch folder.
 Public Class FormsNZ_WF_WatchFolderFiling
     <Fact>
-    Public Sub LocalWatchFolderDocumentIsFiledIntoTheCabinet()
+    Public Sub LocalWatchFolderDocumentsAreFiledIntoTheCabinetEachUnderItsOwnName()
         Using w As New MainBWindow("Filing area")
             Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "wf" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(strDir)
-            Dim strName As String = Unique("Letter").Replace(" ", "_") & ".pdf"
-            Dim strFile As String = IO.Path.Combine(strDir, strName)
-            IO.File.Copy(NewPdf("letter"), strFile)
-            Dim lngSize As Long = New IO.FileInfo(strFile).Length
+            Dim strStem As String = Unique("Letter").Replace(" ", "_")
+            Dim names As String() = {strStem & ".pdf", strStem & "_memo.txt"}
+            IO.File.Copy(NewPdf("letter"), IO.Path.Combine(strDir, names(0)))
+            IO.File.WriteAllText(IO.Path.Combine(strDir, names(1)), "memo text")
+            Dim sizes As Long() = names.Select(Function(n) New IO.FileInfo(IO.Path.Combine(strDir, n)).Length).ToArray
             Dim strWF As String = (800000000 + New Random().Next(99999999)).ToString
             Exec("INSERT INTO WATCHFOLDER (WFID, FOLDERNAME, FOLDERPATH, INCLUDESUBFOL, USERID, COMPUTERNAME, LOCAL_GLOBALWATCHFOLDER, KEEPORIGINALDATE, DELETEFROMSOURCE) " &
                  "VALUES (@W, @N, @P, 0, 'UR0001', @C, 0, 0, 1)", "W", strWF, "N", Unique("Scans"), "P", strDir, "C", ZenriMex.MainModule.strComputerName)
@@ -34,25 +35,33 @@ Public Class FormsNZ_WF_WatchFolderFiling
                 Dim cab As DevExpress.XtraTreeList.Nodes.TreeListNode = dvRoot.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Single(Function(n) CStr(n("PATH") & "") = w.CabinetId)
                 frm.trvFilingLoc.SetFocusedNode(cab)
 
-                ' the document clicked in the list
-                Dim intRow As Integer = Enumerable.Range(0, frm.gvFiledata.RowCount).Single(Function(i) CStr(frm.gvFiledata.GetRowCellValue(i, "NAME")) = strName)
-                frm.gvFiledata.FocusedRowHandle = intRow
-                frm.gvFiledata.ClearSelection()
-                frm.gvFiledata.SelectRow(intRow)
-                Raise(frm.gdFileData, "OnMouseDown", New Drawing.Point(5, 30))
-                Raise(frm.gdFileData, "OnMouseUp", New Drawing.Point(5, 30))
-
-                frm.btnFilling.PerformClick()
+                ' the memo clicked in the list (its name in the name box), then the PDF clicked and filed, then the memo
+                ClickRow(frm, names(1))
+                For Each strName As String In names
+                    ClickRow(frm, strName)
+                    Assert.Equal(IO.Path.GetFileNameWithoutExtension(strName), frm.mruFlnmWF.Text)
+                    frm.btnFilling.PerformClick()
+                Next
             Finally
                 frm.Close()
                 frm.Dispose()
             End Try
-            ' the document's content in the cabinet, no longer waiting in the watch folder
-            Assert.False(IO.File.Exists(strFile))
-            Assert.Equal(lngSize.ToString, Scalar("SELECT OCTET_LENGTH(DOCUMENT) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", w.CabinetId, "N", strName))
+            ' each document's content in the cabinet under its own name, no longer waiting in the watch folder
+            For i As Integer = 0 To 1
+                Assert.False(IO.File.Exists(IO.Path.Combine(strDir, names(i))))
+                Assert.Equal(sizes(i).ToString, Scalar("SELECT OCTET_LENGTH(DOCUMENT) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", w.CabinetId, "N", names(i)))
+            Next
             Exec("DELETE FROM WATCHFOLDER WHERE WFID = @W", "W", strWF)
             IO.Directory.Delete(strDir, True)
         End Using
+    End Sub
+
+    ''' <summary>A click on the file of that name in the list, where its row is drawn.</summary>
+    Private Shared Sub ClickRow(ByVal frm As ZenriMex.frmWatchFolderFiling, ByVal strName As String)
+        Dim intRow As Integer = Enumerable.Range(0, frm.gvFiledata.RowCount).Single(Function(i) CStr(frm.gvFiledata.GetRowCellValue(i, "NAME")) = strName)
+        Dim pt As Drawing.Point = Center(frm.gdFileData.GetRowDisplayRectangle(intRow, False))
+        Raise(frm.gdFileData, "OnMouseDown", pt)
+        Raise(frm.gdFileData, "OnMouseUp", pt)
     End Sub
 
     Private Shared Function Center(ByVal r As Drawing.Rectangle) As Drawing.Point
