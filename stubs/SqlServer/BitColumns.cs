@@ -29,17 +29,18 @@ namespace SqlServerStandIn
             });
         }
 
-        /// <summary>Per result column: is it a BIT column.</summary>
-        internal static bool[] Find(FbCommand c, DataTable schema)
+        /// <summary>Per result column: its name when it is a BIT column, else null.</summary>
+        internal static string[] Find(FbCommand c, DataTable schema)
         {
             HashSet<string> bits = Of(c);
-            var found = new bool[schema.Rows.Count];
+            var found = new string[schema.Rows.Count];
             for (int i = 0; i < found.Length; i++)
-                found[i] = bits.Contains(Convert.ToString(schema.Rows[i]["BaseTableName"]).Trim() + "." + Convert.ToString(schema.Rows[i]["BaseColumnName"]).Trim());
+                if (bits.Contains(Convert.ToString(schema.Rows[i]["BaseTableName"]).Trim() + "." + Convert.ToString(schema.Rows[i]["BaseColumnName"]).Trim()))
+                    found[i] = Convert.ToString(schema.Rows[i]["ColumnName"]);
             return found;
         }
 
-        internal static bool[] Find(FbCommand c)
+        internal static string[] Find(FbCommand c)
         {
             using (FbDataReader r = c.ExecuteReader(CommandBehavior.SchemaOnly))
                 return Find(c, r.GetSchemaTable());
@@ -50,13 +51,15 @@ namespace SqlServerStandIn
             return value == null || value == DBNull.Value ? value : (object)(Convert.ToInt64(value) != 0);
         }
 
-        /// <summary>Turns the table's bit columns (by position, from the result's first column) into Boolean ones.</summary>
-        internal static void Apply(DataTable t, bool[] bits, int first)
+        /// <summary>Turns the table's bit columns into Boolean ones: by name (a table filled again may hold its columns in
+        /// another order), else by position from the result's first column.</summary>
+        internal static void Apply(DataTable t, string[] bits, int first)
         {
             for (int i = 0; i < bits.Length && first + i < t.Columns.Count; i++)
             {
-                DataColumn old = t.Columns[first + i];
-                if (!bits[i] || old.DataType == typeof(bool)) continue;
+                if (bits[i] == null) continue;
+                DataColumn old = t.Columns.Contains(bits[i]) ? t.Columns[bits[i]] : t.Columns[first + i];
+                if (old.DataType == typeof(bool)) continue;
                 if (t.Rows.Count == 0) { old.DataType = typeof(bool); continue; }
                 var col = new DataColumn(old.ColumnName + "\u0001", typeof(bool)) { AllowDBNull = old.AllowDBNull };
                 t.Columns.Add(col);

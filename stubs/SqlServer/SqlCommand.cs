@@ -61,7 +61,7 @@ namespace SqlServerStandIn
             {
                 if (!r.Read()) return null;
                 object value = r.GetValue(0);
-                return BitColumns.Find(c, r.GetSchemaTable())[0] ? BitColumns.ToBoolean(value) : value;
+                return BitColumns.Find(c, r.GetSchemaTable())[0] != null ? BitColumns.ToBoolean(value) : value;
             }
         }
 

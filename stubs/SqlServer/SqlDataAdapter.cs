@@ -18,7 +18,7 @@ namespace SqlServerStandIn
         public int Fill(DataSet ds, string srcTable)
         {
             FbCommand c = command.Prepared();
-            bool[] bits = BitColumns.Find(c);
+            string[] bits = BitColumns.Find(c);
             int count;
             using (var a = new FbDataAdapter(c)) count = a.Fill(ds, srcTable);
             if (ds.Tables.Contains(srcTable)) BitColumns.Apply(ds.Tables[srcTable], bits, 0);
@@ -44,7 +44,7 @@ namespace SqlServerStandIn
                 var more = new SqlCommand(next, command.Connection) { CommandType = CommandType.StoredProcedure, Transaction = command.Transaction };
                 more.Parameters.AddRange(command.Parameters);
                 FbCommand c = more.ToFirebird();
-                bool[] bits = BitColumns.Find(c);
+                string[] bits = BitColumns.Find(c);
                 string table = srcTable + (k - 1);
                 using (var a = new FbDataAdapter(c)) a.Fill(ds, table);
                 if (ds.Tables.Contains(table)) BitColumns.Apply(ds.Tables[table], bits, 0);
@@ -54,7 +54,7 @@ namespace SqlServerStandIn
         public int Fill(DataTable dt)
         {
             FbCommand c = command.Prepared();
-            bool[] bits = BitColumns.Find(c);
+            string[] bits = BitColumns.Find(c);
             int count;
             using (var a = new FbDataAdapter(c)) count = a.Fill(dt);
             BitColumns.Apply(dt, bits, 0);
@@ -64,7 +64,7 @@ namespace SqlServerStandIn
         public DataTable[] FillSchema(DataSet ds, SchemaType schemaType, string srcTable)
         {
             FbCommand c = command.Prepared();
-            bool[] bits = BitColumns.Find(c);
+            string[] bits = BitColumns.Find(c);
             DataTable[] tables;
             using (var a = new FbDataAdapter(c)) tables = a.FillSchema(ds, schemaType, srcTable);
             BitColumns.Apply(ds.Tables[srcTable], bits, 0);
