@@ -1,8 +1,8 @@
 Imports Xunit
 
 ' frmMain's New Folder (J-018m-17): on a cabinet chosen in the tree, the new-folder dialog makes the
-' folder under it, and the tree and the grid show it; New File from a template (J-018m-18); the file
-' templates kept (J-018m-20).
+' folder under it, and the tree and the grid show it (a first click on its node chooses it); New File
+' from a template (J-018m-18); the file templates kept (J-018m-20).
 Public Class MainTests_A_Create
 
     <Fact>
@@ -23,6 +23,10 @@ Public Class MainTests_A_Create
             Assert.Equal("price quotes", Scalar("SELECT FOLDERDESC FROM FOLDERSTRUCTURE WHERE FOLDERID = @I", "I", strId))
             Assert.Contains("Quotes", GridNames(frm))
             Assert.NotNull(frm.trvExplorer.FindNodeByFieldValue("PATH", strCab & "\" & strId.Trim))
+            ' the first click on the new folder's node chooses it: the tree and the grid's tab are the folder's
+            Xdo(MoveTo(frm.trvExplorer, FolderNode(frm, strCab & "\" & strId.Trim).Bounds) & " click 1")
+            Assert.Equal(strCab & "\" & strId.Trim, CStr(frm.trvExplorer.FocusedNode("PATH")))
+            Assert.Equal(strCab & "\" & strId.Trim, CStr(frm.tcmain.SelectedTabPage.Tag))
         Finally
             CloseMain(frm)
         End Try

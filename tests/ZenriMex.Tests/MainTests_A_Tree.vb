@@ -2,24 +2,23 @@ Imports Xunit
 
 ' frmMain's tree tools: the folder search of the tree's box (J-018m-14), a found folder opened with
 ' Enter; Folder Usage of the tree's folder (J-018m-36); a folder dragged onto another, moved or
-' copied with Ctrl (J-018m-16).
+' copied with Ctrl (J-018m-16), with the mouse.
 Public Class MainTests_A_Tree
 
     Private Shared Sub KeyUp(ByVal ctl As Control, ByVal key As Keys)
         GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {New KeyEventArgs(key)})
     End Sub
 
-    ''' <summary>The drop the tree raises for a folder of it dragged onto another (Ctrl held: a copy).</summary>
+    ''' <summary>A folder of the tree dragged with the mouse onto another (Ctrl held: a copy): pressed, moved in steps, released.</summary>
     Private Shared Sub DropFolder(ByVal frm As ZenriMex.frmMain, ByVal strDragPath As String, ByVal strTargetPath As String, ByVal effect As DragDropEffects)
         Dim nodDrag As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strDragPath)
         Dim nodTarget As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strTargetPath)
         nodTarget.EnsureVisible()
         Application.DoEvents()
-        Dim pt As Drawing.Point = frm.trvExplorer.PointToScreen(New Drawing.Point(nodTarget.Bounds.Left + 5, nodTarget.Bounds.Top + nodTarget.Bounds.Height \ 2))
-        Dim data As New DataObject
-        data.SetData(GetType(DevExpress.XtraTreeList.Nodes.TreeListNode), nodDrag)
-        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.trvExplorer,
-            {New DragEventArgs(data, If(effect = DragDropEffects.Copy, 8, 0), pt.X, pt.Y, DragDropEffects.Move Or DragDropEffects.Copy, effect)})
+        Dim rcFrom As Drawing.Rectangle = nodDrag.Bounds, rcTo As Drawing.Rectangle = nodTarget.Bounds
+        Dim strCtrl As String = If(effect = DragDropEffects.Copy, "keydown ctrl ", "")
+        Dim strMoves As String = String.Join(" sleep 0.1 ", Enumerable.Range(1, 8).Select(Function(i) MoveTo(frm.trvExplorer, New Drawing.Rectangle(rcFrom.Location + New Drawing.Size((rcTo.X - rcFrom.X) * i \ 8, (rcTo.Y - rcFrom.Y) * i \ 8), rcTo.Size))))
+        Xdo(MoveTo(frm.trvExplorer, rcFrom) & " sleep 0.2 " & strCtrl & "mousedown 1 sleep 0.2 " & strMoves & " sleep 0.3 mouseup 1" & If(strCtrl = "", "", " keyup ctrl"))
     End Sub
 
     <Fact>
@@ -81,6 +80,7 @@ Public Class MainTests_A_Tree
             frm.trvExplorer.FocusedNode.Expanded = True
             Answers.Enqueue(DialogResult.Yes)
             DropFolder(frm, strCab & "\" & strMoved, strCab & "\" & strInto, DragDropEffects.Move)
+            WaitUntil(Function() Scalar("SELECT FOLDERHEADER FROM FOLDERSTRUCTURE WHERE FOLDERID = @I", "I", strMoved).Trim = strInto)
             Assert.Equal(strInto, Scalar("SELECT FOLDERHEADER FROM FOLDERSTRUCTURE WHERE FOLDERID = @I", "I", strMoved))
             Assert.NotNull(FolderNode(frm, strCab & "\" & strInto & "\" & strMoved))
         Finally
@@ -99,6 +99,7 @@ Public Class MainTests_A_Tree
             ShowFolder(frm, strCab)
             frm.trvExplorer.FocusedNode.Expanded = True
             DropFolder(frm, strCab & "\" & strCopied, strCab & "\" & strInto, DragDropEffects.Copy)
+            WaitUntil(Function() Scalar("SELECT COUNT(*) FROM CONTAINER C JOIN FOLDERSTRUCTURE F ON F.FOLDERID = C.FOLDERID WHERE F.FOLDERHEADER = @P", "P", strInto) = "1")
             Dim strCopy As String = Scalar("SELECT FOLDERID FROM FOLDERSTRUCTURE WHERE FOLDERHEADER = @P AND FOLDERNAME = 'Copied'", "P", strInto).Trim
             Assert.NotEqual("", strCopy)
             Assert.Equal("inner.txt", Scalar("SELECT FILENAME FROM CONTAINER WHERE FOLDERID = @F", "F", strCopy))

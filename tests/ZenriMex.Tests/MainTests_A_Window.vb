@@ -15,6 +15,20 @@ Friend Module MainTestsA
         Return cond()
     End Function
 
+    ''' <summary>The mouse and keys of the user (xdotool on the test's display) while the windows run their messages.</summary>
+    Friend Sub Xdo(ByVal strArgs As String)
+        Using p As Process = Process.Start(New ProcessStartInfo("xdotool", strArgs) With {.UseShellExecute = False})
+            WaitUntil(Function() p.HasExited, 30)
+        End Using
+        WaitUntil(Function() False, 1)
+    End Sub
+
+    ''' <summary>Where a part of a control is drawn, as xdotool's "mousemove x y" to it (its middle, a few pixels from its left).</summary>
+    Friend Function MoveTo(ByVal ctl As Control, ByVal rc As Drawing.Rectangle) As String
+        Dim pt As Drawing.Point = ctl.PointToScreen(New Drawing.Point(rc.Left + Math.Min(8, rc.Width \ 2), rc.Top + rc.Height \ 2))
+        Return "mousemove " & pt.X & " " & pt.Y
+    End Function
+
     ''' <summary>The session, then the main window shown with its tree.</summary>
     Friend Function OpenMain() As ZenriMex.frmMain
         Start()

@@ -1,7 +1,7 @@
 // Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.TreeList, a tree of nodes with column values. It
-// is a real TreeView: its nodes (added by code, or built from a bound table by key and parent fields) hold values per
-// column and show the visible columns' text, images; focusing, expanding, collapsing and
-// editing a node in the tree raise the tree list's events.
+// is a real TreeView: its nodes (added by code, or built from a bound table by key and parent fields, following its rows)
+// hold values per column and show the visible columns' text, images; focusing, expanding, collapsing and
+// editing a node in the tree (Enter, F2, a click on the focused node) raise the tree list's events; it takes drops.
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -25,7 +25,7 @@ namespace DevExpress.XtraTreeList
         private readonly TreeListOptionsSelection optionsSelection = new TreeListOptionsSelection();
         private readonly TreeListOptionsMenu optionsMenu = new TreeListOptionsMenu();
         private readonly TreeListOptionsFind optionsFind = new TreeListOptionsFind();
-        private readonly TreeListOptionsDragAndDrop optionsDragAndDrop = new TreeListOptionsDragAndDrop();
+        private readonly TreeListOptionsDragAndDrop optionsDragAndDrop;
         private readonly TreeListAppearanceCollection appearance;
         private readonly TreeListMultiSelection selection;
         private TreeListViewInfo viewInfo;
@@ -37,6 +37,11 @@ namespace DevExpress.XtraTreeList
         private int loading;
         private bool findPanelVisible;
         private TreeListNode lastFocused;
+        private IBindingList boundList;
+        private bool raisingCellValueChanged;
+        private string keyFieldName = "ID";
+        private string parentFieldName = "ParentID";
+        private string imageIndexFieldName;
 
         public TreeList()
         {
@@ -44,12 +49,11 @@ namespace DevExpress.XtraTreeList
             columns = new TreeListColumnCollection(this);
             optionsView = new TreeListOptionsView(ApplyOptions);
             optionsBehavior = new TreeListOptionsBehavior(ApplyOptions);
+            optionsDragAndDrop = new TreeListOptionsDragAndDrop(ApplyOptions);
             appearance = new TreeListAppearanceCollection(ApplyOptions);
             selection = new TreeListMultiSelection(this);
             HideSelection = false;
             FullRowSelect = true;
-            KeyFieldName = "ID";
-            ParentFieldName = "ParentID";
             ApplyOptions();
         }
 
@@ -220,8 +224,22 @@ namespace DevExpress.XtraTreeList
         public void ShowEditor()
         {
             if (FocusedNode == null || !optionsBehavior.Editable) return;
-            LabelEdit = true;
             FocusedNode.BeginEdit();
+        }
+
+        // A column the user may edit in place.
+        private static bool CanEdit(TreeListColumn column)
+        {
+            return column != null && column.OptionsColumn.AllowEdit && !column.OptionsColumn.ReadOnly;
+        }
+
+        // Enter or F2 opens the editor on the focused node's cell, as the tree list's in-place editing does.
+        protected override void OnKeyDown(KeyEventArgs e)
+        {
+            base.OnKeyDown(e);
+            if (e.Handled || (e.KeyData != Keys.Enter && e.KeyData != Keys.F2) || FocusedNode == null || !optionsBehavior.Editable || !CanEdit(FocusedColumn)) return;
+            ShowEditor();
+            e.Handled = true;
         }
 
         public TreeListColumn FocusedColumn
@@ -285,14 +303,29 @@ namespace DevExpress.XtraTreeList
             if (list == null) return;
             foreach (PropertyDescriptor property in ListBindingHelper.GetListItemProperties(list))
             {
-                if (property.Name == KeyFieldName || property.Name == ParentFieldName) continue;
+                if (property.Name == KeyFieldName || property.Name == ParentFieldName || property.Name == ImageIndexFieldName) continue;
                 columns.Add(new TreeListColumn { FieldName = property.Name, VisibleIndex = int.MaxValue });
             }
         }
 
-        public string KeyFieldName { get; set; }
-        public string ParentFieldName { get; set; }
-        public string ImageIndexFieldName { get; set; }
+        // The key, parent and image fields of a bound table; changing one builds the nodes again.
+        public string KeyFieldName
+        {
+            get { return keyFieldName; }
+            set { keyFieldName = value; if (loading == 0 && dataSource != null) BuildFromData(); }
+        }
+
+        public string ParentFieldName
+        {
+            get { return parentFieldName; }
+            set { parentFieldName = value; if (loading == 0 && dataSource != null) BuildFromData(); }
+        }
+
+        public string ImageIndexFieldName
+        {
+            get { return imageIndexFieldName; }
+            set { imageIndexFieldName = value; if (loading == 0 && dataSource != null) BuildFromData(); }
+        }
 
         // A table (or list of rows) whose rows become nodes: a row is the child of the row whose key is its parent value.
         public object DataSource
@@ -313,6 +346,9 @@ namespace DevExpress.XtraTreeList
         private void BuildFromData()
         {
             IList list = dataSource == null ? null : ListBindingHelper.GetList(dataSource) as IList;
+            if (boundList != null) boundList.ListChanged -= DataListChanged;
+            boundList = list as IBindingList;
+            if (boundList != null) boundList.ListChanged += DataListChanged;
             BeginUpdate();
             try
             {
@@ -328,13 +364,7 @@ namespace DevExpress.XtraTreeList
                 var byKey = new System.Collections.Generic.Dictionary<object, TreeListNode>();
                 foreach (object item in list)
                 {
-                    TreeListNode node = CreateNodeFor();
-                    node.DataItem = item;
-                    if (image != null)
-                    {
-                        object index = image.GetValue(item);
-                        if (index != null && !(index is DBNull)) node.ImageIndex = node.SelectedImageIndex = Convert.ToInt32(index);
-                    }
+                    TreeListNode node = NodeOf(item, image);
                     object keyValue = key == null ? null : key.GetValue(item);
                     object parentValue = parent == null ? null : parent.GetValue(item);
                     if (keyValue != null && !(keyValue is DBNull) && !byKey.ContainsKey(keyValue)) byKey[keyValue] = node;
@@ -353,6 +383,58 @@ namespace DevExpress.XtraTreeList
                 EndUpdate();
             }
             if (base.Nodes.Count > 0) SelectedNode = base.Nodes[0];
+        }
+
+        private TreeListNode NodeOf(object item, PropertyDescriptor image)
+        {
+            TreeListNode node = CreateNodeFor();
+            node.DataItem = item;
+            if (image != null)
+            {
+                object index = image.GetValue(item);
+                if (index != null && !(index is DBNull)) node.ImageIndex = node.SelectedImageIndex = Convert.ToInt32(index);
+            }
+            return node;
+        }
+
+        // The nodes follow the bound rows: an added row gets a node under its parent's, a deleted row's node goes, a
+        // changed row shows its values.
+        private void DataListChanged(object sender, ListChangedEventArgs e)
+        {
+            IList list = (IList)sender;
+            switch (e.ListChangedType)
+            {
+                case ListChangedType.ItemAdded:
+                    object item = list[e.NewIndex];
+                    if (nodes.All().Any(n => SameItem(n.DataItem, item))) return;
+                    PropertyDescriptorCollection properties = ListBindingHelper.GetListItemProperties(list);
+                    TreeListNode node = NodeOf(item, properties.Find(ImageIndexFieldName ?? string.Empty, true));
+                    PropertyDescriptor parent = properties.Find(ParentFieldName ?? string.Empty, true);
+                    object parentValue = parent == null ? null : parent.GetValue(item);
+                    TreeListNode parentNode = parentValue == null || parentValue is DBNull ? null : FindNodeByFieldValue(KeyFieldName, parentValue);
+                    (parentNode == null ? nodes : parentNode.Nodes).Add(node);
+                    break;
+                case ListChangedType.ItemDeleted:
+                    foreach (TreeListNode gone in nodes.All().Where(n => n.DataItem != null && !list.Cast<object>().Any(i => SameItem(n.DataItem, i))).ToArray()) DeleteNode(gone);
+                    break;
+                case ListChangedType.ItemChanged:
+                    foreach (TreeListNode shown in nodes.All().Where(n => SameItem(n.DataItem, list[e.NewIndex]))) shown.ShowText();
+                    break;
+                case ListChangedType.Reset:
+                    BuildFromData();
+                    break;
+            }
+        }
+
+        private static bool SameItem(object a, object b)
+        {
+            return a != null && (a == b || RowOf(a) != null && RowOf(a) == RowOf(b));
+        }
+
+        private static DataRow RowOf(object item)
+        {
+            DataRowView view = item as DataRowView;
+            return view != null ? view.Row : item as DataRow;
         }
 
         // ---- options and looks ----
@@ -422,8 +504,11 @@ namespace DevExpress.XtraTreeList
             set
             {
                 if (stateImageList is ImageCollection old) old.Changed -= StateImagesChanged;
+                if (stateImageList is ImageList oldList) oldList.Disposed -= StateImagesChanged;
                 stateImageList = value;
                 if (value is ImageCollection images) images.Changed += StateImagesChanged;
+                // A list disposed with its form (before the tree loses the focus) leaves no index it lacks.
+                if (value is ImageList list) list.Disposed += StateImagesChanged;
                 base.StateImageList = AsImageList(value);
                 ShowStateImages();
             }
@@ -486,7 +571,8 @@ namespace DevExpress.XtraTreeList
             ShowPlusMinus = optionsView.ShowButtons;
             ShowRootLines = optionsView.ShowRoot;
             ShowLines = optionsView.TreeLineStyle != LineStyle.None;
-            LabelEdit = optionsBehavior.Editable && columns.VisibleColumns().Count() == 1;
+            LabelEdit = optionsBehavior.Editable && columns.VisibleColumns().Count() == 1 && CanEdit(columns.VisibleColumns().First());
+            if (optionsDragAndDrop.DragNodesMode != DragNodesMode.None) AllowDrop = true;
             if (appearance.Row.Options.UseBackColor) BackColor = appearance.Row.BackColor;
             if (appearance.Empty.Options.UseBackColor) BackColor = appearance.Empty.BackColor;
             if (appearance.Row.Options.UseForeColor) ForeColor = appearance.Row.ForeColor;
@@ -545,9 +631,19 @@ namespace DevExpress.XtraTreeList
 
         // ---- TreeView events raised as the tree list's ----
 
+        // Not raised again for a value its handler sets, nor while nodes load (BeginUnboundLoad).
         internal void RaiseCellValueChanged(TreeListNode node, TreeListColumn column, object value)
         {
-            CellValueChanged?.Invoke(this, new CellValueChangedEventArgs(node, column, value));
+            if (raisingCellValueChanged || loading > 0) return;
+            raisingCellValueChanged = true;
+            try
+            {
+                CellValueChanged?.Invoke(this, new CellValueChangedEventArgs(node, column, value));
+            }
+            finally
+            {
+                raisingCellValueChanged = false;
+            }
         }
 
         protected override void OnBeforeExpand(TreeViewCancelEventArgs e)
@@ -620,10 +716,12 @@ namespace DevExpress.XtraTreeList
         {
             base.OnAfterLabelEdit(e);
             TreeListNode node = e.Node as TreeListNode;
-            TreeListColumn column = columns.VisibleColumns().FirstOrDefault();
+            TreeListColumn column = FocusedColumn;
             if (node == null || column == null || e.Label == null || e.CancelEdit) return;
             CellValueChanging?.Invoke(this, new CellValueChangedEventArgs(node, column, e.Label));
             node.SetValue(column, e.Label);
+            // The node shows its values (its handlers may have changed them), not the edited text.
+            e.CancelEdit = true;
         }
 
         protected override void OnDrawNode(DrawTreeNodeEventArgs e)
@@ -644,6 +742,37 @@ namespace DevExpress.XtraTreeList
             Color fore = selected ? SystemColors.HighlightText : look.Options.UseForeColor ? look.ForeColor : node.ForeColor.IsEmpty ? ForeColor : node.ForeColor;
             using (SolidBrush brush = new SolidBrush(back)) e.Graphics.FillRectangle(brush, e.Bounds);
             TextRenderer.DrawText(e.Graphics, args.CellText, look.Options.UseFont ? look.Font : node.NodeFont ?? Font, e.Bounds, fore, TextFormatFlags.VerticalCenter | TextFormatFlags.Left);
+        }
+
+        // ---- drops ----
+
+        // Mono's drop target reports no keys or buttons held (KeyState 0); the handlers get them as Windows gives them.
+        protected override void OnDragEnter(DragEventArgs e)
+        {
+            DragEventArgs args = WithKeyState(e);
+            base.OnDragEnter(args);
+            e.Effect = args.Effect;
+        }
+
+        protected override void OnDragOver(DragEventArgs e)
+        {
+            DragEventArgs args = WithKeyState(e);
+            base.OnDragOver(args);
+            e.Effect = args.Effect;
+        }
+
+        protected override void OnDragDrop(DragEventArgs e)
+        {
+            base.OnDragDrop(WithKeyState(e));
+        }
+
+        private static DragEventArgs WithKeyState(DragEventArgs e)
+        {
+            MouseButtons buttons = MouseButtons;
+            Keys keys = ModifierKeys;
+            int state = ((buttons & MouseButtons.Left) != 0 ? 1 : 0) | ((buttons & MouseButtons.Right) != 0 ? 2 : 0) | ((keys & Keys.Shift) != 0 ? 4 : 0)
+                | ((keys & Keys.Control) != 0 ? 8 : 0) | ((buttons & MouseButtons.Middle) != 0 ? 16 : 0) | ((keys & Keys.Alt) != 0 ? 32 : 0);
+            return new DragEventArgs(e.Data, e.KeyState | state, e.X, e.Y, e.AllowedEffect, e.Effect);
         }
 
         // Ctrl+clicking the focused node again takes it out of a multiple selection.

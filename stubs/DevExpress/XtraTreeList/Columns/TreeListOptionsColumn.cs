@@ -1,5 +1,5 @@
 // Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.Columns.TreeListOptionsColumn (remembered;
-// editing in the tree follows the tree list's Editable option).
+// editing in the tree follows the tree list's Editable option and the column's AllowEdit and ReadOnly).
 namespace DevExpress.XtraTreeList.Columns
 {
     public class TreeListOptionsColumn
