@@ -51,14 +51,14 @@ namespace SqlServerStandIn
             return value == null || value == DBNull.Value ? value : (object)(Convert.ToInt64(value) != 0);
         }
 
-        /// <summary>Turns the table's bit columns into Boolean ones: by name (a table filled again may hold its columns in
-        /// another order), else by position from the result's first column.</summary>
+        /// <summary>Turns the table's bit columns (by position from the result's first column; by name where a table
+        /// filled again holds its columns in another order) into Boolean ones.</summary>
         internal static void Apply(DataTable t, string[] bits, int first)
         {
             for (int i = 0; i < bits.Length && first + i < t.Columns.Count; i++)
             {
                 if (bits[i] == null) continue;
-                DataColumn old = t.Columns.Contains(bits[i]) ? t.Columns[bits[i]] : t.Columns[first + i];
+                DataColumn old = t.Columns[first + i].ColumnName.StartsWith(bits[i], StringComparison.OrdinalIgnoreCase) || !t.Columns.Contains(bits[i]) ? t.Columns[first + i] : t.Columns[bits[i]];
                 if (old.DataType == typeof(bool)) continue;
                 if (t.Rows.Count == 0) { old.DataType = typeof(bool); continue; }
                 var col = new DataColumn(old.ColumnName + "\u0001", typeof(bool)) { AllowDBNull = old.AllowDBNull };
