@@ -25,6 +25,7 @@ Public Class FormsNZ_NewFolderTemplateTests
                                                                             For Each strFolder As String In {"Drawings", "Contracts"}
                                                                                 Xdo(MoveTo(dlg.trvFolder, dlg.trvFolder.Nodes(0).Bounds) & " click 1 " & MoveTo(dlg.btnRoot, dlg.btnRoot.ClientRectangle) & " click 1 sleep 1 type " & strFolder)
                                                                                 Xdo("key Return")
+                                                                                WaitUntil(Function() dlg.trvFolder.Nodes(0).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Any(Function(n) n.Text = strFolder))
                                                                             Next
                                                                             dlg.cmdSave.PerformClick()
                                                                         End Sub)

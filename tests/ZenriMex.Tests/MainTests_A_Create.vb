@@ -24,7 +24,11 @@ Public Class MainTests_A_Create
             Assert.Contains("Quotes", GridNames(frm))
             Assert.NotNull(frm.trvExplorer.FindNodeByFieldValue("PATH", strCab & "\" & strId.Trim))
             ' the first click on the new folder's node chooses it: the tree and the grid's tab are the folder's
-            Xdo(MoveTo(frm.trvExplorer, FolderNode(frm, strCab & "\" & strId.Trim).Bounds) & " click 1")
+            Dim nodNew As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strCab & "\" & strId.Trim)
+            nodNew.EnsureVisible()
+            Application.DoEvents()
+            Xdo(MoveTo(frm.trvExplorer, nodNew.Bounds) & " click 1")
+            WaitUntil(Function() CStr(frm.trvExplorer.FocusedNode("PATH")) = strCab & "\" & strId.Trim)
             Assert.Equal(strCab & "\" & strId.Trim, CStr(frm.trvExplorer.FocusedNode("PATH")))
             Assert.Equal(strCab & "\" & strId.Trim, CStr(frm.tcmain.SelectedTabPage.Tag))
         Finally

@@ -13,12 +13,13 @@ Public Class MainTests_A_Tree
     Private Shared Sub DropFolder(ByVal frm As ZenriMex.frmMain, ByVal strDragPath As String, ByVal strTargetPath As String, ByVal effect As DragDropEffects)
         Dim nodDrag As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strDragPath)
         Dim nodTarget As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strTargetPath)
+        nodDrag.EnsureVisible()
         nodTarget.EnsureVisible()
         Application.DoEvents()
         Dim rcFrom As Drawing.Rectangle = nodDrag.Bounds, rcTo As Drawing.Rectangle = nodTarget.Bounds
         Dim strCtrl As String = If(effect = DragDropEffects.Copy, "keydown ctrl ", "")
         Dim strMoves As String = String.Join(" sleep 0.1 ", Enumerable.Range(1, 8).Select(Function(i) MoveTo(frm.trvExplorer, New Drawing.Rectangle(rcFrom.Location + New Drawing.Size((rcTo.X - rcFrom.X) * i \ 8, (rcTo.Y - rcFrom.Y) * i \ 8), rcTo.Size))))
-        Xdo(MoveTo(frm.trvExplorer, rcFrom) & " sleep 0.2 " & strCtrl & "mousedown 1 sleep 0.2 " & strMoves & " sleep 0.3 mouseup 1" & If(strCtrl = "", "", " keyup ctrl"))
+        Xdo(MoveTo(frm.trvExplorer, rcFrom) & " sleep 0.2 mousedown 1 sleep 0.2 " & strCtrl & "sleep 0.2 " & strMoves & " sleep 0.3 mouseup 1" & If(strCtrl = "", "", " keyup ctrl"))
     End Sub
 
     <Fact>

@@ -233,11 +233,11 @@ namespace DevExpress.XtraTreeList
             return column != null && column.OptionsColumn.AllowEdit && !column.OptionsColumn.ReadOnly;
         }
 
-        // Enter or F2 opens the editor on the focused node's cell, as the tree list's in-place editing does.
+        // Enter or F2 opens the editor on the focused node's cell (of an editable column), as the tree list's in-place editing does.
         protected override void OnKeyDown(KeyEventArgs e)
         {
             base.OnKeyDown(e);
-            if (e.Handled || (e.KeyData != Keys.Enter && e.KeyData != Keys.F2) || FocusedNode == null || !optionsBehavior.Editable || !CanEdit(FocusedColumn)) return;
+            if (e.Handled || (e.KeyData != Keys.Enter && e.KeyData != Keys.F2) || !LabelEdit) return;
             ShowEditor();
             e.Handled = true;
         }
