@@ -428,12 +428,12 @@ namespace SqlServerStandIn
             }
         }
 
-        /// <summary>T-SQL takes a string literal as a column alias: AS 'NAME' is AS "NAME".</summary>
+        /// <summary>T-SQL takes a string literal as a column alias: AS 'NAME' (or CASE ... END 'NAME') is AS "NAME".</summary>
         static void QuoteStringAliases(List<Node> list)
         {
             for (int i = 0; i < list.Count; i++)
             {
-                if (!list[i].Is("AS")) continue;
+                if (!list[i].Is("AS") && !list[i].Is("END")) continue;
                 int j = NextSolid(list, i + 1);
                 if (j < list.Count && list[j].Kind == Kind.Str)
                     list[j] = QuotedName(list[j].Text.Substring(1, list[j].Text.Length - 2).Replace("''", "'"));
