@@ -11,6 +11,8 @@ Public Class MainTests_A_Tree
 
     ''' <summary>A folder of the tree dragged with the mouse onto another (Ctrl held: a copy): pressed, moved in steps, released.</summary>
     Private Shared Sub DropFolder(ByVal frm As ZenriMex.frmMain, ByVal strDragPath As String, ByVal strTargetPath As String, ByVal effect As DragDropEffects)
+        ' the window raised and focused (a window manager's part of a click on it), the tree shown as it stands
+        Xdo("windowraise " & frm.Handle.ToInt64 & " windowfocus " & frm.Handle.ToInt64)
         Dim nodDrag As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strDragPath)
         Dim nodTarget As DevExpress.XtraTreeList.Nodes.TreeListNode = FolderNode(frm, strTargetPath)
         nodDrag.EnsureVisible()
