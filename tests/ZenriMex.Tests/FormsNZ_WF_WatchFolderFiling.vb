@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmWatchFolderFiling (J-018-N62) as the main window's Filing Area opens it: two documents waiting in
+' frmWatchFolderFiling (J-018-N62) as the main window's Filing Area opens it (its file list, location tree and name box in view): two documents waiting in
 ' the user's local watch folder (one that deletes what it files), the watch folder clicked in its
 ' tree, the cabinet chosen as the location, each document clicked in the list and filed in turn: File
 ' stores it in the cabinet under its own name and takes it out of the watch folder.
@@ -22,6 +22,11 @@ Public Class FormsNZ_WF_WatchFolderFiling
             w.Frm.tbtnFillingArea.PerformClick()
             Dim frm As ZenriMex.frmWatchFolderFiling = Application.OpenForms.OfType(Of ZenriMex.frmWatchFolderFiling).Single
             Try
+                ' the file list, the location tree and the name box shown within the window
+                For Each ctl As Control In New Control() {frm.gdFileData, frm.trvFilingLoc, frm.mruFlnmWF}
+                    Dim r As Drawing.Rectangle = frm.RectangleToClient(ctl.RectangleToScreen(ctl.ClientRectangle))
+                    Assert.True(ctl.Visible AndAlso r.Width > 0 AndAlso r.Height > 0 AndAlso frm.ClientRectangle.Contains(r), ctl.Name)
+                Next
                 ' the watch folder clicked in the local root
                 Dim root As DevExpress.XtraTreeList.Nodes.TreeListNode = frm.trvWF.Nodes(0)
                 root.Expanded = True
