@@ -199,6 +199,8 @@ namespace AxMCDBXLib
                 throw new InvalidOperationException("The burner is busy.");
             state = 1;
             abort = false;
+            // Its events come on the thread that started the job, also while the control has no window yet.
+            SynchronizationContext starter = SynchronizationContext.Current;
             var thread = new Thread(() =>
             {
                 bool failed;
@@ -214,6 +216,8 @@ namespace AxMCDBXLib
                 state = 0;
                 if (IsHandleCreated)
                     BeginInvoke(new Action(() => done(failed)));
+                else if (starter != null)
+                    starter.Post(_ => done(failed), null);
                 else
                     done(failed);
             }) { IsBackground = true };
