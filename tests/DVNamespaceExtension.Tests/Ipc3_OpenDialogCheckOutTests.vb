@@ -35,6 +35,14 @@ Public Class Ipc3_OpenDialogCheckOutTests
                 grid.CurrentCell = row.Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
                 row.Selected = True
                 folder.OnCommonDialogOKButtonClicked(New CommonDialogOKButtonClickedEventArgs("a.txt"))
+                ' the check-out's open request runs on a thread of its own, which clears Dowait when it ends
+                ' (left running, it is aborted by the assembly's unload and its error box stops the run)
+                Dim dowait As Reflection.FieldInfo = GetType(CabinetItem).Assembly.GetType("DVNamespaceExtension.Module1").GetField("Dowait")
+                Dim until As Date = Date.Now.AddSeconds(20)
+                While CBool(dowait.GetValue(Nothing)) AndAlso Date.Now < until
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                End While
             Finally
                 RemoveHandler Application.Idle, answer
                 DVCommon.SharedMMF.strDVVariables.ONDBLCLICKCHECKOUTFILE = strAsk
