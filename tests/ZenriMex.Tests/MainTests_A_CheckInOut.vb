@@ -136,8 +136,11 @@ Public Class MainTests_A_CheckInOut
             tracing.SendCommand("START")
             ' The check-out folder reaches the monitor (the listener's reconnect; Mono cannot wait for the pipe to drain).
             WaitUntil(Function() IO.File.ReadAllText(strLog).Substring(intLog).Contains("Command Name: CHECKOUTPATH"), 60)
-            IO.File.WriteAllText(LocalCopy(strDoc), "second plan")
-            WaitUntil(Function() IO.File.ReadAllText(strLog).Substring(intLog).Contains("at ZenriMex.clsHandleFileEvent.AddProcessList"), 60)
+            ' The monitor watches the folder a moment after the path reached it: the user saves again until the client hears of it.
+            For i As Integer = 1 To 12
+                IO.File.WriteAllText(LocalCopy(strDoc), "second plan")
+                If WaitUntil(Function() IO.File.ReadAllText(strLog).Substring(intLog).Contains("at ZenriMex.clsHandleFileEvent.AddProcessList"), 5) Then Exit For
+            Next
             Assert.Matches("NotImplementedException[^\n]*\n\s*at ZenriMex.clsHandleFileEvent.AddProcessList", IO.File.ReadAllText(strLog).Substring(intLog))
             Assert.NotEqual(strAccessed, Scalar("SELECT FILEACCESSEDDATE FROM CONTAINER WHERE FILEID = @I", "I", strId))
             Assert.Equal("1|1|first plan", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))

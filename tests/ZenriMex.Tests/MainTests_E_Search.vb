@@ -72,7 +72,8 @@ Public Class MainTests_E_Search
             Dim strHit As String = w.AddDocument("Order " & strWord & ".txt", Text.Encoding.ASCII.GetBytes("order"))
             w.Frm.tbtnSearchMain.EditValue = strWord
             Invoke(w, "repmruSearch_ButtonClick", Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(w.Frm.repmruSearch.Buttons(0)))
-            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso GridIds(w.Frm).Contains(strHit))
+            ' the search reads the text of every stored document: slow once a run has stored many
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso GridIds(w.Frm).Contains(strHit), 60)
             Assert.Contains(strHit, GridIds(w.Frm))
             Dim intSearch As Integer = w.Frm.tcmain.SelectedTabPageIndex
 
