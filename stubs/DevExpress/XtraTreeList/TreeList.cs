@@ -1,4 +1,4 @@
-// Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.TreeList, a tree of nodes with column values. It
+﻿// Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.TreeList, a tree of nodes with column values. It
 // is a real TreeView: its nodes (added by code, or built from a bound table by key and parent fields, following its rows)
 // hold values per column and show the visible columns' text, images; focusing, expanding, collapsing and
 // editing a node in the tree (Enter, F2, a click on the focused node) raise the tree list's events; it takes drops.
@@ -217,7 +217,9 @@ namespace DevExpress.XtraTreeList
                 for (TreeListNode parent = node.ParentNode; parent != null; parent = parent.ParentNode) if (!parent.IsExpanded) parent.Expand();
             }
             SelectedNode = node;
-            if (node == null) ShowFocusChange(null);
+            // Told at once, as the tree list does: a tree view with no window yet tells the selection only when its
+            // window is made, when the caller's state (a "filling" flag) has moved on.
+            ShowFocusChange(SelectedNode as TreeListNode);
         }
 
         /// <summary>Starts editing the focused node's text in place (an editable tree with one visible column).</summary>
