@@ -1,4 +1,4 @@
-﻿// Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.TreeList, a tree of nodes with column values. It
+// Stands in for the DevExpress WinForms suite: DevExpress.XtraTreeList.TreeList, a tree of nodes with column values. It
 // is a real TreeView: its nodes (added by code, or built from a bound table by key and parent fields, following its rows)
 // hold values per column and show the visible columns' text, images; focusing, expanding, collapsing and
 // editing a node in the tree (Enter, F2, a click on the focused node) raise the tree list's events; it takes drops.
