@@ -108,6 +108,7 @@ Partial Public Class frmSearch
         objclssearch.SFOLDERFILE = 0
         objclssearch.DAYS = -1
         objclssearch.SEARCHTEXT = txtFreeTextSearch.Text.Trim
+        strsearchText = If(chkContent.Checked, objclssearch.SEARCHTEXT, "")
         objclssearch.TYPEOFSEARCH = "0"
         objfrmSearchWaitForm = New frmSearchWaitForm(objclssearch)
         ShowPanel = AddressOf ShowSearchPanel
