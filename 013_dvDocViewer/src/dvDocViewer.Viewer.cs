@@ -218,7 +218,7 @@ namespace dvDocViewer
                         ShowView(pnlPages);
                         break;
                     case ModMain.ViewerType.PDFViewer:
-                        LoadPdfPages(data);
+                        LoadPdfPages(data, searchText);
                         ShowView(pnlPages);
                         break;
                     default:
@@ -301,8 +301,8 @@ namespace dvDocViewer
             }
         }
 
-        /// <summary>Each PDF page rendered by PDFium at 72 dpi, on white.</summary>
-        private void LoadPdfPages(byte[] data)
+        /// <summary>Each PDF page rendered by PDFium at 72 dpi, on white, the words of searchText marked.</summary>
+        private void LoadPdfPages(byte[] data, string searchText)
         {
             using (var reader = DocLib.Instance.GetDocReader(data, new PageDimensions(1.0)))
             {
@@ -323,12 +323,27 @@ namespace dvDocViewer
                             {
                                 g.Clear(Color.White);
                                 g.DrawImage(rendered, 0, 0, width, height);
+                                MarkSearchText(g, pageReader, searchText);
                             }
                             AddPage(page);
                         }
                     }
                 }
             }
+        }
+
+        /// <summary>Marks every occurrence of each word of the search text on the page, over the boxes PDFium gives its characters.</summary>
+        private static void MarkSearchText(Graphics g, Docnet.Core.Readers.IPageReader pageReader, string searchText)
+        {
+            if (string.IsNullOrEmpty(searchText))
+                return;
+            var chars = new List<Character>(pageReader.GetCharacters());
+            string text = new string(chars.ConvertAll(c => c.Char).ToArray());
+            using (var brush = new SolidBrush(Color.FromArgb(128, Color.Yellow)))
+                foreach (string word in searchText.Split(new[] { ' ', '\t', '"' }, StringSplitOptions.RemoveEmptyEntries))
+                    for (int found = text.IndexOf(word, StringComparison.OrdinalIgnoreCase); found >= 0; found = text.IndexOf(word, found + word.Length, StringComparison.OrdinalIgnoreCase))
+                        for (int i = found; i < found + word.Length; i++)
+                            g.FillRectangle(brush, Rectangle.FromLTRB(chars[i].Box.Left, chars[i].Box.Top, chars[i].Box.Right, chars[i].Box.Bottom));
         }
 
         private void AddPage(Image page)
