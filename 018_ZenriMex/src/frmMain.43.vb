@@ -384,10 +384,11 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>The viewer's Full Screen: the document it shows in a window of its own (frmPreview, maximized).</summary>
-    Private Sub DvDocViewer_ShowFullScreen(ByVal e As DVCommon.Events.DocumentCheckoutArg) Handles DvDocViewer.ShowFullScreen
+    Private Sub DvDocViewer_ShowFullScreen(ByVal e As DVCommon.Events.DocumentCheckoutArg) Handles DvDocViewer.ShowFullScreen, DvPDFViewer1.ShowFullScreen
         Try
-            If DvDocViewer.FileID Is Nothing Then Exit Sub
-            Using frm As New frmPreview(CStr(DbScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID=@P0", DvDocViewer.FileID)), DvDocViewer.FileID, If(CStr(tcmain.SelectedTabPage.Tag & "") = "<Search>", strsearchText, ""))
+            Dim strId As String = If(DvDocViewer.FileID, DvPDFViewer1.FileID)
+            If strId Is Nothing Then Exit Sub
+            Using frm As New frmPreview(CStr(DbScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID=@P0", strId)), strId, If(CStr(tcmain.SelectedTabPage.Tag & "") = "<Search>", strsearchText, ""))
                 frm.ShowDialog(Me)
             End Using
         Catch ex As Exception

@@ -47,6 +47,7 @@ Public Class PDFViewer
     Public Event SaveToDvEvent(ByVal e As SaveToDVArg)
     Public Event SplitDocEventChanged(ByVal e As SplitDocArg)
     Public Event ControlClosed()
+    Public Event ShowFullScreen(ByVal e As DVCommon.Events.DocumentCheckoutArg)
 
     Private WithEvents viewer As New dvDocViewer.dvDocViewer With {.Dock = DockStyle.Fill}
     Private ReadOnly tools As New ToolStrip With {.Dock = DockStyle.Bottom, .GripStyle = ToolStripGripStyle.Hidden, .Visible = False}
@@ -201,6 +202,10 @@ Public Class PDFViewer
 
     Private Sub viewer_ControlClosed() Handles viewer.ControlClosed
         RaiseEvent ControlClosed()
+    End Sub
+
+    Private Sub viewer_ShowFullScreen(ByVal e As DVCommon.Events.DocumentCheckoutArg) Handles viewer.ShowFullScreen
+        RaiseEvent ShowFullScreen(e)
     End Sub
 
     ''' <summary>Writes the shown PDF to a temporary file and hands its path to the host to split.</summary>
