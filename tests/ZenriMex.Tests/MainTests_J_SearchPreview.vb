@@ -5,25 +5,46 @@ Imports Xunit
 ' The main window after a search and its preview (issue 46): the cabinet chosen after a search shows
 ' its own bar, panels and tool bar, and its grid is the one the commands work on; a document found
 ' inside its content is previewed with the searched word marked, also in Full Screen; the preview
-' follows the row clicked.
+' follows the row clicked. Issue 51: Any word and All words as their captions say; a quick search's
+' word marked; a PDF's word marked, also in Full Screen.
 Public Class MainTests_J_SearchPreview
 
     Private Shared Function GridIds(ByVal frm As ZenriMex.frmMain) As List(Of String)
         Return Enumerable.Range(0, frm.gvActiveView.RowCount).Select(Function(i) CStr(frm.gvActiveView.GetRowCellValue(i, "ID") & "").Trim).ToList
     End Function
 
-    ''' <summary>The Advanced Search dialog (the tool bar's Advanced Search) run for the word, in names or inside the files.</summary>
-    Private Shared Sub AdvancedSearch(ByVal w As MainBWindow, ByVal strWord As String, ByVal blnInsideFile As Boolean, ByVal strHit As String)
+    ''' <summary>The Advanced Search dialog (the tool bar's Advanced Search) run for the words, in names or inside the files (the option with that caption chosen).</summary>
+    Private Shared Sub AdvancedSearch(ByVal w As MainBWindow, ByVal strWord As String, ByVal blnInsideFile As Boolean, ByVal strHit As String, Optional ByVal strMatch As String = Nothing)
         OnDialog("frmSearch") = Sub(f)
                                     Dim frm As ZenriMex.frmSearch = CType(f, ZenriMex.frmSearch)
                                     frm.mruSearchText.Text = strWord
                                     frm.cbkFileName.Checked = Not blnInsideFile
                                     frm.cbkInsideFile.Checked = blnInsideFile
+                                    If strMatch IsNot Nothing Then Inside(Of RadioButton)(frm.rdoOption).Single(Function(b) b.Text = strMatch).PerformClick()
                                     frm.BeginInvoke(New Action(Sub() frm.cmdSearch_Click(frm, EventArgs.Empty)))
                                 End Sub
         w.Frm.tbtnAdvSearch.PerformClick()
-        MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso GridIds(w.Frm).Contains(strHit) AndAlso w.Frm.DvDocViewer.FileID = strHit, 20)
+        MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso (strHit Is Nothing OrElse If(w.Frm.DvDocViewer.FileID, w.Frm.DvPDFViewer1.FileID) = strHit), 20)
     End Sub
+
+    ''' <summary>The tool bar's search box: the text typed and its search button pressed.</summary>
+    Private Shared Sub QuickSearch(ByVal w As MainBWindow, ByVal strText As String)
+        w.Frm.tbtnSearchMain.EditValue = strText
+        GetType(ZenriMex.frmMain).GetMethod("repmruSearch_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.Frm, {Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(w.Frm.repmruSearch.Buttons(0))})
+    End Sub
+
+    ''' <summary>True when a page the PDF viewer shows has a mark (yellow over the white page).</summary>
+    Private Shared Function PdfMarked(ByVal viewer As DVDevPDFViewer.PDFViewer) As Boolean
+        For Each page As Drawing.Bitmap In FieldOf(Of List(Of Drawing.Image))(FieldOf(Of dvDocViewer.dvDocViewer)(viewer, "_viewer"), "pages")
+            For x As Integer = 0 To page.Width - 1 Step 2
+                For y As Integer = 0 To page.Height - 1 Step 2
+                    Dim c As Drawing.Color = page.GetPixel(x, y)
+                    If c.R > 200 AndAlso c.G > 200 AndAlso c.B < 200 Then Return True
+                Next
+            Next
+        Next
+        Return False
+    End Function
 
     ''' <summary>A left click where the control draws that point.</summary>
     Private Shared Sub Click(ByVal ctl As Control, ByVal pt As Drawing.Point)
@@ -31,6 +52,13 @@ Public Class MainTests_J_SearchPreview
             GetType(Control).GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0)})
         Next
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>A click on the document's row in the grid (the middle of its shown part).</summary>
+    Private Shared Sub ClickRow(ByVal w As MainBWindow, ByVal strId As String)
+        Dim view As DevExpress.XtraGrid.Views.Base.ColumnView = w.Frm.gvActiveView
+        Dim r As Drawing.Rectangle = view.GridControl.GetRowDisplayRectangle(view.LocateByValue("ID", strId), False)
+        Click(view.GridControl, New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
     End Sub
 
     ''' <summary>The viewer's Full Screen: the document its window shows, " marked" when the word is marked there.</summary>
@@ -62,8 +90,7 @@ Public Class MainTests_J_SearchPreview
             Assert.True(w.Frm.trvExplorer.Visible AndAlso w.Frm.trvTask.Visible AndAlso w.Frm.trvSearch.Visible AndAlso w.Frm.mruSrchFldr.Visible)
             Assert.True({w.Frm.tbtnNewFolder, w.Frm.tbtnUpfolder, w.Frm.tbsubSaveSearch}.All(Function(b) b.Visibility = DevExpress.XtraBars.BarItemVisibility.Always))
             ' a quick search, then the cabinet (the tree's node chosen before) clicked in the tree
-            w.Frm.tbtnSearchMain.EditValue = strWord
-            GetType(ZenriMex.frmMain).GetMethod("repmruSearch_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.Frm, {Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(w.Frm.repmruSearch.Buttons(0))})
+            QuickSearch(w, strWord)
             MainBWindow.WaitFor(Function() w.Frm.tcmain.SelectedTabPage IsNot pageCabinet AndAlso GridIds(w.Frm).Contains(strHit))
             Dim r As Drawing.Rectangle = w.Frm.trvExplorer.FindNodeByFieldValue("PATH", w.CabinetId).Bounds
             Click(w.Frm.trvExplorer, New Drawing.Point(r.X + 5, r.Y + r.Height \ 2))
@@ -77,31 +104,79 @@ Public Class MainTests_J_SearchPreview
         Using w As New MainBWindow("Inside file")
             Dim strWord As String = "lh" & Guid.NewGuid.ToString("N").Substring(0, 8)
             Dim strHit As String = w.AddDocument("keeper.txt", Text.Encoding.ASCII.GetBytes("The " & strWord & " keeper wrote a memo."))
-            Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server")
-            Dim names As String() = {"DocsLocation", "Server", "DBpwd", "ContentsIndex"}
-            Dim saved As Object() = names.Select(Function(n) key.GetValue(n)).ToArray
-            Try
-                IndexingService.Index(key, strHit)
-                AdvancedSearch(w, strWord, True, strHit)
+            WithIndex(Sub()
                 Dim text As RichTextBox = FieldOf(Of RichTextBox)(w.Frm.DvDocViewer, "richEdit")
+                ' the tool bar's quick search marks its word too (in the row clicked)
+                QuickSearch(w, strWord)
+                MainBWindow.WaitFor(Function() GridIds(w.Frm).Contains(strHit))
+                ClickRow(w, strHit)
+                text.Select(text.Text.IndexOf(strWord), strWord.Length)
+                Assert.Equal(Drawing.Color.Red.ToArgb, text.SelectionColor.ToArgb)
+                AdvancedSearch(w, strWord, True, strHit)
                 text.Select(text.Text.IndexOf(strWord), strWord.Length)
                 Assert.Equal(Drawing.Color.Red.ToArgb, text.SelectionColor.ToArgb)
                 Assert.Equal(strHit & " marked", FullScreen(w, strWord))
-            Finally
-                For i As Integer = 0 To names.Length - 1
-                    If saved(i) Is Nothing Then key.DeleteValue(names(i), False) Else key.SetValue(names(i), saved(i))
-                Next
-            End Try
+            End Sub, strHit)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnyWordFindsEitherDocumentAllWordsNeither()
+        Using w As New MainBWindow("Any all")
+            Dim strA As String = "bw" & Guid.NewGuid.ToString("N").Substring(0, 8), strB As String = "ma" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim ids As String() = {w.AddDocument("pier.txt", Text.Encoding.ASCII.GetBytes("The " & strA & " holds.")), w.AddDocument("boats.txt", Text.Encoding.ASCII.GetBytes("The " & strB & " is full."))}
+            WithIndex(Sub()
+                AdvancedSearch(w, strA & " " & strB, True, ids(0), "Any word")
+                Assert.Equal(ids.OrderBy(Function(s) s), GridIds(w.Frm).OrderBy(Function(s) s))
+                AdvancedSearch(w, strA & " " & strB, True, Nothing, "All words")
+                Assert.Empty(GridIds(w.Frm))
+            End Sub, ids)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APdfFoundInsideItsContentIsPreviewedWithTheWordMarkedAlsoInFullScreen()
+        Using w As New MainBWindow("Inside PDF")
+            Dim strWord As String = "tw" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strHit As String = w.AddDocument("chart.pdf", IO.File.ReadAllBytes(NewPdf("Page " & strWord & " of the chart")))
+            WithIndex(Sub()
+                AdvancedSearch(w, strWord, True, strHit)
+                Assert.True(PdfMarked(w.Frm.DvPDFViewer1))
+                ' the PDF viewer's Full Screen: the PDF in the preview window, its word marked there too
+                Dim strShown As String = Nothing
+                OnDialog("frmPreview") = Later(Sub(f)
+                                                   Dim viewer As DVDevPDFViewer.PDFViewer = CType(f, ZenriMex.frmPreview).DvPDFViewer1
+                                                   strShown = viewer.FileID & If(PdfMarked(viewer), " marked", "")
+                                                   f.Close()
+                                               End Sub)
+                FieldOf(Of DevExpress.XtraBars.BarButtonItem)(FieldOf(Of dvDocViewer.dvDocViewer)(w.Frm.DvPDFViewer1, "_viewer"), "btnFullScreen").PerformClick()
+                Assert.Equal(strHit & " marked", strShown)
+            End Sub, strHit)
+        End Using
+    End Sub
+
+    ''' <summary>Runs act once the documents are indexed, the index the server's (HKLM) settings name; the settings are put back after.</summary>
+    Private Shared Sub WithIndex(ByVal act As Action, ByVal ParamArray strFileIds As String())
+        Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Melranex\DVSB\Server")
+        Dim names As String() = {"DocsLocation", "Server", "DBpwd", "ContentsIndex"}
+        Dim saved As Object() = names.Select(Function(n) key.GetValue(n)).ToArray
+        Try
+            IndexingService.Index(key, strFileIds)
+            act()
+        Finally
+            For i As Integer = 0 To names.Length - 1
+                If saved(i) Is Nothing Then key.DeleteValue(names(i), False) Else key.SetValue(names(i), saved(i))
+            Next
+        End Try
     End Sub
 
     ''' <summary>The indexing service (015) as the Service Control Manager runs it, on the test database, its index under a store of its own (the server's DocsLocation).</summary>
     Private Class IndexingService
         Inherits Global.ValreZa.ValreZa
 
-        ''' <summary>Runs the service until the document is indexed (the rows other tests left waiting count as indexed).</summary>
-        Friend Shared Sub Index(ByVal key As RegistryKey, ByVal strFileId As String)
-            Exec("UPDATE CONTAINER SET INDEXFLG = 'Y' WHERE FILEID <> @I", "I", strFileId)
+        ''' <summary>Runs the service until the documents (one or two) are indexed (the rows other tests left waiting count as indexed).</summary>
+        Friend Shared Sub Index(ByVal key As RegistryKey, ByVal ParamArray strFileIds As String())
+            Exec("UPDATE CONTAINER SET INDEXFLG = 'Y' WHERE FILEID <> @I AND FILEID <> @J", "I", strFileIds(0), "J", strFileIds.Last)
             Exec("UPDATE FOLDERSTRUCTURE SET INDEXFLG = 'Y'")
             Exec("UPDATE FILEVERSION SET INDEXFLG = 'Y'")
             key.SetValue("DocsLocation", IO.Path.Combine(IO.Path.GetTempPath(), "store-" & Guid.NewGuid.ToString("N")) & "/")
@@ -111,7 +186,7 @@ Public Class MainTests_J_SearchPreview
             Dim service As New IndexingService
             service.OnStart(New String() {})
             service.objDB = New DBOperation.clsDBOperation("Server=127.0.0.1;Database=" & Db & ";User=SYSDBA;Password=" & Pwd)
-            MainBWindow.WaitFor(Function() Scalar("SELECT INDEXFLG FROM CONTAINER WHERE FILEID = @I", "I", strFileId) = "Y", 60)
+            MainBWindow.WaitFor(Function() strFileIds.All(Function(id) Scalar("SELECT INDEXFLG FROM CONTAINER WHERE FILEID = @I", "I", id) = "Y"), 60)
             service.OnStop()
         End Sub
     End Class
@@ -121,10 +196,8 @@ Public Class MainTests_J_SearchPreview
         Using w As New MainBWindow("Preview follows")
             Dim ids As String() = {w.AddDocument("notes.txt", Text.Encoding.ASCII.GetBytes("notes of the day")), w.AddDocument("memo.txt", Text.Encoding.ASCII.GetBytes("memo of the week"))}
             w.ShowCabinet(2)
-            Dim view As DevExpress.XtraGrid.Views.Base.ColumnView = w.Frm.gvActiveView
             For Each strId As String In ids
-                Dim r As Drawing.Rectangle = view.GridControl.GetCellDisplayRectangle(view.Columns("NAME").Index, view.LocateByValue("ID", strId), False)
-                Click(view.GridControl, New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+                ClickRow(w, strId)
                 Assert.Equal(strId, w.Frm.DvDocViewer.FileID)
             Next
             Assert.Equal(ids(1), FullScreen(w, "memo"))
