@@ -386,7 +386,7 @@ Partial Public Class frmMain
     ''' <summary>The viewer's Full Screen: the document it shows in a window of its own (frmPreview, maximized).</summary>
     Private Sub DvDocViewer_ShowFullScreen(ByVal e As DVCommon.Events.DocumentCheckoutArg) Handles DvDocViewer.ShowFullScreen, DvPDFViewer1.ShowFullScreen
         Try
-            Dim strId As String = If(DvDocViewer.FileID, DvPDFViewer1.FileID)
+            Dim strId As String = If(DvPDFViewer1.Visible, DvPDFViewer1.FileID, DvDocViewer.FileID)
             If strId Is Nothing Then Exit Sub
             Using frm As New frmPreview(CStr(DbScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID=@P0", strId)), strId, If(CStr(tcmain.SelectedTabPage.Tag & "") = "<Search>", strsearchText, ""))
                 frm.ShowDialog(Me)
