@@ -1,7 +1,7 @@
 Imports Xunit
 
-' frmEditCabinetFolder: the properties of a cabinet saved with OK; those of a folder chosen in the tree
-' shown by the tree's Properties.
+' frmEditCabinetFolder: the properties of a cabinet saved with OK (its name, audit settings, the profiles it
+' offers); those of a folder chosen in the tree shown by the tree's Properties.
 Public Class FormsAMTests_EditCabinetFolder
     Private Shared Function Open(ByVal strID As String, ByVal strName As String) As ZenriMex.frmEditCabinetFolder
         Dim dt As New DataTable
@@ -30,6 +30,34 @@ Public Class FormsAMTests_EditCabinetFolder
         Assert.NotEqual("AT00000001", strAudit)
         Assert.StartsWith("00", Scalar("SELECT AUDITFLG FROM AUDITTEMPLATE WHERE AUDITTEMPID = @ID", "ID", strAudit))
         Assert.Equal(New String("1"c, 29), Scalar("SELECT AUDITFLG FROM AUDITTEMPLATE WHERE AUDITTEMPID = 'AT00000001'"))
+    End Sub
+
+    ''' <summary>A click with the mouse in the middle of a cell of the Profiles page's grid (scrolled to it first).</summary>
+    Private Shared Sub ClickProfileCell(ByVal frm As ZenriMex.frmEditCabinetFolder, ByVal strProfile As String, ByVal strField As String)
+        Dim intRow As Integer = frm.gvProfile.LocateByValue("PROFILEID", strProfile)
+        frm.gdProfile.FirstDisplayedScrollingRowIndex = intRow
+        Dim r As Drawing.Rectangle = frm.gdProfile.GetCellDisplayRectangle(frm.gvProfile.Columns(strField).Index, intRow, False)
+        Dim pt As Drawing.Point = frm.gdProfile.PointToScreen(New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
+        Xdo("mousemove " & pt.X & " " & pt.Y & " click 1")
+    End Sub
+
+    <Fact>
+    Public Sub ProfilesTickedOnTheProfilesPageAreOfferedInTheCabinetWithTheDefault()
+        Start()
+        MainWindow()
+        Dim strProfile As String = "PFC" & Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
+        Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES (@F, @N)", "F", strProfile, "N", Unique("Permit"))
+        Dim strName As String = Unique("Permits")
+        Dim strID As String = NewCabinet(strName)
+        Using frm As ZenriMex.frmEditCabinetFolder = Open(strID, strName)
+            frm.Show()
+            frm.tabctrlNew.SelectedTabPage = frm.tabpagProf
+            ' Add on the built-in profile ticks its Default too; Default on the other one ticks its Add and takes the default
+            ClickProfileCell(frm, "PF0001", "ADD")
+            ClickProfileCell(frm, strProfile, "DEFAULT")
+            frm.cmdOK.PerformClick()
+        End Using
+        Assert.Equal("PF0001:0 " & strProfile & ":1", Scalar("SELECT LIST(TRIM(PROFILEID) || ':' || DEFAULTPROFILE, ' ') FROM (SELECT PROFILEID, DEFAULTPROFILE FROM FOLDERPROFILE WHERE FOLDERID = @ID ORDER BY PROFILEID)", "ID", strID))
     End Sub
 
     <Fact>

@@ -258,7 +258,8 @@ namespace DevExpress.XtraGrid.Columns
         internal void Prepare(bool bound, Type valueType, bool viewEditable, bool allowSort)
         {
             DataGridViewCell template;
-            if (valueType == typeof(bool) || columnEdit is RepositoryItemCheckEdit) template = new DataGridViewCheckBoxCell();
+            if (columnEdit is RepositoryItemCheckEdit) template = new CheckEditCell();
+            else if (valueType == typeof(bool)) template = new DataGridViewCheckBoxCell();
             else if (typeof(System.Drawing.Image).IsAssignableFrom(valueType) || valueType == typeof(byte[]) || columnEdit is RepositoryItemPictureEdit)
                 template = new DataGridViewImageCell { ImageLayout = DataGridViewImageCellLayout.Zoom };
             else template = new DataGridViewTextBoxCell();
@@ -289,6 +290,72 @@ namespace DevExpress.XtraGrid.Columns
         public override string ToString()
         {
             return GetCaption();
+        }
+    }
+
+    // The cell of a column whose editor is a check editor: its box shows the state the editor gives the row's value
+    // (QueryCheckStateByValue), and a click or Space stores at once the value the editor gives the new state, asked of an
+    // in-place CheckEdit of that editor (QueryValueByCheckState, CheckedChanged, CheckStateChanged), as the suite's grid does.
+    internal sealed class CheckEditCell : DataGridViewCheckBoxCell
+    {
+        private RepositoryItemCheckEdit Item
+        {
+            get
+            {
+                GridColumn column = OwningColumn as GridColumn;
+                return column == null || string.IsNullOrEmpty(column.DataPropertyName) ? null : column.ColumnEdit as RepositoryItemCheckEdit;
+            }
+        }
+
+        protected override object GetValue(int rowIndex)
+        {
+            object value = base.GetValue(rowIndex);
+            RepositoryItemCheckEdit item = Item;
+            if (item == null || DataGridView == null || rowIndex < 0 || rowIndex == DataGridView.NewRowIndex) return value;
+            CheckState state = item.GetStateByValue(value);
+            return ThreeState ? (object)state : state == CheckState.Checked;
+        }
+
+        public override object ParseFormattedValue(object formattedValue, DataGridViewCellStyle cellStyle, System.ComponentModel.TypeConverter formattedValueTypeConverter, System.ComponentModel.TypeConverter valueTypeConverter)
+        {
+            RepositoryItemCheckEdit item = Item;
+            if (item == null || DataGridView == null) return base.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter);
+            object value = base.GetValue(RowIndex);
+            if (!EditingCellValueChanged) return value;
+            CheckState state = formattedValue is CheckState ? (CheckState)formattedValue : true.Equals(formattedValue) ? CheckState.Checked : CheckState.Unchecked;
+            using (DevExpress.XtraEditors.CheckEdit edit = (DevExpress.XtraEditors.CheckEdit)item.CreateEditor())
+            {
+                edit.Properties.LockEvents();
+                edit.EditValue = value;
+                edit.Properties.UnLockEvents();
+                edit.CheckState = state;
+                return edit.EditValue;
+            }
+        }
+
+        // An unchanged value is not stored again.
+        protected override bool SetValue(int rowIndex, object value)
+        {
+            if (Item != null && DataGridView != null && Equals(base.GetValue(rowIndex), value)) return false;
+            return base.SetValue(rowIndex, value);
+        }
+
+        protected override void OnContentClick(DataGridViewCellEventArgs e)
+        {
+            base.OnContentClick(e);
+            Commit();
+        }
+
+        protected override void OnKeyUp(KeyEventArgs e, int rowIndex)
+        {
+            base.OnKeyUp(e, rowIndex);
+            Commit();
+        }
+
+        private void Commit()
+        {
+            if (Item != null && EditingCellValueChanged && DataGridView != null && DataGridView.IsCurrentCellInEditMode)
+                DataGridView.CommitEdit(DataGridViewDataErrorContexts.Commit);
         }
     }
 }
