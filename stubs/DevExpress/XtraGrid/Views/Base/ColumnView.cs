@@ -81,10 +81,10 @@ namespace DevExpress.XtraGrid.Views.Base
             get { return optionsFind; }
         }
 
-        // The data source of the grid control showing this view.
+        // The list of the grid control's data source this view shows (a table's DataView for a DataTable).
         public object DataSource
         {
-            get { return GridControl == null ? null : GridControl.DataSource; }
+            get { return GridControl == null ? null : GridControl.ResolveList(); }
         }
 
         // ---- rows ----
