@@ -3,7 +3,8 @@ Imports Xunit
 
 ' The main window's drop-zone panel (J-018m-15): files dropped on it come up in the import dialog
 ' set to filing by the profile's location, which files each into the folder the profile's location
-' mapping gives: its base location \ the folder its index value names (made when missing).
+' mapping gives: its base location \ the folder its index value names (made when missing). A file dragged onto
+' the grid of a folder that offers a profile is taken there and filed with that profile.
 Public Class MainTests_F_DropZone
 
     ''' <summary>
@@ -111,6 +112,45 @@ Public Class MainTests_F_DropZone
             Assert.Equal(strOne, Scalar("SELECT CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILENAME = @N", "N", strOne))
         Finally
             CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFileDraggedOntoTheGridOfAFolderWithAProfileIsTakenAndFiledWithTheFoldersProfile()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim strDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strDir)
+        Try
+            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
+            Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES (@F, @N)", "F", "PFZ" & k, "N", Unique("Lease"))
+            Dim strCab As String = NewCabinet(Unique("Leases"))
+            Exec("INSERT INTO FOLDERPROFILE (FOLDERID, PROFILEID, DEFAULTPROFILE) VALUES (@D, @F, 1)", "D", strCab, "F", "PFZ" & k)
+            ShowFolder(frm, strCab)
+            Dim strFile As String = Path.Combine(strDir, Unique("lease") & ".txt")
+            File.WriteAllText(strFile, "lease")
+            Dim strOffered As String = Nothing
+            OnDialog("frmAddFileFolder") = Later(Sub(f)
+                                                     Dim dlg As ZenriMex.frmAddFileFolder = CType(f, ZenriMex.frmAddFileFolder)
+                                                     Try
+                                                         strOffered = dlg.PropProf.ProfileId
+                                                         dlg.cmdImport.PerformClick()
+                                                     Finally
+                                                         If Not dlg.IsDisposed AndAlso dlg.Visible Then dlg.DialogResult = DialogResult.Cancel
+                                                     End Try
+                                                 End Sub)
+            ' the file dragged over the grid's empty part (as the system tells it), then dropped there
+            Dim grid As DataGridView = frm.gvActiveView.GridControl
+            Dim pt As Drawing.Point = grid.PointToScreen(New Drawing.Point(grid.Width \ 2, grid.Height - 20))
+            Dim data As New DataObject(DataFormats.FileDrop, New String() {strFile})
+            Dim enter As New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Copy Or DragDropEffects.Move, DragDropEffects.None)
+            GetType(Control).GetMethod("OnDragEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {enter})
+            Assert.Equal(DragDropEffects.Copy, enter.Effect)
+            GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DragEventArgs(data, 0, pt.X, pt.Y, DragDropEffects.Copy Or DragDropEffects.Move, DragDropEffects.Copy)})
+            Assert.Equal("PFZ" & k, strOffered)
+            Assert.Equal("PFZ" & k, Scalar("SELECT TRIM(PROFID) FROM CONTAINER WHERE FOLDERID = @D AND FILENAME = @N", "D", strCab, "N", Path.GetFileName(strFile)))
+        Finally
+            CloseMain(frm)
+            Directory.Delete(strDir, True)
         End Try
     End Sub
 
