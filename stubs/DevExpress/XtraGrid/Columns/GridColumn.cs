@@ -313,7 +313,7 @@ namespace DevExpress.XtraGrid.Columns
             RepositoryItemCheckEdit item = Item;
             if (item == null || DataGridView == null || rowIndex < 0 || rowIndex == DataGridView.NewRowIndex) return value;
             CheckState state = item.GetStateByValue(value);
-            return ThreeState ? (object)state : state == CheckState.Checked;
+            return ThreeState || state == CheckState.Indeterminate ? (object)state : state == CheckState.Checked;
         }
 
         public override object ParseFormattedValue(object formattedValue, DataGridViewCellStyle cellStyle, System.ComponentModel.TypeConverter formattedValueTypeConverter, System.ComponentModel.TypeConverter valueTypeConverter)
