@@ -3,7 +3,8 @@ Imports Xunit
 
 ' The main window's searches (J-018m-52): the quick search box of the tool bar lists the vault's
 ' documents whose name holds the text in the search tab, and so does Advanced Search; Save Search
-' (J-018m-53) stores the advanced search, and a double click on it in the saved searches runs it again.
+' (J-018m-53) of the After Search panel stores the advanced search, and a double click on it in the
+' saved searches runs it again.
 Public Class MainTests_B_Search
     ''' <summary>The search box's search button pressed (its handler as the box's editor raises it) with that text.</summary>
     Private Shared Sub QuickSearch(ByVal frm As ZenriMex.frmMain, ByVal strText As String)
@@ -41,15 +42,15 @@ Public Class MainTests_B_Search
         Using w As New MainBWindow("Saved search")
             Dim strWord As String = "Zs" & Guid.NewGuid.ToString("N").Substring(0, 8)
             Dim strHit As String = w.AddDocument("Report " & strWord & ".pdf", IO.File.ReadAllBytes(NewPdf("report")))
-            ' Advanced Search: the search dialog's free text search
+            ' Advanced Search: the search dialog's search in file names
             OnDialog("frmSearch") = Sub(f)
                                         Dim frm As ZenriMex.frmSearch = CType(f, ZenriMex.frmSearch)
-                                        frm.txtFreeTextSearch.Text = strWord
-                                        frm.chkTextField.Checked = True
-                                        frm.BeginInvoke(New Action(Sub() frm.btnFreeTextSearch_Click(frm, EventArgs.Empty)))
+                                        frm.mruSearchText.Text = strWord
+                                        frm.cbkFileName.Checked = True
+                                        frm.BeginInvoke(New Action(Sub() frm.cmdSearch_Click(frm, EventArgs.Empty)))
                                     End Sub
             w.Frm.mnuSearch.PerformClick()
-            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso w.Frm.gvActiveView.RowCount > 0)
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit), 20)
             Assert.Contains(strHit, GridIds(w.Frm))
 
             Dim strName As String = Unique("My reports")
@@ -59,7 +60,10 @@ Public Class MainTests_B_Search
                                             frm.btnOK.PerformClick()
                                             If f.Visible Then f.Close()
                                         End Sub
-            w.Frm.tbtnSaveSearch.PerformClick()
+            ' Save Search of the After Search panel, drawn inside the panel's shown part
+            Dim ptSave As Drawing.Point = w.Frm.cmdSaveSearch.PointToScreen(New Drawing.Point(w.Frm.cmdSaveSearch.Width \ 2, w.Frm.cmdSaveSearch.Height \ 2))
+            Assert.True(w.Frm.pnlsearchBottom.RectangleToScreen(w.Frm.pnlsearchBottom.ClientRectangle).Contains(ptSave), "Save Search lies outside the After Search panel")
+            w.Frm.cmdSaveSearch.PerformClick()
             Dim strNo As String = Scalar("SELECT SSNO FROM SAVESEARCH WHERE SSNAME = @N", "N", strName).Trim
             Assert.StartsWith("SS", strNo)
             Assert.Equal("UR0001", Scalar("SELECT SOWNER FROM SAVESEARCH WHERE SSNO = @N", "N", strNo).Trim)
