@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmSplitPDFDialog (J-018-N45) as the main window's Split PDF opens it: split at page 3, a four-page
+' frmSplitPDFDialog (J-018-N45) as the main window's Split PDF opens it: split at page 3 (typed), a four-page
 ' PDF of the grid becomes two new documents of its folder (pages 1-2 and 3-4); the original stays. With
 ' "At every" clicked where it is drawn, a three-page PDF split at every page becomes three documents.
 Public Class FormsNZ_SG_SplitPDFDialog
@@ -18,7 +18,8 @@ Public Class FormsNZ_SG_SplitPDFDialog
                 Sub(f)
                     Dim frm As ZenriMex.frmSplitPDFDialog = CType(f, ZenriMex.frmSplitPDFDialog)
                     frm.rdgSplitOptions.SelectedIndex = 0
-                    frm.spnPageNo.Value = 3
+                    ' 3 typed over the 2 shown (the spinner's arrows untouched)
+                    Xdo("windowfocus " & frm.Handle.ToInt64 & " " & MoveTo(frm.spnPageNo, frm.spnPageNo.ClientRectangle) & " click 1 key End BackSpace type 3")
                     frm.btnOK.PerformClick()
                 End Sub
             w.Frm.popmnuSplitPdf.PerformClick()

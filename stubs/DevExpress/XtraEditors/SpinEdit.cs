@@ -39,7 +39,13 @@ namespace DevExpress.XtraEditors
             set => EditValue = value;
         }
 
-        protected override void OnInnerTextChanged() { }
+        // A number typed counts as the value at once (the spinner itself takes it only when it is left).
+        protected override void OnInnerTextChanged()
+        {
+            if (UpdatingInner || !decimal.TryParse(Spin.Text, out var d)) return;
+            if (!(Properties.MinValue == 0 && Properties.MaxValue == 0)) d = Math.Min(Math.Max(d, Properties.MinValue), Properties.MaxValue);
+            SetEditValue(d, false);
+        }
 
         public override object EditValue
         {
