@@ -4,7 +4,8 @@ Imports Xunit
 ' frmWatchFolderFiling (J-018-N62) as the main window's Filing Area opens it (its file list, location tree and name box in view): two documents waiting in
 ' the user's local watch folder (one that deletes what it files), the watch folder clicked in its
 ' tree, the cabinet chosen as the location, each document clicked in the list and filed in turn: File
-' stores it in the cabinet under its own name and takes it out of the watch folder.
+' stores it in the cabinet under its own name and takes it out of the watch folder. The viewer's bar
+' is not covered by the page.
 Public Class FormsNZ_WF_WatchFolderFiling
     <Fact>
     Public Sub LocalWatchFolderDocumentsAreFiledIntoTheCabinetEachUnderItsOwnName()
@@ -27,6 +28,9 @@ Public Class FormsNZ_WF_WatchFolderFiling
                     Dim r As Drawing.Rectangle = frm.RectangleToClient(ctl.RectangleToScreen(ctl.ClientRectangle))
                     Assert.True(ctl.Visible AndAlso r.Width > 0 AndAlso r.Height > 0 AndAlso frm.ClientRectangle.Contains(r), ctl.Name)
                 Next
+                ' the viewer's bar (zoom, rotate, pages, OCR language) above the page, not under it
+                Dim rBar As Drawing.Rectangle = frm.StandaloneBarDockViewTop.Bounds
+                Assert.True(rBar.Height > 0 AndAlso Not rBar.IntersectsWith(frm.GdViewerWatchFolder.Bounds), "viewer bar " & rBar.ToString)
                 ' the watch folder clicked in the local root
                 Dim root As DevExpress.XtraTreeList.Nodes.TreeListNode = frm.trvWF.Nodes(0)
                 root.Expanded = True
