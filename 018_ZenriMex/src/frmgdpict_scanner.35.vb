@@ -94,6 +94,10 @@ Partial Public Class frmgdpict_scanner
                    tbtnapplycrop, "Apply", tbtnresetcrop, "Reset", tbtnclosecrop, "Close",
                    popDocDelete, "Delete document", popbtndocMergeprev, "Merge with previous", popbtndocMergNext, "Merge with next",
                    poptbtnSplit, "Split", poptbtncut, "Cut", poptbtncopy, "Copy", poptbtnPaste, "Paste", popyellow, "Yellow", popgreen, "Green")
+        ' the OCR languages by the names Zone OCR checks their data files by
+        ICCaptions(popbtnOCRBasque, "Basque", popbtnOCRDutch, "Dutch", popbtnOCREnglish, "English", popbtnOCRFranktur, "Fraktur", popbtnOCRFrench, "French",
+                   popbtnOCRGerman, "German", popbtnOCRItalian, "Italian", popbtnOCRPolish, "Polish", popbtnOCRPortuguese, "Portuguese", popbtnOCRSpanish, "Spanish",
+                   popbtnOCRVietnamese, "Vietnamese")
         popmnuEraser.AddItems(New BarItem() {tbtnSmallErase, tbtnMediumErase, tbtnLargeErase})
         tbtnErase.ButtonStyle = BarButtonStyle.DropDown
         tbtnErase.DropDownControl = popmnuEraser

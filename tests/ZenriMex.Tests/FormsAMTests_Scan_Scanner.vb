@@ -6,7 +6,8 @@ Imports Xunit
 ' the tree: its Scan acquires the pages of the folder scanner (the image files of the folder that
 ' HKCU Software\Melranex\DVSB\Scanner "Folder" names), "scan more?" is answered Done, and Import
 ' files the scanned document into the folder, a PDF of the pages in the viewer's order (J-018-AM19,
-' AM24); a page turned (AM20) or deleted (AM21) in the thumbnails before the import.
+' AM24); a page turned (AM20) or deleted (AM21) in the thumbnails before the import; Zone OCR
+' offers the missing data file of its language.
 Public Class FormsAMTests_Scan_Scanner
 
     ''' <summary>A folder of page pictures for the folder scanner, each of its own size, named in page order.</summary>
@@ -102,9 +103,9 @@ Public Class FormsAMTests_Scan_Scanner
         Return ctl.Controls.Cast(Of Control).Where(Function(c) c.Visible).SelectMany(Function(c) If(TypeOf c Is ToolStrip, {CType(c, ToolStrip)}, Strips(c)))
     End Function
 
-    ''' <summary>Clicks the enabled entry of that caption where it is drawn among the strips (a group collapsed into its button: in its drop-down).</summary>
-    Private Shared Sub ClickEntry(ByVal scanner As Form, ByVal ctl As Control, ByVal strCaption As String)
-        Dim entry As ToolStripItem = Hit(scanner, Strips(ctl).SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)).First(Function(i) i.Available AndAlso i.Text = strCaption))
+    ''' <summary>Clicks the enabled entry of that caption where it is drawn among the strips (a group collapsed into its button, of that caption or named strGroup: in its drop-down).</summary>
+    Private Shared Sub ClickEntry(ByVal scanner As Form, ByVal ctl As Control, ByVal strCaption As String, Optional ByVal strGroup As String = Nothing)
+        Dim entry As ToolStripItem = Hit(scanner, Strips(ctl).SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)).First(Function(i) i.Available AndAlso (i.Text = strCaption OrElse i.Text = If(strGroup, strCaption))))
         If TypeOf entry Is ToolStripDropDownButton Then
             CType(entry, ToolStripDropDownButton).ShowDropDown()
             entry = Hit(scanner, CType(entry, ToolStripDropDownButton).DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = strCaption))
@@ -172,10 +173,15 @@ Public Class FormsAMTests_Scan_Scanner
                                                          Sub(scanner)
                                                              ' (the load went as far as showing the OCR language, English)
                                                              blnEnglish = scanner.popbtnOCREnglish.Down
+                                                             ' Zone OCR in the first page's page view: English's data file is missing here, its download is offered (declined)
+                                                             OnFirstPage(scanner, "OnMouseDoubleClick", MouseButtons.Left)
+                                                             Answers.Enqueue(DialogResult.No)
+                                                             ClickEntry(scanner, scanner.RibbonControlScanner, "Zone OCR", "OCR")
                                                              intPages = scanner.dvScan.GetFocusedDocumentPageCount
                                                              AddHandler scanner.btnSimImport.Click, Sub() strState = CStr(scanner.btnScan.Tag) & "|" & scanner.dvScan.GetFocusedDocumentPageCount
                                                          End Sub)
             Assert.True(blnEnglish)
+            Assert.Contains(ZenriMex.MainModule.Message("A338"), Messages)
             Assert.Equal(2, intPages)
             Assert.Equal({"tall", "wide"}, pages)
             Assert.Equal("1|" & strName & ".pdf", Scalar("SELECT COUNT(*) || '|' || MIN(FILENAME) FROM CONTAINER WHERE FOLDERID = @F", "F", strCab))
