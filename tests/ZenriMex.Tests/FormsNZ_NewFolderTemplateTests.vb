@@ -3,7 +3,8 @@ Imports Xunit
 
 ' frmNewFolderTemplate (J-018-N04) as Bar Admin > Folder Templates > Folder Template's New opens it
 ' on a fresh database: its top folder (with the folders' icon an install has) and two folders added
-' with Add Folder and named in the tree's editor, kept with the name; Edit Folder Temp shows them again.
+' with Add Folder (the button, then the tree's popup menu) and named in the tree's editor, kept with the
+' name; Edit Folder Temp shows them again.
 Public Class FormsNZ_NewFolderTemplateTests
     <Fact>
     Public Sub NewFolderTemplateFromBarAdminIsKept()
@@ -20,10 +21,17 @@ Public Class FormsNZ_NewFolderTemplateTests
                                                                             intTopFolders = dlg.trvFolder.Nodes.Count
                                                                             dlg.txtTemplate.Text = strName
                                                                             ' the dialog focused (a window manager's part of a click on it); per folder the top
-                                                                            ' folder clicked, Add Folder clicked (its editor opens on the new folder), the name typed
+                                                                            ' folder clicked, Add Folder clicked (its editor opens on the new folder), the name typed;
+                                                                            ' the second by the top folder's popup menu (right click, Popup Add Folder)
                                                                             Xdo("windowfocus " & dlg.Handle.ToInt64)
                                                                             For Each strFolder As String In {"Drawings", "Contracts"}
-                                                                                Xdo(MoveTo(dlg.trvFolder, dlg.trvFolder.Nodes(0).Bounds) & " click 1 " & MoveTo(dlg.btnRoot, dlg.btnRoot.ClientRectangle) & " click 1 sleep 1 type " & strFolder)
+                                                                                If strFolder = "Drawings" Then
+                                                                                    Xdo(MoveTo(dlg.trvFolder, dlg.trvFolder.Nodes(0).Bounds) & " click 1 " & MoveTo(dlg.btnRoot, dlg.btnRoot.ClientRectangle) & " click 1 sleep 1 type " & strFolder)
+                                                                                Else
+                                                                                    Xdo(MoveTo(dlg.trvFolder, dlg.trvFolder.Nodes(0).Bounds) & " click 1 sleep 0.3 click 3")
+                                                                                    Dim entry As ToolStripItem = dlg.popupFolderTemplate.Items.Cast(Of ToolStripItem).First(Function(i) i.Available AndAlso i.Text = dlg.popupAddFolder.Caption)
+                                                                                    Xdo(MoveTo(dlg.popupFolderTemplate, entry.Bounds) & " click 1 sleep 1 type " & strFolder)
+                                                                                End If
                                                                                 Xdo("key Return")
                                                                                 WaitUntil(Function() dlg.trvFolder.Nodes(0).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Any(Function(n) n.Text = strFolder))
                                                                             Next
