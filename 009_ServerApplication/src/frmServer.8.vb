@@ -350,7 +350,7 @@ Partial Public Class frmServer
                             ' Each subject part starting with E supplies the mail address, with
                             ' surrounding quotes removed. If several match, the last one wins.
                             If val.Trim.StartsWith("E") Then
-                                Dim exval As String = val.Trim.Substring(val.IndexOf("=") + 1)
+                                Dim exval As String = val.Trim.Substring(val.Trim.IndexOf("=") + 1)
                                 If exval.Trim.StartsWith("""") And exval.Trim.EndsWith("""") Then
                                     exval = exval.Trim.Substring(1, exval.Length - 2)
                                 End If

@@ -2,8 +2,8 @@ Imports Server_Application
 Imports ICSharpCode.SharpZipLib.Zip
 
 ' The certificate pages of the started console: the company CA imported from its zip on the
-' Company Certificate page, then a user certificate issued from it with New Certificate and listed
-' among the current certificates.
+' Company Certificate page (its e-mail kept whole), then a user certificate issued from it with New
+' Certificate and listed among the current certificates.
 Public Class CertificatesPageTests
     Private Shared Sub OpenSsl(ByVal strDir As String, ByVal strArgs As String)
         Using p As Process = Process.Start(New ProcessStartInfo("openssl", strArgs) With {.WorkingDirectory = strDir, .UseShellExecute = False, .RedirectStandardError = True})
@@ -34,7 +34,7 @@ Public Class CertificatesPageTests
         Exec("DELETE FROM CERTIFICATES")
         Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.CA", Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(strDir)
-        OpenSsl(strDir, "req -x509 -newkey rsa:2048 -nodes -keyout CoCA.key -out CoCA.crt -days 30 -subj /CN=TestCA")
+        OpenSsl(strDir, "req -x509 -newkey rsa:2048 -nodes -keyout CoCA.key -out CoCA.crt -days 30 -subj /emailAddress=ca@example.com/CN=TestCA")
         OpenSsl(strDir, "pkcs12 -export -legacy -in CoCA.crt -inkey CoCA.key -out CoCA.pfx -passout pass:")
         Dim strZip As String = IO.Path.Combine(strDir, "CoCA.zip")
         Using zip As ZipFile = ZipFile.Create(strZip)
@@ -67,6 +67,7 @@ Public Class CertificatesPageTests
         WithCompanyCA(Sub(frm, strZip)
                           Handling(AddressOf frm.btnnewcertificate.PerformClick, Sub(f) Answer(f, strZip))
                           Assert.Equal("admin", frm.gvDigCert_Current.GetRowCellValue(0, "USERNAME"))
+                          Assert.Equal("ca@example.com", Scalar("SELECT EMAIL_ADD FROM CERTIFICATES WHERE USERID='UR0000' AND STATUS=0"))
                       End Sub)
     End Sub
 
