@@ -7,8 +7,8 @@ Imports FirebirdSql.Data.Services
 ' documents in Docs. A full local backup from the Backup page and an incremental one of a document
 ' added since; then, the database lost, the restore of the repair window's wizard brings back the
 ' database and the documents of both. A backup to CD (the burner's blank disc: the DiscBurner folder
-' of the user's documents) restored from the disc; an automatic backup scheduled. The wizard's
-' options are clicked where they are drawn.
+' of the user's documents) restored from the disc, then a local restore; an automatic backup
+' scheduled. The wizard's options are clicked where they are drawn.
 Public Class BackupRestoreTests
     Private ReadOnly strRoot As String = IO.Path.Combine(IO.Path.GetTempPath(), "ServerApplication.Tests.Backup", Guid.NewGuid().ToString("N"))
     Private ReadOnly strData As String = IO.Path.Combine(strRoot, "Data") & IO.Path.DirectorySeparatorChar
@@ -149,6 +149,14 @@ Public Class BackupRestoreTests
         Try
             Using frm As frmServer = StartConsole(strData, strDb, {"Admin@2026"})
                 OpenPage(frm, "BR")
+                ' a full backup to the local folder too, for the local restore after the disc's
+                Handling(AddressOf frm.btnFullbackup.PerformClick,
+                         Sub(f) RunWizard(f, Sub(w)
+                                                 w.cmdNext.PerformClick()
+                                                 w.txtBackupLocation.Text = IO.Path.Combine(strRoot, "Backups")
+                                                 w.txtLocalBackupFileName.Text = "Test Backup"
+                                                 w.cmdNext.PerformClick()
+                                             End Sub))
                 Handling(AddressOf frm.btnFullbackup.PerformClick,
                          Sub(f) RunWizard(f, Sub(w)
                                                  w.cmdNext.PerformClick()
@@ -171,6 +179,17 @@ Public Class BackupRestoreTests
                                                    w.cmbBackupFolder.SelectedIndex = 0
                                                    w.cmdNext.PerformClick()
                                                End Sub)
+            Assert.Equal("Restore completed successfully.", strMessage)
+            Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM SETTING WHERE SR_NO = 99")))
+            Assert.Equal("first version", IO.File.ReadAllText(IO.Path.Combine(strData, "Docs", "FD001", "a.txt")))
+            ' the disc held the empty index folder too: the restore came back whole, so a local restore follows
+            Assert.Equal({"Docs", "Idx Data", "Tab"}, IO.Directory.GetDirectories(strData).Select(AddressOf IO.Path.GetFileName).OrderBy(Function(s) s))
+
+            LoseDatabase()
+            strMessage = Restore(Sub(w)
+                                     w.cmbBackupIncrements.SelectedIndex = 0
+                                     w.cmdNext.PerformClick()
+                                 End Sub)
             Assert.Equal("Restore completed successfully.", strMessage)
             Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM SETTING WHERE SR_NO = 99")))
             Assert.Equal("first version", IO.File.ReadAllText(IO.Path.Combine(strData, "Docs", "FD001", "a.txt")))

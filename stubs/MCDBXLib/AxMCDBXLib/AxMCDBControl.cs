@@ -141,6 +141,8 @@ namespace AxMCDBXLib
             if (sessions.Length == 0)
                 return 1;
             string last = sessions[sessions.Length - 1];
+            foreach (string dir in Directory.GetDirectories(last, "*", SearchOption.AllDirectories))
+                staged[dir.Substring(last.Length).Replace('/', '\\')] = null;
             foreach (string file in Directory.GetFiles(last, "*", SearchOption.AllDirectories))
                 staged[file.Substring(last.Length).Replace('/', '\\')] = file;
             return 0;
@@ -167,11 +169,14 @@ namespace AxMCDBXLib
             staged[Join(discFolder, Path.GetFileName(source))] = source;
         }
 
-        /// <summary>The files of a folder matching filter (with its subfolders when recursive) under discFolder.</summary>
+        /// <summary>The files of a folder matching filter (with its subfolders, empty ones too, when recursive) under discFolder.</summary>
         public void InsertDir(string discFolder, string source, string filter, bool recursive, bool hidden)
         {
             if (!Directory.Exists(source))
                 throw new DirectoryNotFoundException(source);
+            foreach (string dir in recursive ? Directory.GetDirectories(source, "*", SearchOption.AllDirectories) : new string[0])
+                if (hidden || (File.GetAttributes(dir) & FileAttributes.Hidden) == 0)
+                    staged[Join(discFolder, dir.Substring(source.TrimEnd('\\', '/').Length).Replace('/', '\\'))] = null;
             foreach (string file in Directory.GetFiles(source, string.IsNullOrEmpty(filter) ? "*" : filter, recursive ? SearchOption.AllDirectories : SearchOption.TopDirectoryOnly))
             {
                 if (!hidden && (File.GetAttributes(file) & FileAttributes.Hidden) != 0)
