@@ -63,12 +63,12 @@ Partial Public Class DVSBProppage
                 ' ShowOpenDV is stored as a string value, not a number, so anything reading it
                 ' must compare "0" and "1" as text.
                 key = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True)
-                key.SetValue("ShowOpenDV", "0")
+                key.SetValue("ShowOpenDV", "1")
             Else
 
                 Dim key As RegistryKey
                 key = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True)
-                key.SetValue("ShowOpenDV", "1")
+                key.SetValue("ShowOpenDV", "0")
 
             End If
 
@@ -79,6 +79,8 @@ Partial Public Class DVSBProppage
     End Sub
 
     Private Sub DVSBProppage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-
+        ' Each box shows the value it writes: LoadBehavior 3, ShowOpenDV "1" (the add-in asks).
+        chkOutlook.Checked = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\outlook\Addins\ZenriMex_Addins.Connect")?.GetValue("LoadBehavior") = 3
+        chkShowOpen.Checked = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB")?.GetValue("ShowOpenDV") = "1"
     End Sub
 End Class

@@ -176,7 +176,8 @@ Public Class DalviNorTests
     End Sub
 
     ' J-016-09: Outlook's options, opened with the add-in connected, show the add-in's page; each of
-    ' its boxes saves its own setting at once.
+    ' its boxes saves its own setting at once (Prompt ticked: ShowOpenDV "1", which the add-in reads
+    ' as "ask before starting the client"), and the page opened again shows what was saved.
     <Fact>
     Public Sub OptionsPage_SavesEachBoxToItsOwnSetting()
         Dim addinKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Office\outlook\Addins\ZenriMex_Addins.Connect")
@@ -185,17 +186,24 @@ Public Class DalviNorTests
         If Directory.Exists(store) Then Directory.Delete(store, True)
         Dim app As New Outlook.Application(store, "Rule Tester", "rule.tester@example.com")
         Connect(app)
+        Dim box As Func(Of Form, String, CheckBox) = Function(options, name) options.Controls.OfType(Of TabControl)().Single().TabPages.Cast(Of TabPage)().Single(Function(t) t.Text = "ZenriMex").Controls(0).Controls.OfType(Of CheckBox)().First(Function(c) c.Name = name)
         Using options As Form = app.ShowOptions()
-            Dim page As Control = options.Controls.OfType(Of TabControl)().Single().TabPages.Cast(Of TabPage)().Single(Function(t) t.Text = "ZenriMex").Controls(0)
-            Dim chkShowOpen As CheckBox = page.Controls.OfType(Of CheckBox)().First(Function(c) c.Name = "chkShowOpen")
-            Dim chkOutlook As CheckBox = page.Controls.OfType(Of CheckBox)().First(Function(c) c.Name = "chkOutlook")
+            Dim chkShowOpen As CheckBox = box(options, "chkShowOpen")
+            Dim chkOutlook As CheckBox = box(options, "chkOutlook")
+            Assert.False(chkShowOpen.Checked)
+            Assert.False(chkOutlook.Checked)
             chkShowOpen.Checked = True
-            Assert.Equal("0", Key.GetValue("ShowOpenDV"))
+            Assert.Equal("1", Key.GetValue("ShowOpenDV"))
             Assert.Equal(0, addinKey.GetValue("LoadBehavior"))
             chkShowOpen.Checked = False
-            Assert.Equal("1", Key.GetValue("ShowOpenDV"))
+            Assert.Equal("0", Key.GetValue("ShowOpenDV"))
+            chkShowOpen.Checked = True
             chkOutlook.Checked = True
             Assert.Equal(3, addinKey.GetValue("LoadBehavior"))
+        End Using
+        Using options As Form = app.ShowOptions()
+            Assert.True(box(options, "chkShowOpen").Checked)
+            Assert.True(box(options, "chkOutlook").Checked)
         End Using
     End Sub
 
