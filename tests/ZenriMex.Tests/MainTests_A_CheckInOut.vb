@@ -119,10 +119,14 @@ Public Class MainTests_A_CheckInOut
     End Sub
 
     ''' <summary>
-    ''' The auto-save of the edited copy (J-018m-71), the file monitor started as the client's start
-    ''' does it (My.MyApplication): the saved copy is found in the check-out's record and its document
-    ''' is taken out again (CHECKOUT_FILEFOLDER), then AddProcessList stops at Mono's
-    ''' WindowsIdentity.GetCurrent().User, so the record the upload (AUTOSAVEDOCUMENT) needs is never kept.
+    ''' The auto-save of the edited copy (J-018m-71): the saved copy, reported as the file monitor
+    ''' reports it (its path as the client wrote it down at the check-out, no process id), is handed
+    ''' to the client's handler as its listener does (clsHandleFileEvent): the copy is found in the
+    ''' check-out's record and its document is taken out again (CHECKOUT_FILEFOLDER), then
+    ''' AddProcessList stops at Mono's WindowsIdentity.GetCurrent().User, so the record the upload
+    ''' (AUTOSAVEDOCUMENT) needs is never kept. The monitor's pipe is left out: under Mono it is a
+    ''' socket in the machine's temp folder, served by whichever monitor started last (another
+    ''' client's too), and its WaitForPipeDrain throws, so the check-out folder may never reach ours.
     ''' </summary>
     <Fact>
     Public Sub AutoSaveTakesTheSavedCopyAsFarAsMonoGoes()
@@ -131,21 +135,13 @@ Public Class MainTests_A_CheckInOut
         Dim strLog As String = DVCommon.ModMain.LogFilePath(DVCommon.ModMain.LogLocation.Client)
         Dim intLog As Integer = IO.File.ReadAllText(strLog).Length
         Dim strAccessed As String = Scalar("SELECT FILEACCESSEDDATE FROM CONTAINER WHERE FILEID = @I", "I", strId)
-        Dim tracing As New ZenriMex.FileTracingHandler
         Try
-            tracing.SendCommand("START")
-            ' The check-out folder reaches the monitor (the listener's reconnect; Mono cannot wait for the pipe to drain).
-            WaitUntil(Function() IO.File.ReadAllText(strLog).Substring(intLog).Contains("Command Name: CHECKOUTPATH"), 60)
-            ' The monitor watches the folder a moment after the path reached it: the user saves again until the client hears of it.
-            For i As Integer = 1 To 12
-                IO.File.WriteAllText(LocalCopy(strDoc), "second plan")
-                If WaitUntil(Function() IO.File.ReadAllText(strLog).Substring(intLog).Contains("at ZenriMex.clsHandleFileEvent.AddProcessList"), 5) Then Exit For
-            Next
-            Assert.Matches("NotImplementedException[^\n]*\n\s*at ZenriMex.clsHandleFileEvent.AddProcessList", IO.File.ReadAllText(strLog).Substring(intLog))
+            IO.File.WriteAllText(LocalCopy(strDoc), "second plan")
+            Call New ZenriMex.clsHandleFileEvent().HandleFileEvent(ZenriMex.MainModule.CheckedOutFilePath(strId), 0)
+            Assert.Matches("NotImplementedException[^\n]*\n(\s*at System.Security.Principal.WindowsIdentity.get_User [^\n]*\n)?\s*at ZenriMex.clsHandleFileEvent.AddProcessList", IO.File.ReadAllText(strLog).Substring(intLog))
             Assert.NotEqual(strAccessed, Scalar("SELECT FILEACCESSEDDATE FROM CONTAINER WHERE FILEID = @I", "I", strId))
             Assert.Equal("1|1|first plan", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strId))
         Finally
-            tracing.SendCommand("STOP")
             CloseMain(frm)
         End Try
     End Sub
