@@ -3,7 +3,8 @@
 -- tag 276, the PDF viewer's side panels (docked, with profile, notes and description shown);
 -- tag 200, the check-out folder: the default the check-in writes for a user without one, named
 -- after the client's title (strDVTitleClient);
--- tag 224, the user's file folder (FilePath): the documents the client converts go to its Docsvault folder;
+-- tag 224, the user's file folder (FilePath): the documents the client converts go to a folder under it named
+-- after the product;
 -- tag 283, the fields the quick search looks in (Search Options: the name and the text in files);
 -- tag 203, the conflict check's options (all words in any order, searched in the documents'
 -- contents, file names, descriptions and notes).

@@ -31,8 +31,8 @@ Public Class FormsNZ_PE_MainPdfJobs
     <Fact>
     Public Sub ConvertToPdfAndWatermarkOfATextDocument()
         Using w As New MainBWindow("Convert")
-            ' (a new user's file folder: the Documents folder of the user's home)
-            Dim strFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents", "Docsvault")
+            ' (a new user's file folder: the Documents folder of the user's home; the PDF lies in a folder under it)
+            Dim strFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents")
             Dim strName As String = Unique("Memo").Replace(" ", "_")
             Dim strId As String = w.AddDocument(strName & ".txt", Text.Encoding.UTF8.GetBytes("Quarterly figures"))
             w.ShowCabinet(1)

@@ -5,7 +5,7 @@
 ' the editor closed, which checks it in (the check-in dialog, a new version chosen): the document
 ' becomes version 2 whose content is the stamped PDF, and the content replaced is kept as version 1;
 ' its Check in command does the same and the client runs on; its Convert to Word writes the PDF's
-' pages into the check-out folder's Docsvault.
+' pages into a new folder under the check-out folder (its <product folder>).
 Public Class FormsNZ_PX_PdfEditorX
     ''' <summary>The text of page intPage of a stored PDF holds strText.</summary>
     Private Shared Function PageHolds(ByVal data() As Byte, ByVal intPage As Integer, ByVal strText As String) As Boolean
@@ -25,8 +25,8 @@ Public Class FormsNZ_PX_PdfEditorX
     <Fact>
     Public Sub ConvertToWordOnTheEditorsToolBarWritesBothPages()
         Dim frm As ZenriMex.frmMain = OpenMain()
-        Dim strOut As String = CStr(ZenriMex.MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CheckOutPath, Nothing)) & "Docsvault"
-        Dim before As String() = If(IO.Directory.Exists(strOut), IO.Directory.GetDirectories(strOut), New String() {})
+        Dim strOut As String = CStr(ZenriMex.MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CheckOutPath, Nothing)).TrimEnd("\"c)
+        Dim before As String() = If(IO.Directory.Exists(strOut), IO.Directory.GetDirectories(strOut, "*", IO.SearchOption.AllDirectories), New String() {})
         Try
             Dim original() As Byte = Nothing
             FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "convert", original)
@@ -51,12 +51,12 @@ Public Class FormsNZ_PX_PdfEditorX
             Finally
                 editor.Dispose()
             End Try
-            Dim strDocx As String = IO.Directory.GetDirectories(strOut).Except(before).SelectMany(Function(d) IO.Directory.GetFiles(d, "*.docx")).Single
+            Dim strDocx As String = IO.Directory.GetDirectories(strOut, "*", IO.SearchOption.AllDirectories).Except(before).SelectMany(Function(d) IO.Directory.GetFiles(d, "*.docx")).Single
             Using zip As IO.Compression.ZipArchive = IO.Compression.ZipFile.OpenRead(strDocx)
                 Assert.Equal({"alpha", "bravo"}, Xml.Linq.XDocument.Load(zip.GetEntry("word/document.xml").Open()).Descendants().Where(Function(x) x.Name.LocalName = "t").Select(Function(x) x.Value))
             End Using
         Finally
-            For Each strDir As String In If(IO.Directory.Exists(strOut), IO.Directory.GetDirectories(strOut).Except(before), Enumerable.Empty(Of String))
+            For Each strDir As String In If(IO.Directory.Exists(strOut), IO.Directory.GetDirectories(strOut, "*", IO.SearchOption.AllDirectories).Except(before).Where(Function(d) IO.Directory.GetFiles(d, "*.docx").Any).ToList, Enumerable.Empty(Of String))
                 IO.Directory.Delete(strDir, True)
             Next
             CloseMain(frm)

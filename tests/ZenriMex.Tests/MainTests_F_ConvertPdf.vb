@@ -5,8 +5,8 @@ Imports Xunit
 
 ' The grid's Convert To Word, Excel and PowerPoint of a PDF (J-018m-40): the PDF editor's export
 ' converters write the PDF's text, page by page, into a new folder under the user's file folder
-' (Docsvault\<new id>\<name>.docx|xlsx|pptx; a new user's file folder is the seeded Documents folder
-' of the user's home); no program is registered here to open the result.
+' (<product folder>\<new id>\<name>.docx|xlsx|pptx; a new user's file folder is the seeded Documents folder
+' of the user's home, where the test finds the folders the job wrote); no program is registered here to open the result.
 Public Class MainTests_F_ConvertPdf
 
     ''' <summary>The text of each entry of an Office file whose name starts with strPart, in name order.</summary>
@@ -20,16 +20,15 @@ Public Class MainTests_F_ConvertPdf
     <Fact>
     Public Sub ConvertToWordExcelAndPowerPointWriteThePagesText()
         Dim frm As ZenriMex.frmMain = OpenMain()
-        Dim strOut As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents", "Docsvault")
-        Dim blnOut As Boolean = Directory.Exists(strOut)
-        Dim before As String() = If(blnOut, Directory.GetDirectories(strOut), New String() {})
+        Dim strOut As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents")
+        Dim before As String() = If(Directory.Exists(strOut), Directory.GetDirectories(strOut, "*", SearchOption.AllDirectories), New String() {})
         Try
             Dim original() As Byte = Nothing
             FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "report", original)
             frm.submnuCnvrtWord.PerformClick()
             frm.submnuCnvrtExcel.PerformClick()
             frm.submnuCnvrtPptx.PerformClick()
-            Dim files As String() = Directory.GetDirectories(strOut).Except(before).SelectMany(Function(d) Directory.GetFiles(d)).ToArray
+            Dim files As String() = Directory.GetDirectories(strOut, "*", SearchOption.AllDirectories).Except(before).SelectMany(Function(d) Directory.GetFiles(d)).ToArray
             Assert.Equal(3, files.Length)
             ' Word: a paragraph a line, the second page after a page break
             Dim strDocx As String = files.Single(Function(f) f.EndsWith(".docx"))
@@ -43,10 +42,9 @@ Public Class MainTests_F_ConvertPdf
             Assert.Equal(2, Parts(strXlsx, "xl/worksheets/sheet").Length)
             Assert.Equal({"alpha", "bravo"}, Parts(files.Single(Function(f) f.EndsWith(".pptx")), "ppt/slides/slide"))
         Finally
-            For Each strDir As String In If(Directory.Exists(strOut), Directory.GetDirectories(strOut).Except(before), Enumerable.Empty(Of String))
-                Directory.Delete(strDir, True)
+            For Each strDir As String In If(Directory.Exists(strOut), Directory.GetDirectories(strOut, "*", SearchOption.AllDirectories).Except(before).ToList, Enumerable.Empty(Of String))
+                If Directory.Exists(strDir) Then Directory.Delete(strDir, True)
             Next
-            If Not blnOut AndAlso Directory.Exists(strOut) Then Directory.Delete(strOut)
             CloseMain(frm)
         End Try
     End Sub
