@@ -235,6 +235,11 @@ namespace DevExpress.XtraGrid
         {
             if (view != mainView) return;
             GridColumn[] wanted = view.Columns.Cast<GridColumn>().ToArray();
+            // Columns shown already, in this order, whose cells keep their kind and field are prepared where they stand
+            // (taking every column out and back at each change of one made a window's column set-up take seconds).
+            bool inPlace = Columns.Count == wanted.Length && wanted.Select((c, i) => c.DataGridView == this && c.Index == i
+                && c.CellTemplate != null && c.CellTemplate.GetType() == c.CellType(view.FieldType(c.FieldName))
+                && c.DataPropertyName == (view.IsBound(c) ? c.FieldName : string.Empty)).All(b => b);
             foreach (DataGridViewColumn column in Columns.Cast<DataGridViewColumn>().ToArray())
             {
                 if (!wanted.Contains(column)) Columns.Remove(column);
@@ -242,13 +247,13 @@ namespace DevExpress.XtraGrid
             bool allowSort = !(view is GridView) || ((GridView)view).OptionsCustomization.AllowSort;
             foreach (GridColumn column in wanted)
             {
-                if (column.DataGridView == this) Columns.Remove(column);
+                if (!inPlace && column.DataGridView == this) Columns.Remove(column);
                 column.Prepare(view.IsBound(column), view.FieldType(column.FieldName), view.OptionsBehavior.Editable && !view.OptionsBehavior.ReadOnly, allowSort);
-                Columns.Add(column);
+                if (!inPlace) Columns.Add(column);
             }
             foreach (GridColumn column in wanted.Where(c => c.VisibleIndex >= 0).OrderBy(c => c.VisibleIndex))
             {
-                column.DisplayIndex = Math.Min(column.VisibleIndex, Columns.Count - 1);
+                if (column.DisplayIndex != Math.Min(column.VisibleIndex, Columns.Count - 1)) column.DisplayIndex = Math.Min(column.VisibleIndex, Columns.Count - 1);
             }
             ShowSortGlyphs();
         }

@@ -258,9 +258,8 @@ namespace DevExpress.XtraGrid.Columns
         internal void Prepare(bool bound, Type valueType, bool viewEditable, bool allowSort)
         {
             DataGridViewCell template;
-            if (valueType == typeof(bool) || columnEdit is RepositoryItemCheckEdit) template = new DataGridViewCheckBoxCell();
-            else if (typeof(System.Drawing.Image).IsAssignableFrom(valueType) || valueType == typeof(byte[]) || columnEdit is RepositoryItemPictureEdit)
-                template = new DataGridViewImageCell { ImageLayout = DataGridViewImageCellLayout.Zoom };
+            if (CellType(valueType) == typeof(DataGridViewCheckBoxCell)) template = new DataGridViewCheckBoxCell();
+            else if (CellType(valueType) == typeof(DataGridViewImageCell)) template = new DataGridViewImageCell { ImageLayout = DataGridViewImageCellLayout.Zoom };
             else template = new DataGridViewTextBoxCell();
             CellTemplate = template;
             DataPropertyName = bound ? fieldName : string.Empty;
@@ -273,6 +272,15 @@ namespace DevExpress.XtraGrid.Columns
             GridStyle.Apply(appearanceCell, DefaultCellStyle);
             HeaderCell.Style = new DataGridViewCellStyle();
             GridStyle.Apply(appearanceHeader, HeaderCell.Style);
+        }
+
+        // The kind of cell the column shows for values of this type.
+        internal Type CellType(Type valueType)
+        {
+            if (valueType == typeof(bool) || columnEdit is RepositoryItemCheckEdit) return typeof(DataGridViewCheckBoxCell);
+            if (typeof(System.Drawing.Image).IsAssignableFrom(valueType) || valueType == typeof(byte[]) || columnEdit is RepositoryItemPictureEdit)
+                return typeof(DataGridViewImageCell);
+            return typeof(DataGridViewTextBoxCell);
         }
 
         private void Changed()
