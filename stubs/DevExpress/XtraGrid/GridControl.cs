@@ -235,8 +235,10 @@ namespace DevExpress.XtraGrid
         {
             if (view != mainView) return;
             GridColumn[] wanted = view.Columns.Cast<GridColumn>().ToArray();
-            // Columns shown already, in this order, whose cells keep their kind and field are prepared where they stand
-            // (taking every column out and back at each change of one made a window's column set-up take seconds).
+            // Columns shown already, in this order, whose cells keep their kind and field are prepared where they stand,
+            // the grid scrolled back to its first column as taking them out did (Mono's first shown column, taken from the
+            // scroll bar, stayed past the cells clicked): taking every column out and back at each change of one made a
+            // window's column set-up take seconds.
             bool inPlace = Columns.Count == wanted.Length && wanted.Select((c, i) => c.DataGridView == this && c.Index == i
                 && c.CellTemplate != null && c.CellTemplate.GetType() == c.CellType(view.FieldType(c.FieldName))
                 && c.DataPropertyName == (view.IsBound(c) ? c.FieldName : string.Empty)).All(b => b);
@@ -251,6 +253,7 @@ namespace DevExpress.XtraGrid
                 column.Prepare(view.IsBound(column), view.FieldType(column.FieldName), view.OptionsBehavior.Editable && !view.OptionsBehavior.ReadOnly, allowSort);
                 if (!inPlace) Columns.Add(column);
             }
+            if (inPlace) foreach (HScrollBar bar in Controls.OfType<HScrollBar>()) bar.Value = bar.Minimum;
             foreach (GridColumn column in wanted.Where(c => c.VisibleIndex >= 0).OrderBy(c => c.VisibleIndex))
             {
                 if (column.DisplayIndex != Math.Min(column.VisibleIndex, Columns.Count - 1)) column.DisplayIndex = Math.Min(column.VisibleIndex, Columns.Count - 1);
