@@ -258,10 +258,10 @@ namespace DevExpress.XtraGrid.Columns
         internal void Prepare(bool bound, Type valueType, bool viewEditable, bool allowSort)
         {
             DataGridViewCell template;
-            if (columnEdit is RepositoryItemCheckEdit) template = new CheckEditCell();
-            else if (valueType == typeof(bool)) template = new DataGridViewCheckBoxCell();
-            else if (typeof(System.Drawing.Image).IsAssignableFrom(valueType) || valueType == typeof(byte[]) || columnEdit is RepositoryItemPictureEdit)
-                template = new DataGridViewImageCell { ImageLayout = DataGridViewImageCellLayout.Zoom };
+            Type cellType = CellType(valueType);
+            if (cellType == typeof(CheckEditCell)) template = new CheckEditCell();
+            else if (cellType == typeof(DataGridViewCheckBoxCell)) template = new DataGridViewCheckBoxCell();
+            else if (cellType == typeof(DataGridViewImageCell)) template = new DataGridViewImageCell { ImageLayout = DataGridViewImageCellLayout.Zoom };
             else template = new DataGridViewTextBoxCell();
             CellTemplate = template;
             DataPropertyName = bound ? fieldName : string.Empty;
@@ -274,6 +274,16 @@ namespace DevExpress.XtraGrid.Columns
             GridStyle.Apply(appearanceCell, DefaultCellStyle);
             HeaderCell.Style = new DataGridViewCellStyle();
             GridStyle.Apply(appearanceHeader, HeaderCell.Style);
+        }
+
+        // The kind of cell the column shows for values of this type.
+        internal Type CellType(Type valueType)
+        {
+            if (columnEdit is RepositoryItemCheckEdit) return typeof(CheckEditCell);
+            if (valueType == typeof(bool)) return typeof(DataGridViewCheckBoxCell);
+            if (typeof(System.Drawing.Image).IsAssignableFrom(valueType) || valueType == typeof(byte[]) || columnEdit is RepositoryItemPictureEdit)
+                return typeof(DataGridViewImageCell);
+            return typeof(DataGridViewTextBoxCell);
         }
 
         private void Changed()
