@@ -238,8 +238,9 @@ namespace DevExpress.XtraGrid
             // Columns shown already, in this order, whose cells keep their kind and field are prepared where they stand,
             // the grid scrolled back to its first column as taking them out did (Mono's first shown column, taken from the
             // scroll bar, stayed past the cells clicked): taking every column out and back at each change of one made a
-            // window's column set-up take seconds.
-            bool inPlace = Columns.Count == wanted.Length && wanted.Select((c, i) => c.DataGridView == this && c.Index == i
+            // window's column set-up take seconds. A grid with no rows yet takes them out and back, which is quick and makes
+            // a grid that was never shown read its rows (an export of such a grid prints them).
+            bool inPlace = Rows.Count > 0 && Columns.Count == wanted.Length && wanted.Select((c, i) => c.DataGridView == this && c.Index == i
                 && c.CellTemplate != null && c.CellTemplate.GetType() == c.CellType(view.FieldType(c.FieldName))
                 && c.DataPropertyName == (view.IsBound(c) ? c.FieldName : string.Empty)).All(b => b);
             foreach (DataGridViewColumn column in Columns.Cast<DataGridViewColumn>().ToArray())
