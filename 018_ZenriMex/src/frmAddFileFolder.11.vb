@@ -613,6 +613,8 @@ Partial Public Class frmAddFileFolder
         Try
             cmdPath.Enabled = rdgFiling.SelectedIndex = 0
             PropProf.DynamicFillingMode = If(rdgFiling.SelectedIndex = 1, ProfileProperty.ProfileProperty.FillingMode.AutoFillMode, ProfileProperty.ProfileProperty.FillingMode.FILE)
+            ' With no folder, auto-filing offers the profiles that file by location.
+            If rdgFiling.SelectedIndex = 1 AndAlso strFolderHeader = "" Then PropProf.GetLookupData("", False, False)
         Catch ex As Exception
             WriteLog(ex.ToString)
         End Try

@@ -71,12 +71,14 @@ Partial Public Class ProfileProperty
     ''' Fills the profile lookup for an object and the grid. With blnpropval, strfid is a file or
     ''' folder whose own profile and values are shown; otherwise strfid is the folder documents go
     ''' into, its profiles are offered and (unless blninternal) its default profile is shown with
-    ''' its default values. Only the last segment of a path is used as the id.
+    ''' its default values. Only the last segment of a path is used as the id. Auto-filing with no
+    ''' folder offers the profiles that file by location and chooses one.
     ''' </summary>
     Public Sub GetLookupData(ByVal strfid As String, Optional ByVal blnpropval As Boolean = False, Optional ByVal blninternal As Boolean = False)
         Try
-            If strfid Is Nothing OrElse strfid.Trim = "" Then Exit Sub
-            strFlFldrId = Path.GetFileName(strfid.Trim.TrimEnd("\"c))
+            Dim blnByLocation As Boolean = String.IsNullOrWhiteSpace(strfid) AndAlso Not blnpropval AndAlso DynamicFillingMode = FillingMode.AutoFillMode
+            If Not blnByLocation AndAlso (strfid Is Nothing OrElse strfid.Trim = "") Then Exit Sub
+            strFlFldrId = Path.GetFileName(If(strfid, "").Trim.TrimEnd("\"c))
             blnFillpropVal = blnpropval
 
             Dim dtLookup As DataTable
@@ -85,7 +87,7 @@ Partial Public Class ProfileProperty
                 strProfId = ObjectProfile(strFlFldrId)
                 dtLookup = AllProfiles()
             Else
-                dtLookup = FolderProfiles(strFlFldrId)
+                dtLookup = If(blnByLocation, LocationProfiles(), FolderProfiles(strFlFldrId))
             End If
             BindProfiles(dtLookup)
 
@@ -100,6 +102,7 @@ Partial Public Class ProfileProperty
                     Dim rows() As DataRow = dtLookup.Select("DEFAULTPROFILE='True'")
                     If rows.Length > 0 Then strProfId = rows(0)("PROFILEID").ToString
                 End If
+                If strProfId = "" AndAlso blnByLocation AndAlso dtLookup.Rows.Count > 0 Then strProfId = dtLookup.DefaultView(0)("PROFILEID").ToString
                 If strProfId <> "" Then
                     SelectProfile(strProfId)
                 Else
@@ -122,6 +125,12 @@ Partial Public Class ProfileProperty
         End If
         If value Is Nothing Then Return ""
         Return value.ToString.Trim
+    End Function
+
+    ''' <summary>The profiles that map a property to the base location (BASLOC), as the drop zone shows for them.</summary>
+    Private Function LocationProfiles() As DataTable
+        Return DB.Table("SELECT DISTINCT PR.PROFILEID, PR.PROFILENAME, PR.PROFILEDESC, PR.ISLIVE, 'False' AS DEFAULTPROFILE FROM PROFILE PR " &
+                        "INNER JOIN PROFILEPROPMAPPING PM ON PM.PROFILEID=PR.PROFILEID WHERE PM.MAPPEDTO=@MAPPEDTO ORDER BY PR.PROFILENAME", "@MAPPEDTO", "BASLOC")
     End Function
 
     Private Function AllProfiles() As DataTable

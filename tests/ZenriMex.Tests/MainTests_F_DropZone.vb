@@ -14,6 +14,8 @@ Public Class MainTests_F_DropZone
     ''' </summary>
     Private Shared Function LocationProfile(ByVal strBase As String, ByVal strBaseName As String) As String
         Dim strName As String = Unique("Drop")
+        ' the only profile filing by location (the import dialog offers each one that does)
+        Exec("DELETE FROM PROFILEPROPMAPPING WHERE MAPPEDTO IN ('BASLOC', 'DYNLOC')")
         Dim strProp As String = ZenriMex.MainModule.objDB.storeProcedureScalar("SAVEPROPERTY", New ArrayList From {"PROPERTYID", "PROPERTYNAME", "PROPERTYDESC", "DATATYPE"},
                                                                                New ArrayList From {"", Unique("Supplier"), "", "Text"}, Nothing, Nothing, Nothing, Nothing).ToString
         Using dlg As New ZenriMex.frmAddProfile(CShort(0))
@@ -48,15 +50,16 @@ Public Class MainTests_F_DropZone
 
     ''' <summary>
     ''' The files (made in a temporary folder) dropped on the panel as the system hands a drop to it
-    ''' (its OnDragDrop); in the import dialog that opens all of them selected, the profile chosen,
-    ''' its index given strValue, Import. Returns the dialog's filing choice (1: by location).
+    ''' (its OnDragDrop); in the import dialog that opens all of them selected, its index (of the
+    ''' profile the dialog offers) given strValue, Import. Returns the dialog's filing choice (1: by
+    ''' location) and the profile it offered.
     ''' The profile remembered as the user's last one is put back, the profile's mapping removed.
     ''' </summary>
-    Private Shared Function DropAndFile(ByVal frm As ZenriMex.frmMain, ByVal strProfile As String, ByVal strValue As String, ByVal ParamArray names() As String) As Integer
+    Private Shared Function DropAndFile(ByVal frm As ZenriMex.frmMain, ByVal strProfile As String, ByVal strValue As String, ByVal ParamArray names() As String) As String
         Dim strDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(strDir)
         Dim objLast As Object = ZenriMex.MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.PROFILENAME, Nothing)
-        Dim intFiling As Integer = -1
+        Dim strOffered As String = "-1"
         Try
             Dim files As String() = names.Select(Function(n) Path.Combine(strDir, n)).ToArray
             For Each strFile As String In files
@@ -65,8 +68,7 @@ Public Class MainTests_F_DropZone
             OnDialog("frmAddFileFolder") = Later(Sub(f)
                                                      Dim dlg As ZenriMex.frmAddFileFolder = CType(f, ZenriMex.frmAddFileFolder)
                                                      Try
-                                                         intFiling = dlg.rdgFiling.SelectedIndex
-                                                         dlg.PropProf.lkpProfile.EditValue = strProfile
+                                                         strOffered = dlg.rdgFiling.SelectedIndex & " " & dlg.PropProf.ProfileId
                                                          For i As Integer = 0 To dlg.trvAdd.Nodes.Count - 1
                                                              If Not dlg.trvAdd.Selection.Contains(dlg.trvAdd.Nodes(i)) Then dlg.trvAdd.SelectNode(dlg.trvAdd.Nodes(i))
                                                          Next
@@ -83,7 +85,7 @@ Public Class MainTests_F_DropZone
             Exec("DELETE FROM PROFILEPROPMAPPING WHERE PROFILEID = @P", "P", strProfile)
             Directory.Delete(strDir, True)
         End Try
-        Return intFiling
+        Return strOffered
     End Function
 
     ''' <summary>Where a document of this name was filed: its folder's id, parent id and name.</summary>
@@ -104,7 +106,7 @@ Public Class MainTests_F_DropZone
             CloseMain(frm)
             frm = OpenMain()
             Assert.True(frm.pnldropzone.Visible)
-            Assert.Equal(1, DropAndFile(frm, strProfile, "Acme", strOne, strTwo))
+            Assert.Equal("1 " & strProfile, DropAndFile(frm, strProfile, "Acme", strOne, strTwo))
             ' the folder "Acme" did not exist under the base location: it is made there, both filed in it
             Dim strFolder As String = CStr(Scalar("SELECT TRIM(FOLDERID) FROM FOLDERSTRUCTURE WHERE FOLDERHEADER = @B AND FOLDERNAME = 'Acme'", "B", strBase))
             Assert.Equal(strFolder & "|" & strBase & "|Acme", FiledIn(strOne))
