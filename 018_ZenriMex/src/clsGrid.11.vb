@@ -30,7 +30,7 @@ Partial Public Class clsGrid
         End Try
     End Sub
 
-    ''' <summary>The menus and the preview follow the row clicked; a right click shows the rows' menu, or the empty area's.</summary>
+    ''' <summary>The menus, the right-hand panel and the preview follow the row clicked; a right click shows the rows' menu, or the empty area's.</summary>
     Private Sub gvExplorer_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles gvExplorer.MouseUp, lvexplorer.MouseUp
         Try
             ptDragStart = Point.Empty
@@ -45,7 +45,10 @@ Partial Public Class clsGrid
             If intRow < 0 Then view.ClearSelection()
             objMain.GridSelectionMenu(e.Button = MouseButtons.Right, If(objMain.tcmain.SelectedTabPage.Tag = "<Search>", "F", "E"), "N", False)
             StatusbarDisplay()
-            If intRow >= 0 Then objMain.ShowDocumentViewer("")
+            If intRow >= 0 Then
+                objMain.ShowRightPanelProfile()
+                objMain.ShowDocumentViewer("")
+            End If
             If e.Button <> MouseButtons.Right Then Exit Sub
             If intRow >= 0 Then
                 objMain.PopupGridFileFolder.ShowPopup(gdExplorer.PointToScreen(e.Location))
@@ -134,7 +137,7 @@ Partial Public Class clsGrid
         End Try
     End Sub
 
-    ''' <summary>Moving through the rows by keyboard: the menus and the status bar follow.</summary>
+    ''' <summary>Moving through the rows by keyboard: the menus, the status bar and the right-hand panel follow.</summary>
     Private Sub gvExplorer_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles gvExplorer.KeyUp, lvexplorer.KeyUp
         Try
             If blnRename Then Exit Sub
@@ -142,6 +145,7 @@ Partial Public Class clsGrid
                 Case Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.Home, Keys.End, Keys.PageUp, Keys.PageDown, Keys.Space, Keys.A
                     objMain.GridSelectionMenu(False, If(objMain.tcmain.SelectedTabPage.Tag = "<Search>", "F", "E"), "N", True)
                     StatusbarDisplay()
+                    objMain.ShowRightPanelProfile()
             End Select
         Catch ex As Exception
             WriteLog(ex.ToString)

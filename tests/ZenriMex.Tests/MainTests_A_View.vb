@@ -153,16 +153,15 @@ Public Class MainTests_A_View
             ShowFolder(frm, strCab)
             If frm.mnuChkProfile.Checked Then frm.mnuChkProfile.PerformClick()
             frm.mnuChkProfile.PerformClick()
-            SelectRows(frm, strDoc)
-            frm.ShowRightPanelProfile()
-            Assert.True(frm.DockPanelProfile.Visible)
-            Assert.Equal("Old Ltd", CStr(frm.ProfPropRightPanel.dtProp.Rows(0)("PROPERTYVALUE")))
-            ' The panel's buttons clicked as the button raises it (Mono's PerformClick asks the button to be selectable).
-            Dim click As Reflection.MethodInfo = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            click.Invoke(frm.cmdEditProfile, {EventArgs.Empty})
+            ' The document's row clicked, then the panel's Edit Profile and Save where they are drawn.
+            Dim grid As DevExpress.XtraGrid.GridControl = frm.gvActiveView.GridControl
+            Xdo("windowraise " & frm.Handle.ToInt64 & " windowfocus " & frm.Handle.ToInt64 & " " & MoveTo(grid, grid.GetCellDisplayRectangle(frm.gvActiveView.Columns("NAME").Index, GridNames(frm).IndexOf(strDoc), False)) & " click 1")
+            Assert.Equal("Invoice", frm.grpProfile.Text)
+            Assert.Equal("Old Ltd", CStr(frm.ProfPropRightPanel.gvProfile.GetRowCellValue(0, "PROPERTYVALUE")))
+            Xdo(MoveTo(frm.cmdEditProfile, frm.cmdEditProfile.ClientRectangle) & " click 1")
             Assert.True(frm.ProfPropRightPanel.AllowEdit)
-            frm.ProfPropRightPanel.dtProp.Rows(0)("PROPERTYVALUE") = "Acme"
-            click.Invoke(frm.cmdsaveprof, {EventArgs.Empty})
+            frm.ProfPropRightPanel.gvProfile.SetRowCellValue(0, "PROPERTYVALUE", "Acme")
+            Xdo(MoveTo(frm.cmdsaveprof, frm.cmdsaveprof.ClientRectangle) & " click 1")
             Assert.Equal("Acme", Scalar("SELECT PROPERTYVALUE FROM FILEPROPERTIES WHERE FILEID = @I AND PROPERTYID = @P", "I", strId, "P", "PR" & k))
             Assert.False(frm.ProfPropRightPanel.AllowEdit)
         Finally
