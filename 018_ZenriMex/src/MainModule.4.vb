@@ -10,13 +10,15 @@ Partial Module MainModule
 #Region " The main window "
     ''' <summary>
     ''' Switches the main window to a part (its strModule): Explorer, Calendar, Dashboard, PUBLICSHARE,
-    ''' REQUESTLINK, SHAREREQUEST, SHAREDSPACE, SIGNREQUEST; the calendar's tool bar shows only in the calendar.
+    ''' REQUESTLINK, SHAREREQUEST, SHAREDSPACE, SIGNREQUEST, Task; the calendar's tool bar shows only in the calendar,
+    ''' the main bar's task items only in the tasks.
     ''' </summary>
     Public Sub setModuleContext(ByVal strContext As String)
         If objMain Is Nothing Then Exit Sub
         ' The explorer: its tool bar and panels (also out of a search or the tasks).
         If strContext = "Explorer" Then objMain.setToolBar(strContext)
         objMain.strModule = strContext
+        objMain.ShowTaskItems(strContext = "Task")
         objMain.Bar2.Visible = String.Equals(strContext, "Calendar", StringComparison.OrdinalIgnoreCase)
     End Sub
 

@@ -114,6 +114,18 @@ Public Class clsTask
         End Try
     End Sub
 
+    ''' <summary>A right click on the list focuses the task under the pointer and shows the task menu (popTask).</summary>
+    Private Sub gvTask_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles gvTask.MouseUp
+        Try
+            If e.Button <> MouseButtons.Right Then Exit Sub
+            Dim hi As ViewInfo.GridHitInfo = gvTask.CalcHitInfo(e.Location)
+            If hi.InRow Then gvTask.FocusedRowHandle = hi.RowHandle
+            objMain.popTask.ShowPopup(gdTask.PointToScreen(e.Location))
+        Catch ex As Exception
+            WriteLog(ex.ToString)
+        End Try
+    End Sub
+
     ''' <summary>Overdue open tasks are red, high-priority ones bold, done ones grey.</summary>
     Private Sub gvTask_RowStyle(ByVal sender As Object, ByVal e As RowStyleEventArgs) Handles gvTask.RowStyle
         If e.RowHandle < 0 Then Exit Sub

@@ -321,11 +321,19 @@ Partial Public Class frmMain
         tbtnPriority.Enabled = blnRow
     End Sub
 
+    ''' <summary>The main bar's task items (Tag "Task") show while the tasks are shown and go when they are left.</summary>
+    Public Sub ShowTaskItems(ByVal blnShow As Boolean)
+        For Each lnk As BarItemLink In tbMain.ItemLinks
+            If CStr(lnk.Item.Tag & "") = "Task" Then lnk.Item.Visibility = If(blnShow, BarItemVisibility.Always, BarItemVisibility.Never)
+        Next
+    End Sub
+
     ''' <summary>
     ''' The tool bar's items for the part shown: in a search the navigation and new-folder items go
     ''' and saving and refining the search come; in the explorer the other way round.
     ''' </summary>
     Public Sub setToolBar(ByVal strPart As String)
+        ShowTaskItems(False)
         Dim blnSearch As Boolean = String.Equals(strPart, "Search", StringComparison.OrdinalIgnoreCase)
         Dim visNav As BarItemVisibility = If(blnSearch, BarItemVisibility.Never, BarItemVisibility.Always)
         tbtnBack.Visibility = visNav

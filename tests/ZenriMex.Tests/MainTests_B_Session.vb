@@ -59,6 +59,17 @@ Friend Class MainBWindow
         WaitFor(Function() Frm.gvActiveView IsNot Nothing AndAlso Frm.gvActiveView.RowCount >= intRows)
     End Sub
 
+    ''' <summary>The main tool bar's entry of that item clicked as a user finds it: shown (on the bar or in its overflow) and enabled.</summary>
+    Friend Sub ClickBar(ByVal item As DevExpress.XtraBars.BarItem)
+        Dim entry As ToolStripItem = BarEntry(item)
+        If Not entry.Available OrElse Not entry.Enabled Then Throw New InvalidOperationException(item.Caption & " is not shown")
+        entry.PerformClick()
+    End Sub
+
+    Friend Function BarEntry(ByVal item As DevExpress.XtraBars.BarItem) As ToolStripItem
+        Return Frm.tbMain.Items.Cast(Of ToolStripItem).Single(Function(i) i.Name = item.Name)
+    End Function
+
     ''' <summary>The grid's row of that document chosen (focused and the only one selected), the grid clicked last.</summary>
     Friend Sub SelectDocument(ByVal strId As String)
         Dim view As DevExpress.XtraGrid.Views.Base.ColumnView = Frm.gvActiveView

@@ -34,7 +34,7 @@ Public Class MainTests_B_Tasks
             w.Frm.tbtnTask.PerformClick()
             Dim strTitle As String = Unique("Check the lease")
             FillTask(strTitle)
-            w.Frm.tbtnNewTask.PerformClick()
+            w.ClickBar(w.Frm.tbtnNewTask)
             Assert.Equal("UR0001 UR0087 C", Scalar("SELECT TRIM(OWNERID) || ' ' || TRIM(USERID) || ' ' || STATUS FROM TASKROUTING WHERE TASKTITLE = @T", "T", strTitle))
         End Using
     End Sub

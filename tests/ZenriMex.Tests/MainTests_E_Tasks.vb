@@ -1,9 +1,9 @@
 ﻿Imports Xunit
 
 ' The main window's task lists (J-018m-57): Tasks of the tool bar lists the tasks sent to the user
-' in a tab of its own; Edit, Delete, Priority and Mark Done of the task tool bar work on the list's
-' focused task. The calendar (J-018m-60) shows the tasks on their due dates; a task's reminder
-' (J-018m-59) shows when the main window opens.
+' in a tab of its own; Edit, Delete and Priority of the task tool bar (shown in the tasks only) and
+' Mark Done of the list's menu work on the list's focused task. The calendar (J-018m-60) shows the
+' tasks on their due dates; a task's reminder (J-018m-59) shows when the main window opens.
 Public Class MainTests_E_Tasks
     ''' <summary>A pending task from one user to another (TASKROUTING), new to its receiver.</summary>
     Private Shared Function SentTask(ByVal strOwner As String, ByVal strUser As String) As String
@@ -40,6 +40,9 @@ Public Class MainTests_E_Tasks
             w.Frm.tbtnTask.PerformClick()
             Assert.Equal("<Task In>", CStr(w.Frm.tcmain.SelectedTabPage.Tag))
             Assert.Contains(strTask, ListedTasks(w))
+            ' the task items go with the tasks
+            w.ClickBar(w.Frm.tbtnExplorer)
+            Assert.False(w.BarEntry(w.Frm.tbtnNewTask).Available)
         End Using
     End Sub
 
@@ -52,7 +55,7 @@ Public Class MainTests_E_Tasks
                                                CType(f, ZenriMex.frmNewTask).cmdCancel.PerformClick()
                                                If f.Visible Then f.Close()
                                            End Sub)
-            w.Frm.tbtnEditTask.PerformClick()
+            w.ClickBar(w.Frm.tbtnEditTask)
             Assert.Equal("N", Scalar("SELECT NEWTASKFLAG FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
         End Using
     End Sub
@@ -66,7 +69,7 @@ Public Class MainTests_E_Tasks
                                              CType(f, ZenriMex.frmYesNo).btnYes.PerformClick()
                                              If f.Visible Then f.Close()
                                          End Sub)
-            w.Frm.tbtnDeleteTask.PerformClick()
+            w.ClickBar(w.Frm.tbtnDeleteTask)
             Assert.Equal("0", Scalar("SELECT COUNT(*) FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
             Assert.DoesNotContain(strTask, ListedTasks(w))
         End Using
@@ -79,7 +82,7 @@ Public Class MainTests_E_Tasks
             Exec("UPDATE TASKROUTING SET DUEDATE = @D WHERE TASKID = @T", "D", Today.AddDays(-400), "T", SentTask("UR0001", "UR0001"))
             Dim strTask As String = SentTask("UR0001", "UR0087")
             ShowTask(w, 1, strTask)
-            w.Frm.tbtnPriority.PerformClick()
+            w.ClickBar(w.Frm.tbtnPriority)
             Assert.Equal("H", Scalar("SELECT PRIORITY FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
             Assert.Equal("1", Scalar("SELECT COUNT(*) FROM EVENTNOTIFICATION WHERE REFID = @T AND USERID = 'UR0087'", "T", strTask))
         End Using
@@ -90,7 +93,15 @@ Public Class MainTests_E_Tasks
         Using w As New MainBWindow("Tasks E")
             Dim strTask As String = SentTask("UR0087", "UR0001")
             ShowTask(w, 0, strTask)
-            w.Frm.tbtnMarkDone.PerformClick()
+            ' Mark Done of the list's menu (a right click on the task)
+            Dim grid As DevExpress.XtraGrid.GridControl = w.Frm.gvActiveView.GridControl
+            Dim r As Drawing.Rectangle = grid.GetCellDisplayRectangle(w.Frm.gvActiveView.Columns("TASKTITLE").Index, ListedTasks(w).IndexOf(strTask), False)
+            GetType(DataGridView).GetMethod("OnMouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {New MouseEventArgs(MouseButtons.Right, 1, r.X + 5, r.Y + 5, 0)})
+            Try
+                w.Frm.popTask.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = w.Frm.miMarkDone.Caption).PerformClick()
+            Finally
+                w.Frm.popTask.Close()
+            End Try
             Assert.Equal("D", Scalar("SELECT STATUS FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
             Assert.Equal("1", Scalar("SELECT COUNT(*) FROM EVENTNOTIFICATION WHERE REFID = @T AND USERID = 'UR0087'", "T", strTask))
         End Using

@@ -248,7 +248,10 @@ namespace DevExpress.XtraBars
             ToolStripItem item = entry.Item;
             BarItemLink link = entry.Link;
             bool shown = IsShown && link.Visible;
+            // Mono lays out only the overflow of an entry hidden while the bar overflowed, so the bar lays it out when it comes back.
+            bool relayout = shown && !item.Available && item.Owner != null;
             item.Available = shown;
+            if (relayout) item.Owner.PerformLayout();
             if (entry.Separator != null) entry.Separator.Available = shown;
             item.Enabled = enabled;
             item.Name = Name;
