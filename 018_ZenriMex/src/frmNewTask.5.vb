@@ -107,7 +107,7 @@ Partial Public Class frmNewTask
             txtForwardedNote.Enabled = False
 
             If blnNewTask Then
-                dtpDueDate.EditValue = Now
+                dtpDueDate.EditValue = Today.AddDays(1)
                 rbtnPriority.SelectedIndex = 1
                 If strTaskType = "Task Out" Then
                     ' Setting index 1 fills the list through SelectedIndexChanged; index 0 is the
