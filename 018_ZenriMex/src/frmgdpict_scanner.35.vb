@@ -98,6 +98,16 @@ Partial Public Class frmgdpict_scanner
         ICCaptions(popbtnOCRBasque, "Basque", popbtnOCRDutch, "Dutch", popbtnOCREnglish, "English", popbtnOCRFranktur, "Fraktur", popbtnOCRFrench, "French",
                    popbtnOCRGerman, "German", popbtnOCRItalian, "Italian", popbtnOCRPolish, "Polish", popbtnOCRPortuguese, "Portuguese", popbtnOCRSpanish, "Spanish",
                    popbtnOCRVietnamese, "Vietnamese")
+        ' the OCR group's Language drop-down: these languages, one checked at a time (the one Zone OCR reads)
+        Dim ocrLangs() As BarItem = {popbtnOCRBasque, popbtnOCRDutch, popbtnOCREnglish, popbtnOCRFranktur, popbtnOCRFrench, popbtnOCRGerman, popbtnOCRItalian,
+                                     popbtnOCRPolish, popbtnOCRPortuguese, popbtnOCRSpanish, popbtnOCRVietnamese}
+        RibbonControlScanner.Items.AddRange(ocrLangs)
+        For Each lang As BarButtonItem In ocrLangs
+            lang.ButtonStyle = BarButtonStyle.Check
+            lang.GroupIndex = 1
+        Next
+        popmnuOCRLang.AddItems(ocrLangs)
+        rpgOCR.ItemLinks.Add(New BarButtonItem With {.Caption = "Language", .ButtonStyle = BarButtonStyle.DropDown, .ActAsDropDown = True, .DropDownControl = popmnuOCRLang})
         popmnuEraser.AddItems(New BarItem() {tbtnSmallErase, tbtnMediumErase, tbtnLargeErase})
         tbtnErase.ButtonStyle = BarButtonStyle.DropDown
         tbtnErase.DropDownControl = popmnuEraser
@@ -105,6 +115,7 @@ Partial Public Class frmgdpict_scanner
         popDocument.Ribbon = RibbonControlScanner
         popmnuEraser.Ribbon = RibbonControlScanner
         PopupMenu1.Ribbon = RibbonControlScanner
+        popmnuOCRLang.Ribbon = RibbonControlScanner
 
         ' ---- bars: page navigation at the bottom, the crop bar ----
         BarManager1.Form = Me

@@ -7,7 +7,7 @@ Imports Xunit
 ' HKCU Software\Melranex\DVSB\Scanner "Folder" names), "scan more?" is answered Done, and Import
 ' files the scanned document into the folder, a PDF of the pages in the viewer's order (J-018-AM19,
 ' AM24); a page turned (AM20) or deleted (AM21) in the thumbnails before the import; Zone OCR
-' offers the missing data file of its language.
+' offers the missing data file of the language chosen in the OCR group's drop-down.
 Public Class FormsAMTests_Scan_Scanner
 
     ''' <summary>A folder of page pictures for the folder scanner, each of its own size, named in page order.</summary>
@@ -103,13 +103,14 @@ Public Class FormsAMTests_Scan_Scanner
         Return ctl.Controls.Cast(Of Control).Where(Function(c) c.Visible).SelectMany(Function(c) If(TypeOf c Is ToolStrip, {CType(c, ToolStrip)}, Strips(c)))
     End Function
 
-    ''' <summary>Clicks the enabled entry of that caption where it is drawn among the strips (a group collapsed into its button, of that caption or named strGroup: in its drop-down).</summary>
-    Private Shared Sub ClickEntry(ByVal scanner As Form, ByVal ctl As Control, ByVal strCaption As String, Optional ByVal strGroup As String = Nothing)
-        Dim entry As ToolStripItem = Hit(scanner, Strips(ctl).SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)).First(Function(i) i.Available AndAlso (i.Text = strCaption OrElse i.Text = If(strGroup, strCaption))))
-        If TypeOf entry Is ToolStripDropDownButton Then
-            CType(entry, ToolStripDropDownButton).ShowDropDown()
-            entry = Hit(scanner, CType(entry, ToolStripDropDownButton).DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = strCaption))
-        End If
+    ''' <summary>Clicks the enabled entry of that caption where it is drawn among the strips (a group collapsed into its button, of that caption or one of strGroups, or a drop-down named there: in its drop-down, and so on).</summary>
+    Private Shared Sub ClickEntry(ByVal scanner As Form, ByVal ctl As Control, ByVal strCaption As String, ByVal ParamArray strGroups() As String)
+        Dim names As String() = strGroups.Concat({strCaption}).ToArray
+        Dim entry As ToolStripItem = Hit(scanner, Strips(ctl).SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)).First(Function(i) i.Available AndAlso names.Contains(i.Text)))
+        While TypeOf entry Is ToolStripDropDownButton OrElse entry.Text <> strCaption
+            CType(entry, ToolStripDropDownItem).ShowDropDown()
+            entry = Hit(scanner, CType(entry, ToolStripDropDownItem).DropDownItems.Cast(Of ToolStripItem).First(Function(i) names.Contains(i.Text)))
+        End While
         Assert.True(entry.Enabled, strCaption)
         entry.PerformClick()
     End Sub
@@ -167,21 +168,32 @@ Public Class FormsAMTests_Scan_Scanner
             Dim strCab As String = NewCabinet(Unique("Scanned"))
             Dim strName As String = "letter" & Guid.NewGuid.ToString("N").Substring(0, 6)
             Dim blnEnglish As Boolean = False
+            Dim strChosen As String = ""
+            Dim strOffered As String = ""
             Dim intPages As Integer = -1
             Dim strState As String = ""
             Dim pages As List(Of String) = ScanAndImport(frm, strCab, strDir, strName,
                                                          Sub(scanner)
                                                              ' (the load went as far as showing the OCR language, English)
                                                              blnEnglish = scanner.popbtnOCREnglish.Down
-                                                             ' Zone OCR in the first page's page view: English's data file is missing here, its download is offered (declined)
+                                                             ' in the first page's page view German chosen in the OCR group's Language drop-down (its data file is missing here:
+                                                             ' the download offered is declined), then Zone OCR: German's download is offered (taken; its window closed unfinished)
                                                              OnFirstPage(scanner, "OnMouseDoubleClick", MouseButtons.Left)
                                                              Answers.Enqueue(DialogResult.No)
+                                                             ClickEntry(scanner, scanner.RibbonControlScanner, "German", "OCR", "Language")
+                                                             strChosen = String.Join(" ", scanner.popmnuOCRLang.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Where(Function(l) CType(l.Item, DevExpress.XtraBars.BarButtonItem).Down).Select(Function(l) l.Item.Caption))
+                                                             Answers.Enqueue(DialogResult.Yes)
+                                                             OnDialog("frmDownloadOCR") = Sub(d)
+                                                                                              strOffered = CStr(d.GetType.GetField("strlanguage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d))
+                                                                                              d.Close()
+                                                                                          End Sub
                                                              ClickEntry(scanner, scanner.RibbonControlScanner, "Zone OCR", "OCR")
                                                              intPages = scanner.dvScan.GetFocusedDocumentPageCount
                                                              AddHandler scanner.btnSimImport.Click, Sub() strState = CStr(scanner.btnScan.Tag) & "|" & scanner.dvScan.GetFocusedDocumentPageCount
                                                          End Sub)
             Assert.True(blnEnglish)
-            Assert.Contains(ZenriMex.MainModule.Message("A338"), Messages)
+            Assert.Equal("German", strChosen)
+            Assert.Equal("GERMAN", strOffered)
             Assert.Equal(2, intPages)
             Assert.Equal({"tall", "wide"}, pages)
             Assert.Equal("1|" & strName & ".pdf", Scalar("SELECT COUNT(*) || '|' || MIN(FILENAME) FROM CONTAINER WHERE FOLDERID = @F", "F", strCab))
