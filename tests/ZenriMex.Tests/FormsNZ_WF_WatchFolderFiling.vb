@@ -5,7 +5,7 @@ Imports Xunit
 ' the user's local watch folder (one that deletes what it files), the watch folder clicked in its
 ' tree, the cabinet chosen as the location, each document clicked in the list and filed in turn: File
 ' stores it in the cabinet under its own name and takes it out of the watch folder. The viewer's bar
-' is not covered by the page.
+' is not covered by the page; OCR's language menu opens from the bar's overflow.
 Public Class FormsNZ_WF_WatchFolderFiling
     <Fact>
     Public Sub LocalWatchFolderDocumentsAreFiledIntoTheCabinetEachUnderItsOwnName()
@@ -31,6 +31,16 @@ Public Class FormsNZ_WF_WatchFolderFiling
                 ' the viewer's bar (zoom, rotate, pages, OCR language) above the page, not under it
                 Dim rBar As Drawing.Rectangle = frm.StandaloneBarDockViewTop.Bounds
                 Assert.True(rBar.Height > 0 AndAlso Not rBar.IntersectsWith(frm.GdViewerWatchFolder.Bounds), "viewer bar " & rBar.ToString)
+                ' the bar's overflow opened, a click on the arrow of OCR there: its language menu shows
+                frm.BarViewTop.OverflowButton.ShowDropDown()
+                Dim ocr As ToolStripSplitButton = frm.BarViewTop.Items.OfType(Of ToolStripSplitButton).Single(Function(i) i.Text = frm.tbtnOCR.Caption)
+                Assert.Equal(ToolStripItemPlacement.Overflow, ocr.Placement)
+                For Each strEvent As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+                    Raise(ocr.GetCurrentParent, strEvent, New Drawing.Point(ocr.Bounds.Right - ocr.DropDownButtonWidth \ 2, ocr.Bounds.Y + ocr.Bounds.Height \ 2))
+                Next
+                Assert.True(ocr.DropDown.Visible AndAlso ocr.DropDownItems.Cast(Of ToolStripItem).Any(Function(i) i.Text = frm.tbtnGerman.Caption))
+                ocr.HideDropDown()
+                frm.BarViewTop.OverflowButton.HideDropDown()
                 ' the watch folder clicked in the local root
                 Dim root As DevExpress.XtraTreeList.Nodes.TreeListNode = frm.trvWF.Nodes(0)
                 root.Expanded = True

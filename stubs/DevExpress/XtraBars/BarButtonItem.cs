@@ -48,12 +48,24 @@ namespace DevExpress.XtraBars
             ToolStripDropDownItem entry;
             if (place == BarPlace.Menu || place == BarPlace.MainMenu) entry = new ToolStripMenuItem();
             else if (ActAsDropDown) entry = new ToolStripDropDownButton();
-            else entry = new ToolStripSplitButton();
+            else entry = new SplitEntry();
             ToolStripSplitButton split = entry as ToolStripSplitButton;
             if (split != null) split.ButtonClick += delegate { OnClick(link); };
             else if (!ActAsDropDown) entry.Click += delegate { if (!entry.HasDropDownItems) OnClick(link); };
             PopupMenu.Attach(entry, DropDownControl);
             return entry;
+        }
+
+        // A split button whose arrow opens its menu where the button stands: Mono looks for the arrow in the strip's top
+        // row only, so in a bar's overflow (its buttons in rows) a click on the arrow opened nothing and closed the overflow.
+        private class SplitEntry : ToolStripSplitButton
+        {
+            protected override void OnMouseDown(MouseEventArgs e)
+            {
+                if (e.X < Bounds.Right - DropDownButtonWidth || DropDownButtonBounds.Contains(e.Location)) base.OnMouseDown(e);
+                else if (DropDown.Visible) HideDropDown();
+                else ShowDropDown();
+            }
         }
     }
 }
