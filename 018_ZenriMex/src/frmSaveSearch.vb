@@ -33,7 +33,7 @@ Public Class frmSaveSearch
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
             If tbxSavesearch.Text.Trim = "" Then
-                XtraMessageBox.Show(Message("A101"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                XtraMessageBox.Show(Message("A21"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 tbxSavesearch.Focus()
                 Exit Sub
             End If

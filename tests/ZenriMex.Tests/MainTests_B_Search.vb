@@ -54,16 +54,19 @@ Public Class MainTests_B_Search
             Assert.Contains(strHit, GridIds(w.Frm))
 
             Dim strName As String = Unique("My reports")
-            OnDialog("frmSaveSearch") = Sub(f)
+            OnDialog("frmSaveSearch") = Later(Sub(f)
                                             Dim frm As ZenriMex.frmSaveSearch = CType(f, ZenriMex.frmSaveSearch)
+                                            frm.btnOK.PerformClick()
                                             frm.tbxSavesearch.Text = strName
                                             frm.btnOK.PerformClick()
                                             If f.Visible Then f.Close()
-                                        End Sub
+                                        End Sub)
             ' Save Search of the After Search panel, drawn inside the panel's shown part
             Dim ptSave As Drawing.Point = w.Frm.cmdSaveSearch.PointToScreen(New Drawing.Point(w.Frm.cmdSaveSearch.Width \ 2, w.Frm.cmdSaveSearch.Height \ 2))
             Assert.True(w.Frm.pnlsearchBottom.RectangleToScreen(w.Frm.pnlsearchBottom.ClientRectangle).Contains(ptSave), "Save Search lies outside the After Search panel")
             w.Frm.cmdSaveSearch.PerformClick()
+            ' OK with no name yet asked for a name
+            Assert.Equal("Please enter a name.", Messages.First)
             Dim strNo As String = Scalar("SELECT SSNO FROM SAVESEARCH WHERE SSNAME = @N", "N", strName).Trim
             Assert.StartsWith("SS", strNo)
             Assert.Equal("UR0001", Scalar("SELECT SOWNER FROM SAVESEARCH WHERE SSNO = @N", "N", strNo).Trim)
