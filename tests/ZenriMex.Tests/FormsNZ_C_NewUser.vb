@@ -102,12 +102,12 @@ Public Class FormsNZ_C_NewUser
             Dim strFields As String = Nothing
             OnDialog("XtraForm") = Sub(f)
                                        Dim ctl As ZenriMex.SearchinTab = Inside(Of ZenriMex.SearchinTab)(f).Single
-                                       strFields = ctl.chkName.Checked & "," & ctl.chkTextinFile.Checked & "," & ctl.chkIndex.Checked
+                                       strFields = ctl.chkName.Checked & "," & ctl.chkTextinFile.Checked & "," & ctl.chkIndex.Checked & "," & Screen.FromControl(f).Bounds.Contains(f.Bounds)
                                        f.Close()
                                    End Sub
             w.Frm.tbtnSearchOptions.PerformClick()
-            ' the name and the text in the files looked in, as a fresh install has it
-            Assert.Equal("True,True,False", strFields)
+            ' the name and the text in the files looked in, as a fresh install has it; the window within the screen
+            Assert.Equal("True,True,False,True", strFields)
             Assert.False(w.Frm.IsDisposed)
         End Using
     End Sub
