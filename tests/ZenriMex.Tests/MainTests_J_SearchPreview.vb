@@ -33,17 +33,16 @@ Public Class MainTests_J_SearchPreview
         GetType(ZenriMex.frmMain).GetMethod("repmruSearch_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.Frm, {Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(w.Frm.repmruSearch.Buttons(0))})
     End Sub
 
-    ''' <summary>True when a page the PDF viewer shows has a mark (yellow over the white page).</summary>
-    Private Shared Function PdfMarked(ByVal viewer As DVDevPDFViewer.PDFViewer) As Boolean
-        For Each page As Drawing.Bitmap In FieldOf(Of List(Of Drawing.Image))(FieldOf(Of dvDocViewer.dvDocViewer)(viewer, "_viewer"), "pages")
-            For x As Integer = 0 To page.Width - 1 Step 2
-                For y As Integer = 0 To page.Height - 1 Step 2
-                    Dim c As Drawing.Color = page.GetPixel(x, y)
-                    If c.R > 200 AndAlso c.G > 200 AndAlso c.B < 200 Then Return True
-                Next
+    ''' <summary>The left of the mark (yellow over the white page) on the first page the PDF viewer shows; -1 without one.</summary>
+    Private Shared Function PdfMarkLeft(ByVal viewer As DVDevPDFViewer.PDFViewer) As Integer
+        Dim page As Drawing.Bitmap = CType(FieldOf(Of List(Of Drawing.Image))(FieldOf(Of dvDocViewer.dvDocViewer)(viewer, "_viewer"), "pages")(0), Drawing.Bitmap)
+        For x As Integer = 0 To page.Width - 1
+            For y As Integer = 0 To page.Height - 1
+                Dim c As Drawing.Color = page.GetPixel(x, y)
+                If c.R > 200 AndAlso c.G > 200 AndAlso c.B < 200 Then Return x
             Next
         Next
-        Return False
+        Return -1
     End Function
 
     ''' <summary>A left click where the control draws that point.</summary>
@@ -138,19 +137,25 @@ Public Class MainTests_J_SearchPreview
     Public Sub APdfFoundInsideItsContentIsPreviewedWithTheWordMarkedAlsoInFullScreen()
         Using w As New MainBWindow("Inside PDF")
             Dim strWord As String = "tw" & Guid.NewGuid.ToString("N").Substring(0, 8)
-            Dim strHit As String = w.AddDocument("chart.pdf", IO.File.ReadAllBytes(NewPdf("Page " & strWord & " of the chart")))
+            Dim pdf As Byte() = IO.File.ReadAllBytes(NewPdf("Page " & strWord & " of the chart"))
+            Dim strHit As String = w.AddDocument("chart.pdf", pdf)
+            ' the mark starts where PDFium puts the word's first character (after "Page ")
+            Dim intLeft As Integer
+            Using doc As Docnet.Core.Readers.IDocReader = Docnet.Core.DocLib.Instance.GetDocReader(pdf, New Docnet.Core.Models.PageDimensions(1.0)), page As Docnet.Core.Readers.IPageReader = doc.GetPageReader(0)
+                intLeft = page.GetCharacters().ElementAt(5).Box.Left
+            End Using
             WithIndex(Sub()
                 AdvancedSearch(w, strWord, True, strHit)
-                Assert.True(PdfMarked(w.Frm.DvPDFViewer1))
+                Assert.Equal(intLeft, PdfMarkLeft(w.Frm.DvPDFViewer1))
                 ' the PDF viewer's Full Screen: the PDF in the preview window, its word marked there too
                 Dim strShown As String = Nothing
                 OnDialog("frmPreview") = Later(Sub(f)
                                                    Dim viewer As DVDevPDFViewer.PDFViewer = CType(f, ZenriMex.frmPreview).DvPDFViewer1
-                                                   strShown = viewer.FileID & If(PdfMarked(viewer), " marked", "")
+                                                   strShown = viewer.FileID & " " & PdfMarkLeft(viewer)
                                                    f.Close()
                                                End Sub)
                 FieldOf(Of DevExpress.XtraBars.BarButtonItem)(FieldOf(Of dvDocViewer.dvDocViewer)(w.Frm.DvPDFViewer1, "_viewer"), "btnFullScreen").PerformClick()
-                Assert.Equal(strHit & " marked", strShown)
+                Assert.Equal(strHit & " " & intLeft, strShown)
             End Sub, strHit)
         End Using
     End Sub
