@@ -409,7 +409,7 @@ Partial Public Class frmOptions
         key.SetValue("", "URL:" & strDVTitleClient)
         key.SetValue("URL Protocol", "")
         key.CreateSubKey("shell\open\command").SetValue("", """" & Application.ExecutablePath & """ ""%1""")
-        XtraMessageBox.Show(Message("A292"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        XtraMessageBox.Show(My.Resources.Options_ProtocolRegistered, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     ''' <summary>The repository's virtual printer is installed with the program, not from here.</summary>

@@ -395,6 +395,11 @@ Namespace My.Resources
                 Return ResourceManager.GetString("Err_ConnectionAborted", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property Options_ProtocolRegistered() As String
+            Get
+                Return ResourceManager.GetString("Options_ProtocolRegistered", resourceCulture)
+            End Get
+        End Property
         Friend ReadOnly Property Windows_EntireNetwork() As String
             Get
                 Return ResourceManager.GetString("Windows_EntireNetwork", resourceCulture)
