@@ -32,10 +32,12 @@ Public Class FormsAMTests_EditCabinetFolder
         Assert.Equal(New String("1"c, 29), Scalar("SELECT AUDITFLG FROM AUDITTEMPLATE WHERE AUDITTEMPID = 'AT00000001'"))
     End Sub
 
-    ''' <summary>A click with the mouse in the middle of a cell of the Profiles page's grid (scrolled to it first).</summary>
+    ''' <summary>A click with the mouse in the middle of a cell of the Profiles page's grid (the cell made current first,
+    ''' which scrolls its row into view as the arrow keys do, and the window brought on top).</summary>
     Private Shared Sub ClickProfileCell(ByVal frm As ZenriMex.frmEditCabinetFolder, ByVal strProfile As String, ByVal strField As String)
         Dim intRow As Integer = frm.gvProfile.LocateByValue("PROFILEID", strProfile)
-        frm.gdProfile.FirstDisplayedScrollingRowIndex = intRow
+        frm.gdProfile.CurrentCell = frm.gdProfile(frm.gvProfile.Columns(strField).Index, intRow)
+        frm.BringToFront()
         Dim r As Drawing.Rectangle = frm.gdProfile.GetCellDisplayRectangle(frm.gvProfile.Columns(strField).Index, intRow, False)
         Dim pt As Drawing.Point = frm.gdProfile.PointToScreen(New Drawing.Point(r.X + r.Width \ 2, r.Y + r.Height \ 2))
         Xdo("mousemove " & pt.X & " " & pt.Y & " click 1")

@@ -23,8 +23,10 @@ Friend Module MainTestsA
         WaitUntil(Function() False, 1)
     End Sub
 
-    ''' <summary>Where a part of a control is drawn, as xdotool's "mousemove x y" to it (its middle, a few pixels from its left).</summary>
+    ''' <summary>Where a part of a control is drawn, as xdotool's "mousemove x y" to it (its middle, a few pixels from its left);
+    ''' the control's window is first brought on top of any other.</summary>
     Friend Function MoveTo(ByVal ctl As Control, ByVal rc As Drawing.Rectangle) As String
+        ctl.TopLevelControl.BringToFront()
         Dim pt As Drawing.Point = ctl.PointToScreen(New Drawing.Point(rc.Left + Math.Min(8, rc.Width \ 2), rc.Top + rc.Height \ 2))
         Return "mousemove " & pt.X & " " & pt.Y
     End Function
