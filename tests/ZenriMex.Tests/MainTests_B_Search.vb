@@ -78,7 +78,8 @@ Public Class MainTests_B_Search
             w.Frm.trvSearch.SetFocusedNode(node)
             GetType(ZenriMex.frmMain).GetMethod("trvSearch_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
                 Invoke(w.Frm, New Object() {w.Frm.trvSearch, EventArgs.Empty})
-            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit))
+            ' (till the search is over: one still running would fill the next test's window)
+            MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit))
             Assert.Equal("<Search>", CStr(w.Frm.tcmain.SelectedTabPage.Tag))
             Assert.Contains(strHit, GridIds(w.Frm))
         End Using
