@@ -5,12 +5,16 @@ Imports Xunit
 ' asks starts) counts the two documents added to the test's cabinet in the cabinet's row; Files by
 ' Extension counts them under their extension.
 Public Class MainTests_C_Reports
-    ''' <summary>The report window's grid rows (the value of one column keyed by another) as it shows them.</summary>
+    Private Shared strKeyHeader As String
+
+    ''' <summary>The report window's grid rows (the value of one column keyed by another) as it shows them, and the key column's header.</summary>
     Private Shared Function ReportRows(ByVal strKey As String, ByVal strValue As String, ByVal action As Action) As Dictionary(Of String, String)
         Dim rows As Dictionary(Of String, String) = Nothing
+        strKeyHeader = Nothing
         OnDialog("frmReportDisplay") = Sub(f)
                                            Dim view As DevExpress.XtraGrid.Views.Grid.GridView = CType(f, ZenriMex.frmReportDisplay).gvReport
                                            rows = New Dictionary(Of String, String)
+                                           strKeyHeader = view.Columns(strKey).Caption
                                            For i As Integer = 0 To view.RowCount - 1
                                                rows(CStr(view.GetRowCellValue(i, strKey) & "").Trim) = CStr(view.GetRowCellValue(i, strValue) & "")
                                            Next
@@ -43,6 +47,7 @@ Public Class MainTests_C_Reports
             Dim rows = ReportRows("DOCUMENTEXTENSION", "Column2", Sub() w.Frm.popfilesbyExtension.PerformClick())
             Assert.NotNull(rows)
             Assert.Equal("2", rows(strExt))
+            Assert.Equal(ZenriMex.My.Resources.Title_DocumentExtension, strKeyHeader)
         End Using
     End Sub
 End Class

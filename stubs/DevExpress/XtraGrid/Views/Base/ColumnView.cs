@@ -686,10 +686,12 @@ namespace DevExpress.XtraGrid.Views.Base
             PopulateColumns(null);
         }
 
-        // Makes one visible column per field of the given data (a table or list), before it is shown.
+        // Makes one visible column per field of the given data (a table or list), before it is shown;
+        // a table's column headed by its Caption where one is set.
         public void PopulateColumns(object dataSource)
         {
             PropertyDescriptorCollection properties = dataSource == null ? itemProperties : ListBindingHelper.GetListItemProperties(dataSource);
+            DataTable table = ((dataSource ?? DataSource) as DataView)?.Table ?? dataSource as DataTable;
             BeginSort();
             columns.Clear();
             int index = 0;
@@ -697,6 +699,8 @@ namespace DevExpress.XtraGrid.Views.Base
             {
                 if (!property.IsBrowsable) continue;
                 GridColumn column = new GridColumn { FieldName = property.Name, Name = "col" + property.Name };
+                if (table != null && table.Columns.Contains(property.Name) && table.Columns[property.Name].Caption != property.Name)
+                    column.Caption = table.Columns[property.Name].Caption;
                 columns.Add(column);
                 column.SetVisibleIndexCore(index++);
             }
