@@ -289,7 +289,7 @@ Partial Public Class frmMain
     Private Sub tbtnSearchOptions_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles tbtnSearchOptions.ItemClick
         Try
             objSearchInWindow = New XtraForm With {.Text = strDVTitleClient & " - " & tbtnSearchOptions.Caption, .FormBorderStyle = FormBorderStyle.FixedToolWindow,
-                                                   .StartPosition = FormStartPosition.CenterParent, .ShowInTaskbar = False}
+                                                   .StartPosition = FormStartPosition.CenterScreen, .ShowInTaskbar = False}
             Dim ctl As New SearchinTab With {.Dock = DockStyle.Fill}
             ctl.txtSearch.Text = CStr(tbtnSearchMain.EditValue & "")
             AddHandler ctl.btnSearchClicked, AddressOf SearchinTab_btnSearchClicked
