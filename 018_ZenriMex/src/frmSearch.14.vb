@@ -98,7 +98,8 @@ Partial Public Class frmSearch
     Private Sub SearchFromDBforFreeSearch()
         objclssearch = New Search
         objclssearch.UserID = strUserId
-        objclssearch.CONDFLG = 0
+        ' any word, all words or the phrase, as the user's Search Options keep it (SAVESEARCH row of the user's ID)
+        objclssearch.CONDFLG = CInt(Val(DbScalarOrNothing("SELECT CONDFLG FROM SAVESEARCH WHERE SSNO=@P0", strUserId) & ""))
         objclssearch.SFNAME = If(chkTextField.Checked, "Y", "N")
         objclssearch.SDESC = If(chkTextField.Checked, "Y", "N")
         objclssearch.SCONT = If(chkContent.Checked, "Y", "N")

@@ -7,7 +7,8 @@
 -- after the product;
 -- tag 283, the fields the quick search looks in (Search Options: the name and the text in files);
 -- tag 203, the conflict check's options (all words in any order, searched in the documents'
--- contents, file names, descriptions and notes).
-UPDATE SETTING SET USERSETTING_XML = '<USERSETTINGS><TAG CODE="301" TYPE="TABLE"><ITEM KEY="My Workspace">True</ITEM><ITEM KEY="Workflow">True</ITEM><ITEM KEY="Documents">True</ITEM><ITEM KEY="Shared Space">True</ITEM></TAG><TAG CODE="276">0,True,True,True</TAG><TAG CODE="200">%Userprofile%\Documents\ZenriMex Checkout Folder\</TAG><TAG CODE="224">%Userprofile%\Documents\</TAG><TAG CODE="283">chkName=True,chkTextInFiles=True,chkDesc=False,chkDocNotes=False,chkVerNote=False,chkIndex=False,chkDocId=False</TAG><TAG CODE="203">{"IncludeSearch":false,"Match":0,"OrderWithin":5,"SearchFields":"True♠True♠True♠True","SearchFor":"","WordOrder":2}</TAG></USERSETTINGS>'
+-- contents, file names, descriptions and notes);
+-- tag 112, Options > Others > Document Links: open the location (first T) and the document (second T).
+UPDATE SETTING SET USERSETTING_XML = '<USERSETTINGS><TAG CODE="301" TYPE="TABLE"><ITEM KEY="My Workspace">True</ITEM><ITEM KEY="Workflow">True</ITEM><ITEM KEY="Documents">True</ITEM><ITEM KEY="Shared Space">True</ITEM></TAG><TAG CODE="276">0,True,True,True</TAG><TAG CODE="200">%Userprofile%\Documents\ZenriMex Checkout Folder\</TAG><TAG CODE="224">%Userprofile%\Documents\</TAG><TAG CODE="283">chkName=True,chkTextInFiles=True,chkDesc=False,chkDocNotes=False,chkVerNote=False,chkIndex=False,chkDocId=False</TAG><TAG CODE="112">TT</TAG><TAG CODE="203">{"IncludeSearch":false,"Match":0,"OrderWithin":5,"SearchFields":"True♠True♠True♠True","SearchFor":"","WordOrder":2}</TAG></USERSETTINGS>'
     WHERE SR_NO = 1;
 COMMIT;

@@ -7,13 +7,13 @@ Public Class FormsNZ_A_SearchOptions
     <Fact>
     Public Sub SaveKeepsTheFieldsAndTheColumnOrder()
         Start()
-        Exec("DELETE FROM FOLDERSETTING WHERE FOLDERID = 'FD99999999' AND USERID = 'UR0097'")
-        Exec("DELETE FROM SAVESEARCH WHERE SSNO = 'UR0097'")
-        Exec("DELETE FROM USERMASTER WHERE USERID = 'UR0097'")
-        Exec("INSERT INTO USERMASTER (USERID, USERNAME, FULLNAME, DELFLAG, ACTIVE) VALUES ('UR0097', 'searcher97', 'Searcher', '1', '1')")
-        Exec("INSERT INTO SAVESEARCH (SSNO, CONDFLG, SFNAME, SDESC, SCONT, SVERSION, SNOTE, SPROFILE, SPATH, SFOLDERFILE) VALUES ('UR0097', 0, 'Y', 'N', 'N', 'N', 'N', '0', 'MELRANEX', 0)")
+        Exec("DELETE FROM FOLDERSETTING WHERE FOLDERID = 'FD99999999' AND USERID IN (SELECT USERID FROM USERMASTER WHERE USERNAME = 'searcher97')")
+        Exec("DELETE FROM SAVESEARCH WHERE SSNO IN (SELECT USERID FROM USERMASTER WHERE USERNAME = 'searcher97')")
+        Exec("DELETE FROM USERMASTER WHERE USERNAME = 'searcher97'")
+        ' the user added as Users and Groups adds one (UPDATEUSER), which gives it its search options
+        Dim strUser As String = Scalar("SELECT UID_OUT FROM UPDATEUSER(1, 0, 'searcher97', '', 'Searcher', NULL, NULL, NULL, NULL, NULL, 1, NULL, 0, 0, 0)").Trim
         Try
-            ZenriMex.StartSession(ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM USERMASTER WHERE USERID = 'UR0097'").Rows(0))
+            ZenriMex.StartSession(ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM USERMASTER WHERE USERID = '" & strUser & "'").Rows(0))
             Using frm As New ZenriMex.frmSearchOptions
                 frm.Show()
                 Assert.True(frm.chkName.Checked)
@@ -23,9 +23,9 @@ Public Class FormsNZ_A_SearchOptions
                 frm.btnDown.PerformClick()
                 frm.btnSave.PerformClick()
             End Using
-            Assert.Equal("Y", Scalar("SELECT SDESC FROM SAVESEARCH WHERE SSNO = 'UR0097'"))
-            Assert.Equal("True", Scalar("SELECT SRCH_IN_CURNT_FOLDER FROM SAVESEARCH WHERE SSNO = 'UR0097'"))
-            Assert.Equal("DC0002,DC0001,DC0003", Scalar("SELECT LIST(TRIM(PROPERTYID), ',') FROM (SELECT FIRST 3 PROPERTYID FROM FOLDERSETTING WHERE FOLDERID = 'FD99999999' AND USERID = 'UR0097' ORDER BY ORDERID)"))
+            Assert.Equal("Y", Scalar("SELECT SDESC FROM SAVESEARCH WHERE SSNO = @U", "U", strUser))
+            Assert.Equal("True", Scalar("SELECT SRCH_IN_CURNT_FOLDER FROM SAVESEARCH WHERE SSNO = @U", "U", strUser))
+            Assert.Equal("DC0002,DC0001,DC0003", Scalar("SELECT LIST(TRIM(PROPERTYID), ',') FROM (SELECT FIRST 3 PROPERTYID FROM FOLDERSETTING WHERE FOLDERID = 'FD99999999' AND USERID = @U ORDER BY ORDERID)", "U", strUser))
         Finally
             ZenriMex.ClientStart.EndSession()
             Start()

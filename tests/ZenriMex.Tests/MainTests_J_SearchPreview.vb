@@ -129,6 +129,34 @@ Public Class MainTests_J_SearchPreview
                 Assert.Equal(ids.OrderBy(Function(s) s), GridIds(w.Frm).OrderBy(Function(s) s))
                 AdvancedSearch(w, strA & " " & strB, True, Nothing, "All words")
                 Assert.Empty(GridIds(w.Frm))
+                ' issue 58: Search Options > Columns..., All words and Save; reopened it shows All words, and its search finds neither
+                Try
+                    Dim strShown As String = Nothing
+                    OnDialog("XtraForm") = Later(Sub(f)
+                                                     Dim ctl As ZenriMex.SearchinTab = Inside(Of ZenriMex.SearchinTab)(f).Single
+                                                     Dim columns As Button = ButtonOf(f, "Columns...")
+                                                     OnDialog("frmSearchOptions") = Later(Sub(o)
+                                                                                              Inside(Of RadioButton)(CType(o, ZenriMex.frmSearchOptions).rdoOptionMatch).Single(Function(b) b.Text = "All words").PerformClick()
+                                                                                              CType(o, ZenriMex.frmSearchOptions).btnSave.PerformClick()
+                                                                                          End Sub)
+                                                     columns.PerformClick()
+                                                     OnDialog("frmSearchOptions") = Later(Sub(o)
+                                                                                              strShown = CType(o, ZenriMex.frmSearchOptions).rdoOptionMatch.Text
+                                                                                              o.Close()
+                                                                                          End Sub)
+                                                     columns.PerformClick()
+                                                     ' typed: the button follows the text as it stood before each change
+                                                     ctl.txtSearch.Text = strA
+                                                     ctl.txtSearch.Text = strA & " " & strB
+                                                     ctl.btnSearch.PerformClick()
+                                                 End Sub)
+                    w.Frm.tbtnSearchOptions.PerformClick()
+                    MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>", 20)
+                    Assert.Equal("All words", strShown)
+                    Assert.Empty(GridIds(w.Frm))
+                Finally
+                    Exec("UPDATE SAVESEARCH SET CONDFLG = 0 WHERE SSNO = 'UR0001'")
+                End Try
             End Sub, ids)
         End Using
     End Sub
