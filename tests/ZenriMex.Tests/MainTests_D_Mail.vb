@@ -36,7 +36,12 @@ Public Class MainTests_D_Mail
             NewDocument(strCab, strDocs(0), "the offer")
             NewDocument(strCab, strDocs(1), "the contract")
             ShowFolder(frm, strCab)
-            SelectRows(frm, strDocs)
+            ' The first document clicked, the second Ctrl+clicked where the grid draws them: both stay selected.
+            Dim grid As DevExpress.XtraGrid.GridControl = frm.gvActiveView.GridControl
+            Dim intName As Integer = frm.gvActiveView.Columns("NAME").Index
+            Xdo("windowraise " & frm.Handle.ToInt64 & " windowfocus " & frm.Handle.ToInt64 & " " & MoveTo(grid, grid.GetCellDisplayRectangle(intName, GridNames(frm).IndexOf(strDocs(0)), False)) & " click 1 sleep 1 keydown ctrl " &
+                MoveTo(grid, grid.GetCellDisplayRectangle(intName, GridNames(frm).IndexOf(strDocs(1)), False)) & " click 1 keyup ctrl")
+            Assert.Equal(2, frm.gvActiveView.SelectedRowsCount)
             ' Were the mail not handed on, the client's own mail window would open instead: closed, the test fails.
             OnDialog("frmEmailTemplate_Client") = Sub(f) f.Close()
             frm.mnuEmail.PerformClick()

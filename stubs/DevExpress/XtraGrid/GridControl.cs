@@ -176,6 +176,17 @@ namespace DevExpress.XtraGrid
             catch (ObjectDisposedException) when (IsDisposed) { }
         }
 
+        // A Ctrl+click moves the current cell first: Mono's grid, moving its data position with it, leaves only the new
+        // row selected, and its Ctrl toggle then took that row out too. The rows selected before are kept for the toggle.
+        protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
+        {
+            if (!throughMouseClick || (ModifierKeys & Keys.Control) == 0) return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+            DataGridViewRow[] kept = SelectedRows.Cast<DataGridViewRow>().ToArray();
+            bool moved = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+            foreach (DataGridViewRow row in Rows) row.Selected = kept.Contains(row);
+            return moved;
+        }
+
         // While the columns are taken out and put back, Mono moves the current cell from column to column and the view
         // raises its focus and selection events, whose handlers may let a paint run (pumping messages): it would draw a
         // half-built column set, its first shown column (where a scroll left it) past the columns there, fail, and
