@@ -62,12 +62,13 @@ namespace DevExpress.XtraNavBar
                 foreach (NavBarItemLink link in g.ItemLinks)
                 {
                     if (link.Item == null || !link.Item.Visible) continue;
+                    // The image stands in its own box left of the text: Mono's LinkLabel draws its text from the left edge
+                    // but clips it to the padded area, so a left padding cut the caption's first letters.
+                    Controls.Add(new PictureBox { Left = 4, Top = y, Width = 20, Height = 22, SizeMode = PictureBoxSizeMode.CenterImage, Image = ImageCollection.GetImageListImage(SmallImages, link.Item.ImageOptions.SmallImageIndex) });
                     var l = new LinkLabel
                     {
-                        Text = link.Item.Caption, Tag = link, Left = 4, Top = y, Width = w - 8, Height = 22, AutoSize = false,
-                        Image = ImageCollection.GetImageListImage(SmallImages, link.Item.ImageOptions.SmallImageIndex),
-                        ImageAlign = ContentAlignment.MiddleLeft, TextAlign = ContentAlignment.MiddleLeft,
-                        Padding = new Padding(20, 0, 0, 0), Enabled = link.Item.Enabled, LinkBehavior = LinkBehavior.HoverUnderline,
+                        Text = link.Item.Caption, Tag = link, Left = 24, Top = y, Width = w - 28, Height = 22, AutoSize = false,
+                        TextAlign = ContentAlignment.MiddleLeft, Enabled = link.Item.Enabled, LinkBehavior = LinkBehavior.HoverUnderline,
                         Anchor = AnchorStyles.Left | AnchorStyles.Right | AnchorStyles.Top
                     };
                     l.LinkClicked += (s, e) => { var ln = (NavBarItemLink)((LinkLabel)s).Tag; ln.Item.RaiseLinkClicked(ln); };
