@@ -15,10 +15,15 @@ Public Class MainTests_A_Import
             Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), Unique("receipt").Replace(" ", "_") & ".txt")
             IO.File.WriteAllText(strFile, "receipt of March")
             ShowFolder(frm, strCabId & "\" & strCab)
-            Dim strTo As String = Nothing
+            Dim strTo As String = Nothing, strShown As String = Nothing
             OnDialog("frmAddFileFolder") = Sub(f)
                                                Dim dlg As ZenriMex.frmAddFileFolder = CType(f, ZenriMex.frmAddFileFolder)
                                                strTo = dlg.cmdPath.Text
+                                               ' the filing option chosen, whether both options and the preview lie fully in their panels
+                                               Dim rcSource As Drawing.Rectangle = dlg.gcsource.RectangleToScreen(dlg.gcsource.ClientRectangle)
+                                               strShown = dlg.rdgFiling.SelectedIndex & " " & rcSource.Contains(dlg.rdgFiling.RectangleToScreen(dlg.rdgFiling.GetItemRectangle(0))) &
+                                                   " " & rcSource.Contains(dlg.rdgFiling.RectangleToScreen(dlg.rdgFiling.GetItemRectangle(1))) &
+                                                   " " & dlg.pnlDocPrev.RectangleToScreen(dlg.pnlDocPrev.ClientRectangle).Contains(dlg.DvDocViewer1.RectangleToScreen(dlg.DvDocViewer1.ClientRectangle))
                                                dlg.AddFileFolder(New ArrayList From {strFile})
                                                dlg.arrImpFilesFolders.Add(strFile)
                                                dlg.cmdImport.PerformClick()
@@ -26,6 +31,8 @@ Public Class MainTests_A_Import
             frm.tbtnImport.PerformClick()
             ' Import to: the names of the cabinet and folder
             Assert.Equal(strCabName & "\Receipts", strTo)
+            ' it opens filing into that folder, its two options and the preview seen whole
+            Assert.Equal("0 True True True", strShown)
             Assert.Equal("receipt of March", Scalar("SELECT CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", strCab, "N", IO.Path.GetFileName(strFile)))
             Assert.Contains(IO.Path.GetFileName(strFile), GridNames(frm))
         Finally
