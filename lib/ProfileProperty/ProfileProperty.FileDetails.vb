@@ -124,9 +124,10 @@ Partial Public Class ProfileProperty
             file("PROFILEID") = strProfile
             Dim strDyn As String = If(strProfile = "", "", SetMapped_DynamicLocation(strDocId, "", Nothing))
             file("DYNPATH") = strDyn
-            file("BLNDYNPATH") = (strDyn <> "").ToString
+            ' Auto-filing files by the profile's location also with the value empty (into the base location itself).
+            file("BLNDYNPATH") = (strDyn <> "" OrElse DynamicFillingMode = FillingMode.AutoFillMode).ToString
             ' Filed by the profile's location (no folder given): the dynamic path is under its base location.
-            If strDyn <> "" AndAlso file("FOLDERPATH").ToString = "" Then
+            If CBool(file("BLNDYNPATH")) AndAlso file("FOLDERPATH").ToString = "" Then
                 Dim baseLoc() As DataRow = MappingOf(strProfile).Select("MAPPEDTO='BASLOC'")
                 If baseLoc.Length > 0 Then
                     file("FOLDERPATH") = baseLoc(0)("FORMAT").ToString

@@ -157,6 +157,24 @@ Public Class MainTests_F_DropZone
     End Sub
 
     <Fact>
+    Public Sub FilesDroppedWithTheIndexValueLeftEmptyAreFiledInTheBaseLocation()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strBaseName As String = Unique("Suppliers")
+            Dim strBase As String = NewCabinet(strBaseName)
+            Dim strOne As String = Unique("offer") & ".txt", strTwo As String = Unique("offer") & ".txt"
+            DropAndFile(frm, LocationProfile(strBase, strBaseName), "", strOne, strTwo)
+            ' no folder made for the empty value: both filed in the base location itself
+            For Each strName As String In {strOne, strTwo}
+                Assert.Equal(strBase, Scalar("SELECT TRIM(FOLDERID) FROM CONTAINER WHERE FILENAME = @N", "N", strName))
+            Next
+            Assert.Equal(0, Scalar("SELECT COUNT(*) FROM FOLDERSTRUCTURE WHERE FOLDERHEADER = @B", "B", strBase))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AFolderTheIndexValueNamesThatExistsAlreadyTakesTheDroppedFiles()
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
