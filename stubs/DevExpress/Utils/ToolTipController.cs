@@ -8,7 +8,8 @@ using System.Windows.Forms;
 namespace DevExpress.Utils
 {
     /// <summary>Shows tooltips for controls through a real WinForms ToolTip. A control asks it via GetActiveObjectInfo
-    /// while the mouse moves over it; a fixed text per control is set with SetToolTip.</summary>
+    /// while the mouse moves over it; a fixed text per control is set with SetToolTip. The markup of an HTML text
+    /// (&lt;color=...&gt;, &lt;br/&gt; ...) is left out of the text shown.</summary>
     public class ToolTipController : Component
     {
         static ToolTipController defaultController;
@@ -79,8 +80,8 @@ namespace DevExpress.Utils
             string text = texts.TryGetValue(c, out var t) ? t : null;
             string title = titles.TryGetValue(c, out var ti) ? ti : null;
             if (superTips.TryGetValue(c, out var st) && st != null && !st.IsEmpty) text = st.ToString();
-            if (!string.IsNullOrEmpty(title)) return string.IsNullOrEmpty(text) ? title : title + Environment.NewLine + text;
-            return text;
+            if (!string.IsNullOrEmpty(title)) text = string.IsNullOrEmpty(text) ? title : title + Environment.NewLine + text;
+            return HtmlText.ToPlain(text);
         }
 
         /// <summary>Starts asking GetActiveObjectInfo for the control as the mouse moves over it (controls call this when given this controller).</summary>
@@ -107,7 +108,7 @@ namespace DevExpress.Utils
             var show = new ToolTipControllerShowEventArgs(c, info.Object, text) { Title = info.Title, SuperTip = info.SuperTip };
             BeforeShow?.Invoke(this, show);
             if (string.IsNullOrEmpty(show.ToolTip)) tip.Hide(c);
-            else tip.Show(show.ToolTip, c, e.Location.X + 12, e.Location.Y + 18, tip.AutoPopDelay);
+            else tip.Show(HtmlText.ToPlain(show.ToolTip), c, e.Location.X + 12, e.Location.Y + 18, tip.AutoPopDelay);
         }
 
         public void ShowHint(string toolTip) { ShowHint(toolTip, Control.MousePosition); }
@@ -116,7 +117,7 @@ namespace DevExpress.Utils
             var f = Form.ActiveForm;
             if (f == null || string.IsNullOrEmpty(toolTip)) return;
             var p = f.PointToClient(cursorPosition);
-            tip.Show(toolTip, f, p.X + 12, p.Y + 18, tip.AutoPopDelay);
+            tip.Show(HtmlText.ToPlain(toolTip), f, p.X + 12, p.Y + 18, tip.AutoPopDelay);
         }
         public void ShowHint(string toolTip, string title) { ShowHint(string.IsNullOrEmpty(title) ? toolTip : title + Environment.NewLine + toolTip); }
         public void ShowHint(ToolTipControllerShowEventArgs args)
@@ -127,7 +128,7 @@ namespace DevExpress.Utils
             if (args.SelectedControl != null && !string.IsNullOrEmpty(text))
             {
                 var p = args.SelectedControl.PointToClient(Control.MousePosition);
-                tip.Show(text, args.SelectedControl, p.X + 12, p.Y + 18, tip.AutoPopDelay);
+                tip.Show(HtmlText.ToPlain(text), args.SelectedControl, p.X + 12, p.Y + 18, tip.AutoPopDelay);
             }
             else ShowHint(text);
         }
