@@ -17,6 +17,11 @@ Partial Module MainModule
         If objMain Is Nothing Then Exit Sub
         ' The explorer: its tool bar and panels (also out of a search or the tasks).
         If strContext = "Explorer" Then objMain.setToolBar(strContext)
+        ' Out of another part (the tasks hid it), the preview is back as the View menu's check says.
+        If strContext = "Explorer" AndAlso objMain.strModule <> "Explorer" Then
+            objMain.pnlDocView.Visible = objMain.mnuShowDocViewer.Checked
+            objMain.splitDocPrev.Visible = objMain.mnuShowDocViewer.Checked
+        End If
         objMain.strModule = strContext
         objMain.ShowTaskItems(strContext = "Task")
         objMain.Bar2.Visible = String.Equals(strContext, "Calendar", StringComparison.OrdinalIgnoreCase)

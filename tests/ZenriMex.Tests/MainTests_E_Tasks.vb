@@ -40,9 +40,10 @@ Public Class MainTests_E_Tasks
             w.Frm.tbtnTask.PerformClick()
             Assert.Equal("<Task In>", CStr(w.Frm.tcmain.SelectedTabPage.Tag))
             Assert.Contains(strTask, ListedTasks(w))
-            ' the task items go with the tasks
+            ' the task items go with the tasks, the preview (hidden by the tasks) is back
             w.ClickBar(w.Frm.tbtnExplorer)
             Assert.False(w.BarEntry(w.Frm.tbtnNewTask).Available)
+            Assert.True(w.Frm.pnlDocView.Visible)
         End Using
     End Sub
 
