@@ -49,6 +49,7 @@ Public Class frmScanSettings
     Friend WithEvents spnPgs As New SpinEdit
     Friend WithEvents popBarcode As New CheckedComboBoxEdit
     Friend WithEvents chkADR As New CheckedComboBoxEdit
+    Friend WithEvents btnNewADR As New SimpleButton
     Friend WithEvents ChkAutoFile As New CheckEdit
     Friend WithEvents cmbPrefix As New ComboBoxEdit
     Friend WithEvents txtFlNmText As New TextEdit
@@ -91,13 +92,11 @@ Public Class frmScanSettings
         Spin(spnBatBlnkPg, 200, y + 2, 0, 100) : Spin(spnPgs, 200, y + 25, 1, 9999)
         popBarcode.SetBounds(200, y + 48, 300, 20)
         popBarcode.Properties.Items.AddRange(Barcodes.Keys.Select(Function(k) New CheckedListBoxItem(k)).ToArray)
-        chkADR.SetBounds(200, y + 71, 300, 20)
-        If dtADR IsNot Nothing AndAlso dtADR.Columns.Contains("ADRID") Then
-            For Each dr As DataRow In dtADR.Rows
-                chkADR.Properties.Items.Add(New CheckedListBoxItem(dr("ADRID").ToString, dr("ADRNAME").ToString))
-            Next
-        End If
-        Controls.AddRange(New Control() {popBarcode, chkADR})
+        chkADR.SetBounds(200, y + 71, 214, 20)
+        btnNewADR.Text = "New..."
+        btnNewADR.SetBounds(420, y + 69, 88, 24)
+        ListTemplates()
+        Controls.AddRange(New Control() {popBarcode, chkADR, btnNewADR})
         y += 100
         Check(ChkAutoFile, "Name the documents", 12, y) : y += 22
         cmbPrefix.Properties.Items.AddRange(New Object() {"No prefix", "Date", "Counter"})
@@ -120,6 +119,24 @@ Public Class frmScanSettings
         Controls.AddRange(New Control() {cmdOk, cmdCancel})
         AcceptButton = cmdOk
         CancelButton = cmdCancel
+    End Sub
+
+    ''' <summary>The page templates of the scanner's table not yet in the list.</summary>
+    Private Sub ListTemplates()
+        If dtADR Is Nothing OrElse Not dtADR.Columns.Contains("ADRID") Then Exit Sub
+        For Each dr As DataRow In dtADR.Rows
+            If Not chkADR.Properties.Items.Cast(Of CheckedListBoxItem).Any(Function(i) i.Value.ToString = dr("ADRID").ToString) Then
+                chkADR.Properties.Items.Add(New CheckedListBoxItem(dr("ADRID").ToString, dr("ADRNAME").ToString))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>A new page template: frmNewADR keeps it and adds it to the scanner's table, then it is listed here.</summary>
+    Private Sub btnNewADR_Click(sender As Object, e As EventArgs) Handles btnNewADR.Click
+        Using frm As New frmNewADR(dtADR)
+            frm.ShowDialog(Me)
+        End Using
+        ListTemplates()
     End Sub
 
     Private Sub Row(ByVal strLabel As String, ByVal ctl As Control, ByVal y As Integer, ByVal w As Integer, Optional ByVal h As Integer = 20)
@@ -247,6 +264,7 @@ Public Class frmScanSettings
         spnPgs.Enabled = chkfilesep.Checked AndAlso rdgflsep.SelectedIndex = 1
         popBarcode.Enabled = chkfilesep.Checked AndAlso rdgflsep.SelectedIndex = 2
         chkADR.Enabled = chkfilesep.Checked AndAlso rdgflsep.SelectedIndex = 3
+        btnNewADR.Enabled = chkADR.Enabled
         For Each ctl As Control In {CType(cmbPrefix, Control), txtFlNmText, cmbSuffix, cmbDateFormat, spnAutoIncr}
             ctl.Enabled = ChkAutoFile.Checked
         Next

@@ -7,7 +7,8 @@ Imports Xunit
 ' HKCU Software\Melranex\DVSB\Scanner "Folder" names), "scan more?" is answered Done, and Import
 ' files the scanned document into the folder, a PDF of the pages in the viewer's order (J-018-AM19,
 ' AM24); a page turned (AM20) or deleted (AM21) in the thumbnails before the import; Zone OCR
-' offers the missing data file of the language chosen in the OCR group's drop-down.
+' offers the missing data file of the language chosen in the OCR group's drop-down; the ribbon's
+' Scan settings makes a page template to split batches at (New..., frmNewADR) and lists it.
 Public Class FormsAMTests_Scan_Scanner
 
     ''' <summary>A folder of page pictures for the folder scanner, each of its own size, named in page order.</summary>
@@ -131,8 +132,28 @@ Public Class FormsAMTests_Scan_Scanner
             Dim counts As New List(Of Integer)
             Dim files As New List(Of String)
             Dim strName As String = "edited" & Guid.NewGuid.ToString("N").Substring(0, 6)
+            Dim strTemplate As String = Unique("Separator sheet")
+            Dim templates As New List(Of String)
             Dim pages As List(Of String) = ScanAndImport(frm, NewCabinet(Unique("Scanned")), strDir, strName,
                                                          Sub(scanner)
+                                                             ' Scan settings: split batches at a page template, New... (a page picture imported, named, saved), listed
+                                                             OnDialog("frmScanSettings") = Sub(f) f.BeginInvoke(Sub()
+                                                                                                                    Dim settings As ZenriMex.frmScanSettings = CType(f, ZenriMex.frmScanSettings)
+                                                                                                                    settings.chkfilesep.Checked = True
+                                                                                                                    ChooseOption(settings.rdgflsep, 3)
+                                                                                                                    OnDialog("frmNewADR") = Sub(d) d.BeginInvoke(Sub()
+                                                                                                                                                                     Dim adr As ZenriMex.frmNewADR = CType(d, ZenriMex.frmNewADR)
+                                                                                                                                                                     OnDialog("DialogForm") = Sub(o) FormsNZAHelpers.PickFile(o, Path.Combine(strDir, "page0.png"))
+                                                                                                                                                                     adr.btnImport.PerformClick()
+                                                                                                                                                                     adr.txtName.Text = strTemplate
+                                                                                                                                                                     adr.btnSave.PerformClick()
+                                                                                                                                                                     adr.btnClose.PerformClick()
+                                                                                                                                                                 End Sub)
+                                                                                                                    settings.btnNewADR.PerformClick()
+                                                                                                                    templates.AddRange(settings.chkADR.Properties.Items.Cast(Of DevExpress.XtraEditors.Controls.CheckedListBoxItem).Select(Function(i) i.Description))
+                                                                                                                    settings.cmdCancel.PerformClick()
+                                                                                                                End Sub)
+                                                             ClickEntry(scanner, scanner.RibbonControlScanner, "Scan settings")
                                                              ' thumbnails: a right click on the first page, Delete page in its popup; Undo
                                                              OnFirstPage(scanner, "OnMouseDown", MouseButtons.Right)
                                                              Assert.True(scanner.PopupControlContainer1.Visible)
@@ -150,6 +171,7 @@ Public Class FormsAMTests_Scan_Scanner
                                                              ClickEntry(scanner, scanner.RibbonControlScanner, "Undo")
                                                              files.Add(scanner.dvScan.GetFocusedPageInfo.FileName)
                                                          End Sub)
+            Assert.Contains(strTemplate, templates)
             Assert.Equal({1, 2}, counts)
             Assert.NotEqual(files(0), files(1))
             Assert.Equal(files(0), files(2))
