@@ -216,6 +216,7 @@ Partial Public Class clsFile
             ' The dialog stays open unless blncloseProgressBar is set.
             If blncloseProgressBar Then
                 objProg.Close()
+                objProg.Dispose()
             End If
             ' The failed-items set is cleared and disposed after every run, whether or not it
             ' succeeded.

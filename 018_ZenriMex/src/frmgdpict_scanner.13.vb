@@ -444,6 +444,7 @@ Partial Public Class frmgdpict_scanner
             If blnApndFlg = False Then
                 ' The filing counts as done unless clsFile.Import clears the flag (a target folder gone).
                 blnStatusScan = True
+                clsFile.blncloseProgressBar = True
                 Dim clsFl As New clsFile(Nothing, Nothing)
                 dsFile = Schema_dataset()
                 If rdgScanner.SelectedIndex = 0 Then

@@ -5,7 +5,8 @@ Imports Xunit
 ' folder chosen in the tree: Batch scan chosen, its Scan acquires the pages of the folder scanner (the
 ' image files of its default folder, the Scans folder of the user's documents), "scan more?" is
 ' answered Done, and File documents' Import all files the scanned documents into the folder
-' (J-018-AM19, AM22, AM24).
+' (J-018-AM19, AM22, AM24), leaving no progress box open (also after the toolbar's Import was
+' refused for a required index left empty).
 Public Class FormsAMTests_Scan5
 
     ''' <summary>Page pictures laid in the folder scanner (its folder, as README names it), named in page order.</summary>
@@ -132,6 +133,26 @@ Public Class FormsAMTests_Scan5
              "FROM SCAN_SETTING WHERE SCAN_SETTING_ID = 'SC0001'", "I", strSetting, "N", Unique("Barcode"))
         Try
             Dim strCab As String = NewCabinet(Unique("Batch"))
+            ' first the toolbar's Import of a file, its profile (the cabinet's) with a required index left empty: refused (A73), cancelled
+            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
+            Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES ('PRS" & k & "', 'Customer', 'Text')")
+            Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES ('PFS" & k & "', 'Order')")
+            Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE, REQUIREDFIELD) VALUES ('PFS" & k & "', 'PRS" & k & "', 1, 1)")
+            Dim strOther As String = NewCabinet(Unique("Orders"))
+            Exec("INSERT INTO FOLDERPROFILE (FOLDERID, PROFILEID, DEFAULTPROFILE) VALUES (@F, 'PFS" & k & "', 1)", "F", strOther)
+            Dim strFile As String = Path.Combine(Path.GetTempPath(), Unique("note").Replace(" ", "_") & ".txt")
+            File.WriteAllText(strFile, "note")
+            ShowFolder(frm, strOther)
+            OnDialog("frmAddFileFolder") = Sub(f) f.BeginInvoke(Sub()
+                                                                     Dim dlg As ZenriMex.frmAddFileFolder = CType(f, ZenriMex.frmAddFileFolder)
+                                                                     dlg.AddFileFolder(New ArrayList From {strFile})
+                                                                     dlg.arrImpFilesFolders.Add(strFile)
+                                                                     dlg.cmdImport.PerformClick()
+                                                                     dlg.cmdCancel.PerformClick()
+                                                                 End Sub)
+            frm.tbtnImport.PerformClick()
+            Assert.Equal({ZenriMex.MainModule.Message("A73")}, Messages)
+            Dim intBoxes As Integer = -1
             KeepingSettings(Sub()
                                 ' the user's last choice in the scanner window: batch scan with that setting
                                 ZenriMex.MainModule.editXml("ScanType", "1")
@@ -140,8 +161,10 @@ Public Class FormsAMTests_Scan5
                                                                       scanner.btnScan.PerformClick()
                                                                       scanner.btnFileDocs.PerformClick()
                                                                       BatchButton(scanner, "btnBatImport").PerformClick() ' Import all
+                                                                      intBoxes = Application.OpenForms.OfType(Of ZenriMex.frmProgress).Count(Function(b) b.Visible)
                                                                   End Sub)
                             End Sub)
+            Assert.Equal(0, intBoxes)
             Assert.Equal({1, 2}, StoredPages(strCab).Select(Function(p) CInt(p.Substring(p.LastIndexOf(":"c) + 1))).ToArray)
         Finally
             CloseMain(frm)
