@@ -77,6 +77,30 @@ Public Class MainTests_E_Tasks
     End Sub
 
     <Fact>
+    Public Sub AfterANewPersonalTaskDeleteTaskDeletesTheFocusedTask()
+        Using w As New MainBWindow("Tasks E")
+            w.Frm.tbtnTask.PerformClick()
+            w.Frm.trvTask.SetFocusedNode(w.Frm.trvTask.Nodes(2))
+            Dim strTitle As String = Unique("Check moorings")
+            OnDialog("frmNewTask") = Later(Sub(f)
+                                               CType(f, ZenriMex.frmNewTask).txtTaskTitle.Text = strTitle
+                                               CType(f, ZenriMex.frmNewTask).cmdSave.PerformClick()
+                                               If f.Visible Then f.Close()
+                                           End Sub)
+            w.ClickBar(w.Frm.tbtnNewTask)
+            Assert.Contains(Scalar("SELECT TASKID FROM TASK WHERE TASKTITLE = @T", "T", strTitle).Trim, ListedTasks(w))
+            ' the task focused in the refilled list deleted as it stands (no row clicked)
+            Dim strTask As String = CStr(w.Frm.gvActiveView.GetFocusedRowCellValue("TASKID")).Trim
+            OnDialog("frmYesNo") = Later(Sub(f)
+                                             CType(f, ZenriMex.frmYesNo).btnYes.PerformClick()
+                                             If f.Visible Then f.Close()
+                                         End Sub)
+            w.ClickBar(w.Frm.tbtnDeleteTask)
+            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM TASK WHERE TASKID = @T", "T", strTask))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PriorityOfASentTaskTurnsHighAndTellsItsReceiver()
         Using w As New MainBWindow("Tasks E")
             ' a task listed above it, which the refilled list must not pick up instead
