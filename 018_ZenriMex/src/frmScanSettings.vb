@@ -234,6 +234,7 @@ Public Class frmScanSettings
                 item.CheckState = If(ids.Contains(item.Value.ToString), CheckState.Checked, CheckState.Unchecked)
             Next
         End If
+        popBarcode.RefreshEditValue() : chkADR.RefreshEditValue()
         Dim strName As String = Text0(dr, "DEF_FILE_NAME")
         ChkAutoFile.Checked = strName.Contains("<")
         If ChkAutoFile.Checked Then

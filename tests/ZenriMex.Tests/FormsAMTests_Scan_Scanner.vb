@@ -8,7 +8,7 @@ Imports Xunit
 ' files the scanned document into the folder, a PDF of the pages in the viewer's order (J-018-AM19,
 ' AM24); a page turned (AM20) or deleted (AM21) in the thumbnails before the import; Zone OCR
 ' offers the missing data file of the language chosen in the OCR group's drop-down; the ribbon's
-' Scan settings makes a page template to split batches at (New..., frmNewADR) and lists it.
+' Scan settings makes a page template to split batches at (New..., frmNewADR), lists it and it is chosen in the drop-down.
 Public Class FormsAMTests_Scan_Scanner
 
     ''' <summary>A folder of page pictures for the folder scanner, each of its own size, named in page order.</summary>
@@ -134,6 +134,7 @@ Public Class FormsAMTests_Scan_Scanner
             Dim strName As String = "edited" & Guid.NewGuid.ToString("N").Substring(0, 6)
             Dim strTemplate As String = Unique("Separator sheet")
             Dim templates As New List(Of String)
+            Dim strShown As String = Nothing
             Dim pages As List(Of String) = ScanAndImport(frm, NewCabinet(Unique("Scanned")), strDir, strName,
                                                          Sub(scanner)
                                                              ' Scan settings: split batches at a page template, New... (a page picture imported, named, saved), listed
@@ -151,6 +152,16 @@ Public Class FormsAMTests_Scan_Scanner
                                                                                                                                                                  End Sub)
                                                                                                                     settings.btnNewADR.PerformClick()
                                                                                                                     templates.AddRange(settings.chkADR.Properties.Items.Cast(Of DevExpress.XtraEditors.Controls.CheckedListBoxItem).Select(Function(i) i.Description))
+                                                                                                                    ' its drop-down opened, a click where its row (the last) shows under the box: the box shows its name
+                                                                                                                    settings.chkADR.ShowPopup()
+                                                                                                                    Dim popup = CType(settings.chkADR.PopupWindow, DevExpress.XtraEditors.Popup.PopupCheckedListBoxForm)
+                                                                                                                    Dim lst As DevExpress.XtraEditors.CheckedListBoxControl = popup.CheckedListBox
+                                                                                                                    Dim pt As Drawing.Point = lst.PointToClient(popup.PointToScreen(New Drawing.Point(30, lst.ItemHeight * templates.Count - lst.ItemHeight \ 2)))
+                                                                                                                    For Each strHandler As String In {"OnMouseDown", "OnMouseUp"}
+                                                                                                                        GetType(Control).GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lst, {New MouseEventArgs(MouseButtons.Left, 1, pt.X, pt.Y, 0)})
+                                                                                                                    Next
+                                                                                                                    settings.chkADR.ClosePopup()
+                                                                                                                    strShown = settings.chkADR.Text
                                                                                                                     settings.cmdCancel.PerformClick()
                                                                                                                 End Sub)
                                                              ClickEntry(scanner, scanner.RibbonControlScanner, "Scan settings")
@@ -172,6 +183,7 @@ Public Class FormsAMTests_Scan_Scanner
                                                              files.Add(scanner.dvScan.GetFocusedPageInfo.FileName)
                                                          End Sub)
             Assert.Contains(strTemplate, templates)
+            Assert.Equal(strTemplate, strShown)
             Assert.Equal({1, 2}, counts)
             Assert.NotEqual(files(0), files(1))
             Assert.Equal(files(0), files(2))

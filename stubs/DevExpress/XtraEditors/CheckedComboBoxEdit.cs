@@ -33,16 +33,19 @@ namespace DevExpress.XtraEditors
 
         public void CheckAll() { foreach (CheckedListBoxItem i in Properties.Items) i.CheckState = CheckState.Checked; EditValue = Properties.CheckedValues(); }
         public void SetEditValue(object value) { EditValue = value; }
+        /// <summary>The value (and the text shown) from the items' check states, once code has set them.</summary>
+        public void RefreshEditValue() { EditValue = Properties.CheckedValues(); }
 
         protected override void OpenPopupWindow()
         {
             Properties.CheckValues(EditValue);
-            list = new CheckedListBoxControl { CheckOnClick = true, BorderStyle = BorderStyles.NoBorder };
+            list = new CheckedListBoxControl { CheckOnClick = true, BorderStyle = BorderStyles.NoBorder, Font = Font };
             foreach (CheckedListBoxItem i in Properties.Items) list.Items.Add(i);
             int h = Math.Min(Math.Max(1, Properties.Items.Count), Math.Max(1, Properties.DropDownRows)) * list.ItemHeight + 4;
+            list.Size = new Size(Math.Max(Width, 120), h); // the drop-down centres its control: one of another size is shifted out of sight
             window = new PopupCheckedListBoxForm(list);
             window.PopupClosed += (s, e) => { EditValue = Properties.CheckedValues(); OnPopupWindowClosed(PopupCloseMode.Normal, true); window.Dispose(); window = null; list = null; };
-            window.ShowUnder(this, new Size(Math.Max(Width, 120), h));
+            window.ShowUnder(this, list.Size);
         }
 
         protected override void ClosePopupWindow(PopupCloseMode mode) { window?.Close(); }
