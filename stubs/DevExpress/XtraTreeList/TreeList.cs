@@ -777,18 +777,15 @@ namespace DevExpress.XtraTreeList
             return new DragEventArgs(e.Data, e.KeyState | state, e.X, e.Y, e.AllowedEffect, e.Effect);
         }
 
-        // Ctrl+clicking the focused node again takes it out of a multiple selection. A press on a node focuses it at
-        // once, as the tree list does (the tree view chooses it only as the button comes up, after its Click).
+        // Ctrl+clicking the focused node again takes it out of a multiple selection.
         protected override void OnMouseDown(MouseEventArgs e)
         {
             TreeNode hit = GetNodeAt(e.Location);
-            bool ctrl = optionsSelection.MultiSelect && (ModifierKeys & Keys.Control) != 0;
-            if (hit != null && ctrl && hit == SelectedNode)
+            if (hit != null && optionsSelection.MultiSelect && (ModifierKeys & Keys.Control) != 0 && hit == SelectedNode)
             {
                 TreeListNode node = hit as TreeListNode;
                 if (node != null && selection.Contains(node)) selection.Remove(node);
             }
-            else if (hit != null && !ctrl && HitTest(e.Location).Location != TreeViewHitTestLocations.PlusMinus) SelectedNode = hit;
             base.OnMouseDown(e);
         }
     }
