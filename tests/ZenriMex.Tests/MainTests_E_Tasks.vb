@@ -24,6 +24,14 @@ Public Class MainTests_E_Tasks
         Return ids
     End Function
 
+    ''' <summary>The question Delete Task asks answered Yes.</summary>
+    Private Shared Sub AnswerYes()
+        OnDialog("frmYesNo") = Later(Sub(f)
+                                         CType(f, ZenriMex.frmYesNo).btnYes.PerformClick()
+                                         If f.Visible Then f.Close()
+                                     End Sub)
+    End Sub
+
     ''' <summary>Tasks of the tool bar, the task tree's list (0 Task In, 1 Task Out) chosen and the task's row focused.</summary>
     Private Shared Sub ShowTask(ByVal w As MainBWindow, ByVal intList As Integer, ByVal strTask As String)
         w.Frm.tbtnTask.PerformClick()
@@ -66,10 +74,7 @@ Public Class MainTests_E_Tasks
         Using w As New MainBWindow("Tasks E")
             Dim strTask As String = SentTask("UR0001", "UR0087")
             ShowTask(w, 1, strTask)
-            OnDialog("frmYesNo") = Later(Sub(f)
-                                             CType(f, ZenriMex.frmYesNo).btnYes.PerformClick()
-                                             If f.Visible Then f.Close()
-                                         End Sub)
+            AnswerYes()
             w.ClickBar(w.Frm.tbtnDeleteTask)
             Assert.Equal("0", Scalar("SELECT COUNT(*) FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
             Assert.DoesNotContain(strTask, ListedTasks(w))
@@ -91,10 +96,7 @@ Public Class MainTests_E_Tasks
             Assert.Contains(Scalar("SELECT TASKID FROM TASK WHERE TASKTITLE = @T", "T", strTitle).Trim, ListedTasks(w))
             ' the task focused in the refilled list deleted as it stands (no row clicked)
             Dim strTask As String = CStr(w.Frm.gvActiveView.GetFocusedRowCellValue("TASKID")).Trim
-            OnDialog("frmYesNo") = Later(Sub(f)
-                                             CType(f, ZenriMex.frmYesNo).btnYes.PerformClick()
-                                             If f.Visible Then f.Close()
-                                         End Sub)
+            AnswerYes()
             w.ClickBar(w.Frm.tbtnDeleteTask)
             Assert.Equal("0", Scalar("SELECT COUNT(*) FROM TASK WHERE TASKID = @T", "T", strTask))
         End Using
