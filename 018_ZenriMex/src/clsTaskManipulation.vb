@@ -99,7 +99,7 @@ Public Class clsTaskManipulation
                 objMain.ActiveTable = dtNew
                 ' the refill focuses the first row; the task being worked on, while it is listed, is focused again, as the callers read on
                 ' from its row (a task made or deleted leaves the focused row's task the current one)
-                objMain.strTaskId = If(dtNew.Select("TASKID='" & strKeep.Replace("'", "''") & "'").Length > 0, strKeep, CStr(objMain.gvActiveView.GetFocusedRowCellValue("TASKID") & ""))
+                objMain.strTaskId = If(dtNew.Select("TASKID='" & (strKeep & "").Replace("'", "''") & "'").Length > 0, strKeep, CStr(objMain.gvActiveView.GetFocusedRowCellValue("TASKID") & ""))
                 objMain.setFocus()
             End If
             If objMain.gdTasks.DataSource IsNot Nothing AndAlso TypeOf objMain.gdTasks.DataSource Is DataTable Then

@@ -126,6 +126,7 @@ Partial Public Class frmAddFileFolder
                 cmdPath.ToolTip = strPath
                 cmdPath.Tag = strFullParentIDPath
             End If
+            If rdgFiling.SelectedIndex = 0 Then rdgFiling_SelectedIndexChanged(rdgFiling, EventArgs.Empty)
             FillFlags()
             If lkupSection.Properties.DataSource Is Nothing Then GetSection()
             FillWF()
@@ -532,6 +533,7 @@ Partial Public Class frmAddFileFolder
                 cmdPath.Text = strName
                 cmdPath.ToolTip = strName
                 cmdPath.Tag = strFullParentIDPath
+                rdgFiling_SelectedIndexChanged(rdgFiling, EventArgs.Empty)
                 GET_PROFILE_SECTION()
                 AddProfPro(True)
             End If
@@ -608,11 +610,15 @@ Partial Public Class frmAddFileFolder
         blnsectionchngd = True
     End Sub
 
-    ''' <summary>Single filing (0) uses the folder chosen; auto-filing (1) the profile's rules, so the folder box is off.</summary>
+    ''' <summary>
+    ''' Single filing (0) uses the folder chosen (FILE files straight into it; with none chosen yet Import asks for
+    ''' one); auto-filing (1) the profile's rules, so the folder box is off.
+    ''' </summary>
     Private Sub rdgFiling_SelectedIndexChanged(sender As Object, e As EventArgs) Handles rdgFiling.SelectedIndexChanged
         Try
             cmdPath.Enabled = rdgFiling.SelectedIndex = 0
-            PropProf.DynamicFillingMode = If(rdgFiling.SelectedIndex = 1, ProfileProperty.ProfileProperty.FillingMode.AutoFillMode, ProfileProperty.ProfileProperty.FillingMode.FILE)
+            PropProf.DynamicFillingMode = If(rdgFiling.SelectedIndex = 1, ProfileProperty.ProfileProperty.FillingMode.AutoFillMode,
+                                             If(strFolderHeader = "", ProfileProperty.ProfileProperty.FillingMode.Default, ProfileProperty.ProfileProperty.FillingMode.FILE))
             ' With no folder, auto-filing offers the profiles that file by location.
             If rdgFiling.SelectedIndex = 1 AndAlso strFolderHeader = "" Then PropProf.GetLookupData("", False, False)
         Catch ex As Exception

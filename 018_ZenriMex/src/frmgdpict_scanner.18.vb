@@ -429,8 +429,8 @@ Partial Public Class frmgdpict_scanner
         Dim strADR1() As String
         Try
             strTemp = ""
-            ' The input is a comma list of accounts, optionally followed by "<percent". For
-            ' example, "A1,A2<75" gives accounts A1 and A2 with ADRPercent 75. Without "<",
+            ' The input is a comma list of template ids (ADRID), optionally followed by "<percent". For
+            ' example, "A1,A2<75" gives templates A1 and A2 with ADRPercent 75. Without "<",
             ' ADRPercent defaults to 80. A non-numeric percent throws, and the function then
             ' returns Nothing after logging.
             If str.Contains("<") Then
@@ -443,13 +443,13 @@ Partial Public Class frmgdpict_scanner
             End If
 
 
-            ' This joins the LINE of every dtADR row whose ACCOUNT matches, in account order, with
-            ' commas. Accounts with no rows add nothing, and when there are no matches it returns
+            ' This joins the ADRNAME of every dtADR row whose ADRID matches, in the option's order, with
+            ' commas. Ids with no rows add nothing, and when there are no matches it returns
             ' "".
             For Each i As String In strADR
                 Dim strvar = From a In dtADR
-                              Where a.Item("ACCOUNT") = i
-                              Select a.Item("LINE")
+                              Where a.Item("ADRID") = i
+                              Select a.Item("ADRNAME")
                 For Each j As String In strvar
                     If strTemp = "" Then
                         strTemp = j

@@ -129,4 +129,45 @@ Public Class CheckInOutTests
         Assert.Equal("from Excel", Text.Encoding.UTF8.GetString(CType(Container("DOCUMENT"), Byte())))
         Assert.False(CBool(Container("CHECKOUTFLG")))
     End Sub
+
+    ' J-002-01: an add-in's save (ADSV?file?version?SV?direction) whose Import is pressed with "Import to" left
+    ' empty: the import dialog asks for a location and stays open; cancelled, nothing is stored and the answer
+    ' is DVSV||||0.
+    <Fact>
+    Public Sub ADSV_WithNoLocationChosenAsksForOneAndStoresNothing()
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "Minutes of the board.docx")
+        IO.File.WriteAllText(strFile, "minutes")
+        Dim lstMessages As New List(Of String)
+        ' a timer answers, as the dialog, once shown, raises no idle event until something happens; the buttons are
+        ' pressed after the tick, so that the timer ticks on in the message box the press shows
+        Dim user As New Timer With {.Interval = 300}
+        AddHandler user.Tick, Sub(s, e)
+                                  Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Visible)
+                                  If f Is Nothing Then Exit Sub
+                                  If f.GetType.Name = "MessageBoxForm" Then
+                                      Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                      lstMessages.Add(CStr(fi.GetValue(f)) & If(Application.OpenForms.OfType(Of ZenriMex.frmAddFileFolder)().Any(Function(x) x.Visible), " (dialog open)", ""))
+                                      f.DialogResult = DialogResult.OK
+                                  ElseIf TypeOf f Is ZenriMex.frmAddFileFolder AndAlso f.Tag Is Nothing Then
+                                      f.Tag = "importing"
+                                      f.BeginInvoke(New Action(Sub()
+                                                                   CType(f.Controls.Find("cmdImport", True)(0), Button).PerformClick()
+                                                                   f.Tag = "imported"
+                                                               End Sub))
+                                  ElseIf TypeOf f Is ZenriMex.frmAddFileFolder AndAlso CStr(f.Tag) = "imported" Then
+                                      f.Tag = "cancelled"
+                                      CType(f.Controls.Find("cmdCancel", True)(0), Button).PerformClick()
+                                  End If
+                              End Sub
+        user.Start()
+        Dim ipc As New clsIPC
+        Try
+            ipc.MessageParse("ADSV?" & strFile & "?16?SV?DOCSVAULT_TO_WORD")
+        Finally
+            user.Dispose()
+        End Try
+        Assert.Equal({DVCommon.ModMain.Message("A160") & " (dialog open)"}, lstMessages.ToArray())
+        Assert.Equal("DVSV||||0", ipc.ReturnMessageIPC)
+        Assert.Equal(0, CInt(DVCommon.ModMain.objDB.cmdExecuteScalar("SELECT COUNT(*) FROM CONTAINER WHERE FILENAME='Minutes of the board.docx'")))
+    End Sub
 End Class

@@ -172,4 +172,32 @@ Public Class FormsAMTests_Scan5
             Exec("DELETE FROM SCAN_SETTING WHERE SCAN_SETTING_ID = @I", "I", strSetting)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub BatchScanSettingAtAPageTemplateNamesTheTemplate()
+        ' a scan setting that separates at a saved page template: the scanner's batch summary names it
+        Dim strAdr As String = NewId("AD")
+        Dim strTemplate As String = Unique("Separator sheet")
+        Dim strSetting As String = NewId("SC")
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Exec("INSERT INTO ADR (ADRID, ADRNAME) VALUES (@I, @N)", "I", strAdr, "N", strTemplate)
+        Exec("INSERT INTO SCAN_SETTING (SCAN_SETTING_ID, SCANSETTINGNAME, SCANMODE, QUALITY, PAPERSIZE, FILEFORMAT, FEEDER, SKIPBLANKPAGETHRESH, AUTODESKEW, " &
+             "DUPLEXSCANNING, THRESHOLD, BRIGHTNESS, CONTRAST, AUTOROTATE, PROG_INDICATOR, REMOVEBORDER, REMOVEWHITEBORDER, NEGATE, OCR, FILE_SEPTR, ""OPTION"", " &
+             "DEF_FILE_NAME, FILE_NAME_COUNTER) SELECT @I, @N, SCANMODE, QUALITY, PAPERSIZE, FILEFORMAT, FEEDER, SKIPBLANKPAGETHRESH, AUTODESKEW, DUPLEXSCANNING, " &
+             "THRESHOLD, BRIGHTNESS, CONTRAST, AUTOROTATE, PROG_INDICATOR, REMOVEBORDER, REMOVEWHITEBORDER, NEGATE, OCR, 3, @A, DEF_FILE_NAME, FILE_NAME_COUNTER " &
+             "FROM SCAN_SETTING WHERE SCAN_SETTING_ID = 'SC0001'", "I", strSetting, "N", Unique("Template"), "A", strAdr)
+        Try
+            Dim strSummary As String = Nothing
+            KeepingSettings(Sub()
+                                ZenriMex.MainModule.editXml("ScanType", "1")
+                                ZenriMex.MainModule.editXml("ScanSettingID", strSetting)
+                                ScanInWindow(frm, NewCabinet(Unique("Batch")), Sub(scanner) strSummary = scanner.Controls.Find("txtBatFlSep", True)(0).Text)
+                            End Sub)
+            Assert.EndsWith(" " & strTemplate, strSummary)
+        Finally
+            CloseMain(frm)
+            Exec("DELETE FROM SCAN_SETTING WHERE SCAN_SETTING_ID = @I", "I", strSetting)
+            Exec("DELETE FROM ADR WHERE ADRID = @I", "I", strAdr)
+        End Try
+    End Sub
 End Class

@@ -83,6 +83,8 @@ Public Class MainTests_E_Tasks
 
     <Fact>
     Public Sub AfterANewPersonalTaskDeleteTaskDeletesTheFocusedTask()
+        ' the user's first personal task: none listed, none worked on before it
+        Exec("DELETE FROM TASK WHERE OWNERID = 'UR0001'")
         Using w As New MainBWindow("Tasks E")
             w.Frm.tbtnTask.PerformClick()
             w.Frm.trvTask.SetFocusedNode(w.Frm.trvTask.Nodes(2))
