@@ -17,10 +17,12 @@ Partial Module MainModule
         If objMain Is Nothing Then Exit Sub
         ' The explorer: its tool bar and panels (also out of a search or the tasks).
         If strContext = "Explorer" Then objMain.setToolBar(strContext)
-        ' Out of another part (the tasks hid it), the preview is back as the View menu's check says.
+        ' Out of another part (the tasks hid it), the preview is back as the View menu's check says,
+        ' and the drop zone (a search tab hid it) while a profile files by location.
         If strContext = "Explorer" AndAlso objMain.strModule <> "Explorer" Then
             objMain.pnlDocView.Visible = objMain.mnuShowDocViewer.Checked
             objMain.splitDocPrev.Visible = objMain.mnuShowDocViewer.Checked
+            objMain.pnldropzone.Visible = objMain.IsDropZoneVisible
         End If
         objMain.strModule = strContext
         objMain.ShowTaskItems(strContext = "Task")

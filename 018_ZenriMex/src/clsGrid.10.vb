@@ -36,9 +36,6 @@ Partial Public Class clsGrid
         If blnthumbnail OrElse strRoot = "WORKFLOW" OrElse gvExplorer Is Nothing OrElse gvExplorer.Columns("ICON") Is Nothing Then Exit Sub
         hideGridColumns(If(strRoot = "MW" OrElse strRoot = "SHAREDSPACE", strRoot, "DV"))
         setGridColumns(Path.GetFileName(CStr(node("PATH"))))
-        For Each strCol As String In New String() {"MW", "FOLDER", "ROWNO"}
-            If gvExplorer.Columns(strCol) IsNot Nothing Then gvExplorer.Columns(strCol).Visible = False
-        Next
         DateFormatColumn()
     End Sub
 
@@ -79,8 +76,15 @@ Partial Public Class clsGrid
         Return dt
     End Function
 
-    ''' <summary>The date columns show the date and time in the user's format.</summary>
+    ''' <summary>
+    ''' The end of the list's layout, in the tree's fill and the search's (FillSearch) alike: the
+    ''' inner columns this table adds (MW, FOLDER, ROWNO) stay hidden; the date columns show the
+    ''' date and time in the user's format.
+    ''' </summary>
     Private Sub DateFormatColumn()
+        For Each strCol As String In New String() {"MW", "FOLDER", "ROWNO"}
+            If gvExplorer.Columns(strCol) IsNot Nothing Then gvExplorer.Columns(strCol).Visible = False
+        Next
         For Each strCol As String In New String() {"CREATED DATE", "MODIFIED DATE", "ACCESSED DATE"}
             If gvExplorer.Columns(strCol) Is Nothing Then Continue For
             gvExplorer.Columns(strCol).DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime

@@ -557,6 +557,8 @@ Partial Public Class frmMain
             objSearch.chkContent.Checked = blnContent
             blnquicksearch = True
             objSearch.btnFreeTextSearch_Click(objSearch, EventArgs.Empty)
+            ' the status bar counts the result's selection (the search counted the list shown before it)
+            BarStaticLeftPane.Caption = gvActiveView.SelectedRowsCount & " " & My.Resources.App_Total_ObjSelected
             Dim dt As DataTable = If(dtfilesrch, New DataTable)
             If dt.Columns.Count = 0 Then dt.Columns.Add("TEXT")
             For Each dr As DataRow In dt.Select("TEXT='" & strText.Replace("'", "''") & "'")

@@ -6,7 +6,8 @@ Imports Xunit
 ' its own bar, panels and tool bar, and its grid is the one the commands work on; a document found
 ' inside its content is previewed with the searched word marked, also in Full Screen; the preview
 ' follows the row clicked. Issue 51: Any word and All words as their captions say; a quick search's
-' word marked; a PDF's word marked, also in Full Screen.
+' word marked; a PDF's word marked, also in Full Screen. Search lists laid out as the tree's fill lays
+' out its list, their selection counted, the drop zone back in Explorer.
 Public Class MainTests_J_SearchPreview
 
     Private Shared Function GridIds(ByVal frm As ZenriMex.frmMain) As List(Of String)
@@ -223,6 +224,53 @@ Public Class MainTests_J_SearchPreview
             service.OnStop()
         End Sub
     End Class
+
+    ''' <summary>
+    ''' An Advanced Search's list and a Search Options search's list hide the inner columns
+    ''' (MW, FOLDER, ROWNO) as the tree's fill does; the status bar counts the one-row result's
+    ''' selection (both rows of the list before were selected); the cabinet's tab chosen after it
+    ''' shows the drop zone again (a profile files by location).
+    ''' </summary>
+    <Fact>
+    Public Sub SearchListsHideTheInnerColumnsCountTheirSelectionAndExplorerShowsTheDropZoneAgain()
+        Start()
+        Exec("INSERT INTO PROFILEPROPMAPPING (MAPID, PROFILEID, MAPPEDTO, FORMAT) SELECT COALESCE(MAX(MAPID), 0) + 1, 'PF0001', 'BASLOC', 'FD' FROM PROFILEPROPMAPPING")
+        Dim intMap As Integer = CInt(Scalar("SELECT MAX(MAPID) FROM PROFILEPROPMAPPING"))
+        Try
+            Using w As New MainBWindow("Search columns")
+                Dim strWord As String = "Kc" & Guid.NewGuid.ToString("N").Substring(0, 8)
+                Dim strHit As String = w.AddDocument(strWord & "a.txt", Text.Encoding.ASCII.GetBytes("one"))
+                w.AddDocument(strWord & "b.txt", Text.Encoding.ASCII.GetBytes("two"))
+                w.ShowCabinet(2)
+                Dim pageCabinet As DevExpress.XtraTab.XtraTabPage = w.Frm.tcmain.SelectedTabPage
+                Assert.True(w.Frm.pnldropzone.Visible)
+                Dim InnerShown As Func(Of String()) = Function() {"MW", "FOLDER", "ROWNO"}.Where(Function(c) w.Frm.gvActiveView.Columns(c).Visible).ToArray
+                AdvancedSearch(w, strWord, False, Nothing)
+                MainBWindow.WaitFor(Function() GridIds(w.Frm).Count = 2)
+                Assert.Empty(InnerShown())
+                ' both rows selected (Edit > Select All), then Search Options' search for one of them
+                w.Frm.mnuSelectAll.PerformClick()
+                OnDialog("XtraForm") = Later(Sub(f)
+                                                 Dim ctl As ZenriMex.SearchinTab = Inside(Of ZenriMex.SearchinTab)(f).Single
+                                                 ' typed: the button follows the text as it stood before each change
+                                                 ctl.txtSearch.Text = strWord
+                                                 ctl.txtSearch.Text = strWord & "a"
+                                                 ctl.btnSearch.PerformClick()
+                                             End Sub)
+                w.Frm.tbtnSearchOptions.PerformClick()
+                MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso GridIds(w.Frm).SequenceEqual({strHit}), 20)
+                Assert.Equal({strHit}, GridIds(w.Frm))
+                Assert.Empty(InnerShown())
+                Assert.Equal(w.Frm.gvActiveView.SelectedRowsCount & " object(s) selected", w.Frm.BarStaticLeftPane.Caption)
+                Assert.Equal("1 object(s) selected", w.Frm.BarStaticLeftPane.Caption)
+                ' back in Explorer: the cabinet's tab
+                w.Frm.tcmain.SelectedTabPage = pageCabinet
+                Assert.True(w.Frm.pnldropzone.Visible)
+            End Using
+        Finally
+            Exec("DELETE FROM PROFILEPROPMAPPING WHERE MAPID = @M", "M", intMap)
+        End Try
+    End Sub
 
     <Fact>
     Public Sub ClickingTwoDocumentsInTurnPreviewsEachAndFullScreenShowsTheSelected()
