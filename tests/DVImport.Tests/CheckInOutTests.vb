@@ -165,6 +165,7 @@ Public Class CheckInOutTests
             ipc.MessageParse("ADSV?" & strFile & "?16?SV?DOCSVAULT_TO_WORD")
         Finally
             user.Dispose()
+            IO.File.Delete(strFile)
         End Try
         Assert.Equal({DVCommon.ModMain.Message("A160") & " (dialog open)"}, lstMessages.ToArray())
         Assert.Equal("DVSV||||0", ipc.ReturnMessageIPC)
