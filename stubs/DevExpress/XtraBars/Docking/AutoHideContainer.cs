@@ -6,5 +6,12 @@ namespace DevExpress.XtraBars.Docking
 {
     public class AutoHideContainer : Panel
     {
+        // A panel shown from the edge is seen whole (the edge as high as the panel), and takes no room once hidden:
+        // the form's fill control has what is left.
+        public AutoHideContainer()
+        {
+            AutoSize = true;
+            AutoSizeMode = AutoSizeMode.GrowAndShrink;
+        }
     }
 }
