@@ -200,4 +200,46 @@ Public Class FormsAMTests_Scan5
             Exec("DELETE FROM ADR WHERE ADRID = @I", "I", strAdr)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub BatchScanSplitsAtThePageTemplateAlsoInAReopenedScannerWindow()
+        ' two pages, the separator sheet (the template's page), two pages; a scan setting that separates at that template
+        Dim pages() As String = ScanPages(5)
+        Using bmp As New Drawing.Bitmap(300, 400), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
+            g.Clear(Drawing.Color.White)
+            g.FillRectangle(Drawing.Brushes.Black, 0, 200, 300, 200)
+            bmp.Save(pages(2), Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Dim strAdr As String = NewId("AD")
+        Dim strSetting As String = NewId("SC")
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Exec("INSERT INTO ADR (ADRID, ADRNAME, ADRFILE) VALUES (@I, @N, @F)", "I", strAdr, "N", Unique("Separator sheet"), "F", File.ReadAllBytes(pages(2)))
+        Exec("INSERT INTO SCAN_SETTING (SCAN_SETTING_ID, SCANSETTINGNAME, SCANMODE, QUALITY, PAPERSIZE, FILEFORMAT, FEEDER, SKIPBLANKPAGETHRESH, AUTODESKEW, " &
+             "DUPLEXSCANNING, THRESHOLD, BRIGHTNESS, CONTRAST, AUTOROTATE, PROG_INDICATOR, REMOVEBORDER, REMOVEWHITEBORDER, NEGATE, OCR, FILE_SEPTR, ""OPTION"", " &
+             "DEF_FILE_NAME, FILE_NAME_COUNTER) SELECT @I, @N, SCANMODE, QUALITY, PAPERSIZE, FILEFORMAT, FEEDER, SKIPBLANKPAGETHRESH, AUTODESKEW, DUPLEXSCANNING, " &
+             "THRESHOLD, BRIGHTNESS, CONTRAST, AUTOROTATE, PROG_INDICATOR, REMOVEBORDER, REMOVEWHITEBORDER, NEGATE, OCR, 3, @A, DEF_FILE_NAME, FILE_NAME_COUNTER " &
+             "FROM SCAN_SETTING WHERE SCAN_SETTING_ID = 'SC0001'", "I", strSetting, "N", Unique("Template"), "A", strAdr)
+        Try
+            ' the scanner window opened, scanned, filed and closed; then opened again and the same done
+            Dim cabs() As String = {NewCabinet(Unique("Batch")), NewCabinet(Unique("Batch"))}
+            KeepingSettings(Sub()
+                                ZenriMex.MainModule.editXml("ScanType", "1")
+                                ZenriMex.MainModule.editXml("ScanSettingID", strSetting)
+                                For Each strCab As String In cabs
+                                    ScanInWindow(frm, strCab, Sub(scanner)
+                                                                  scanner.btnScan.PerformClick()
+                                                                  scanner.btnFileDocs.PerformClick()
+                                                                  BatchButton(scanner, "btnBatImport").PerformClick() ' Import all
+                                                              End Sub)
+                                Next
+                            End Sub)
+            ' each window: a document of the two pages, one of the separator sheet and the two after it
+            Assert.Equal({"2 3", "2 3"}, cabs.Select(Function(c) String.Join(" ", StoredPages(c).Select(Function(p) p.Substring(p.LastIndexOf(":"c) + 1)))).ToArray)
+        Finally
+            CloseMain(frm)
+            Array.ForEach(pages, AddressOf File.Delete)
+            Exec("DELETE FROM SCAN_SETTING WHERE SCAN_SETTING_ID = @I", "I", strSetting)
+            Exec("DELETE FROM ADR WHERE ADRID = @I", "I", strAdr)
+        End Try
+    End Sub
 End Class

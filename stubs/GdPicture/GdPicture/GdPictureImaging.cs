@@ -1,6 +1,6 @@
 // Stand-in for GdPicture's GdPicture.GdPictureImaging: images kept by id (GdPictureStandIn.ImageStore),
 // edited with System.Drawing, TIFF through LibTiff.NET, PDF through PDFsharp, 1D barcodes through ZXing.Net,
-// page templates (ADR) compared by their grey-level outline, and TWAIN acquisition from the folder scanner
+// page templates (ADR, each object its own) compared by their grey-level outline, and TWAIN acquisition from the folder scanner
 // (GdPictureStandIn.TwainFolderSource). OCR hands on to the tesseract program where one is installed.
 // Licence-key calls are accepted and do nothing.
 using System;
@@ -17,8 +17,8 @@ namespace GdPicture
     public class GdPictureImaging : IDisposable
     {
         private static readonly TwainFolderSource twain = new TwainFolderSource();
-        private static readonly Dictionary<int, float[]> templates = new Dictionary<int, float[]>();
-        private static int nextTemplate = 1;
+        private readonly Dictionary<int, float[]> templates = new Dictionary<int, float[]>();
+        private int nextTemplate = 1;
 
         private GdPictureStatus status = GdPictureStatus.OK;
         private Rectangle? roi;
