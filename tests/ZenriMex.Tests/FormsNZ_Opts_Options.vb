@@ -2,8 +2,8 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ' frmOptions' Profiles page (the main window's Tools > Options, the Profiles node clicked in its
-' tree): a profile edited in its dialog is stored; a profile in use is not deleted when the user
-' declines the warning.
+' tree): one click on the node shows the page with its profiles; a profile edited in its dialog is
+' stored; a profile in use is not deleted when the user declines the warning.
 Public Class FormsNZ_Opts_Options
     ''' <summary>A profile with one text index (a profile without one shows no name in its dialog).</summary>
     Private Function NewProfile(ByVal k As String) As String
@@ -32,6 +32,33 @@ Public Class FormsNZ_Opts_Options
                                                       End Sub)
         ZenriMex.MainModule.objMain.mnuOptions.PerformClick()
         If err IsNot Nothing Then Throw err
+    End Sub
+
+    <Fact>
+    Public Sub OneClickOnTheProfilesNodeShowsItsPageWithTheProfiles()
+        StartClient()
+        Dim strPage As String = Nothing, strBar As String = Nothing, strTitle As String = Nothing
+        Dim names As New List(Of String)
+        OnDialog("frmOptions") = Sub(f) f.BeginInvoke(Sub()
+                                                          Dim frm As ZenriMex.frmOptions = CType(f, ZenriMex.frmOptions)
+                                                          Try
+                                                              Dim node As DevExpress.XtraTreeList.Nodes.TreeListNode = frm.trvOptions.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).First(Function(n) CStr(n(0)) = ZenriMex.My.Resources.OptionNode3)
+                                                              ' the window focused (a window manager's part of a click on it), the node clicked once
+                                                              Xdo("windowfocus " & frm.Handle.ToInt64 & " " & MoveTo(frm.trvOptions, node.Bounds) & " click 1")
+                                                              strPage = frm.tcOptions.SelectedTabPage.Name
+                                                              strBar = frm.lblSelectedBar.Text
+                                                              strTitle = frm.tpProfileProp.Text
+                                                              For i As Integer = 0 To frm.gvProfile.RowCount - 1
+                                                                  names.Add(CStr(frm.gvProfile.GetRowCellValue(i, "PROFILENAME")))
+                                                              Next
+                                                          Finally
+                                                              frm.cmdCancel.PerformClick()
+                                                          End Try
+                                                      End Sub)
+        ZenriMex.MainModule.objMain.mnuOptions.PerformClick()
+        Assert.Equal("tpProfileProp", strPage)
+        Assert.Equal(strTitle, strBar)
+        Assert.Contains("General", names)
     End Sub
 
     <Fact>

@@ -42,6 +42,9 @@ namespace DevExpress.XtraTreeList
         private string keyFieldName = "ID";
         private string parentFieldName = "ParentID";
         private string imageIndexFieldName;
+        private TreeNode pressedNode;
+        private Point pressedAt;
+        private bool clickFocused;
 
         public TreeList()
         {
@@ -685,6 +688,11 @@ namespace DevExpress.XtraTreeList
 
         protected override void OnBeforeSelect(TreeViewCancelEventArgs e)
         {
+            if (clickFocused && e.Action == TreeViewAction.ByMouse)
+            {
+                e.Cancel = true;
+                return;
+            }
             base.OnBeforeSelect(e);
             if (BeforeFocusNode == null) return;
             BeforeFocusNodeEventArgs args = new BeforeFocusNodeEventArgs(SelectedNode as TreeListNode, e.Node as TreeListNode) { CanFocus = true };
@@ -786,7 +794,39 @@ namespace DevExpress.XtraTreeList
                 TreeListNode node = hit as TreeListNode;
                 if (node != null && selection.Contains(node)) selection.Remove(node);
             }
+            pressedNode = e.Button == MouseButtons.Left && !(ShowPlusMinus && HitTest(e.Location).Location == TreeViewHitTestLocations.PlusMinus) ? hit : null;
+            pressedAt = MousePosition;
             base.OnMouseDown(e);
+        }
+
+        // The mouse dragged from the pressed node (on the screen: a tree that a scrolling form moves as it takes the
+        // focus has not been dragged) chooses no node.
+        protected override void OnMouseMove(MouseEventArgs e)
+        {
+            Size drag = SystemInformation.DragSize;
+            if (Math.Abs(MousePosition.X - pressedAt.X) >= drag.Width || Math.Abs(MousePosition.Y - pressedAt.Y) >= drag.Height) pressedNode = null;
+            base.OnMouseMove(e);
+        }
+
+        // A click (the left button pressed on a node and let go, not dragged) focuses the pressed node before the tree's
+        // Click, as the tree list does; the tree view would choose it only as the button comes up, after Click.
+        protected override void OnClick(EventArgs e)
+        {
+            MouseEventArgs me = e as MouseEventArgs;
+            if (me != null && me.Button == MouseButtons.Left && pressedNode != null)
+            {
+                SelectedNode = pressedNode;
+                clickFocused = true;
+            }
+            base.OnClick(e);
+        }
+
+        // The button coming up after such a click chooses no node again.
+        protected override void OnMouseUp(MouseEventArgs e)
+        {
+            pressedNode = null;
+            base.OnMouseUp(e);
+            clickFocused = false;
         }
     }
 }
