@@ -162,7 +162,7 @@ Public Class CheckInOutTests
         user.Start()
         Dim ipc As New clsIPC
         Try
-            ipc.MessageParse("ADSV?" & strFile & "?16?SV?DOCSVAULT_TO_WORD")
+            ipc.MessageParse("ADSV?" & strFile & "?16?SV?TO_WORD")
         Finally
             user.Dispose()
             IO.File.Delete(strFile)

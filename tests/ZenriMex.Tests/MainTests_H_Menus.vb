@@ -5,7 +5,7 @@ Imports Xunit
 ' archive cabinet a fresh install has (J-018m-62; Reinstate asks first and shows the folder back in place, issue 46), the thumbnail column chosen under View >
 ' Customize (J-018m-68), Append PDF (J-018m-41), the skins of View > Item Theme (J-018m-06), Export
 ' To of the tree's menu (J-018m-34); and the enterprise items the basic edition hides there (compare
-' on the Versions tab, J-018m-30; the workflow menu, J-018m-55).
+' on the Versions tab, J-018m-30; the workflow menu, J-018m-55); Tool > Address Book > Manage E-mails (who added each address).
 Public Class MainTests_H_Menus
 
     ''' <summary>The entry the item shows in an open menu (in that menu, when one is given).</summary>
@@ -178,6 +178,33 @@ Public Class MainTests_H_Menus
             frm.PopupTreeList.ShowPopup(frm.trvExplorer.PointToScreen(Drawing.Point.Empty))
             frm.PopupTreeList.Close()
             Assert.Equal(BarItemVisibility.Never, frm.popWorkflow.Visibility)
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+    <Fact>
+    Public Sub ManageEmailsOfTheToolMenuShowsItsColumnsInOrderAndWhoAddedEachAddress()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strMail As String = Unique("book") & "@example.org"
+            Exec("INSERT INTO EMAILCOLLECTION (USERID, EMAILID, ENAME, COMPNAME, VISIBILITY) VALUES ('UR0001', @M, 'Ann Bell', 'Bell Ltd', 0)", "M", strMail)
+            Dim strHeaders As String = Nothing, strAddedBy As String = Nothing, intShow As Integer = -2
+            OnDialog("frmListEmailCollection") = Sub(f)
+                                                     Dim list = CType(f, ZenriMex.frmListEmailCollection)
+                                                     strHeaders = String.Join("|", list.gdEmailList.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).Select(Function(c) c.HeaderText))
+                                                     strAddedBy = CStr(list.gvEmailList.GetRowCellValue(list.gvEmailList.LocateByValue("EMAILID", strMail), "USERNAME"))
+                                                     intShow = list.cmbShow.SelectedIndex
+                                                     f.Close()
+                                                 End Sub
+            Dim tool As ToolStripMenuItem = Entry(frm.barTool)
+            tool.ShowDropDown()
+            Dim book As ToolStripMenuItem = Entry(frm.BarSubItemAdrsbook, tool.DropDown)
+            book.ShowDropDown()
+            Entry(frm.tbtnManageEmails, book.DropDown).PerformClick()
+            Assert.Equal(String.Join("|", ZenriMex.My.Resources.option_Share_Grid_Column2, ZenriMex.My.Resources.frmServer_gvUsers_Col_EMAIL_Cap, ZenriMex.My.Resources.Cap_Company,
+                                     ZenriMex.My.Resources.strPrivate, ZenriMex.My.Resources.Grid_Cap_CreatedBy), strHeaders)
+            Assert.Equal("admin", strAddedBy)
+            Assert.Equal(0, intShow)
         Finally
             CloseMain(frm)
         End Try

@@ -9,10 +9,10 @@ Public Class EMAILCOLLECTION
     Public Property COMPNAME As String = ""
 
     ''' <summary>The entries <see cref="USERID"/> sees: their own and the shared ones (ID, USERID,
-    ''' EMAILID, ENAME, VISIBILITY, COMPNAME).</summary>
+    ''' EMAILID, ENAME, VISIBILITY, COMPNAME, and USERNAME: the name of the user who added it).</summary>
     Public Function GETEMAILCOLLECTION() As DataSet
         Dim ds As New DataSet
-        ds.Tables.Add(BLData.Table("SELECT ID, USERID, EMAILID, ENAME, VISIBILITY, COMPNAME FROM EMAILCOLLECTION WHERE USERID=@USERID OR VISIBILITY=@VISIBILITY ORDER BY ENAME",
+        ds.Tables.Add(BLData.Table("SELECT E.ID, E.USERID, E.EMAILID, E.ENAME, E.VISIBILITY, E.COMPNAME, U.USERNAME FROM EMAILCOLLECTION E LEFT JOIN USERMASTER U ON U.USERID=E.USERID WHERE E.USERID=@USERID OR E.VISIBILITY=@VISIBILITY ORDER BY E.ENAME",
                                    "@USERID", USERID, "@VISIBILITY", False))
         Return ds
     End Function

@@ -245,7 +245,9 @@ namespace DevExpress.XtraGrid
         internal void ShowColumns(ColumnView view)
         {
             if (view != mainView) return;
-            GridColumn[] wanted = view.Columns.Cast<GridColumn>().ToArray();
+            // In their visible order (the hidden ones last): Mono's DisplayIndex, set column by column, does not move the
+            // others out of the way and leaves them in another order.
+            GridColumn[] wanted = view.Columns.Cast<GridColumn>().OrderBy(c => c.VisibleIndex < 0 ? int.MaxValue : c.VisibleIndex).ToArray();
             // Columns shown already, in this order, whose cells keep their kind and field are prepared where they stand,
             // the grid scrolled back to its first column as taking them out did (Mono's first shown column, taken from the
             // scroll bar, stayed past the cells clicked): taking every column out and back at each change of one made a
