@@ -127,13 +127,17 @@ Partial Public Class frmMain
         Loop
         imglstmain.Images.Clear()
         IconArrayMain.Clear()
+        iconCombo.Items.Clear()
         Dim keys() As String = imglstMainBase.Images.Keys
         For i As Integer = 0 To imglstMainBase.Images.Count - 1
             imglstmain.Images.Add(imglstMainBase.Images(i))
             IconArrayMain.Add(If(i < keys.Length, keys(i), ""))
+            iconCombo.Items.Add(New DevExpress.XtraEditors.Controls.ImageComboBoxItem("", i, i))
         Next
         iconCombo.SmallImages = imglstmain
         imgFlagRepo.SmallImages = ImgFlag
+        ' -1, no flag: the blank item, as the check-in's flag list has it.
+        imgFlagRepo.Items.Add(New DevExpress.XtraEditors.Controls.ImageComboBoxItem("", CType(-1, Object), -1))
         For i As Integer = 0 To ImgFlag.Images.Count - 1
             imgFlagRepo.Items.Add(New DevExpress.XtraEditors.Controls.ImageComboBoxItem("", i, i))
         Next

@@ -106,13 +106,21 @@ Partial Public Class frmMain
             gv.OptionsView.ShowIndicator = False
             For Each col As DevExpress.XtraGrid.Columns.GridColumn In gv.Columns
                 Select Case col.FieldName.ToUpper(Cl_En)
-                    Case "ID", "FILEID", "FOLDERID", "SEID", "SECURITYID", "OWNERID", "USERID", "DOCTYPE", "PATH", "FLAGIMAGEID", "FILESIZE", "SAVEASEXTNAME", "TAG", "GUID"
+                    Case "ID", "FILEID", "FOLDERID", "SEID", "SECURITYID", "OWNERID", "USERID", "DOCTYPE", "PATH", "FLAGIMAGEID", "FILESIZE", "SAVEASEXTNAME", "TAG", "GUID",
+                         "FFID", "ICONID", "CHECKOUTBY", "TOKENID"
                         col.Visible = False
                     Case "ICON", "FLAGICON"
                         col.Width = 24
                         col.Caption = " "
+                        col.ColumnEdit = If(col.FieldName.ToUpper(Cl_En) = "ICON", iconCombo, imgFlagRepo)
                     Case "NAME", "FILENAME" : col.Caption = My.Resources.clsGrid_Cap_FName
                     Case "DISPLAYSIZE" : col.Caption = My.Resources.clsGrid_Cap_DisplaySize
+                    Case "VERSION" : col.Caption = My.Resources.clsGrid_Cap_Version
+                    Case "VERSIONNOTE" : col.Caption = lblVernote.Text
+                    Case "PAGECOUNT" : col.Caption = My.Resources.clsGrid_Cap_PageCount
+                    Case "USERNAME" : col.Caption = My.Resources.clsGrid_UserName
+                    Case "CREATEDDATE" : col.Caption = My.Resources.clsGrid_Cap_CreatedDt
+                    Case "FNAME" : col.Caption = My.Resources.clsGrid_Cap_Location
                 End Select
             Next
             gv.BestFitColumns()

@@ -92,6 +92,11 @@ Public Class FileTemplatesCtrl
             For Each strCol As String In {"TEMPLATEID", "OWNERID", "ALLOWEDIT", "VISIBILITY"}
                 gvTemplates.Columns(strCol).Visible = False
             Next
+            ' The client's words (its Resources.resx: Cap_Name, Cap_Desc, Grid_Cap_Documents, clsGrid_Cap_Owner).
+            gvTemplates.Columns("TEMPLATENAME").Caption = "Name"
+            gvTemplates.Columns("TEMPDESCRIPTION").Caption = "Description"
+            gvTemplates.Columns("FILES").Caption = "Documents"
+            gvTemplates.Columns("OWNER").Caption = "Owner"
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then MsgBox(ex.ToString)

@@ -120,6 +120,8 @@ Public Class MainTests_A_Docs
                 ids.Add(CStr(frm.gvVersion.GetRowCellValue(i, "FILEID")).Trim)
             Next
             Assert.Contains(strId & "V0001", ids)
+            ' Headed in the resources' words, the id and token columns hidden.
+            Assert.Equal({"Version", "Version Note", "Page Count", "User Name", "Created Date", "Size"}, frm.gvVersion.Columns.Cast(Of DevExpress.XtraGrid.Columns.GridColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.VisibleIndex).Select(Function(c) c.HeaderText.Trim).Where(Function(t) t <> "").ToArray)
 
             frm.gvVersion.FocusedRowHandle = ids.IndexOf(strId & "V0001")
             OnDialog("frmMakeCurrent") = Sub(f)

@@ -133,6 +133,12 @@ namespace DevExpress.XtraGrid.Views.Grid
         {
             if (!IsShown) return;
             GridControl.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells);
+            // An image combo's column takes its pictures' width too (the grid measures the text alone).
+            foreach (GridColumn column in Columns)
+            {
+                Image picture = column.ColumnEdit is RepositoryItemImageComboBox combo ? ImageCollection.GetImageListImage(combo.SmallImages, 0) : null;
+                if (picture != null) column.Width = Math.Max(column.Width, picture.Width + 6);
+            }
         }
 
         /// <summary>The column chooser: a window listing the view's columns, ticked when shown; a tick shows or hides its column.</summary>
@@ -289,9 +295,13 @@ namespace DevExpress.XtraGrid.Views.Grid
                 e.Handled = true;
                 return;
             }
-            if (CustomDrawCell == null) return;
-            AppearanceObject look = new AppearanceObject(column.AppearanceCell);
             string text = e.FormattedValue == null ? string.Empty : e.FormattedValue.ToString();
+            if (CustomDrawCell == null)
+            {
+                PaintImageCombo(e, column, text);
+                return;
+            }
+            AppearanceObject look = new AppearanceObject(column.AppearanceCell);
             RowCellCustomDrawEventArgs args = new RowCellCustomDrawEventArgs(e.Graphics, e.CellBounds, look, e.RowIndex, column, GetRowCellValue(e.RowIndex, column), text);
             CustomDrawCell(this, args);
             args.Done();
@@ -301,6 +311,7 @@ namespace DevExpress.XtraGrid.Views.Grid
                 return;
             }
             GridStyle.Apply(look, e.CellStyle);
+            if (PaintImageCombo(e, column, args.DisplayText)) return;
             if (args.DisplayText != text)
             {
                 // The handler changed the text: draw the cell with it.
@@ -309,6 +320,33 @@ namespace DevExpress.XtraGrid.Views.Grid
                 TextRenderer.DrawText(e.Graphics, args.DisplayText, e.CellStyle.Font, e.CellBounds, color, TextFormatFlags.VerticalCenter | TextFormatFlags.Left | TextFormatFlags.EndEllipsis);
                 e.Handled = true;
             }
+        }
+
+        // An image combo's cell (its editor the column's or CustomRowCellEdit's) draws its item's picture, the
+        // item's ImageIndex in SmallImages, then the item's text; centred, the picture alone. A value with no item keeps its text.
+        private bool PaintImageCombo(DataGridViewCellPaintingEventArgs e, GridColumn column, string text)
+        {
+            RepositoryItemImageComboBox combo = CellEdit(e.RowIndex, column, false) as RepositoryItemImageComboBox;
+            DevExpress.XtraEditors.Controls.ImageComboBoxItem item = combo?.Items.GetItem(GetRowCellValue(e.RowIndex, column));
+            if (item == null) return false;
+            bool selected = (e.State & DataGridViewElementStates.Selected) != 0;
+            e.PaintBackground(e.ClipBounds, selected);
+            Rectangle b = e.CellBounds;
+            int x = b.X + 2;
+            Image picture = ImageCollection.GetImageListImage(combo.SmallImages, item.ImageIndex);
+            if (picture != null)
+            {
+                if (combo.GlyphAlignment == HorzAlignment.Center) x = b.X + Math.Max(0, (b.Width - picture.Width) / 2);
+                e.Graphics.DrawImage(picture, x, b.Y + Math.Max(0, (b.Height - picture.Height) / 2), Math.Min(picture.Width, b.Width), Math.Min(picture.Height, b.Height));
+                x += picture.Width + 3;
+            }
+            if (combo.GlyphAlignment != HorzAlignment.Center && !string.IsNullOrEmpty(text))
+            {
+                Color color = selected ? e.CellStyle.SelectionForeColor : e.CellStyle.ForeColor;
+                TextRenderer.DrawText(e.Graphics, text, e.CellStyle.Font, new Rectangle(x, b.Y, Math.Max(0, b.Right - x), b.Height), color, TextFormatFlags.VerticalCenter | TextFormatFlags.Left | TextFormatFlags.EndEllipsis);
+            }
+            e.Handled = true;
+            return true;
         }
 
         private void OnGridCellMouseClick(object sender, DataGridViewCellMouseEventArgs e)
