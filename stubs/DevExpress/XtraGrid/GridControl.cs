@@ -268,14 +268,9 @@ namespace DevExpress.XtraGrid
                 if (!inPlace) Columns.Add(column);
             }
             if (inPlace) foreach (HScrollBar bar in Controls.OfType<HScrollBar>()) bar.Value = bar.Minimum;
-            // Mono sorts display positions with ties in no set order (a column put on another's place may land after it, the
-            // list's icon column after its flag column): shown out of their visible order, every column goes to the end in
-            // turn, the shown ones in their visible order, then the others.
-            GridColumn[] order = wanted.Where(c => c.VisibleIndex >= 0).OrderBy(c => c.VisibleIndex).ToArray();
-            if (order.Where((c, i) => c.DisplayIndex != i).Any())
+            foreach (GridColumn column in wanted.Where(c => c.VisibleIndex >= 0).OrderBy(c => c.VisibleIndex))
             {
-                DataGridViewColumn[] all = order.Concat(Columns.Cast<DataGridViewColumn>().Except(order).OrderBy(c => c.DisplayIndex)).ToArray();
-                for (int i = 0; i < all.Length; i++) all[i].DisplayIndex = Columns.Count + i;
+                if (column.DisplayIndex != Math.Min(column.VisibleIndex, Columns.Count - 1)) column.DisplayIndex = Math.Min(column.VisibleIndex, Columns.Count - 1);
             }
             ShowSortGlyphs();
         }
