@@ -360,6 +360,10 @@ Partial Public Class frmMain
                 AddHandler item.ItemClick, AddressOf FlagItem_ItemClick
                 popFlag.AddItem(item)
             Next
+            ' The designer names Clear Flag and Customize but gives them no caption: the window's resources give it.
+            Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(frmMain))
+            resources.ApplyResources(popupClearFlag, "popupClearFlag")
+            resources.ApplyResources(popCustomiseFlag, "popCustomiseFlag")
             popFlag.AddItem(popupClearFlag).BeginGroup = True
             popFlag.AddItem(popCustomiseFlag)
         Catch ex As Exception
