@@ -88,7 +88,8 @@ Public Class FormsNZ_C_NewUser
             Dim strHit As String = w.AddDocument("Note " & strWord & ".txt", Text.Encoding.ASCII.GetBytes("note"))
             w.Frm.tbtnSearchMain.EditValue = strWord
             GetType(ZenriMex.frmMain).GetMethod("repmruSearch_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.Frm, {Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(w.Frm.repmruSearch.Buttons(0))})
-            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView.RowCount > 0)
+            ' the search tab's list, not the list shown before it (a slow run may check between the two)
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView.RowCount > 0 AndAlso CStr(w.Frm.gvActiveView.GetRowCellValue(0, "ID")).Trim = strHit)
             Assert.Equal(strHit, CStr(w.Frm.gvActiveView.GetRowCellValue(0, "ID")).Trim)
             For Each bar As DevExpress.XtraBars.BarItem In {w.Frm.barFile, w.Frm.barEdit, w.Frm.barView, w.Frm.barTool, w.Frm.barHelp}
                 Assert.True(bar.Enabled, bar.Name)
