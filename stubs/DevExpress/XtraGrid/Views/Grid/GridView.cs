@@ -136,8 +136,11 @@ namespace DevExpress.XtraGrid.Views.Grid
             // An image combo's column takes its pictures' width too (the grid measures the text alone).
             foreach (GridColumn column in Columns)
             {
-                Image picture = column.ColumnEdit is RepositoryItemImageComboBox combo ? ImageCollection.GetImageListImage(combo.SmallImages, 0) : null;
+                RepositoryItemImageComboBox combo = column.ColumnEdit as RepositoryItemImageComboBox;
+                Image picture = combo == null ? null : ImageCollection.GetImageListImage(combo.SmallImages, 0);
                 if (picture != null) column.Width = Math.Max(column.Width, picture.Width + 6);
+                // an ImageList hands out a new copy of its picture each time
+                if (picture != null && combo.SmallImages is ImageList) picture.Dispose();
             }
         }
 
@@ -339,6 +342,7 @@ namespace DevExpress.XtraGrid.Views.Grid
                 if (combo.GlyphAlignment == HorzAlignment.Center) x = b.X + Math.Max(0, (b.Width - picture.Width) / 2);
                 e.Graphics.DrawImage(picture, x, b.Y + Math.Max(0, (b.Height - picture.Height) / 2), Math.Min(picture.Width, b.Width), Math.Min(picture.Height, b.Height));
                 x += picture.Width + 3;
+                if (combo.SmallImages is ImageList) picture.Dispose();
             }
             if (combo.GlyphAlignment != HorzAlignment.Center && !string.IsNullOrEmpty(text))
             {
