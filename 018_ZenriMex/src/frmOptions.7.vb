@@ -243,10 +243,10 @@ Partial Public Class frmOptions
                 objWFUserOption.UseNotification = chkUseNotification.Checked
                 objWFUserOption.FrequencyType = If(chkAlert.Checked, cmbNotifyType.SelectedIndex + 1, CInt(MelranexBL.WFFrequencyType.Immediate))
                 objWFUserOption.FrequencyDay = Math.Max(cmbDay.SelectedIndex, 0)
-                objWFUserOption.FrequencyTime = If(cmbAlertTime.EditValue Is Nothing, "", CDate(cmbAlertTime.EditValue).ToString("HH:mm"))
+                objWFUserOption.FrequencyTime = If(Convert.ToString(cmbAlertTime.EditValue) = "", "", CDate(cmbAlertTime.EditValue).ToString("HH:mm"))
                 objWFUserOption.EnableReminder = chkEnableReminder.Checked
                 objWFUserOption.RemindBefore = CInt(spinRemindBefore.EditValue)
-                objWFUserOption.ReminderTime = If(tmDue.EditValue Is Nothing, "", CDate(tmDue.EditValue).ToString("HH:mm"))
+                objWFUserOption.ReminderTime = If(Convert.ToString(tmDue.EditValue) = "", "", CDate(tmDue.EditValue).ToString("HH:mm"))
                 objWFUserOption.DelegatedTo = If(ChkDelegate.Checked, CStr(cmbUser.EditValue), "")
                 objWFUserOption.DlgFromDate = If(ChkDelegate.Checked AndAlso dtDlgFromDt.EditValue IsNot Nothing, dtDlgFromDt.Text, Nothing)
                 objWFUserOption.DlgToDate = If(ChkDelegate.Checked AndAlso dtDlgTodt.EditValue IsNot Nothing, dtDlgTodt.Text, Nothing)

@@ -3,7 +3,9 @@ Imports Xunit
 
 ' frmOptions' Profiles page (the main window's Tools > Options, the Profiles node clicked in its
 ' tree): one click on the node shows the page with its profiles; a profile edited in its dialog is
-' stored; a profile in use is not deleted when the user declines the warning.
+' stored; a profile in use is not deleted when the user declines the warning. OK after the Workflow
+' page (its times empty on a new database) closes and stores; the Import page's list of the user's
+' watch folders shows only captioned columns.
 Public Class FormsNZ_Opts_Options
     ''' <summary>A profile with one text index (a profile without one shows no name in its dialog).</summary>
     Private Function NewProfile(ByVal k As String) As String
@@ -13,25 +15,32 @@ Public Class FormsNZ_Opts_Options
         Return "PFX" & k
     End Function
 
-    ''' <summary>Opens Options from the main window, clicks its Profiles node, focuses the profile and runs the test's part; then Cancel.</summary>
-    Private Sub OnProfile(ByVal strProfID As String, ByVal act As Action(Of ZenriMex.frmOptions))
+    ''' <summary>Opens Options from the main window, clicks the node of that tag and runs the test's part; then Cancel, unless the window was closed.</summary>
+    Private Sub OnPage(ByVal strTag As String, ByVal act As Action(Of ZenriMex.frmOptions))
         Dim err As Exception = Nothing
         OnDialog("frmOptions") = Sub(f) f.BeginInvoke(Sub()
                                                           Dim frm As ZenriMex.frmOptions = CType(f, ZenriMex.frmOptions)
                                                           Try
-                                                              frm.trvOptions.FocusedNode = frm.trvOptions.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).First(Function(n) CStr(n(0)) = ZenriMex.My.Resources.OptionNode3)
+                                                              frm.trvOptions.FocusedNode = frm.trvOptions.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).First(Function(n) CStr(n.Tag) = strTag)
                                                               GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.trvOptions, {EventArgs.Empty})
-                                                              Assert.Equal(frm.tpProfileProp.Text, frm.lblSelectedBar.Text)
-                                                              frm.gvProfile.FocusedRowHandle = frm.gvProfile.LocateByValue("PROFILEID", strProfID)
                                                               act(frm)
                                                           Catch ex As Exception
                                                               err = ex
                                                           Finally
-                                                              frm.cmdCancel.PerformClick()
+                                                              If frm.DialogResult = DialogResult.None Then frm.cmdCancel.PerformClick()
                                                           End Try
                                                       End Sub)
         ZenriMex.MainModule.objMain.mnuOptions.PerformClick()
         If err IsNot Nothing Then Throw err
+    End Sub
+
+    ''' <summary>Options' Profiles page with the profile focused, and the test's part.</summary>
+    Private Sub OnProfile(ByVal strProfID As String, ByVal act As Action(Of ZenriMex.frmOptions))
+        OnPage("PROFILES", Sub(frm)
+                               Assert.Equal(frm.tpProfileProp.Text, frm.lblSelectedBar.Text)
+                               frm.gvProfile.FocusedRowHandle = frm.gvProfile.LocateByValue("PROFILEID", strProfID)
+                               act(frm)
+                           End Sub)
     End Sub
 
     <Fact>
@@ -85,5 +94,47 @@ Public Class FormsNZ_Opts_Options
         Assert.Equal({DVCommon.ModMain.Message("W11")}, Messages.ToArray)
         Assert.Equal("1", Scalar("SELECT COUNT(*) FROM PROFILE WHERE PROFILEID = @P", "P", strProfID))
         Assert.Equal(strProfID, Scalar("SELECT PROFID FROM FOLDERSTRUCTURE WHERE FOLDERID = @F", "F", strCab).Trim)
+    End Sub
+
+    <Fact>
+    Public Sub OkAfterTheWorkflowPageClosesTheWindowAndStoresItsSettings()
+        StartClient()
+        ' the user's workflow options as on a new database (none stored, so no alert or reminder time)
+        Exec("DELETE FROM WFUSEROPTIONS WHERE USERID = 'UR0001'")
+        Dim blnChecked As Boolean, result As DialogResult
+        OnPage("WORKFLOW", Sub(frm)
+                               frm.chkNewTaskToMe.Checked = Not frm.chkNewTaskToMe.Checked
+                               blnChecked = frm.chkNewTaskToMe.Checked
+                               frm.cmdOk.PerformClick()
+                               result = frm.DialogResult
+                           End Sub)
+        Assert.Equal(DialogResult.OK, result)
+        Assert.Equal(CStr(blnChecked), Scalar("SELECT NEWTASKTOME FROM WFUSEROPTIONS WHERE USERID = 'UR0001'"))
+    End Sub
+
+    <Fact>
+    Public Sub TheImportPagesWatchFolderListShowsOnlyCaptionedColumns()
+        StartClient()
+        Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "lwf" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(strDir)
+        Dim shown As New List(Of String), blnEdit As Boolean
+        OnDialog("frmLocalWFSetting") = Sub(f) f.BeginInvoke(Sub()
+                                                                 Dim dlg As ZenriMex.frmLocalWFSetting = CType(f, ZenriMex.frmLocalWFSetting)
+                                                                 dlg.txtName.Text = Unique("Scans")
+                                                                 dlg.btnPath.Text = strDir
+                                                                 dlg.btnOK.PerformClick()
+                                                             End Sub)
+        Try
+            OnPage("IMPORT", Sub(frm)
+                                 ' (a button that takes no focus: clicked as the mouse does it)
+                                 GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.cmdAddLWF, {EventArgs.Empty})
+                                 shown.AddRange(frm.gvCollectFolder.Columns.Cast(Of DevExpress.XtraGrid.Columns.GridColumn).Where(Function(c) c.Visible).Select(Function(c) c.FieldName))
+                                 blnEdit = frm.cmdEditLWF.Enabled
+                             End Sub)
+        Finally
+            Exec("DELETE FROM WATCHFOLDER WHERE FOLDERPATH = @P", "P", strDir)
+        End Try
+        Assert.Equal({"DELETEFROMSOURCE", "DESCRIPTION", "FOLDERNAME", "FOLDERPATH", "KEEPORIGINALDATE"}, shown.OrderBy(Function(c) c).ToArray)
+        Assert.True(blnEdit)
     End Sub
 End Class
