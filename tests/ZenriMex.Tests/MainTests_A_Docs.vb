@@ -1,7 +1,7 @@
 ﻿Imports Xunit
 
 ' frmMain's commands on the grid's document: Open (J-018m-21), Properties (J-018m-10), Edit Description
-' (J-018m-11), flags (J-018m-33), the version history of the bottom panel (J-018m-29); Change Profile
+' (J-018m-11), flags (J-018m-33) and their pictures, the version history of the bottom panel (J-018m-29); Change Profile
 ' to an auto-filing profile (J-018m-12).
 Public Class MainTests_A_Docs
 
@@ -96,6 +96,32 @@ Public Class MainTests_A_Docs
             OnDialog("frmClearFlag") = Sub(f) CType(f, ZenriMex.frmClearFlag).cmdSave.PerformClick()
             frm.popupClearFlag.PerformClick()
             Assert.Equal("", Scalar("SELECT FLAGID FROM CONTAINER WHERE FILEID = @I", "I", strId))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFlagShowsItsOwnPictureInTheListAndInTheSearchResults()
+        Dim strId As String = Nothing, strDoc As String = Unique("memo") & ".txt"
+        Dim frm As ZenriMex.frmMain = OnDocument(strDoc, "memo", strId)
+        Try
+            Dim intFlag As Integer = CInt(Scalar("SELECT COALESCE(MAX(FLAGID), 0) + 1 FROM FLAGMASTER"))
+            ' a picture other than the flag's id
+            Dim intPicture As Integer = If(intFlag = 3, 4, 3)
+            Exec("INSERT INTO FLAGMASTER (FLAGID, FLGNAME, FLAGIMAGEID) VALUES (@I, @N, @P)", "I", intFlag, "N", Unique("Check"), "P", intPicture)
+            frm.GetType.GetMethod("popFlag_Popup", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.popFlag, EventArgs.Empty})
+            OnDialog("frmMakeCurrent") = Sub(f)
+                                             Dim dlg As ZenriMex.frmMakeCurrent = CType(f, ZenriMex.frmMakeCurrent)
+                                             dlg.tbxSavesearch.Text = "check it"
+                                             dlg.btnOK.PerformClick()
+                                         End Sub
+            frm.popFlag.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).First(Function(i) Equals(i.Tag, intFlag)).PerformClick()
+            ' the folder's list, filled again
+            Assert.Equal(intPicture, CInt(frm.gvActiveView.GetRowCellValue(frm.gvActiveView.LocateByValue("NAME", strDoc), "FLAGICON")))
+            MainTests_B_Search.QuickSearch(frm, strDoc)
+            WaitUntil(Function() CStr(frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso frm.gvActiveView.LocateByValue("NAME", strDoc) >= 0, 30)
+            Assert.Equal(intPicture, CInt(frm.gvActiveView.GetRowCellValue(frm.gvActiveView.LocateByValue("NAME", strDoc), "FLAGICON")))
         Finally
             CloseMain(frm)
         End Try

@@ -7,7 +7,7 @@ Imports Xunit
 ' saved searches runs it again.
 Public Class MainTests_B_Search
     ''' <summary>The search box's search button pressed (its handler as the box's editor raises it) with that text.</summary>
-    Private Shared Sub QuickSearch(ByVal frm As ZenriMex.frmMain, ByVal strText As String)
+    Friend Shared Sub QuickSearch(ByVal frm As ZenriMex.frmMain, ByVal strText As String)
         frm.tbtnSearchMain.EditValue = strText
         GetType(ZenriMex.frmMain).GetMethod("repmruSearch_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
             Invoke(frm, New Object() {Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(frm.repmruSearch.Buttons(0))})

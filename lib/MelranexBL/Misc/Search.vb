@@ -7,7 +7,8 @@ Imports System.Text
 ''' (SPATH) and index conditions (SPROFILE). SEARCHTEXT holds the words; CONDFLG 1 wants all of
 ''' them, 0 any of them, 2 the text as one phrase (quotes around it are dropped). The result has a
 ''' FILE table (FFID, FNAME, FDESC, OWNERID, SEID, VERSIONS, MDDATE, CRDATE, ACDATE, CKOUT, ...,
-''' IDNAMEPATH "id>folder\name"), a SECURITY table of the security IDs met (SECURITYID) and, for the
+''' the flag's FLAGIMAGE and FLGNAME, IDNAMEPATH "idpath>namepath" as GETPATH gives it), a
+''' SECURITY table of the security IDs met (SECURITYID) and, for the
 ''' properties searched or in COI_PROPIDs, a PROPVALUE table (FFID, PROPERTYID, PROPERTYVALUE),
 ''' with their PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) outside a COI search.
 ''' </summary>
@@ -99,8 +100,9 @@ Public Class Search
 
         Dim sql As New StringBuilder("SELECT C.FILEID AS FFID, C.FILENAME AS FNAME, C.FILEDESC AS FDESC, C.OWNERID, C.SECURITYID AS SEID, C.VERSIONS, C.FILEMODIFIEDDATE AS MDDATE, " &
             "C.FILECREATEDDATE AS CRDATE, C.FILEACCESSEDDATE AS ACDATE, C.CHECKOUTBY AS CKOUT, K.USERNAME AS CKNAME, O.USERNAME AS ONAME, C.NOTES, C.VERSIONNOTE, C.PROFID, " &
-            "C.SECTIONID, S.SECTIONNAME, C.DOCUMENTTYPE, C.WFINSTANCEID, C.FILESIZE AS FSIZE, C.LINKTO, C.OCR_FLAG, C.PAGECOUNT AS PAGECOUNTS, C.FLAGID, C.FOLDERID, F.FOLDERNAME " &
-            "FROM CONTAINER C LEFT JOIN FOLDERSTRUCTURE F ON F.FOLDERID=C.FOLDERID LEFT JOIN USERMASTER O ON O.USERID=C.OWNERID " &
+            "C.SECTIONID, S.SECTIONNAME, C.DOCUMENTTYPE, C.WFINSTANCEID, C.FILESIZE AS FSIZE, C.LINKTO, C.OCR_FLAG, C.PAGECOUNT AS PAGECOUNTS, C.FLAGID, C.FOLDERID, " &
+            "M.FLAGIMAGEID AS FLAGIMAGE, M.FLGNAME, (SELECT PATH FROM GETPATH(C.FILEID, 'N')) AS IDNAMEPATH " &
+            "FROM CONTAINER C LEFT JOIN FLAGMASTER M ON M.FLAGID=C.FLAGID LEFT JOIN USERMASTER O ON O.USERID=C.OWNERID " &
             "LEFT JOIN USERMASTER K ON K.USERID=C.CHECKOUTBY LEFT JOIN SECTION S ON S.SECTIONID=C.SECTIONID WHERE COALESCE(C.FILEDELETEFLAG,'N')<>'Y'")
         Dim args As New List(Of Object)
         ' The other criteria: the words, owner, check-out, dates and size.
@@ -191,14 +193,9 @@ Public Class Search
             dtFile.AcceptChanges()
         End If
 
-        dtFile.Columns.Add("IDNAMEPATH", GetType(String))
-        For Each name As String In {"TOKENID", "ICONID", "FLAGIMAGE", "FLGNAME", "DOCID", "SERIESID", "SERIESNAME"}
+        For Each name As String In {"TOKENID", "ICONID", "DOCID", "SERIESID", "SERIESNAME"}
             dtFile.Columns.Add(name, GetType(String))
         Next
-        For Each r As DataRow In dtFile.Rows
-            r("IDNAMEPATH") = Str(r, "FFID") & ">" & Str(r, "FOLDERNAME") & "\" & Str(r, "FNAME")
-        Next
-        dtFile.Columns.Remove("FOLDERNAME")
         ds.Tables.Add(dtFile)
 
         ' The rights of the users and groups on the documents found (one row a user of each security id).
