@@ -631,7 +631,7 @@ Partial Public Class frmServer
     ''' <summary>Watch folders (WF page) or advanced imports (ADVANCEDIMPORT page).</summary>
     Private Sub GetServerWFdata(ByVal blnAdvanced As Boolean)
         Try
-            Dim dt As DataTable = ParamTable("SELECT WFID, FOLDERNAME, FOLDERPATH, INCLUDESUBFOL, DESCRIPTION FROM WATCHFOLDER WHERE ADVANCED = @ADVANCED ORDER BY FOLDERNAME", "ADVANCED", If(blnAdvanced, 1, 0))
+            Dim dt As DataTable = ParamTable("SELECT WFID, FOLDERNAME, FOLDERPATH, INCLUDESUBFOL, DESCRIPTION FROM WATCHFOLDER WHERE ADVANCEDIMPORT = @ADVANCEDIMPORT ORDER BY FOLDERNAME", "ADVANCEDIMPORT", If(blnAdvanced, 1, 0))
             If blnAdvanced Then
                 gdAdvancedImport.DataSource = dt
                 gvAdvancedImport.PopulateColumns()

@@ -59,7 +59,7 @@ Public Class frmWatchFolderWizard
                 txtName.Focus()
                 Exit Sub
             End If
-            objDB.storeProcedureNonQuery("SAVE_WATCHFOLDER", New ArrayList From {"WFID", "FOLDERNAME", "FOLDERPATH", "PROFILEID", "ADVANCED"},
+            objDB.storeProcedureNonQuery("SAVE_WATCHFOLDER", New ArrayList From {"WFID", "FOLDERNAME", "FOLDERPATH", "PROFILEID", "ADVANCEDIMPORT"},
                 New ArrayList From {If(strWFId, ""), txtName.Text.Trim, txtPath.Text.Trim, dtProfiles.Rows(cmbProfile.SelectedIndex)("PROFILEID"), If(blnAdvanced, 1, 0)})
             DialogResult = DialogResult.OK
         Catch ex As Exception

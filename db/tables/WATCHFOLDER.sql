@@ -1,5 +1,5 @@
 -- Watch folders whose files are filed into the vault: the server's (LOCAL_GLOBALWATCHFOLDER 1, or an
--- advanced import when ADVANCED is 1) and the users' own on their computers (0, USERID, COMPUTERNAME).
+-- advanced import when ADVANCEDIMPORT is 1) and the users' own on their computers (0, USERID, COMPUTERNAME).
 -- WFID is a number (the client compares it as one); a server folder is granted through
 -- WATCHFOLDERSECURITY and its files listed in WATCHFILEFOLDERSTRUCTURE. The import settings (index
 -- file, naming, profile) are the server's.
@@ -15,7 +15,7 @@ CREATE TABLE WATCHFOLDER (
     LOCAL_GLOBALWATCHFOLDER BIT DEFAULT 1,
     KEEPORIGINALDATE        BIT DEFAULT 0,
     DELETEFROMSOURCE        BIT DEFAULT 0,
-    ADVANCED                BIT DEFAULT 0,
+    ADVANCEDIMPORT          BIT DEFAULT 0,
     PRESERVEFOL             BIT DEFAULT 0,
     KEEPORIGINALOBJ         BIT DEFAULT 0,
     LASTMODIFYDATETIME      TIMESTAMP,
