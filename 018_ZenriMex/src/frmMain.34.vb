@@ -107,7 +107,7 @@ Partial Public Class frmMain
             For Each col As DevExpress.XtraGrid.Columns.GridColumn In gv.Columns
                 Select Case col.FieldName.ToUpper(Cl_En)
                     Case "ID", "FILEID", "FOLDERID", "SEID", "SECURITYID", "OWNERID", "USERID", "DOCTYPE", "PATH", "FLAGIMAGEID", "FILESIZE", "SAVEASEXTNAME", "TAG", "GUID",
-                         "FFID", "ICONID", "CHECKOUTBY", "TOKENID"
+                         "FFID", "ICONID", "CHECKOUTBY", "TOKENID", "COLUMN1"
                         col.Visible = False
                     Case "ICON", "FLAGICON"
                         col.Width = 24
@@ -121,6 +121,10 @@ Partial Public Class frmMain
                     Case "USERNAME" : col.Caption = My.Resources.clsGrid_UserName
                     Case "CREATEDDATE" : col.Caption = My.Resources.clsGrid_Cap_CreatedDt
                     Case "FNAME" : col.Caption = My.Resources.clsGrid_Cap_Location
+                    Case "EVENTTIME" : col.Caption = My.Resources.clsGrid_Cap_EventTime
+                    Case "EVENT" : col.Caption = My.Resources.clsGrid_Cap_Event
+                    Case "REMARKS" : col.Caption = My.Resources.clsGrid_Cap_Remarks
+                    Case "ACCESS" : col.Caption = My.Resources.clsGrid_Cap_Access
                 End Select
             Next
             gv.BestFitColumns()

@@ -590,6 +590,26 @@ Namespace My.Resources
                 Return ResourceManager.GetString("clsGrid_Cap_Flag", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property clsGrid_Cap_EventTime() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_EventTime", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_Event() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_Event", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_Remarks() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_Remarks", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property clsGrid_Cap_Access() As String
+            Get
+                Return ResourceManager.GetString("clsGrid_Cap_Access", resourceCulture)
+            End Get
+        End Property
         Friend ReadOnly Property prevGrey() As String
             Get
                 Return ResourceManager.GetString("prevGrey", resourceCulture)
