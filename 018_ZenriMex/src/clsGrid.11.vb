@@ -30,7 +30,7 @@ Partial Public Class clsGrid
         End Try
     End Sub
 
-    ''' <summary>The menus, the right-hand panel and the preview follow the row clicked; a right click shows the rows' menu, or the empty area's.</summary>
+    ''' <summary>The menus, the right-hand panel, the information tab and the preview follow the row clicked; a right click shows the rows' menu, or the empty area's.</summary>
     Private Sub gvExplorer_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles gvExplorer.MouseUp, lvexplorer.MouseUp
         Try
             ptDragStart = Point.Empty
@@ -48,6 +48,7 @@ Partial Public Class clsGrid
             If intRow >= 0 Then
                 objMain.ShowRightPanelProfile()
                 objMain.ShowDocumentViewer("")
+                objMain.FillShownBottomTab()
             End If
             If e.Button <> MouseButtons.Right Then Exit Sub
             If intRow >= 0 Then
@@ -137,7 +138,7 @@ Partial Public Class clsGrid
         End Try
     End Sub
 
-    ''' <summary>Moving through the rows by keyboard: the menus, the status bar and the right-hand panel follow.</summary>
+    ''' <summary>Moving through the rows by keyboard: the menus, the status bar, the right-hand panel and the information tab follow.</summary>
     Private Sub gvExplorer_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles gvExplorer.KeyUp, lvexplorer.KeyUp
         Try
             If blnRename Then Exit Sub
@@ -146,6 +147,7 @@ Partial Public Class clsGrid
                     objMain.GridSelectionMenu(False, If(objMain.tcmain.SelectedTabPage.Tag = "<Search>", "F", "E"), "N", True)
                     StatusbarDisplay()
                     objMain.ShowRightPanelProfile()
+                    objMain.FillShownBottomTab()
             End Select
         Catch ex As Exception
             WriteLog(ex.ToString)

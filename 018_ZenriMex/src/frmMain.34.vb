@@ -47,6 +47,17 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The information tab shown follows a row clicked or moved to: dsInfo keeps the tabs' tables of
+    ''' one row, so it is emptied and the tab read for the focused row. With several rows selected
+    ''' the tab is left as it is (TabInformation would focus the first of them, dropping the others).
+    ''' </summary>
+    Public Sub FillShownBottomTab()
+        If Not PnlBottom.Visible OrElse gvActiveView.SelectedRowsCount <> 1 Then Exit Sub
+        dsInfo.Tables.Clear()
+        TabInformation(TabInfo.SelectedTabPage.Name, "")
+    End Sub
+
     ''' <summary>Takes the workflow step of the last row out of the bottom panel and clears the previews.</summary>
     Public Sub ClearWorkflowBottomTab()
         Try
