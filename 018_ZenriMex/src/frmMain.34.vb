@@ -47,6 +47,17 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The information tab shown follows a row clicked or moved to: dsInfo keeps the tabs' tables of
+    ''' one row, so it is emptied and the tab read for the focused row. With several rows selected
+    ''' the tab is left as it is (TabInformation would focus the first of them, dropping the others).
+    ''' </summary>
+    Public Sub FillShownBottomTab()
+        If Not PnlBottom.Visible OrElse gvActiveView.SelectedRowsCount <> 1 Then Exit Sub
+        dsInfo.Tables.Clear()
+        TabInformation(TabInfo.SelectedTabPage.Name, "")
+    End Sub
+
     ''' <summary>Takes the workflow step of the last row out of the bottom panel and clears the previews.</summary>
     Public Sub ClearWorkflowBottomTab()
         Try
@@ -107,7 +118,7 @@ Partial Public Class frmMain
             For Each col As DevExpress.XtraGrid.Columns.GridColumn In gv.Columns
                 Select Case col.FieldName.ToUpper(Cl_En)
                     Case "ID", "FILEID", "FOLDERID", "SEID", "SECURITYID", "OWNERID", "USERID", "DOCTYPE", "PATH", "FLAGIMAGEID", "FILESIZE", "SAVEASEXTNAME", "TAG", "GUID",
-                         "FFID", "ICONID", "CHECKOUTBY", "TOKENID"
+                         "FFID", "ICONID", "CHECKOUTBY", "TOKENID", "COLUMN1"
                         col.Visible = False
                     Case "ICON", "FLAGICON"
                         col.Width = 24
@@ -121,6 +132,10 @@ Partial Public Class frmMain
                     Case "USERNAME" : col.Caption = My.Resources.clsGrid_UserName
                     Case "CREATEDDATE" : col.Caption = My.Resources.clsGrid_Cap_CreatedDt
                     Case "FNAME" : col.Caption = My.Resources.clsGrid_Cap_Location
+                    Case "EVENTTIME" : col.Caption = My.Resources.clsGrid_Cap_EventTime
+                    Case "EVENT" : col.Caption = My.Resources.clsGrid_Cap_Event
+                    Case "REMARKS" : col.Caption = My.Resources.clsGrid_Cap_Remarks
+                    Case "ACCESS" : col.Caption = My.Resources.clsGrid_Cap_Access
                 End Select
             Next
             gv.BestFitColumns()
