@@ -48,7 +48,7 @@ Partial Public Class clsGrid
             If intRow >= 0 Then
                 objMain.ShowRightPanelProfile()
                 objMain.ShowDocumentViewer("")
-                objMain.FillShownBottomTab()
+                objMain.SetTab()
             End If
             If e.Button <> MouseButtons.Right Then Exit Sub
             If intRow >= 0 Then
@@ -147,7 +147,7 @@ Partial Public Class clsGrid
                     objMain.GridSelectionMenu(False, If(objMain.tcmain.SelectedTabPage.Tag = "<Search>", "F", "E"), "N", True)
                     StatusbarDisplay()
                     objMain.ShowRightPanelProfile()
-                    objMain.FillShownBottomTab()
+                    objMain.SetTab()
             End Select
         Catch ex As Exception
             WriteLog(ex.ToString)

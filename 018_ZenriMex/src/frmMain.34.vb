@@ -52,7 +52,7 @@ Partial Public Class frmMain
     ''' one row, so it is emptied and the tab read for the focused row. With several rows selected
     ''' the tab is left as it is (TabInformation would focus the first of them, dropping the others).
     ''' </summary>
-    Public Sub FillShownBottomTab()
+    Public Sub SetTab()
         If Not PnlBottom.Visible OrElse gvActiveView.SelectedRowsCount <> 1 Then Exit Sub
         dsInfo.Tables.Clear()
         TabInformation(TabInfo.SelectedTabPage.Name, "")
