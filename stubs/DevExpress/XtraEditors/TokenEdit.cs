@@ -10,21 +10,49 @@ namespace DevExpress.XtraEditors
 {
     /// <summary>An editor showing its value as tokens (one real label per token, then a text box to type more).
     /// EditValue is the tokens' values joined by ", ". Typing a text and a separator adds a token (in Manual mode any text,
-    /// otherwise a known token's description or value).</summary>
+    /// otherwise a known token's description or value). Its lines wrap, and it grows with them (never below the height
+    /// it was given), as DevExpress's TokenEdit does.</summary>
     public class TokenEdit : BaseEdit
     {
-        readonly FlowLayoutPanel panel = new FlowLayoutPanel { WrapContents = true, AutoScroll = true, BackColor = SystemColors.Window, BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D };
-        readonly TextBox typing = new TextBox { BorderStyle = System.Windows.Forms.BorderStyle.None, Width = 80 };
+        readonly LinesPanel panel = new LinesPanel { WrapContents = true, BackColor = SystemColors.Window, BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D };
+        readonly TextBox typing = new TextBox { BorderStyle = System.Windows.Forms.BorderStyle.None, Width = 80, Margin = new Padding(3, 2, 3, 1) };
         readonly List<Label> tokenLabels = new List<Label>();
+        int givenHeight;
+        bool fitting;
+
+        /// <summary>The tokens' panel, telling when it has placed its lines.</summary>
+        class LinesPanel : FlowLayoutPanel
+        {
+            public event EventHandler Placed;
+            protected override void OnLayout(LayoutEventArgs levent) { base.OnLayout(levent); Placed?.Invoke(this, EventArgs.Empty); }
+        }
 
         public TokenEdit()
         {
             SetInnerControl(panel);
+            panel.Placed += (s, e) => FitLines();
             panel.Controls.Add(typing);
             typing.KeyPress += OnTypingKeyPress;
             typing.KeyDown += (s, e) => { if (e.KeyCode == Keys.Back && typing.Text.Length == 0 && !Properties.ReadOnly) RemoveLast(); };
             typing.Validated += (s, e) => AcceptTyped();
             panel.Click += (s, e) => typing.Focus();
+        }
+
+        protected override void OnSizeChanged(EventArgs e)
+        {
+            if (!fitting) givenHeight = Height;
+            base.OnSizeChanged(e);
+        }
+
+        /// <summary>As tall as the placed lines need, but not below the given height.</summary>
+        void FitLines()
+        {
+            if (fitting || givenHeight == 0) return;
+            int bottom = 0;
+            foreach (Control c in panel.Controls) bottom = Math.Max(bottom, c.Bottom + c.Margin.Bottom);
+            fitting = true;
+            try { Height = Math.Max(givenHeight, bottom + panel.Padding.Bottom + panel.Height - panel.ClientSize.Height); }
+            finally { fitting = false; }
         }
 
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemTokenEdit();
@@ -68,7 +96,8 @@ namespace DevExpress.XtraEditors
                 var l = new Label
                 {
                     Text = token.Description, Tag = token, AutoSize = true, BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle,
-                    BackColor = Color.FromArgb(0xDD, 0xE8, 0xF6), Margin = new Padding(2), Padding = new Padding(2, 1, 2, 1)
+                    BackColor = Color.FromArgb(0xDD, 0xE8, 0xF6), Margin = new Padding(2), Padding = new Padding(2, 1, 2, 1),
+                    UseCompatibleTextRendering = true // (Mono's other rendering sizes a bordered, padded label too low for its text and draws none)
                 };
                 l.Click += (s, e) => Properties.RaiseTokenClick(this, new TokenEditTokenClickEventArgs((TokenEditToken)((Label)s).Tag));
                 l.MouseUp += (s, e) => OnMouseUp(new MouseEventArgs(e.Button, e.Clicks, e.X + ((Label)s).Left + panel.Left, e.Y + ((Label)s).Top + panel.Top, e.Delta));
