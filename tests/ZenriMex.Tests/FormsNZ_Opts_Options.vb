@@ -102,14 +102,22 @@ Public Class FormsNZ_Opts_Options
         ' the user's workflow options as on a new database (none stored, so no alert or reminder time)
         Exec("DELETE FROM WFUSEROPTIONS WHERE USERID = 'UR0001'")
         Dim blnChecked As Boolean, result As DialogResult
-        OnPage("WORKFLOW", Sub(frm)
-                               frm.chkNewTaskToMe.Checked = Not frm.chkNewTaskToMe.Checked
-                               blnChecked = frm.chkNewTaskToMe.Checked
-                               frm.cmdOk.PerformClick()
-                               result = frm.DialogResult
-                           End Sub)
-        Assert.Equal(DialogResult.OK, result)
-        Assert.Equal(CStr(blnChecked), Scalar("SELECT NEWTASKTOME FROM WFUSEROPTIONS WHERE USERID = 'UR0001'"))
+        Dim oldXml As Object = ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT USERSETTING_XML FROM USERMASTER WHERE USERID = 'UR0001'", Nothing, Nothing, True)
+        Try
+            OnPage("WORKFLOW", Sub(frm)
+                                   frm.chkNewTaskToMe.Checked = Not frm.chkNewTaskToMe.Checked
+                                   blnChecked = frm.chkNewTaskToMe.Checked
+                                   frm.cmdOk.PerformClick()
+                                   result = frm.DialogResult
+                               End Sub)
+            Assert.Equal(DialogResult.OK, result)
+            Assert.Equal(CStr(blnChecked), Scalar("SELECT NEWTASKTOME FROM WFUSEROPTIONS WHERE USERID = 'UR0001'"))
+        Finally
+            ' The user's settings as they were (OK stores every page's; the other tests' session reads them).
+            Exec("UPDATE USERMASTER SET USERSETTING_XML = @X WHERE USERID = 'UR0001'", "X", oldXml)
+            Exec("DELETE FROM WFUSEROPTIONS WHERE USERID = 'UR0001'")
+            ZenriMex.MainModule.objUserDefaults = New MelranexBL.MelranexUserSettings.UserSettings("UR0001", MelranexBL.MelranexUserSettings.UserSettings.UseAt.BL)
+        End Try
     End Sub
 
     <Fact>
