@@ -15,6 +15,21 @@ Public Class MainTests_A_Docs
         Return frm
     End Function
 
+    ''' <summary>A new flag with that picture given to the grid's document through the Flag menu (its Popup lists the
+    ''' flags), with the note in frmMakeCurrent; its id.</summary>
+    Private Shared Function FlagFromTheMenu(ByVal frm As ZenriMex.frmMain, ByVal intPicture As Integer, ByVal strNote As String) As Integer
+        Dim intFlag As Integer = CInt(Scalar("SELECT COALESCE(MAX(FLAGID), 0) + 1 FROM FLAGMASTER"))
+        Exec("INSERT INTO FLAGMASTER (FLAGID, FLGNAME, FLAGIMAGEID) VALUES (@I, @N, @P)", "I", intFlag, "N", Unique("Flag"), "P", intPicture)
+        frm.GetType.GetMethod("popFlag_Popup", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.popFlag, EventArgs.Empty})
+        OnDialog("frmMakeCurrent") = Sub(f)
+                                         Dim dlg As ZenriMex.frmMakeCurrent = CType(f, ZenriMex.frmMakeCurrent)
+                                         dlg.tbxSavesearch.Text = strNote
+                                         dlg.btnOK.PerformClick()
+                                     End Sub
+        frm.popFlag.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).First(Function(i) Equals(i.Tag, intFlag)).PerformClick()
+        Return intFlag
+    End Function
+
     <Fact>
     Public Sub OpenDownloadsTheDocumentAndNotesTheView()
         Dim strId As String = Nothing, strDoc As String = Unique("notes") & ".txt"
@@ -78,17 +93,7 @@ Public Class MainTests_A_Docs
         Dim strId As String = Nothing, strDoc As String = Unique("bill") & ".txt"
         Dim frm As ZenriMex.frmMain = OnDocument(strDoc, "bill", strId)
         Try
-            Dim intFlag As Integer = CInt(Scalar("SELECT COALESCE(MAX(FLAGID), 0) + 1 FROM FLAGMASTER"))
-            Exec("INSERT INTO FLAGMASTER (FLAGID, FLGNAME, FLAGIMAGEID) VALUES (@I, @N, 0)", "I", intFlag, "N", Unique("Pay"))
-            ' The Flag menu opens (its Popup lists the flags).
-            frm.GetType.GetMethod("popFlag_Popup", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.popFlag, EventArgs.Empty})
-            Dim item As DevExpress.XtraBars.BarItem = frm.popFlag.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).First(Function(i) Equals(i.Tag, intFlag))
-            OnDialog("frmMakeCurrent") = Sub(f)
-                                             Dim dlg As ZenriMex.frmMakeCurrent = CType(f, ZenriMex.frmMakeCurrent)
-                                             dlg.tbxSavesearch.Text = "pay by Friday"
-                                             dlg.btnOK.PerformClick()
-                                         End Sub
-            item.PerformClick()
+            Dim intFlag As Integer = FlagFromTheMenu(frm, 0, "pay by Friday")
             Assert.Equal(CStr(intFlag), Scalar("SELECT FLAGID FROM CONTAINER WHERE FILEID = @I", "I", strId))
             Assert.Equal("pay by Friday", Scalar("SELECT REMARKS FROM AUDITEVENT WHERE FILEID = @I AND EVENTID = @E", "I", strId, "E", CInt(ZenriMex.MainModule.AuditEvent.AssignFlag)))
 
@@ -106,17 +111,9 @@ Public Class MainTests_A_Docs
         Dim strId As String = Nothing, strDoc As String = Unique("memo") & ".txt"
         Dim frm As ZenriMex.frmMain = OnDocument(strDoc, "memo", strId)
         Try
-            Dim intFlag As Integer = CInt(Scalar("SELECT COALESCE(MAX(FLAGID), 0) + 1 FROM FLAGMASTER"))
             ' a picture other than the flag's id
-            Dim intPicture As Integer = If(intFlag = 3, 4, 3)
-            Exec("INSERT INTO FLAGMASTER (FLAGID, FLGNAME, FLAGIMAGEID) VALUES (@I, @N, @P)", "I", intFlag, "N", Unique("Check"), "P", intPicture)
-            frm.GetType.GetMethod("popFlag_Popup", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.popFlag, EventArgs.Empty})
-            OnDialog("frmMakeCurrent") = Sub(f)
-                                             Dim dlg As ZenriMex.frmMakeCurrent = CType(f, ZenriMex.frmMakeCurrent)
-                                             dlg.tbxSavesearch.Text = "check it"
-                                             dlg.btnOK.PerformClick()
-                                         End Sub
-            frm.popFlag.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).First(Function(i) Equals(i.Tag, intFlag)).PerformClick()
+            Dim intPicture As Integer = If(CInt(Scalar("SELECT COALESCE(MAX(FLAGID), 0) + 1 FROM FLAGMASTER")) = 3, 4, 3)
+            FlagFromTheMenu(frm, intPicture, "check it")
             ' the folder's list, filled again
             Assert.Equal(intPicture, CInt(frm.gvActiveView.GetRowCellValue(frm.gvActiveView.LocateByValue("NAME", strDoc), "FLAGICON")))
             MainTests_B_Search.QuickSearch(frm, strDoc)
