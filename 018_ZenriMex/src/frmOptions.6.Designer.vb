@@ -1868,6 +1868,7 @@ Partial Class frmOptions
         'gpEmailAlert
         '
         Me.gpEmailAlert.AllowHtmlText = True
+        Me.gpEmailAlert.Controls.Add(Me.cmdAddNew)
         Me.gpEmailAlert.Controls.Add(Me.cmdDelete)
         Me.gpEmailAlert.Controls.Add(Me.cmbEdit)
         Me.gpEmailAlert.Controls.Add(Me.gdAlert)

@@ -98,6 +98,12 @@ Partial Public Class frmOptions
         dsAlerts = objDB.cmdDataset("SELECT ALERTID, ALERTNAME, ALERTTYPE, ALERTDAY, ALERTTIME FROM USERALERTS WHERE USERID='" & Replace(strUserId, "'", "''") & "' ORDER BY ALERTNAME")
         gdAlert.DataSource = dsAlerts.Tables(0)
         gvAlert.Columns("ALERTID").Visible = False
+        gvAlert.Columns("ALERTNAME").Caption = My.Resources.Cap_Name
+        gvAlert.Columns("ALERTTYPE").Caption = My.Resources.Alert_Cap_Type
+        gvAlert.Columns("ALERTDAY").Caption = My.Resources.Alert_Cap_Day
+        gvAlert.Columns("ALERTTIME").Caption = My.Resources.Alert_Cap_Time
+        gvAlert.Columns("ALERTTIME").DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
+        gvAlert.Columns("ALERTTIME").DisplayFormat.FormatString = "t"
         repcmbType.Items.Clear()
         repcmbType.Items.AddRange(New Object() {"Immediate", "Daily", "Weekly"})
         repcmbDay = New DevExpress.XtraEditors.Repository.RepositoryItemComboBox

@@ -4,8 +4,9 @@ Imports Xunit
 ' frmOptions' Profiles page (the main window's Tools > Options, the Profiles node clicked in its
 ' tree): one click on the node shows the page with its profiles; a profile edited in its dialog is
 ' stored; a profile in use is not deleted when the user declines the warning. OK after the Workflow
-' page (its times empty on a new database) closes and stores; the Import page's list of the user's
-' watch folders shows only captioned columns.
+' page (its times empty on a new database) closes and stores, a time typed into an empty box among
+' them; the Alerts page's Add New makes an alert; the Import page's list of the user's watch folders
+' shows only captioned columns.
 Public Class FormsNZ_Opts_Options
     ''' <summary>A profile with one text index (a profile without one shows no name in its dialog).</summary>
     Private Function NewProfile(ByVal k As String) As String
@@ -96,28 +97,67 @@ Public Class FormsNZ_Opts_Options
         Assert.Equal(strProfID, Scalar("SELECT PROFID FROM FOLDERSTRUCTURE WHERE FOLDERID = @F", "F", strCab).Trim)
     End Sub
 
-    <Fact>
-    Public Sub OkAfterTheWorkflowPageClosesTheWindowAndStoresItsSettings()
-        StartClient()
-        ' the user's workflow options as on a new database (none stored, so no alert or reminder time)
-        Exec("DELETE FROM WFUSEROPTIONS WHERE USERID = 'UR0001'")
-        Dim blnChecked As Boolean, result As DialogResult
+    ''' <summary>Options on that page, the test's part, OK, then the test's checks of what was stored; the user's settings and
+    ''' workflow options are put back afterwards (OK stores every page's; the other tests' session reads them).</summary>
+    Private Sub OkOnPage(ByVal strTag As String, ByVal act As Action(Of ZenriMex.frmOptions), ByVal check As Action)
+        Dim result As DialogResult
         Dim oldXml As Object = ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT USERSETTING_XML FROM USERMASTER WHERE USERID = 'UR0001'", Nothing, Nothing, True)
         Try
-            OnPage("WORKFLOW", Sub(frm)
-                                   frm.chkNewTaskToMe.Checked = Not frm.chkNewTaskToMe.Checked
-                                   blnChecked = frm.chkNewTaskToMe.Checked
-                                   frm.cmdOk.PerformClick()
-                                   result = frm.DialogResult
-                               End Sub)
+            OnPage(strTag, Sub(frm)
+                               act(frm)
+                               frm.cmdOk.PerformClick()
+                               result = frm.DialogResult
+                           End Sub)
             Assert.Equal(DialogResult.OK, result)
-            Assert.Equal(CStr(blnChecked), Scalar("SELECT NEWTASKTOME FROM WFUSEROPTIONS WHERE USERID = 'UR0001'"))
+            check()
         Finally
-            ' The user's settings as they were (OK stores every page's; the other tests' session reads them).
             Exec("UPDATE USERMASTER SET USERSETTING_XML = @X WHERE USERID = 'UR0001'", "X", oldXml)
             Exec("DELETE FROM WFUSEROPTIONS WHERE USERID = 'UR0001'")
             ZenriMex.MainModule.objUserDefaults = New MelranexBL.MelranexUserSettings.UserSettings("UR0001", MelranexBL.MelranexUserSettings.UserSettings.UseAt.BL)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub OkAfterTheWorkflowPageClosesTheWindowAndStoresItsSettingsAndATimeTypedIntoAnEmptyBox()
+        StartClient()
+        ' the user's workflow options as on a new database (none stored, so no alert or reminder time)
+        Exec("DELETE FROM WFUSEROPTIONS WHERE USERID = 'UR0001'")
+        Dim blnChecked As Boolean
+        OkOnPage("WORKFLOW", Sub(frm)
+                                 frm.chkNewTaskToMe.Checked = Not frm.chkNewTaskToMe.Checked
+                                 blnChecked = frm.chkNewTaskToMe.Checked
+                                 ' a daily summary; its empty time box clicked and a time typed into it
+                                 frm.chkAlert.Checked = True
+                                 frm.cmbNotifyType.SelectedIndex = 0
+                                 Xdo("windowfocus " & frm.Handle.ToInt64 & " " & MoveTo(frm.cmbAlertTime, New Drawing.Rectangle(0, 0, 16, frm.cmbAlertTime.Height)) & " click 1")
+                                 Xdo("key 1 4 Right 3 0")
+                             End Sub,
+                 Sub()
+                     Assert.Equal(CStr(blnChecked), Scalar("SELECT NEWTASKTOME FROM WFUSEROPTIONS WHERE USERID = 'UR0001'"))
+                     Assert.Equal("14:30", Scalar("SELECT FREQUENCYTIME FROM WFUSEROPTIONS WHERE USERID = 'UR0001'"))
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddNewOnTheAlertsPageMakesAnAlertShownUnderCaptions()
+        StartClient()
+        Dim strName As String = Unique("Morning")
+        Dim captions As New List(Of String), strTime As String = Nothing
+        Try
+            OkOnPage("ALERTS", Sub(frm)
+                                   Xdo("windowfocus " & frm.Handle.ToInt64 & " " & MoveTo(frm.cmdAddNew, frm.cmdAddNew.ClientRectangle) & " click 1")
+                                   frm.gvAlert.SetFocusedRowCellValue("ALERTNAME", strName)
+                                   frm.gvAlert.SetFocusedRowCellValue("ALERTTYPE", "Daily")
+                                   frm.gvAlert.SetFocusedRowCellValue("ALERTTIME", Date.Today.AddHours(9.25))
+                                   captions.AddRange(frm.gvAlert.Columns.Cast(Of DevExpress.XtraGrid.Columns.GridColumn).Where(Function(c) c.Visible).Select(Function(c) c.Caption))
+                                   strTime = frm.gvAlert.GetRowCellDisplayText(frm.gvAlert.FocusedRowHandle, "ALERTTIME")
+                               End Sub,
+                     Sub() Assert.Equal("Daily 09:15", Scalar("SELECT ALERTTYPE || ' ' || SUBSTRING(CAST(ALERTTIME AS VARCHAR(30)) FROM 12 FOR 5) FROM USERALERTS WHERE ALERTNAME = @N", "N", strName)))
+        Finally
+            Exec("DELETE FROM USERALERTS WHERE ALERTNAME = @N", "N", strName)
+        End Try
+        Assert.Equal({"Name", "Frequency", "Day", "Time"}, captions.ToArray)
+        Assert.Equal(Date.Today.AddHours(9.25).ToString("t"), strTime)
     End Sub
 
     <Fact>

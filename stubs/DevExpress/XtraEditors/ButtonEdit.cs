@@ -72,6 +72,8 @@ namespace DevExpress.XtraEditors
             {
                 if (!eb.Visible) continue;
                 if (HasOwnDropDownButton && (eb.Kind == ButtonPredefines.Combo || eb.Kind == ButtonPredefines.DropDown || eb.Kind == ButtonPredefines.SpinUp || eb.Kind == ButtonPredefines.SpinDown)) continue;
+                // A spin editor's first button is its spin button, drawn by the inner control's own arrows.
+                if (this is BaseSpinEdit && Properties.Buttons[0] == eb) continue;
                 var btn = new GlyphButton
                 {
                     Dock = eb.IsLeft ? DockStyle.Left : DockStyle.Right,

@@ -12,11 +12,38 @@ namespace DevExpress.XtraEditors
         public TimeEdit()
         {
             var dp = Picker;
-            dp.ValueChanged += (s, e) => { if (!UpdatingInner) SetEditValue(dp.Value, false); };
+            dp.ValueChanged += (s, e) => { if (!UpdatingInner && !dp.Waking) SetEditValue(dp.Value, false); };
         }
 
-        protected override Control CreateInner() => new DateTimePicker { Format = DateTimePickerFormat.Custom, ShowUpDown = true };
-        DateTimePicker Picker => (DateTimePicker)InnerControl;
+        protected override Control CreateInner() => new TimePicker { Owner = this, Format = DateTimePickerFormat.Custom, ShowUpDown = true };
+        TimePicker Picker => (TimePicker)InnerControl;
+
+        /// <summary>The picker. An empty one shows no fields; a click or key first gives it the time format at 00:00,
+        /// with its first part selected, so spinning and typing start there. The value stays empty until a part changes.</summary>
+        class TimePicker : DateTimePicker
+        {
+            internal TimeEdit Owner;
+            internal bool Waking;
+
+            void Wake()
+            {
+                if (CustomFormat != " ") return;
+                Waking = true;
+                try
+                {
+                    Value = DateTime.Today;
+                    CustomFormat = Owner.Properties.TimeFormatString;
+                    Refresh();
+                    // Mono's picker spins and types into its selected part only; a Right key selects the first.
+                    base.OnKeyDown(new KeyEventArgs(Keys.Right));
+                }
+                finally { Waking = false; }
+            }
+
+            protected override void OnMouseDown(MouseEventArgs e) { Wake(); base.OnMouseDown(e); }
+            protected override void OnKeyDown(KeyEventArgs e) { Wake(); base.OnKeyDown(e); }
+            protected override void OnLostFocus(EventArgs e) { base.OnLostFocus(e); Owner.RefreshInner(); }
+        }
 
         protected override RepositoryItem CreateRepositoryItem() => new RepositoryItemTimeEdit();
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]

@@ -605,6 +605,21 @@ Namespace My.Resources
                 Return ResourceManager.GetString("clsGrid_Cap_Remarks", resourceCulture)
             End Get
         End Property
+        Friend ReadOnly Property Alert_Cap_Type() As String
+            Get
+                Return ResourceManager.GetString("Alert_Cap_Type", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Alert_Cap_Day() As String
+            Get
+                Return ResourceManager.GetString("Alert_Cap_Day", resourceCulture)
+            End Get
+        End Property
+        Friend ReadOnly Property Alert_Cap_Time() As String
+            Get
+                Return ResourceManager.GetString("Alert_Cap_Time", resourceCulture)
+            End Get
+        End Property
         Friend ReadOnly Property clsGrid_Cap_Access() As String
             Get
                 Return ResourceManager.GetString("clsGrid_Cap_Access", resourceCulture)
