@@ -4,7 +4,7 @@ Imports Xunit
 ' The main window's searches (J-018m-52): the quick search box of the tool bar lists the vault's
 ' documents whose name holds the text in the search tab, and so does Advanced Search; Save Search
 ' (J-018m-53) of the After Search panel stores the advanced search, and a double click on it in the
-' saved searches runs it again.
+' saved searches runs it again. Its Date finds by the days or the dates chosen.
 Public Class MainTests_B_Search
     ''' <summary>The search box's search button pressed (its handler as the box's editor raises it) with that text.</summary>
     Friend Shared Sub QuickSearch(ByVal frm As ZenriMex.frmMain, ByVal strText As String)
@@ -85,6 +85,43 @@ Public Class MainTests_B_Search
             MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit))
             Assert.Equal("<Search>", CStr(w.Frm.tcmain.SelectedTabPage.Tag))
             Assert.Contains(strHit, GridIds(w.Frm))
+        End Using
+    End Sub
+    <Fact>
+    Public Sub AdvancedSearchByDateTakesTheChosenDaysOrDates()
+        Using w As New MainBWindow("Search dates")
+            Dim strWord As String = "Zd" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strNew As String = w.AddDocument("Memo " & strWord & ".pdf", IO.File.ReadAllBytes(NewPdf("memo")))
+            Dim strOld As String = w.AddDocument("Memo " & strWord & " old.pdf", IO.File.ReadAllBytes(NewPdf("memo")))
+            ' (the dates left as they open, today, would find neither)
+            Exec("UPDATE CONTAINER SET FILECREATEDDATE = @D WHERE FILEID = @I", "D", Date.Now.AddDays(-2), "I", strNew)
+            Exec("UPDATE CONTAINER SET FILECREATEDDATE = @D WHERE FILEID = @I", "D", Date.Now.AddDays(-10), "I", strOld)
+            ' Advanced Search: the name and Date ticked, "In the last" clicked (3 days), then for the second search also
+            ' "From" clicked back (12 to 8 days ago)
+            Dim Search = Sub(blnFrom As Boolean, strFound As String)
+                             OnDialog("frmSearch") = Sub(f)
+                                                         Dim frm As ZenriMex.frmSearch = CType(f, ZenriMex.frmSearch)
+                                                         frm.mruSearchText.Text = strWord
+                                                         frm.cbkFileName.Checked = True
+                                                         frm.cbkDate.Checked = True
+                                                         frm.rdoDays.Controls(0).Controls.OfType(Of RadioButton).Single.PerformClick()
+                                                         frm.spnDays.Value = 3
+                                                         If blnFrom Then
+                                                             frm.rdoDate.Controls(0).Controls.OfType(Of RadioButton).Single.PerformClick()
+                                                             frm.dtpFrom.EditValue = Today.AddDays(-12)
+                                                             frm.dtpThrough.EditValue = Today.AddDays(-8)
+                                                         End If
+                                                         frm.BeginInvoke(New Action(Sub() frm.cmdSearch_Click(frm, EventArgs.Empty)))
+                                                     End Sub
+                             w.Frm.mnuSearch.PerformClick()
+                             MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strFound), 20)
+                         End Sub
+            Search(False, strNew)
+            Assert.Contains(strNew, GridIds(w.Frm))
+            Assert.DoesNotContain(strOld, GridIds(w.Frm))
+            Search(True, strOld)
+            Assert.Contains(strOld, GridIds(w.Frm))
+            Assert.DoesNotContain(strNew, GridIds(w.Frm))
         End Using
     End Sub
 End Class

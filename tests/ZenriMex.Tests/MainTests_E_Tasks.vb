@@ -3,7 +3,8 @@
 ' The main window's task lists (J-018m-57): Tasks of the tool bar lists the tasks sent to the user
 ' in a tab of its own; Edit, Delete and Priority of the task tool bar (shown in the tasks only) and
 ' Mark Done of the list's menu work on the list's focused task. The calendar (J-018m-60) shows the
-' tasks on their due dates; a task's reminder (J-018m-59) shows when the main window opens.
+' tasks on their due dates; a task's reminder (J-018m-59) shows when the main window opens, and its
+' time when the task is opened again.
 Public Class MainTests_E_Tasks
     ''' <summary>A pending task from one user to another (TASKROUTING), new to its receiver.</summary>
     Private Shared Function SentTask(ByVal strOwner As String, ByVal strUser As String) As String
@@ -66,6 +67,24 @@ Public Class MainTests_E_Tasks
                                            End Sub)
             w.ClickBar(w.Frm.tbtnEditTask)
             Assert.Equal("N", Scalar("SELECT NEWTASKFLAG FROM TASKROUTING WHERE TASKID = @T", "T", strTask))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditTaskShowsThePersonalTasksReminderTime()
+        Using w As New MainBWindow("Tasks E")
+            Dim strTask As String = "TK" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
+            Exec("INSERT INTO TASK (TASKID, TASKTITLE, DUEDATE, CREATIONDATE, PRIORITY, REMINDERDATE, REMINDERTIME, OWNERID, STATUS) " &
+                 "VALUES (@T, @N, @D, CURRENT_TIMESTAMP, 'N', @D, '22:45', 'UR0001', 'C')", "T", strTask, "N", Unique("Call the broker"), "D", Today.AddDays(30))
+            ShowTask(w, 2, strTask)
+            Dim strShown As String = Nothing
+            OnDialog("frmNewTask") = Later(Sub(f)
+                                               strShown = CType(f, ZenriMex.frmNewTask).dtpReminderTime.Text
+                                               CType(f, ZenriMex.frmNewTask).cmdCancel.PerformClick()
+                                               If f.Visible Then f.Close()
+                                           End Sub)
+            w.ClickBar(w.Frm.tbtnEditTask)
+            Assert.Equal("22:45", Date.Parse(strShown).ToString("HH:mm"))
         End Using
     End Sub
 

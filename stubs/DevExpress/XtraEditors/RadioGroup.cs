@@ -15,7 +15,7 @@ namespace DevExpress.XtraEditors
     {
         readonly Panel panel = new Panel();
         readonly List<RadioButton> buttons = new List<RadioButton>();
-        int lastIndex = -1, selectedIndex = -1; // selectedIndex: the item chosen (items may share a value, e.g. Nothing)
+        int lastIndex = -1, selectedIndex = -2; // selectedIndex: the item chosen (items may share a value, e.g. Nothing); -1 cleared, -2 none set
 
         public RadioGroup()
         {
@@ -42,11 +42,11 @@ namespace DevExpress.XtraEditors
 
         public int SelectedIndex
         {
-            get => selectedIndex >= 0 && selectedIndex < Properties.Items.Count && RadioGroupItemCollection.ValuesEqual(Properties.Items[selectedIndex].Value, EditValue) ? selectedIndex : Properties.Items.GetItemIndexByValue(EditValue);
+            get => selectedIndex == -1 && EditValue == null ? -1 : selectedIndex >= 0 && selectedIndex < Properties.Items.Count && RadioGroupItemCollection.ValuesEqual(Properties.Items[selectedIndex].Value, EditValue) ? selectedIndex : Properties.Items.GetItemIndexByValue(EditValue);
             set
             {
                 lastIndex = SelectedIndex;
-                selectedIndex = value >= 0 && value < Properties.Items.Count ? value : -1;
+                selectedIndex = Math.Max(-1, Math.Min(value, Properties.Items.Count - 1)); // -1 clears; past the last: the last
                 EditValue = selectedIndex >= 0 ? Properties.Items[selectedIndex].Value : null;
                 RaiseSelectedIndexChanged();
             }

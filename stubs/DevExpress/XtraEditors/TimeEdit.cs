@@ -69,7 +69,7 @@ namespace DevExpress.XtraEditors
             }
         }
 
-        public override string Text { get => Picker.Text; set => EditValue = value; }
+        public override string Text { get => EditValue is DateTime ? Picker.Text : ""; set => EditValue = value; }
 
         protected override void ApplyProperties()
         {
@@ -80,8 +80,14 @@ namespace DevExpress.XtraEditors
         protected override void UpdateInnerControl()
         {
             var dp = Picker;
-            if (EditValue is DateTime d && d >= dp.MinDate && d <= dp.MaxDate) { dp.CustomFormat = Properties.TimeFormatString; if (dp.Value != d) dp.Value = d; }
+            if (EditValue is DateTime d)
+            {
+                if (d < dp.MinDate || d > dp.MaxDate) d = DateTime.Today.Add(d.TimeOfDay); // the picker's range: its time of day is shown
+                dp.CustomFormat = Properties.TimeFormatString;
+                if (dp.Value != d) dp.Value = d;
+            }
             else dp.CustomFormat = " ";
+            dp.Invalidate();
         }
     }
 }
