@@ -1,6 +1,7 @@
 // Stand-in for the DevExpress WinForms suite (not served by any registry): DateEdit.
 using System;
 using System.ComponentModel;
+using System.Drawing;
 using System.Globalization;
 using System.Windows.Forms;
 using DevExpress.XtraEditors.Popup;
@@ -67,7 +68,7 @@ namespace DevExpress.XtraEditors
         {
             if (window == null)
             {
-                calendar = new MonthCalendar { MaxSelectionCount = 1, Font = Font };
+                calendar = new MonthCalendar { MaxSelectionCount = 1, Font = CalendarFont(Font) };
                 calendar.DateSelected += (s, e) => { EditValue = e.Start; ClosePopup(); };
                 window = new PopupBaseForm(calendar);
                 window.PopupClosed += (s, e) => OnPopupWindowClosed(PopupCloseMode.Normal, true);
@@ -76,6 +77,21 @@ namespace DevExpress.XtraEditors
             var day = DateTime == DateTime.MinValue ? DateTime.Today : DateTime;
             calendar.SetDate(day < calendar.MinDate ? calendar.MinDate : day);
             window.ShowUnder(this, calendar.Size);
+        }
+
+        /// <summary>Mono's calendar makes its day cells as high as its font's Height and draws no day whose text is taller
+        /// (DejaVu Sans at 8.25 pt draws none): the editor's font, a quarter point smaller till a day fits.</summary>
+        static Font CalendarFont(Font font)
+        {
+            using (var bmp = new Bitmap(1, 1))
+            using (var g = Graphics.FromImage(bmp))
+                for (float size = font.SizeInPoints; size > 6; size -= 0.25f)
+                {
+                    var f = new Font(font.FontFamily, size, font.Style);
+                    if (g.MeasureString("30", f).Height <= f.Height) return f;
+                    f.Dispose();
+                }
+            return font;
         }
 
         protected override void Dispose(bool disposing)
