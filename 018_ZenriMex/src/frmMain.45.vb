@@ -293,7 +293,6 @@ Partial Public Class frmMain
             Next
             nodRoot.Expanded = True
             trvSearch.EndUnboundLoad()
-            dsSaveSearch = Nothing
         Catch ex As Exception
             WriteLog(ex.ToString)
         End Try
@@ -424,7 +423,6 @@ Partial Public Class frmMain
     Private Sub cmdSaveSearch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSaveSearch.Click
         Try
             If tcmain.SelectedTabPage Is Nothing OrElse CStr(tcmain.SelectedTabPage.Tag & "") <> "<Search>" Then Exit Sub
-            If objSearch IsNot Nothing AndAlso Not objSearch.IsDisposed Then objSearch.FillSaveSearch()
             strSaveSearchNo = ""
             Using frm As New frmSaveSearch(False, False)
                 If frm.ShowDialog(Me) = DialogResult.OK Then
@@ -442,10 +440,23 @@ Partial Public Class frmMain
         cmdSaveSearch_Click(cmdSaveSearch, EventArgs.Empty)
     End Sub
 
-    ''' <summary>Refine Search: the search the selected tab shows, back in the search dialog to be changed and run again.</summary>
+    ''' <summary>
+    ''' Refine Search: the search the selected tab shows (its criteria kept in dsSaveSearch), back in the search dialog
+    ''' to be changed and run again; a tab whose search has not ended (the result count's Abort) keeps its dialog.
+    ''' </summary>
     Private Sub cmdRefineSrch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdRefineSrch.Click
         Try
-            If objSearch IsNot Nothing AndAlso Not objSearch.IsDisposed Then
+            Dim strTab As String = "SEARCHTAB = '" & tcmain.SelectedTabPage.Name.Replace("'", "''") & "'"
+            If tcmain.SelectedTabPage.Controls.Count > 0 AndAlso dsSaveSearch IsNot Nothing AndAlso dsSaveSearch.Tables.Contains("SAVESEARCH") AndAlso dsSaveSearch.Tables("SAVESEARCH").Select(strTab).Length > 0 Then
+                Dim ds As New DataSet
+                ds.Tables.Add(New DataView(dsSaveSearch.Tables("SAVESEARCH"), strTab, "", DataViewRowState.CurrentRows).ToTable)
+                ds.Tables.Add(New DataView(dsSaveSearch.Tables("SSPROFILE"), strTab, "", DataViewRowState.CurrentRows).ToTable)
+                strSaveSearchNo = CStr(ds.Tables(0).Rows(0)("SSNO") & "")
+                If objSearch IsNot Nothing AndAlso Not objSearch.IsDisposed Then objSearch.Dispose()
+                objSearch = New frmSearch(">", False, True)
+                SetSearchCriteria(ds, objSearch, True)
+                objSearch.ShowDialog(Me)
+            ElseIf objSearch IsNot Nothing AndAlso Not objSearch.IsDisposed Then
                 objSearch.ShowDialog(Me)
             Else
                 objSearch = New frmSearch(">", False, True)

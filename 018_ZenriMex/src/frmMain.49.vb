@@ -59,6 +59,7 @@ Partial Public Class frmMain
                 hstfrmPdfEditor(strId) = frm
                 frm.Show()
             End If
+            frmobjpdfeditor = frm
             If e IsNot Nothing AndAlso (e.Item Is popReorderGrid OrElse e.Item Is tbtnsubReorderPages) Then frm.tbtnReorder.PerformClick()
         Catch ex As Exception
             WriteLog(ex.ToString)

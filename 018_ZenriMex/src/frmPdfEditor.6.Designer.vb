@@ -17,7 +17,7 @@ Partial Class frmPdfEditor
     Friend WithEvents btnFFEdit As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents mnuAllPagesExtract As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents popExtract As DevExpress.XtraBars.PopupMenu
-    Friend WithEvents AxVSPDFEdit1 As AxVSPDFEditorX.AxVSPDFEdit
+    Public WithEvents AxVSPDFEdit1 As AxVSPDFEditorX.AxVSPDFEdit
     Friend WithEvents txtappcontents As DevExpress.XtraEditors.MemoEdit
     Friend WithEvents txtsubject As DevExpress.XtraEditors.TextEdit
     Friend WithEvents txttitle As DevExpress.XtraEditors.TextEdit

@@ -1,7 +1,8 @@
 Imports Xunit
 
 ' frmPdfEditor's check-in (J-018-N17): the grid's PDF opened for editing from the main window's
-' PDF > Reorder (checked out into the user's check-out folder), a page rotated, then Check In.
+' PDF > Reorder (checked out into the user's check-out folder), a page rotated, then Check In; its
+' Edit > Search finds a word in it.
 Public Class FormsNZ_Pdf_PdfEditor
     ''' <summary>A two-page PDF named strName in a new cabinet, shown and selected in the main window's grid; its id, and its content in original.</summary>
     Friend Shared Function SelectedPdf(ByVal frm As ZenriMex.frmMain, ByVal strName As String, ByRef original() As Byte) As String
@@ -56,6 +57,30 @@ Public Class FormsNZ_Pdf_PdfEditor
             For Each editor As Form In editors
                 If Not editor.IsDisposed Then editor.Dispose()
             Next
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EditSearchGoesToThePageTheWordStandsOn()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim editor As ZenriMex.frmPdfEditor = Nothing
+        Try
+            Dim original() As Byte = Nothing
+            SelectedPdf(frm, "pages", original)
+            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+            OnDialog("frmPDFReorderAdv") = Sub(f) f.DialogResult = DialogResult.Cancel
+            frm.popReorderGrid.PerformClick()
+            editor = Application.OpenForms.OfType(Of ZenriMex.frmPdfEditor).Single
+            ' Edit > Search: Forward, the second page's word
+            editor.btnSearch.PerformClick()
+            Dim find As ZenriMex.frmpdfFind = Application.OpenForms.OfType(Of ZenriMex.frmpdfFind).Single
+            find.rgrpDirection.SelectedIndex = 0
+            find.mruFind.Text = "bravo"
+            find.btnSearch.PerformClick()
+            Assert.Equal(2, editor.AxVSPDFEdit1.CurrentPage)
+        Finally
+            If editor IsNot Nothing AndAlso Not editor.IsDisposed Then editor.Dispose()
             CloseMain(frm)
         End Try
     End Sub

@@ -4,7 +4,8 @@ Imports Xunit
 ' The main window's searches (J-018m-52): the quick search box of the tool bar lists the vault's
 ' documents whose name holds the text in the search tab, and so does Advanced Search; Save Search
 ' (J-018m-53) of the After Search panel stores the advanced search, and a double click on it in the
-' saved searches runs it again. Its Date finds by the days or the dates chosen.
+' saved searches runs it again. Its Date finds by the days or the dates chosen. Refine Search and
+' Save Search take the search of the tab chosen.
 Public Class MainTests_B_Search
     ''' <summary>The search box's search button pressed (its handler as the box's editor raises it) with that text.</summary>
     Friend Shared Sub QuickSearch(ByVal frm As ZenriMex.frmMain, ByVal strText As String)
@@ -122,6 +123,56 @@ Public Class MainTests_B_Search
             Search(True, strOld)
             Assert.Contains(strOld, GridIds(w.Frm))
             Assert.DoesNotContain(strNew, GridIds(w.Frm))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RefineAndSaveSearchTakeTheSearchOfTheTabChosen()
+        Using w As New MainBWindow("Refine")
+            Dim words() As String = {"Zr" & Guid.NewGuid.ToString("N").Substring(0, 8), "Zb" & Guid.NewGuid.ToString("N").Substring(0, 8)}
+            Dim tabs As New List(Of DevExpress.XtraTab.XtraTabPage)
+            ' two Advanced Searches, the second in the New Tab: the first word in the last 3 days, then the second word
+            For Each strWord As String In words
+                Dim strHit As String = w.AddDocument("Lease " & strWord & ".pdf", IO.File.ReadAllBytes(NewPdf("lease")))
+                OnDialog("frmSearch") = Sub(f)
+                                            Dim frm As ZenriMex.frmSearch = CType(f, ZenriMex.frmSearch)
+                                            frm.mruSearchText.Text = strWord
+                                            frm.cbkFileName.Checked = True
+                                            If tabs.Count = 0 Then
+                                                frm.cbkDate.Checked = True
+                                                frm.rdoDays.Controls(0).Controls.OfType(Of RadioButton).Single.PerformClick()
+                                                frm.spnDays.Value = 3
+                                            End If
+                                            frm.BeginInvoke(New Action(Sub() frm.cmdSearch_Click(frm, EventArgs.Empty)))
+                                        End Sub
+                w.Frm.mnuSearch.PerformClick()
+                MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit), 20)
+                tabs.Add(w.Frm.tcmain.SelectedTabPage)
+                w.Frm.tcmain.SelectedTabPage = w.Frm.tcmain.TabPages.Cast(Of DevExpress.XtraTab.XtraTabPage).Last(Function(p) CStr(p.Tag) = "<New Tab>")
+            Next
+            ' Refine Search shows the chosen tab's search (closed unchanged), Save Search stores it, also after another tab's Refine
+            Dim shown As String = ""
+            Dim Refine = Sub(page As DevExpress.XtraTab.XtraTabPage)
+                             OnDialog("frmSearch") = Sub(f)
+                                                         Dim frm As ZenriMex.frmSearch = CType(f, ZenriMex.frmSearch)
+                                                         shown = frm.mruSearchText.Text & "|" & frm.cbkDate.Checked & "|" & CInt(frm.spnDays.Value)
+                                                         frm.cmdClose.PerformClick()
+                                                     End Sub
+                             w.Frm.tcmain.SelectedTabPage = page
+                             w.Frm.cmdRefineSrch.PerformClick()
+                         End Sub
+            Refine(tabs(1))
+            Assert.Equal(words(1) & "|False|0", shown)
+            w.Frm.tcmain.SelectedTabPage = tabs(0)
+            Dim strName As String = Unique("Recent leases")
+            OnDialog("frmSaveSearch") = Later(Sub(f)
+                                                  CType(f, ZenriMex.frmSaveSearch).tbxSavesearch.Text = strName
+                                                  CType(f, ZenriMex.frmSaveSearch).btnOK.PerformClick()
+                                              End Sub)
+            w.Frm.cmdSaveSearch.PerformClick()
+            Assert.Equal(words(0) & "|3", Scalar("SELECT TRIM(SEARCHTEXT) || '|' || DAYS FROM SAVESEARCH WHERE SSNAME = @N", "N", strName))
+            Refine(tabs(0))
+            Assert.Equal(words(0) & "|True|3", shown)
         End Using
     End Sub
 End Class

@@ -1,6 +1,6 @@
 // Stand-in for the VSPDFEditorX ActiveX's WinForms wrapper AxVSPDFEditorX.AxVSPDFEdit: the PDF editor control of a
 // host program. It opens a PDF (asking the host for a password through OnOpenPassword), shows the current page
-// (PDFium through Docnet.Core) zoomed or fitted, pages through, edits pages with PDFsharp (insert, delete, rotate,
+// (PDFium through Docnet.Core) zoomed or fitted, pages through, finds text, edits pages with PDFsharp (insert, delete, rotate,
 // crop, resize, insert pages of another PDF, extract pages to a file, a text stamp, a note), undoes and redoes
 // those edits, prints, and saves. Page objects (drawings, annotations) cannot be picked here: there is never a
 // selection, so the selection commands find nothing to work on. The activation-code call is accepted and does nothing.
@@ -24,6 +24,7 @@ namespace AxVSPDFEditorX
         private string password = "";
         private string fileName;
         private int current = 1;
+        private int foundPage, foundAt;
         private int zoom = 100;
         private TxVSZoomMode zoomMode = TxVSZoomMode.VSZM_ZOOM;
         private Bitmap shown;
@@ -273,6 +274,35 @@ namespace AxVSPDFEditorX
                 case TxVSPDFPageNavigation.VSPN_NEXTPAGE: CurrentPage = (short)(current + 1); break;
                 case TxVSPDFPageNavigation.VSPN_LASTPAGE: CurrentPage = (short)pageCount; break;
             }
+        }
+
+        /// <summary>
+        /// Finds the text from the last place found on (forward) or back, page by page from the current page, and
+        /// shows the page it stands on; false when no further place holds it.
+        /// </summary>
+        public bool findText(string text, bool matchCase, bool forward)
+        {
+            if (data == null || string.IsNullOrEmpty(text)) return false;
+            StringComparison how = matchCase ? StringComparison.Ordinal : StringComparison.OrdinalIgnoreCase;
+            for (int page = current; page >= 1 && page <= pageCount; page += forward ? 1 : -1)
+            {
+                string pageText = PdfRender.Text(data, password, page - 1);
+                bool again = page == foundPage;
+                int at;
+                if (forward)
+                    at = pageText.IndexOf(text, again ? Math.Min(foundAt + 1, pageText.Length) : 0, how);
+                else
+                {
+                    int start = Math.Min(again ? foundAt - 1 : pageText.Length - 1, pageText.Length - 1);
+                    at = start < 0 ? -1 : pageText.LastIndexOf(text, start, how);
+                }
+                if (at < 0) continue;
+                foundPage = page;
+                foundAt = at;
+                CurrentPage = (short)page;
+                return true;
+            }
+            return false;
         }
 
         public void deletePage(int page)
