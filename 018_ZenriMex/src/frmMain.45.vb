@@ -455,13 +455,10 @@ Partial Public Class frmMain
                 If objSearch IsNot Nothing AndAlso Not objSearch.IsDisposed Then objSearch.Dispose()
                 objSearch = New frmSearch(">", False, True)
                 SetSearchCriteria(ds, objSearch, True)
-                objSearch.ShowDialog(Me)
-            ElseIf objSearch IsNot Nothing AndAlso Not objSearch.IsDisposed Then
-                objSearch.ShowDialog(Me)
-            Else
+            ElseIf objSearch Is Nothing OrElse objSearch.IsDisposed Then
                 objSearch = New frmSearch(">", False, True)
-                objSearch.ShowDialog(Me)
             End If
+            objSearch.ShowDialog(Me)
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then MessageBox.Show(ex.ToString)
