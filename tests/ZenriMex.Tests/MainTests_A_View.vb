@@ -141,15 +141,15 @@ Public Class MainTests_A_View
         Dim frm As ZenriMex.frmMain = OpenMain()
         Dim blnWasShown As Boolean = frm.mnuChkProfile.Checked
         Try
-            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
-            Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES (@P, 'Customer', 'Text')", "P", "PR" & k)
-            Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES (@F, 'Invoice')", "F", "PF" & k)
-            Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES (@F, @P, 1)", "F", "PF" & k, "P", "PR" & k)
+            Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
+            Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES (@P, 'Customer', 'Text')", "P", "PRV" & k)
+            Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES (@F, 'Invoice')", "F", "PFV" & k)
+            Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES (@F, @P, 1)", "F", "PFV" & k, "P", "PRV" & k)
             Dim strCab As String = NewCabinet(Unique("Index"))
             Dim strDoc As String = Unique("invoice") & ".txt"
             Dim strId As String = NewDocument(strCab, strDoc, "invoice")
-            Exec("UPDATE CONTAINER SET PROFID = @F WHERE FILEID = @I", "F", "PF" & k, "I", strId)
-            Exec("INSERT INTO FILEPROPERTIES (FILEID, PROPERTYID, PROPERTYVALUE) VALUES (@I, @P, 'Old Ltd')", "I", strId, "P", "PR" & k)
+            Exec("UPDATE CONTAINER SET PROFID = @F WHERE FILEID = @I", "F", "PFV" & k, "I", strId)
+            Exec("INSERT INTO FILEPROPERTIES (FILEID, PROPERTYID, PROPERTYVALUE) VALUES (@I, @P, 'Old Ltd')", "I", strId, "P", "PRV" & k)
             ShowFolder(frm, strCab)
             If frm.mnuChkProfile.Checked Then frm.mnuChkProfile.PerformClick()
             frm.mnuChkProfile.PerformClick()
@@ -162,7 +162,7 @@ Public Class MainTests_A_View
             Assert.True(frm.ProfPropRightPanel.AllowEdit)
             frm.ProfPropRightPanel.gvProfile.SetRowCellValue(0, "PROPERTYVALUE", "Acme")
             Xdo(MoveTo(frm.cmdsaveprof, frm.cmdsaveprof.ClientRectangle) & " click 1")
-            Assert.Equal("Acme", Scalar("SELECT PROPERTYVALUE FROM FILEPROPERTIES WHERE FILEID = @I AND PROPERTYID = @P", "I", strId, "P", "PR" & k))
+            Assert.Equal("Acme", Scalar("SELECT PROPERTYVALUE FROM FILEPROPERTIES WHERE FILEID = @I AND PROPERTYID = @P", "I", strId, "P", "PRV" & k))
             Assert.False(frm.ProfPropRightPanel.AllowEdit)
         Finally
             If frm.mnuChkProfile.Checked <> blnWasShown Then frm.mnuChkProfile.PerformClick()
