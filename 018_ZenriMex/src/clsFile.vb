@@ -140,9 +140,9 @@ Partial Public Class clsFile
                                         Continue For
                                     End If
                                 Else
-                                    Dim strcheckoutpath = CStr(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.Checkoutpath, Nothing))
-                                    AddCheckOutXML(strFileID.Substring(0), strcheckoutpath & RemovePeriodFromFolderName(strFileName))
-                                    FileOpen(strcheckoutpath & strFileName, blnOpenwith, False, arrPathParts(0), False)
+                                    Dim strcheckoutpath = CheckedOutFilePath(strFileID)
+                                    AddCheckOutXML(strFileID.Substring(0), strcheckoutpath)
+                                    FileOpen(strcheckoutpath, blnOpenwith, False, arrPathParts(0), False)
                                     Continue For
                                 End If
 

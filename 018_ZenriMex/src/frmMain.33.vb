@@ -53,6 +53,7 @@ Partial Public Class frmMain
             pnldropzone.Visible = IsDropZoneVisible
             objtree = New clsTree(trvExplorer)
             objtree.FillTree()
+            FillFavToolbar()
 
             barStaticCoName.Caption = CStr(objDB.cmdExecuteScalar("SELECT COMPANYNAME FROM SETTING WHERE SR_NO=1", False)).Replace("-1", "")
             BarstaticUser.Caption = strUserFullName

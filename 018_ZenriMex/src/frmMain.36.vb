@@ -128,6 +128,7 @@ Partial Public Class frmMain
     ''' <summary>A saved search chosen in the favourites menu runs as a double click on it in the search tree does.</summary>
     Private Sub SaveSeach_item_click(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         Dim strNo As String = CStr(e.Item.Tag).Trim
+        trvSearch_Click(trvSearch, EventArgs.Empty)
         Dim node As TreeListNode = Nothing
         For Each nodRoot As TreeListNode In trvSearch.Nodes
             node = FindNodeByTag(nodRoot, strNo)

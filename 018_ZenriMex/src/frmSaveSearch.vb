@@ -76,7 +76,10 @@ Public Class frmSaveSearch
                 Dim last As Object = objDB.cmdExecuteScalar("SELECT MAX(SSNO) FROM SAVESEARCH WHERE SSNO LIKE 'SS%'", False)
                 Dim n As Integer = 0
                 If last IsNot Nothing AndAlso Not IsDBNull(last) AndAlso CStr(last) <> "-1" Then n = CInt(CStr(last).Substring(2))
-                strNo = "SS" & (n + 1).ToString("0000")
+                n += 1
+                ' SS0001 and SS0005 are kept for the program's own searches (run at once, never deleted).
+                If n = 1 OrElse n = 5 Then n += 1
+                strNo = "SS" & n.ToString("0000")
             End If
             Dim cols As String() = {"CONDFLG", "SFNAME", "SDESC", "SCONT", "SVERSION", "SNOTE", "SPATH", "CHECKEDBY", "FROM_DT", "THROUGH_DT",
                                     "FILEMODE", "DAYS", "SIZEMODE", "FSIZE", "OWNERID", "SPROFILE", "VERSION", "SEARCHTEXT", "FLAGNAME",

@@ -2,7 +2,7 @@ Imports Xunit
 
 ' frmMain's check-out (J-018m-22), check-in (J-018m-23), undo check-out (J-018m-24) and request
 ' check-in (J-018m-25) on the grid's document, into the user's check-out folder as the seeded user
-' settings name it.
+' settings name it; View of a document checked out opens the copy there.
 Public Class MainTests_A_CheckInOut
 
     ''' <summary>The window on a new cabinet with one document, checked out from the grid's menu.</summary>
@@ -97,6 +97,21 @@ Public Class MainTests_A_CheckInOut
             For Each strName As String In strNames
                 Assert.Equal("0|signed by both parties|signed", Scalar("SELECT CHECKOUTFLG || '|' || NOTES || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", strSub, "N", strName))
             Next
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ViewOfTheDocumentCheckedOutOpensTheCheckOutsCopy()
+        Dim strDoc As String = Nothing, strId As String = Nothing
+        Dim frm As ZenriMex.frmMain = Prepare(strDoc, strId)
+        Try
+            SelectRows(frm, strDoc)
+            frm.popViewGrid.PerformClick()
+            ' the copy in the check-out folder is found, opened and kept as the document's
+            Assert.DoesNotContain(ZenriMex.MainModule.Message("A43"), Messages)
+            Assert.Equal(strId, DVCommon.ModMain.FindXMlText(ZenriMex.MainModule.CheckedOutFilePath(strId)))
         Finally
             CloseMain(frm)
         End Try

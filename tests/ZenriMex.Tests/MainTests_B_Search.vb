@@ -5,7 +5,8 @@ Imports Xunit
 ' documents whose name holds the text in the search tab, and so does Advanced Search; Save Search
 ' (J-018m-53) of the After Search panel stores the advanced search, and a double click on it in the
 ' saved searches runs it again. Its Date finds by the days or the dates chosen. Refine Search and
-' Save Search take the search of the tab chosen.
+' Save Search take the search of the tab chosen. A user's saved search takes none of the numbers
+' kept for the program's own (SS0001, SS0005), and one added to Favourites has its button there.
 Public Class MainTests_B_Search
     ''' <summary>The search box's search button pressed (its handler as the box's editor raises it) with that text.</summary>
     Friend Shared Sub QuickSearch(ByVal frm As ZenriMex.frmMain, ByVal strText As String)
@@ -21,6 +22,34 @@ Public Class MainTests_B_Search
         Next
         Return ids
     End Function
+
+    ''' <summary>Advanced Search for the word in file names, then Save Search of its tab under the name (the criteria shown first or not); the saved search's number.</summary>
+    Private Shared Function SearchAndSave(ByVal w As MainBWindow, ByVal strWord As String, ByVal strHit As String, ByVal strName As String, ByVal blnShowCriteria As Boolean) As String
+        OnDialog("frmSearch") = Sub(f)
+                                    Dim frm As ZenriMex.frmSearch = CType(f, ZenriMex.frmSearch)
+                                    frm.mruSearchText.Text = strWord
+                                    frm.cbkFileName.Checked = True
+                                    frm.BeginInvoke(New Action(Sub() frm.cmdSearch_Click(frm, EventArgs.Empty)))
+                                End Sub
+        w.Frm.mnuSearch.PerformClick()
+        MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit), 20)
+        OnDialog("frmSaveSearch") = Later(Sub(f)
+                                              Dim frm As ZenriMex.frmSaveSearch = CType(f, ZenriMex.frmSaveSearch)
+                                              frm.tbxSavesearch.Text = strName
+                                              frm.chkShowCriteria.Checked = blnShowCriteria
+                                              frm.btnOK.PerformClick()
+                                          End Sub)
+        w.Frm.cmdSaveSearch.PerformClick()
+        Return Scalar("SELECT SSNO FROM SAVESEARCH WHERE SSNAME = @N", "N", strName).Trim
+    End Function
+
+    ''' <summary>The saved search's node of the search tree focused, as a click on it does.</summary>
+    Private Shared Sub FocusSavedSearch(ByVal w As MainBWindow, ByVal strNo As String)
+        For Each n As DevExpress.XtraTreeList.Nodes.TreeListNode In w.Frm.trvSearch.Nodes(0).Nodes
+            If CStr(n.Tag) = strNo Then w.Frm.trvSearch.SetFocusedNode(n)
+        Next
+        Assert.Equal(strNo, CStr(w.Frm.trvSearch.FocusedNode.Tag))
+    End Sub
 
     <Fact>
     Public Sub QuickSearchListsTheDocumentsWhoseNameHoldsTheText()
@@ -173,6 +202,53 @@ Public Class MainTests_B_Search
             Assert.Equal(words(0) & "|3", Scalar("SELECT TRIM(SEARCHTEXT) || '|' || DAYS FROM SAVESEARCH WHERE SSNAME = @N", "N", strName))
             Refine(tabs(0))
             Assert.Equal(words(0) & "|True|3", shown)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheFirstSavedSearchShowsItsCriteriaAndIsDeletedFromTheTreesMenu()
+        Using w As New MainBWindow("First saved")
+            Exec("DELETE FROM SAVESEARCHPROFILE WHERE SSNO STARTING WITH 'SS'")
+            Exec("DELETE FROM SAVESEARCH WHERE SSNO STARTING WITH 'SS'")
+            Dim strWord As String = "Zf" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strNo As String = SearchAndSave(w, strWord, w.AddDocument("Deed " & strWord & ".pdf", IO.File.ReadAllBytes(NewPdf("deed"))), Unique("First deeds"), True)
+            ' a double click on it opens its criteria
+            Dim shown As String = Nothing
+            OnDialog("frmSearch") = Sub(f)
+                                        shown = CType(f, ZenriMex.frmSearch).mruSearchText.Text
+                                        CType(f, ZenriMex.frmSearch).cmdClose.PerformClick()
+                                    End Sub
+            FocusSavedSearch(w, strNo)
+            GetType(ZenriMex.frmMain).GetMethod("trvSearch_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.Frm, New Object() {w.Frm.trvSearch, EventArgs.Empty})
+            Assert.Equal(strWord, shown)
+            ' a right click on it: its menu's Delete, confirmed
+            GetType(ZenriMex.frmMain).GetMethod("trvSearch_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(w.Frm, New Object() {w.Frm.trvSearch, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+            Assert.True(w.Frm.popupSaveSearchDelete.Enabled)
+            Answers.Enqueue(DialogResult.Yes)
+            w.Frm.popupSaveSearchDelete.PerformClick()
+            Assert.Equal("0", Scalar("SELECT COUNT(*) FROM SAVESEARCH WHERE SSNO = @N", "N", strNo))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ASavedSearchInFavouritesHasItsNamedButtonAlsoInAWindowStartedAfresh()
+        Dim strWord As String = "Zv" & Guid.NewGuid.ToString("N").Substring(0, 8), strName As String = Unique("Fav deeds")
+        Dim strHit As String = Nothing, strNo As String = Nothing
+        Dim Button = Function(w As MainBWindow) w.Frm.toolFavBar.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).SingleOrDefault(Function(i) CStr(i.Tag) = strNo)
+        Using w As New MainBWindow("Fav search")
+            strHit = w.AddDocument("Deed " & strWord & ".pdf", IO.File.ReadAllBytes(NewPdf("deed")))
+            strNo = SearchAndSave(w, strWord, strHit, strName, False)
+            ' the search tree's Add to Favourites on it
+            FocusSavedSearch(w, strNo)
+            w.Frm.popAddToFav_Tree.PerformClick()
+            Assert.Equal(strName, Button(w).Caption)
+        End Using
+        Using w As New MainBWindow("Fav search again")
+            ' the button of the window started afresh runs the search, the search tree not yet clicked
+            Button(w).PerformClick()
+            MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit), 20)
+            Assert.Contains(strHit, GridIds(w.Frm))
         End Using
     End Sub
 End Class

@@ -1,7 +1,7 @@
 Namespace MelranexMisc
     ''' <summary>
-    ''' A user's favorites (FAVORITES): files, folders, module nodes of the tree (e.g. "MW",
-    ''' "WORKFLOW") and drive paths, each kept with the name shown for it.
+    ''' A user's favorites (FAVORITES): files, folders, saved searches, module nodes of the tree
+    ''' (e.g. "MW", "WORKFLOW") and drive paths, each kept with the name shown for it.
     ''' </summary>
     Public Class Favorites
         Implements IDisposable
@@ -40,6 +40,8 @@ Namespace MelranexMisc
                 name = BLData.Scalar("SELECT FILENAME FROM CONTAINER WHERE FILEID=@ID", "@ID", FileFolderID)
             ElseIf FileFolderID.Length = 10 AndAlso FileFolderID.StartsWith("FD", StringComparison.OrdinalIgnoreCase) Then
                 name = BLData.Scalar("SELECT FOLDERNAME FROM FOLDERSTRUCTURE WHERE FOLDERID=@ID", "@ID", FileFolderID)
+            ElseIf FileFolderID.StartsWith("SS", StringComparison.OrdinalIgnoreCase) Then
+                name = BLData.Scalar("SELECT SSNAME FROM SAVESEARCH WHERE SSNO=@ID", "@ID", FileFolderID)
             End If
             If name IsNot Nothing Then Return CStr(name).TrimEnd()
             Dim leaf As String = FileFolderID.TrimEnd("\"c).Split("\"c).Last()
