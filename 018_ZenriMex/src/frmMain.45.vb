@@ -442,10 +442,12 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Refine Search: the search the selected tab shows (its criteria kept in dsSaveSearch), back in the search dialog
-    ''' to be changed and run again; a tab whose search has not ended (the result count's Abort) keeps its dialog.
+    ''' to be changed and run again; from a search that has not ended (the result count's Abort), once that search has
+    ''' ended (see SearchFromDB).
     ''' </summary>
     Private Sub cmdRefineSrch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdRefineSrch.Click
         Try
+            If Not blnSearchThread Then Exit Sub
             Dim strTab As String = "SEARCHTAB = '" & tcmain.SelectedTabPage.Name.Replace("'", "''") & "'"
             If tcmain.SelectedTabPage.Controls.Count > 0 AndAlso dsSaveSearch IsNot Nothing AndAlso dsSaveSearch.Tables.Contains("SAVESEARCH") AndAlso dsSaveSearch.Tables("SAVESEARCH").Select(strTab).Length > 0 Then
                 Dim ds As New DataSet

@@ -88,7 +88,12 @@ Partial Public Class frmSearch
         Dim search As Search = objclssearch
         Dim ds As DataSet = Await Task.Run(Function() search.SetSearchQueryFromDB())
         If Not objfrmSearchWaitForm.IsDisposed Then objfrmSearchWaitForm.Close()
+        ' The result count's Abort (Refine Search clicked while the rows are added) refines once this search has ended
+        ' (this dialog closed), so that the refined search runs as a search of its own.
+        Dim refine As EventHandler = Sub() AddHandler Disposed, Sub() objMain.BeginInvoke(New MethodInvoker(AddressOf objMain.cmdRefineSrch.PerformClick))
+        AddHandler objMain.cmdRefineSrch.Click, refine
         SetGridSearch(ds)
+        RemoveHandler objMain.cmdRefineSrch.Click, refine
         ' The search is over (as its wait window's Cancel also says): the search tab may be left
         ' and another search, a saved one too, started.
         blnSearchThread = True

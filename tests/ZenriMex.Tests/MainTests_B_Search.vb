@@ -127,6 +127,39 @@ Public Class MainTests_B_Search
     End Sub
 
     <Fact>
+    Public Sub RefineTheSearchOfTheResultCountListsTheNarrowerSearch()
+        Using w As New MainBWindow("Refine count")
+            ' more documents than the result count (500): 510 named <word>001 ... <word>510
+            Dim strWord As String = "Zn" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim strIds As String = ("ZN" & Guid.NewGuid.ToString("N").ToUpperInvariant).Substring(0, 7)
+            Exec("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, DOCUMENTTYPE, FILEDELETEFLAG, FILECREATEDDATE, FILEMODIFIEDDATE, SECURITYID, FILESIZE, VERSIONS) " &
+                 "WITH RECURSIVE N (I) AS (SELECT 1 FROM RDB$DATABASE UNION ALL SELECT I + 1 FROM N WHERE I < 510) " &
+                 "SELECT CAST(@ID AS VARCHAR(7)) || LPAD(I, 3, '0'), @W || LPAD(I, 3, '0'), FOLDERID, 'UR0001', 0, 'N', CURRENT_TIMESTAMP, CURRENT_TIMESTAMP, SECURITYID, 1, 1 FROM N CROSS JOIN FOLDERSTRUCTURE WHERE FOLDERID = @FD",
+                 "ID", strIds, "W", strWord, "FD", w.CabinetId)
+            Try
+                ' Advanced Search of the word, the result count's "Refine the search", the dialog's word made narrower, Search
+                OnDialog("frmSearch") = Sub(f)
+                                            CType(f, ZenriMex.frmSearch).mruSearchText.Text = strWord
+                                            CType(f, ZenriMex.frmSearch).cbkFileName.Checked = True
+                                            f.BeginInvoke(New Action(Sub() CType(f, ZenriMex.frmSearch).cmdSearch_Click(f, EventArgs.Empty)))
+                                            OnDialog("frmSearch") = Sub(r)
+                                                                        CType(r, ZenriMex.frmSearch).mruSearchText.Text = strWord & "00"
+                                                                        r.BeginInvoke(New Action(Sub() CType(r, ZenriMex.frmSearch).cmdSearch_Click(r, EventArgs.Empty)))
+                                                                    End Sub
+                                        End Sub
+                OnDialog("frmSearchResultConfm") = Sub(f) CType(f, ZenriMex.frmSearchResultConfm).btnRefine.PerformClick()
+                w.Frm.mnuSearch.PerformClick()
+                Dim narrower As List(Of String) = Enumerable.Range(1, 9).Select(Function(i) strWord & i.ToString("000")).ToList
+                MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso Not OnDialog.ContainsKey("frmSearch") AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso w.Frm.gvActiveView.RowCount = 9, 20)
+                Assert.Equal(narrower, Enumerable.Range(0, w.Frm.gvActiveView.RowCount).Select(Function(i) CStr(w.Frm.gvActiveView.GetRowCellValue(i, "NAME"))).OrderBy(Function(s) s).ToList)
+                Assert.True(w.Frm.barFile.Enabled)
+            Finally
+                Exec("DELETE FROM CONTAINER WHERE FOLDERID = @FD", "FD", w.CabinetId)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RefineAndSaveSearchTakeTheSearchOfTheTabChosen()
         Using w As New MainBWindow("Refine")
             Dim words() As String = {"Zr" & Guid.NewGuid.ToString("N").Substring(0, 8), "Zb" & Guid.NewGuid.ToString("N").Substring(0, 8)}
