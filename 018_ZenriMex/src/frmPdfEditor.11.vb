@@ -70,6 +70,11 @@ Partial Public Class frmPdfEditor
         End Try
     End Sub
 
+    Private Sub frmPdfEditor_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Activated
+        ' frmobjpdfeditor always points to the most recently activated editor window (its Find works on it).
+        frmobjpdfeditor = Me
+    End Sub
+
     Private Sub spnPages_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles spnPages.Validating, txtURL.Validating
         SetLinkAction()
     End Sub

@@ -84,4 +84,34 @@ Public Class FormsNZ_Pdf_PdfEditor
             CloseMain(frm)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub EditSearchOfTheFirstOfTwoEditorsGoesToItsOwnPage()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Dim editors As New List(Of ZenriMex.frmPdfEditor)
+        Try
+            ' two PDFs opened with PDF > Reorder, then the first editor clicked and its Edit > Search for its second page's word
+            For Each strName As String In {"finda", "findb"}
+                Dim original() As Byte = Nothing
+                SelectedPdf(frm, strName, original)
+                OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+                OnDialog("frmPDFReorderAdv") = Sub(f) f.DialogResult = DialogResult.Cancel
+                frm.popReorderGrid.PerformClick()
+                editors.Add(Application.OpenForms.OfType(Of ZenriMex.frmPdfEditor).Except(editors).Single)
+            Next
+            Xdo("windowraise " & editors(0).Handle.ToInt64 & " windowfocus " & editors(0).Handle.ToInt64)
+            editors(0).btnSearch.PerformClick()
+            Dim find As ZenriMex.frmpdfFind = Application.OpenForms.OfType(Of ZenriMex.frmpdfFind).Single
+            find.rgrpDirection.SelectedIndex = 0
+            find.mruFind.Text = "bravo"
+            find.btnSearch.PerformClick()
+            Assert.Equal(2, editors(0).AxVSPDFEdit1.CurrentPage)
+            Assert.Equal(1, editors(1).AxVSPDFEdit1.CurrentPage)
+        Finally
+            For Each f As Form In editors.Cast(Of Form).Concat(Application.OpenForms.OfType(Of ZenriMex.frmpdfFind).ToList)
+                If Not f.IsDisposed Then f.Dispose()
+            Next
+            CloseMain(frm)
+        End Try
+    End Sub
 End Class
