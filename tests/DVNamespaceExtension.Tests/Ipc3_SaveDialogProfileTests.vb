@@ -54,6 +54,12 @@ Public Class Ipc3_SaveDialogProfileTests
                 Threading.Thread.Sleep(100)
             Next
         End Using
+        ' (till the save's thread has ended: one still running when the assembly unloads is aborted, and its
+        ' error message box then holds the unload)
+        For i As Integer = 1 To 600
+            If Not DVNamespaceExtension.Module1.Dowait Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
         Assert.Equal("PRT3000001", CStr(file.Rows(0)("PROFID")).Trim())
         Assert.Equal("Example Ltd", CStr(file.Rows(0)("PROPERTYVALUE")))
     End Sub
