@@ -27,7 +27,8 @@ Public Class IndexingTests
     Private ReadOnly store As String = Path.Combine(Path.GetTempPath(), "valreza-" & Guid.NewGuid.ToString("N")) & "/"
 
     Private Shared Function TestDB() As DBOperation.clsDBOperation
-        Return New DBOperation.clsDBOperation("Server=127.0.0.1;Database=" & Db & ";User=SYSDBA;Password=" & Pwd)
+        ' Not pooled: the service clears the pool of its connection after each pass, which would close one of the test's in use.
+        Return New DBOperation.clsDBOperation("Server=127.0.0.1;Database=" & Db & ";User=SYSDBA;Password=" & Pwd & ";Pooling=false")
     End Function
 
     Private Shared Sub Sql(ByVal ParamArray statements() As String)

@@ -32,7 +32,7 @@ Public Class MainTests_B_Search
                                     frm.BeginInvoke(New Action(Sub() frm.cmdSearch_Click(frm, EventArgs.Empty)))
                                 End Sub
         w.Frm.mnuSearch.PerformClick()
-        MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit), 20)
+        MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit) AndAlso w.Frm.tcmain.SelectedTabPage.Text = strWord, 20)
         OnDialog("frmSaveSearch") = Later(Sub(f)
                                               Dim frm As ZenriMex.frmSaveSearch = CType(f, ZenriMex.frmSaveSearch)
                                               frm.tbxSavesearch.Text = strName
@@ -208,7 +208,8 @@ Public Class MainTests_B_Search
                                             frm.BeginInvoke(New Action(Sub() frm.cmdSearch_Click(frm, EventArgs.Empty)))
                                         End Sub
                 w.Frm.mnuSearch.PerformClick()
-                MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit), 20)
+                ' till the search has ended: its tab named after its word (set after its rows are listed)
+                MainBWindow.WaitFor(Function() ZenriMex.MainModule.blnSearchThread AndAlso CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strHit) AndAlso w.Frm.tcmain.SelectedTabPage.Text = strWord, 20)
                 tabs.Add(w.Frm.tcmain.SelectedTabPage)
                 w.Frm.tcmain.SelectedTabPage = w.Frm.tcmain.TabPages.Cast(Of DevExpress.XtraTab.XtraTabPage).Last(Function(p) CStr(p.Tag) = "<New Tab>")
             Next
