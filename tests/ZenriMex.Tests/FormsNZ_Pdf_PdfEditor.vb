@@ -100,7 +100,9 @@ Public Class FormsNZ_Pdf_PdfEditor
                 editors.Add(Application.OpenForms.OfType(Of ZenriMex.frmPdfEditor).Except(editors).Single)
             Next
             ' (with no window manager Mono activates a window on its focus only while none of the program's windows holds
-            ' the keyboard focus: a focused window closed lets go of it)
+            ' the keyboard focus, a focused window closed lets go of it, and only when the focus comes from a window that
+            ' is not its ancestor, as the main window, not the screen's root)
+            Xdo("windowfocus " & frm.Handle.ToInt64)
             Using other As New Form
                 other.Show()
                 other.Focus()
