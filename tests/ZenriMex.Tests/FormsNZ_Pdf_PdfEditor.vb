@@ -99,14 +99,6 @@ Public Class FormsNZ_Pdf_PdfEditor
                 frm.popReorderGrid.PerformClick()
                 editors.Add(Application.OpenForms.OfType(Of ZenriMex.frmPdfEditor).Except(editors).Single)
             Next
-            ' (with no window manager Mono activates a window on its focus only while none of the program's windows holds
-            ' the keyboard focus, a focused window closed lets go of it, and only when the focus comes from a window that
-            ' is not its ancestor, as the main window, not the screen's root)
-            Xdo("windowfocus " & frm.Handle.ToInt64)
-            Using other As New Form
-                other.Show()
-                other.Focus()
-            End Using
             Xdo("windowraise " & editors(0).Handle.ToInt64 & " windowfocus " & editors(0).Handle.ToInt64)
             editors(0).btnSearch.PerformClick()
             Dim find As ZenriMex.frmpdfFind = Application.OpenForms.OfType(Of ZenriMex.frmpdfFind).Single
