@@ -99,7 +99,10 @@ Public Class FormsNZ_Pdf_PdfEditor
                 frm.popReorderGrid.PerformClick()
                 editors.Add(Application.OpenForms.OfType(Of ZenriMex.frmPdfEditor).Except(editors).Single)
             Next
-            Xdo("windowraise " & editors(0).Handle.ToInt64 & " windowfocus " & editors(0).Handle.ToInt64)
+            ' the first editor clicked: with no window manager (as in CI) X tells Mono of no activation, so the window is
+            ' handed the WM_ACTIVATE that Mono's X driver gives it on that click
+            Dim wndProc As Reflection.MethodInfo = GetType(Form).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            wndProc.Invoke(editors(0), {Windows.Forms.Message.Create(editors(0).Handle, &H6, New IntPtr(1), IntPtr.Zero)})
             editors(0).btnSearch.PerformClick()
             Dim find As ZenriMex.frmpdfFind = Application.OpenForms.OfType(Of ZenriMex.frmpdfFind).Single
             find.rgrpDirection.SelectedIndex = 0
