@@ -90,7 +90,7 @@ Partial Public Class frmMain
             lblGeneralTabWFname.Visible = blnFile AndAlso txtGeneralTabWFname.Text <> ""
             txtGeneralTabWFname.Visible = lblGeneralTabWFname.Visible
             grpGenImage.Visible = Not blnthumbnail
-            cmdOpenFile.Visible = blnFile
+            cmdOpenFile.Visible = blnFile OrElse strId.StartsWith("FD")
         Catch ex As Exception
             WriteLog(ex.ToString)
         End Try

@@ -251,6 +251,7 @@ Partial Public Class frmMain
     Public Sub FillFavToolbar()
         Try
             toolFavBar.ItemLinks.Clear()
+            toolFavBar.AddItem(mnuFavFiles)
             mnuFavFiles.ItemLinks.Clear()
             Using objFav As New MelranexBL.MelranexMisc.Favorites
                 For Each dr As DataRow In objFav.GetFavoritesData(MelranexBL.mainmodule.FavoriteFillMode.FolderOnly, strUserId).Rows

@@ -28,6 +28,11 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    ''' <summary>Open of the General panel: the selected row opened as the grid menu's Open/View does.</summary>
+    Private Sub cmdOpenFile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOpenFile.Click
+        popViewGrid_ItemClick(sender, Nothing)
+    End Sub
+
     ''' <summary>Open With: the selected documents open with a program the user picks.</summary>
     Private Sub popOpenWithGrid_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles popOpenWithGrid.ItemClick
         Try

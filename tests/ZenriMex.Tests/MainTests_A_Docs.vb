@@ -47,6 +47,32 @@ Public Class MainTests_A_Docs
     End Sub
 
     <Fact>
+    Public Sub TheGeneralPanelsOpenOpensTheDocumentOrTheFolderOfTheRow()
+        Dim strDoc As String = Unique("minutes") & ".txt", strBoard As String = Unique("Board"), strAgenda As String = Unique("agenda") & ".txt"
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Docs"))
+            NewDocument(strCab, strDoc, "minutes")
+            NewDocument(NewSubfolder(strCab, strBoard), strAgenda, "agenda")
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strDoc)
+            frm.SetTab()
+            Assert.True(WaitUntil(Function() frm.cmdOpenFile.Visible), "Open shown")
+            frm.cmdOpenFile.PerformClick()
+            ' the copy to view, as the grid's Open makes it
+            Assert.Equal("minutes", IO.File.ReadAllText(ZenriMex.MainModule.strDownloadPath & "\" & strCab & "\" & strDoc))
+            ' a folder's row: the folder opens
+            SelectRows(frm, strBoard)
+            frm.SetTab()
+            Assert.True(WaitUntil(Function() frm.cmdOpenFile.Visible), "Open shown on the folder")
+            frm.cmdOpenFile.PerformClick()
+            Assert.True(WaitUntil(Function() GridNames(frm).Contains(strAgenda)))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PropertiesSavesTheDescriptionTyped()
         Dim strId As String = Nothing, strDoc As String = Unique("deed") & ".txt"
         Dim frm As ZenriMex.frmMain = OnDocument(strDoc, "deed", strId)

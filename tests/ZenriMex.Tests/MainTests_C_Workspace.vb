@@ -28,4 +28,29 @@ Public Class MainTests_C_Workspace
             Assert.DoesNotContain(strOther, ids)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AFavouriteDocumentIsOnTheFavouritesBarsFilesMenuOfAWindowStartedAfresh()
+        Dim strFav As String
+        Using w As New MainBWindow("Favourite file")
+            strFav = w.AddDocument(Unique("Rates") & ".pdf", IO.File.ReadAllBytes(NewPdf("rates")))
+            w.ShowCabinet(1)
+            w.SelectDocument(strFav)
+            w.Frm.popAddToFav.PerformClick()
+        End Using
+        Using w As New MainBWindow("Favourite file again")
+            ' the bar's Files menu, shown, holds the document; its item shows the document's folder
+            Assert.True(w.Frm.toolFavBar.Items.Cast(Of Windows.Forms.ToolStripItem).Single(Function(i) i.Name = w.Frm.mnuFavFiles.Name).Available)
+            w.Frm.mnuFavFiles.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Single(Function(l) CStr(l.Item.Tag) = strFav).Item.PerformClick()
+            Dim ids As New List(Of String)
+            MainBWindow.WaitFor(Function()
+                                    ids.Clear()
+                                    For i As Integer = 0 To w.Frm.gvActiveView.RowCount - 1
+                                        ids.Add(CStr(w.Frm.gvActiveView.GetRowCellValue(i, "ID") & "").Trim)
+                                    Next
+                                    Return ids.Contains(strFav)
+                                End Function)
+            Assert.Contains(strFav, ids)
+        End Using
+    End Sub
 End Class
