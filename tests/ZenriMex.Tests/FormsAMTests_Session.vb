@@ -34,6 +34,9 @@ Friend Module FormsAMSession
         ' The clipboard this process answers: an earlier test assembly's owner no longer does, and the
         ' main window's paste menu asks the clipboard on every focus change.
         Clipboard.Clear()
+        ' The tabs to fill again that an earlier test's window marked and left as it closed (htTabCollection, kept by the module):
+        ' a new window's idle refresh would fill its own search tab from the tree instead (a client started afresh has none).
+        ZenriMex.MainModule.htTabCollection.Clear()
         Messages.Clear()
         Answers.Clear()
         OnDialog.Clear()
