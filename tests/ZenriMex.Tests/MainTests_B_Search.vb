@@ -15,7 +15,7 @@ Public Class MainTests_B_Search
             Invoke(frm, New Object() {Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(frm.repmruSearch.Buttons(0))})
     End Sub
 
-    Private Shared Function GridIds(ByVal frm As ZenriMex.frmMain) As List(Of String)
+    Friend Shared Function GridIds(ByVal frm As ZenriMex.frmMain) As List(Of String)
         Dim ids As New List(Of String)
         For i As Integer = 0 To frm.gvActiveView.RowCount - 1
             ids.Add(CStr(frm.gvActiveView.GetRowCellValue(i, "ID") & "").Trim)

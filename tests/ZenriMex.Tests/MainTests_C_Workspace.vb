@@ -42,15 +42,8 @@ Public Class MainTests_C_Workspace
             ' the bar's Files menu, shown, holds the document; its item shows the document's folder
             Assert.True(w.Frm.toolFavBar.Items.Cast(Of Windows.Forms.ToolStripItem).Single(Function(i) i.Name = w.Frm.mnuFavFiles.Name).Available)
             w.Frm.mnuFavFiles.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Single(Function(l) CStr(l.Item.Tag) = strFav).Item.PerformClick()
-            Dim ids As New List(Of String)
-            MainBWindow.WaitFor(Function()
-                                    ids.Clear()
-                                    For i As Integer = 0 To w.Frm.gvActiveView.RowCount - 1
-                                        ids.Add(CStr(w.Frm.gvActiveView.GetRowCellValue(i, "ID") & "").Trim)
-                                    Next
-                                    Return ids.Contains(strFav)
-                                End Function)
-            Assert.Contains(strFav, ids)
+            MainBWindow.WaitFor(Function() MainTests_B_Search.GridIds(w.Frm).Contains(strFav))
+            Assert.Contains(strFav, MainTests_B_Search.GridIds(w.Frm))
         End Using
     End Sub
 End Class
