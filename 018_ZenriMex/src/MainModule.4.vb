@@ -151,11 +151,13 @@ Partial Module MainModule
 
     ''' <summary>
     ''' Shows where an item is: its folder is chosen in the tree and the item in the grid. The
-    ''' item is an id or an id path ("FD..\FD..\FL.."); True when its folder was found.
+    ''' item is an id or an id path ("FD..\FD..\FL..", "DV\FD.." for a cabinet listed under the
+    ''' vault); True when its folder was found.
     ''' </summary>
     Public Function OpenLocation(ByVal strItem As Object) As Boolean
         Try
             Dim strIdPath As String = CStr(strItem)
+            If strIdPath.StartsWith("DV\") Then strIdPath = strIdPath.Substring(3)
             If Not strIdPath.Contains("\") Then strIdPath = GetPath(strIdPath, "N").Split(">"c)(0)
             If strIdPath = "False" Then
                 DevExpress.XtraEditors.XtraMessageBox.Show(Message("A44"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)

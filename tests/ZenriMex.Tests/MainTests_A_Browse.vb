@@ -96,17 +96,28 @@ Public Class MainTests_A_Browse
     End Sub
 
     <Fact>
-    Public Sub ADoubleClickedFolderRowOpensTheFolderAndTheClientRunsOn()
+    Public Sub ADoubleClickedCabinetOrFolderRowOpensItAndTheClientRunsOn()
+        Start()
+        Dim strCab As String = Unique("Double")
+        Dim strCabId As String = NewCabinet(strCab)
+        Dim strSub As String = NewSubfolder(strCabId, "Minutes")
+        Dim strInner As String = Unique("inner") & ".txt"
+        NewDocument(strSub, strInner, "inner")
+        Dim strTop As String = Unique("top") & ".txt"
+        NewDocument(strCabId, strTop, "top")
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
-            Dim strCabId As String = NewCabinet(Unique("Double"))
-            Dim strSub As String = NewSubfolder(strCabId, "Minutes")
-            Dim strInner As String = Unique("inner") & ".txt"
-            NewDocument(strSub, strInner, "inner")
-            NewDocument(strCabId, Unique("top") & ".txt", "top")
-            ShowFolder(frm, strCabId)
-            SelectRows(frm, "Minutes")
+            frm.trvExplorer.SetFocusedNode(frm.Getnode("DV"))
+            WaitUntil(Function() GridNames(frm).Contains(strCab))
+            SelectRows(frm, strCab)
             Dim view = frm.gvActiveView
+            MouseOn(view, "OnMouseDown", view.FocusedRowHandle, "NAME", 2)
+            MouseOn(view, "OnDoubleClick", view.FocusedRowHandle, "NAME", 2)
+            WaitUntil(Function() GridNames(frm).Contains(strTop))
+            Assert.Equal(strCab, frm.tcmain.SelectedTabPage.Text)
+            Assert.Equal(strCabId, CStr(frm.trvExplorer.FocusedNode("PATH")))
+            SelectRows(frm, "Minutes")
+            view = frm.gvActiveView
             MouseOn(view, "OnMouseDown", view.FocusedRowHandle, "NAME", 2)
             MouseOn(view, "OnDoubleClick", view.FocusedRowHandle, "NAME", 2)
             WaitUntil(Function() GridNames(frm).Contains(strInner))
