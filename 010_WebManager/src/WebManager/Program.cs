@@ -143,6 +143,10 @@ namespace WebManager
             {
                 strConnectMode = ConnMode.Disconnect;
                 blnScoketSuccess = false;
+                if (clientSocket != null)
+                {
+                    clientSocket.Close();
+                }
             }                
         }
 
@@ -360,7 +364,7 @@ namespace WebManager
             try
             {
                 serverlog = clientSocket.Receive(buffer, buffer.Length, SocketFlags.None);
-                serverlogT = System.Text.Encoding.ASCII.GetString(buffer);
+                serverlogT = System.Text.Encoding.ASCII.GetString(buffer, 0, serverlog);
                 serverlogT = serverlogT.Trim();
                 if (serverlog > 0)
                 {
@@ -787,7 +791,7 @@ namespace WebManager
                 arlistInfo.Add(fileId);
 
                 arListParam.Add("USERID");
-                arlistInfo.Add("UR0001");
+                arlistInfo.Add(strUserId);
 
                 arListParam.Add("EVENT");
                 arlistInfo.Add(Convert.ToInt32(ev));
