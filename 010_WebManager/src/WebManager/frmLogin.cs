@@ -250,8 +250,21 @@ namespace WebManager
 
                 if (chkRemember.Checked)
                 {
-                    Registry.LocalMachine.OpenSubKey(@"Software\Melranex\DVWeb", true).SetValue("RemPass", "True");
-                    Registry.LocalMachine.OpenSubKey(@"Software\Melranex\DVWeb", true).SetValue("UserID", Program.strUserId);
+                    try
+                    {
+                        using (RegistryKey regKey = Registry.LocalMachine.OpenSubKey(@"Software\Melranex\DVWeb", true))
+                        {
+                            if (regKey != null)
+                            {
+                                regKey.SetValue("RemPass", "True");
+                                regKey.SetValue("UserID", Program.strUserId);
+                            }
+                        }
+                    }
+                    catch (Exception exReg)
+                    {
+                        Program.WriteLog(exReg.ToString());
+                    }
                 }
 
                 this.DialogResult = DialogResult.OK;
@@ -260,6 +273,7 @@ namespace WebManager
             catch (Exception ex)
             {
                 Program.WriteLog(ex.ToString());
+                XtraMessageBox.Show(ex.Message, DVCommon.ModMain.strDVTitleWeb, MessageBoxButtons.OK, MessageBoxIcon.Error);
             }
 
             #endregion
