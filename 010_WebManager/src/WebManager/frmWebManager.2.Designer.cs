@@ -742,6 +742,7 @@ namespace WebManager
                 {
                     return;
                 }
+                if (mgr != null) mgr.Dispose();
                 mgr = new Microsoft.Web.Administration.ServerManager();
                 switch (val)
                 {

@@ -10,7 +10,7 @@ using System.Xml.Linq;
 
 namespace Microsoft.Web.Administration
 {
-    public sealed class ServerManager
+    public sealed class ServerManager : IDisposable
     {
         readonly string path;
         internal readonly XDocument Document;
@@ -44,6 +44,11 @@ namespace Microsoft.Web.Administration
             }
             Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(path)));
             Document.Save(path);
+        }
+
+        /// <summary>Nothing to release: the file is read when made and written by CommitChanges.</summary>
+        public void Dispose()
+        {
         }
 
         XElement Section(string name)
