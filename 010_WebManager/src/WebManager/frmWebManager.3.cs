@@ -39,6 +39,8 @@ namespace WebManager
                     return;
                 }
 
+                if (this.mgr != null)
+                    this.mgr.Dispose();
                 this.mgr = new ServerManager();
                 switch (this.gvWeb.FocusedRowHandle)
                 {
@@ -108,6 +110,8 @@ namespace WebManager
         {
             try
             {
+                if (this.mgr != null)
+                    this.mgr.Dispose();
                 this.mgr = new ServerManager();
                 switch (this.gvWeb.FocusedRowHandle)
                 {
@@ -121,6 +125,9 @@ namespace WebManager
                                     // stopped goes straight to the Start check below.
                                     if (getServiceStatus("MelranexAppPool").ToUpper() == "STARTED")
                                         pool.Stop();
+                                    // IIS may still be stopping it; wait for that, at most about 10 seconds.
+                                    for (int wait = 0; wait < 100 && getServiceStatus("MelranexAppPool").ToUpper() == "STOPPING"; wait++)
+                                        System.Threading.Thread.Sleep(100);
                                     if (getServiceStatus("MelranexAppPool").ToUpper() == "STOPPED")
                                         pool.Start();
                                     this.gvWeb.SetRowCellValue(0, "Status", Properties.Resources.ServiceStatus_Running);
@@ -140,6 +147,9 @@ namespace WebManager
                                 {
                                     if (getServiceStatus(Program.WebSiteName).ToUpper() == "STARTED")
                                         site.Stop();
+                                    // IIS may still be stopping it; wait for that, at most about 10 seconds.
+                                    for (int wait = 0; wait < 100 && getServiceStatus(Program.WebSiteName).ToUpper() == "STOPPING"; wait++)
+                                        System.Threading.Thread.Sleep(100);
                                     if (getServiceStatus(Program.WebSiteName).ToUpper() == "STOPPED")
                                         site.Start();
                                     this.gvWeb.SetRowCellValue(1, "Status", Properties.Resources.ServiceStatus_Running);
@@ -343,7 +353,7 @@ namespace WebManager
         {
             try
             {
-                Program.setXmlNode("add", "MaxSize", (Convert.ToInt64(txtFileSize.Text.ToString().Trim()) * (1024 * 1024)).ToString(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
+                Program.setXmlNode("add", "MaxSize", ((long)(Convert.ToDecimal(txtFileSize.Text.ToString().Trim()) * (1024 * 1024))).ToString(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
             }
             catch (Exception ex)
             {
@@ -559,8 +569,11 @@ namespace WebManager
         {
             try
             {
-                Registry.LocalMachine.OpenSubKey("Software\\Melranex\\DVWeb", true).SetValue("RemPass", "False");
-                Registry.LocalMachine.OpenSubKey("Software\\Melranex\\DVWeb", true).SetValue("UserID", "");
+                using (RegistryKey key = Registry.LocalMachine.OpenSubKey("Software\\Melranex\\DVWeb", true))
+                {
+                    key.SetValue("RemPass", "False");
+                    key.SetValue("UserID", "");
+                }
                 this.Visible = false;
                 Program.login();
                 this.Visible = true;
@@ -590,9 +603,9 @@ namespace WebManager
                 Program.setXmlNode("add", "RemeberMe", ((rdLogin.SelectedIndex == 0) ? "False" : "True"), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
                 Program.setXmlNode("add", "LNCulture", leCulture.EditValue.ToString(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
                 // The textbox holds megabytes and the file stores bytes, so 5 becomes 5 * 1048576
-                // = 5242880. Text that is not a whole number, such as "2.5", throws here. The two
+                // = 5242880. Text that is not a number throws here. The two
                 // settings above are already saved by then, but MaxSize and MaxFileCount are not.
-                long MaxSize = Convert.ToInt64(txtFileSize.Text.Trim()) * (1024 * 1024);
+                long MaxSize = (long)(Convert.ToDecimal(txtFileSize.Text.Trim()) * (1024 * 1024));
                 Program.setXmlNode("add", "MaxSize", MaxSize.ToString(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
                 Program.setXmlNode("add", "MaxFileCount", spMaxFile.Value.ToString(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
                 XtraMessageBox.Show(Program.Message("msg8").ToString(), ModMain.strDVTitleWeb, MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
@@ -748,9 +761,10 @@ namespace WebManager
                 ofd.Filter = "Image Files(*.jpg; *.jpeg; *.gif; *.bmp; *.png)|*.jpg; *.jpeg; *.gif; *.bmp; *.png";
                 if (ofd.ShowDialog() == DialogResult.OK)
                 {
-                    Image img = Image.FromFile(ofd.FileName);
-                    
-                    peLogo.Image = (Image)ResizeImage(img, new Size(130, 40));
+                    using (Image img = Image.FromFile(ofd.FileName))
+                    {
+                        peLogo.Image = (Image)ResizeImage(img, new Size(130, 40));
+                    }
                     setImage();
                 }
             }
