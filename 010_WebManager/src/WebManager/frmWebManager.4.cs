@@ -57,7 +57,10 @@ namespace WebManager
                     MemoryStream fStream = new MemoryStream();
                     fStream.SetLength(fsLogo.Length);
                     fsLogo.Read(fStream.GetBuffer(), 0, (int)fsLogo.Length);
-                    peLogo.Image = System.Drawing.Image.FromStream(fStream);
+                    using (Image imgLoaded = System.Drawing.Image.FromStream(fStream))
+                    {
+                        peLogo.Image = new Bitmap(imgLoaded);
+                    }
                     fStream.Close();
                     fsLogo.Close();
                 }
@@ -94,9 +97,6 @@ namespace WebManager
                     {
                         return;
                     }
-                    pnlSiteUrl.Enabled = false;
-                    btnSiteUrlEdit.Tag = "EDIT";
-                    btnSiteUrlEdit.Text = global::WebManager.Properties.Resources.button_editurl_caption_edit;
                     portNo = txtPort.Text.Trim();
                     Uri uriWebAddress = new Uri(txtSiteURL.Text.Trim());
                     String strUriScheme = uriWebAddress.GetComponents(UriComponents.Scheme, UriFormat.SafeUnescaped);
@@ -131,9 +131,15 @@ namespace WebManager
                     catch (Exception ex)
                     {
                         Program.WriteLog(ex.ToString());
+                        // Nothing was saved: the site keeps the address that Web.config holds.
+                        strWebsiteName = Program.getXmlNode("add", "SiteName", Program.appPath + @"\Web.config");
+                        return;
                     }
                     Program.setXmlNode("add", "SiteName", strWebsiteName, "configuration/appSettings", "key", "value", Program.appPath + @"\Web.config");
                     lblSite.Text = strWebsiteName;
+                    pnlSiteUrl.Enabled = false;
+                    btnSiteUrlEdit.Tag = "EDIT";
+                    btnSiteUrlEdit.Text = global::WebManager.Properties.Resources.button_editurl_caption_edit;
                 }
             }
             catch (Exception ex)
