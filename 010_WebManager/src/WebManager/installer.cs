@@ -173,8 +173,7 @@ namespace WebManager
                     dis.BringToFront();
                     dis.TopMost = true;
                     // The outcome is taken only from the radio group indexes. If neither group has
-                    // index 0, no STATUS is saved, and Uninstall will then fail on
-                    // savedState["STATUS"].ToString() and skip all cleanup.
+                    // index 0, no STATUS is saved, and Uninstall will then skip the IIS removal.
                     dis.ShowDialog(frm1);
                     if (dis.rgExistingWebsite.SelectedIndex == 0)
                     {
@@ -188,6 +187,7 @@ namespace WebManager
                         stateSaver.Add("STATUS", "NEW");
                         stateSaver.Add("SITE", "MelranexWeb");
                     }
+                    frm1.Close();
                 }
                 else
                 {
@@ -227,10 +227,10 @@ namespace WebManager
         {
             try
             {
-                // Uninstall depends on the keys saved at install time. If STATUS, SITE, APP or
+                // Uninstall depends on the keys saved at install time. If SITE, APP or
                 // ALLUSER is missing, the outer catch skips everything after that point, including
                 // the registry and folder removal.
-                if (savedState["STATUS"].ToString() == "EXISTING")
+                if (Convert.ToString(savedState["STATUS"]) == "EXISTING")
                 {
                     Program.WriteLog("Melranex found existing website feature while uninstalling Melranex Web \n" +
                         "SITE NAME " + savedState["SITE"].ToString() +
@@ -272,7 +272,7 @@ namespace WebManager
                     iisManager.CommitChanges();
 
                 }
-                else if (savedState["STATUS"].ToString() == "NEW")
+                else if (Convert.ToString(savedState["STATUS"]) == "NEW")
                 {
                     Program.WriteLog("Uninstaller found website is created by the Melranex");
                     ServerManager iisManager = new ServerManager();
@@ -329,15 +329,9 @@ namespace WebManager
                         deskTop = deskTop.Substring(0, deskTop.LastIndexOf("\\") + 1) + "All Users\\Desktop";
                         ShortcutDelete(deskTop + "\\Melranex Web Manager.lnk");
                         startProgram = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Programs);
-                        // Three cuts take Programs up to its parent profile folder before "All
-                        // Users\Start Menu\Programs" is appended. For example,
-                        // ...\Users\Name\AppData\Roaming\Microsoft\Windows\Start Menu\Programs
-                        // becomes ...\Microsoft\Windows\All Users\Start Menu\Programs. Install
-                        // builds its all-users start menu path another way, through
-                        // GetAllUsersMenuFolder.
-                        startProgram = startProgram.Substring(0, startProgram.LastIndexOf("\\"));
-                        startProgram = startProgram.Substring(0, startProgram.LastIndexOf("\\"));
-                        startProgram = startProgram.Substring(0, startProgram.LastIndexOf("\\") + 1) + "All Users\\Start Menu\\Programs";
+                        // The all-users start menu path is built the same way Install builds it,
+                        // through GetAllUsersMenuFolder.
+                        startProgram = GetAllUsersMenuFolder() + "\\Programs";
                         StartupProgramDelete(startProgram + "\\Melranex Web Manager");
                     }
                     //For the individual user remove program icon and shortcut
@@ -482,8 +476,12 @@ namespace WebManager
             {
                 // OpenSubKey here opens the key read-only. If the key is missing it returns null,
                 // and the exception is only logged.
-                if (Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\Melranex\\DVWeb").GetValue(RegName) == null)
-                    Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\Melranex\\DVWeb", true).SetValue(RegName, RegVal);
+                using (RegistryKey readKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\Melranex\\DVWeb"))
+                {
+                    if (readKey.GetValue(RegName) == null)
+                        using (RegistryKey writeKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\Melranex\\DVWeb", true))
+                            writeKey.SetValue(RegName, RegVal);
+                }
 
             }
             catch (Exception Ex)
