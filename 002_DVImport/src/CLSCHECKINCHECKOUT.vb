@@ -418,7 +418,7 @@ Public Class CLSCHECKINCHECKOUT
             Dim STRCHECKOUTFILEPATH As String = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)
             Dim STRCHECKOUTFOLDER As String
             If String.IsNullOrEmpty(STRCHECKOUTFILEPATH) Then
-                STRCHECKOUTFOLDER = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & "\Docsvault Checkout Folder\"
+                STRCHECKOUTFOLDER = ExpandUserFolder("%Userprofile%\Documents\Docsvault Checkout Folder\")
                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH, "%Userprofile%\Documents\Docsvault Checkout Folder\")
             Else
                 STRCHECKOUTFOLDER = STRCHECKOUTFILEPATH
@@ -649,6 +649,7 @@ Public Class CLSCHECKINCHECKOUT
                 RemoveCheckOutXML(STRIDPATH.Substring(STRIDPATH.LastIndexOf("\") + 1, 10))
             Else
                 DevExpress.XtraEditors.XtraMessageBox.Show(Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Return False
             End If
             STRCHECKOUTFOLDER = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)
             If IsFileFolderPhysicallyExist(STRCHECKOUTFOLDER & "\" & STRFILEPATH(1)) Then
