@@ -208,19 +208,19 @@ Public Class clsIPC
                     Dim strTypeFilterName As String
                     Select Case strTemp(5)
                         Case "DOCSVAULT_TO_EXCEL"
-                            If strTemp(2) > "11" Then
+                            If Val(strTemp(2)) > 11 Then
                                 strTypeFilterName = "*.xlsx, *.xls"
                             Else
                                 strTypeFilterName = "*.xls"
                             End If
                         Case "DOCSVAULT_TO_WORD"
-                            If strTemp(2) > "11" Then
+                            If Val(strTemp(2)) > 11 Then
                                 strTypeFilterName = "*.docx, *.doc"
                             Else
                                 strTypeFilterName = "*.doc"
                             End If
                         Case "DOCSVAULT_TO_POWERPOINT"
-                            If strTemp(2) > "11" Then
+                            If Val(strTemp(2)) > 11 Then
                                 strTypeFilterName = "*.pptx, *.ppt"
                             Else
                                 strTypeFilterName = "*.ppt"
@@ -307,6 +307,7 @@ Public Class clsIPC
                     Else
                         ReturnMessage("DVCO|0")
                     End If
+                    openDLGSMB.Dispose()
                 Else ' checkout from hash table
                     Dim dt As New DataTable
                     strAppId = strTemp(3)
@@ -369,19 +370,19 @@ Public Class clsIPC
                 Dim strTypeFilterName As String
                 Select Case strTemp(3)
                     Case "DOCSVAULT_TO_EXCEL"
-                        If strTemp(2) > "11" Then
+                        If Val(strTemp(2)) > 11 Then
                             strTypeFilterName = "*.xlsx, *.xls"
                         Else
                             strTypeFilterName = "*.xls"
                         End If
                     Case "DOCSVAULT_TO_WORD"
-                        If strTemp(2) > "11" Then
+                        If Val(strTemp(2)) > 11 Then
                             strTypeFilterName = "*.docx, *.doc"
                         Else
                             strTypeFilterName = "*.doc"
                         End If
                     Case "DOCSVAULT_TO_POWERPOINT"
-                        If strTemp(2) > "11" Then
+                        If Val(strTemp(2)) > 11 Then
                             strTypeFilterName = "*.pptx, *.ppt"
                         Else
                             strTypeFilterName = "*.ppt"
@@ -410,6 +411,7 @@ Public Class clsIPC
                     If IsCheckOut(strAppId) AndAlso IsCheckoutByMe(strAppId) Then
                         XtraMessageBox.Show(Message("Addin1"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         ReturnMessage("DVVF|0", strTemp(3))
+                        openDLGSMB.Dispose()
                         Return
                     End If
 
@@ -425,6 +427,7 @@ Public Class clsIPC
                         ReturnMessage("DVVF|0", strTemp(3))
                     End If
                 End If
+                openDLGSMB.Dispose()
             ElseIf IPCmessage.StartsWith("ADAF?") Then
                 WaitDialogFrm()
                 WaitCursor()
@@ -478,6 +481,7 @@ Public Class clsIPC
                     End If
                     ReturnMessage("DVAF|1|" & EmailProfServerPath & "|" & strEmailIdPath(0), strTemp(1))
                 End If
+                openDLGSMB.Dispose()
             ElseIf IPCmessage.StartsWith("ADSO?") Then
                 WaitDialogFrm()
                 WaitCursor()
@@ -768,6 +772,7 @@ Public Class clsIPC
                     strTempFolder = SetChekoutPath(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultCheckOutdir))
                     If strTempFolder = "" Then
                         objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.UP_DefaultCheckOutdir, "%Userprofile%\Docsvault Checkout Folder\")
+                        strTempFolder = ExpandUserFolder("%Userprofile%\Docsvault Checkout Folder\")
                     End If
                     If Not IsInCheckoutFolder(strTempFolder, strTemp(2)) Then
                         WaitDialogFormClose()
@@ -867,6 +872,9 @@ Public Class clsIPC
                     Catch impEX As Exception
                         WriteLog(impEX.ToString)
                         frmImport.Dispose()
+                        WaitDialogFormClose()
+                        DefaultCursorSB()
+                        SHFileOperation.DeletePermanentNomessage(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.UP_DefaultAutosavedir, IO.Path.GetTempPath) & "Docsvault\TempWCD")
                         Return
                     End Try
                     Application.DoEvents()
@@ -922,7 +930,12 @@ Public Class clsIPC
         Catch ex As Exception
             WriteLog(ex.ToString)
             If IO.File.Exists(path) Then
-                Process.Start(path)
+                Dim p As Process = Process.Start(path)
+                Try
+                    If p IsNot Nothing Then p.WaitForInputIdle(10000)
+                Catch exIdle As InvalidOperationException
+                    ' No window of its own, or it handed the file to a running instance and quit.
+                End Try
                 System.Windows.Forms.SendKeys.SendWait("%{F4}")
                 Application.DoEvents()
             End If
