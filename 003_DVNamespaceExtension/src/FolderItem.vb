@@ -227,9 +227,8 @@ Public Class FolderItem
     Public Overrides Sub OnCommonDialogOKButtonClicked(ByVal e As LogicNP.EZNamespaceExtensions.CommonDialogOKButtonClickedEventArgs)
         Try
 
-            ' Dowait blocks a second OK click while one is being handled. It is cleared only by
-            ' the worker threads or by GetChildren, so any exit before a thread starts leaves it
-            ' set until the next listing.
+            ' Dowait blocks a second OK click while one is being handled. It is cleared by the
+            ' worker threads, by GetChildren, or here on any exit before a thread starts.
             If Dowait Then Exit Sub
 
             Dowait = True
@@ -240,6 +239,7 @@ Public Class FolderItem
 
                 Dim itemsOpen As LogicNP.EZNamespaceExtensions.NSEItem() = currentView.GetItems(CType(1, LogicNP.EZNamespaceExtensions.ShellViewItems))
                 If itemsOpen.Length = 0 Then
+                    Dowait = False
                     Exit Sub
                 End If
                 Dim FL As FileItem = itemsOpen(0)
@@ -284,7 +284,10 @@ Public Class FolderItem
                 End If
                 ' -1 means the options dialog was cancelled, so nothing is sent to the vault
                 ' application.
-                If opnoption = -1 Then Exit Sub
+                If opnoption = -1 Then
+                    Dowait = False
+                    Exit Sub
+                End If
 
                 If CheckMelranexRunning() Then
                     Dim foo(0) As String
@@ -306,7 +309,11 @@ Public Class FolderItem
                         ' The selected item is passed as the thread argument and reaches
                         ' SendOpenMessage as its FileItem parameter.
                         myThread.Start(FL)
+                    Else
+                        Dowait = False
                     End If
+                Else
+                    Dowait = False
                 End If
 
 
@@ -327,6 +334,7 @@ Public Class FolderItem
                 End If
                 If Not FileFolderRight(isroot, RIGHT.NEWFILE, Nothing) Then
                     DevExpress.XtraEditors.XtraMessageBox.Show(My.Resources.Message3, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Dowait = False
                     Exit Sub
                 End If
 
@@ -349,9 +357,12 @@ Public Class FolderItem
                 SaveThread.SetApartmentState(System.Threading.ApartmentState.STA)
                 SaveThread.Start()
 
+            Else
+                Dowait = False
             End If
         Catch ex As Exception
             ' "cancelopen" is rethrown rather than logged, so the host sees the OK click fail.
+            Dowait = False
             If ex.Message = "cancelopen" Then
                 Throw New Exception
             End If
@@ -612,12 +623,24 @@ Public Class FolderItem
         If File.Exists(Path.Combine(CabinetItem.basePath + Me.FileFolderPath, e.DisplayName)) Then
 
             DialogFileName = e.DisplayName
-            Return New FileItem(Me, e.DisplayName, Me.FileFolderID, Me.Filesize, Me.DateCreated, Me.DateModified, Notes, section, FDesc, IsChecout)
+            Return New FileItem(Me, e.DisplayName, FindChildID(e.DisplayName, "FL"), Me.Filesize, Me.DateCreated, Me.DateModified, Notes, section, FDesc, IsChecout)
 
         ElseIf Directory.Exists(Path.Combine(CabinetItem.basePath + Me.FileFolderPath, e.DisplayName)) Then
-            Return New FolderItem(Me, e.DisplayName, Me.FileFolderID, Filesize, DateCreated, DateModified, FolderIcon, Notes, section, FDesc, IsChecout)
+            Return New FolderItem(Me, e.DisplayName, FindChildID(e.DisplayName, "FD"), Filesize, DateCreated, DateModified, FolderIcon, Notes, section, FDesc, IsChecout)
         End If
         Return Nothing
+    End Function
+
+    Private Function FindChildID(ByVal name As String, ByVal prefix As String) As String
+        Dim ds As DataSet = FillFileFolders(FileFolderID)
+        If ds Is Nothing Then Return ""
+        For Each row As DataRow In ds.Tables(0).Rows
+            Dim ffid As String = row.Item("FFID").ToString
+            If ffid.StartsWith(prefix) AndAlso String.Compare(row.Item("FNAME").ToString, name, True) = 0 Then
+                Return ffid
+            End If
+        Next
+        Return ""
     End Function
     Public Overrides Function GetChildFromDisplayNameEx(ByVal e As LogicNP.EZNamespaceExtensions.GetChildFromDisplayNameEventArgs) As LogicNP.EZNamespaceExtensions.NSEItem
         If e.DisplayName.StartsWith(CabinetItem.protocolPrefix) Then
