@@ -519,7 +519,10 @@ Public Class FolderView
         Try
             ' While a double-click is in progress, the panel reset and folder notification are
             ' skipped.
-            If inDoubleClickEvent = True Then Exit Sub
+            If inDoubleClickEvent = True Then
+                inDoubleClickEvent = False
+                Exit Sub
+            End If
             If DialogType = CommonDialogType.FBpath Then
                 NotifyStateChanged(CommonDialogNotificationState.FolderSelected)
             Else
@@ -559,7 +562,6 @@ Public Class FolderView
             NotifyStateChanged(CommonDialogNotificationState.FileSelected)
             Exit Sub
         End If
-        gvExplorer.ClearSelection()
         Try
 
             If DialogType = CommonDialogType.ROfd Then
