@@ -54,7 +54,10 @@ Partial Public Class ThisAddIn
                     blnCheckinClose = True
                     ' This passes True, and CheckInFile sets blnCheckinClose back to False once
                     ' its own Close has run.
+                    Wb.Activate()
                     CheckInFile(blnCheckinClose)
+                    ' Also when CheckInFile left early, before its own reset.
+                    blnCheckinClose = False
                     Cancel = True
                 End If
             End If
@@ -390,6 +393,7 @@ Partial Public Class ThisAddIn
             ' Set before Close so WorkbookBeforeClose does not turn this close into a check-in.
             blnCheckinClose = True
             Application.ActiveWorkbook.Close()
+            blnCheckinClose = False
 
             Dim agr(0) As String
             DVImport.MainModule.Main(agr)
@@ -421,7 +425,7 @@ Partial Public Class ThisAddIn
                 Exit Function
             End If
 
-            SavetoDocsvault("SN")
+            Return SavetoDocsvault("SN")
 
         Catch ex As Exception
             SaveasNewFile = False

@@ -47,6 +47,9 @@ namespace Microsoft.Office.Interop.Excel
 
         public void SaveAs2(object FileName = null, object FileFormat = null) => SaveAs(FileName, FileFormat);
 
+        /// <summary>Makes the workbook the active one (its window activation is raised only when it was not).</summary>
+        public void Activate() { if (application.Workbooks.Active != this) application.Workbooks.Activate(this); }
+
         public void Save()
         {
             if (Path == "") throw new IOException("The workbook has never been saved.");
