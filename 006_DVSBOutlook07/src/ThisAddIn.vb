@@ -228,8 +228,8 @@ Public NotInheritable Class ThisAddIn
 
 
             With Me.PopUpSaveMail
-                ' The caption names the type of the first selected item in the current explorer.
-                .Caption = My.Resources.Menu_Save & " " & GetItemTypeSB(Me.currentExplorer.Selection(1))
+                ' The caption names the type of the first item in the selection the menu was shown for.
+                .Caption = My.Resources.Menu_Save & " " & If(Selection.Count > 0, GetItemTypeSB(Selection(1)), "")
                 .Visible = True
                 .Style = MsoButtonStyle.msoButtonIconAndCaption
                 .Tag = "DVSB Save Item From RightClick"
@@ -257,8 +257,8 @@ Public NotInheritable Class ThisAddIn
             End With
             ' Save Attachments is enabled only when the first selected item is a mail item with
             ' attachments. With nothing selected, both buttons are disabled.
-            If currentExplorer.Selection.Count > 0 Then
-                objItem = Me.currentExplorer.Selection(1)
+            If Selection.Count > 0 Then
+                objItem = Selection(1)
                 PopUpSaveMail.Enabled = True
                 If TypeOf objItem Is MailItem Then
                     PopUpSaveAttachments.Enabled = IIf(CType(objItem, MailItem).Attachments.Count > 0, True, False)
@@ -316,9 +316,9 @@ Public NotInheritable Class ThisAddIn
         Dim objAction As Microsoft.Office.Interop.Outlook.Action
         Dim objItem As Object
         Try
-            ' This is the same version split as at startup. For version 14 the toolbar buttons
-            ' were never created, so only the ribbon is refreshed here.
-            If CType(Application.Version.Substring(0, 2), Double) <> 14 Then
+            ' For version 14 and later the ribbon carries these commands, so only the ribbon is
+            ' refreshed here.
+            If CType(Application.Version.Substring(0, 2), Double) < 14 Then
                 If currentExplorer.Selection.Count > 0 Then
                     objItem = currentExplorer.Selection(1)
                     Dim strItemKind As String = GetItemTypeSB(objItem)
@@ -353,8 +353,8 @@ Public NotInheritable Class ThisAddIn
 
         Catch ex As System.Exception
             WriteLog(ex.ToString)
-            TlbPopUpSaveAttachments.Enabled = False
-            TlbPopUpSaveMail.Enabled = False
+            If TlbPopUpSaveAttachments IsNot Nothing Then TlbPopUpSaveAttachments.Enabled = False
+            If TlbPopUpSaveMail IsNot Nothing Then TlbPopUpSaveMail.Enabled = False
             If show_error Then
                 MsgBox(ex.ToString)
             End If
@@ -448,10 +448,15 @@ Public NotInheritable Class ThisAddIn
             Next
 
             AttachFilename = ""
-            ' The parent mail's received time is converted to text with the current culture. The
-            ' same date is added once per attachment so that the name list and the date list have
-            ' equal lengths.
-            Dim strDateSendFile As String = CType(CType(ArrAttchment.Parent, MailItem).ReceivedTime, String)
+            ' The parent mail's received time, or another parent item's creation time, is converted
+            ' to text with the current culture. The same date is added once per attachment so that
+            ' the name list and the date list have equal lengths.
+            Dim strDateSendFile As String
+            If TypeOf ArrAttchment.Parent Is MailItem Then
+                strDateSendFile = CType(CType(ArrAttchment.Parent, MailItem).ReceivedTime, String)
+            Else
+                strDateSendFile = CType(ArrAttchment.Parent.CreationTime, String)
+            End If
             For iNameFile As Integer = 0 To arrNameAttchment.Count - 1
                 ' Every entry ends with "<", including the last one. For example, two files give
                 ' "a.pdf<b.pdf<".
@@ -661,20 +666,21 @@ Public NotInheritable Class ThisAddIn
                     AttachFilename = newFileName
                 End If
                 ' arrNameItems holds the name without the extension appended below. The list built
-                ' after the loop adds ".msg<" to each entry.
+                ' after the loop adds ".msg" to each entry not already ending with it, then "<".
                 arrNameItems.Add(AttachFilename)
                 If Not AttachFilename.EndsWith(".msg") Then AttachFilename = AttachFilename & ".msg"
                 objItem = SelectedItemArray(i)
                 objItem.SaveAs(strTempFolderNameSB & AttachFilename)
                 Try
-                    ' An item whose ReceivedTime cannot be read adds no date entry.
+                    ' An item whose ReceivedTime cannot be read adds its creation time instead.
                     strMailName = strMailName & SelectedItemArray(i).ReceivedTime & "<"
                 Catch ex As System.Exception
+                    strMailName = strMailName & SelectedItemArray(i).CreationTime & "<"
                 End Try
             Next
             AttachFilename = ""
             For iNameFile As Integer = 0 To arrNameItems.Count - 1
-                AttachFilename = AttachFilename & arrNameItems(iNameFile) & ".msg<"
+                AttachFilename = AttachFilename & arrNameItems(iNameFile) & If(CStr(arrNameItems(iNameFile)).EndsWith(".msg"), "<", ".msg<")
             Next
             ' This is the pattern field of the message. Attachment saves send "*.*" instead.
             Dim strAttchmentName As String = "*.msg"
@@ -739,8 +745,8 @@ Public NotInheritable Class ThisAddIn
                 MsgBox(My.Resources.msg2, vbInformation, strDVTitleClient)
                 Exit Sub
             End If
-            ' Only the first selected item is type-checked. A later non-mail item fails the
-            ' MailItem assignment in the loop and ends the save through the outer handler.
+            ' Only the first selected item is type-checked here. A later non-mail item is
+            ' skipped in the loop.
             If Not TypeOf Globals.ThisAddIn.Application.ActiveExplorer.Selection().Item(1) Is MailItem Then
                 MsgBox(My.Resources.msg3, vbInformation, strDVTitleClient)
                 Exit Sub
@@ -754,6 +760,7 @@ Public NotInheritable Class ThisAddIn
 
             Dim strMailName As String = ""
             For mailCount As Integer = 0 To SyslectedItemArray.Count - 1
+                If Not TypeOf SyslectedItemArray(mailCount) Is MailItem Then Continue For
                 mId = SyslectedItemArray(mailCount)
                 attachments = mId.Attachments
                 For i As Integer = 1 To attachments.Count
