@@ -21,6 +21,7 @@ Partial Public NotInheritable Class ThisAddIn
 	Friend WithEvents Application As Global.Microsoft.Office.Interop.PowerPoint.Application
 
 	Dim clsRecieveIpc As New clsReceiveIPC
+	Private objClosingPres As Presentation
 
 	<Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never), _
 	 Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
@@ -165,7 +166,9 @@ Partial Public NotInheritable Class ThisAddIn
 			' CheckInFile saves and sends it without calling Close a second time on a presentation
 			' PowerPoint is already closing.
 			If ArrCheckOutDocument(Pres.FullName) IsNot Nothing AndAlso Not blnCheckinClose Then
+				objClosingPres = Pres
 				CheckInFile(blnCheckinClose)
+				objClosingPres = Nothing
 				blnCheckinClose = True
 			End If
 			' With no presentation left, every button that acts on a document is disabled.
@@ -181,6 +184,7 @@ Partial Public NotInheritable Class ThisAddIn
 					RemoveHashTableData(ArrOpenDocument, Pres.FullName, False)
 				End If
 			End If
+			blnCheckinClose = False
 		Catch ex As Exception
 			WriteLog(ex.ToString)
 			If show_error Then
@@ -322,11 +326,12 @@ Partial Public NotInheritable Class ThisAddIn
 				End If
 				' Saving first means the file on disk, which is what the import component reads,
 				' holds the latest edits.
-				Application.ActivePresentation.Save()
+				Dim objPres As Presentation = If(objClosingPres, Application.ActivePresentation)
+				objPres.Save()
 				' Both paths are read before Close, because ActivePresentation refers to another
 				' presentation, or to none, once this one is closed.
-				Dim strDvAttachedPath As String = ArrCheckOutDocument(Application.ActivePresentation.FullName)
-				Dim strDvFilePath As String = Application.ActivePresentation.FullName
+				Dim strDvAttachedPath As String = ArrCheckOutDocument(objPres.FullName)
+				Dim strDvFilePath As String = objPres.FullName
 				' The flag stays set while Close runs so that the PresentationClose handler does
 				' not check the same file in again or drop it from the open-document table. It is
 				' cleared right after.
@@ -402,7 +407,7 @@ Partial Public NotInheritable Class ThisAddIn
 	Public Function SaveasNewFile() As Boolean
 		Try
 			If check_DV_Before(True) Then
-				SavetoDocsvault("SN")
+				Return SavetoDocsvault("SN")
 			End If
 		Catch ex As Exception
 			WriteLog(ex.ToString)
@@ -433,8 +438,8 @@ Partial Public NotInheritable Class ThisAddIn
 					strReturnval = "0"
 					strDvFilePath = ""
 				ElseIf (Application.ActivePresentation.FullName.ToString.Contains(Path.GetTempPath & "Docsvault")) OrElse blnOpenforview Then
-					strReturnval = ArrOpenDocument(dvfilenamepath.ToString)
-					strDvFilePath = dvfilenamepath.ToString
+					strReturnval = ArrOpenDocument(Application.ActivePresentation.FullName)
+					strDvFilePath = Application.ActivePresentation.FullName
 				Else
 					If ArrOpenDocument(Application.ActivePresentation.FullName) Is Nothing = True Then
 						strReturnval = "0"
@@ -509,7 +514,7 @@ Partial Public NotInheritable Class ThisAddIn
 					Globals.Ribbons.RibbonCtrl.btnSaveasNew.Enabled = True
 				Else
 					' Only the first presentation opened that is not a checkout is recorded.
-					' CheckOutToEdit reads this value.
+					' This value is kept in the shared module.
 					If dvfilenamepath = String.Empty Then
 						dvfilenamepath = strDocPath
 					End If
