@@ -177,21 +177,26 @@ Public NotInheritable Class ThisAddIn
             If Not ArrCheckOutDocument.Item(Doc.FullName) Is Nothing Then
                 If blnCheckinClose = False Then
                     blnCheckinClose = True
+                    Doc.Activate()
                     CheckInFile(blnCheckinClose)
+                    ' Also when CheckInFile left early, before its own reset.
+                    blnCheckinClose = False
                     ' Cancels the close Word started, because CheckInFile has already closed the
                     ' document or left it open after the user cancelled.
                     Cancel = True
                 End If
             End If
 
-            ' All buttons are disabled once no document remains. Otherwise the closing document is
-            ' dropped from ArrOpenDocument only when the close went ahead.
-            If Me.Application.Documents.Count = 0 Then
+            ' All buttons are disabled once no document remains, the closing document counting as
+            ' gone when the close goes ahead. The closing document is dropped from ArrOpenDocument
+            ' only when the close went ahead.
+            If Me.Application.Documents.Count = 0 OrElse (Me.Application.Documents.Count = 1 AndAlso Not Cancel) Then
                 Globals.Ribbons.RibbonCtrl.btnCheckin.Enabled = False
                 Globals.Ribbons.RibbonCtrl.btnSave.Enabled = False
                 Globals.Ribbons.RibbonCtrl.btnUndochkout.Enabled = False
                 Globals.Ribbons.RibbonCtrl.btnSaveasNew.Enabled = False
-            ElseIf Not Cancel Then
+            End If
+            If Not Cancel Then
                 ModMain.RemoveHashTableData(ArrOpenDocument, Doc.FullName, False)
             End If
 
@@ -436,6 +441,7 @@ Public NotInheritable Class ThisAddIn
             ' is being undone.
             blnCheckinClose = True
             Me.Application.ActiveDocument.Close()
+            blnCheckinClose = False
 
             Dim arg(0) As String
             Main(arg)
@@ -454,7 +460,7 @@ Public NotInheritable Class ThisAddIn
     End Function
     Public Function SaveasNewFile() As Boolean
         Try
-            SavetoDocsvault("SN")
+            Return SavetoDocsvault("SN")
         Catch ex As Exception
             SaveasNewFile = False
             WriteLog(ex.ToString)
