@@ -313,6 +313,7 @@ Partial Public Class frmServer
             gvReport.AppearancePrint.GroupRow.Options.UseBackColor = True
 
 
+            gvReport.GroupSummary.Clear()
             Dim summary As New GridGroupSummaryItem
             summary.SummaryType = DevExpress.Data.SummaryItemType.Sum
             ' The count column is addressed by the name Column1, so the result must carry a column
