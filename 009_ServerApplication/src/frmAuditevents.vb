@@ -50,6 +50,7 @@ Public Class frmAuditevents
 				Me.Top = ((Screen.PrimaryScreen.Bounds.Height - Me.Height) / 2)
 
 				Me.Text = strDVTitle & " - " & "Event Viewer"
+				Call Fill_Data()
 			ElseIf mode = 1 Then
 				Me.StartPosition = FormStartPosition.CenterScreen
 
@@ -364,13 +365,13 @@ Public Class frmAuditevents
             Me.cmbUserName.Properties.Items.Clear()
             Me.cmbUserName.Properties.Items.Add("")
 
-            Dim dtrReader As FbDataReader
-            dtrReader = objDB.cmdExecuteReader("select username from usermaster where Delflag = '" & 1 & "'")
+            Using dtrReader As FbDataReader = objDB.cmdExecuteReader("select username from usermaster where Delflag = '" & 1 & "'")
 
-            While dtrReader.Read
-                cmbUserName.Properties.Items.Add(dtrReader.GetValue(0))
+                While dtrReader.Read
+                    cmbUserName.Properties.Items.Add(dtrReader.GetValue(0))
 
-            End While
+                End While
+            End Using
         Catch ex As Exception
             WriteLog(ex.ToString)
             If Show_Error = True Then
