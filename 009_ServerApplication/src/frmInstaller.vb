@@ -457,6 +457,7 @@ Imports DVCommon
                 System.Windows.Forms.Application.DoEvents()
 
                 frm.Dispose()
+                frmOwner.Dispose()
                 ' Runs for both choices. appPath already ends with "\", so the path has a doubled
                 ' separator.
                 DeleteFolder(appPath & "\bin")
@@ -495,11 +496,15 @@ Imports DVCommon
 
         Try
 
-            If Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue(RegName) Is Nothing Then
+            Using rk As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server")
+                If rk.GetValue(RegName) Is Nothing Then
 
-                Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True).SetValue(RegName, RegVal)
+                    Using wk As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True)
+                        wk.SetValue(RegName, RegVal)
+                    End Using
 
-            End If
+                End If
+            End Using
 
         Catch ex As Exception
             If show_error = True Then
@@ -686,7 +691,7 @@ Imports DVCommon
                 Try
                     Dim sh As New WshShellClass
 
-                    deskTop = sh.SpecialFolders.Item("Desktop").ToString()
+                    deskTop = sh.SpecialFolders.Item("AllUsersDesktop").ToString()
                 Catch ex As Exception
                 End Try
                 ShortcutDelete(deskTop & "\Melranex Server Manager.lnk")
@@ -751,7 +756,7 @@ Imports DVCommon
             If blnAllUser Then
                 Try
                     Dim sh As New WshShellClass
-                    deskTop = sh.SpecialFolders.Item("Desktop").ToString()
+                    deskTop = sh.SpecialFolders.Item("AllUsersDesktop").ToString()
                 Catch ex As Exception
 
                 End Try
