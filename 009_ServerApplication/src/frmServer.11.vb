@@ -15,6 +15,8 @@ Partial Public Class frmServer
     Inherits DevExpress.XtraEditors.XtraForm
 
 #Region "Documents reports"
+    Private ReadOnly fntReport As New Font("Tahoma", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+
     Private Sub gvDataExport_CustomRowCellEdit(sender As Object, e As DevExpress.XtraGrid.Views.Grid.CustomRowCellEditEventArgs) Handles gvDataExport.CustomRowCellEdit
         Try
             If e.Column Is CType(sender, GridView).Columns("RUNAT") Then
@@ -101,16 +103,16 @@ Partial Public Class frmServer
             Select Case iWeekInterval
                 Case -1
                     ' Offset is the target weekday minus today's weekday, moved back one week.
-                    ' From a Wednesday (3) to Monday (1): 1 - 3 = -2, then -7 gives -9 days. Any
+                    ' From a Wednesday (2) to Monday (0): 0 - 2 = -2, then -7 gives -9 days. Any
                     ' interval other than -1, 0 or 1 falls past the Select and returns the default
                     ' Date.
-                    Return StartingDate.AddDays(-7 + (DayToGet - StartingDate.DayOfWeek))
+                    Return StartingDate.AddDays(-7 + (((CInt(DayToGet) + 6) Mod 7) - ((CInt(StartingDate.DayOfWeek) + 6) Mod 7)))
                 Case 0
-                    ' From a Wednesday (3) to Monday (1) this gives -2 days. Sunday counts as 0,
-                    ' so from a Sunday the Monday found is the following day.
-                    Return StartingDate.AddDays(DayToGet - StartingDate.DayOfWeek)
+                    ' From a Wednesday (2) to Monday (0) this gives -2 days. Days are counted from
+                    ' Monday as 0, so from a Sunday the Monday found is six days earlier.
+                    Return StartingDate.AddDays(((CInt(DayToGet) + 6) Mod 7) - ((CInt(StartingDate.DayOfWeek) + 6) Mod 7))
                 Case 1
-                    Return StartingDate.AddDays(7 + (DayToGet - StartingDate.DayOfWeek))
+                    Return StartingDate.AddDays(7 + (((CInt(DayToGet) + 6) Mod 7) - ((CInt(StartingDate.DayOfWeek) + 6) Mod 7)))
             End Select
         Catch ex As Exception
             WriteLogError(ModMain.LogLocation.Server, ex)
@@ -202,11 +204,11 @@ Partial Public Class frmServer
             gvReport.Columns(0).Width = 60
             gvReport.Columns(1).Width = 200
             gvReport.Columns(2).Width = 90
-            grdReport.Font = New Font("Tahoma", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+            grdReport.Font = fntReport
 
 
             For intColunmIndex As Integer = 0 To gvReport.Columns.Count - 1
-                gvReport.Columns.Item(intColunmIndex).AppearanceCell.Font = New Font("Tahoma", 12, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+                gvReport.Columns.Item(intColunmIndex).AppearanceCell.Font = fntReport
                 gvReport.Columns.Item(intColunmIndex).AppearanceHeader.TextOptions.HAlignment = HorzAlignment.Center
             Next
             gvReport.Columns(0).AppearanceCell.TextOptions.HAlignment = HorzAlignment.Center
