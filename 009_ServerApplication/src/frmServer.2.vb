@@ -130,7 +130,9 @@ Partial Public Class frmServer
                 ' OpenSubKey returns Nothing when the key is missing, and opening it for writing
                 ' under LocalMachine needs write rights. Either failure jumps to the catch, and
                 ' the icon, tooltip and mode below are left unchanged.
-                Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True).SetValue("RemPass", "False")
+                Using regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True)
+                    regKey.SetValue("RemPass", "False")
+                End Using
                 strConnectMode = connMode.ServerLogOff
                 RefreshIcon()
                 dvpNotifyIcon.Text = My.Resources.DVSB_LogOff
@@ -187,9 +189,11 @@ Partial Public Class frmServer
                 cmdEditProp.Enabled = True
                 cmdDelProp.Enabled = True
             End If
-            ' strPropFinal is set only on OK. After Cancel the lookup searches for an empty name,
-            ' and a missing name gives a negative handle instead of a row.
-            gvProperty.FocusedRowHandle = gvProperty.LocateByValue("PROPERTYNAME", strPropFinal)
+            ' strPropFinal is set only on OK, so after Cancel the focused row is left as it is.
+            ' A missing name gives a negative handle instead of a row.
+            If strPropFinal <> "" Then
+                gvProperty.FocusedRowHandle = gvProperty.LocateByValue("PROPERTYNAME", strPropFinal)
+            End If
 
         Catch ex As Exception
             WriteLogServer(ex.ToString())
@@ -306,12 +310,13 @@ Partial Public Class frmServer
             ' returns at once.
             If docsOCR.Status = ServiceControllerStatus.Stopped Then
                 docsOCR.Start()
-                ' Polls every 100 ms with no time limit on the UI thread. It returns only once the
-                ' status reads Running.
-                While docsOCR.Status <> ServiceControllerStatus.Running
+                ' Polls every 100 ms on the UI thread, for at most 30 seconds. It returns once the
+                ' status leaves StartPending.
+                Dim dtWaitUntil As Date = Now.AddSeconds(30)
+                Do
                     Thread.Sleep(100)
                     docsOCR.Refresh()
-                End While
+                Loop While docsOCR.Status = ServiceControllerStatus.StartPending AndAlso Now < dtWaitUntil
             End If
         Catch ex As Exception
             WriteLogServer(ex.ToString())
@@ -324,10 +329,11 @@ Partial Public Class frmServer
     Public Sub StopIndexService()
         Try
             docsOCR.Refresh()
-            ' Only a Running service is stopped, and the loop waits without limit for Stopped.
+            ' Only a Running service is stopped, and the loop waits at most 30 seconds for Stopped.
             If docsOCR.Status = ServiceControllerStatus.Running Then
                 docsOCR.Stop()
-                While docsOCR.Status <> ServiceControllerStatus.Stopped
+                Dim dtWaitUntil As Date = Now.AddSeconds(30)
+                While docsOCR.Status <> ServiceControllerStatus.Stopped AndAlso Now < dtWaitUntil
                     Thread.Sleep(100)
                     docsOCR.Refresh()
                 End While
@@ -346,7 +352,9 @@ Partial Public Class frmServer
     Private Sub hlnkLogOut_OpenLink(ByVal sender As System.Object, ByVal e As EventArgs) Handles hlnkLogOut.OpenLink, btnLogout.Click
         Try
             Me.Visible = False
-            Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True).SetValue("RemPass", "False")
+            Using regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server", True)
+                regKey.SetValue("RemPass", "False")
+            End Using
             RefreshIcon()
             dvpNotifyIcon.Text = My.Resources.DVSB_LogOff
         Catch ex As Exception
@@ -419,7 +427,7 @@ Partial Public Class frmServer
                 Catch ex As Exception
 
                 End Try
-                fs = New FileStream(firebirdPath, FileMode.OpenOrCreate)
+                fs = New FileStream(firebirdPath, FileMode.Create)
                 Dim sw As StreamWriter = New StreamWriter(fs)
                 ' WriteLine appends a line break on every rewrite, and StreamWriter writes UTF-8
                 ' by default.
