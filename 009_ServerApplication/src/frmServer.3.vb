@@ -520,7 +520,7 @@ Partial Public Class frmServer
     Private Function chkBackupWarning() As Boolean
         Try
 
-            Dim scheduler As New TaskService
+            Using scheduler As New TaskService
 
             Dim tskInc As Task = Nothing
             tskInc = scheduler.GetTask("ZenriMex Incremental Backup")
@@ -533,6 +533,7 @@ Partial Public Class frmServer
                 Return True
 
             End If
+            End Using
         Catch ex As Exception
             Call WriteLogServer(ex.ToString)
             If Show_Error = True Then
@@ -546,9 +547,10 @@ Partial Public Class frmServer
         Dim destination2 As String
         ' These reads run before the Try, so if the Server key is absent, OpenSubKey returns
         ' Nothing and the exception leaves this method unlogged.
-        destination1 = CStr(Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("Full_backuplocation"))
+        Using serverKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server")
+        destination1 = CStr(serverKey.GetValue("Full_backuplocation"))
         'option to set schedule backup location
-        destination2 = CStr(Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("schBackupLocation"))
+        destination2 = CStr(serverKey.GetValue("schBackupLocation"))
         Try
             ' blnBkSets stays False until this runs, so spnBackupSet_EditValueChanged never saves
             ' the backup set count before the stored one has been loaded.
@@ -556,13 +558,13 @@ Partial Public Class frmServer
             ' Events are locked while each spin value is loaded, so EditValueChanged does not fire
             ' and write back to the registry the value just read.
             spnBackupSet.Properties.LockEvents()
-            spnBackupSet.EditValue = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("bkSets")
+            spnBackupSet.EditValue = serverKey.GetValue("bkSets")
             spnBackupSet.Properties.UnLockEvents()
             spSplitCount.Properties.LockEvents()
-            spSplitCount.EditValue = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("SPLITBACKUP")
+            spSplitCount.EditValue = serverKey.GetValue("SPLITBACKUP")
             spSplitCount.Properties.UnLockEvents()
             spSchBackUp.Properties.LockEvents()
-            spSchBackUp.EditValue = Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("SPLITSCHBACKUP")
+            spSchBackUp.EditValue = serverKey.GetValue("SPLITSCHBACKUP")
             spSchBackUp.Properties.UnLockEvents()
             pnlOwn.Visible = True
 
@@ -579,7 +581,7 @@ Partial Public Class frmServer
             ' In VB, comparing a String to Nothing with = is also true for "", so an empty
             ' registry value falls back to BackupLocation too.
             If destination1 = Nothing Then
-                txtBackupLoc.Text = CStr(Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("BackupLocation"))
+                txtBackupLoc.Text = CStr(serverKey.GetValue("BackupLocation"))
             Else
                 ' Full_backuplocation holds a file path, so only the folder is kept, with its
                 ' trailing backslash: "D:\Backups\full.bak" becomes "D:\Backups\". A value with no
@@ -588,13 +590,13 @@ Partial Public Class frmServer
             End If
             'option to set schedule backup location
             If destination2 = Nothing Then
-                txtBackupSchLoc.Text = CStr(Registry.LocalMachine.OpenSubKey("Software\Melranex\DVSB\Server").GetValue("BackupLocation"))
+                txtBackupSchLoc.Text = CStr(serverKey.GetValue("BackupLocation"))
             Else
                 ' The schedule location is used as stored, unlike the full backup location above,
                 ' which is cut to its folder.
                 txtBackupSchLoc.Text = destination2
             End If
-            Dim scheduler As New TaskService
+            Using scheduler As New TaskService
 
             Dim tskIncFul As Task = Nothing
             tskIncFul = scheduler.GetTask("ZenriMex Full Backup")
@@ -639,12 +641,14 @@ Partial Public Class frmServer
                 brnIncBackup.Visible = True
                 lblIncrBackup.ToolTip = ""
             End If
+            End Using
         Catch ex As Exception
             Call WriteLogServer(ex.ToString)
             If Show_Error = True Then
                 MessageBox.Show(ex.ToString)
             End If
         End Try
+        End Using
     End Sub
 
     ''' <summary>
