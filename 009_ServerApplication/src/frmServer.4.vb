@@ -92,8 +92,7 @@ Partial Public Class frmServer
 
                 ' The link renders the grid into ps; every export below except XML writes from
                 ' that rendered document.
-                Dim ps As New DevExpress.XtraPrinting.PrintingSystem()
-                Dim link As New DevExpress.XtraPrinting.PrintableComponentLink()
+                Using ps As New DevExpress.XtraPrinting.PrintingSystem(), link As New DevExpress.XtraPrinting.PrintableComponentLink()
                 ps.ExportOptions.PrintPreview.ActionAfterExport = DevExpress.XtraPrinting.ActionAfterExport.None
 
                 Dim options As New DevExpress.XtraPrinting.CsvExportOptions
@@ -154,6 +153,7 @@ Partial Public Class frmServer
                 End Select
                 ps.ExportOptions.PrintPreview.ShowOptionsBeforeExport = False
                 XtraMessageBox.Show(Message("A270"), strDVTitleServer, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End Using
             End If
             ' Exit Sub inside Try still runs Finally.
             Exit Sub
