@@ -64,11 +64,12 @@ Partial Public Class frmServer
                 btnEditRule.Enabled = True
                 btnDeleteRule.Enabled = True
             End If
+            Using _taskService As New TaskService()
             For index As Integer = 0 To dtAutoEmail.Rows.Count - 1
 
                 ' The task name is the resource prefix plus JOBNAME. If no such task exists, the
                 ' row keeps the RUNAT value returned by the stored procedure.
-                _currentTask = New TaskService().GetTask(My.Resources.DVEmailJOb & dtAutoEmail.Rows(index)("JOBNAME").ToString)
+                _currentTask = _taskService.GetTask(My.Resources.DVEmailJOb & dtAutoEmail.Rows(index)("JOBNAME").ToString)
                 If Not _currentTask Is Nothing Then
 
                     'get the current trigger 
@@ -129,6 +130,7 @@ Partial Public Class frmServer
                     _currentTask = Nothing
                 End If
             Next
+            End Using
             ' Unbinding and clearing columns before rebinding makes the grid build its columns
             ' from the new table. Every lookup by name below needs the procedure to return that
             ' column, otherwise the error lands in the Catch.
