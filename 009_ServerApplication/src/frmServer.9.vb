@@ -224,6 +224,14 @@ Partial Public Class frmServer
             displaydigi_cert_current()
         Catch ex As Exception
             WriteLogError(LogLocation.Server, ex)
+        Finally
+            Try
+                If File.Exists(Application.StartupPath & "\DVCERTS\CoCA.key") Then
+                    File.Delete(Application.StartupPath & "\DVCERTS\CoCA.key")
+                End If
+            Catch ex As Exception
+                WriteLogError(LogLocation.Server, ex)
+            End Try
         End Try
     End Sub
 
@@ -509,6 +517,7 @@ Partial Public Class frmServer
                     ' list order changed, a different form gets focus.
                     Me.gvEForms.FocusedRowHandle = intCurRowHandle
                 End If
+                objForm.Dispose()
             End If
         Catch ex As Exception
             WriteLogServer(ex.ToString())
@@ -613,6 +622,7 @@ Partial Public Class frmServer
                 ' The type of EditValue decides the registry kind: an Int32 is stored as a DWORD,
                 ' other types as a string.
                 DVServerKey.SetValue("SPLITBACKUP", spSplitCount.EditValue)
+                DVServerKey.Close()
             End If
         Catch ex As Exception
             WriteLogServer(ex.ToString())
