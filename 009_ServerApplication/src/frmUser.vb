@@ -680,10 +680,14 @@ Public Class frmUser
                 mySearcher.Filter = "(&(objectClass=user)(objectCategory=Person))"
 
                 'for each LDAP user
-                For Each LDAPuser As SearchResult In mySearcher.FindAll()
+                Using results As SearchResultCollection = mySearcher.FindAll()
+                    For Each LDAPuser As SearchResult In results
 
-                    Me.cmbUser.Properties.Items.Add(LDAPuser.GetDirectoryEntry().Properties("SAMAccountName").Value & "  {" & LDAPuser.GetDirectoryEntry().Properties("cn").Value & "}")
-                Next LDAPuser
+                        Using entry As DirectoryEntry = LDAPuser.GetDirectoryEntry()
+                            Me.cmbUser.Properties.Items.Add(entry.Properties("SAMAccountName").Value & "  {" & entry.Properties("cn").Value & "}")
+                        End Using
+                    Next LDAPuser
+                End Using
 
                 cmbUser.Visible = True
                 txtUser.Visible = False
