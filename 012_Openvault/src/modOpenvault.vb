@@ -64,6 +64,8 @@ Module modOpenvault
     Private Const SHGFI_LARGEICON As Int32 = 0
     Private Const SHGFI_UseFileAttributes As Int32 = &H10
 
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
+
 
     Private Declare Auto Function SHGetFileInfo Lib "shell32.dll" Alias "SHGetFileInfo" ( _
        ByVal pszPath As String, _
@@ -102,7 +104,11 @@ Module modOpenvault
                 hRslt = SHGetFileInfo([extension], 0, stInfo, Marshal.SizeOf(stInfo), SHGFI_ICON Or SHGFI_LARGEICON Or SHGFI_UseFileAttributes)
             End If
 
-            Return System.Drawing.Icon.FromHandle(stInfo.hIcon)
+            Dim ico As Icon = System.Drawing.Icon.FromHandle(stInfo.hIcon)
+            Dim icoCopy As Icon = CType(ico.Clone(), Icon)
+            ico.Dispose()
+            DestroyIcon(stInfo.hIcon)
+            Return icoCopy
 
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -209,6 +215,9 @@ Module modOpenvault
                 MsgBox(ex.ToString)
             End If
         Finally
+            If Not fbReader Is Nothing Then
+                fbReader.Close()
+            End If
             objDB.fbCmd.Dispose()
             arrParam = Nothing
             arrValue = Nothing
@@ -246,7 +255,7 @@ Module modOpenvault
                 Pattern = Pattern.Replace("(", "((")
                 Pattern = Pattern.Replace("{", "{{")
                 Pattern = Pattern.Replace("}", "}}")
-                Pattern = Pattern.Replace("^", "^^")
+                Pattern = Pattern.Replace("^", "\^")
                 Pattern = Pattern.Replace("+", "")
                 Pattern = Pattern.Replace("""", """""")
                 ' The cleaned Pattern is wrapped in one character class. For example, Pattern "/:"
