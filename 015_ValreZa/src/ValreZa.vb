@@ -147,7 +147,7 @@ Public Class ValreZa
     End Sub
     Protected Overrides Sub OnStop()
         Try
-            timerIndex.Change(0, -1)
+            timerIndex.Change(-1, -1)
             timerIndex.Dispose()
         Catch ex As Exception
         Finally
@@ -409,11 +409,9 @@ Public Class ValreZa
                                 blnFileVersion = False
                                 If Not stResult(0).ToString() = "False" Then
                                     ' addOfficeDocument OCRs TIFF text only when blnOCRTIF is
-                                    ' False, the same condition as this branch.
-                                    If Not blnOCRTIF Then
-                                        CreateIndexing(stResult(0).ToString + strExt, True)
-                                        objDB.cmdExecuteNonQuery("Update container set INDEXFLG='Y',OCR_FLAG =2 where fileid ='" & SqlText(dtRead.Item("FileID")) & "'", Nothing, Nothing)
-                                    End If
+                                    ' False; otherwise the TIFF is indexed without its text.
+                                    CreateIndexing(stResult(0).ToString + strExt, True)
+                                    objDB.cmdExecuteNonQuery("Update container set INDEXFLG='Y',OCR_FLAG =2 where fileid ='" & SqlText(dtRead.Item("FileID")) & "'", Nothing, Nothing)
                                 Else
                                     objDB.cmdExecuteNonQuery("Update container set INDEXFLG='Y',OCR_FLAG =2 where fileid ='" & SqlText(dtRead.Item("FileID")) & "'", Nothing, Nothing)
                                 End If
@@ -758,11 +756,12 @@ Public Class ValreZa
                     Return "False>" & "False"
                 End If
             End If
+            Return "False>" & "False"
         Catch ex As Exception
             WriteLog(ex.ToString)
             Return "False>" & "False"
         Finally
-            dtData.Close()
+            If dtData IsNot Nothing Then dtData.Close()
 
         End Try
 
@@ -965,6 +964,7 @@ Public Class ValreZa
                 Return True
             Catch ex As Exception
                 WriteLog(ex.ToString)
+                writer.Close()
                 Return False
             End Try
         Catch ex As Exception
@@ -995,7 +995,7 @@ Public Class ValreZa
             SW.WriteLine("[" & Now & "]" + " " + action)
         Catch ex As Exception
         Finally
-            SW.Close()
+            If SW IsNot Nothing Then SW.Close()
         End Try
 
     End Sub

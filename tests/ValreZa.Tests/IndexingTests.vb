@@ -74,7 +74,7 @@ Public Class IndexingTests
             Loop
             If running IsNot Nothing Then running()
             service.Stop()
-            ' The stop lets the timer fire once more; that pass ends on the closed connection.
+            ' A pass still running when the service stops ends on the closed connection.
             Threading.Thread.Sleep(1000)
         Finally
             For i = 0 To Settings.Length - 1
