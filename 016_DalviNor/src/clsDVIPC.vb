@@ -152,13 +152,13 @@ Public Class clsDVIPC
 
     Public Function sendToDVSMB()
 
+        Dim SendCD As CopyData
         Try
             Dim officeObj As OfficeObject = Nothing
             Dim findDVHandle As IntPtr = Nothing
             Dim sendDVHandle As IntPtr = Nothing
             findDVHandle = GET_HANDLE_DV_SMB
 
-            Dim SendCD As CopyData
             SendCD.lpData = Marshal.StringToHGlobalAuto(messageADDIN)
             ' Byte count excludes the terminating null, so "abc" with 2-byte chars gives 6; the
             ' receiver must rely on cbData.
@@ -178,6 +178,10 @@ Public Class clsDVIPC
             If show_error Then
                 MsgBox(ex.ToString)
             End If
+        Finally
+            If Not IntPtr.Zero.Equals(SendCD.lpData) Then
+                Marshal.FreeHGlobal(SendCD.lpData)
+            End If
         End Try
     End Function
 
@@ -188,7 +192,12 @@ Public Class clsDVIPC
     Public Sub Dispose() Implements IDisposable.Dispose
         ' Skipped when no window handle was ever created.
         If Not Handle.Equals(IntPtr.Zero) Then
-            ReleaseHandle()
+            Try
+                DestroyHandle()
+            Catch ex As InvalidCastException
+                ' Mono's X11 driver destroys only a control's window; this one is let go instead.
+                ReleaseHandle()
+            End Try
         End If
     End Sub
 
@@ -198,8 +207,8 @@ Public Class clsDVIPC
     End Sub
 
     Public Sub CreateWindowParam()
-        ' Drops any earlier handle so repeated calls leave only the new window attached.
-        ReleaseHandle()
+        ' Destroys any earlier window so repeated calls leave only the new window.
+        DestroyHandle()
         Dim cp As New CreateParams
         ' The title identifies this window, the same way the client window is found by
         ' DOCSVAULT_IDENTITY_SMB.
