@@ -468,6 +468,8 @@ Public Class WFEmail
                     Dim strAlertBody As String = CreateWFActivityEmailAlertBody(dtUsers.Rows(i).Item("USERID").ToString, dtWFAlert)
                     If strAlertBody <> "" Then
                         EmailBody = strBodyHeader & strAlertBody & strBodyFooter
+                    Else
+                        Continue For
                     End If
                     arrname.Add("EMAILBODY")
                     arrvalue.Add(EmailBody)
@@ -609,7 +611,9 @@ Public Class WFEmail
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
-                objDBEmail.Dispose()
+                If objDBEmail IsNot Nothing Then
+                    objDBEmail.Dispose()
+                End If
                 objDBEmail = Nothing
             End If
         End If
