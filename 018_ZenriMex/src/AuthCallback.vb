@@ -19,14 +19,14 @@ Friend Class AuthCallback : Implements PDFXEdit.IPXC_DocAuthCallback
     End Sub
 
     ''' <summary>
-    ''' Shows the dialog once per call. A wrong password only triggers a warning and leaves the
-    ''' document unauthorized.
+    ''' Shows the dialog once per call. A wrong password triggers a warning, sets blnpdfpassnotvalid
+    ''' and leaves the document unauthorized.
     ''' </summary>
     Public Sub AuthDoc(ByVal pDoc As PDFXEdit.IPXC_Document, ByVal nFlags As UInteger) Implements PDFXEdit.IPXC_DocAuthCallback.AuthDoc
         Try
 
 
-            Dim pdfpassword As New frmPdfPswd(pDoc)
+            Using pdfpassword As New frmPdfPswd(pDoc)
             If pdfpassword.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Try
                     If Not pDoc Is Nothing Then
@@ -35,14 +35,15 @@ Friend Class AuthCallback : Implements PDFXEdit.IPXC_DocAuthCallback
                             ' Any status other than Perm_ReqGranted counts as wrong.
                             If pDoc.AuthorizeWithPassword(pdfpassword.Textbox1.Text.Trim) <> PDFXEdit.PXC_PermStatus.Perm_ReqGranted Then
                                 XtraMessageBox.Show(Message("A211"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                                blnpdfpassnotvalid = True
                             Else
 
                                 Return
                             End If
 
                         Catch invalidpassword As Exception
-                            ' An SDK exception is treated as a wrong password, and this is the
-                            ' only path that sets blnpdfpassnotvalid.
+                            ' An SDK exception is treated as a wrong password and also
+                            ' sets blnpdfpassnotvalid.
                             XtraMessageBox.Show(Message("A211"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             pdfpassword.Close()
                             blnpdfpassnotvalid = True
@@ -59,6 +60,7 @@ Friend Class AuthCallback : Implements PDFXEdit.IPXC_DocAuthCallback
                 blnpswd_notGiven = True
 
             End If
+            End Using
         Catch ex As Exception
             WriteLogError(LogLocation.Runtime, ex)
         End Try
