@@ -6,6 +6,8 @@ Imports DVCommon
 ''' </summary>
 Module CustomFont
     Private _pfc As System.Drawing.Text.PrivateFontCollection = Nothing
+    ' Font data passed to AddMemoryFont must stay allocated for as long as _pfc is in use.
+    Private _fontMem As New System.Collections.Generic.List(Of IntPtr)
 
     Public ReadOnly Property GetInstance(ByVal fontname As String, ByVal Size As Single, ByVal style As FontStyle) As Font
         Get
@@ -36,52 +38,52 @@ Module CustomFont
             Dim pFB As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.DawningofaNewDay.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.DawningofaNewDay, 0, pFB, My.Resources.DawningofaNewDay.Length)
             _pfc.AddMemoryFont(pFB, My.Resources.DawningofaNewDay.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pFB)
+            _fontMem.Add(pFB)
 
             Dim pFB1 As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.always_forever.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.always_forever, 0, pFB1, My.Resources.always_forever.Length)
             _pfc.AddMemoryFont(pFB1, My.Resources.always_forever.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pFB1)
+            _fontMem.Add(pFB1)
 
             Dim pFB2 As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.daniel.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.daniel, 0, pFB2, My.Resources.daniel.Length)
             _pfc.AddMemoryFont(pFB2, My.Resources.daniel.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pFB2)
+            _fontMem.Add(pFB2)
 
             Dim pFB3 As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.dark_roast.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.dark_roast, 0, pFB3, My.Resources.dark_roast.Length)
             _pfc.AddMemoryFont(pFB3, My.Resources.dark_roast.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pFB3)
+            _fontMem.Add(pFB3)
 
             Dim pFB4 As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.Jennifer_Lynne.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.Jennifer_Lynne, 0, pFB4, My.Resources.Jennifer_Lynne.Length)
             _pfc.AddMemoryFont(pFB4, My.Resources.Jennifer_Lynne.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pFB4)
+            _fontMem.Add(pFB4)
 
             Dim pFB5 As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.Jey.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.Jey, 0, pFB5, My.Resources.Jey.Length)
             _pfc.AddMemoryFont(pFB5, My.Resources.Jey.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pFB5)
+            _fontMem.Add(pFB5)
 
             Dim pFB6 As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.McKenna.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.McKenna, 0, pFB6, My.Resources.McKenna.Length)
             _pfc.AddMemoryFont(pFB6, My.Resources.McKenna.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pFB6)
+            _fontMem.Add(pFB6)
 
             Dim pFB7 As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.PWSignaturetwo.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.PWSignaturetwo, 0, pFB7, My.Resources.PWSignaturetwo.Length)
             _pfc.AddMemoryFont(pFB7, My.Resources.PWSignaturetwo.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pFB7)
+            _fontMem.Add(pFB7)
 
             Dim pFB8 As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.Simply_Glamorous.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.Simply_Glamorous, 0, pFB8, My.Resources.Simply_Glamorous.Length)
             _pfc.AddMemoryFont(pFB8, My.Resources.Simply_Glamorous.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pFB8)
+            _fontMem.Add(pFB8)
 
             Dim pFB9 As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.Sweetly_Broken.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.Sweetly_Broken, 0, pFB9, My.Resources.Sweetly_Broken.Length)
             _pfc.AddMemoryFont(pFB9, My.Resources.Sweetly_Broken.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(pFB9)
+            _fontMem.Add(pFB9)
 
             ' CR 51227
         Catch ex As Exception
