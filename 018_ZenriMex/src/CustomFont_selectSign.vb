@@ -7,6 +7,11 @@ Module CustomFont_selectSign
     Private _pfc As System.Drawing.Text.PrivateFontCollection = Nothing
 
     ''' <summary>
+    ''' Unmanaged buffers registered with _pfc; they must stay allocated while the collection is in use.
+    ''' </summary>
+    Private _fontMemory As New System.Collections.Generic.List(Of IntPtr)
+
+    ''' <summary>
     ''' Returns the first family, in Families order, whose upper-cased name starts with the
     ''' upper-cased fontname. A family named "Daniel" matches "dan". When no family matches (the
     ''' handwriting fonts' resources are empty in this checkout), a serif italic of that size.
@@ -37,56 +42,56 @@ Module CustomFont_selectSign
             ' the families added before the failure are available.
             _pfc = New Drawing.Text.PrivateFontCollection()
             ' Each resource goes through the same steps: allocate unmanaged memory of its byte
-            ' length, copy the bytes in, register them with the collection, then free the buffer.
+            ' length, copy the bytes in, register them with the collection, then keep the buffer.
             Dim fontMemPointer As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.DawningofaNewDay.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.DawningofaNewDay, 0, fontMemPointer, My.Resources.DawningofaNewDay.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.DawningofaNewDay.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(fontMemPointer)
+            _fontMemory.Add(fontMemPointer)
 
             fontMemPointer = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.always_forever.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.always_forever, 0, fontMemPointer, My.Resources.always_forever.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.always_forever.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(fontMemPointer)
+            _fontMemory.Add(fontMemPointer)
 
             fontMemPointer = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.daniel.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.daniel, 0, fontMemPointer, My.Resources.daniel.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.daniel.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(fontMemPointer)
+            _fontMemory.Add(fontMemPointer)
 
             fontMemPointer = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.dark_roast.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.dark_roast, 0, fontMemPointer, My.Resources.dark_roast.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.dark_roast.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(fontMemPointer)
+            _fontMemory.Add(fontMemPointer)
 
             fontMemPointer = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.Jennifer_Lynne.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.Jennifer_Lynne, 0, fontMemPointer, My.Resources.Jennifer_Lynne.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.Jennifer_Lynne.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(fontMemPointer)
+            _fontMemory.Add(fontMemPointer)
 
             fontMemPointer = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.Jey.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.Jey, 0, fontMemPointer, My.Resources.Jey.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.Jey.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(fontMemPointer)
+            _fontMemory.Add(fontMemPointer)
 
             fontMemPointer = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.McKenna.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.McKenna, 0, fontMemPointer, My.Resources.McKenna.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.McKenna.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(fontMemPointer)
+            _fontMemory.Add(fontMemPointer)
 
             fontMemPointer = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.PWSignaturetwo.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.PWSignaturetwo, 0, fontMemPointer, My.Resources.PWSignaturetwo.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.PWSignaturetwo.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(fontMemPointer)
+            _fontMemory.Add(fontMemPointer)
 
             fontMemPointer = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.Simply_Glamorous.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.Simply_Glamorous, 0, fontMemPointer, My.Resources.Simply_Glamorous.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.Simply_Glamorous.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(fontMemPointer)
+            _fontMemory.Add(fontMemPointer)
 
             fontMemPointer = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.Sweetly_Broken.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.Sweetly_Broken, 0, fontMemPointer, My.Resources.Sweetly_Broken.Length)
             _pfc.AddMemoryFont(fontMemPointer, My.Resources.Sweetly_Broken.Length)
-            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(fontMemPointer)
+            _fontMemory.Add(fontMemPointer)
 
 
         Catch ex As Exception
