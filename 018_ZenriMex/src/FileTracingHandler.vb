@@ -31,6 +31,8 @@ Public Class FileTracingHandler
     ''' </summary>
     Private monitorProcessId As Integer = -1
     Private _singleInstanceMutex As Mutex
+    Private _ownsMutex As Boolean
+    Private ReadOnly pipeLock As New Object
 #End Region
 
     ''' <summary>
@@ -80,6 +82,7 @@ Public Class FileTracingHandler
                     checkOutPath = checkOutPath.Replace(checkOutPath.Substring(0, 2), _netRootPath)
                 End If
             End If
+            SyncLock pipeLock
             If command.ToUpper.StartsWith("START") Then
                 ' Connect waits up to 5000 ms. Waiting for the pipe to drain after each line means
                 ' the monitor has read the SID before it gets the checkout path.
@@ -98,6 +101,7 @@ Public Class FileTracingHandler
             ElseIf command.ToUpper.StartsWith("STOP") Then
                 messageWriter.WriteLine("STOP")
             End If
+            End SyncLock
         Catch ex As Exception
             WriteLog("Command Name: " & command & " Error: " & ex.Message)
             WriteLogError(LogLocation.Client, ex)
@@ -139,9 +143,11 @@ Public Class FileTracingHandler
         Try
             Dim createdNew As Boolean
             ' A Local mutex covers only this session. If it already existed, the running
-            ' dvCIHelper in this session is looked up instead of starting a second one.
+            ' dvCIHelper in this session is looked up, and one is started only if none is found.
             _singleInstanceMutex = New Mutex(True, "Local\" & "dvCIHelper", createdNew)
+            If createdNew Then _ownsMutex = True
             If createdNew = False Then
+                monitorProcessId = -1
                 For Each monitorProcess In Process.GetProcessesByName("dvCIHelper")
                     Try
                         Try
@@ -155,7 +161,8 @@ Public Class FileTracingHandler
                         monitorProcess.Dispose()
                     End Try
                 Next
-            Else
+            End If
+            If createdNew OrElse monitorProcessId = -1 Then
                 ' Passes three quoted arguments: "START", the user id and this process's id.
                 Dim monitor = Process.Start(New ProcessStartInfo(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dvCIHelper.exe")) With {.Arguments = String.Format("""{0}"" ""{1}"" ""{2}""", "START", strUserId, Process.GetCurrentProcess().Id)})
                 monitorProcessId = monitor.Id
@@ -184,7 +191,10 @@ Public Class FileTracingHandler
                 monitor.Dispose()
                 monitorProcessId = -1
                 If IsNothing(_singleInstanceMutex) = False Then
-                    _singleInstanceMutex.ReleaseMutex()
+                    If _ownsMutex Then
+                        _singleInstanceMutex.ReleaseMutex()
+                        _ownsMutex = False
+                    End If
                     _singleInstanceMutex.Dispose()
                 End If
             End If
@@ -246,7 +256,7 @@ Public Class FileTracingHandler
         Do
             Do While pipeClient.IsConnected
                 Try
-                    messageReader = New StreamReader(pipeClient)
+                    If messageReader Is Nothing Then messageReader = New StreamReader(pipeClient)
                     If messageReader IsNot Nothing AndAlso pipeClient.IsConnected Then
                         Dim receivedMessage = messageReader.ReadLine()
                         ' Expected form: "FILEDETAILS|path|pid". A line with a missing or
@@ -268,16 +278,21 @@ Public Class FileTracingHandler
             ' checkout path again.
             XtraMessageBox.Show(Message("FM1"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Do While pipeClient.IsConnected = False
-                pipeClient = New NamedPipeClientStream(".", "MelranexPipe", PipeDirection.InOut, PipeOptions.Asynchronous)
+                Dim newPipeClient = New NamedPipeClientStream(".", "MelranexPipe", PipeDirection.InOut, PipeOptions.Asynchronous)
                 Try
-                    pipeClient.Connect(3000)
-                    If pipeClient.IsConnected = True Then
-                        messageReader = New StreamReader(pipeClient)
-                        messageWriter = New StreamWriter(pipeClient) With {.AutoFlush = True}
-                        messageWriter.WriteLine($"START|{SID}")
-                        SendCommand("CHECKOUTPATH")
+                    newPipeClient.Connect(3000)
+                    If newPipeClient.IsConnected = True Then
+                        SyncLock pipeLock
+                            pipeClient.Dispose()
+                            pipeClient = newPipeClient
+                            messageReader = New StreamReader(pipeClient)
+                            messageWriter = New StreamWriter(pipeClient) With {.AutoFlush = True}
+                            messageWriter.WriteLine($"START|{SID}")
+                            SendCommand("CHECKOUTPATH")
+                        End SyncLock
                     End If
                 Catch ex As Exception
+                    If newPipeClient IsNot pipeClient Then newPipeClient.Dispose()
                     If blnTraceOn Then
                         WriteLog(ex.ToString())
                     End If
