@@ -320,7 +320,7 @@ Public Class frmDVProfileSearch
                 ' equals strUserId. Anyone else gets message A49 and nothing is saved.
                 If blnIsAdmin = True Then
                     IsMe = True
-                ElseIf ds.Tables(0).Rows(0).Item("SOWNER") = strUserId Then
+                ElseIf ds.Tables(0).Rows.Count > 0 AndAlso ds.Tables(0).Rows(0).Item("SOWNER") = strUserId Then
                     IsMe = True
                 End If
                 If IsMe Then
@@ -345,6 +345,8 @@ Public Class frmDVProfileSearch
                     End If
                 Else
                     Me.Close()
+                    frmsvesrch.Dispose()
+                    Exit Sub
                 End If
                 ' The search is saved under its stored name, so the name and settings loaded above
                 ' are written back along with the new criteria.
@@ -357,8 +359,8 @@ Public Class frmDVProfileSearch
                 frmsvesrch = New frmSaveSearch(False, False)
                 If frmsvesrch.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     XtraMessageBox.Show(me, Message("A292"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    frmsvesrch.Dispose()
                 End If
+                frmsvesrch.Dispose()
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)
