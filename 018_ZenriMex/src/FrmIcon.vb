@@ -69,7 +69,7 @@ Partial Public Class FrmIcon
                 arrValue = New ArrayList
                 alFileName = New ArrayList
                 Dim ms As System.IO.MemoryStream = New System.IO.MemoryStream()
-                Dim img As Image = Image.FromFile(CStr(alFileDir(i)))
+                Using img As Image = Image.FromFile(CStr(alFileDir(i)))
                 ' Every image is drawn into a 16x16 bitmap whatever its shape, so non-square
                 ' images are stretched. For example, 64x32 becomes 16x16.
                 Dim Thumb As New Bitmap(16, 16)
@@ -79,7 +79,7 @@ Partial Public Class FrmIcon
                 End Using
 
                 Thumb.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
-                Dim arrIcon(CInt(ms.Length)) As Byte
+                Dim arrIcon(CInt(ms.Length) - 1) As Byte
                 ms.Position = 0
                 ms.Read(arrIcon, 0, Convert.ToInt32(ms.Length))
                 ms.Close()
@@ -139,7 +139,7 @@ Partial Public Class FrmIcon
                 alParamSize.Clear()
                 alParamDataType.Clear()
                 alFileSize.Clear()
-                img.Dispose()
+                End Using
             Next
             alFileDir.Clear()
 
@@ -238,7 +238,9 @@ Partial Public Class FrmIcon
             If layoutIcon.IsRowSelected(e.RowHandle) Then
                 ' The frame sits 2 pixels outside the field on every side so it does not cover the
                 ' icon.
-                e.Graphics.DrawRectangle(New System.Drawing.Pen(Color.Blue), New Rectangle(e.Bounds.X - 2, e.Bounds.Y - 2, e.Bounds.Width + 4, e.Bounds.Height + 4))
+                Using bluePen As New System.Drawing.Pen(Color.Blue)
+                    e.Graphics.DrawRectangle(bluePen, New Rectangle(e.Bounds.X - 2, e.Bounds.Y - 2, e.Bounds.Width + 4, e.Bounds.Height + 4))
+                End Using
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)
