@@ -552,8 +552,8 @@ Partial Public Class frmMain
                     tbtnEmailWith.Enabled = True
                     popupTbQuickEmail.Enabled = False
                     BarSubEmailTempl.Enabled = True
-                    ' Paste here depends only on the internal cut/copy list. Unlike "FD", "FL",
-                    ' "DD" and "MF", this branch never checks the system clipboard for dropped
+                    ' Paste is enabled by the internal cut/copy list; otherwise SaveTabCrash
+                    ' (HandlePasteMenu) enables it only when the system clipboard holds dropped
                     ' files.
                     If arrCutCopyList IsNot Nothing AndAlso arrCutCopyList.Count > 0 Then
                         tbtnPaste.Enabled = True
@@ -1198,7 +1198,7 @@ Partial Public Class frmMain
                     popSignRequest.Visibility = BarItemVisibility.Never
 
                     tbtnEmailWith.Enabled = False
-                    IIf(ShowShareLink, popShare.Visibility = BarItemVisibility.Never, popShare.Visibility = BarItemVisibility.Never)
+                    popShare.Visibility = BarItemVisibility.Never
                     If arrCutCopyList IsNot Nothing AndAlso arrCutCopyList.Count > 0 Then
                         tbtnPaste.Enabled = True
                         mnuPaste.Enabled = True
