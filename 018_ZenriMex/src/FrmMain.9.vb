@@ -291,7 +291,7 @@ Partial Public Class frmMain
                             Exit For
                         End If
                     Else
-                        FindNodeDV(fndnode, fndnode.Item(1))
+                        FindNodeDV(fndnode, strIDPath)
                         If blnFind = True Then
                             Exit For
                         End If
