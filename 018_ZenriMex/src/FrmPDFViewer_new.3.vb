@@ -27,10 +27,10 @@ Partial Public Class FrmPDFViewer_new
         Try
             LoadApplicationIcon(Me)
             Dim Id As Object, saveasId As Object, RightPanelView As Object, EditDvId As Object, SearchDV As Object
-            ' A missing key or value makes this call throw, and the outer Catch skips the whole
-            ' load. Only tr-TR and cs-CZ change the viewer language; any other value keeps the SDK
+            ' A missing key or value gives an empty string. Only tr-TR and cs-CZ change the viewer
+            ' language; any other value keeps the SDK
             ' default.
-            Dim lnculture As String = Registry.CurrentUser.OpenSubKey("SOFTWARE\MELRANEX\DVSB", False).GetValue("LNCULTURE").ToString()
+            Dim lnculture As String = Convert.ToString(Registry.CurrentUser.OpenSubKey("SOFTWARE\MELRANEX\DVSB", False)?.GetValue("LNCULTURE"))
             Select Case lnculture
                 Case "tr-TR"
                     pdfctrl.Inst.SetCurrentUILang("tr-TR")
@@ -158,9 +158,9 @@ Partial Public Class FrmPDFViewer_new
 
 
             'Hiding Annotation menu if data format is not pdf
-            If Not strflname.Trim.EndsWith("pdf") Then
+            If Not strflname.Trim.EndsWith("pdf", StringComparison.OrdinalIgnoreCase) Then
 
-                ' The test is case-sensitive, so a name ending in "PDF" also hides the annotation
+                ' The test ignores case, so a name ending in "PDF" keeps the annotation
                 ' command. mainfrmCntViewer - 1 addresses the most recently counted main frame.
                 Dim Anno As PDFXEdit.IUIX_CmdItem = pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.CmdBar(IDS_View_cmdbarView).FindFirstItemByCmdName(IDS_EditDV)
 
@@ -191,7 +191,7 @@ Partial Public Class FrmPDFViewer_new
                             ElseIf tstr.EndsWith("*") Then
                                 strsearchText = tstr.Trim(New Char() {"*"})
                             ElseIf tstr.ToUpperInvariant.Contains("W/") Then
-                                strsearchText = tstr.Split(New Char() {"W"})(0)
+                                strsearchText = tstr.Substring(0, tstr.ToUpperInvariant.IndexOf("W/"))
                             ElseIf tstr.ToUpperInvariant.StartsWith("MEANS:") Then
                                 strsearchText = tstr.ToUpper.Replace("MEANS:", "")
                             ElseIf tstr.ToUpperInvariant.Contains(" OR ") Or tstr.ToUpperInvariant.Contains(" NOT ") Or tstr.ToUpperInvariant.Contains(" AND ") Then
@@ -277,6 +277,7 @@ Partial Public Class FrmPDFViewer_new
             ' order.
             pdfctrl.Inst.LockCmdCustomizationEvent()
             uiInst.CmdManager.LockAllPanesUpdates()
+            Try
 
             Dim rightpanelitem As IUIX_CmdItem = pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.CmdBar(IDS_View_cmdbarFile).FindFirstItemByCmdName(IDS_Search)
             If Not rightpanelitem Is Nothing Then
@@ -318,12 +319,12 @@ Partial Public Class FrmPDFViewer_new
             End If
             Dim objatt As PDFXEdit.IUIX_Obj = pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.DocViewsArea.ActiveDocView.Doc.ActiveView.AttachmentsView.Obj
 
-            pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.Panes.Layout.GetItem(objsign).Hide()
+            pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.Panes.Layout.GetItem(objatt).Hide()
             Dim objbook As PDFXEdit.IUIX_Obj = pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.DocViewsArea.ActiveDocView.Doc.ActiveView.BookmarksView.Obj
-            pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.Panes.Layout.GetItem(objsign).Hide()
+            pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.Panes.Layout.GetItem(objbook).Hide()
 
             Dim objre As PDFXEdit.IUIX_Obj = pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.DocViewsArea.ActiveDocView.Doc.ActiveView.NamedDestsView.Obj
-            pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.Panes.Layout.GetItem(objsign).Hide()
+            pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.Panes.Layout.GetItem(objre).Hide()
 
 
             If objMain.tcmain.SelectedTabPage.Tag = IDS_search Then
@@ -337,8 +338,10 @@ Partial Public Class FrmPDFViewer_new
 
             End If
 
+            Finally
             uiInst.CmdManager.UnlockAllPanesUpdates()
             pdfctrl.Inst.UnlockCmdCustomizationEvent()
+            End Try
             ' VIEWER_PANEL holds four comma-separated fields, for example "2,True,False,True":
             ' field 0 is the dock mode, then the visibility of the profile, notes and description
             ' panels. The flags match only the exact text "True" or "False". With fewer than four
