@@ -27,7 +27,7 @@ Partial Public Class FrmPDFViewer_new
                 ' Backslashes are doubled before quotes are escaped. The other order would also
                 ' double the backslash just added for each quote. Example: a"b\c becomes a\"b\\c,
                 ' which stays one JavaScript string literal.
-                escapedText = escapedText.Replace("\", "\\").Replace("""", "\""")
+                escapedText = escapedText.Replace("\", "\\").Replace("""", "\""").Replace(vbCr, "\r").Replace(vbLf, "\n")
             End If
             Dim stringBuilder As New System.Text.StringBuilder()
             stringBuilder.AppendLine("search.refine = false")
@@ -207,6 +207,7 @@ Partial Public Class FrmPDFViewer_new
                     ' order.
                     pdfctrl.Inst.LockCmdCustomizationEvent()
                     uiInst.CmdManager.LockAllPanesUpdates()
+                    Try
                     ' Looks in the first bar of the second row of the top pane, so this depends on
                     ' that pane layout.
                     Dim id = pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.CmdPane(PDFXEdit.UIX_CmdPaneSides.uixPaneTop).Item(1).Item(0).FindFirstItemByCmdName("cmd.Save_As")
@@ -214,8 +215,10 @@ Partial Public Class FrmPDFViewer_new
                         id.Cmd.Hidden = False
                         id.Cmd.Offline = False
                     End If
+                    Finally
                     uiInst.CmdManager.UnlockAllPanesUpdates()
                     pdfctrl.Inst.UnlockCmdCustomizationEvent()
+                    End Try
                 End If
 
             Else
@@ -345,14 +348,17 @@ Partial Public Class FrmPDFViewer_new
 
                         pdfctrl.Inst.LockCmdCustomizationEvent()
                         uiInst.CmdManager.LockAllPanesUpdates()
+                        Try
                         Dim id = pdfctrl.Inst.MainFrm(mainfrmCntViewer - 1).View.CmdPane(PDFXEdit.UIX_CmdPaneSides.uixPaneTop).Item(1).Item(0).FindFirstItemByCmdName("cmd.Save_As1")
                         If Not id Is Nothing Then
                             id.Cmd.Hidden = False
                             id.Cmd.Offline = False
                         End If
 
+                        Finally
                         uiInst.CmdManager.UnlockAllPanesUpdates()
                         pdfctrl.Inst.UnlockCmdCustomizationEvent()
+                        End Try
                     End If
                 End If
             End If
@@ -377,6 +383,7 @@ Partial Public Class FrmPDFViewer_new
     Private Sub FrmViewer_new_FormClosing(sender As Object, e As FormClosingEventArgs)
         Try
             If dcProfileProp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden Then
+                dcProfileProp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
                 objUserDefaults.SetTagCodeValue(strUserId, MelranexBL.MelranexUserSettings.UserSettings.UserProperty.KeepDocumentOpenInPDFViewer, New MelranexBL.MelranexUserSettings.UserSettings.PanelWindowCollection With {.ViewerRightPanelVisibility = MelranexBL.MelranexUserSettings.UserSettings.PanelShowHide.Hide, .ShowProfile = IIf(ProfileWindow.Visible = True, "True", "False"), .ShowDocumentNotes = IIf(DocNotesWindow.Visible = True, "True", "False"), .ShowDescription = IIf(grpDesc.Visible = True, "True", "False")})
 
             ElseIf dcProfileProp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.AutoHide Then
