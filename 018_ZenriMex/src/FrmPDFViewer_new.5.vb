@@ -56,7 +56,7 @@ Partial Public Class FrmPDFViewer_new
                     Application.DoEvents()
                     ' The export audit entry is written only after Save returns. If Save throws,
                     ' the outer Catch logs the error and no audit entry is made.
-                    AddEvent(Path.GetFileName(strFileId), AuditEvent.Export, String.Format(My.Resources.AuditRemarks_Export, My.Resources.ExportFromClient, fnIntoName), AuditAccess.Access, 2)
+                    AddEvent(Path.GetFileName(strFileId), AuditEvent.Export, String.Format(My.Resources.AuditRemarks_Export, My.Resources.ExportFromClient, FileDialog.Name.FileSys.NameToString(FileDialog.Name, 0, Nothing)), AuditAccess.Access, 2)
                 Else
                     Exit Sub
                 End If
@@ -183,7 +183,7 @@ Partial Public Class FrmPDFViewer_new
             If DocNotesWindow.Visible = False And ProfileWindow.Visible = False And grpDesc.Visible = False Then
                 dcProfileProp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden
             ElseIf ProfileWindow.Visible = False And grpDesc.Visible = True Then
-                DocNotesWindow.Visible = True
+                grpDesc.Dock = DockStyle.Fill
                 If ProfileWindow.Visible = True And grpDesc.Visible = True Then
                     grpDesc.Dock = DockStyle.Fill
                     SplitterControl2.Visible = False
@@ -269,9 +269,9 @@ Partial Public Class FrmPDFViewer_new
                     grpDesc.Dock = DockStyle.Fill
                     SplitterControl2.Visible = True
                     DocNotesWindow.Dock = DockStyle.Bottom
-                    ' Bringing the notes to the front puts them first in the docking order, so the
+                    ' Sending the notes to the back puts them first in the docking order, so the
                     ' Bottom pane keeps its place and the Fill description takes what remains.
-                    DocNotesWindow.BringToFront()
+                    DocNotesWindow.SendToBack()
                 End If
             End If
         Catch ex As Exception
