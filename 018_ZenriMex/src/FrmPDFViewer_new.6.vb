@@ -97,22 +97,6 @@ Partial Public Class FrmPDFViewer_new
                         XtraMessageBox.Show(Message("A99"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                         Exit Function
                     End If
-                    ' Only live files in the same folder are counted as duplicates. The file
-                    ' itself is excluded, so keeping its own name does not clash. Quotes are
-                    ' doubled for the SQL literal.
-                    If objDB.cmdExecuteScalar("SELECT COUNT(*) FROM CONTAINER WHERE FOLDERID='" & strFolderID.ToString.Replace("'", "''") & "' AND UPPER(FILENAME) ='" & Trim(strnewfilename.Replace("'", "''")) & "' AND FILEID<>'" & strFileId.Replace("'", "''") & "' AND FILEDELETEFLAG ='N'", False) > 0 Then
-                        tbtnFilename.EditValue = stroldfilename
-                        tbtnRename.Tag = "EDIT"
-                        tbtnRename.Caption = "Rename"
-                        tbtnRename.ItemShortcut = New BarShortcut(Keys.F2)
-                        tbtnRename.ImageIndex = 17
-                        tbtnRename.Visibility = BarItemVisibility.Never
-                        blnflrm = False
-                        tbtnFilename.CanOpenEdit = False
-                        XtraMessageBox.Show(My.Resources.File_Name + " " + strnewfilename + " " + Message("A7"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
-                        Exit Function
-                    End If
-
                     ' Extension rule. If the old name had an extension and the new one differs
                     ' from it ignoring case, the old extension is appended: "a.pdf" renamed to "b"
                     ' or "b.txt" gives "b.pdf" or "b.txt.pdf". If the old name had none, any typed
@@ -127,6 +111,22 @@ Partial Public Class FrmPDFViewer_new
                         End If
                     Else
                         strnewfilename = Path.GetFileNameWithoutExtension(strnewfilename.ToString.Trim())
+                    End If
+
+                    ' Only live files in the same folder are counted as duplicates. The file
+                    ' itself is excluded, so keeping its own name does not clash. Quotes are
+                    ' doubled for the SQL literal.
+                    If objDB.cmdExecuteScalar("SELECT COUNT(*) FROM CONTAINER WHERE FOLDERID='" & strFolderID.ToString.Replace("'", "''") & "' AND UPPER(FILENAME) ='" & Trim(strnewfilename.Replace("'", "''")) & "' AND FILEID<>'" & strFileId.Replace("'", "''") & "' AND FILEDELETEFLAG ='N'", False) > 0 Then
+                        tbtnFilename.EditValue = stroldfilename
+                        tbtnRename.Tag = "EDIT"
+                        tbtnRename.Caption = "Rename"
+                        tbtnRename.ItemShortcut = New BarShortcut(Keys.F2)
+                        tbtnRename.ImageIndex = 17
+                        tbtnRename.Visibility = BarItemVisibility.Never
+                        blnflrm = False
+                        tbtnFilename.CanOpenEdit = False
+                        XtraMessageBox.Show(My.Resources.File_Name + " " + strnewfilename + " " + Message("A7"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                        Exit Function
                     End If
 
                     objDB.cmdExecuteNonQuery("UPDATE CONTAINER SET FILENAME ='" & Trim(strnewfilename.Replace("'", "''")) & "', FILEACCESSEDDATE =GETDATE()  WHERE FILEID='" & strFileId.Replace("'", "''") & "'", Nothing, Nothing, Nothing, Nothing)
@@ -197,9 +197,6 @@ Partial Public Class FrmPDFViewer_new
     End Sub
     Private Sub MoveFileTo(ByVal moveto As String)
         Try
-            ' The entry keyed by the current file ID is removed before strFileId changes to the
-            ' next file.
-            hstfrmPdfviewer.Remove(strFileId)
             If (tbtnRename.Tag = "SAVE") Then
                 ' A pending rename is committed before moving. If it fails validation or throws,
                 ' the result is False and the move is abandoned, so the user stays on the current
@@ -208,6 +205,9 @@ Partial Public Class FrmPDFViewer_new
                     Exit Sub
                 End If
             End If
+            ' The entry keyed by the current file ID is removed before strFileId changes to the
+            ' next file.
+            hstfrmPdfviewer.Remove(strFileId)
             ' While blndisable is True, both navigation buttons do nothing.
             If blndisable = False Then
                 If moveto = "N" Then
