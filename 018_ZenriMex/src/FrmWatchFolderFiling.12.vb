@@ -920,7 +920,7 @@ Partial Public Class frmWatchFolderFiling
                                 Check_OCR_langauage = True
                             Else
                                 Check_OCR_langauage = False
-                                tbtnVietnamese.Down = False
+                                tbtnTurkish.Down = False
                                 XtraMessageBox.Show(Me, Message("A346"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End If
                         End If
