@@ -37,18 +37,22 @@ Public Class MySkinTabPagePainter
         path.AddArc(arc, 180, 90)
         arc.X = rcBounds.Right - m_diameter
         path.AddArc(arc, 270, 90)
-        arc.Y = rcBounds.Bottom - 0
+        arc.Y = rcBounds.Bottom - m_diameter
         path.AddArc(arc, 0, 90)
         arc.X = rcBounds.Left
         path.AddArc(arc, 90, 90)
         arc.Y = rcBounds.Top
         path.AddArc(arc, 180, 90)
-        If e.State <> DevExpress.Utils.Drawing.ObjectState.Hot Or e.State <> DevExpress.Utils.Drawing.ObjectState.Selected Then
+        If e.State <> DevExpress.Utils.Drawing.ObjectState.Hot AndAlso e.State <> DevExpress.Utils.Drawing.ObjectState.Selected Then
             Dim gradient As New LinearGradientBrush(e.Bounds, Color.White, brColor, 90.0F, True)
             e.Graphics.FillPath(brushCurrent, path)
+            gradient.Dispose()
         End If
 
         e.Graphics.DrawPath(pnCurrent, path)
+        brushCurrent.Dispose()
+        pnCurrent.Dispose()
+        path.Dispose()
 
     End Sub
 
