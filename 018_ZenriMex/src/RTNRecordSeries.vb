@@ -44,15 +44,19 @@ Public Class RTNRecordSeries
             arrValue = New ArrayList()
             arrParam.Add("SERIESID")
             arrValue.Add(0)
+            If dsRecSeries.Relations.Contains("SERIESIDANDPARENT") Then dsRecSeries.Relations.Remove("SERIESIDANDPARENT")
+            If dsRecSeries.Tables.Contains("RECORDSERIES") Then
+                dsRecSeries.Tables("RECORDSERIES").Constraints.Clear()
+                dsRecSeries.Tables.Remove("RECORDSERIES")
+            End If
             objDB.storeProcedureDataset("RTNGETRECORDSERIES", dsRecSeries, arrParam, arrValue, "RECORDSERIES", Nothing)
 
             Dim column1 As DataColumn = dsRecSeries.Tables("RECORDSERIES").Columns("SERIESID")
             Dim column2 As DataColumn = dsRecSeries.Tables("RECORDSERIES").Columns("SERIESPARENTID")
 
             ' With constraints on by default, this relation needs every SERIESID to be unique and
-            ' every non-null SERIESPARENTID to match an existing SERIESID. A second call to
-            ' FillRecordSeries throws here because the relation name already exists, so the grid
-            ' binding below is skipped.
+            ' every non-null SERIESPARENTID to match an existing SERIESID. Any earlier relation and
+            ' table are removed before the fill above, so a later call rebuilds them.
             dsRecSeries.Relations.Add("SERIESIDANDPARENT", column1, column2)
             gdRecordSeries.DataSource = dsRecSeries.Tables("RECORDSERIES")
             ' Must follow the DataSource assignment, since the grid columns it looks up by name
