@@ -1,4 +1,5 @@
 Imports DVCommon
+Imports System.Runtime.InteropServices
 
 Public Class SHFileOperation
 
@@ -16,6 +17,7 @@ Public Class SHFileOperation
         FOF_NOERRORUI = &H400
     End Enum
 
+    <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Unicode)>
     Private Structure SHFILEOPSTRUCT
         Public hwnd As IntPtr 'handele of windows possibly the form that carry out file operation
 
@@ -29,13 +31,13 @@ Public Class SHFileOperation
 
     End Structure
     ''' <summary>
-    ''' The ANSI entry point, and Declare passes the strings as ANSI. The result is never checked,
-    ''' so a shell failure raises no exception and MoveToRecycleBin still returns True.
+    ''' The Unicode entry point, and the strings are passed as Unicode. Only the recycle bin functions
+    ''' check the result, so elsewhere a shell failure raises no exception.
     ''' </summary>
-    Private Declare Function SHFileOperation Lib "shell32.dll" Alias "SHFileOperationA" (ByRef lpFileOp As SHFILEOPSTRUCT) As IntPtr
+    Private Declare Unicode Function SHFileOperation Lib "shell32.dll" Alias "SHFileOperationW" (ByRef lpFileOp As SHFILEOPSTRUCT) As IntPtr
     ''' <summary>
     ''' One structure is shared by every method. Fields a method does not set keep the values of the
-    ''' previous call; for example, DeletePermanent runs with whatever fFlags and pTo the last
+    ''' previous call; for example, DeletePermanent runs with whatever pTo the last
     ''' operation left.
     ''' </summary>
     Private Shared ShFile As SHFILEOPSTRUCT
@@ -101,8 +103,7 @@ Public Class SHFileOperation
                 .fFlags = CInt(FO_Func.FOF_ALLOWUNDO)
             End With
             'Perform the Operation
-            SHFileOperation(ShFile)
-            Return True
+            Return SHFileOperation(ShFile) = IntPtr.Zero
 
         Catch ex As Exception
             If show_error = True Then MsgBox(ex.ToString)
@@ -126,8 +127,7 @@ Public Class SHFileOperation
                 .fFlags = 1108
             End With
             'Perform the Operation
-            SHFileOperation(ShFile)
-            Return True
+            Return SHFileOperation(ShFile) = IntPtr.Zero
 
         Catch ex As Exception
             If show_error = True Then MsgBox(ex.ToString)
@@ -147,6 +147,7 @@ Public Class SHFileOperation
                 .wFunc = FO_Func.FO_DELETE
                 .pFrom = src + vbNullChar
                 'By Appending vbnullchar (Null Character) the source is terminated and avoid same drive copy.
+                .fFlags = 0
             End With
             'Perform the Operation
             SHFileOperation(ShFile)

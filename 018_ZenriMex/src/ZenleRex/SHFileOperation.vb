@@ -123,8 +123,7 @@ Public Class SHFileOperation
             ' No progress window, error dialog or confirmation is shown, so a failed delete is not
             ' reported to the user.
             ShFile.fFlags = FO_Func.FOF_ALLOWUNDO Or FO_Func.FO_SILENT Or FO_Func.FOF_NOERRORUI Or FO_Func.FOF_NOCONFIRMATION
-            ShellFileOperation(ShFile)
-            MoveToRecycleBinSuppress = True
+            MoveToRecycleBinSuppress = (ShellFileOperation(ShFile) = 0)
         Catch ex As Exception
             If Show_Error = True Then MsgBox(ex.ToString)
             MoveToRecycleBinSuppress = False
