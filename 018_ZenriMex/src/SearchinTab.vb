@@ -138,6 +138,7 @@ Public Class SearchinTab
             ' and just clears it.
             If (blntxteditvaluechanged = False) Then
                 If e.NewValue IsNot Nothing Then
+                    Dim strOriginal As String = CStr(e.NewValue)
                     If (e.NewValue.ToUpperInvariant.Contains(" NOT ")) Then
                         blntxteditvaluechanged = True
                         e.NewValue = Replace(e.NewValue, " not ", " NOT ", 1, -1, CompareMethod.Text)
@@ -150,6 +151,7 @@ Public Class SearchinTab
                         blntxteditvaluechanged = True
                         e.NewValue = Replace(e.NewValue, " and ", " AND ", 1, -1, CompareMethod.Text)
                     End If
+                    blntxteditvaluechanged = Not String.Equals(CStr(e.NewValue), strOriginal, StringComparison.Ordinal)
                 End If
             Else
                 blntxteditvaluechanged = False
