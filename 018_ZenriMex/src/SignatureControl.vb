@@ -14,7 +14,7 @@ Public Class SignatureControl
     Dim blnresize As Boolean = False
     Dim blnmove As Boolean = False
     Dim blnmousedown As Boolean = False
-    Dim _zoomlevel As Double
+    Dim _zoomlevel As Double = 1
 
     Public Property Type_of() As String
         Get
@@ -107,16 +107,20 @@ Public Class SignatureControl
             Dim g As Graphics = Graphics.FromImage(display)
             ' Empty or whitespace-only text keeps the designer width, and only the height is set.
             If Not txt.Trim = "" Then
-                Dim sizestring As Object = g.MeasureString(txt, New Font("Arial", CSng(10 * _zoomlevel)))
-                Me.Width = sizestring.Width
+                Using f As New Font("Arial", CSng(10 * _zoomlevel))
+                    Dim sizestring As Object = g.MeasureString(txt, f)
+                    Me.Width = sizestring.Width
+                End Using
             End If
+            g.Dispose()
+            display.Dispose()
             ' The height is the editor height plus a 12 px margin.
             Me.Height = TextEdit1.Height + 12
 
         ElseIf type = "Text" Then
             PictureEdit1.Visible = False
-            TextEdit1.Visible = True
-            MemoEdit1.Visible = False
+            TextEdit1.Visible = False
+            MemoEdit1.Visible = True
             MemoEdit1.Text = txt
             blnmove = True
             btnresize.Visible = True
@@ -126,9 +130,13 @@ Public Class SignatureControl
             Dim display As Bitmap = New Bitmap(250, 100)
             Dim g As Graphics = Graphics.FromImage(display)
             If Not txt.Trim = "" Then
-                Dim sizestring As Object = g.MeasureString(txt, New Font("Arial", CSng(10 * _zoomlevel)))
-                Me.Width = sizestring.Width
+                Using f As New Font("Arial", CSng(10 * _zoomlevel))
+                    Dim sizestring As Object = g.MeasureString(txt, f)
+                    Me.Width = sizestring.Width
+                End Using
             End If
+            g.Dispose()
+            display.Dispose()
             Me.Height = MemoEdit1.Height + 12
         End If
 
@@ -168,22 +176,33 @@ Public Class SignatureControl
             Dim pen As Pen = New Pen(Color.FromArgb(255, 166, 166, 166))
             Dim br As SolidBrush = New SolidBrush(Color.FromArgb(255, 51, 51, 51))
             Dim br1 As SolidBrush = New SolidBrush(Color.FromArgb(255, 255, 51, 0))
+            Dim fontX As New Font("Arial", 12, FontStyle.Bold)
+            Dim font12 As New Font("Arial", 12)
+            Dim font14 As New Font("Arial", 14)
             ' Text rows are placed upward from the bottom of the signature image. With h = 200,
             ' the X sits at y = 156, the rule at 172 and the date at 178. An image shorter than 44
             ' px pushes the X above the top edge.
-            g.DrawString("X", New Font("Arial", 12, FontStyle.Bold), brush, New Point(0, h - 44))
+            g.DrawString("X", fontX, brush, New Point(0, h - 44))
             g.DrawLine(pen, 0, h - 28, w, h - 28)
-            g.DrawString(s, New Font("Arial", 12), br, New Point(2, h - 22))
+            g.DrawString(s, font12, br, New Point(2, h - 22))
             Dim SizeF_part1 As Drawing.SizeF
             Dim SizeF_part2 As Drawing.SizeF
-            SizeF_part1 = g.MeasureString("Paper", New Font("Arial", 14))
-            SizeF_part2 = g.MeasureString("Safe", New Font("Arial", 14))
+            SizeF_part1 = g.MeasureString("Paper", font14)
+            SizeF_part2 = g.MeasureString("Safe", font14)
             ' The label is laid out leftwards from the right edge using Arial 14 measurements. For
             ' example, with w = 300 and word widths 50 and 40, the dash goes at x = 202, the first
             ' word at 210 and the second at 254.
-            g.DrawString("-", New Font("Arial", 14), br, New Point(w - SizeF_part1.Width - SizeF_part2.Width - 8, h - 22))
-            g.DrawString("Paper", New Font("Arial", 14), br1, New Point(w - SizeF_part1.Width - SizeF_part2.Width, h - 22))
-            g.DrawString("Safe", New Font("Arial", 14), br, New Point(w - SizeF_part2.Width - 6, h - 22))
+            g.DrawString("-", font14, br, New Point(w - SizeF_part1.Width - SizeF_part2.Width - 8, h - 22))
+            g.DrawString("Paper", font14, br1, New Point(w - SizeF_part1.Width - SizeF_part2.Width, h - 22))
+            g.DrawString("Safe", font14, br, New Point(w - SizeF_part2.Width - 6, h - 22))
+            fontX.Dispose()
+            font12.Dispose()
+            font14.Dispose()
+            brush.Dispose()
+            pen.Dispose()
+            br.Dispose()
+            br1.Dispose()
+            g.Dispose()
 
             PictureEdit1.Image = special
         ElseIf type = "Initials" Then
@@ -293,13 +312,17 @@ Public Class SignatureControl
     Private Sub TextEdit1_EditValueChanging(sender As Object, e As DevExpress.XtraEditors.Controls.ChangingEventArgs) Handles TextEdit1.EditValueChanging
         Try
             ' The bitmap only supplies a Graphics to measure text with.
-            Dim display As Bitmap = New Bitmap(Convert.ToInt32(250 * _zoomlevel), Convert.ToInt32(100 * _zoomlevel))
-            Dim g As Graphics = Graphics.FromImage(display)
-            ' Clearing the text leaves the width at its last measured value.
-            If e.NewValue.Trim <> "" Then
-                Dim sizestring As Object = g.MeasureString(e.NewValue.Trim, New Font("Arial", CSng(10 * _zoomlevel)))
-                Me.Width = sizestring.Width
-            End If
+            Using display As Bitmap = New Bitmap(Convert.ToInt32(250 * _zoomlevel), Convert.ToInt32(100 * _zoomlevel))
+                Using g As Graphics = Graphics.FromImage(display)
+                    ' Clearing the text leaves the width at its last measured value.
+                    If e.NewValue.Trim <> "" Then
+                        Using f As New Font("Arial", CSng(10 * _zoomlevel))
+                            Dim sizestring As Object = g.MeasureString(e.NewValue.Trim, f)
+                            Me.Width = sizestring.Width
+                        End Using
+                    End If
+                End Using
+            End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
