@@ -138,12 +138,14 @@ Public Class XtraForm1
 
     Private Sub Button11_Click(sender As System.Object, e As System.EventArgs) Handles Button11.Click
         DvViewer1.DeleteSelectedPages()
+        refreshrecord()
 
     End Sub
 
     Private Sub Button12_Click(sender As System.Object, e As System.EventArgs) Handles Button12.Click
         DvViewer1.SplitDocumentFromSelectedPage(CInt(d), "New Dcoument" + CStr(d))
         d = d + 1
+        refreshrecord()
     End Sub
 
     Private Sub Button13_Click(sender As System.Object, e As System.EventArgs) Handles Button13.Click
@@ -152,14 +154,17 @@ Public Class XtraForm1
 
     Private Sub Button15_Click(sender As System.Object, e As System.EventArgs) Handles Button15.Click
         DvViewer1.MergeDocument(DVImageViewer.DVViewer.MergeTo.Previous)
+        refreshrecord()
     End Sub
 
     Private Sub Button14_Click(sender As System.Object, e As System.EventArgs) Handles Button14.Click
         DvViewer1.MergeDocument(DVImageViewer.DVViewer.MergeTo.Next)
+        refreshrecord()
     End Sub
 
     Private Sub Button16_Click(sender As System.Object, e As System.EventArgs) Handles Button16.Click
         DvViewer1.DeleteSelectedDocuments()
+        refreshrecord()
     End Sub
 
     Private Sub DvViewer1_CopyOperationPerformed(success As Boolean)
@@ -189,6 +194,7 @@ Public Class XtraForm1
 
         DvViewer1.PerformPasteOperation(CInt(d), "ABC")
         d = d + 1
+        refreshrecord()
 
     End Sub
 
