@@ -10,6 +10,7 @@ Public Class DataItem
 
             Name = NameArgument
             ItemData = Value
+            Name1 = Name1Argument
         Catch ex As Exception
             ' When Show_Error is off, any exception is swallowed without a message.
             If Show_Error = True Then
