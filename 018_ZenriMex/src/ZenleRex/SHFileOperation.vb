@@ -27,6 +27,7 @@ Public Class SHFileOperation
         FOF_NOERRORUI = &H400S
     End Enum
 
+    <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Unicode)>
     Private Structure SHFILEOPSTRUCT
         Dim hwnd As Integer 'Handle of the window to use as parent for dialog boxes
         Dim wFunc As Integer 'rename FO_CONST as needed
@@ -40,9 +41,9 @@ Public Class SHFileOperation
     End Structure
 
     ''' <summary>
-    ''' The ANSI entry point is used, so paths are marshalled in the system code page.
+    ''' The Unicode entry point is used, so paths are marshalled as UTF-16.
     ''' </summary>
-    Private Declare Function ShellFileOperation Lib "shell32.dll" Alias "SHFileOperationA" (ByRef lpFileOp As SHFILEOPSTRUCT) As Integer
+    Private Declare Unicode Function ShellFileOperation Lib "shell32.dll" Alias "SHFileOperationW" (ByRef lpFileOp As SHFILEOPSTRUCT) As Integer
     Private Shared ShFile As SHFILEOPSTRUCT
     ''' <summary>
     ''' Function to copy a file
@@ -104,10 +105,8 @@ Public Class SHFileOperation
             ShFile.pTo = vbNullChar.ToString
             ' FOF_ALLOWUNDO sends deleted items to the Recycle Bin instead of removing them.
             ShFile.fFlags = FO_Func.FOF_ALLOWUNDO
-            ShellFileOperation(ShFile)
-            ' True only means no managed exception was raised. The shell's return code is not
-            ' read.
-            MoveToRecycleBin = True
+            ' True only when no managed exception was raised and the shell returns zero.
+            MoveToRecycleBin = (ShellFileOperation(ShFile) = 0)
         Catch ex As Exception
             If Show_Error = True Then MsgBox(ex.ToString)
             MoveToRecycleBin = False
@@ -142,6 +141,7 @@ Public Class SHFileOperation
             ShFile.lpszProgressTitle = "Docsvault deleting..."
             ShFile.wFunc = FO_Func.FO_DELETE
             ShFile.pFrom = src & vbNullChar
+            ShFile.fFlags = 0
             ShellFileOperation(ShFile)
         Catch ex As Exception
             If Show_Error = True Then MsgBox(ex.ToString)
