@@ -283,6 +283,8 @@ Public Class clsClientSocket
                             XtraMessageBox.Show(Message("A65"), strDVTitle.ToString, MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Return False
                         End If
+                    Else
+                        Return False
                     End If
                 End While
 
@@ -293,6 +295,7 @@ Public Class clsClientSocket
                     Try
                         Dim rc As Integer
                         rc = clientsocket.Receive(fileBytes, fileBytes.Length, 0)
+                        If rc = 0 Then Return False
                         tempFileStream.Write(fileBytes, 0, rc)
                         'Incrementing the Length
                         lngReclen = lngReclen + rc
@@ -328,7 +331,9 @@ Public Class clsClientSocket
             End If
             Return False
         Finally
-
+            If tempFileStream IsNot Nothing Then
+                tempFileStream.Close()
+            End If
         End Try
     End Function
 
@@ -378,6 +383,8 @@ Public Class clsClientSocket
                             Return True
                         End If
 
+                    Else
+                        Return False
                     End If
 
                 Loop While clientsocket.Available <> 0
@@ -389,17 +396,19 @@ Public Class clsClientSocket
             myFileStrm = New FileStream(strSourcePhysicalPath, FileMode.Open, FileAccess.Read)
             buffer = New Byte(4095) {}
 
-            While lngsentlen < lngFlength
-                'Reading the File from the FileStream
-                rlength = myFileStrm.Read(buffer, 0, buffer.Length)
-                'sending the file buffer to the socket
-                clientsocket.Send(buffer, rlength, 0)
-                'incrimenting the length
-                lngsentlen = lngsentlen + rlength
-            End While
-
-            'To clost the file stream
-            myFileStrm.Close()
+            Try
+                While lngsentlen < lngFlength
+                    'Reading the File from the FileStream
+                    rlength = myFileStrm.Read(buffer, 0, buffer.Length)
+                    'sending the file buffer to the socket
+                    clientsocket.Send(buffer, rlength, 0)
+                    'incrimenting the length
+                    lngsentlen = lngsentlen + rlength
+                End While
+            Finally
+                'To clost the file stream
+                myFileStrm.Close()
+            End Try
 
             'Retruning Message
             clientsocket.Receive(filbytes, filbytes.Length, 0)
@@ -460,7 +469,12 @@ Public Class clsClientSocket
                         SendMessage(clientsocket, RECEIVE + " File!!")
                     ElseIf Smstype = FILENOTEFOUND Then
                         Exit Function
+                    Else
+                        rblength = clientsocket.Receive(buffer, buffer.Length, 0)
+                        lngReturnFileNumber = System.Text.Encoding.ASCII.GetString(buffer, 0, rblength)
                     End If
+                Else
+                    Exit Function
                 End If
             End While
             blnStop = False
@@ -478,7 +492,7 @@ Public Class clsClientSocket
                             If lonCurrentFile + 1 >= strFileNames.Length Then
                                 ReDim Preserve strFileNames(Math.Min(lonTotalFile, CLng(strFileNames.Length) * 2))
                             End If
-                            strFileNames(lonCurrentFile) = System.Text.Encoding.UTF8.GetString(filBytes)
+                            strFileNames(lonCurrentFile) = System.Text.Encoding.UTF8.GetString(filBytes, 0, rblength)
                             lonCurrentFile = lonCurrentFile + 1
                         End If
                         If blnSearchThread = False Then
@@ -496,7 +510,7 @@ Public Class clsClientSocket
 
                 Catch ex As Exception
                     blnScoketSuccess = False
-                    MessageBox.Show(Me, "A Exception occured in file transfer" + ex.ToString)
+                    MessageBox.Show("A Exception occured in file transfer" + ex.ToString)
                 End Try
 
             End While
@@ -549,7 +563,7 @@ Public Class clsClientSocket
                     XtraMessageBox.Show(objMain, Message("A99"), strDVTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return False
                 Else
-                    RecevieMessage()
+                    Return RecevieMessage()
                 End If
             End If
         Catch ex As Exception
