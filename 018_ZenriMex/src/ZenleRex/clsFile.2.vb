@@ -405,7 +405,9 @@ Partial Public Class clsFile
                 filePath = "CheckbyMe.ico"
                 ' The resource name is resolved relative to the clsFile type's namespace. A
                 ' missing resource fails here and ends in the Catch.
-                objIcon = New Icon(System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(GetType(clsFile), filePath))
+                Using objStream As Stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream(GetType(clsFile), filePath)
+                objIcon = New Icon(objStream)
+                Try
                 If blnfolder Then
                     Dim canvasImg As Graphics = System.Drawing.Graphics.FromImage(img)
                     ' The icon is drawn at its own size from 16 pixels in from the bottom-right
@@ -419,6 +421,10 @@ Partial Public Class clsFile
                     customiseImage_forThumbnail = img
                     canvasImg.Dispose()
                 End If
+                Finally
+                    objIcon.Dispose()
+                End Try
+                End Using
             Else
 
                 ' Items not checked out get their file-type icon drawn at the top-left, unscaled.
