@@ -126,6 +126,7 @@ Partial Public Class clsFile
                     End If
                     If blnNo = False And (strPPMsg = "Yes" Or strPPMsg = "Yes All" Or strPPMsg = "") Then
 
+                        thumbnail = Nothing
                         If dsFile.Tables("Container").Rows(lngRowIndex).Item("SFilePath") <> "" Then
 
                             ' A non-empty SFilePath must have at least two characters, or
