@@ -408,12 +408,12 @@ Partial Public Class clsFile
             If mySocket.IsSocketConnected(mySocket.clientsocket) Then
                 blnsocketConnect = True
                 If InStr(strFilePath.Trim, ".") <> 0 Then
-                    If InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "?") = 0 OrElse _
-                    InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "\") = 0 OrElse _
-                    InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "/") = 0 OrElse _
-                    InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "*") = 0 OrElse _
-                    InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "<") = 0 OrElse _
-                    InStr(strFileName.Substring(strFileName.LastIndexOf(".")), ">") = 0 OrElse _
+                    If InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "?") = 0 AndAlso _
+                    InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "\") = 0 AndAlso _
+                    InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "/") = 0 AndAlso _
+                    InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "*") = 0 AndAlso _
+                    InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "<") = 0 AndAlso _
+                    InStr(strFileName.Substring(strFileName.LastIndexOf(".")), ">") = 0 AndAlso _
                     InStr(strFileName.Substring(strFileName.LastIndexOf(".")), "|") = 0 Then
 
                         If (blnDragOrCopy AndAlso blnFlagDragCopy = False) OrElse (strCutorCopy = "Cut") Then
