@@ -91,6 +91,7 @@ Partial Public Class clsFile
                 Next
             End If
         End If
+        Dim drVersion As FbDataReader = Nothing
         Try
             arrDestination = New ArrayList
             arrSource = New ArrayList
@@ -99,7 +100,6 @@ Partial Public Class clsFile
             'this string huge one for check the old fileid in fileindex nd fileversion
             sqlStr = "select fileid, filepath,filesize,filecreatedate,versionnote from FileVersion  " & _
                             "where substring(fileid from 1 for 10)='" & SqlEsc(DupFileid) & "'"
-            Dim drVersion As FbDataReader
             drVersion = objDB.cmdExecuteReader(sqlStr)
 
             While drVersion.Read 'this for get the old fileid
@@ -207,6 +207,7 @@ Partial Public Class clsFile
             WriteLog(ex.ToString)
             If Show_Error = True Then MessageBox.Show(ex.ToString)
             ' Database changes and server commands issued before the failure are not undone here.
+            If drVersion IsNot Nothing AndAlso Not drVersion.IsClosed Then drVersion.Close()
             Throw ex
         End Try
     End Function
@@ -270,13 +271,13 @@ Partial Public Class clsFile
             End If
         End If
         objDB.cmdExecuteNonQuery("Update auditevent set Fileid ='" & SqlEsc(strMaxFileID) & "' where fileid ='" & SqlEsc(DupFileid) & "'", Nothing, Nothing)
+        Dim drVersion As FbDataReader = Nothing
         Try
 
             'update the current file prpertUY and RENAME the extra version with new filepath
             'this string huge one for check the old fileid in fileindex nd fileversion
             sqlStr = "select fileid, filepath,filesize,filecreatedate,versionnote from FileVersion  " & _
                             "where substring(fileid from 1 for 10)='" & SqlEsc(DupFileid) & "' order by fileid"
-            Dim drVersion As FbDataReader
             drVersion = objDB.cmdExecuteReader(sqlStr)
 
             While drVersion.Read 'this for get the old fileid
@@ -329,7 +330,7 @@ Partial Public Class clsFile
                 Else ' if file is different
                     If mySocket.IsSocketConnected(mySocket.clientsocket) = True Then
                         sTem = Path.GetDirectoryName(SfilePath) & "\" & OldFileID & sTem1
-                        NewFileID = clsVer.Addversion(strDestFID, DestPath, drVersion("filesize"), GetServerDateTime(), True, drVersion("versionnote"), "")
+                        NewFileID = clsVer.Addversion(strDestFID, DestPath & sTem1, drVersion("filesize"), GetServerDateTime(), True, drVersion("versionnote"), "")
                         AddEvent(strDestFID, AuditEvent.VersionCreate, False)
                         DestPath = Path.GetDirectoryName(DestPath) & "\" & NewFileID & sTem1
                         ' The version file is moved rather than copied, and its source row is
@@ -356,7 +357,10 @@ Partial Public Class clsFile
                     drf = objDB.cmdExecuteReader(sqlStr)
                     While drf.Read
                         If mySocket.IsSocketConnected(mySocket.clientsocket) = True Then
-                            ' Only the rows are deleted here. No message goes to the file server.
+                            ' DEL5 takes one path. Its file name is the version id plus the source
+                            ' extension.
+                            mySocket.SendMessage(mySocket.clientsocket, "DEL5" & Path.GetDirectoryName(DestPath) & "\" & drf("fileid") & sTem1 & ">")
+                            mySocket.RecevieMessage()
                             sqlStr = "delete from FileVersion where substring(fileid from 1 for 10)='" & SqlEsc(strDestFID) & "'"
                             objDB.cmdExecuteNonQuery(sqlStr, Nothing, Nothing)
 
@@ -372,6 +376,7 @@ Partial Public Class clsFile
         Catch ex As Exception
             WriteLog(ex.ToString)
             If Show_Error = True Then MessageBox.Show(ex.ToString)
+            If drVersion IsNot Nothing AndAlso Not drVersion.IsClosed Then drVersion.Close()
             Throw ex
         End Try
 
