@@ -79,8 +79,8 @@ Partial Public Class clsFile
             End If
             Export = New Display(AddressOf SetDeligate)
             ' Invoke runs the progress update on the thread that owns objMain. The maximum is
-            ' Length - 1, e.g. 2 for three selected items.
-            objMain.Invoke(Export, 1, strSelectedFiles.Length - 1)
+            ' Length, e.g. 3 for three selected items.
+            objMain.Invoke(Export, 1, strSelectedFiles.Length)
 
             If blnShowProgresbar Then
                 objMain.objExport.Owner = objMain
@@ -147,7 +147,7 @@ Partial Public Class clsFile
                                 ' An empty answer means there was no local conflict or no question
                                 ' was asked, so the download proceeds.
                                 If strDupMsg = "Yes" Or strDupMsg = "Yes All" Or strDupMsg = "" Then
-                                    If InStr(arrExport(1).ToString, ".") <> 0 Then
+                                    If InStr(arrExport(1).ToString.Substring(arrExport(1).LastIndexOf("\") + 1), ".") <> 0 Then
                                         ' The extension comes from the display name. If element 1
                                         ' ends in "Report.pdf", ".pdf" is appended to element 0 in
                                         ' both the request and strSourcePhysicalPath.
