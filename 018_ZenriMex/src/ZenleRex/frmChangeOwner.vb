@@ -84,8 +84,8 @@ Public Class frmChangeOwner
             gvUsers.OptionsCustomization.AllowFilter = False
             gvUsers.Columns(0).Width = 30
             gvUsers.Columns(2).Width = 100
-            Me.gdUsers.RepositoryItems.Add(rpiuserchkbox)
             Me.rpiuserchkbox = New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit()
+            Me.gdUsers.RepositoryItems.Add(rpiuserchkbox)
             With rpiuserchkbox
                 .CheckStyle = DevExpress.XtraEditors.Controls.CheckStyles.Default
                 .ValueChecked = "1"
