@@ -47,7 +47,11 @@ Partial Public Class frmEditCabinetFolder
             If objTa.Rows.Count = 0 Then
                 strValue = 1
             Else
-                strValue = 11111
+                Dim lngKey As Long = objTa.Rows.Count + 1
+                Do While objTa.Select("PID = '" & lngKey & "'").Length > 0
+                    lngKey += 1
+                Loop
+                strValue = lngKey
             End If
             ' Columns 1 and 2 both get the typed text, so the table needs at least three columns
             ' plus a "PID" column.
@@ -60,7 +64,7 @@ Partial Public Class frmEditCabinetFolder
             objTa.AcceptChanges()
             gvProfile.SetRowCellValue(gvProfile.FocusedRowHandle, gvProfile.FocusedColumn, e.DisplayValue)
             ' Selects the row just added by matching its display text.
-            objLookupEdit.EditValue = objLookupEdit.Properties.GetDataSourceRowByDisplayValue(e.DisplayValue)
+            objLookupEdit.EditValue = objLookupEdit.Properties.GetKeyValueByDisplayValue(e.DisplayValue)
             e.Handled = True
 
         Catch ex As Exception
