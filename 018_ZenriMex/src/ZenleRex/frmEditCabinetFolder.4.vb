@@ -269,6 +269,7 @@ Partial Public Class frmEditCabinetFolder
                                     & " ORDER BY FOLDERSETTING.ORDERID ")
 
             While fbReader.Read
+                myRow = Nothing
                 Select Case fbReader.Item("propertyid")
                     Case "DC0001"
                         myRow = dsAssgProp.Tables(0).NewRow()
@@ -436,6 +437,10 @@ Partial Public Class frmEditCabinetFolder
             WriteLog(ex.ToString)
             If Show_Error = True Then
                 MsgBox(ex.ToString)
+            End If
+        Finally
+            If fbReader IsNot Nothing Then
+                fbReader.Close()
             End If
         End Try
     End Sub
