@@ -28,7 +28,7 @@ Partial Public Class frmEditCabinetFolder
                     Dim ms As New System.IO.MemoryStream(arrbyte)
                     imglist.Images.Add(Image.FromStream(ms))
                     Me.imgIcon.Properties.Items.Add(New ImageComboBoxItem(CInt(i)))
-                    imgDIcon.Images.Add(Image.FromStream(ms))
+                    imgDIcon.Images.Add(Image.FromStream(New System.IO.MemoryStream(arrbyte)))
                 End If
             Next i
             Me.imgIcon.Properties.LargeImages = Me.imglist
@@ -160,10 +160,12 @@ Partial Public Class frmEditCabinetFolder
                     strVersionOwner = drReader.Item("VERSIONOWNER")
                     ' The owner name is found only among users with delflag '1'. Otherwise lblOwn
                     ' keeps its previous text.
-                    drReader = objDB.cmdExecuteReader("Select USERID,USERNAME FROM USERMASTER WHERE (USERID ='" & Replace(strOwner.Trim, "'", "''") & "') and delflag='1'")
-                    While drReader.Read
-                        lblOwn.Text = drReader.Item("USERNAME")
+                    Dim drOwner As FbDataReader
+                    drOwner = objDB.cmdExecuteReader("Select USERID,USERNAME FROM USERMASTER WHERE (USERID ='" & Replace(strOwner.Trim, "'", "''") & "') and delflag='1'")
+                    While drOwner.Read
+                        lblOwn.Text = drOwner.Item("USERNAME")
                     End While
+                    drOwner.Close()
                 End While
                 drReader.Close()
                 objDB.fbCmd.Dispose()
@@ -228,6 +230,7 @@ Partial Public Class frmEditCabinetFolder
                 While drReader.Read
                     lblCkOut.Text = drReader.Item("USERNAME")
                 End While
+                drReader.Close()
             End If
 
             ' Without write right, the name and description are locked. The version note stays
@@ -296,7 +299,7 @@ Partial Public Class frmEditCabinetFolder
                     If strConid.Length > 10 Then
                         strConid = strConid.Substring(strConid.LastIndexOf("\") + 1)
                         If strConid.StartsWith("FL") Then
-                            Dim size As Integer
+                            Dim size As Long
                             size = objDB.cmdExecuteScalar("Select FILESIZE FROM CONTAINER WHERE FILEID ='" & Replace(strConid.Trim, "'", "''") & "' ", False)
                             ConFiSize = ConFiSize + size
                             FoConid = FoConid + 1
@@ -326,7 +329,7 @@ Partial Public Class frmEditCabinetFolder
                         End If
                     Else
                         If strConid.StartsWith("FL") Then
-                            Dim size As Integer
+                            Dim size As Long
                             size = objDB.cmdExecuteScalar("Select FILESIZE FROM CONTAINER WHERE FILEID ='" & Replace(strConid.Trim, "'", "''") & "' ", False)
                             ConFiSize = ConFiSize + size
                             FoConid = FoConid + 1
