@@ -85,7 +85,7 @@ Partial Public Class frmEditCabinetFolder
                 MessageBox.Show(exp.ToString)
             End If
         Finally
-            rdrGroup.Close()
+            If rdrGroup IsNot Nothing Then rdrGroup.Close()
             objDB.fbCmd.Dispose()
         End Try
     End Sub
@@ -233,7 +233,7 @@ Partial Public Class frmEditCabinetFolder
         Try
             Dim rectF1 As RectangleF = New RectangleF( _
                 e.Bounds.X + 16, e.Bounds.Y, e.Bounds.Width - 16, e.Bounds.Height)
-            Dim stringF As New StringFormat
+            Using stringF As New StringFormat
             stringF.FormatFlags = StringFormatFlags.NoWrap
             stringF.Trimming = StringTrimming.EllipsisCharacter
             If e.Column.Name = "colUser" Then
@@ -252,6 +252,7 @@ Partial Public Class frmEditCabinetFolder
                 End If
                 e.Handled = True
             End If
+            End Using
         Catch exp As Exception
             WriteLog(exp.ToString())
             If Show_Error = True Then
