@@ -117,7 +117,7 @@ Partial Public Class frmEditCabinetFolder
                             clboxRight.Items(i).Enabled = True
                         Next
                     End If
-                    If Not clboxRight.Items(1).Enabled Then
+                    If Not clboxRight.Items(4).Enabled Then
                         For i = 0 To 4
                             clboxRight.Items(i).Enabled = True
                         Next
@@ -320,7 +320,7 @@ Partial Public Class frmEditCabinetFolder
     Private Sub gvRight_FocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles gvRight.FocusedRowChanged
         Dim rowitem As DataRow = gvRight.GetDataRow(gvRight.FocusedRowHandle)
         ' A row with no columns has nothing to show, so the checklist is left as is.
-        If rowitem.ItemArray.Length = 0 Then
+        If rowitem Is Nothing OrElse rowitem.ItemArray.Length = 0 Then
             Exit Sub
         End If
         Try
@@ -492,7 +492,7 @@ Partial Public Class frmEditCabinetFolder
                         If FileFolderRight(Me.strFileFolderID, RIGHT.FWRITE, Nothing) OrElse strVersionOwner.Trim = strUserId.Trim Then
                             blnStatus = UpdateGeneral()
                             If Not blnStatus Then
-                                objDB.RollbackTran()
+                                If bTran Then objDB.RollbackTran()
                                 blnClose = True ' Form disposal flag handling during lost focus event of txtName
                                 '**** Close Wait dialog
                                 wait.Close()
@@ -547,7 +547,7 @@ Partial Public Class frmEditCabinetFolder
                     End If
                 End If
                 If blnfromviewer Then
-                    If objMain.gvActiveView.GetFocusedRowCellValue(objMain.gvActiveView.Columns("ID")) Is strFileFolderID Then
+                    If Convert.ToString(objMain.gvActiveView.GetFocusedRowCellValue(objMain.gvActiveView.Columns("ID"))) = strFileFolderID Then
                         ShowProfile(strFileFolderID, drObj.Item("Path"), True)
                     End If
                 End If
