@@ -115,8 +115,8 @@ Partial Public Class frmEditCabinetFolder
                 Else
                     objDB.cmdExecuteNonQuery("Update container set FILENAME ='" & Replace(strFileName.Trim, "'", "''") & "',  FILEDESC ='" & Replace(txtDescr.Text.Trim, "'", "''") & "', INDEXFLG='N',OWNERID ='" & strOwnID.ToString & "',  versionnote ='" & Replace(txtVer.Text.Trim, "'", "''") & "' where fileid='" & strFileFolderID & "'", Nothing, Nothing)
                 End If
-                lblLoc.Text = Path.GetDirectoryName(lblLoc.Text) & "\" & Replace(strFileName.Trim, "'", "''")
-                If drObj("Name") <> txtName.Text Then
+                lblLoc.Text = Path.GetDirectoryName(lblLoc.Text) & "\" & strFileName.Trim
+                If drObj("Name") <> strFileName.Trim Then
                     AddEvent(strFileFolderID, AuditEvent.NameUpdated, False)
                 End If
                 'Assign new file name to declared variable 
@@ -139,12 +139,12 @@ Partial Public Class frmEditCabinetFolder
                         ''update DRAWER object table
                         objDB.cmdExecuteNonQuery("Update DRAWER SET DRAWERNAME ='" & Replace(strFileName.Trim, "'", "''") & "', DRAWERDESC ='" & Replace(txtDescr.Text.Trim, "'", "''") & "'  WHERE FOLDERID='" & strFileFolderID & "'", Nothing, Nothing)
                         'folder location text in file property screen get updated
-                        lblLoc.Text = Path.GetDirectoryName(lblLoc.Text) & "\" & Replace(strFileName.Trim, "'", "''")
+                        lblLoc.Text = Path.GetDirectoryName(lblLoc.Text) & "\" & strFileName.Trim
                         'Assign new file name to declared variable 
                         strOldObjectName = Replace(strFileName.ToString, "'", "''")
                     End If
                     If drObj("ID").ToString.Substring(0, 2) = "DR" Then
-                        If objDB.cmdExecuteScalar("Select count(*) from DRAWER where DRAWERID <> '" & strArchiveLocation.ToString & "' and UPPER(DRAWERNAME) ='" & Trim(strFileName.Replace("'", "''").ToUpper) & "'", False) > 0 Then
+                        If objDB.cmdExecuteScalar("Select count(*) from DRAWER where FOLDERID <> '" & strFileFolderID & "' and UPPER(DRAWERNAME) ='" & Trim(strFileName.Replace("'", "''").ToUpper) & "'", False) > 0 Then
                             'check if folder name already exists in fileglobal
                             If strFileName.Trim.ToUpper <> strOldObjectName.ToString.Trim.ToUpper Then
                                 DevExpress.XtraEditors.XtraMessageBox.Show(Message("A22") & " " & strFileName & " " & Message("A24"), strDVTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -157,16 +157,16 @@ Partial Public Class frmEditCabinetFolder
                         objDB.cmdExecuteNonQuery("Update DRAWER SET DRAWERNAME ='" & Replace(strFileName.Trim, "'", "''") & "', DRAWERDESC ='" & Replace(txtDescr.Text.Trim, "'", "''") & "'  WHERE FOLDERID='" & strFileFolderID & "'", Nothing, Nothing)
                         objDB.cmdExecuteNonQuery("Update DRAWER SET ICONID = " & imgIcon.SelectedIndex + 21 & "  WHERE FOLDERID='" & strFileFolderID & "'", Nothing, Nothing)
                         'folder location text in file property screen get updated
-                        lblLoc.Text = Path.GetDirectoryName(lblLoc.Text) & "\" & Replace(strFileName.Trim, "'", "''")
+                        lblLoc.Text = Path.GetDirectoryName(lblLoc.Text) & "\" & strFileName.Trim
                         'update selected icon in folder object table
                         pictFolfil.Image = imgDIcon.Images.Item(imgIcon.SelectedIndex)
                         'Assign new file name to declared variable 
-                        strOldObjectName = Replace(strFileName.ToString, "'", "''")
+                        strOldObjectName = strFileName.ToString
                         ''*************tree explorer and tab page new name should be updated
                         Dim trNode As DevExpress.XtraTreeList.Nodes.TreeListNode
                         trNode = objMain.trvExplorer.FindNodeByFieldValue("Path", drObj("Path"))
                         If Not trNode Is Nothing Then
-                            trNode.SetValue(0, Trim(Replace(strFileName.Trim, "'", "''")))
+                            trNode.SetValue(0, strFileName.Trim)
                             trNode.StateImageIndex = imgIcon.SelectedIndex + 21
                         End If
                         ''**************
@@ -182,7 +182,7 @@ Partial Public Class frmEditCabinetFolder
                     objMain.tcMain.TabPages(tabcount).ImageIndex = imgIcon.SelectedIndex + 21 'Folder Icon
                 End If
                 If objMain.tcMain.TabPages(tabcount).Tag = drObj("Path") Then
-                    objMain.tcMain.TabPages(tabcount).Text = Replace(strFileName.Trim, "'", "''")
+                    objMain.tcMain.TabPages(tabcount).Text = strFileName.Trim
                 End If
                 If objMain.tcMain.TabPages(tabcount).Tag = strArchiveLocation Then
                     EditHashTable(Path.GetFileName(strArchiveLocation), True)
@@ -199,11 +199,11 @@ Partial Public Class frmEditCabinetFolder
                 End If
                 For rowIndex = intstartingValue To objMain.gvActiveView.RowCount - 1
                     If objMain.gvActiveView.GetRowCellValue(rowIndex, "Name") = drObj("Name") Then
-                        objMain.gvActiveView.SetRowCellValue(rowIndex, "Name", Replace(strFileName.Trim, "'", "''"))
+                        objMain.gvActiveView.SetRowCellValue(rowIndex, "Name", strFileName.Trim)
                         If blnthumbnail Then
                             objMain.ReDrawThumbnail()
                         End If
-                        objMain.gvActiveView.SetRowCellValue(rowIndex, "Description", Replace(txtDescr.Text.Trim, "'", "''"))
+                        objMain.gvActiveView.SetRowCellValue(rowIndex, "Description", txtDescr.Text.Trim)
                         If drObj("ID").ToString.Substring(0, 2) = "DR" Then
                             objMain.gvActiveView.SetRowCellValue(rowIndex, "Icon", imgIcon.SelectedIndex + 21)
                         End If
