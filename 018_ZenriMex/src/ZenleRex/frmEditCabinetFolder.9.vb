@@ -339,7 +339,7 @@ Partial Public Class frmEditCabinetFolder
                 ' row always keeps security disabled.
                 If gvRight.GetFocusedRowCellValue("UserId") Is System.DBNull.Value OrElse (gvRight.GetFocusedRowCellValue("UserId") <> strOwnID) Then
                     ' Rows for group GR01 or user UR0001 never get security enabled.
-                    If gvRight.GetFocusedRowCellValue("GroupId") = "GR01" OrElse (Not gvRight.GetFocusedRowCellValue("UserId") Is System.DBNull.Value AndAlso gvRight.GetFocusedRowCellValue("UserId") = "UR0001") Then
+                    If (Not gvRight.GetFocusedRowCellValue("GroupId") Is System.DBNull.Value AndAlso gvRight.GetFocusedRowCellValue("GroupId") = "GR01") OrElse (Not gvRight.GetFocusedRowCellValue("UserId") Is System.DBNull.Value AndAlso gvRight.GetFocusedRowCellValue("UserId") = "UR0001") Then
                         grpSecurity.Enabled = False
                     Else
                         If blnRight = True Then
