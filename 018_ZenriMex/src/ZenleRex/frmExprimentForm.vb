@@ -42,13 +42,18 @@ Public Class frmExprimentForm
             Dim strVersion As String
             ' Only per-user registrations under HKCU are enumerated. If the CLSID key is absent,
             ' OpenSubKey returns Nothing and the outer Catch shows the exception.
-            Dim strclassids() As String = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Classes\CLSID\").GetSubKeyNames
+            Dim strclassids() As String
+            Using keyClsid As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Classes\CLSID\")
+                strclassids = keyClsid.GetSubKeyNames
+            End Using
 
             For i As Integer = 0 To strclassids.Length - 1
                 ' A CLSID with no InprocServer32 subkey makes OpenSubKey return Nothing and
                 ' GetValue throw. This Catch skips that key and the loop goes on.
                 Try
-                    strVersion = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Classes\CLSID\" & strclassids(i) & "\InprocServer32", False).GetValue("Class")
+                    Using keyInproc As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Classes\CLSID\" & strclassids(i) & "\InprocServer32", False)
+                        strVersion = keyInproc.GetValue("Class")
+                    End Using
                     ' A missing "Class" value comes back as Nothing, which VB treats as equal to
                     ' "", so it is not counted.
                     If strVersion <> "" Then
@@ -118,11 +123,12 @@ Public Class frmExprimentForm
 
     Private Sub SimpleButton9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButton9.Click
         Try
-            Dim f As New frmRuleWizard(True, 0)
-            f.ShowDialog()
+            Using f As New frmRuleWizard(True, 0)
+                f.ShowDialog()
+            End Using
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
     End Sub
 
