@@ -47,7 +47,7 @@ Namespace Global.ZenleRex
             Catch ex As Exception
                 WriteLog(ex.ToString())
                 If Show_Error = True Then
-                    ex.ToString()
+                    MessageBox.Show(ex.ToString)
                 End If
             End Try
         End Sub
@@ -140,7 +140,7 @@ Namespace Global.ZenleRex
                         imageBytes = dsIcon.Tables(0).Rows(i).Item("icon")
                         ms = New MemoryStream(imageBytes)
                         imgDIcon.Images.Add(Image.FromStream(ms))
-                        cmbIcon.Properties.Items.Add(New DevExpress.XtraEditors.Controls.ImageComboBoxItem(i))
+                        cmbIcon.Properties.Items.Add(New DevExpress.XtraEditors.Controls.ImageComboBoxItem(CObj(CInt(i)), imgDIcon.Images.Count - 1))
                     End If
                 Next
                 If cmbIcon.Properties.Items.Count > 0 Then
@@ -288,6 +288,7 @@ Namespace Global.ZenleRex
                                 dtRight.Rows.Add(Irow)
                             End If
                         End If
+                        msdGr.Close()
                     Else
                         drread = objDB.cmdExecuteReader("select userid,fid,fright from folderright where fid= '" & Replace(StrParentId, "'", "''") & "' and userid='" & Replace(msd.Item(0).ToString, "'", "''") & "'")
                         If drread.Read Then
@@ -309,6 +310,7 @@ Namespace Global.ZenleRex
                             Irow.Item(13) = "A"
                             dtRight.Rows.Add(Irow)
                         End If
+                        drread.Close()
                     End If
                 End While
                 ' Appended last, so its all-"Y" values win over any stored right for the current
@@ -367,7 +369,9 @@ Namespace Global.ZenleRex
                     MessageBox.Show(ex.ToString)
                 End If
             Finally
-                msd.Close()
+                If msd IsNot Nothing Then
+                    msd.Close()
+                End If
                 objDB.fbCmd.Dispose()
             End Try
         End Sub
