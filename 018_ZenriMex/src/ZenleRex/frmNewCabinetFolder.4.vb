@@ -15,7 +15,7 @@ Partial Public Class frmNewCabinetFolder
         Dim drowSecurity As DataRow
         drowSecurity = gvRight.GetDataRow(gvRight.FocusedRowHandle)
 
-        If drowSecurity.ItemArray.Length() = 0 Then Exit Sub
+        If drowSecurity Is Nothing OrElse drowSecurity.ItemArray.Length() = 0 Then Exit Sub
 
         Try
             If blnClickUser = False Then
@@ -284,6 +284,7 @@ enablefalse:
             End If
             ' Otherwise the ticks and the default are copied from the FOLDERPROFILE rows of
             ' StrParentId. Single quotes are doubled so the id stays inside the SQL literal.
+            drReader.Close()
             drReader = objDB.cmdExecuteReader("Select FOLDERID,PROFILEID,DEFAULTPROFILE FROM FOLDERPROFILE WHERE FOLDERID ='" & Replace(StrParentId, "'", "''") & "'")
             While drReader.Read()
                 For intloop = 0 To gvProfile.RowCount - 1
