@@ -570,6 +570,10 @@ Partial Public Class frmNewCabinetFolder
                 MsgBox(ex.ToString)
             End If
             Exit Sub
+        Finally
+            If Not fbReader Is Nothing Then
+                fbReader.Close()
+            End If
         End Try
     End Sub
 #Region "Property Template Settings"
