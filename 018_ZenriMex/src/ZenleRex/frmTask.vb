@@ -785,6 +785,9 @@ Public Class frmTask
             Dim blnRight As Boolean = True
 
 
+            If Not objOpenVault Is Nothing Then
+                objOpenVault.Dispose()
+            End If
             objOpenVault = New Openvault.frmOpenvault(strUserId, "TASK", "", False, "*.msg", "DV", False)
             ' When the form was opened from a task reminder, its dialogs are made TopMost so they
             ' stay in front.
@@ -834,9 +837,9 @@ Public Class frmTask
                 XtraMessageBox.Show(Message("A141"), strDVTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
 
-            ' The lock depends on how many items were picked in the browser, not on how many
-            ' passed the right and duplicate checks.
-            If objOpenVault.arrIDPath.Count Then
+            ' The lock depends on how many documents are listed after the right and duplicate
+            ' checks.
+            If lbDocuments.Items.Count > 0 Then
                 cbxDocuments.Properties.ReadOnly = True
             End If
         Catch ex As Exception
@@ -913,10 +916,12 @@ Public Class frmTask
 
     Private Sub cmdRemoveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemoveAll.Click
         Try
-            ' Both lists are cleared together to stay aligned; the box lock is left as it was.
+            ' Both lists are cleared together to stay aligned; the box is unlocked so the empty
+            ' group can be hidden again.
             lbDocuments.Items.Clear()
 
             documents.Clear()
+            cbxDocuments.Properties.ReadOnly = False
 
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -946,7 +951,7 @@ Public Class frmTask
             ' When ShowCheckoutForm is false, the options dialog is shown and its choices are
             ' used. Otherwise the stored checkoutfileopen setting applies without asking.
             If Not CBool(getXml("ShowCheckoutForm")) Then
-                Dim frm As New frmCheckOut
+                Using frm As New frmCheckOut
                 frm.blnSubFld = False
                 frm.blnFileCheckout = True
                 frm.rbtnOpen.Enabled = True
@@ -965,6 +970,7 @@ Public Class frmTask
                 Else
                     clscheckin_checkout.SetCheckoutParameter(frm.blnOpenFile, frm.blnSubFld, True)
                 End If
+                End Using
             Else
                 clscheckin_checkout.SetCheckoutParameter(CBool(getXml("checkoutfileopen")), False, False)
             End If
@@ -1181,12 +1187,15 @@ Public Class frmTask
                 alValue.Clear()
                 alValue.Add(documents.Item(collection(idx)).ToString.Substring(documents.Item(collection(idx)).ToString.LastIndexOf("\") + 1))
                 Dim fbrdr As FbDataReader = objDB.storeProcedureReader("checked_out_by", alParam, alValue)
-                fbrdr.Read()
-                Dim strCheckedOutBy As String = fbrdr.Item("checkedoutby")
-                Dim frmReqCheckin As New frmRequestCheckIn(strFileName, strCheckedOutBy)
-                ' Shown modeless; the reader is closed straight after.
-                frmReqCheckin.Show()
-                fbrdr.Close()
+                Try
+                    fbrdr.Read()
+                    Dim strCheckedOutBy As String = fbrdr.Item("checkedoutby")
+                    Dim frmReqCheckin As New frmRequestCheckIn(strFileName, strCheckedOutBy)
+                    ' Shown modeless; the reader is closed straight after.
+                    frmReqCheckin.Show()
+                Finally
+                    fbrdr.Close()
+                End Try
 
             Else
                 XtraMessageBox.Show(Message("A156"), strDVTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
