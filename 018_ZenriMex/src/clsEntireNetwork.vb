@@ -160,6 +160,7 @@ Public Class clsEntireNetwork
                     MainModule.objMain.trvExplorer.EndUpdate()
                 Case Else
                     MainModule.objMain.trvExplorer.BeginUpdate()
+                    Try
                     Dim item As String
                     Dim itemName As String
                     ' InStr returns a position, and any non-zero position counts as True.
@@ -186,7 +187,9 @@ Public Class clsEntireNetwork
                             NewTreeNode(1) = itempath
                         Next itempath
                     End If
-                    MainModule.objMain.trvExplorer.EndUpdate()
+                    Finally
+                        MainModule.objMain.trvExplorer.EndUpdate()
+                    End Try
 
             End Select
         Catch ex As Exception
@@ -237,6 +240,7 @@ Public Class clsEntireNetwork
                         For Each item As String In aList
                         Next item
                     Else
+                        arrDirectories = System.IO.Directory.GetDirectories(STRnodes)
                         For Each name As String In arrDirectories
 
                             objWorkFolder = name.Substring(name.LastIndexOf("\") + 1)
