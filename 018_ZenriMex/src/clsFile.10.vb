@@ -123,7 +123,7 @@ Partial Public Class clsFile
                         strPath = ""
                     End If
 
-                    If objMain.gvActiveView.GetRowCellValue(fileid(idx), objMain.gvActiveView.Columns("SEID")) IsNot Nothing Then
+                    If objMain.gvActiveView.GetRowCellValue(fileid(idx), objMain.gvActiveView.Columns("SEID")) IsNot Nothing AndAlso Not IsDBNull(objMain.gvActiveView.GetRowCellValue(fileid(idx), objMain.gvActiveView.Columns("SEID"))) Then
                         Seid = objMain.gvActiveView.GetRowCellValue(fileid(idx), objMain.gvActiveView.Columns("SEID"))
                         ownerid = objMain.gvActiveView.GetRowCellValue(fileid(idx), objMain.gvActiveView.Columns("OWNERID"))
                     Else
@@ -193,6 +193,7 @@ Partial Public Class clsFile
                                                 Dim strmsg As Form = New frmOverwrite("-1", 0, 0, filesize, "", objMain.folDlg.SelectedPath + "\" + strinPath(1).ToString().Substring(strinPath(1).LastIndexOf("\") + 1))
                                                 strmsg.TopMost = True
                                                 strmsg.ShowDialog()
+                                                strmsg.Dispose()
                                             End If
                                         End If
                                         ' Empty counts as yes, so files whose destination does not
@@ -251,6 +252,7 @@ Partial Public Class clsFile
                                     If strDupMsg = "" Then
                                         Dim objfrmOverwrite As New frmOverwrite(strinPath(0).Substring(strinPath(0).LastIndexOf("\") + 1), 1, 0, 0, "", "")
                                         objfrmOverwrite.ShowDialog()
+                                        objfrmOverwrite.Dispose()
                                     End If
                                 End If
                                 If strDupMsg = "Yes" Or strDupMsg = "Yes All" Or strDupMsg = "" Then
@@ -396,6 +398,7 @@ Partial Public Class clsFile
                                                                     If DownloadFile(destFile, Path.GetFileNameWithoutExtension(strSubFolderPaths(0)), True, True, objstream, False, False) = False Then
                                                                         blnValidFailExists = True
                                                                     Else
+                                                                        i = i + 1
                                                                         If ShowExport = True Then
                                                                             objDr = objNoofExported.NewRow()
                                                                             objDr("FFID") = objFileFolderList.Rows(j).Item("FID").ToString()
@@ -407,7 +410,6 @@ Partial Public Class clsFile
                                                                             objNoofExported.Rows.Add(objDr)
                                                                         End If
                                                                     End If
-                                                                    i = i + 1
                                                                     AddEvent(objFileFolderList.Rows(j).Item("FID").ToString(), AuditEvent.Export, String.Format(My.Resources.AuditRemarks_Export, My.Resources.ExportFromClient, objMain.folDlg.SelectedPath + "\" + strSubFolderPaths(1).ToString()), AuditAccess.Access, 2)
                                                                     Application.DoEvents()
                                                                 End If
@@ -493,6 +495,7 @@ Partial Public Class clsFile
             ' Errors are always written to the log. The message box appears only when show_error
             ' is set.
             WriteLog(ex.ToString())
+            blnFailExport = True
             If show_error Then
                 MsgBox(ex.ToString)
             End If
