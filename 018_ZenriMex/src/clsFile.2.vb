@@ -164,7 +164,7 @@ Partial Public Class clsFile
                                             objMain.gvActiveView.SetRowCellValue(arrList(i), "CHECK OUT", DBNull.Value)
                                             objMain.gvActiveView.SetRowCellValue(arrList(i), "OUT BY", "")
                                         End If
-                                        If objMain.PnlBottom Is Nothing = False OrElse objMain.PnlBottom.Visible = True Then
+                                        If objMain.PnlBottom Is Nothing = False AndAlso objMain.PnlBottom.Visible = True Then
                                             If objMain.dsInfo.Tables.Contains("GENERAL") Then objMain.dsInfo.Tables.Remove("GENERAL")
                                             If blnClickOnGrid Then
                                                 objMain.TabInformation(objMain.TabInfo.SelectedTabPage.Name, "")
@@ -182,6 +182,7 @@ Partial Public Class clsFile
                     End If
                 Next
             Catch ex As Exception
+                DefaultCursorSB()
                 Throw ex
             End Try
             DefaultCursorSB()
