@@ -553,7 +553,7 @@ Partial Public Class clsFile
                                 ''checking out the folder
                                 ''whether the checked out folders is the target folder
                                 If Not IsCheckOut(strDestFolderId) Then
-                                    Dim fm As New frmOverwrite(strDestFolderId, "1", 1, 0, IIf(dr(0).Item("FOLDERCREATEDATE") Is DBNull.Value, Now(), dr(0).Item("FOLDERCREATEDATE")), "")
+                                    Using fm As New frmOverwrite(strDestFolderId, "1", 1, 0, IIf(dr(0).Item("FOLDERCREATEDATE") Is DBNull.Value, Now(), dr(0).Item("FOLDERCREATEDATE")), "")
 
                                     If Not FileFolderRight(strSecurityID, strOwnerId, RIGHT.OVERWRITEANDDELETE, strDestPath.Substring(strDestPath.LastIndexOf("\") + 1), Nothing) AndAlso Not FileFolderRight(strSecurityID, strOwnerId, RIGHT.CREATEVERSION, strDestPath.Substring(strDestPath.LastIndexOf("\") + 1), Nothing) Then
                                         'In duplication case user should have either createversion or overwriteanddelete permission
@@ -633,6 +633,7 @@ Partial Public Class clsFile
                                         Exit For
 
                                     End If
+                                    End Using
                                 Else
                                     ''Bypass if the target folder is checked out
                                     blnBypass = True
