@@ -27,7 +27,7 @@ Partial Public Class clsFile
         Dim strSQL As String
         Dim dsFold As Data.DataSet = Nothing
         Dim dsRow As DataRow
-        Dim frmVerOverwriteObj As frmOverwrite
+        Dim frmVerOverwriteObj As frmOverwrite = Nothing
         Dim Trantype As Boolean = False 'Transaction type shifted from OSS to SQL
         Dim blnPrivileges As Boolean
         Dim blnReadPrivileges As Boolean
@@ -156,11 +156,10 @@ Partial Public Class clsFile
                         strMaxFileID = dsRow.Item("FILEID")
                         strMaxFileName = objDB.cmdExecuteScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID = '" & Microsoft.VisualBasic.Strings.Replace(strMaxFileID, "'", "''") & "'", False).ToString()
 
-                        If dsRow("CHECKOUTFLG") = 1 Then
+                        If dsRow("CHECKOUTFLG") = True Then
                             Dim drRow As DataRow = dsNotDoneFileFolders.Tables(0).NewRow
-                            ' Column 0 receives the file ID here, where the first branch stores
-                            ' the file name.
-                            drRow(0) = strMaxFileID
+                            ' Column 0 receives the stored file name, as in the first branch.
+                            drRow(0) = strMaxFileName
                             drRow(1) = My.Resources.clsFile_FLCheckedOut '"File is Checked Out so can't Overwrite"
                             dsNotDoneFileFolders.Tables(0).Rows.Add(drRow)
                             ' Under "Yes All", skipped files set blnBypass rather than blnNo, and
@@ -169,7 +168,7 @@ Partial Public Class clsFile
                             Return True
                         ElseIf dsRow("DOCUMENTTYPE") = 1 OrElse dsRow("DOCUMENTTYPE") = 2 Then
                             Dim drRow As DataRow = dsNotDoneFileFolders.Tables(0).NewRow
-                            drRow(0) = strMaxFileID
+                            drRow(0) = strMaxFileName
                             drRow(1) = My.Resources.clsFile_FLUnderRetention '"Document is Retained."
                             dsNotDoneFileFolders.Tables(0).Rows.Add(drRow)
                             blnBypass = True
@@ -197,6 +196,9 @@ Partial Public Class clsFile
         Finally
             If dsFold IsNot Nothing Then
                 dsFold.Dispose()
+            End If
+            If frmVerOverwriteObj IsNot Nothing Then
+                frmVerOverwriteObj.Dispose()
             End If
             ' Opens a new transaction (also after an exception) so the caller still finds one open
             ' as before the call.
