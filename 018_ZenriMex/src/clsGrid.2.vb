@@ -227,8 +227,12 @@ Partial Public Class clsGrid : Implements IDisposable
     ''' </summary>
     Protected Overridable Overloads Sub Dispose(ByVal disposing As Boolean)
         Try
-            headerEdit.Dispose()
-            oGdPictureImaging.Dispose()
+            If headerEdit IsNot Nothing Then
+                headerEdit.Dispose()
+            End If
+            If oGdPictureImaging IsNot Nothing Then
+                oGdPictureImaging.Dispose()
+            End If
             oGDPViewver.Dispose()
             If AdvBandedGridView1 IsNot Nothing Then
                 AdvBandedGridView1.Dispose()
