@@ -90,7 +90,7 @@ Partial Public Class clsGrid
 
             gvExplorer.Columns("PREV").VisibleIndex = -1
             gvExplorer.Columns("NEXT").VisibleIndex = -1
-            gvExplorer.Columns("PATH").VisibleIndex = -1
+            If strUserId <> "UR0001" Then gvExplorer.Columns("PATH").VisibleIndex = -1
             gvExplorer.Columns("PAGENO").VisibleIndex = -1
 
             'For Thubnail settings in the RepositoryItemPictureEdit ;1/10/2010
