@@ -216,10 +216,11 @@ Partial Public Class clsGrid
 
                 dsSecurityRight.Merge(dtSecurity1)
 
-                ' Any exception inside the loop ends it, so rows already added stay and later rows
-                ' are dropped.
+                ' An exception in one row skips that row, and the remaining rows are still
+                ' processed.
                 Try
                     For i As Integer = 0 To dsFile.Tables(0).Rows.Count - 1
+                      Try
                         ' Rows owned by the current user skip the rights check. A SEID that passes
                         ' LIST is remembered, so later rows with it are not checked again. Failed
                         ' SEIDs are not remembered and are checked on every row.
@@ -484,8 +485,8 @@ Partial Public Class clsGrid
                         newRow.Item("OCR_FLAG") = dsFile.Tables(0).Rows(i).Item("OCR_FLAG")
 
                         ' In modes 10 to 14, LOCATION is the second segment of IDNAMEPATH split on
-                        ' ">", e.g. "A>B>C" gives "B". A path without ">" throws and ends the
-                        ' loop.
+                        ' ">", e.g. "A>B>C" gives "B". A path without ">" throws and the row is
+                        ' skipped.
                         If (mode >= 10) And (mode <= 14) Then
 
                             ' load idexpath from filestructure table
@@ -501,6 +502,12 @@ Partial Public Class clsGrid
                         '--Add DocumentId
                         newRow.Item("DOCUMENTID") = dsFile.Tables(0).Rows(i).Item("DOCID")
                         dtable.Rows.Add(newRow)
+                      Catch rowEx As Exception
+                        WriteLog(rowEx.ToString)
+                        If (show_error) Then
+                            MsgBox(rowEx.ToString)
+                        End If
+                      End Try
 
                     Next
                 Catch ex As Exception
@@ -588,7 +595,9 @@ Partial Public Class clsGrid
             If Not dtSecurity1 Is Nothing Then
                 dtSecurity1.Dispose()
             End If
-            dtable.Dispose()
+            If Not dtable Is Nothing AndAlso Not dtable Is gdExplorer.DataSource Then
+                dtable.Dispose()
+            End If
             newRow = Nothing
             If Not cls_Dbop Is Nothing Then
                 cls_Dbop.closeConnection()
