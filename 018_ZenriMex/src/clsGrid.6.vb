@@ -269,7 +269,7 @@ Partial Public Class clsGrid
             drRow("CHECK OUT") = DBNull.Value
             drRow("DOCTYPE") = "0"
             Dim imgIcon As Image = objmain.imglstmain.Images(drRow("ICON"))
-            drRow("THUMBNAIL") = objmain.imglstmain.Images(30)
+            drRow("THUMBNAIL") = imgIcon
             drRow("FLAGICON") = -1
             drRow("PREV") = ""
             drRow("NEXT") = ""
