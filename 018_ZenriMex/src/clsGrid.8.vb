@@ -204,6 +204,7 @@ Partial Public Class clsGrid
 
                     Dim mailFilePathcollection As New ArrayList
 
+                    Try
                     Using fs As New FileStream(destinationfileName, FileMode.Create)
 
                         contentStream.CopyTo(fs)
@@ -222,6 +223,9 @@ Partial Public Class clsGrid
                         blnSave = True
                         isSuccess = True
                     End Using
+                    Finally
+                        contentStream.Dispose()
+                    End Try
 
                 End If
 
@@ -326,7 +330,7 @@ Partial Public Class clsGrid
                 End Try
 
                 'Paste folder/file into explorer grid
-                If (gvExplorer.GetRowCellValue(hitInfo.RowHandle, gvExplorer.Columns("EXTENSION"))).ToString = ".PDF" And (gvExplorer.GetRowCellValue(gvExplorer.FocusedRowHandle, gvExplorer.Columns("EXTENSION"))).ToString = ".PDF" Then
+                If blnthumbnail = False AndAlso Convert.ToString(gvExplorer.GetRowCellValue(hitInfo.RowHandle, gvExplorer.Columns("EXTENSION"))) = ".PDF" AndAlso Convert.ToString(gvExplorer.GetRowCellValue(gvExplorer.FocusedRowHandle, gvExplorer.Columns("EXTENSION"))) = ".PDF" Then
                     ' Both the target row and the focused row are PDFs. The focused file's name
                     ' goes with the target row's PATH, SEID and OWNERID.
                     objMain.AppendPDFFile(True, Path.GetFileName((gvExplorer.GetRowCellValue(gvExplorer.FocusedRowHandle, "PATH"))), gvExplorer.GetRowCellValue(hitInfo.RowHandle, gvExplorer.Columns("PATH")), gvExplorer.GetRowCellValue(hitInfo.RowHandle, gvExplorer.Columns("SEID")), gvExplorer.GetRowCellValue(hitInfo.RowHandle, gvExplorer.Columns("OWNERID")))
