@@ -45,7 +45,7 @@ Partial Public Class clsGrid
 
 
                 data = GetPath(ocell, "N")
-                If data.Split(CChar(">")) Is "False" Then
+                If data.Split(CChar(">"))(0).ToUpper(Cl_En) = "FALSE" Then
                     Exit Sub
                 End If
 
@@ -112,6 +112,19 @@ Partial Public Class clsGrid
                     If oldthumb IsNot Nothing Then
                         lvexplorer.SetRowCellValue(lvexplorer.FocusedRowHandle, "THUMBNAIL", oldthumb)
                         lvexplorer.SetRowCellValue(lvexplorer.FocusedRowHandle, "PAGENO", My.Resources.Page_cap & " " & objMain.intNoOfPages & "/" & TotalPgs)
+                    Else
+                        ' The page stays as it was, so the arrows are set back to match it.
+                        If blnprev Then
+                            objMain.gvActiveView.SetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "PREV", objMain.imglstlayout.Images.Item(0))
+                            If objMain.intNoOfPages + 1 = TotalPgs Then
+                                objMain.gvActiveView.SetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "NEXT", My.Resources.nextGrey)
+                            End If
+                        Else
+                            objMain.gvActiveView.SetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "NEXT", objMain.imglstlayout.Images.Item(1))
+                            If objMain.intNoOfPages - 1 = 1 Then
+                                objMain.gvActiveView.SetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "PREV", My.Resources.prevGrey)
+                            End If
+                        End If
                     End If
                 End If
             End If
@@ -170,6 +183,7 @@ Partial Public Class clsGrid
                     ' A new Bitmap is built from the returned one so the caller keeps its own
                     ' copy.
                     createThumbnail_GDPIC = New Bitmap(oGdPictureImaging.GetBitmapFromGdPictureImage(objImageThumb))
+                    oGdPictureImaging.ReleaseGdPictureImage(objImageThumb)
                 End If
 
                 oGdPictureImaging.ReleaseGdPictureImage(objImage)
@@ -182,6 +196,7 @@ Partial Public Class clsGrid
             If show_error Then MsgBox(ex.ToString)
         Finally
 
+            objPdf.Dispose()
             objPdf = Nothing
         End Try
 
