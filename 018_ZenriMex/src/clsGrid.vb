@@ -71,7 +71,7 @@ Partial Public Class clsGrid
 
 
                 Dim strPath As String
-                strPath = MainModule.objMain.gvActiveView.GetRowCellValue(RowHd, "PATH")
+                strPath = Convert.ToString(MainModule.objMain.gvActiveView.GetRowCellValue(RowHd, "PATH"))
 
                 Dim extension As String = Path.GetExtension(strPath)
                 ' Only rows tagged "c" get a thumbnail. Other rows keep their THUMBNAIL value.
