@@ -116,6 +116,7 @@ Public Class clsHandleFileEvent
                                 ' stamp means this write was already handled, which drops repeated
                                 ' events for one save. The stored stamp is updated before the
                                 ' upload, so a second event for the same write exits here.
+                                Dim prevModified = getFile.LastModified
                                 If Format(getFile.LastModified, "MM-dd-yyyy h:mm:ss.ff tt").ToString <> Format(File.GetLastWriteTime(strSourceFile), "MM-dd-yyyy h:mm:ss.ff tt").ToString Then
                                     If blnTraceOn Then
                                         WriteLog("File last modified date has changed")
@@ -135,7 +136,13 @@ Public Class clsHandleFileEvent
                                     If blnTraceOn Then
                                         WriteLog($"Before SaveDocumentToDB")
                                     End If
-                                    SaveDocumentToDB(getFile.FileID, document)
+                                    Try
+                                        SaveDocumentToDB(getFile.FileID, document)
+                                    Catch
+                                        getFile.LastModified = prevModified
+                                        liteDB.SaveRecord(getFile)
+                                        Throw
+                                    End Try
                                     document = Nothing
                                     If blnTraceOn Then
                                         WriteLog($"After SaveDocumentToDB")
@@ -251,6 +258,7 @@ Public Class clsHandleFileEvent
                         If blnTraceOn Then WriteLog("File exits in download file list. Exit")
                         Exit Sub
                     End If
+                    Dim prevModified = getFile.LastModified
 
                     If Format(getFile.LastModified, "MM-dd-yyyy h:mm:ss.ff tt").ToString <> Format(File.GetLastWriteTime(strSourceFile), "MM-dd-yyyy h:mm:ss.ff tt").ToString Then
                         If blnTraceOn Then
@@ -269,7 +277,13 @@ Public Class clsHandleFileEvent
                         If blnTraceOn Then
                             WriteLog($"Before SaveDocumentToDB")
                         End If
-                        SaveDocumentToDB(getFile.FileID, document)
+                        Try
+                            SaveDocumentToDB(getFile.FileID, document)
+                        Catch
+                            getFile.LastModified = prevModified
+                            liteDB.SaveRecord(getFile)
+                            Throw
+                        End Try
                         If blnTraceOn Then
                             WriteLog($"After SaveDocumentToDB")
                         End If
@@ -417,7 +431,7 @@ Public Class clsHandleFileEvent
     End Function
     'Save document to DB
     Private Sub SaveDocumentToDB(FileID As String, docBytes As Byte())
-        ' Failures are logged and swallowed, so the caller cannot tell whether the upload
+        ' Failures are logged and rethrown, so the caller can tell whether the upload
         ' happened.
         Dim storedProcedureList As New ArrayList
         Dim storedProcedureParameters As New ArrayList
@@ -433,6 +447,7 @@ Public Class clsHandleFileEvent
             docBytes = Nothing
         Catch ex As Exception
             WriteLogError(LogLocation.Client, ex)
+            Throw
         Finally
             storedProcedureList = Nothing : storedProcedureParameters = Nothing
             If sqlDB IsNot Nothing Then
