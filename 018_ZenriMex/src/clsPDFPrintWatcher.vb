@@ -72,13 +72,15 @@ Public Class clsPDFPrintWatcher
 
             ' A path already queued for deletion is ignored, so a second event for it opens no
             ' second dialog.
-            For Each dropfile As DropFileList In htDropFileList
+            SyncLock htDropFileList
+                For Each dropfile As DropFileList In htDropFileList
 
-                If dropfile.SourceFilePath = e.FullPath Then
-                    ' file already in queue.
-                    Exit Sub
-                End If
-            Next
+                    If dropfile.SourceFilePath = e.FullPath Then
+                        ' file already in queue.
+                        Exit Sub
+                    End If
+                Next
+            End SyncLock
 
 
             If Me.isValidFile(e.FullPath) Then
@@ -132,7 +134,9 @@ Public Class clsPDFPrintWatcher
                         strDropFile.FileSize = fz
                         strDropFile.DVFileID = frmImport.filePath(1)
                         strDropFile.DVLocation = frmImport.filePath(0)
-                        htDropFileList.Add(strDropFile)
+                        SyncLock htDropFileList
+                            htDropFileList.Add(strDropFile)
+                        End SyncLock
 
 
                     Case Else
@@ -212,10 +216,14 @@ Public Class clsPDFPrintWatcher
             If htDropFileList.Count > 0 Then
 
                 For i As Integer = htDropFileList.Count - 1 To 0 Step -1
-                    dropfile = htDropFileList.Item(i)
+                    SyncLock htDropFileList
+                        dropfile = htDropFileList.Item(i)
+                    End SyncLock
                     Thread.Sleep(1000) 'added to prevent the some type of error "file already in use"
                     Me.DeleteFile(dropfile.SourceFilePath)
-                    htDropFileList.RemoveAt(i)
+                    SyncLock htDropFileList
+                        htDropFileList.RemoveAt(i)
+                    End SyncLock
                 Next
             End If
             Thread.Sleep(200)
