@@ -148,13 +148,15 @@ Public Class ctlDocumentNotes
                     objUserDefaults.SetTagCodeValue(UserProperty.ShowNotes, False)
                     objMain.pnlNotes.Visible = False
                     objMain.SetRightPanel()
+                Else
+                    Exit Sub
                 End If
             Else
                 ' Anywhere else the panel just hides itself, with no prompt and no settings
                 ' change.
                 Me.Visible = False
             End If
-            ' Raised even when the user cancels the prompt.
+            ' Not raised when the user cancels the prompt.
             RaiseEvent ControlClosed()
         Catch ex As Exception
             WriteLog(ex.ToString())
@@ -213,7 +215,7 @@ Public Class ctlDocumentNotes
     Private Sub txtNotes_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtNotes.TextChanged
         Try
             Dim info As MemoEditViewInfo = TryCast(Me.txtNotes.GetViewInfo(), MemoEditViewInfo)
-            Dim cache As New GraphicsCache(txtNotes.CreateGraphics())
+            Using g As Graphics = txtNotes.CreateGraphics(), cache As New GraphicsCache(g)
             ' Measures the full text height at the current text width, so a narrower panel gives a
             ' taller result.
             Dim height As Integer = info.CalcHeight(cache, info.MaskBoxRect.Width)
@@ -221,9 +223,9 @@ Public Class ctlDocumentNotes
             Dim args As New ObjectInfoArgs()
             args.Bounds = New Rectangle(0, 0, info.ClientRect.Width, height)
             Dim boundsWithoutBorders As Rectangle = info.BorderPainter.CalcBoundsByClientRectangle(args)
-            cache.Dispose()
             ' Shows scroll bars when the editor height exceeds the edit bounds. 
             txtNotes.Properties.ScrollBars = If((boundsWithoutBorders.Height > txtNotes.Height), ScrollBars.Vertical, ScrollBars.None)
+            End Using
         Catch ex As Exception
             WriteLog(ex.ToString())
             If show_error Then MsgBox(ex.ToString)
