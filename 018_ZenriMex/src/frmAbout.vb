@@ -25,9 +25,12 @@ Public Class frmAbout
         Try
             LoadApplicationIcon(Me)
             pnlDistributor.Visible = False
-            ' If this key or value is missing, the exception goes to the Catch, so the text and
-            ' fade-in are skipped.
-            Dim lnCulture As String = Registry.CurrentUser.OpenSubKey("SOFTWARE\MELRANEX\DVSB", False).GetValue("LNCULTURE").ToString()
+            ' If this key or value is missing, no culture is set and the distributor panel stays
+            ' hidden.
+            Dim lnCulture As String
+            Using cultureKey As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\MELRANEX\DVSB", False)
+                lnCulture = cultureKey?.GetValue("LNCULTURE")?.ToString()
+            End Using
             If lnCulture = "tr-TR" Then
                 pnlDistributor.Visible = True
             ElseIf lnCulture = "de-DE" Then
@@ -45,7 +48,11 @@ Public Class frmAbout
                 strText = "Melranex Small Business Edition"
             End If
 
-            lblAbout.Text = vbNewLine & "  <b>" & strText & " - " & My.Resources.lblAbout_Text1 & Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB").GetValue("Version") & "</b>" & vbNewLine + vbNewLine + "  " & My.Resources.lblAbout_Text2 & vbNewLine & vbNewLine + "  " & My.Resources.lblAbout_Text3 & " " & vbNewLine + "  " & My.Resources.lblAbout_Text4 & " " & vbNewLine + "  " & My.Resources.lblAbout_Text5 & " " + vbNewLine + vbNewLine + "  " + My.Resources.lblAbout_Text6 + " " & vbNewLine + "  " & My.Resources.lblAbout_Text7 & " " & vbNewLine + "  " & My.Resources.lblAbout_Text8
+            Dim versionValue As Object
+            Using versionKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB")
+                versionValue = versionKey?.GetValue("Version")
+            End Using
+            lblAbout.Text = vbNewLine & "  <b>" & strText & " - " & My.Resources.lblAbout_Text1 & versionValue & "</b>" & vbNewLine + vbNewLine + "  " & My.Resources.lblAbout_Text2 & vbNewLine & vbNewLine + "  " & My.Resources.lblAbout_Text3 & " " & vbNewLine + "  " & My.Resources.lblAbout_Text4 & " " & vbNewLine + "  " & My.Resources.lblAbout_Text5 & " " + vbNewLine + vbNewLine + "  " + My.Resources.lblAbout_Text6 + " " & vbNewLine + "  " & My.Resources.lblAbout_Text7 & " " & vbNewLine + "  " & My.Resources.lblAbout_Text8
             If Me.Visible = False Then
                 ' Zero opacity before showing keeps the form from appearing at full strength
                 ' first.
