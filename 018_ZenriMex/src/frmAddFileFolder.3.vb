@@ -73,7 +73,9 @@ Partial Public Class frmAddFileFolder
                     Dim errfrm As New frmErrorFileList(dsNotDone.Tables(0), True)
                     errfrm.TopMost = True
                     errfrm.ShowDialog()
-                    Me.cmdImport.Enabled = False
+                    Me.cmdImport.Enabled = True
+                    Me.btnAdd.Enabled = True
+                    Me.cmdCancel.Enabled = True
 
                     WaitDialogFormClose()
                     DefaultCursorSB()
@@ -328,8 +330,13 @@ Partial Public Class frmAddFileFolder
             Application.DoEvents()
         Catch ex As Exception
             WaitDialogFormClose()
+            DefaultCursorSB()
+            Me.cmdImport.Enabled = True
+            Me.btnAdd.Enabled = True
+            Me.cmdCancel.Enabled = True
             WriteLog(ex.ToString)
             If show_error = True Then MsgBox(ex.ToString)
+            If show_error = False Then XtraMessageBox.Show(ex.Message, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' The import flag is reset on success, on early return and on failure.
             blnImport = False
