@@ -29,13 +29,13 @@ Partial Public Class frmAddFileFolder
                 If srcRow("FILEFOLDER").ToString = "DF" Then
 
                     Dim dfRow = (From item In PropProf.dsFl_Prof.Tables("PROPERTIES")
-                             Where item("FILEFOLDER") = "df" Select item).ToList()
+                             Where item("FILEFOLDER") = "DF" Select item).ToList()
 
                     Dim blnMultiple As Boolean = False
                     Dim lastCount As Integer = 1
                     If dfRow.Count > 0 Then
                         Dim fDetailRow = (From item In PropProf.dsFl_Prof.TableS("FILEDETAILS")
-                            Where item("FILEFOLDER") = "df" Select item).ToList()
+                            Where item("FILEFOLDER") = "DF" Select item).ToList()
 
                         If fDetailRow.Count > 0 Then
                             If fDetailRow(0)("BLNDYNPATH").ToString.ToUpperInvariant = "TRUE" Then
@@ -49,7 +49,7 @@ Partial Public Class frmAddFileFolder
                         If blnMultiple Then
 
                             Dim lstPropDf = (From item In PropProf.dsFl_Prof.Tables("PROPERTIES")
-                                                   Where item("FILEFOLDER") = "df" Select item("PROPERTYID")).Distinct
+                                                   Where item("FILEFOLDER") = "DF" Select item("PROPERTYID")).Distinct
 
                             Dim dtPropMap As DataTable = objDB.cmdDataTable("SELECT PROFILEID,MAPPEDTO,FORMAT,MAPID,LOCKED,FORMATNAME FROM PROFILEPROPMAPPING WHERE PROFILEID='" + dfRow(0)("PROFILEID").ToString.Replace("'", "''") + "'")
                             ' -1 means no count has been taken yet for this source row. The first
