@@ -175,7 +175,7 @@ Partial Public Class frmAddFileFolder
                                     ' With nothing left to create, FOLDERPATH becomes the
                                     ' destination as stored when BLNDYNPATH is set. After a
                                     ' rewrite, it holds the ID returned by CREATEFOLDERPATH.
-                                    If objFilteredTable(0)("BLNDYNPATH") = True Then
+                                    If objFilteredTable(0)("BLNDYNPATH") IsNot DBNull.Value AndAlso objFilteredTable(0)("BLNDYNPATH") = True Then
                                         drFile("DESTINATIONFILEPATH") = objFilteredTable(0)("FOLDERPATH")
                                     End If
                                 End If
@@ -193,6 +193,7 @@ Partial Public Class frmAddFileFolder
                         ' iFolderCnt value.
                         directories = dsFile.Tables("FOLDERSTRUCTURE").NewRow
                         directories("PARENTFOLDERPATH") = drw("DIR").ToString
+                        directories("DESTINATIONFOLDERPATH") = strFullParentIDPath.ToString
                         If objFilteredTable.Count > 0 Then
                             directories("FOLDERDESC") = objFilteredTable(0)("DESC")
                             directories("SECTIONID") = objFilteredTable(0)("SECTION")
@@ -296,7 +297,7 @@ Partial Public Class frmAddFileFolder
                                         PropProf.dsFl_Prof.Tables("FILEDETAILS").AcceptChanges()
                                     End If
                                 Else
-                                    If objFilteredTable(0)("BLNDYNPATH") = True Then
+                                    If objFilteredTable(0)("BLNDYNPATH") IsNot DBNull.Value AndAlso objFilteredTable(0)("BLNDYNPATH") = True Then
                                         directories("DESTINATIONFOLDERPATH") = objFilteredTable(0)("FOLDERPATH")
                                     End If
                                 End If
@@ -311,14 +312,13 @@ Partial Public Class frmAddFileFolder
                         directories("FOLDERNAME") = drw("NAME").ToString
                         directories("FOLDERHEADER") = strFolderHeader
                         directories("SFOLDERPATH") = drw("PATH").ToString
-                        directories("DESTINATIONFOLDERPATH") = strFullParentIDPath.ToString
                         directories("FILEFOLDER") = drw("FILEFOLDER").ToString
                         iFolderCnt = iFolderCnt + 1
                         If chkOriSystem.Checked = True Then
                             ' A date failure is logged, and shown when show_error is set. The row
                             ' is still added, with whatever dates were set before the error.
                             Try
-                                If Not drw("CREATEDDATE") Is Nothing Then
+                                If Not drw("CREATEDDATE") Is DBNull.Value Then
                                     directories("FOLDERCREATEDATE") = drw("CREATEDDATE")
                                     directories("FOLDERMODIFIEDDATE") = drw("CREATEDDATE")
                                     directories("FOLDERACCESSEDDATE") = drw("CREATEDDATE")
@@ -554,7 +554,7 @@ Partial Public Class frmAddFileFolder
                                     End If
 
                                 Else
-                                    If objFilteredTabledf(0)("BLNDYNPATH") = True Then
+                                    If objFilteredTabledf(0)("BLNDYNPATH") IsNot DBNull.Value AndAlso objFilteredTabledf(0)("BLNDYNPATH") = True Then
                                         drFile("DESTINATIONFILEPATH") = objFilteredTabledf(0)("FOLDERPATH")
                                     End If
                                 End If
@@ -733,7 +733,7 @@ Partial Public Class frmAddFileFolder
                                         PropProf.dsFl_Prof.Tables("FILEDETAILS").AcceptChanges()
                                     End If
                                 Else
-                                    If drFolder1(0)("BLNDYNPATH") = True Then
+                                    If drFolder1(0)("BLNDYNPATH") IsNot DBNull.Value AndAlso drFolder1(0)("BLNDYNPATH") = True Then
                                         directories("DESTINATIONFOLDERPATH") = drFolder1(0)("FOLDERPATH")
                                     End If
                                 End If
