@@ -152,10 +152,10 @@ Partial Public Class frmAddFileFolder
                                     RenameNode(Me.trvAdd.FocusedNode, strNewFlname, strfoldername)
 
                                     For x As Integer = 0 To dsTree.Tables("SOURCE").Rows.Count - 1
-                                        ' Every SOURCE row whose DIR starts with the old folder
-                                        ' DIR, the focused row included, gets that prefix swapped.
+                                        ' Every SOURCE row whose DIR equals the old folder DIR or
+                                        ' lies under it, the focused row included, gets that prefix swapped.
                                         ' Example: "C:\A\Old\Sub" becomes "C:\A\New\Sub".
-                                        If dsTree.Tables("SOURCE").Rows(x).Item("DIR").ToString.StartsWith(newVal) Then
+                                        If dsTree.Tables("SOURCE").Rows(x).Item("DIR").ToString = newVal OrElse dsTree.Tables("SOURCE").Rows(x).Item("DIR").ToString.StartsWith(newVal & "\") Then
                                             dsTree.Tables("SOURCE").Rows(x).Item("DIR") = ReplaceFirstOccurrence(dsTree.Tables("SOURCE").Rows(x).Item("DIR"), newVal, Me.trvAdd.FocusedNode("DIR"))
                                         End If
                                     Next
@@ -217,9 +217,9 @@ Partial Public Class frmAddFileFolder
                                 Dim folderRowIndex As DataRow = dsTree.Tables("SOURCE").Rows.Find(Me.trvAdd.FocusedNode("PATH"))
                                 If folderRowIndex IsNot Nothing Then
                                     Dim index As Integer = dsTree.Tables("SOURCE").Rows.IndexOf(folderRowIndex)
-                                    ' Here the first occurrence of the old name in DIR is
+                                    ' Here the last occurrence of the old name in DIR is
                                     ' replaced, e.g. "C:\A\Old" becomes "C:\A\New".
-                                    Me.trvAdd.FocusedNode("DIR") = ReplaceFirstOccurrence(Me.trvAdd.FocusedNode("DIR").ToString(), strNewFlname, strfoldername)
+                                    Me.trvAdd.FocusedNode("DIR") = ReplaceLastOccurrence(Me.trvAdd.FocusedNode("DIR").ToString(), strNewFlname, strfoldername)
                                     RenameNode(Me.trvAdd.FocusedNode, strNewFlname, strfoldername)
                                     ' Walks SOURCE from the focused folder's row onward and stops
                                     ' at the first row whose PATH does not contain Me.oldVal
@@ -241,7 +241,7 @@ Partial Public Class frmAddFileFolder
                                 Dim drower As DataRow
                                 drower = dsTree.Tables("SOURCE").Rows.Find(Me.trvAdd.FocusedNode("PATH"))
                                 drower.Item("NAME") = strfoldername
-                                Dim strdir As String = ReplaceFirstOccurrence(drower.Item("DIR").ToString(), strNewFlname, strfoldername)
+                                Dim strdir As String = ReplaceLastOccurrence(drower.Item("DIR").ToString(), strNewFlname, strfoldername)
                                 drower.Item("DIR") = strdir
                                 Me.trvAdd.FocusedNode("DIR") = strdir
                             Else
@@ -296,7 +296,7 @@ Partial Public Class frmAddFileFolder
                                     Dim folderRowIndex As DataRow = dsTree.Tables("SOURCE").Rows.Find(Me.trvAdd.FocusedNode("PATH"))
                                     If folderRowIndex IsNot Nothing Then
                                         Dim index As Integer = dsTree.Tables("SOURCE").Rows.IndexOf(folderRowIndex)
-                                        Me.trvAdd.FocusedNode("DIR") = ReplaceFirstOccurrence(Me.trvAdd.FocusedNode("DIR").ToString(), strNewFlname, strfoldername)
+                                        Me.trvAdd.FocusedNode("DIR") = ReplaceLastOccurrence(Me.trvAdd.FocusedNode("DIR").ToString(), strNewFlname, strfoldername)
                                         RenameNode(Me.trvAdd.FocusedNode, strNewFlname, strfoldername)
                                         ' Same contiguous walk as the folder branch above: rows
                                         ' after the focused one are rewritten only while their
@@ -314,7 +314,7 @@ Partial Public Class frmAddFileFolder
                                     Dim drower As DataRow
                                     drower = dsTree.Tables("SOURCE").Rows.Find(Me.trvAdd.FocusedNode("PATH"))
                                     drower.Item("NAME") = strfoldername
-                                    Dim strdir As String = ReplaceFirstOccurrence(drower.Item("DIR").ToString(), strNewFlname, strfoldername)
+                                    Dim strdir As String = ReplaceLastOccurrence(drower.Item("DIR").ToString(), strNewFlname, strfoldername)
                                     drower.Item("DIR") = strdir
                                     Me.trvAdd.FocusedNode("DIR") = strdir
                                 Else
