@@ -106,6 +106,7 @@ Partial Public Class frmAddFileFolder
             End If
         Catch ex As Exception
             WriteLogError(Nothing, ex)
+            If Not Me.IsDisposed Then Me.Visible = True
         End Try
     End Sub
     Private Function updateValuesAfterAICap() As Boolean
@@ -115,8 +116,11 @@ Partial Public Class frmAddFileFolder
                 ' The flag is raised only while the captured profile data loads, so that code
                 ' checking it can tell this load from a user change.
                 blnDoNotFireProfileChng = True
-                PropProf.getFileDetailsprofiledata(trvAdd.FocusedNode.GetValue("PATH"))
-                blnDoNotFireProfileChng = False
+                Try
+                    PropProf.getFileDetailsprofiledata(trvAdd.FocusedNode.GetValue("PATH"))
+                Finally
+                    blnDoNotFireProfileChng = False
+                End Try
 
                 ' The workflow list is filled before lkupWF.EditValue is set at the end.
                 FillWF()
@@ -171,7 +175,7 @@ Partial Public Class frmAddFileFolder
 
     Private Sub popCopyProfile_ItemClick(sender As Object, e As ItemClickEventArgs) Handles popCopyProfile.ItemClick
         Try
-            Dim openDLGSMB As OpenVault.frmOpenvault = New OpenVault.frmOpenvault(strUserId, "RELATION", "", False, "*.msg", "DV", False)
+            Using openDLGSMB As OpenVault.frmOpenvault = New OpenVault.frmOpenvault(strUserId, "RELATION", "", False, "*.msg", "DV", False)
             openDLGSMB.TopMost = True
             If openDLGSMB.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Dim strFileId As String = openDLGSMB.arrIDPath(0)
@@ -279,7 +283,7 @@ Partial Public Class frmAddFileFolder
                                         RenameNode(trvAdd.FocusedNode, strTextBoxName, strFileName)
                                         'rename all parent Folder Path
                                         For Item As Integer = 0 To dsTree.Tables("SOURCE").Rows.Count - 1
-                                            If dsTree.Tables("SOURCE").Rows(Item)("DIR").ToString.StartsWith(FileName) Then
+                                            If dsTree.Tables("SOURCE").Rows(Item)("DIR").ToString = FileName OrElse dsTree.Tables("SOURCE").Rows(Item)("DIR").ToString.StartsWith(FileName.TrimEnd("\"c) & "\") Then
                                                 dsTree.Tables("SOURCE").Rows(Item)("DIR") = ReplaceFirstOccurrence(dsTree.Tables("SOURCE").Rows(Item)("DIR"), FileName, trvAdd.FocusedNode("DIR"))
                                             End If
                                         Next
@@ -323,6 +327,7 @@ Partial Public Class frmAddFileFolder
                     End If
                 End If
             End If
+            End Using
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then
@@ -413,7 +418,7 @@ Partial Public Class frmAddFileFolder
                                     RenameNode(trvAdd.FocusedNode, strTextBoxName, strFileName)
                                     'rename all parent Folder Path
                                     For Item As Integer = 0 To dsTree.Tables("SOURCE").Rows.Count - 1
-                                        If dsTree.Tables("SOURCE").Rows(Item)("DIR").ToString.StartsWith(FileName) Then
+                                        If dsTree.Tables("SOURCE").Rows(Item)("DIR").ToString = FileName OrElse dsTree.Tables("SOURCE").Rows(Item)("DIR").ToString.StartsWith(FileName.TrimEnd("\"c) & "\") Then
                                             dsTree.Tables("SOURCE").Rows(Item)("DIR") = ReplaceFirstOccurrence(dsTree.Tables("SOURCE").Rows(Item)("DIR"), FileName, trvAdd.FocusedNode("DIR"))
                                         End If
                                     Next
