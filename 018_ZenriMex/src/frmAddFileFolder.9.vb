@@ -87,7 +87,10 @@ Partial Public Class frmAddFileFolder
 			End Select
 
 			Dim filestoProcess As New ArrayList
-			Dim objDS As DataSet = New AICaptureSettings().GetAICaptureSettings(PropProf.ProfileId)
+			Dim objDS As DataSet
+			Using objCaptureSettings As New AICaptureSettings
+				objDS = objCaptureSettings.GetAICaptureSettings(PropProf.ProfileId)
+			End Using
 			If objDS.Tables(0).Rows.Count > 0 Then
 				' Other node types leave the list empty, so nothing is captured below.
 				If trvAdd.FocusedNode("FILEFOLDER").ToString = "FF" Or trvAdd.FocusedNode("FILEFOLDER").ToString = "DF" Then
