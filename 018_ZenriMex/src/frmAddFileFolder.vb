@@ -164,8 +164,8 @@ Partial Public Class frmAddFileFolder
     End Function
 
     ''' <summary>
-    ''' Only components is gated on disposing. Everything after this block runs on every call,
-    ''' whatever the flag.
+    ''' The form's own members are released only when disposing is True. The base class is
+    ''' disposed on every call, whatever the flag.
     ''' </summary>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         ' components stays Nothing when the designer added no non-visual components, so the null
@@ -173,6 +173,8 @@ Partial Public Class frmAddFileFolder
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
+
+        If disposing Then
 
         ' Assigning Nothing to a value type gives its default, so this field becomes 0 and the
         ' flag on the next line becomes False.
@@ -205,6 +207,7 @@ Partial Public Class frmAddFileFolder
         If Not dtTree1 Is Nothing Then
             dtTree1.Dispose()
         End If
+        End If
         ' The base class is disposed last, after this form's own members, so nothing here touches
         ' an already disposed form.
         MyBase.Dispose(disposing)
@@ -216,5 +219,6 @@ Partial Public Class frmAddFileFolder
     ''' </summary>
     Public Overloads Sub Dispose()
         Dispose(True)
+        GC.SuppressFinalize(Me)
     End Sub
 End Class
