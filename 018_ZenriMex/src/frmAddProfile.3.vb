@@ -331,6 +331,7 @@ Partial Public Class frmAddProfile
                     ' dtProp no longer sees them as added.
                     dtProp.AcceptChanges()
                     'Delete the row from the available gried
+                    Array.Sort(intPropSelectRows)
                     For i As Integer = intPropSelectRows.Length - 1 To 0 Step -1
                         gvAvailProp.DeleteRow(intPropSelectRows(i))
                     Next i
