@@ -18,11 +18,14 @@ Partial Public Class frmAddProfile
             If intRemoveMode = 0 Then
                 If gvAssgProp.SelectedRowsCount > 0 Then
 
-                    strpropid = gvAssgProp.GetRowCellValue(gvAssgProp.FocusedRowHandle, gvAssgProp.Columns("PROPERTYID")).ToString
-                    Dim rowColl() As DataRow
+                    Dim rowColl() As DataRow = New DataRow() {}
                     ' Substring match on FORMAT, so an ID anywhere inside a path format counts as
-                    ' in use. Only the focused row's ID is tested here.
-                    rowColl = dtprofMap.Select("FORMAT LIKE '%" & strpropid & "%'")
+                    ' in use. Every selected row's ID is tested here.
+                    For Each selHandle As Integer In gvAssgProp.GetSelectedRows
+                        strpropid = gvAssgProp.GetRowCellValue(selHandle, gvAssgProp.Columns("PROPERTYID")).ToString
+                        rowColl = dtprofMap.Select("FORMAT LIKE '%" & strpropid & "%'")
+                        If rowColl.Length > 0 Then Exit For
+                    Next
                     If DirectCast(rowColl, Array).Length > 0 Then
                         XtraMessageBox.Show(Message("DP0004"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Return
