@@ -67,38 +67,38 @@ Partial Public Class frmAddProfile
             ' same mapping. Rows with MAPID 4 and 7 give "4♠7", and the closing "♠" is added when
             ' the value is passed on.
             For Each row As DataRow In dtprofMap.Rows
-                ' These strings start as Nothing. In Visual Basic a Nothing string compares equal
-                ' to "", so the first row takes this branch. With no mapping rows they stay
-                ' Nothing, and DBNull is sent later.
-                If remappedto = "" Then
+                ' These strings start as Nothing, so only the first row finds them Nothing and
+                ' takes this branch. With no mapping rows they stay Nothing, and DBNull is sent
+                ' later.
+                If remappedto Is Nothing Then
                     remappedto = row("MAPPEDTO")
 
                 Else
                     remappedto = remappedto + ("♠") + row("MAPPEDTO")
 
                 End If
-                If format = "" Then
+                If format Is Nothing Then
                     format = row("FORMAT")
 
                 Else
                     format = format + ("♠") + row("FORMAT")
 
                 End If
-                If formatname = "" Then
+                If formatname Is Nothing Then
                     formatname = row("FORMATNAME")
 
                 Else
                     formatname = formatname + ("♠") + row("FORMATNAME")
 
                 End If
-                If mapid = "" Then
+                If mapid Is Nothing Then
                     mapid = row("MAPID")
 
                 Else
                     mapid = mapid & ("♠") & row("MAPID")
 
                 End If
-                If locked = "" Then
+                If locked Is Nothing Then
                     locked = row("LOCKED")
 
                 Else
@@ -330,6 +330,7 @@ Partial Public Class frmAddProfile
                         objDB.storeProcedureNonQuery("ADDPROFILE", arrColname, arrPFInfo)
 
                     Catch ex As Exception
+                        Throw
 
                     End Try
 
@@ -445,6 +446,7 @@ Partial Public Class frmAddProfile
                                 arrRmv.Clear()
                                 arrAdd.Clear()
                                 arrNew.Clear()
+                                DefaultCursorSB()
                                 Exit Sub
                             End If
                         End If
@@ -454,6 +456,7 @@ Partial Public Class frmAddProfile
                             arrRmv.Clear()
                             arrAdd.Clear()
                             arrNew.Clear()
+                            DefaultCursorSB()
                             Exit Sub
                         End If
                     End If
@@ -461,7 +464,7 @@ Partial Public Class frmAddProfile
                     ' "♠" is added when the value is passed to ADDUPDATEPROFILEPROPMAP.
                     If arrRmvMapid.Count > 0 Then
                         If arrRmvMapid.Count = 1 Then
-                            rmvMapid = arrRmvMapid(0).ToString() + ("♠")
+                            rmvMapid = arrRmvMapid(0).ToString()
                         Else
                             For Each row As String In arrRmvMapid
                                 If rmvMapid = "" Then
@@ -707,6 +710,7 @@ Partial Public Class frmAddProfile
                         objDB.storeProcedureNonQuery("UPDATEPROFILE", arrColname, arrPFInfo)
 
                     Catch ex As Exception
+                        Throw
 
                     End Try
 
