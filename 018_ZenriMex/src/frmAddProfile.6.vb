@@ -6,7 +6,7 @@ Partial Public Class frmAddProfile
 
     ''' <summary>
     ''' Returns True when another profile already has the name, after showing A26 and refocusing the
-    ''' name box. It returns False when the name is free and also when the lookup throws.
+    ''' name box. It returns False when the name is free and True when the lookup throws.
     ''' </summary>
     Private Function ValidateName(Optional ByVal strID As String = "") As Boolean
         Try
@@ -31,6 +31,7 @@ Partial Public Class frmAddProfile
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error = True Then MsgBox(ex.ToString)
+            Return True
         End Try
     End Function
 
