@@ -66,7 +66,8 @@ Partial Public Class frmAddProfile
                     ' The external lookup query runs only when dslkpstatic_Ext has no table named
                     ' after this property id. dslkpstatic_Ext must already exist before any cell
                     ' is edited.
-                    If Not dslkpstatic_Ext.Tables.Contains(strpropid) Then
+                    Dim blnNewExt As Boolean = Not dslkpstatic_Ext.Tables.Contains(strpropid)
+                    If blnNewExt Then
                         Dim esql As String = objDB.cmdExecuteScalar("SELECT QUERY FROM EXTERNAL_PROPERTIES WHERE PROPERTYID='" & gvAssgProp.GetRowCellValue(e.RowHandle, gvAssgProp.Columns.Item(0)).ToString().Replace("'", "''") & "'", False)
                         Dim nNames As New ArrayList
                         Dim nvalues As New ArrayList
@@ -81,7 +82,7 @@ Partial Public Class frmAddProfile
                         ' gives a blank choice that stores an empty string.
                         lvalues.Item(0) = "" ' empty item
 
-                        dslkpstatic_Ext.Tables.Item(strpropid).Rows.Add(lvalues)
+                        If blnNewExt Then dslkpstatic_Ext.Tables.Item(strpropid).Rows.Add(lvalues)
                         rpilkp.DataSource = dslkpstatic_Ext.Tables.Item(strpropid)
                         rpilkp.PopulateColumns()
                         rpilkp.DisplayMember = dslkpstatic_Ext.Tables.Item(strpropid).Columns.Item(0).ToString
