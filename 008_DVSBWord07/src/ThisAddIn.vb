@@ -187,7 +187,10 @@ Public NotInheritable Class ThisAddIn
                 filename = Doc.FullName
                 If Not blnCheckinClose Then
                     blnCheckinClose = True
+                    Doc.Activate()
                     CheckInFile(blnCheckinClose)
+                    ' Also when CheckInFile left early, before its own reset.
+                    blnCheckinClose = False
                     If CheckInFailed Then
                         Cancel = True
                     End If
@@ -693,6 +696,8 @@ Public NotInheritable Class ThisAddIn
                 End If
                 IsbtnPanel_enabled = True
                 Return False
+            Finally
+                blnCheckinClose = False
             End Try
 
             DVImport.MainModule.Main(New String(0) {})

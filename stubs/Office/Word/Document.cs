@@ -36,6 +36,10 @@ namespace Microsoft.Office.Interop.Word
         /// <summary>The window the document is shown in (one per document here).</summary>
         public Window ActiveWindow => Window;
         public Application Application => application;
+
+        /// <summary>Makes the document the active one (its window activation is raised only when it was not).</summary>
+        public void Activate() { if (application.Documents.Active != this) application.Documents.Activate(this); }
+
         /// <summary>The document's built-in properties (their Parent is the document), as an Object as in Word.</summary>
         public object BuiltInDocumentProperties { get; }
         /// <summary>The template the document is based on, as an Object as in Word.</summary>
