@@ -77,7 +77,7 @@ Partial Public Class clsFile
                         Else
                             fname = objMain.gvActiveView.GetRowCellValue(arrList(i), objMain.gvActiveView.Columns("ID")).ToString
                         End If
-                        If Not objMain.gvActiveView.GetRowCellValue(arrList(i), objMain.gvActiveView.Columns("SEID")) Is Nothing Then
+                        If Not objMain.gvActiveView.GetRowCellValue(arrList(i), objMain.gvActiveView.Columns("SEID")) Is Nothing AndAlso Not IsDBNull(objMain.gvActiveView.GetRowCellValue(arrList(i), objMain.gvActiveView.Columns("SEID"))) Then
                             seid = objMain.gvActiveView.GetRowCellValue(arrList(i), objMain.gvActiveView.Columns("SEID"))
                             ownerid = objMain.gvActiveView.GetRowCellValue(arrList(i), objMain.gvActiveView.Columns("OWNERID"))
                         Else

@@ -124,7 +124,7 @@ Partial Public Class clsFile
                     Else
                         strSourcePath = ""
                     End If
-                    If objMain.gvActiveView.GetRowCellValue(arr(i), objMain.gvActiveView.Columns("SEID")) IsNot Nothing Then
+                    If objMain.gvActiveView.GetRowCellValue(arr(i), objMain.gvActiveView.Columns("SEID")) IsNot Nothing AndAlso Not IsDBNull(objMain.gvActiveView.GetRowCellValue(arr(i), objMain.gvActiveView.Columns("SEID"))) Then
                         strSeid = objMain.gvActiveView.GetRowCellValue(arr(i), objMain.gvActiveView.Columns("SEID"))
                         strFileOwnerID = objMain.gvActiveView.GetRowCellValue(arr(i), objMain.gvActiveView.Columns("OWNERID"))
                     Else

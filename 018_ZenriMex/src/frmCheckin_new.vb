@@ -858,7 +858,7 @@ Public Class frmCheckin_new
                             End If
                             ' SEID and OWNERID are read for each grid row and passed to the rights
                             ' checks below. Rights can differ between rows.
-                            If objMain.gvActiveView.GetRowCellValue(arrCheckInobj(intX), objMain.gvActiveView.Columns("SEID")) IsNot Nothing Then
+                            If objMain.gvActiveView.GetRowCellValue(arrCheckInobj(intX), objMain.gvActiveView.Columns("SEID")) IsNot Nothing AndAlso Not IsDBNull(objMain.gvActiveView.GetRowCellValue(arrCheckInobj(intX), objMain.gvActiveView.Columns("SEID"))) Then
                                 strSEID = objMain.gvActiveView.GetRowCellValue(arrCheckInobj(intX), objMain.gvActiveView.Columns("SEID"))
                                 strOWNERID = objMain.gvActiveView.GetRowCellValue(arrCheckInobj(intX), objMain.gvActiveView.Columns("OWNERID"))
                             Else
