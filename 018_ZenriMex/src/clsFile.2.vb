@@ -112,7 +112,7 @@ Partial Public Class clsFile
                                 objCheckCheckout.UNDOCHECKOUT(rData, False)
                                 objMain.trvExplorer.FocusedNode.StateImageIndex = GetIconIDX("AUM" & objMain.trvExplorer.FocusedNode(objMain.trvExplorer.Columns("ICONID")).ToString, 1, 0, False)
                                 objMain.RefreshTree(objMain.trvExplorer.FocusedNode.ParentNode)
-                                If objMain.PnlBottom Is Nothing = False OrElse objMain.PnlBottom.Visible = True Then
+                                If objMain.PnlBottom Is Nothing = False AndAlso objMain.PnlBottom.Visible = True Then
                                     ' Drops the GENERAL table from dsInfo so the panel does not
                                     ' keep the old checkout details.
                                     If objMain.dsInfo.Tables.Contains("GENERAL") Then objMain.dsInfo.Tables.Remove("GENERAL")

@@ -973,7 +973,7 @@ Public Class frmCheckin_new
                                                 End If
 
                                                 objMain.trvExplorer.FocusedNode.StateImageIndex = GetIconIDX("AUM" + strIcon)
-                                                If Not objMain.PnlBottom Is Nothing OrElse objMain.PnlBottom.Visible = True Then
+                                                If Not objMain.PnlBottom Is Nothing AndAlso objMain.PnlBottom.Visible = True Then
                                                     ' The cached GENERAL table is dropped before the
                                                     ' info tab is redrawn for the checked-in object.
                                                     If (objMain.dsInfo.Tables.Contains("GENERAL")) Then objMain.dsInfo.Tables.Remove("GENERAL")
@@ -1067,7 +1067,7 @@ Public Class frmCheckin_new
                                                         objMain.gvActiveView.SetRowCellValue(arrCheckInobj(intX), "OUT BY", "")
                                                         objMain.gvActiveView.SetRowCellValue(arrCheckInobj(intX), "PAGECOUNT", IIf(CheckinParam.INTPAGECOUNT = 0, DBNull.Value, CheckinParam.INTPAGECOUNT))
                                                         save_propval_column(objMain.gvActiveView.GetDataRow(arrCheckInobj(intX)).Item("ID").ToString)
-                                                        If Not objMain.PnlBottom Is Nothing OrElse objMain.PnlBottom.Visible = True Then
+                                                        If Not objMain.PnlBottom Is Nothing AndAlso objMain.PnlBottom.Visible = True Then
                                                             If (objMain.dsInfo.Tables.Contains("GENERAL")) Then objMain.dsInfo.Tables.Remove("GENERAL")
                                                             If blnClickOnGrid Then
                                                                 objMain.TabInformation(objMain.TabInfo.SelectedTabPage.Name, "")
@@ -1151,7 +1151,7 @@ Public Class frmCheckin_new
                                                         Else
                                                             EditHashTable(io.Path.GetDirectoryName(MainModule.GetPath(objMain.gvActiveView.GetDataRow(arrCheckInobj(intX))("ID"), "N").Split(">")(0)), True)
                                                         End If
-                                                        If Not objMain.PnlBottom Is Nothing OrElse objMain.PnlBottom.Visible = True Then
+                                                        If Not objMain.PnlBottom Is Nothing AndAlso objMain.PnlBottom.Visible = True Then
                                                             If (objMain.dsInfo.Tables.Contains("GENERAL")) Then objMain.dsInfo.Tables.Remove("GENERAL")
                                                             If (objMain.dsInfo.Tables.Contains("VERSION")) Then objMain.dsInfo.Tables.Remove("VERSION")
                                                             If blnClickOnGrid Then

@@ -318,7 +318,7 @@ Partial Public Class frmPdfEditor
                             objMain.gvActiveView.SetRowCellValue(grdRow, "DISPLAY SIZE", displaysze.ToString)
                             objMain.gvActiveView.SetRowCellValue(grdRow, "SIZE", filesize.ToString)
 
-                            If objMain.PnlBottom Is Nothing = False OrElse objMain.PnlBottom.Visible Then
+                            If objMain.PnlBottom Is Nothing = False AndAlso objMain.PnlBottom.Visible Then
                                 If blnClickOnGrid Then
                                     ' The cached GENERAL and VERSION tables are removed so
                                     ' TabInformation reloads them for the checked-in version.

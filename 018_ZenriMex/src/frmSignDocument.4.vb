@@ -429,7 +429,7 @@ Partial Public Class frmSignDocument
                     objMain.gvActiveView.SelectRow(intfocus)
                     ShowProfile(System.IO.Path.GetFileName(strPath(0)))
                     objMain.ShowDocumentViewer("")
-                    If Not objMain.PnlBottom Is Nothing Or objMain.PnlBottom.Visible Then
+                    If Not objMain.PnlBottom Is Nothing AndAlso objMain.PnlBottom.Visible Then
                         If objMain.dsInfo.Tables.Contains("GENERAL") Then
                             objMain.dsInfo.Tables.Remove("GENERAL")
                         End If
