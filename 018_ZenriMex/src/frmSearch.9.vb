@@ -287,9 +287,8 @@ Partial Public Class frmSearch
                 If blnIsAdmin = True Then
                     blnshow = True
                 Else
-                    ' For a non-admin, an SSNO with no row makes Rows(0) throw here. The Catch
-                    ' only logs it.
-                    If dsSave.Tables(0).Rows(0).Item("SOWNER") = strUserId Then blnshow = True
+                    ' For a non-admin, an SSNO with no row counts as not the owner.
+                    If dsSave.Tables(0).Rows.Count > 0 AndAlso dsSave.Tables(0).Rows(0).Item("SOWNER") = strUserId Then blnshow = True
                 End If
                 If blnshow = False Then
                     DevExpress.XtraEditors.XtraMessageBox.Show(Me, Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -313,9 +312,10 @@ Partial Public Class frmSearch
                             ofrmsave.chkShowCriteria.Checked = False
                         End If
                     Else
-                        ' Close does not leave this method. For an admin with no matching row,
-                        ' SaveSearch below still runs with an empty name.
+                        ' For an admin with no matching row nothing is saved.
                         Me.Close()
+                        ofrmsave.Dispose()
+                        Exit Sub
                     End If
                 End If
                 ' Passing the stored name means an update keeps the existing saved-search name.
@@ -326,8 +326,8 @@ Partial Public Class frmSearch
                 Dim ofrmsave As New frmSaveSearch(False, False)
                 If (ofrmsave.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                     DevExpress.XtraEditors.XtraMessageBox.Show(Me, Message("A292"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    ofrmsave.Dispose()
                 End If
+                ofrmsave.Dispose()
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)
