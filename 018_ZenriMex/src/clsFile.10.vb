@@ -68,10 +68,10 @@ Partial Public Class clsFile
             objNoofExportDt.Columns.Add("FILEFOLDER")
             objNoofExportDt.Columns.Add("FILEFOLDERPATH")
             ' Progress updates go through objMain.Invoke so that SetDeligate runs on the thread
-            ' that owns objMain. Mode 1 sets up the bar with the last index, mode 2 is sent before
+            ' that owns objMain. Mode 1 sets up the bar with the item count, mode 2 is sent before
             ' each item and mode 3 after it.
             Dim objshowExportProgressBar As New Display(AddressOf SetDeligate)
-            objMain.Invoke(objshowExportProgressBar, 1, fileid.Length - 1)
+            objMain.Invoke(objshowExportProgressBar, 1, fileid.Length)
             If blnShowProgresbar = True Then
                 objMain.objExport.Owner = objMain
                 objMain.objExport.Show()

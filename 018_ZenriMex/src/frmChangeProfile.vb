@@ -341,7 +341,7 @@ Handles gvMappingProfile.CustomRowCellEdit
                 objProg = New frmProgress(True)
 
 
-                objProg.pbcFile.Properties.Maximum = dtFileIds.Rows.Count - 1
+                objProg.pbcFile.Properties.Maximum = dtFileIds.Rows.Count
                 blnShowProgresbar = True
                 If blnShowProgresbar Then
                     objProg.Owner = objMain
