@@ -880,7 +880,7 @@ Partial Public Class frmReportWizard
                             ' A property can't be chosen if another row already asks for that
                             ' property to have the value "Empty". The pick is reset to -99 and
                             ' Search is disabled until the user changes it.
-                            If gvProfPropSearch.GetRowCellValue(x, "PROPERTYNAME").ToString = dr("PROPERTYID").ToString And gvProfPropSearch.GetRowCellValue(x, "PROPERTYVALUE").ToString = "Empty" Then
+                            If gvProfPropSearch.GetRowCellValue(x, "PROPERTYNAME").ToString = dr("PROPERTYID").ToString And gvProfPropSearch.GetRowCellValue(x, "PROPERTYVALUE").ToString = My.Resources.strEmpty Then
                                 luData.EditValue = "-99"
                                 btnfinish.Enabled = False
                                 XtraMessageBox.Show(Me, MainModule.Message("A468"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Error)

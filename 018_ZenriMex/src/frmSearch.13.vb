@@ -20,7 +20,7 @@ Partial Public Class frmSearch
             If gdProfilePropSearch.DataSource IsNot Nothing Then
                 ' Collect the property names that have at least one criteria row set to "Empty".
                 Dim result = From row In DirectCast(gdProfilePropSearch.DataSource, DataTable)
-                             Where row("PROPERTYVALUE").ToString = "Empty"
+                             Where row("PROPERTYVALUE").ToString = My.Resources.strEmpty
                              Select PropName = row("PROPERTYNAME").ToString
                 If result.Count > 0 Then
                     Dim rowcount As Integer = gvProfPropSearch.RowCount - 1
@@ -29,7 +29,7 @@ Partial Public Class frmSearch
                         ' with the same name and a real value stops the search. The focused row is
                         ' skipped in this check.
                         If index <> gvProfPropSearch.FocusedRowHandle AndAlso _
-                        (Not (gvProfPropSearch.GetRowCellValue(index, "PROPERTYVALUE").ToString = "Empty") And _
+                        (Not (gvProfPropSearch.GetRowCellValue(index, "PROPERTYVALUE").ToString = My.Resources.strEmpty) And _
                         result.Contains(gvProfPropSearch.GetRowCellValue(index, "PROPERTYNAME").ToString)) Then
                             XtraMessageBox.Show(Me, MainModule.Message("A468"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Return
