@@ -27,7 +27,7 @@ Partial Public Class frmEditCabinetFolder
                     arrbyte = dstmp.Tables(0).Rows(i).Item("icon")
                     Dim ms As New System.IO.MemoryStream(arrbyte)
                     imglist.Images.Add(Image.FromStream(ms))
-                    Me.imgIcon.Properties.Items.Add(New ImageComboBoxItem(CInt(i)))
+                    Me.imgIcon.Properties.Items.Add(New ImageComboBoxItem(CObj(CInt(i)), imglist.Images.Count - 1))
                     imgDIcon.Images.Add(Image.FromStream(New System.IO.MemoryStream(arrbyte)))
                 End If
             Next i
