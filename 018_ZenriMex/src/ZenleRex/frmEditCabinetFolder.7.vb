@@ -423,7 +423,7 @@ Partial Public Class frmEditCabinetFolder
             End If
         Finally
             ' The reader and command are released even when reading the template fails.
-            drRight.Close()
+            If drRight IsNot Nothing Then drRight.Close()
             objDB.fbCmd.Dispose()
         End Try
     End Sub

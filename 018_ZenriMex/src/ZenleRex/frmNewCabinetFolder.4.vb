@@ -304,7 +304,7 @@ enablefalse:
         Finally
             ' This closes whichever reader was opened last and disposes objDB.fbCmd, even after an
             ' error.
-            drReader.Close()
+            If drReader IsNot Nothing Then drReader.Close()
             objDB.fbCmd.Dispose()
         End Try
     End Sub
