@@ -77,7 +77,9 @@ Public Class WFExport : Implements IDisposable
         If Not Me.disposedValue Then
             If disposing Then
                 ' DB cleanup
-                objDB.Dispose()
+                If objDB IsNot Nothing Then
+                    objDB.Dispose()
+                End If
                 objDB = Nothing
             End If
         End If
