@@ -38,7 +38,7 @@ Partial Class frmPDFEditor_X
             If DocNotesWindow.Visible = False And ProfileWindow.Visible = False And grpDesc.Visible = False Then
                 Me.dcProfileProp.Visibility = DockVisibility.Hidden
             ElseIf ProfileWindow.Visible = False And grpDesc.Visible = True Then
-                DocNotesWindow.Visible = True
+                grpDesc.Dock = DockStyle.Fill
                 If ProfileWindow.Visible = True And grpDesc.Visible = True Then
                     grpDesc.Dock = DockStyle.Fill
                     SplitterControl2.Visible = False
@@ -150,8 +150,8 @@ Partial Class frmPDFEditor_X
                     SplitterControl2.Visible = True
                     DocNotesWindow.Dock = DockStyle.Bottom
                     ' Z-order decides the order in which docked controls take space. Only this
-                    ' three-panel branch raises the notes control.
-                    DocNotesWindow.BringToFront()
+                    ' three-panel branch sends the notes control to the back, so it docks first.
+                    DocNotesWindow.SendToBack()
                 End If
             End If
         Catch ex As Exception
