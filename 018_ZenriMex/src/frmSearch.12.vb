@@ -100,9 +100,9 @@ Partial Public Class frmSearch
 	End Sub
 
 	''' <summary>
-	''' Returns the date of DayToGet in the Sunday-to-Saturday week of StartingDate, shifted by
+	''' Returns the date of DayToGet in the Monday-to-Sunday week of StartingDate, shifted by
 	''' iWeekInterval weeks (-1, 0 or 1). The parameter hides the field of the same name. Example:
-	''' StartingDate a Wednesday (3), DayToGet Monday (1): the offset is -2, so 0 gives the Monday
+	''' StartingDate a Wednesday (2), DayToGet Monday (0): the offset is -2, so 0 gives the Monday
 	''' two days earlier, -1 gives 9 days earlier, and 1 gives 5 days later.
 	''' </summary>
 	Private Function GetPreviousWeekDayDate(ByVal iWeekInterval As Int32, ByVal StartingDate As Date, ByVal DayToGet As DayOfWeek) As Date
@@ -110,11 +110,11 @@ Partial Public Class frmSearch
 		Select Case iWeekInterval
 
 			Case -1
-				date1 = StartingDate.AddDays(-7 + CInt(DayToGet - StartingDate.DayOfWeek))
+				date1 = StartingDate.AddDays(-7 + ((CInt(DayToGet) + 6) Mod 7) - ((CInt(StartingDate.DayOfWeek) + 6) Mod 7))
 			Case 0
-				date1 = StartingDate.AddDays(CInt(DayToGet - StartingDate.DayOfWeek))
+				date1 = StartingDate.AddDays(((CInt(DayToGet) + 6) Mod 7) - ((CInt(StartingDate.DayOfWeek) + 6) Mod 7))
 			Case 1
-				date1 = StartingDate.AddDays(7 + CInt(DayToGet - StartingDate.DayOfWeek))
+				date1 = StartingDate.AddDays(7 + ((CInt(DayToGet) + 6) Mod 7) - ((CInt(StartingDate.DayOfWeek) + 6) Mod 7))
 		End Select
 		' Any other iWeekInterval leaves date1 at the default Date value.
 		Return date1
