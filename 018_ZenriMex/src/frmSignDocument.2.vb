@@ -150,9 +150,8 @@ Partial Public Class frmSignDocument
                 totalpg = GdViewerSign.PageCount
                 crntpg = 1
                 ' Only tr-TR and de-DE change the culture of thrsign; any other value leaves it as
-                ' it was. If the key or value is missing, the exception is logged and the rest of
-                ' loading is skipped.
-                Dim linfo As String = Registry.CurrentUser.OpenSubKey("SOFTWARE\MELRANEX\DVSB", False).GetValue("LNCULTURE").ToString()
+                ' it was, as does a missing key or value.
+                Dim linfo As String = Convert.ToString(Registry.CurrentUser.OpenSubKey("SOFTWARE\MELRANEX\DVSB", False)?.GetValue("LNCULTURE"))
 
                 Select Case linfo
                     Case "tr-TR"
