@@ -89,7 +89,7 @@ Partial Public Class frmAddFileFolder
                             ' The StartsWith test ensures ReplaceFirstOccurrence finds the old
                             ' prefix, e.g. "C:\A\B\x" becomes "C:\A\C\x" after renaming folder B
                             ' to C.
-                            If dsTree.Tables("SOURCE").Rows(i).Item("DIR").ToString.StartsWith(strDIrPath) Then
+                            If dsTree.Tables("SOURCE").Rows(i).Item("DIR").ToString = strDIrPath OrElse dsTree.Tables("SOURCE").Rows(i).Item("DIR").ToString.StartsWith(strDIrPath & "\") Then
                                 dsTree.Tables("SOURCE").Rows(i).Item("DIR") = ReplaceFirstOccurrence(dsTree.Tables("SOURCE").Rows(i).Item("DIR"), strDIrPath, e.Node.Item("DIR"))
                             End If
                         Next
