@@ -49,6 +49,7 @@ Partial Public Class frmAddProfile
 
                         ' Deleting from the last selected handle back to the first keeps the
                         ' handles not yet deleted pointing at the same rows.
+                        Array.Sort(rownum)
                         For htindex = rownum.Length - 1 To 0 Step -1
                             gvAssgProp.DeleteRow(rownum(htindex))
                         Next
