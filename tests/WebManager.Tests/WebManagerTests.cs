@@ -386,6 +386,28 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
+    public void J21_TheAuditedShareChangeCarriesTheLoggedInUser()
+    {
+        Sql("DELETE FROM AUDITEVENT WHERE FILEID = 'FL09910001'");
+        using (var login = new frmLogin())
+        {
+            login.Show();
+            LogIn(login);
+        }
+        Shares();
+        Focus(FileToken);
+        With(() => Call(main, "btnEdit_Click"), f =>
+        {
+            if (!(f is frmShareConfig)) return;
+            Get<DevExpress.XtraEditors.CheckEdit>(f, "chkPwd").Checked = true;
+            Get<Control>(f, "txtPwd").Text = "s3";
+            Get<Control>(f, "txtConfPwd").Text = "s3";
+            Get<Button>(f, "btnShare").PerformClick();
+        });
+        Assert.Equal("UR0901", Scalar("SELECT USERID FROM AUDITEVENT WHERE FILEID = 'FL09910001'"));
+    }
+
+    [Fact]
     public void J22_TheDatabaseVersionIsChecked()
     {
         Program.SQLinstaceName = "localhost";
