@@ -1,7 +1,8 @@
 Imports Xunit
 
-' frmMain's Edit commands on the grid (J-018m-31): cut and paste a document into another folder,
-' copy and paste one, delete one to the recycle bin and restore it, rename one (an empty name refused).
+' frmMain's Edit commands on the grid (J-018m-31): cut and paste a document into another folder
+' (one checked out there skipped under "Yes to All"), copy and paste one, delete one to the recycle bin
+' and restore it, rename one (an empty name refused).
 Public Class MainTests_A_FileOps
 
     <Fact>
@@ -19,6 +20,47 @@ Public Class MainTests_A_FileOps
             frm.popPasteGrid.PerformClick()
             Assert.Equal(strTarget, Scalar("SELECT FOLDERID FROM CONTAINER WHERE FILEID = @I", "I", strId))
             Assert.DoesNotContain(strDoc, GridNames(frm))
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CutAndPasteWithYesToAllSkipsTheDocumentCheckedOutThere()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Keeps"))
+            Dim strTarget As String = NewSubfolder(strCab, "Target")
+            Dim strLetter As String = Unique("a letter") & ".txt"
+            Dim strContract As String = Unique("b contract") & ".txt"
+            Dim strOldLetter As String = NewDocument(strTarget, strLetter, "old letter")
+            Dim strOut As String = NewDocument(strTarget, strContract, "signed contract")
+            NewDocument(strCab, strLetter, "new letter")
+            NewDocument(strCab, strContract, "unsigned contract")
+            ' The contract in Target checked out from the grid's menu.
+            ShowFolder(frm, strCab & "\" & strTarget)
+            SelectRows(frm, strContract)
+            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+            frm.popCheckOutGrid.PerformClick()
+            ' Both cut and pasted into Target: "Yes to All" on the letter's overwrite question.
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strLetter, strContract)
+            frm.popCutGrid.PerformClick()
+            SelectRows(frm, "Target")
+            OnDialog("frmOverwrite") = Sub(f) CType(f, ZenriMex.frmOverwrite).cmdYesAll.PerformClick()
+            Dim notDone As New List(Of String)
+            OnDialog("frmErrorFileList") = Sub(f)
+                                               Dim dlg As ZenriMex.frmErrorFileList = CType(f, ZenriMex.frmErrorFileList)
+                                               For Each r As DataRow In CType(dlg.gdList.DataSource, DataTable).Rows
+                                                   notDone.Add(CStr(r(0)))
+                                               Next
+                                               dlg.cmdClose.PerformClick()
+                                           End Sub
+            frm.popPasteGrid.PerformClick()
+            Assert.Equal("2|new letter", Scalar("SELECT VERSIONS || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strOldLetter))
+            ' The checked-out contract is skipped, not overwritten, and the report names it.
+            Assert.Equal("1|1|N|signed contract", Scalar("SELECT CHECKOUTFLG || '|' || VERSIONS || '|' || FILEDELETEFLAG || '|' || CAST(DOCUMENT AS VARCHAR(100)) FROM CONTAINER WHERE FILEID = @I", "I", strOut))
+            Assert.Equal({strContract}, notDone.ToArray)
         Finally
             CloseMain(frm)
         End Try
