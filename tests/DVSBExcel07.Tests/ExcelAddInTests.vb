@@ -35,6 +35,31 @@ Partial Public Class ExcelAddInTests
         Assert.Equal("Budget of 2024", Text.Encoding.UTF8.GetString(CType(old, Byte())))
     End Sub
 
+    ' J-005-05 then J-005-02: with two vault workbooks checked out, closing the one that is not
+    ' active checks in that one and leaves the active one open and checked out; closing that one
+    ' afterwards is checked in too. Fails without the mend of ThisAddIn.vb (4656fad), where the
+    ' active workbook is checked in and closed instead.
+    <Fact>
+    Public Sub Close_ChecksInTheClosedWorkbookNotTheActiveOne()
+        DVCommon.ModMain.objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, FILEDELETEFLAG, CHECKOUTFLG) VALUES ('FLX5000002', 'Forecast.xlsx', 'FDX5000002', 'UR0001', 16, 1, @DOC, 0, 'N', 0)",
+                                                  New ArrayList From {"DOC"}, New ArrayList From {Text.Encoding.UTF8.GetBytes("Forecast of 2025")})
+        session.Pick = "Excel05 Files\Sheets\Budget.xlsx"
+        Press("btnCheckout")
+        Dim budget As Microsoft.Office.Interop.Excel.Workbook = app.ActiveWorkbook
+        session.Pick = "Excel05 Files\Sheets\Forecast.xlsx"
+        Press("btnCheckout")
+        Dim forecast As Microsoft.Office.Interop.Excel.Workbook = app.ActiveWorkbook
+        Assert.Equal("Forecast.xlsx", forecast.Name)
+        budget.Close()
+        Assert.Equal({forecast}, app.Workbooks.Cast(Of Microsoft.Office.Interop.Excel.Workbook)().ToArray())
+        Dim checkedOut As Func(Of String, Boolean) = Function(strId) CBool(DVCommon.ModMain.objDB.cmdExecuteScalar("SELECT CHECKOUTFLG FROM CONTAINER WHERE FILEID = '" & strId & "'"))
+        Assert.False(checkedOut("FLX5000001"))
+        Assert.True(checkedOut("FLX5000002"))
+        forecast.Close()
+        Assert.Equal(0, app.Workbooks.Count)
+        Assert.False(checkedOut("FLX5000002"))
+    End Sub
+
     ' J-005-06: View with the vault's workbook picked opens a read-only copy of it in Excel.
     <Fact>
     Public Sub View_OpensTheVaultWorkbookReadOnly()
