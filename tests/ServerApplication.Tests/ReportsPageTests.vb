@@ -40,6 +40,15 @@ Public Class ReportsPageTests
         Assert.Equal(2, frm.gvReport.GetRowCellValue(Row("PROFILENAME", "Test Receipts"), "Column1"))
     End Sub
 
+    ' Running the report again rebuilds the grid; each user's group footer still shows one subtotal.
+    <Fact>
+    Public Sub NewFilesPerUserRunTwiceHasOneSubtotal()
+        frm.cmbRange1.SelectedIndex = 0
+        Answering(Sub() Invoke(frm, "btnNewFilesUser_Click", Nothing, EventArgs.Empty), DialogResult.OK)
+        Answering(Sub() Invoke(frm, "btnNewFilesUser_Click", Nothing, EventArgs.Empty), DialogResult.OK)
+        Assert.Equal(1, frm.gvReport.GroupSummary.Count)
+    End Sub
+
     ' No range chosen: both dates are empty, which the report reads as T-SQL converts '', 1900-01-01.
     <Fact>
     Public Sub NewFilesPerUserWithNoRangeIsTheFirstDay()
