@@ -146,6 +146,21 @@ public class WebManagerTests : IDisposable
         grid.FocusedRowHandle = Enumerable.Range(0, grid.RowCount).First(i => grid.GetRowCellValue(i, "TOKENID").ToString() == token);
     }
 
+    /// <summary>The share tab's Edit on the file's share: password "s3" set and shared.</summary>
+    void SetFileSharePassword()
+    {
+        Shares();
+        Focus(FileToken);
+        With(() => Call(main, "btnEdit_Click"), f =>
+        {
+            if (!(f is frmShareConfig)) return;
+            Get<DevExpress.XtraEditors.CheckEdit>(f, "chkPwd").Checked = true;
+            Get<Control>(f, "txtPwd").Text = "s3";
+            Get<Control>(f, "txtConfPwd").Text = "s3";
+            Get<Button>(f, "btnShare").PerformClick();
+        });
+    }
+
     [Fact]
     public void J01_SetupWizardStopsWhenTheServerRefusesWebAccess()
     {
@@ -277,16 +292,7 @@ public class WebManagerTests : IDisposable
     public void J12_AShareGetsAPasswordAndTheChangeIsAudited()
     {
         Sql("DELETE FROM AUDITEVENT WHERE FILEID = 'FL09910001'");
-        Shares();
-        Focus(FileToken);
-        With(() => Call(main, "btnEdit_Click"), f =>
-        {
-            if (!(f is frmShareConfig)) return;
-            Get<DevExpress.XtraEditors.CheckEdit>(f, "chkPwd").Checked = true;
-            Get<Control>(f, "txtPwd").Text = "s3";
-            Get<Control>(f, "txtConfPwd").Text = "s3";
-            Get<Button>(f, "btnShare").PerformClick();
-        });
+        SetFileSharePassword();
         Assert.Equal("s3", Scalar("SELECT PWD FROM SHARELINK WHERE TOKENID = '" + FileToken + "'"));
         Assert.Equal(24, Convert.ToInt32(Scalar("SELECT EVENTID FROM AUDITEVENT WHERE FILEID = 'FL09910001'")));
     }
@@ -394,16 +400,7 @@ public class WebManagerTests : IDisposable
             login.Show();
             LogIn(login);
         }
-        Shares();
-        Focus(FileToken);
-        With(() => Call(main, "btnEdit_Click"), f =>
-        {
-            if (!(f is frmShareConfig)) return;
-            Get<DevExpress.XtraEditors.CheckEdit>(f, "chkPwd").Checked = true;
-            Get<Control>(f, "txtPwd").Text = "s3";
-            Get<Control>(f, "txtConfPwd").Text = "s3";
-            Get<Button>(f, "btnShare").PerformClick();
-        });
+        SetFileSharePassword();
         Assert.Equal("UR0901", Scalar("SELECT USERID FROM AUDITEVENT WHERE FILEID = 'FL09910001'"));
     }
 
