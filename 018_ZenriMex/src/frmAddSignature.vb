@@ -105,7 +105,9 @@ Public Class frmAddSignature
             Dim img_Array As Byte() = dr("IMAGEFILE")
 
             Dim ms As New System.IO.MemoryStream(img_Array)
-            main_bmp = System.Drawing.Bitmap.FromStream(ms)
+            Using streamImg As System.Drawing.Image = System.Drawing.Image.FromStream(ms)
+                main_bmp = New Bitmap(streamImg)
+            End Using
             ms.Close()
             ms.Dispose()
             picviewer.Image = main_bmp
@@ -113,7 +115,7 @@ Public Class frmAddSignature
             If dr("TIMESTAMP").ToString = "1" Then
                 cmbDate.Enabled = True
                 lbldate.Enabled = True
-                cmbTime.EditValue = True
+                cmbTime.Enabled = True
                 lbltime.Enabled = True
             End If
 
@@ -255,9 +257,12 @@ Public Class frmAddSignature
                         MAINIMG = picviewer.Image
                     End If
                     MAINIMG.Save(mstream, System.Drawing.Imaging.ImageFormat.Png)
-                    ' The VB array bound is inclusive, so a 1,000-byte PNG gives a 1,001-element
-                    ' array whose last byte stays zero.
-                    ReDim arrImage(mstream.Length)
+                    If strfilename <> "" Then
+                        MAINIMG.Dispose()
+                    End If
+                    ' The VB array bound is inclusive, so the bound is one less than the PNG
+                    ' length.
+                    ReDim arrImage(mstream.Length - 1)
                     mstream.Position = 0
                     mstream.Read(arrImage, 0, Convert.ToInt32(mstream.Length))
                     mstream.Close()
@@ -276,7 +281,7 @@ Public Class frmAddSignature
                     g.Flush()
                     nGrap.Flush()
                     nBMP.Save(mstream, System.Drawing.Imaging.ImageFormat.Png)
-                    ReDim arrImage(mstream.Length)
+                    ReDim arrImage(mstream.Length - 1)
                     mstream.Position = 0
                     mstream.Read(arrImage, 0, Convert.ToInt32(mstream.Length))
                     mstream.Close()
@@ -607,7 +612,12 @@ Public Class frmAddSignature
                 nGrap.Clear(Color.FromArgb(125, 255, 255, 255))
                 nGrap.DrawString(sText, sfont, Brushes.Black, 0, 0)
                 nGrap.Flush()
+                nGrap.Dispose()
+                Dim oldPreview As Image = picviewer.Image
                 picviewer.Image = nBMP
+                If oldPreview IsNot Nothing AndAlso oldPreview IsNot main_bmp Then
+                    oldPreview.Dispose()
+                End If
 
                 picviewer.Invalidate()
 
@@ -615,11 +625,17 @@ Public Class frmAddSignature
                 g.Dispose()
 
             Else
+                g.Dispose()
+                main_bmp.Dispose()
                 main_bmp = New Bitmap(picviewer.Width, picviewer.Height)
                 Dim gEmpty As Graphics = Graphics.FromImage(main_bmp)
                 gEmpty.Clear(Color.FromArgb(125, 255, 255, 255))
 
+                Dim oldPreview As Image = picviewer.Image
                 picviewer.Image = main_bmp
+                If oldPreview IsNot Nothing AndAlso oldPreview IsNot main_bmp Then
+                    oldPreview.Dispose()
+                End If
                 gEmpty.Flush()
                 gEmpty.Dispose()
             End If
