@@ -72,7 +72,7 @@ Public Class frmBurnToCD
                         Exit Sub
                     End If
                 End If
-                If thread.ThreadState = ThreadState.Running Then
+                If thread.IsAlive Then
                     blnBurningCancel = True
                     e.Cancel = True
                     Exit Sub
@@ -266,6 +266,13 @@ Public Class frmBurnToCD
                         strButtonCaption = My.Resources.ButtonCaptionClose
                         Me.Invoke(cbc)
                         Exit Sub
+                    Else
+                        Me.Invoke(hp)
+                        strLabelMessage = My.Resources.Burn_msg_BurningFail
+                        Me.Invoke(wl)
+                        strButtonCaption = My.Resources.ButtonCaptionClose
+                        Me.Invoke(cbc)
+                        Exit Sub
                     End If
                 End If
                 Me.Invoke(hp)
@@ -276,7 +283,7 @@ Public Class frmBurnToCD
                 strLabelMessage = My.Resources.Burn_msg_Importing
                 Me.Invoke(wl)
                 If MCDBurner.ImportSession(0, "\") = 0 Then
-                    XtraMessageBox.Show(Me, Message("A176"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Me.Invoke(sif)
                     strButtonCaption = My.Resources.ButtonCaptionClose
                     Me.Invoke(cbc)
                     Exit Sub
@@ -557,7 +564,7 @@ Public Class frmBurnToCD
                                     ' On overflow the selection bar is clipped to the remaining
                                     ' width and flagged. False here keeps cmdBurn from starting a
                                     ' burn.
-                                    If lblUsedSpace.Width + lblSelectedSpace.Width > 400 Then
+                                    If ReqSize > MCDBurner.FreeBlocksOnDisc OrElse lblUsedSpace.Width + lblSelectedSpace.Width > 400 Then
                                         lblSelectedSpace.Width = 400 - lblUsedSpace.Width
                                         lblExceedSize.Visible = True
                                         Return False
@@ -586,6 +593,7 @@ Public Class frmBurnToCD
             Dim LG As Drawing2D.LinearGradientBrush
             LG = New Drawing2D.LinearGradientBrush(e.ClipRectangle, Color.Blue, Color.Blue, Drawing2D.LinearGradientMode.Horizontal)
             e.Graphics.FillRectangle(LG, e.ClipRectangle)
+            LG.Dispose()
         Catch ex As Exception
             WriteLog(ex.ToString())
             If show_error Then MessageBox.Show(ex.ToString())
@@ -596,6 +604,7 @@ Public Class frmBurnToCD
             Dim LG As Drawing2D.LinearGradientBrush
             LG = New Drawing2D.LinearGradientBrush(e.ClipRectangle, Color.Yellow, Color.Azure, Drawing2D.LinearGradientMode.ForwardDiagonal)
             e.Graphics.FillRectangle(LG, e.ClipRectangle)
+            LG.Dispose()
         Catch ex As Exception
             WriteLog(ex.ToString())
             If show_error Then MessageBox.Show(ex.ToString())
@@ -606,6 +615,7 @@ Public Class frmBurnToCD
             Dim LG As Drawing2D.LinearGradientBrush
             LG = New Drawing2D.LinearGradientBrush(e.ClipRectangle, Color.Red, Color.Azure, Drawing2D.LinearGradientMode.ForwardDiagonal)
             e.Graphics.FillRectangle(LG, e.ClipRectangle)
+            LG.Dispose()
         Catch ex As Exception
             WriteLog(ex.ToString())
             If show_error Then MessageBox.Show(ex.ToString())
@@ -681,6 +691,7 @@ Public Class frmBurnToCD
                 Return totSize
             End If
         Catch ex As Exception
+            If FolderPath = Path Then Path = ""
             WriteLog(ex.ToString())
             If show_error Then MessageBox.Show(ex.ToString())
         End Try
@@ -806,6 +817,15 @@ Public Class frmBurnToCD
     Private up As New dlg(AddressOf dlgUpdateProgressbar)
     Private strButtonCaption As String
     Private cbc As New dlg(AddressOf dlgChangeButtonCaption)
+    Private sif As New dlg(AddressOf dlgShowImportFailed)
+    Private Sub dlgShowImportFailed()
+        Try
+            XtraMessageBox.Show(Me, Message("A176"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            WriteLog(ex.ToString())
+            If show_error Then MessageBox.Show(ex.ToString())
+        End Try
+    End Sub
     Private Sub dlgShowPicture()
         Try
             picCDBurning.Visible = True
