@@ -142,6 +142,7 @@ Public Class frmCOISearch
                     dtSecurity = dstemp.Tables("SECURITY")
                 Next
             End If
+            If dtSecurity Is Nothing Then dtSecurity = SecurityTableSchema()
 
             ' This set is created once with the security schema. Security rows from every result
             ' set are then merged into it.
@@ -236,7 +237,7 @@ Public Class frmCOISearch
             Return dtCOI
         Catch ex As Exception
             WriteLogError(LogLocation.DB, ex)
-            Return Nothing
+            Return BuildCOITable()
         End Try
     End Function
 
@@ -411,7 +412,9 @@ Public Class frmCOISearch
                     'Handle logo
                     Dim imageBytes As Byte() = Convert.FromBase64String(objCOI.Logo)
                     Using stream As New System.IO.MemoryStream(imageBytes)
-                        rpt.xrLogo.Image = Image.FromStream(stream)
+                        Using img As Image = Image.FromStream(stream)
+                            rpt.xrLogo.Image = New Bitmap(img)
+                        End Using
                     End Using
                 Catch ex As Exception
 
