@@ -148,6 +148,7 @@ Public Class frmCOISettings
             TagValues = Nothing
         Catch ex As Exception
             WriteLogError(LogLocation.Client, ex)
+            Throw
         End Try
     End Sub
     Private Sub GetReportSettings()
@@ -201,7 +202,9 @@ Public Class frmCOISettings
                 End If
                 ' picLogo changes only when both checks pass, so a rejected file leaves the
                 ' previous logo shown.
-                picLogo.Image = System.Drawing.Image.FromFile(fPath)
+                Dim oldImage As System.Drawing.Image = picLogo.Image
+                picLogo.Image = System.Drawing.Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(fPath)))
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             End Using
             Return True
         Catch ex As Exception
