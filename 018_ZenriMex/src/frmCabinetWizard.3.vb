@@ -16,10 +16,9 @@ Partial Public Class frmCabinetWizard
                 Dim res As DialogResult = dlgSections.ShowDialog(Me)
 
                 If res = Windows.Forms.DialogResult.OK Then
-                    ' The grid row handle is used as the DataTable row index. This holds only
-                    ' while the grid shows rows in table order, with no sorting, grouping or
-                    ' filtering.
-                    Dim nRow As DataRow = dtSection.Rows(gvSection.FocusedRowHandle)
+                    ' The focused grid row is mapped to its own DataTable row, so sorting,
+                    ' grouping or filtering in the grid does not change which row is edited.
+                    Dim nRow As DataRow = gvSection.GetDataRow(gvSection.FocusedRowHandle)
                     nRow("SECTIONNAME") = dlgSections.txtSection.Text.Trim()
 
                     nRow("SECTIONDESC") = dlgSections.txtSectionDesc.Text.Trim()
@@ -136,7 +135,7 @@ Partial Public Class frmCabinetWizard
                 nRow("DEFAULTSECTION") = secdefault
                 nRow("ORDERINDEX") = selindex
 
-                dtSection.Rows.RemoveAt(selindex - 1)
+                dtSection.Rows.Remove(gvSection.GetDataRow(selindex - 1))
                 dtSection.AcceptChanges()
                 dtSection.Rows.InsertAt(nRow, selindex)
                 dtSection.AcceptChanges()
@@ -210,7 +209,7 @@ Partial Public Class frmCabinetWizard
                 nRow("DEFAULTSECTION") = secdefault
                 nRow("ORDERINDEX") = selindex + 1
 
-                dtSection.Rows.RemoveAt(selindex)
+                dtSection.Rows.Remove(gvSection.GetDataRow(selindex))
                 dtSection.AcceptChanges()
                 dtSection.Rows.InsertAt(nRow, selindex + 1)
                 dtSection.AcceptChanges()
