@@ -450,7 +450,8 @@ Partial Public Class frmCabinetWizard
             Me.DialogResult = DialogResult.OK
         Catch ex As Exception
             ' Rollback happens only if this method opened the transaction and it is still active.
-            If blnTran = True And objDB.blnTran = True Then
+            Dim blnRolledBack As Boolean = blnTran = True And objDB.blnTran = True
+            If blnRolledBack Then
                 objDB.RollbackTran()
             End If
             ' A unique-constraint failure on the alert name becomes a duplicate-name message, and
@@ -461,9 +462,13 @@ Partial Public Class frmCabinetWizard
                 Exit Sub
             End If
             WriteLog(ex.ToString)
-            ' The full exception text is shown only when show_error is set; otherwise it is just
-            ' logged.
-            If show_error Then MsgBox(ex.ToString)
+            ' The full exception text is shown only when show_error is set; otherwise a save that
+            ' was rolled back shows the exception message.
+            If show_error Then
+                MsgBox(ex.ToString)
+            ElseIf blnRolledBack Then
+                XtraMessageBox.Show(Me, ex.Message, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            End If
         End Try
     End Sub
 #End Region
