@@ -64,6 +64,7 @@ Public Class frmChangePassword
                     objDB.cmdExecuteNonQuery("UPDATE USERMASTER SET PASSWARD='" & strPassword & "'" & "WHERE USERID='" & Replace(sUID, "'", "''") & "'", Nothing, Nothing, Nothing, Nothing)
                     Dim zchange As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True)
                     zchange.SetValue("Zval", "FALSE")
+                    zchange.Close()
                     strInPwd = strPassword
                     XtraMessageBox.Show(Message("A96"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     StrUrPWD = Trim(txtNew.Text)
