@@ -429,6 +429,10 @@ Handles gvMappingProfile.CustomRowCellEdit
 
         Catch ex As Exception
             WriteLogError(ModMain.LogLocation.Client, ex)
+            If objProg IsNot Nothing AndAlso Not objProg.IsDisposed Then
+                objProg.Close()
+                objProg.Dispose()
+            End If
         End Try
     End Sub
 
@@ -484,7 +488,7 @@ Handles gvMappingProfile.CustomRowCellEdit
 
                 If stMDN <> "" Then
                     'FLNOTE or FLDESC
-                    Dim strnewnotes As String = String.Format("{0} by {1}:{2}", GetServerDate_DocNotes(), strUserName.ToUpper(Cl_En), vbCrLf)
+                    Dim strnewnotes As String = String.Format("{0} by {1}:{2}", GetServerDate_DocNotes(), strUserName.ToUpper(Cl_En).Replace("'", "''"), vbCrLf)
                     If strFlId.StartsWith("FL") Then
 
                         Dim strflNotes As String = objDB.cmdExecuteScalar("SELECT NOTES FROM CONTAINER WHERE FILEID='" + Path.GetFileName(strFlId) + "'", False)
@@ -795,7 +799,7 @@ Handles gvMappingProfile.CustomRowCellEdit
                         objDB.cmdExecuteNonQuery(strSQLstrFl, Nothing, Nothing, Nothing, Nothing)
                     End If
                     If flnmchangedornot = True Then
-                        Dim strFileNameUpdate As String = "UPDATE CONTAINER SET FILENAME='" + stMFN.Replace("'", "''") + "' WHERE FILEID='" + Path.GetFileName(strFlId) + "'"
+                        Dim strFileNameUpdate As String = "UPDATE CONTAINER SET FILENAME=N'" + stMFN.Replace("'", "''") + "' WHERE FILEID='" + Path.GetFileName(strFlId) + "'"
                         objDB.cmdExecuteNonQuery(strFileNameUpdate, Nothing, Nothing, Nothing, Nothing)
                     End If
                     If bolfflnmchangedornot = True Then
@@ -807,7 +811,7 @@ Handles gvMappingProfile.CustomRowCellEdit
                         objDB.cmdExecuteNonQuery(strSQLstrFl, Nothing, Nothing, Nothing, Nothing)
                     End If
                     If flnmchangedornot = True Then
-                        Dim strFolderNameUpdate As String = "UPDATE FOLDERSTRUCTURE SET FOLDERNAME='" + stMFN.Replace("'", "''") + "' WHERE FOLDERID='" + Path.GetFileName(strFlId) + "'"
+                        Dim strFolderNameUpdate As String = "UPDATE FOLDERSTRUCTURE SET FOLDERNAME=N'" + stMFN.Replace("'", "''") + "' WHERE FOLDERID='" + Path.GetFileName(strFlId) + "'"
                         objDB.cmdExecuteNonQuery(strFolderNameUpdate, Nothing, Nothing, Nothing, Nothing)
                     End If
                     If bolfflnmchangedornot = True Then
@@ -1266,7 +1270,9 @@ Handles gvMappingProfile.CustomRowCellEdit
                 str = str.Replace("<<HH>>", Now().ToString("HH"))
             End If
         Catch ex As Exception
-
+            WriteLog(ex.ToString)
+            If show_error Then MsgBox(ex.ToString)
+            str = ""
         End Try
 
 
@@ -1639,6 +1645,8 @@ Handles gvMappingProfile.CustomRowCellEdit
             Return nomandatoryfieldcount
         Catch ex As Exception
             WriteLogError(ModMain.LogLocation.Client, ex)
+            dtSourceDestMapping.Clear()
+            Throw
         End Try
 
     End Function
