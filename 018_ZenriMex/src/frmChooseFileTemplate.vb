@@ -42,6 +42,7 @@ Public Class frmChooseFileTemplate
         Try
             Dim frm_editFileTemplate As New frmEditFileTemplate(False)
             frm_editFileTemplate.ShowDialog()
+            frm_editFileTemplate.Dispose()
             ' The list is reloaded however the editor was closed.
             FileTemplatesCtrl1.FillFileTemplate()
         Catch ex As Exception
@@ -60,10 +61,12 @@ Public Class frmChooseFileTemplate
                 End If
                 Dim frm_editFileTemplate As New frmEditFileTemplate(True, e.TemplateId)
                 frm_editFileTemplate.ShowDialog()
+                frm_editFileTemplate.Dispose()
                 FileTemplatesCtrl1.FillFileTemplate()
             Else
                 Dim frm_editFileTemplate As New frmEditFileTemplate(True, e.TemplateId)
                 frm_editFileTemplate.ShowDialog()
+                frm_editFileTemplate.Dispose()
                 FileTemplatesCtrl1.FillFileTemplate()
             End If
         Catch ex As Exception
