@@ -256,6 +256,7 @@ Public Class frmCreateFileFromTemplate
                 MessageBox.Show(ex.ToString)
             End If
         Finally
+            blnchange = False
             DefaultCursorSB()
         End Try
     End Sub
@@ -683,20 +684,20 @@ Public Class frmCreateFileFromTemplate
                     param_size.Add(15)
 
                     param_name.Add("FID")
-                    param_value.Add(gvList.GetRowCellValue(i, "LOCATION"))
+                    param_value.Add(dtFolderList.Rows(i)("LOCATION"))
                     param_direction.Add(ParameterDirection.Input)
                     param_datatype.Add(SqlDbType.Char)
                     param_size.Add(10)
 
 
                     param_name.Add("FNAME")
-                    param_value.Add(gvList.GetRowCellValue(i, "FILENAME"))
+                    param_value.Add(dtFolderList.Rows(i)("FILENAME"))
                     param_direction.Add(ParameterDirection.Input)
                     param_datatype.Add(SqlDbType.NVarChar)
                     param_size.Add(255)
 
                     param_name.Add("FDESC")
-                    param_value.Add(gvList.GetRowCellValue(i, "DESCRIPTION"))
+                    param_value.Add(dtFolderList.Rows(i)("DESCRIPTION"))
                     param_direction.Add(ParameterDirection.Input)
                     param_datatype.Add(SqlDbType.NVarChar)
                     param_size.Add(500)
@@ -748,9 +749,9 @@ Public Class frmCreateFileFromTemplate
                     param_name.Add("OCRFLAG")
                     ' The OCR flag follows the extension of the new FILENAME: .PDF gives Import,
                     ' .TIF or .TIFF gives NotdoOCRImport, and anything else gives OtherThanPDF.
-                    If IO.Path.GetExtension(gvList.GetRowCellValue(i, "FILENAME").ToString.ToUpper(Cl_En)) = ".PDF" Then
+                    If IO.Path.GetExtension(dtFolderList.Rows(i)("FILENAME").ToString.ToUpper(Cl_En)) = ".PDF" Then
                         param_value.Add(OCR.Import)
-                    ElseIf IO.Path.GetExtension(gvList.GetRowCellValue(i, "FILENAME").ToString.ToUpper(Cl_En)) = ".TIF" Or IO.Path.GetExtension(gvList.GetRowCellValue(i, "FILENAME").ToString.ToUpper(Cl_En)) = ".TIFF" Then
+                    ElseIf IO.Path.GetExtension(dtFolderList.Rows(i)("FILENAME").ToString.ToUpper(Cl_En)) = ".TIF" Or IO.Path.GetExtension(dtFolderList.Rows(i)("FILENAME").ToString.ToUpper(Cl_En)) = ".TIFF" Then
                         param_value.Add(OCR.NotdoOCRImport)
                     Else
                         param_value.Add(OCR.OtherThanPDF)
@@ -796,7 +797,7 @@ Public Class frmCreateFileFromTemplate
                     param_name.Add("PROFILEID")
 
                     ' If several FILEDETAILS rows share the GUID, the last one's PROFILEID wins.
-                    Dim pId = From n In PropProf.dsFl_Prof.Tables("FILEDETAILS") Where n.Item("DOCID") = gvList.GetRowCellValue(i, "GUID") Select n
+                    Dim pId = From n In PropProf.dsFl_Prof.Tables("FILEDETAILS") Where n.Item("DOCID") = dtFolderList.Rows(i)("GUID") Select n
                     If pId.Count > 0 Then
                         Dim strpid As String = String.Empty
                         For Each tmppid As DataRow In pId
@@ -823,7 +824,7 @@ Public Class frmCreateFileFromTemplate
                     param_direction.Add(ParameterDirection.Input)
                     param_datatype.Add(SqlDbType.NVarChar)
                     param_size.Add(1000)
-                    Dim mpropval = From n In PropProf.dsFl_Prof.Tables("PROPERTIES") Where n.Item("DOCID") = gvList.GetRowCellValue(i, "GUID") Select n
+                    Dim mpropval = From n In PropProf.dsFl_Prof.Tables("PROPERTIES") Where n.Item("DOCID") = dtFolderList.Rows(i)("GUID") Select n
 
                     If mpropval.Count > 0 Then
                         Dim propertyid As String = String.Empty
@@ -955,8 +956,8 @@ Public Class frmCreateFileFromTemplate
                     ' For .MSG and .EML files the hash comes from GetMsgId rather than the raw
                     ' bytes. When that returns nothing, a single space byte is sent. All other
                     ' files hash their content.
-                    If IO.Path.GetExtension(gvList.GetRowCellValue(i, "FILENAME").ToString).ToUpper = ".MSG" Or IO.Path.GetExtension(gvList.GetRowCellValue(i, "FILENAME").ToString).ToUpper = ".EML" Then
-                        Dim strhashb As String = GetMsgId(bContent, gvList.GetRowCellValue(i, "FILENAME").ToString)
+                    If IO.Path.GetExtension(dtFolderList.Rows(i)("FILENAME").ToString).ToUpper = ".MSG" Or IO.Path.GetExtension(dtFolderList.Rows(i)("FILENAME").ToString).ToUpper = ".EML" Then
+                        Dim strhashb As String = GetMsgId(bContent, dtFolderList.Rows(i)("FILENAME").ToString)
                         param_name.Add("HASHCODEB")
                         If strhashb Is Nothing Or strhashb = "" Then
                             param_value.Add(System.Text.Encoding.ASCII.GetBytes(" "))
@@ -985,7 +986,7 @@ Public Class frmCreateFileFromTemplate
                             Dim docID As String = param_objDT_out.Item(0).ToString
                             Dim newrow As DataRow = dtCheckInCheckOut.NewRow
                             newrow("ID") = docID
-                            newrow("NAME") = gvList.GetRowCellValue(i, "FILENAME")
+                            newrow("NAME") = dtFolderList.Rows(i)("FILENAME")
                             newrow("SEID") = dsdestinationfolder.Tables("DESTINATIONFOLDER").Rows(0)("SECURITYID").ToString
                             newrow("OWNERID") = strUserId
                             dtCheckInCheckOut.Rows.Add(newrow)
@@ -1105,8 +1106,10 @@ Public Class frmCreateFileFromTemplate
 
 
                 End If
+                blnchange = False
             End If
         Catch ex As Exception
+            blnchange = False
             WriteLog(ex.ToString())
             If show_error = True Then
                 MsgBox(ex.ToString)
