@@ -212,6 +212,8 @@ Public Class frmCreateShare
             WriteLog(ex.ToString())
             If show_error Then
                 MessageBox.Show(ex.ToString())
+            Else
+                XtraMessageBox.Show(ex.Message, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End Try
     End Sub
