@@ -30,7 +30,7 @@ Public Class frmDisconnect
             ' Retry while the name is edited. For example, btnOk at Y 120 with height 25 gives a
             ' height of 155.
             If chkServer.CheckState = CheckState.Checked Then
-                If validName(Trim(txtSerName.Text)) = False Then
+                If validName(Trim(strServerName)) = False Then
                     XtraMessageBox.Show(Message("A117"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.Height = btnOk.Location.Y + btnOk.Height + 10
                     txtSerName.Text = strServerName
@@ -62,8 +62,10 @@ Public Class frmDisconnect
             objMain.TaskNotify.Visible = False
             ' Clears the saved "LIn" and "DVHANDLE" values in the user's registry key while
             ' disconnected.
-            Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("LIn", "False")
-            Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("DVHANDLE", "")
+            Using regKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True)
+                regKey.SetValue("LIn", "False")
+                regKey.SetValue("DVHANDLE", "")
+            End Using
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error = True Then
@@ -83,6 +85,7 @@ Public Class frmDisconnect
                 Dim regKey As RegistryKey
                 regKey = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True)
                 regKey.SetValue("Server", txtSerName.Text.Trim)
+                regKey.Close()
                 chkServer.CheckState = CheckState.Unchecked
             End If
         Catch ex As Exception
