@@ -85,23 +85,27 @@ Public Class frmDrawSign
                     ' nothing, yet the drawn flag is already set.
                     If Me.rdgPens.SelectedIndex = 0 Then
 
-                        Dim pen As New Pen(Color.Black, 2)
-                        g.DrawLine(pen, _Previous.Value, e.Location)
+                        Using pen As New Pen(Color.Black, 2)
+                            g.DrawLine(pen, _Previous.Value, e.Location)
+                        End Using
 
                     ElseIf Me.rdgPens.SelectedIndex = 1 Then
 
-                        Dim pen As New Pen(Color.Blue, 2)
-                        g.DrawLine(pen, _Previous.Value, e.Location)
+                        Using pen As New Pen(Color.Blue, 2)
+                            g.DrawLine(pen, _Previous.Value, e.Location)
+                        End Using
 
                     ElseIf Me.rdgPens.SelectedIndex = 2 Then
 
-                        Dim pen As New Pen(Color.Red, 2)
-                        g.DrawLine(pen, _Previous.Value, e.Location)
+                        Using pen As New Pen(Color.Red, 2)
+                            g.DrawLine(pen, _Previous.Value, e.Location)
+                        End Using
 
                     ElseIf Me.rdgPens.SelectedIndex = 3 Then
 
-                        Dim pen As New Pen(Color.Green, 2)
-                        g.DrawLine(pen, _Previous.Value, e.Location)
+                        Using pen As New Pen(Color.Green, 2)
+                            g.DrawLine(pen, _Previous.Value, e.Location)
+                        End Using
 
                     End If
 
@@ -155,24 +159,28 @@ Public Class frmDrawSign
 
                     If Me.rdgPens.SelectedIndex = 0 Then
 
-                        Dim pen_new As New Pen(Color.Black, 2)
+                        Using pen_new As New Pen(Color.Black, 2)
 
-                        g.DrawLine(pen_new, _Previous_sign.Value, e.Location)
+                            g.DrawLine(pen_new, _Previous_sign.Value, e.Location)
+                        End Using
                     ElseIf Me.rdgPens.SelectedIndex = 1 Then
 
-                        Dim pen_new As New Pen(Color.Blue, 2)
+                        Using pen_new As New Pen(Color.Blue, 2)
 
-                        g.DrawLine(pen_new, _Previous_sign.Value, e.Location)
+                            g.DrawLine(pen_new, _Previous_sign.Value, e.Location)
+                        End Using
                     ElseIf Me.rdgPens.SelectedIndex = 2 Then
 
-                        Dim pen_new As New Pen(Color.Red, 2)
+                        Using pen_new As New Pen(Color.Red, 2)
 
-                        g.DrawLine(pen_new, _Previous_sign.Value, e.Location)
+                            g.DrawLine(pen_new, _Previous_sign.Value, e.Location)
+                        End Using
                     ElseIf Me.rdgPens.SelectedIndex = 3 Then
 
-                        Dim pen_new As New Pen(Color.Green, 2)
+                        Using pen_new As New Pen(Color.Green, 2)
 
-                        g.DrawLine(pen_new, _Previous_sign.Value, e.Location)
+                            g.DrawLine(pen_new, _Previous_sign.Value, e.Location)
+                        End Using
                     End If
                 End Using
                 Me.picSignature.Invalidate()
