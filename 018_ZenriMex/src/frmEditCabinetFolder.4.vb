@@ -28,6 +28,7 @@ Partial Public Class frmEditCabinetFolder
             & "AND (SUBSTRING(FOLDERSETTING.PROPERTYID, 0,3)) <> 'PR' AND  (SUBSTRING(FOLDERSETTING.PROPERTYID ,0,3)) <> 'TH' ORDER BY FOLDERSETTING.ORDERID ")
             For i As Integer = 0 To oDRow.Rows.Count - 1
                 RoW = oDRow.Rows(i)
+                datNewRow = Nothing
                 ' Each known DC ID is paired with its localized caption. This mapping must stay in
                 ' step with the captions used when filling the default-column list below.
                 If RoW.Item("PROPERTYID") = "DC0001" Then
