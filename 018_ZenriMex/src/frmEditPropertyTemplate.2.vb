@@ -91,7 +91,7 @@ Partial Public Class frmEditPropertyTemplate
             lkupObj.Properties.Columns.Add(New LookUpColumnInfo(ds.Tables(0).Columns(0).ToString))
             lkupObj.Properties.Columns.Add(New LookUpColumnInfo(ds.Tables(0).Columns(1).ToString))
             If strFld <> "" Then
-                lkupObj.Properties.Columns.Add(New LookUpColumnInfo(ds.Tables(0).Columns(1).ToString))
+                lkupObj.Properties.Columns.Add(New LookUpColumnInfo(ds.Tables(0).Columns(2).ToString))
             End If
 
             lkupObj.Properties.DataSource = ds.Tables(0)
