@@ -61,7 +61,7 @@ Partial Public Class frmEmailTemplate_Client
                     If fileid.Length > 10 Then
                         Dim ext As String = CStr(objDB.cmdExecuteScalar("SELECT SAVEASEXTNAME FROM FILEVERSION WHERE FILEID='" & fileid.Replace("'", "''") & "'", False))
                         savedocpath = CStr(objDB.cmdExecuteScalar("SELECT DBO.NAMEPATH(FILEID,'X') AS FILENAME FROM CONTAINER WHERE FILEID='" & fileid.Substring(0, 10).Replace("'", "''") & "'", False))
-                        savedocpath = IO.Path.GetDirectoryName(savedocpath) & "\" & ext
+                        If savedocpath <> "-1" Then savedocpath = IO.Path.GetDirectoryName(savedocpath) & "\" & ext
                     Else
                         savedocpath = CStr(objDB.cmdExecuteScalar("SELECT DBO.NAMEPATH(FILEID,'X') AS FILENAME FROM CONTAINER WHERE FILEID='" & fileid.Replace("'", "''") & "'", False))
                     End If
@@ -77,7 +77,7 @@ Partial Public Class frmEmailTemplate_Client
                     If f.Length > 10 Then
                         Dim ext As String = CStr(objDB.cmdExecuteScalar("SELECT SAVEASEXTNAME FROM FILEVERSION WHERE FILEID='" & f.Replace("'", "''") & "'", False))
                         savedocpath = CStr(objDB.cmdExecuteScalar("SELECT DBO.NAMEPATH(FILEID,'X') AS FILENAME FROM CONTAINER WHERE FILEID='" & f.Substring(0, 10).Replace("'", "''") & "'", False))
-                        savedocpath = IO.Path.GetDirectoryName(savedocpath) & "\" & ext
+                        If savedocpath <> "-1" Then savedocpath = IO.Path.GetDirectoryName(savedocpath) & "\" & ext
                     Else
                         savedocpath = CStr(objDB.cmdExecuteScalar("SELECT DBO.NAMEPATH(FILEID,'X') AS FILENAME FROM CONTAINER WHERE FILEID='" & f.Replace("'", "''") & "'", False))
                     End If
