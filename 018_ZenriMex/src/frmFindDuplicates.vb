@@ -81,6 +81,7 @@ Public Class frmFindDuplicates
 
                     End If
                 End If
+                objopenvault.Dispose()
             ElseIf e.Button.Kind = ButtonPredefines.Delete Then
                 txtDocsLocation.Text = MainModule.openVaultMainNodeName
                 strFileId = "DV"
@@ -302,14 +303,14 @@ Public Class frmFindDuplicates
                 Dim vFirstColValue As Object
                 Dim vSecondColValue As Object
 
-                ' The last three characters of any value containing "KB" are cut off, so "120 KB"
-                ' becomes "120". This applies to every custom-sorted column, not only FILESIZE.
-                If InStr(CType(e.Value1, String), "KB") > 0 Then
+                ' The last three characters of a FILESIZE value containing "KB" are cut off, so "120 KB"
+                ' becomes "120". Values of the other custom-sorted columns are compared whole.
+                If e.Column.FieldName = "FILESIZE" AndAlso InStr(CType(e.Value1, String), "KB") > 0 Then
                     vFirstColValue = e.Value1.ToString.Substring(0, e.Value1.ToString.Length - 3)
                 Else
                     vFirstColValue = e.Value1
                 End If
-                If InStr(CType(e.Value2, String), "KB") > 0 Then
+                If e.Column.FieldName = "FILESIZE" AndAlso InStr(CType(e.Value2, String), "KB") > 0 Then
                     vSecondColValue = e.Value2.ToString.Substring(0, e.Value2.ToString.Length - 3)
                 Else
                     vSecondColValue = e.Value2
@@ -369,6 +370,7 @@ Public Class frmFindDuplicates
                 ' The popup appears only over a row, and that row is selected first so the menu
                 ' items act on it.
                 If rhi.HitTest.ToString() = "RowCell" Or rhi.HitTest.ToString() = "RowIndicator" Then
+                    gvFiles.FocusedRowHandle = rhi.RowHandle
                     gvFiles.SelectRow(rhi.RowHandle)
                     popupFile.ShowPopup(MousePosition)
                 End If
