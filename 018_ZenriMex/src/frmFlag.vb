@@ -244,7 +244,13 @@ Public Class frmFlag
                 Me.cmdUpdate.Text = My.Resources.ButtonCaptionEdit
                 strFlagID = gvFlg.GetRowCellValue(gvFlg.GetSelectedRows(0), ("FLAGID"))
                 txtFlgName.Text = gvFlg.GetRowCellValue(gvFlg.GetSelectedRows(0), "FLGNAME")
-                cmbIcon.SelectedIndex = gvFlg.GetRowCellValue(gvFlg.FocusedRowHandle, "FLAGIMAGEID")
+                cmbIcon.SelectedIndex = -1
+                For shtIdx As Short = 0 To cmbIcon.Properties.Items.Count - 1
+                    If cmbIcon.Properties.Items(shtIdx).Value = gvFlg.GetRowCellValue(gvFlg.FocusedRowHandle, "FLAGIMAGEID") Then
+                        cmbIcon.SelectedIndex = shtIdx
+                        Exit For
+                    End If
+                Next shtIdx
                 Me.cmdDelete.Enabled = True
                 Me.cmdUpdate.Enabled = True
                 Me.cmdAddNew.Enabled = True
