@@ -201,23 +201,24 @@ Partial Public Class frmFolderPropertyTemplate
         Try
 
             Dim rect As New RectangleF(e.Bounds.X + 18, e.Bounds.Y, e.Bounds.Width - 18, e.Bounds.Height)
-            Dim sf As New StringFormat()
-            sf.FormatFlags = StringFormatFlags.NoWrap
-            sf.Trimming = StringTrimming.EllipsisCharacter
-            Dim sfi As New DevExpress.Utils.StringFormatInfo(sf)
-            If e.Column.Name = "colUSER" Then
-                If gvRight.GetRowCellValue(e.RowHandle, "GUID").ToString().StartsWith("UR") = True Then
-                    ' Icon 0 for IDs starting with "UR", icon 1 for all others.
-                    e.Graphics.DrawImage(imgUser.Images(0), New Rectangle(e.Bounds.X, e.Bounds.Y, 16, 16))
-                    e.Cache.DrawString(e.DisplayText, e.Appearance.Font, Brushes.Black, rect, sfi)
-                Else
-                    e.Graphics.DrawImage(imgUser.Images(1), New Rectangle(e.Bounds.X, e.Bounds.Y, 16, 16))
-                    e.Cache.DrawString(e.DisplayText, e.Appearance.Font, Brushes.Black, rect, sfi)
+            Using sf As New StringFormat()
+                sf.FormatFlags = StringFormatFlags.NoWrap
+                sf.Trimming = StringTrimming.EllipsisCharacter
+                Dim sfi As New DevExpress.Utils.StringFormatInfo(sf)
+                If e.Column.Name = "colUSER" Then
+                    If gvRight.GetRowCellValue(e.RowHandle, "GUID").ToString().StartsWith("UR") = True Then
+                        ' Icon 0 for IDs starting with "UR", icon 1 for all others.
+                        e.Graphics.DrawImage(imgUser.Images(0), New Rectangle(e.Bounds.X, e.Bounds.Y, 16, 16))
+                        e.Cache.DrawString(e.DisplayText, e.Appearance.Font, Brushes.Black, rect, sfi)
+                    Else
+                        e.Graphics.DrawImage(imgUser.Images(1), New Rectangle(e.Bounds.X, e.Bounds.Y, 16, 16))
+                        e.Cache.DrawString(e.DisplayText, e.Appearance.Font, Brushes.Black, rect, sfi)
+                    End If
+                    ' Stops the grid's own drawing, which would otherwise paint over the icon and
+                    ' text.
+                    e.Handled = True
                 End If
-                ' Stops the grid's own drawing, which would otherwise paint over the icon and
-                ' text.
-                e.Handled = True
-            End If
+            End Using
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error = True Then
