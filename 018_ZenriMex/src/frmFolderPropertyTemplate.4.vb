@@ -278,8 +278,11 @@ Partial Public Class frmFolderPropertyTemplate
                 ' Button1 (Yes) is the default, so pressing Enter confirms the delete.
                 If XtraMessageBox.Show(Message("A440"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
                     Dim objET As New MelranexBL.EMAILTEMPLATES
-                    objET.DeleteEmailTemplate(Me.gvEmailTempl.GetFocusedRowCellValue("ID").ToString())
-                    objET.Dispose()
+                    Try
+                        objET.DeleteEmailTemplate(Me.gvEmailTempl.GetFocusedRowCellValue("ID").ToString())
+                    Finally
+                        objET.Dispose()
+                    End Try
                     FillEmailTemplates()
                 End If
             End If
