@@ -24,6 +24,7 @@ Partial Public Class frmgdpict_scanner
 
     Private Sub tbtnInsertRescan_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbtnInsertRescan.ItemClick
         Dim l_dbSelectedPagePlace As Double
+        Dim l_dbInsertAfter As Double
         Dim iscanaction As Integer
         Dim drinsert As DataRow
         Dim arrSelectedInfo As New ArrayList
@@ -132,16 +133,18 @@ Partial Public Class frmgdpict_scanner
                             With selPage
                                 oPageInfo.DocId = .DocId
                                 oPageInfo.OrderId = .OrderId
+                                If i = 0 Then l_dbInsertAfter = .OrderId
                             End With
                             p = dvScan.GetMaxPageId + 1
 
-                            ' This is the highest ORDERID in the selected page's document. The
-                            ' loop below keeps only the first value, and because it runs for every
-                            ' acquired page, it also sees rows added earlier in this session. If
-                            ' the document has no rows, l_dbSelectedPagePlace keeps its previous
-                            ' value, which starts at 0.
-                            Dim result = From row In agp_queryresult Where row.Item("DOCID") = oPageInfo.DocId Order By row.Item("ORDERID") Descending Select row.Item("ORDERID")
+                            ' This is the lowest ORDERID in the selected page's document above the
+                            ' insertion point, which starts at the selected page and moves to each
+                            ' page added in this session. The loop below keeps only the first
+                            ' value. If there is none, the new page goes one above the insertion
+                            ' point.
+                            Dim result = From row In agp_queryresult Where row.Item("DOCID") = oPageInfo.DocId AndAlso CDbl(row.Item("ORDERID")) > l_dbInsertAfter Order By row.Item("ORDERID") Ascending Select row.Item("ORDERID")
 
+                            l_dbSelectedPagePlace = l_dbInsertAfter + 2
                             For Each objOrderId As Object In result
                                 l_dbSelectedPagePlace = CDbl(objOrderId)
                                 Exit For
@@ -187,14 +190,14 @@ Partial Public Class frmgdpict_scanner
                             drinsert = dsscan.Tables("CHILD").NewRow()
                             drinsert("PAGEID") = p
                             drinsert("DOCID") = oPageInfo.DocId
-                            ' The new page takes the midpoint between the selected page's ORDERID
-                            ' and the highest ORDERID in its document. For example, a selected
-                            ' page at 3 in a document whose highest value is 5 gives 4.
-                            drinsert("ORDERID") = (oPageInfo.OrderId + l_dbSelectedPagePlace) / 2
+                            ' The new page takes the midpoint between the insertion point and the
+                            ' next ORDERID in its document. For example, a selected page at 3
+                            ' followed by a page at 5 gives 4.
+                            drinsert("ORDERID") = (l_dbInsertAfter + l_dbSelectedPagePlace) / 2
                             drinsert("FILENAME") = strfilename
                             oGdPictureImaging.ReleaseGdPictureImage(m_imageid)
                             dsscan.Tables("CHILD").Rows.Add(drinsert)
-                            l_dbSelectedPagePlace = (oPageInfo.OrderId + l_dbSelectedPagePlace) / 2
+                            l_dbInsertAfter = (l_dbInsertAfter + l_dbSelectedPagePlace) / 2
                             i = i + 1
 
                             oGdPictureImaging.ReleaseGdPictureImage(m_imageid)
@@ -267,7 +270,7 @@ Partial Public Class frmgdpict_scanner
                             Dim arrPageIds As New ArrayList
                             arrPageIds.Add(p)
 
-                            dvScan.AddPage(dvScan.GetDocument(oDocInfo.DocId), p, oDocInfo.DocId, selDocInfo.OrderId, strfilename)
+                            dvScan.AddPage(dvScan.GetDocument(oDocInfo.DocId), p, oDocInfo.DocId, valDbl, strfilename)
                             i = i + 1
                             oGdPictureImaging.ReleaseGdPictureImage(m_imageid)
                             i = i + 1
@@ -365,6 +368,17 @@ Partial Public Class frmgdpict_scanner
                                         oGdPictureImaging.TwainEnableDuplex(True)
                                     Else
                                         oGdPictureImaging.TwainEnableDuplex(False)
+                                    End If
+                                    If (blnApndFlg = True) Then
+                                        If strsaveto.ToUpper(Cl_En).EndsWith("TIF") = True OrElse strsaveto.ToUpper(Cl_En).EndsWith("TIFF") = True Then
+                                            If cmbFileFormat.SelectedIndex = 0 Then
+                                                oGdPictureImaging.TwainSetPixelType(TwainPixelType.TWPT_BW)
+                                            End If
+                                        End If
+                                    Else
+                                        If cmbFileFormat.SelectedIndex = 0 Then
+                                            oGdPictureImaging.TwainSetPixelType(TwainPixelType.TWPT_BW)
+                                        End If
                                     End If
                                 Else
 
