@@ -1307,14 +1307,14 @@ Partial Class frmImageEditor
         '
         resources.ApplyResources(Me.tbtnActualSize, "tbtnActualSize")
         Me.tbtnActualSize.Id = 13
-        Me.tbtnActualSize.ImageOptions.ImageIndex = 3
+        Me.tbtnActualSize.ImageOptions.ImageIndex = 31
         Me.tbtnActualSize.Name = "tbtnActualSize"
         '
         'tbtnfitpage
         '
         resources.ApplyResources(Me.tbtnfitpage, "tbtnfitpage")
         Me.tbtnfitpage.Id = 14
-        Me.tbtnfitpage.ImageOptions.ImageIndex = 31
+        Me.tbtnfitpage.ImageOptions.ImageIndex = 3
         Me.tbtnfitpage.Name = "tbtnfitpage"
         '
         'tbtnfitwidth
