@@ -336,7 +336,7 @@ Partial Public Class frmImageEditor
                     "Signature at (" + sigLeft.ToString + "*" + sigTop.ToString + ")-(" +
                     sigRight.ToString + "*" + sigBottom.ToString + ")"
                 End If
-                If sigDocModified = True Then
+                If sigDocModified = False Then
                     signText = signText + Chr(13) + Chr(10) + "The document has not been changed"
                 Else
                     signText = signText + Chr(13) + Chr(10) + "The document has been changed"
@@ -382,7 +382,7 @@ Partial Public Class frmImageEditor
 
                     ' The file goes into the per-page folder, which must already exist or the save
                     ' fails.
-                    oGdPictureImaging.SaveAsTIFF(m_img, strImageEditorFldrNm & iCurrentPageID & "\" & filename & ".tif", TiffCompression.TiffCompressionJPEG)
+                    oGdPictureImaging.SaveAsTIFF(m_img, strImageEditorFldrNm & iCurrentPageID & "\" & filename & ".tif", TiffCompression.TiffCompressionAUTO)
                 ElseIf strCurrentfilename.ToLower(ModMain.Cl_En).EndsWith("jpg") Then
                     strCurrentfilename = strImageEditorFldrNm & iCurrentPageID & "\" & filename & ".jpg"
                     oGdPictureImaging.SaveAsJPEG(m_img, strImageEditorFldrNm & iCurrentPageID & "\" & filename & ".jpg")
