@@ -86,7 +86,19 @@ Partial Public Class frmImageEditor
                 oGdPictureImaging.ReleaseGdPictureImage(m_img)
                 For Each rwmain2 As DataRow In res
                     strCurrentfilename = CStr(rwmain2("FILENAME"))
-                    m_img = oGdPictureImaging.CreateGdPictureImageFromFile(strCurrentfilename)
+                    If strCurrentfilename.ToUpper(Cl_En) = strfilename.ToUpper(Cl_En) AndAlso strfilename.ToUpper.EndsWith(".PDF") Then
+                        InputPDF.SelectPage(CurrentpageId)
+                        m_img = InputPDF.RenderPageToGdPictureImageEx(DPI, True)
+                    Else
+                        m_img = oGdPictureImaging.CreateGdPictureImageFromFile(strCurrentfilename)
+                        If m_img <> 0 AndAlso strCurrentfilename.ToUpper(Cl_En) = strfilename.ToUpper(Cl_En) Then
+                            If oGdPictureImaging.GetImageFormat(m_img) = DocumentFormat.DocumentFormatTIFF Then
+                                oGdPictureImaging.TiffSelectPage(m_img, CurrentpageId)
+                            ElseIf oGdPictureImaging.GetImageFormat(m_img) = 100 Then
+                                oGdPictureImaging.JBIG2SelectPage(m_img, CurrentpageId)
+                            End If
+                        End If
+                    End If
                     If m_img <> 0 Then
                         GdViewer1.CloseDocument()
                         GdViewer1.DisplayFromGdPictureImage(m_img)
@@ -245,7 +257,7 @@ Partial Public Class frmImageEditor
             bstpage.Caption = "Page:"
             bstGoTo.Caption = "/" & CStr(ipgcnt)
             tspngoto.EditValue = PAGECOUNTER
-            RepositoryItemSpinEditGoTo.MaxValue = PAGECOUNTER
+            RepositoryItemSpinEditGoTo.MaxValue = ipgcnt
             If ipgcnt = 1 Then
                 tbtnDelBlnPg.Enabled = False
                 tbtnDelete.Enabled = False
