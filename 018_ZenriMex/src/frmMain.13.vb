@@ -178,7 +178,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
                     End If
 
 
-                    IIf(ShowShareLink, popShare.Visibility = BarItemVisibility.Always, popShare.Visibility = BarItemVisibility.Never)
+                    popShare.Visibility = IIf(ShowShareLink, BarItemVisibility.Always, BarItemVisibility.Never)
                 ElseIf Multiple = "M" Then
 
                     popRenameGrid.Visibility = BarItemVisibility.Never
@@ -983,7 +983,7 @@ Public Sub MenuEnableDisableGrid(Strstring As String, Optional Multiple As Strin
 
                 popCutGrid.Visibility = BarItemVisibility.Always
                 'Reinstate an item
-                If trvExplorer.FocusedNode.Item(trvExplorer.Columns("PATH")).ToString() = "FD99999998" Then
+                If trvExplorer.FocusedNode.Item(trvExplorer.Columns("PATH")).ToString().StartsWith("FD99999998") Then
                     popUnachiveGrid.Visibility = BarItemVisibility.Always
                     popArchiveGrid.Visibility = BarItemVisibility.Never
                 ElseIf Not trvExplorer.FocusedNode.Item(trvExplorer.Columns("PATH")).ToString().StartsWith("FD") Then
