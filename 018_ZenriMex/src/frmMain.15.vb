@@ -103,7 +103,16 @@ Partial Public Class frmMain
                 Dim objFavorites As MelranexBL.MelranexMisc.Favorites
                 ' The menu is rebuilt from scratch on every opening, so it always reflects the
                 ' current favorites data.
+                Dim oldFavItems As New List(Of DevExpress.XtraBars.BarItem)
+                For Each oldLink As DevExpress.XtraBars.BarItemLink In popupFavMenu.ItemLinks
+                    oldFavItems.Add(oldLink.Item)
+                Next
                 popupFavMenu.ItemLinks.Clear()
+                For Each oldItem As DevExpress.XtraBars.BarItem In oldFavItems
+                    RemoveHandler oldItem.ItemClick, AddressOf FavItem_ItemClick
+                    RemoveHandler oldItem.ItemClick, AddressOf mnuManageFavorites_ItemClick
+                    oldItem.Dispose()
+                Next
                 Dim bbiFavManage As DevExpress.XtraBars.BarButtonItem
                 bbiFavManage = New DevExpress.XtraBars.BarButtonItem
                 bbiFavManage.Caption = "Manage Favorites"
@@ -273,7 +282,7 @@ Partial Public Class frmMain
                 ' These tag comparisons are case-sensitive on the trimmed tag.
                 If objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.SYS_FAV_ITEMS, Nothing)("My Workspace") = False Then
                     If e.Item.Tag.ToString.Trim = "MW" Or e.Item.Tag.ToString.Trim = "MWFLFD" Or e.Item.Tag.ToString.Trim = "MWFL" Or e.Item.Tag.ToString.Trim = "MWFD" _
-                        Or e.Item.Tag.ToString.Trim = "Calendar" Or e.Item.Tag.ToString.Trim = "MWPSL" Or e.Item.Tag.ToString.Trim = "MWRL" Or e.Item.Tag.ToString.Trim = "MWSR" _
+                        Or e.Item.Tag.ToString.Trim = "Calendar" Or e.Item.Tag.ToString.Trim = "MWPS" Or e.Item.Tag.ToString.Trim = "MWPSL" Or e.Item.Tag.ToString.Trim = "MWRL" Or e.Item.Tag.ToString.Trim = "MWSR" _
                         Or e.Item.Tag.ToString.Trim = "MWRA" Or e.Item.Tag.ToString.Trim = "MWRAC" Or e.Item.Tag.ToString.Trim = "MWRAA" Or e.Item.Tag.ToString.Trim = "MWRAN" Or e.Item.Tag.ToString.Trim = "MWCO" Then
                         Return
                     End If
