@@ -157,7 +157,7 @@ Partial Class frmMain
             DefaultLookAndFeel_Skins.LookAndFeel.SkinName = MainModule.strSkinName
         Else
             DefaultLookAndFeel_Skins.LookAndFeel.SkinName = "WXI"
-            MainModule.strSkinName = "Modern"
+            MainModule.strSkinName = "WXI"
         End If
 
         MainModule.blnIsSpellCheckEnabled = CBool(MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.EnableSpellCheck, Nothing))
