@@ -7,6 +7,7 @@ Partial Public Class frmMain
     Inherits DevExpress.XtraEditors.XtraForm
 
     Public Sub FillWorkflowBottomTab(ByVal gv As GridView)
+        Dim objWF As WFInstance = Nothing
         Try
             If gv Is Nothing Then
                 If DvDocViewer.Visible Then
@@ -30,7 +31,7 @@ Partial Public Class frmMain
                 Exit Sub
             End If
             Bar1.Visible = True
-            Dim objWF As WFInstance = New WFInstance(gv.GetFocusedRowCellValue("INSTANCEID"))
+            objWF = New WFInstance(gv.GetFocusedRowCellValue("INSTANCEID"))
             ' The process form is created once and embedded as a child; later calls only reload it
             ' with the new instance.
             If (frmWFPrc Is Nothing = False) Then
@@ -136,6 +137,9 @@ UpdateGrid:
         Catch ex As Exception
             ' Errors are logged and not rethrown, so the panel may stay partly updated.
             WriteLogError(DVCommon.ModMain.LogLocation.DBLOG, ex)
+            If objWF IsNot Nothing Then
+                objWF.Dispose()
+            End If
         End Try
     End Sub
 
