@@ -602,7 +602,7 @@ Partial Public Class frmMain
                             arrValue.Add(1)
                             arrParam.Add("FID")
                             If strfolder = "" Then
-                                If gvActiveView.GetFocusedRowCellValue("ID") = "DR" Then
+                                If gvActiveView.GetFocusedRowCellValue("ID").ToString.StartsWith("DR") Then
                                     arrValue.Add(gvActiveView.GetFocusedRowCellValue("PATH"))
                                 Else
                                     arrValue.Add(gvActiveView.GetFocusedRowCellValue("ID"))
@@ -645,7 +645,7 @@ Partial Public Class frmMain
                             arrValue.Add(4)
                             arrParam.Add("FID")
                             If strfolder = "" Then
-                                If gvActiveView.GetFocusedRowCellValue("ID") = "DR" Then
+                                If gvActiveView.GetFocusedRowCellValue("ID").ToString.StartsWith("DR") Then
                                     arrValue.Add(gvActiveView.GetFocusedRowCellValue("PATH"))
                                 Else
                                     arrValue.Add(gvActiveView.GetFocusedRowCellValue("ID"))
