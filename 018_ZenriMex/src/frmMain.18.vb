@@ -5,6 +5,7 @@ Partial Public Class frmMain
         Dim tempForm As New frmTempForm()
         ' Blocks until the dialog closes; the main window ignores input meanwhile.
         tempForm.ShowDialog()
+        tempForm.Dispose()
     End Sub
 
 End Class
