@@ -43,6 +43,7 @@ Partial Public Class frmMain
 
 #Region "Thumbnails Layout"
     Public Sub setlayoutview_Columns(ByRef lvexplorerMain As LayoutView, Optional ByVal j As Integer = 0)
+        Dim blnUpdating As Boolean = False
         Try
             If lvexplorerMain Is Nothing Then Return
             ' Fixed height of the Prev / page number / Next strip. Unlike the card size, it does
@@ -56,6 +57,7 @@ Partial Public Class frmMain
             ' Batches every change below into one layout pass. The matching EndUpdate is at the
             ' end of the Try.
             lvexplorerMain.BeginUpdate()
+            blnUpdating = True
             ' Or evaluates both sides, so the selected tab page is read even when j is 0. The
             ' template, appearance and column setup run only for a first build (j = 0) or on the
             ' search tab. Other calls only refresh sizes and field metrics.
@@ -221,7 +223,7 @@ Partial Public Class frmMain
                 MainModule.objMain.tbtlv.Visibility = BarItemVisibility.Always
                 ' Every column named here must exist. A missing name returns Nothing and the
                 ' property access throws. The exception lands in the Catch, so the remaining setup
-                ' and EndUpdate are skipped.
+                ' is skipped.
                 lvexplorerMain.Columns("NAME").Visible = False
                 lvexplorerMain.Columns("DESCRIPTION").Visible = False
                 lvexplorerMain.Columns("DISPLAY SIZE").Visible = False
@@ -319,12 +321,16 @@ Partial Public Class frmMain
                 lvexplorerMain.Columns("DISPLAY SIZE").OptionsColumn.AllowSort = DefaultBoolean.False 'FB-7552
             End If
             lvexplorerMain.EndUpdate()
+            blnUpdating = False
             ' Forces a repaint so the new card size shows without waiting for the next scroll.
             lvexplorerMain.Invalidate()
             MainModule.DefaultCursorSB()
         Catch ex As Exception
-            ' Errors are always logged. The message box appears only when show_error is set, and
-            ' the cursor is not reset on this path.
+            ' Errors are always logged. The message box appears only when show_error is set.
+            If blnUpdating Then
+                lvexplorerMain.EndUpdate()
+            End If
+            MainModule.DefaultCursorSB()
             DVCommon.ModMain.WriteLog(ex.ToString)
             If DVCommon.ModMain.show_error Then
                 MessageBox.Show(ex.ToString)
