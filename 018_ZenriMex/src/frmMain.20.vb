@@ -244,6 +244,8 @@ Partial Public Class frmMain
         Catch ex As Exception
             WriteLog(ex.ToString())
             If show_error Then MessageBox.Show(ex.ToString)
+        Finally
+            objForm.Dispose()
         End Try
     End Sub
 
