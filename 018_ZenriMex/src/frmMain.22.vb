@@ -54,6 +54,7 @@ Partial Public Class frmMain
                         frm = New frmNewfolder(CStr(trvExplorer.FocusedNode("PATH")), "", False, False)
                     End If
                     frm.ShowDialog()
+                    frm.Dispose()
                 Else
                     XtraMessageBox.Show(Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
@@ -80,6 +81,7 @@ Partial Public Class frmMain
                         frm = New frmNewfolder(CStr(trvExplorer.FocusedNode("PATH")), "", False, False)
                     End If
                     frm.ShowDialog()
+                    frm.Dispose()
                 Else
                     XtraMessageBox.Show(Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
@@ -122,6 +124,7 @@ Partial Public Class frmMain
                 If FileFolderRight(folderSEID, folderOwnerID, MainModule.RIGHT.NEWFOLDER) Then
                     Dim newFolderForm As New frmNewfolder(SelectedFolderID, "", True, False)
                     newFolderForm.ShowDialog()
+                    newFolderForm.Dispose()
                     ' The shared space is refilled whatever the dialog returned, because its
                     ' result is not checked.
                     blnrefillsharedspace = True
@@ -162,7 +165,7 @@ Partial Public Class frmMain
                         ProfileTemplateId = ""
                     End If
                     Dim createFileForm As New frmCreateFileFromTemplate(
-                        CType(IIf(trvExplorer.FocusedNode.Tag.ToString = "DR", trvExplorer.FocusedNode("PATH").ToString, trvExplorer.FocusedNode.Tag.ToString), String), ProfileTemplateId)
+                        CType(IIf(trvExplorer.FocusedNode.Tag.ToString.StartsWith("DR"), trvExplorer.FocusedNode("PATH").ToString, trvExplorer.FocusedNode.Tag.ToString), String), ProfileTemplateId)
 
                     ' The tree refreshes only when the dialog returns OK, and the form is disposed
                     ' either way.
@@ -204,7 +207,7 @@ Partial Public Class frmMain
                 End If
 
                 If FileFolderRight(folderSEID, folderOwnerID, MainModule.RIGHT.NEWFILE) Then
-                    Dim fileFromTemplate As New frmCreateFileFromTemplate(SharedSpaceSelectedFolderID, "")
+                    Dim fileFromTemplate As New frmCreateFileFromTemplate(selectedFolderID, "")
                     If fileFromTemplate.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                         mnuRefresh_ItemClick(Nothing, Nothing)
                     End If
