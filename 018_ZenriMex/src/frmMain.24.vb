@@ -107,6 +107,7 @@ Partial Public Class frmMain
                 If tbp.Tag.ToString = "WFLOWATM" Or tbp.Tag.ToString = "WFLOWPBM" Or tbp.Tag.ToString = "WFLOWMW" Then
                     If tbp.Tag.ToString = "WFLOWATM" Then
                         tcmain.SelectedTabPage = tbp
+                        tabPage1 = tbp
                         Exit For
                     Else
                         If tabPage1 Is Nothing Then tabPage1 = tbp
@@ -372,7 +373,7 @@ Partial Public Class frmMain
                     autoCADfolder = dirs(I)
                 End If
             Next
-            Dim strLSP As String = autoCADfolder & "acaddoc.lsp"
+            Dim strLSP As String = If(autoCADfolder Is Nothing, Nothing, System.IO.Path.Combine(autoCADfolder, "acaddoc.lsp"))
 
             If File.Exists(strLSP) Then
                 Dim fsLSP As FileStream
@@ -380,7 +381,7 @@ Partial Public Class frmMain
                 fsLSP.Flush()
                 fsLSP.Close()
             End If
-            If autoCADfolder <> " " Then
+            If Not String.IsNullOrEmpty(autoCADfolder) Then
                 Dim lsp As New StringBuilder
                 ' FILEDIA 0 makes netload read the DLL path from the command line instead of
                 ' opening a file dialog. The next setting turns dialogs back on, and (princ) stops
@@ -394,7 +395,7 @@ Partial Public Class frmMain
                 lsp.AppendLine(Text3)
                 lsp.AppendLine(Text4)
                 lsp.AppendLine("")
-                Dim writer As New StreamWriter(mainLSP, True)
+                Dim writer As New StreamWriter(mainLSP, False)
                 writer.Write(lsp.ToString())
                 writer.Close()
                 ' This overwrites the acaddoc.lsp in the AutoCAD Support folder with the generated
