@@ -245,6 +245,8 @@ Partial Public Class frmMain
                 Catch ex As Exception
                     MessageBox.Show(ex.ToString)
                     WriteLogError(LogLocation.LogFile, ex)
+                Finally
+                    f1.Dispose()
                 End Try
             Else
                 XtraMessageBox.Show(Me, Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
