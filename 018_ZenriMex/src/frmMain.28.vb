@@ -300,6 +300,7 @@ ExistingLink:
                             "EndHTML:bbbbbbbbbb" & vbCrLf &
                             "StartFragment:cccccccccc" & vbCrLf &
                             "EndFragment:dddddddddd" & vbCrLf & beginHtmlFragment & strExLinkText & endHtmlFragment
+                HTMLTextWithTags = FillHtmlClipboardOffsets(HTMLTextWithTags)
                 ' Both HTML and plain text are set, so targets that take only text still get the
                 ' bare URL.
                 Dim data As New DataObject
@@ -315,6 +316,15 @@ ExistingLink:
         End Try
     End Function
 
+
+    Private Function FillHtmlClipboardOffsets(ByVal html As String) As String
+        Dim enc As System.Text.Encoding = System.Text.Encoding.UTF8
+        Dim startHtml As Integer = enc.GetByteCount(html.Substring(0, html.IndexOf("<HTML>", StringComparison.Ordinal)))
+        Dim startFrag As Integer = enc.GetByteCount(html.Substring(0, html.IndexOf("<!--StartFragment -->", StringComparison.Ordinal) + "<!--StartFragment -->".Length))
+        Dim endFrag As Integer = enc.GetByteCount(html.Substring(0, html.LastIndexOf("<!--EndFragment -->", StringComparison.Ordinal)))
+        Dim endHtml As Integer = enc.GetByteCount(html)
+        Return html.Replace("StartHTML:aaaaaaaaaa", "StartHTML:" & startHtml.ToString("D10")).Replace("EndHTML:bbbbbbbbbb", "EndHTML:" & endHtml.ToString("D10")).Replace("StartFragment:cccccccccc", "StartFragment:" & startFrag.ToString("D10")).Replace("EndFragment:dddddddddd", "EndFragment:" & endFrag.ToString("D10"))
+    End Function
 
     Private Sub submnuCopyUploadLnk_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles submnuCopyUploadLnk.ItemClick
         Try
@@ -498,6 +508,7 @@ linkcreation:
                                         "EndHTML:bbbbbbbbbb" & vbCrLf &
                                         "StartFragment:cccccccccc" & vbCrLf &
                                         "EndFragment:dddddddddd" & vbCrLf & beginHtmlFragment & strExLinkText & endHtmlFragment
+                HTMLTextWithTags = FillHtmlClipboardOffsets(HTMLTextWithTags)
 
                 Dim data As New DataObject
                 data.SetData(DataFormats.Html, HTMLTextWithTags)
