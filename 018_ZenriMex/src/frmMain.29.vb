@@ -85,6 +85,7 @@ Partial Public Class frmMain
                 Dim frmpswdprotectingpdf As frmPasswordProtectPDF = New frmPasswordProtectPDF(strpath)
                 ' An already encrypted PDF ends the action without showing the dialog.
                 If frmpswdprotectingpdf.IsPDFPasswordProtected Then
+                    frmpswdprotectingpdf.Dispose()
                     Return
                 End If
                 If frmpswdprotectingpdf.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -179,11 +180,13 @@ Partial Public Class frmMain
                 Dim frmpswdprotectingpdf As frmPasswordProtectPDF = New frmPasswordProtectPDF(strPDFPath)
 
                 If frmpswdprotectingpdf.IsPDFPasswordProtected Then
+                    frmpswdprotectingpdf.Dispose()
                     Return
                 End If
                 If frmpswdprotectingpdf.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     frmpswdprotectingpdf.Close()
                 End If
+                frmpswdprotectingpdf.Dispose()
 
             End If
 
@@ -313,6 +316,7 @@ Partial Public Class frmMain
                                 ' A version is created only when the file still exists and is
                                 ' checked out, and the user holds the overwrite-and-delete or the
                                 ' create-version right.
+                                Dim blnCheckedIn As Boolean = False
                                 If IsFileFolderExist(Filename) AndAlso IsCheckOut(Filename) Then
                                     'Rights to be checked here - create ver
                                     If FileFolderRight(objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "SEID"), objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "OWNERID"), MainModule.RIGHT.OVERWRITEANDDELETE, Nothing, Nothing) OrElse FileFolderRight(objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "SEID"), objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "OWNERID"), MainModule.RIGHT.CREATEVERSION, Nothing, Nothing) Then
@@ -337,6 +341,7 @@ Partial Public Class frmMain
                                         dr("NOTIFYUSERLIST") = DBNull.Value
                                         strVersionNote = "Size Optimized"
                                         If objCheckIn.CHECKIN(dr, False, -1, False, CLSCHECKINCHECKOUT.VersionSaveAs.KeepOriginal) Then
+                                            blnCheckedIn = True
                                             If blnCreateVersion Then
                                                 ' After a successful version check-in, the
                                                 ' containing folder is passed to EditHashTable and
@@ -352,7 +357,11 @@ Partial Public Class frmMain
                                 End If
 
                                 WaitDialogFormClose(True)
-                                XtraMessageBox.Show("Size Optimized!", strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                If blnCheckedIn Then
+                                    XtraMessageBox.Show("Size Optimized!", strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Else
+                                    clsFile.UndoCheckOut()
+                                End If
                             Else
                                 WaitDialogFormClose(True)
 
@@ -383,6 +392,7 @@ Partial Public Class frmMain
         Dim aux_Inst As PDFXEdit.IAUX_Inst
 
         Dim cabName As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Docsvault\" & m_strNamePath
+        Dim pdFDoc As PDFXEdit.IPXC_Document = Nothing
         Try
 
             opid = m_Inst.Str2ID("op.document.optimize", False)   'op.document.optimizeimage' is generalized image optimization operation which has option for height/DPI selection; for monochrome compression same operation used by changing 'Comp' option)
@@ -390,13 +400,14 @@ Partial Public Class frmMain
             inputParam = m_op.Params.Root("Input")
             Dim auxInst_Afs As PDFXEdit.IAFS_Inst = CType(m_Inst.GetExtension("AFS"), PDFXEdit.IAFS_Inst)
             Dim pdFsName As PDFXEdit.IAFS_Name = auxInst_Afs.DefaultFileSys.StringToName(strfilepath)
-            Dim pdFDoc As PDFXEdit.IPXC_Document = CType(m_Inst.GetExtension("PXC"), PDFXEdit.IPXC_Inst).OpenDocumentFrom(pdFsName, Nothing, Nothing, 0, 0)
+            pdFDoc = CType(m_Inst.GetExtension("PXC"), PDFXEdit.IPXC_Inst).OpenDocumentFrom(pdFsName, Nothing, Nothing, 0, 0)
 
             ' When the permission check fails, the document is closed unchanged and the user is
             ' warned.
             If (pdFDoc.RequestPermission(CType(1, PDFXEdit.PXC_RequestObj), CType(4, PDFXEdit.PXC_RequestOper), IntPtr.Zero) <> CType(1, PDFXEdit.PXC_PermStatus)) Then
                 XtraMessageBox.Show(MainModule.Message("PDF1"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 pdFDoc.Close()
+                pdFDoc = Nothing
                 ' The checkout taken by the caller is released here, so the caller's False branch
                 ' only has to close the wait dialog.
                 clsFile.UndoCheckOut()
@@ -423,6 +434,8 @@ Partial Public Class frmMain
             ' The failure's HRESULT is turned into text through the AUX extension for the OCR log;
             ' the caller only sees False.
             WriteLogOCR(Ex.ToString)
+            If pdFDoc IsNot Nothing Then pdFDoc.Close()
+            clsFile.UndoCheckOut()
 
             WriteLogOCR("Optimize failed")
             aux_Inst = CType(m_Inst.GetExtension("AUX"), PDFXEdit.IAUX_Inst)
@@ -453,6 +466,8 @@ Partial Public Class frmMain
     ''' step throws.
     ''' </summary>
     Private Function ConvertPDFTo(ByVal documentType As String) As Boolean
+        Dim m_doc As IPXC_Document = Nothing
+        Dim fileOutDocx As IAFS_File = Nothing
         Try
             Dim Arr() As String
             Dim strFileFoldrId As String
@@ -473,8 +488,6 @@ Partial Public Class frmMain
             If MainModule.DownloadFile(Arr(1), IO.Path.GetFileName(strFileFoldrId), blnViewFile, blncheckout, blnpreviousmemorystream, False, False) Then
 
                 Dim filepath As String = strDownloadPath.ToString + "\" + Arr(1)
-
-                Dim m_doc As IPXC_Document
 
                 Dim m_cnvrtr As IPXV_ExportConverter = Nothing
 
@@ -505,13 +518,14 @@ Partial Public Class frmMain
                         Dim auxInst As IAFS_Inst = CType(m_Inst.GetExtension("AFS"), IAFS_Inst)
                         Dim pdFsName As IAFS_Name = auxInst.DefaultFileSys.StringToName(strConvertedDocPath)
                         Dim fmode As Short = 2123
-                        Dim fileOutDocx As IAFS_File = auxInst.DefaultFileSys.OpenFile(pdFsName, fmode)
+                        fileOutDocx = auxInst.DefaultFileSys.OpenFile(pdFsName, fmode)
 
                         'recognition mode shall be supported by related converters only
                         m_cnvrtr.Convert(m_Inst, m_doc, fileOutDocx, 0, options)
                         ' The output file is closed before the shell opens it, so the associated
                         ' application gets the finished file.
                         fileOutDocx.Close()
+                        fileOutDocx = Nothing
                         Exit For
                     ElseIf m_Inst.ExportConverter(i).ID = "conv.exp.office.xlsx" And documentType = "XLSX" Then
                         m_cnvrtr = m_Inst.ExportConverter(i)
@@ -523,11 +537,12 @@ Partial Public Class frmMain
                         Dim auxInst As IAFS_Inst = CType(m_Inst.GetExtension("AFS"), IAFS_Inst)
                         Dim pdFsName As IAFS_Name = auxInst.DefaultFileSys.StringToName(strConvertedDocPath)
                         Dim fmode As Short = 2123
-                        Dim fileOutDocx As IAFS_File = auxInst.DefaultFileSys.OpenFile(pdFsName, fmode)
+                        fileOutDocx = auxInst.DefaultFileSys.OpenFile(pdFsName, fmode)
 
                         'recognition mode shall be supported by related converters only
                         m_cnvrtr.Convert(m_Inst, m_doc, fileOutDocx, 0, options)
                         fileOutDocx.Close()
+                        fileOutDocx = Nothing
                         Exit For
                     End If
                     If m_Inst.ExportConverter(i).ID = "conv.exp.office.pptx" And documentType = "PPTX" Then
@@ -540,11 +555,12 @@ Partial Public Class frmMain
                         Dim auxInst As IAFS_Inst = CType(m_Inst.GetExtension("AFS"), IAFS_Inst)
                         Dim pdFsName As IAFS_Name = auxInst.DefaultFileSys.StringToName(strConvertedDocPath)
                         Dim fmode As Short = 2123
-                        Dim fileOutDocx As IAFS_File = auxInst.DefaultFileSys.OpenFile(pdFsName, fmode)
+                        fileOutDocx = auxInst.DefaultFileSys.OpenFile(pdFsName, fmode)
 
                         'recognition mode shall be supported by related converters only
                         m_cnvrtr.Convert(m_Inst, m_doc, fileOutDocx, 0, options)
                         fileOutDocx.Close()
+                        fileOutDocx = Nothing
                         Exit For
                     End If
                 Next
@@ -552,6 +568,7 @@ Partial Public Class frmMain
                 WaitDialogFormClose(True)
                 ' The source document is closed before the converted file is opened.
                 m_doc.Close()
+                m_doc = Nothing
                 Dim psi As New System.Diagnostics.ProcessStartInfo(strConvertedDocPath)
                 ' Shell execution opens the output with whichever application is registered for
                 ' its extension.
@@ -561,6 +578,8 @@ Partial Public Class frmMain
             End If
         Catch ex As System.Exception
             WaitDialogFormClose(True)
+            If fileOutDocx IsNot Nothing Then fileOutDocx.Close()
+            If m_doc IsNot Nothing Then m_doc.Close()
             Dim aux_Inst As PDFXEdit.IAUX_Inst = CType(m_Inst.GetExtension("AUX"), PDFXEdit.IAUX_Inst)
             WriteLog("auxInst created")
             Dim msg As System.String = aux_Inst.FormatHRESULT(ex.HResult)
