@@ -89,6 +89,7 @@ Partial Public Class frmMain
                     ' list.
                     Dim objChangeProfile As New frmChangeProfile(dtFiles.Rows(0)("FILEID").ToString, dtFiles)
                     objChangeProfile.ShowDialog()
+                    objChangeProfile.Dispose()
                 End If
             Else
                 If gvActiveView.GetSelectedRows.Count > 0 Then
@@ -105,6 +106,7 @@ Partial Public Class frmMain
                 If dtFiles.Rows.Count > 0 Then
                     Dim objChangeProfile As New frmChangeProfile(dtFiles.Rows(0)("FILEID").ToString, dtFiles)
                     objChangeProfile.ShowDialog()
+                    objChangeProfile.Dispose()
                 End If
             End If
 
@@ -119,8 +121,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Collects the FILEIDs of all non-deleted files in this folder and, recursively, in every
-    ''' non-deleted subfolder, appending them to dtFiles. On an error the failure is logged and IDs
-    ''' added before it stay in dtFiles.
+    ''' non-deleted subfolder, appending them to dtFiles. On an error the failure is logged and the
+    ''' exception is passed on to the caller.
     ''' </summary>
     Private Function GetFileIdsFromFolder(ByVal folderId As String, ByRef dtFiles As DataTable) As DataTable
         Try
@@ -143,6 +145,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             WriteLogError(LogLocation.Client, ex)
+            Throw
         End Try
     End Function
 
