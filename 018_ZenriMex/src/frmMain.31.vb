@@ -369,12 +369,13 @@ Partial Public Class frmMain
 
     Private Sub btnSubNewTemplate_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnSubNewTemplate.ItemClick
         Try
-            Dim fileTmp As New frmChooseFileTemplate(False)
+            Using fileTmp As New frmChooseFileTemplate(False)
             ' The template is opened only when the dialog returns Yes. Any other result, including
             ' OK, does nothing.
             If fileTmp.ShowDialog() = Windows.Forms.DialogResult.Yes Then
                 OpenTemplateDocument(fileTmp.tempPath)
             End If
+            End Using
         Catch ex As Exception
             WriteLogError(LogLocation.ErrorLog, ex)
         Finally
@@ -386,8 +387,9 @@ Partial Public Class frmMain
         Try
             ' The dialog is constructed with True here, while the new-template handler passes
             ' False. Its result is ignored.
-            Dim fileTmp As New frmChooseFileTemplate(True)
+            Using fileTmp As New frmChooseFileTemplate(True)
             fileTmp.ShowDialog()
+            End Using
         Catch ex As Exception
             WriteLogError(LogLocation.ErrorLog, ex)
         Finally
