@@ -392,7 +392,9 @@ Partial Public Class frmMain
                         mnuShowDocViewer.Enabled = False
 
                         blnthumbnail = False
-                        ctlGrid = tcmain.SelectedTabPage.Controls(0)
+                        If tcmain.SelectedTabPage.Controls.Count > 0 Then
+                            ctlGrid = tcmain.SelectedTabPage.Controls(0)
+                        End If
                         ' An existing share tab is reused unless a refill was requested through
                         ' blnrefillshare.
                         If selectTabPage(CType(trvExplorer.FocusedNode.Item("PATH"), String)) = True And blnrefillshare = False Then
@@ -435,7 +437,7 @@ Partial Public Class frmMain
                         ' An existing search tab with content is reused as it is.
                         If selectTabPage("<Search>") Then
                             If tcmain.SelectedTabPage.Controls.Count > 0 Then
-
+                                ctlGrid = tcmain.SelectedTabPage.Controls(0)
                                 gvActiveView = CType(ctlGrid, GridControl).MainView
                                 ActiveTable = CType(ctlGrid, DevExpress.XtraGrid.GridControl).DataSource
                                 Exit Sub
