@@ -68,6 +68,9 @@ Partial Public Class frmMain
                     ElseIf dragNode("PATH") = "FD99999998" Then
                         e.Effect = DragDropEffects.None
                         Exit Sub
+                    ElseIf UCase(dragNode.Tag) = "MWN" Then
+                        e.Effect = DragDropEffects.None
+                        Exit Sub
                     Else
                         ' Only the first two characters of the dragged node's Tag, upper-cased,
                         ' pick the case.
