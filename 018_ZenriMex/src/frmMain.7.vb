@@ -231,7 +231,7 @@ Partial Public Class frmMain
                     ' Closing the selected tab selects the one to its left, e.g. closing index 3
                     ' selects index 2. When a tab that was not selected is closed, TabIndex is -1
                     ' and the selection is left alone.
-                    If TabIndex <> -1 Then
+                    If TabIndex > 0 Then
                         tcmain.SelectedTabPageIndex = TabIndex - 1
                     End If
 
