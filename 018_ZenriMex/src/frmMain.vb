@@ -491,7 +491,7 @@ Partial Public Class frmMain
 
 #Region " Shortcuts "
     ''30 Aug 2011
-    Private Declare Function HideCaret Lib "user32" (ByVal hwnd As System.IntPtr) As Long
+    Private Declare Function HideCaret Lib "user32" (ByVal hwnd As System.IntPtr) As Integer
 
 #End Region
 
