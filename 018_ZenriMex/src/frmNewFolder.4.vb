@@ -118,7 +118,7 @@ Partial Public Class frmNewfolder
     ''' <summary>
     ''' Returns StrParentId unchanged unless a BASLOC mapping exists. With a mapping, it returns the
     ''' folder from CREATEFOLDERPATH, or else the last segment of the base directory. If an
-    ''' exception is caught, the function returns Nothing.
+    ''' exception is caught, it is logged and thrown again.
     ''' </summary>
     Private Function GetMappedFolder() As String
         Try
@@ -253,6 +253,7 @@ Partial Public Class frmNewfolder
         Catch ex As Exception
             WriteLog(ex.ToString())
             If show_error Then MsgBox(ex.ToString())
+            Throw
         End Try
     End Function
 
@@ -360,7 +361,7 @@ Partial Public Class frmNewfolder
                 For idx = 0 To PropProf.gvProfile.RowCount - 1
                     If PropProf.gvProfile.GetRowCellValue(idx, PropProf.gvProfile.Columns("ISLIVE")) = False _
                    OrElse (PropProf.gvProfile.GetRowCellValue(idx, PropProf.gvProfile.Columns("ISLIVE")) = True And dtMLivePropIDs.Contains(PropProf.gvProfile.GetRowCellValue(idx, PropProf.gvProfile.Columns("PROPERTYID")).ToString)) Then
-                        If idx = 0 Then
+                        If strpropids Is Nothing Then
                             strpropids = PropProf.gvProfile.GetRowCellValue(idx, PropProf.gvProfile.Columns("PROPERTYID"))
                             If PropProf.gvProfile.GetRowCellValue(idx, "DATATYPE").ToString.ToUpper(Cl_En) = "DATE" Then
                                 If Not PropProf.gvProfile.GetRowCellValue(idx, "PROPERTYVALUE").ToString.Trim = "" Then
@@ -451,11 +452,13 @@ Partial Public Class frmNewfolder
                 If txtCSVFileName.Text = "" Then
                     WaitDialogFormClose(True)
                     XtraMessageBox.Show(Message("EX3"), strDVTitleServer, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    If blnTran Then objDB.RollbackTran()
                     Exit Sub
                 End If
                 If cmbColumnName.SelectedIndex = -1 Then
                     WaitDialogFormClose(True)
                     XtraMessageBox.Show(Message("EX5"), strDVTitleServer, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    If blnTran Then objDB.RollbackTran()
                     Exit Sub
                 End If
                 ' The wait dialog is closed in Finally on every exit path.
@@ -512,10 +515,9 @@ Partial Public Class frmNewfolder
                     txtName.Focus()
                     XtraMessageBox.Show(Me, Message("A21"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     CheckData = False
-                    If txtName.Text.Trim.Length > maxFlFldrCharLen Then
-                        XtraMessageBox.Show(Me, Message("A720"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
-                        CheckData = False
-                    End If
+                ElseIf txtName.Text.Trim.Length > maxFlFldrCharLen Then
+                    XtraMessageBox.Show(Me, Message("A720"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    CheckData = False
                 ElseIf Checkstring(txtName.Text.Trim, "/\:*?""<>|") Or txtName.Text.Trim.StartsWith(".") Then
                     XtraMessageBox.Show(Message("A62") + vbCrLf + "\/:*?<>|"" ", strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 ElseIf PropProf.checkrequiredField(True) = False Then
