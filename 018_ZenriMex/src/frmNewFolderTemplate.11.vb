@@ -297,20 +297,21 @@ Partial Public Class frmNewFolderTemplate
             ' The text starts 18 px in, leaving room for the 16 px icon plus a 2 px gap. For
             ' example, a cell at X=100 with width 120 draws text from X=118 with width 102.
             Dim textRect As New RectangleF(e.Bounds.X + 18, e.Bounds.Y, e.Bounds.Width - 18, e.Bounds.Height)
-            Dim strFormat As New StringFormat()
-            strFormat.FormatFlags = StringFormatFlags.NoWrap
-            strFormat.Trimming = StringTrimming.EllipsisCharacter
-            Dim text As DevExpress.Utils.StringFormatInfo = New DevExpress.Utils.StringFormatInfo(strFormat)
 
             If e.Column.Name = "colUSER" Then
-                ' Rows whose GUID starts with "UR" get image 0, and all other rows get image 1.
-                If gvRight.GetRowCellValue(e.RowHandle, "GUID").ToString.StartsWith("UR") Then
-                    e.Graphics.DrawImage(imgUser.Images(0), New Rectangle(e.Bounds.X, e.Bounds.Y, 16, 16))
-                    e.Cache.DrawString(e.DisplayText, e.Appearance.Font, Brushes.Black, textRect, text)
-                Else
-                    e.Graphics.DrawImage(imgUser.Images(1), New Rectangle(e.Bounds.X, e.Bounds.Y, 16, 16))
-                    e.Cache.DrawString(e.DisplayText, e.Appearance.Font, Brushes.Black, textRect, text)
-                End If
+                Using strFormat As New StringFormat()
+                    strFormat.FormatFlags = StringFormatFlags.NoWrap
+                    strFormat.Trimming = StringTrimming.EllipsisCharacter
+                    Dim text As DevExpress.Utils.StringFormatInfo = New DevExpress.Utils.StringFormatInfo(strFormat)
+                    ' Rows whose GUID starts with "UR" get image 0, and all other rows get image 1.
+                    If gvRight.GetRowCellValue(e.RowHandle, "GUID").ToString.StartsWith("UR") Then
+                        e.Graphics.DrawImage(imgUser.Images(0), New Rectangle(e.Bounds.X, e.Bounds.Y, 16, 16))
+                        e.Cache.DrawString(e.DisplayText, e.Appearance.Font, Brushes.Black, textRect, text)
+                    Else
+                        e.Graphics.DrawImage(imgUser.Images(1), New Rectangle(e.Bounds.X, e.Bounds.Y, 16, 16))
+                        e.Cache.DrawString(e.DisplayText, e.Appearance.Font, Brushes.Black, textRect, text)
+                    End If
+                End Using
                 ' Handled stops the grid's default drawing, so the text is not drawn twice over
                 ' the icon.
                 e.Handled = True
@@ -338,8 +339,10 @@ Partial Public Class frmNewFolderTemplate
             ' text width plus 30 for the button. For example, text 150 px wide gives 180. Text 300
             ' px wide gives 330, and after that the box is never resized again.
             If pbxDeletePT.Width < 240 Then
-                Dim szf As Size = pbxDeletePT.CreateGraphics.MeasureString(pbxDeletePT.Text, pbxDeletePT.Font).ToSize
-                pbxDeletePT.Size = New Size(szf.Width + 30, szf.Height)
+                Using g As Graphics = pbxDeletePT.CreateGraphics
+                    Dim szf As Size = g.MeasureString(pbxDeletePT.Text, pbxDeletePT.Font).ToSize
+                    pbxDeletePT.Size = New Size(szf.Width + 30, szf.Height)
+                End Using
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -349,8 +352,10 @@ Partial Public Class frmNewFolderTemplate
     Private Sub pbxDeleteST_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbxDeleteST.EditValueChanged
         Try
             If pbxDeleteST.Width < 240 Then
-                Dim szf As Size = pbxDeleteST.CreateGraphics.MeasureString(pbxDeleteST.Text, pbxDeleteST.Font).ToSize
-                pbxDeleteST.Size = New Size(szf.Width + 30, szf.Height)
+                Using g As Graphics = pbxDeleteST.CreateGraphics
+                    Dim szf As Size = g.MeasureString(pbxDeleteST.Text, pbxDeleteST.Font).ToSize
+                    pbxDeleteST.Size = New Size(szf.Width + 30, szf.Height)
+                End Using
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -361,8 +366,10 @@ Partial Public Class frmNewFolderTemplate
     Private Sub pbxDeleteAT_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbxDeleteAT.EditValueChanged
         Try
             If pbxDeleteAT.Width < 240 Then
-                Dim szf As Size = pbxDeleteAT.CreateGraphics.MeasureString(pbxDeleteAT.Text, pbxDeleteAT.Font).ToSize
-                pbxDeleteAT.Size = New Size(szf.Width + 30, szf.Height)
+                Using g As Graphics = pbxDeleteAT.CreateGraphics
+                    Dim szf As Size = g.MeasureString(pbxDeleteAT.Text, pbxDeleteAT.Font).ToSize
+                    pbxDeleteAT.Size = New Size(szf.Width + 30, szf.Height)
+                End Using
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)
