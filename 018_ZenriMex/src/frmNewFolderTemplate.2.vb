@@ -166,7 +166,9 @@ Partial Public Class frmNewFolderTemplate
             PictIconFolder.Image = objMain.imglstmain.Images(IconArrayMain.IndexOf((("AUM1"))))
             PictIconFolder.Tag = 1
         End If
+        Dim objSelectedTemplate As Object = lkupFolderTemplate.EditValue
         FillFolderTemplatelookup()
+        lkupFolderTemplate.EditValue = objSelectedTemplate
     End Sub
 
     Private Function FillFolderTemplatelookup() As Boolean
