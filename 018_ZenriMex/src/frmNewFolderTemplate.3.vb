@@ -25,8 +25,10 @@ Partial Public Class frmNewFolderTemplate
             If layoutIcon.IsRowSelected(e.RowHandle) Then
                 ' The 2-pixel border is drawn 2 pixels outside the field bounds so it frames the
                 ' selected card's field.
-                e.Graphics.DrawRectangle(
-                    New Pen(Color.Blue, 2), New Rectangle(e.Bounds.X - 2, e.Bounds.Y - 2, e.Bounds.Width + 4, e.Bounds.Height + 4))
+                Using borderPen As New Pen(Color.Blue, 2)
+                    e.Graphics.DrawRectangle(
+                        borderPen, New Rectangle(e.Bounds.X - 2, e.Bounds.Y - 2, e.Bounds.Width + 4, e.Bounds.Height + 4))
+                End Using
             End If
 
         Catch ex As Exception
@@ -110,6 +112,7 @@ Partial Public Class frmNewFolderTemplate
                 Dim frmobj As FrmIcon
                 frmobj = New FrmIcon(2)
                 frmobj.ShowDialog()
+                frmobj.Dispose()
                 LoadIcon()
             Else
                 XtraMessageBox.Show(Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -463,7 +466,7 @@ Partial Public Class frmNewFolderTemplate
             End If
 
             If e.Column Is gvProperty.Columns.ColumnByFieldName("REQUIREDFIELD") Then
-                Dim str As String = gvProperty.GetListSourceRowCellValue(e.ListSourceRowIndex, gvProperty.Columns.ColumnByFieldName("REQUIREDFIELD"))
+                Dim str As String = Convert.ToString(gvProperty.GetListSourceRowCellValue(e.ListSourceRowIndex, gvProperty.Columns.ColumnByFieldName("REQUIREDFIELD")))
                 ' Only "1" shows as Yes; any other value, including null, shows as No.
                 If str = "1" Then
                     e.DisplayText = "Yes"
