@@ -320,6 +320,7 @@ Partial Public Class frmNewFolderTemplate
                 Exit Sub
             ElseIf strName.Length > 100 Then
                 XtraMessageBox.Show(Message("A86"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End If
             If trvFolder.FocusedNode IsNot Nothing Then
                 trvFolder.FocusedNode.Item("APPLYCHANGE") = True
@@ -411,15 +412,16 @@ Partial Public Class frmNewFolderTemplate
     End Sub
 
     Private Sub btnAddFile_Click1(sender As System.Object, e As System.EventArgs) Handles btnAddFile.Click, popupAddFile.ItemClick
-        Dim Str As String
+        Dim Str As String = Nothing
+        Dim reg1 As RegistryKey = Nothing
         Try
             OpenFileDialog1.Multiselect = True
             ' The file name is reset so the previous selection does not prefill the dialog.
             OpenFileDialog1.FileName = ""
             ' The current OnDblClickCheckoutFile value is kept in Str and forced to "False" while
             ' the dialog is open. The Finally block puts it back even if adding the files throws.
-            Str = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB").GetValue("OnDblClickCheckoutFile")
-            Dim reg1 As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True)
+            reg1 = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True)
+            Str = reg1.GetValue("OnDblClickCheckoutFile")
             reg1.SetValue("OnDblClickCheckoutFile", "False")
             If (OpenFileDialog1.ShowDialog() = DialogResult.OK) Then
                 Dim files() As String = OpenFileDialog1.FileNames
@@ -447,13 +449,13 @@ Partial Public Class frmNewFolderTemplate
                     dsFolderTemplate.Tables("FOLDERTEMPLATE").Rows.Add(drdr)
                     trvFolder.FocusedNode.Expanded = True
                     ' The first file focuses the new last child of the folder. After that the
-                    ' focused node is a file row, so later files are reached from that node
-                    ' instead. Each focus change raises FocusedNodeChanged, which saves the node
+                    ' focused node is a file row, so later files are reached through that node's
+                    ' parent instead. Each focus change raises FocusedNodeChanged, which saves the node
                     ' being left.
                     If i = 0 Then
                         trvFolder.SetFocusedNode(trvFolder.FocusedNode.Nodes.LastNode)
                     Else
-                        trvFolder.SetFocusedNode(trvFolder.FocusedNode.LastNode)
+                        trvFolder.SetFocusedNode(trvFolder.FocusedNode.ParentNode.Nodes.LastNode)
                     End If
                 Next
                 trvFolder.BestFitVisibleOnly = True
@@ -463,9 +465,15 @@ Partial Public Class frmNewFolderTemplate
             WriteLog(ex.ToString())
             If show_error = True Then MessageBox.Show(ex.ToString)
         Finally
-            ' The key is reopened for writing to restore the value read before the dialog.
-            Dim remove1 As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True)
-            remove1.SetValue("OnDblClickCheckoutFile", Str)
+            ' The value read before the dialog is restored, or removed again if it was not set.
+            If reg1 IsNot Nothing Then
+                If Str Is Nothing Then
+                    reg1.DeleteValue("OnDblClickCheckoutFile", False)
+                Else
+                    reg1.SetValue("OnDblClickCheckoutFile", Str)
+                End If
+                reg1.Close()
+            End If
         End Try
     End Sub
 
