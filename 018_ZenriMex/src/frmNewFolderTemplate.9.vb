@@ -21,13 +21,14 @@ Partial Public Class frmNewFolderTemplate
         Try
             'check for duplicate
             Dim nd As TreeListNode = trvFolder.FocusedNode
+            Dim nds As TreeListNodes = If(nd.ParentNode Is Nothing, trvFolder.Nodes, nd.ParentNode.Nodes)
             Dim intCnt As Integer = 0
 
-            ' Counts the focused node's child nodes whose FOLDERNAME matches the focused node's
-            ' own name, ignoring case under Cl_En. The loop stops at the second match because only
-            ' a count above one blocks the save.
-            For i As Integer = 0 To nd.Nodes.Count - 1
-                If nd.Nodes(i)("FOLDERNAME").ToString().ToUpper(Cl_En) = trvFolder.FocusedNode("FOLDERNAME").ToString().ToUpper(Cl_En) Then
+            ' Counts the nodes under the focused node's parent, the focused node included, whose
+            ' FOLDERNAME matches the focused node's own name, ignoring case under Cl_En. The loop
+            ' stops at the second match because only a count above one blocks the save.
+            For i As Integer = 0 To nds.Count - 1
+                If nds(i)("FOLDERNAME").ToString().ToUpper(Cl_En) = trvFolder.FocusedNode("FOLDERNAME").ToString().ToUpper(Cl_En) Then
                     intCnt += 1
                     If intCnt > 1 Then
                         Exit For
