@@ -546,7 +546,7 @@ SaveData:
                 AddSystemTaskEvent(SYSTEMTASKEVENT.DOCUMENTDELETED, strTaskId, "", "", "", EventRemoveDocList(i), "D", "", "", "")
 
 
-                CreateNotification(strTaskId, strNotifyMemberID, strTaskTitle, String.Format(My.Resources.TaskEvent_AttachDoc, EventRemoveDocList(i), strUserName), SYSTEMNOFICATIONTYPE.NEWEVENT)
+                CreateNotification(strTaskId, strNotifyMemberID, strTaskTitle, My.Resources.TaskEvent_AssDocument & " '" & EventRemoveDocList(i) & "' " & My.Resources.TaskEvent_removed & " " & My.Resources.Mod_by & " " & strUserName, SYSTEMNOFICATIONTYPE.NEWEVENT)
                 strForward &= My.Resources.TaskEvent_AssDocument & " '" & EventRemoveDocList(i) & "' " & My.Resources.TaskEvent_removed & ", "
 
             Next
