@@ -312,7 +312,7 @@ Partial Public Class frmNewfolder
             ' values.
             If blninternal = False Then
                 If blnFillpropVal = False Then
-                    If dtLookup1.Rows.Count > 0 Then
+                    If dtLookup1 IsNot Nothing AndAlso dtLookup1.Rows.Count > 0 Then
 
                         ' The default is the first row flagged "True" with a non-empty id. If none
                         ' match, strProfId becomes "" and no profile is applied.
