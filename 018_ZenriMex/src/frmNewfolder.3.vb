@@ -287,7 +287,7 @@ Partial Public Class frmNewfolder
                     strdyn = strdyn.Replace(My.Resources.DateFormat_HHmmss, Now.ToString("HHmmss"))
                 End If
                 If strdyn.Contains(My.Resources.DateFormat_hhmmsstt) Then
-                    strdyn = strdyn.Replace(My.Resources.DateFormat_hhmmsstt, Now.ToString("HHmmsstt"))
+                    strdyn = strdyn.Replace(My.Resources.DateFormat_hhmmsstt, Now.ToString("hhmmsstt"))
                 End If
                 If strdyn.Contains(My.Resources.DateFormat_HH) Then
                     strdyn = strdyn.Replace(My.Resources.DateFormat_HH, Now.ToString("HH"))
@@ -415,11 +415,12 @@ Partial Public Class frmNewfolder
                 txtNotesCSV.Properties.ReadOnly = False
             End If
         Else
-            ' With no mappings at all, the name and description boxes are unlocked, while the
-            ' notes boxes keep their current state.
+            ' With no mappings at all, the name, description and notes boxes are unlocked.
             txtName.Properties.ReadOnly = False
             txtDesc.Properties.ReadOnly = False
             txtDescCSV.Properties.ReadOnly = False
+            txtNotes.Properties.ReadOnly = False
+            txtNotesCSV.Properties.ReadOnly = False
         End If
 
     End Sub
