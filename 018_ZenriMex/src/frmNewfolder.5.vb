@@ -102,10 +102,9 @@ Partial Public Class frmNewfolder
                 End If
 
                 pFields.Add("SEID")
-                If ds.Tables("FOLDERTEMPLATE").Rows(i).Item("APPLYPARENTSECURITY") = True Then
-                    ' Rows(0) needs a FOLDERSTRUCTURE row for ftParentId. If there is none, this
-                    ' throws into the outer Catch and every remaining template folder is skipped.
-                    ' Folders created in earlier iterations stay in place.
+                If ds.Tables("FOLDERTEMPLATE").Rows(i).Item("APPLYPARENTSECURITY") = True AndAlso ds.Tables("PARENTSETTING").Rows.Count > 0 Then
+                    ' Rows(0) needs a FOLDERSTRUCTURE row for ftParentId. If there is none, the
+                    ' template row's own value is used instead.
                     pValues.Add(ds.Tables("PARENTSETTING").Rows(0).Item("SECURITYID").ToString)
                 Else
                     pValues.Add(ds.Tables("FOLDERTEMPLATE").Rows(i).Item("SECURITYID").ToString)
@@ -134,7 +133,7 @@ Partial Public Class frmNewfolder
 
 
                 pFields.Add("PFID")
-                If ds.Tables("FOLDERTEMPLATE").Rows(i).Item("APPLYPARENTPROFILE") = True Then
+                If ds.Tables("FOLDERTEMPLATE").Rows(i).Item("APPLYPARENTPROFILE") = True AndAlso ds.Tables("PARENTSETTING").Rows.Count > 0 Then
                     pValues.Add(ds.Tables("PARENTSETTING").Rows(0).Item("PROFILEID").ToString)
                 Else
                     pValues.Add(ds.Tables("FOLDERTEMPLATE").Rows(i).Item("PROFILEID").ToString)
@@ -164,7 +163,7 @@ Partial Public Class frmNewfolder
 
 
                 pFields.Add("ATID")
-                If ds.Tables("FOLDERTEMPLATE").Rows(i).Item("APPLYPARENTAUDIT") = True Then
+                If ds.Tables("FOLDERTEMPLATE").Rows(i).Item("APPLYPARENTAUDIT") = True AndAlso ds.Tables("PARENTSETTING").Rows.Count > 0 Then
                     pValues.Add(ds.Tables("PARENTSETTING").Rows(0).Item("AUDITID").ToString)
                 Else
                     pValues.Add(ds.Tables("FOLDERTEMPLATE").Rows(i).Item("AUDITID").ToString)
@@ -240,6 +239,7 @@ Partial Public Class frmNewfolder
 
                 Dim strPropIDs As String
                 Dim strPropVals As String
+                Dim bFirstProp As Boolean = True
                 ' Builds two ♠-joined lists that must stay aligned by position. A row is included
                 ' when it is not live, or when it is live and its id is in pLst. A blank date
                 ' keeps its empty slot so later values do not shift. For example, ids A and B with
@@ -247,7 +247,8 @@ Partial Public Class frmNewfolder
                 ' added makes these "A♠B♠" and "x♠♠".
                 For pCountIndex As Integer = 0 To PropProf.gvProfile.RowCount - 1
                     If Me.PropProf.gvProfile.GetRowCellValue(pCountIndex, Me.PropProf.gvProfile.Columns("ISLIVE")) = False OrElse (Me.PropProf.gvProfile.GetRowCellValue(pCountIndex, Me.PropProf.gvProfile.Columns("ISLIVE")) = True And pLst.Contains(Me.PropProf.gvProfile.GetRowCellValue(pCountIndex, "PROPERTYID").ToString)) Then
-                        If pCountIndex = 0 Then
+                        If bFirstProp Then
+                            bFirstProp = False
                             strPropIDs = Me.PropProf.gvProfile.GetRowCellValue(pCountIndex, Me.PropProf.gvProfile.Columns("PROPERTYID"))
                             ' Date values are reformatted through String_to_Date. Other values are
                             ' sent trimmed as they appear in the grid.
@@ -373,7 +374,7 @@ Partial Public Class frmNewfolder
                 pValues.Add(txtNotes.Text)
                 pDir.Add(1)
                 pType.Add(SqlDbType.NVarChar)
-                pLevel.Add(txtNotes.Text.Trim().Length)
+                pLevel.Add(txtNotes.Text.Length)
 
                 pFields.Add("COLSHOWTOALL")
                 pValues.Add(1)
