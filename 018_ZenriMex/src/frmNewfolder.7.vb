@@ -73,6 +73,7 @@ Partial Public Class frmNewfolder
             If Applicationright(APPRIGHT.CUSTOMIZEFLAGS_ICONS) Then
                 Dim frmIcon As New FrmIcon(MainModule.enumMode.Add)
                 frmIcon.ShowDialog()
+                frmIcon.Dispose()
                 ' The list is reloaded after the icon dialog closes so that added or removed icons
                 ' show up.
                 LoadIcon()
@@ -140,7 +141,9 @@ Partial Public Class frmNewfolder
             If layoutIcon.IsRowSelected(e.RowHandle) Then
                 ' The 2-pixel border is drawn 2 pixels outside the field. For example, bounds of
                 ' 20x20 at (10,10) give a 24x24 rectangle at (8,8).
-                e.Graphics.DrawRectangle(New Pen(Color.Blue, 2), New Rectangle(e.Bounds.X - 2, e.Bounds.Y - 2, e.Bounds.Width + 4, e.Bounds.Height + 4))
+                Using pnSelected As New Pen(Color.Blue, 2)
+                    e.Graphics.DrawRectangle(pnSelected, New Rectangle(e.Bounds.X - 2, e.Bounds.Y - 2, e.Bounds.Width + 4, e.Bounds.Height + 4))
+                End Using
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -195,8 +198,12 @@ Partial Public Class frmNewfolder
             lkupFolderTemplate.Focus()
             Return True
         Catch ex As Exception
-            ' A failure here is not logged. Callers only see False and fall back to a normal
+            ' A failure here is logged. Callers only see False and fall back to a normal
             ' folder.
+            WriteLog(ex.ToString)
+            If show_error = True Then
+                MsgBox(ex.ToString)
+            End If
             Return False
         End Try
     End Function
@@ -410,8 +417,8 @@ Partial Public Class frmNewfolder
                     Try
                         Dim currentRow As String() = MyReader.ReadFields()
 
-                        ' flag is 0 until the header row has been read. It is set back to 0 only
-                        ' after the read loop finishes, so it must be 0 when this method is
+                        ' flag is 0 until the header row has been read. It is set back to 0
+                        ' after the read loop finishes or fails, so it must be 0 when this method is
                         ' entered for the first line to be used as column names.
                         If flag = 0 Then
                             For intCount As Integer = 0 To currentRow.Count - 1
@@ -451,6 +458,7 @@ Partial Public Class frmNewfolder
             Return dt
 
         Catch ex As Exception
+            flag = 0
             WriteLogServer(ex.ToString)
             If show_error = True Then
                 MessageBox.Show(ex.ToString)
