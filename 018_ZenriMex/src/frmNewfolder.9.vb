@@ -248,7 +248,10 @@ Partial Public Class frmNewfolder
             End If
 
         Catch ex As Exception
-
+            WriteLog(ex.ToString)
+            If show_error = True Then
+                MsgBox(ex.ToString)
+            End If
         End Try
     End Sub
 
