@@ -56,6 +56,7 @@ Partial Public Class frmOptions
                 ' intRowhandle is a Short, so a handle above 32767 raises an overflow here, which
                 ' the Catch handles.
                 intRowhandle = gvProfile.FocusedRowHandle
+                Dim intPropRowhandle As Integer = gvProperty.FocusedRowHandle
                 frmobjProfile = New frmAddProfile(1, gvProfile.GetRowCellValue(gvProfile.FocusedRowHandle, gvProfile.Columns(0)))
                 frmobjProfile.Text = strDVTitleClient & " - " & My.Resources.Profile_Hint
                 frmobjProfile.ShowDialog()
@@ -69,7 +70,7 @@ Partial Public Class frmOptions
                     gvProfile.RefreshData()
                     gdProperty.Focus()
 
-                    gvProperty.FocusedRowHandle = CType(intRowhandle, Integer)
+                    gvProperty.FocusedRowHandle = intPropRowhandle
                 End If
                 frmobjProfile.Dispose()
                 dsProfile = New DataSet
