@@ -36,7 +36,7 @@ Partial Public Class frmPDFEditor_X
 
         Try
             ' uiInst is dereferenced with no check, so it must be set before this is called.
-            If uiInst.CmdManager Is Nothing Or uiInst.CmdManager.Cmds Is Nothing Then
+            If uiInst.CmdManager Is Nothing OrElse uiInst.CmdManager.Cmds Is Nothing Then
                 Exit Sub
             End If
             If mnuname = "checkin" Then
