@@ -429,16 +429,18 @@ Partial Public Class frmPDFEditor_X
                 ' CheckOutPath must end with a separator.
                 strfladrs = MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CheckOutPath, Nothing) & MainModule.objDB.cmdExecuteScalar("SELECT FOLDERID FROM CONTAINER WHERE FILEID ='" & FileID.Replace("'", "''") & "'", False)
                 If System.IO.Path.GetDirectoryName(strNewfullPath) <> System.IO.Path.GetFileName(strfladrs) Or FileName.ToUpper <> IO.Path.GetFileName(strNewfullPath).ToUpper Then
-                    ' Copy without overwrite throws if the target exists. The import has already
-                    ' happened by then.
-                    System.IO.File.Copy(strNewfullPath, strfladrs & "\" & FileName)
+                    ' Overwrite is on so a copy left from an earlier checkout is replaced.
+                    If Not System.IO.Directory.Exists(strfladrs) Then
+                        System.IO.Directory.CreateDirectory(strfladrs)
+                    End If
+                    System.IO.File.Copy(strNewfullPath, strfladrs & "\" & FileName, True)
                 End If
                 MainModule.objDB.cmdExecuteNonQuery("UPDATE CONTAINER SET CHECKOUTFLG=1, " & _
                                                     " CHECKOUTBY ='" & MainModule.strUserId.Trim.Replace("'", "''") & "' WHERE FILEID ='" & FileID.Replace("'", "''") & "' OR LINKTO ='" & FileID.Replace("'", "''") & "'", Nothing, Nothing, Nothing, Nothing)
                 MainModule.objMain.RefreshTree(MainModule.objMain.trvExplorer.FocusedNode)
 
                 strmode = "EDIT"
-                strfladrs = System.IO.Path.GetDirectoryName(strfladrs) & "\" & FileName
+                strfladrs = strfladrs & "\" & FileName
                 UndoCheckout(False)
                 Dim strReturnPath As String() = MainModule.GetPath(FileID, "N").Split(">")
                 strFullParentIDPath = strReturnPath(0)
