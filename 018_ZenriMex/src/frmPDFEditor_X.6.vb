@@ -94,6 +94,7 @@ Partial Public Class frmPDFEditor_X
 
     Public Function ConvertPDFTo(documentType As String) As Boolean
 
+        Dim PDFDoc As IPXC_Document = Nothing
         Try
             ' The editor's document is saved to memory and then written to disk, because the core
             ' instance opens documents from a file path.
@@ -119,7 +120,7 @@ Partial Public Class frmPDFEditor_X
             Dim converter As IPXV_ExportConverter = Nothing
             Dim auth = New AuthCallback
             ' pxcInst is a public field and must be set before this call.
-            Dim PDFDoc As IPXC_Document = pxcInst.OpenDocumentFromFile(ConvertedDoc, auth)
+            PDFDoc = pxcInst.OpenDocumentFromFile(ConvertedDoc, auth)
 
             Dim checkOutPath As String = MainModule.objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.CheckOutPath, Nothing) + "Docsvault"
 
@@ -149,8 +150,11 @@ Partial Public Class frmPDFEditor_X
                     ' in every branch.
                     Dim openFlags As Short = 8 Or 2048 Or 64 Or 3
                     Dim newFile = auxExtension.DefaultFileSys.OpenFile(name1, openFlags, Nothing, Nothing)
-                    converter.Convert(pdfctrl.Inst, PDFDoc, newFile, 0, params, Nothing, 0, Nothing, Nothing)
-                    newFile.Close(0, Nothing, Nothing)
+                    Try
+                        converter.Convert(pdfctrl.Inst, PDFDoc, newFile, 0, params, Nothing, 0, Nothing, Nothing)
+                    Finally
+                        newFile.Close(0, Nothing, Nothing)
+                    End Try
                     Exit For
                 ElseIf (pdfctrl.Inst.ExportConverter(index).ID = "conv.exp.office.xlsx" And (documentType = "XLSX")) Then
                     converter = pdfctrl.Inst.ExportConverter(index)
@@ -166,8 +170,11 @@ Partial Public Class frmPDFEditor_X
 
                     Dim openFlags As Short = 8 Or 2048 Or 64 Or 3
                     Dim newFile = auxExtension.DefaultFileSys.OpenFile(name1, openFlags, Nothing, Nothing)
-                    converter.Convert(pdfctrl.Inst, PDFDoc, newFile, 0, params, Nothing, 0, Nothing, Nothing)
-                    newFile.Close(0, Nothing, Nothing)
+                    Try
+                        converter.Convert(pdfctrl.Inst, PDFDoc, newFile, 0, params, Nothing, 0, Nothing, Nothing)
+                    Finally
+                        newFile.Close(0, Nothing, Nothing)
+                    End Try
                     Exit For
                 ElseIf (pdfctrl.Inst.ExportConverter(index).ID = "conv.exp.office.pptx" And (documentType = "PPTX")) Then
                     converter = pdfctrl.Inst.ExportConverter(index)
@@ -178,8 +185,11 @@ Partial Public Class frmPDFEditor_X
 
                     Dim openFlags As Short = 8 Or 2048 Or 64 Or 3
                     Dim newFile = auxExtension.DefaultFileSys.OpenFile(name1, openFlags, Nothing, Nothing)
-                    converter.Convert(pdfctrl.Inst, PDFDoc, newFile, 0, params, Nothing, 0, Nothing, Nothing)
-                    newFile.Close(0, Nothing, Nothing)
+                    Try
+                        converter.Convert(pdfctrl.Inst, PDFDoc, newFile, 0, params, Nothing, 0, Nothing, Nothing)
+                    Finally
+                        newFile.Close(0, Nothing, Nothing)
+                    End Try
                     Exit For
 
                 End If
@@ -190,6 +200,7 @@ Partial Public Class frmPDFEditor_X
 
             ' The core document is closed before the result is opened in another program.
             PDFDoc.Close()
+            PDFDoc = Nothing
             ' Shell execution opens the file with whatever program is registered for its
             ' extension.
             Process.Start(New ProcessStartInfo(ExportedFileName) With {
@@ -200,6 +211,7 @@ Partial Public Class frmPDFEditor_X
             Return True
         Catch ex As Exception
             WaitDialogFormClose(True)
+            If PDFDoc IsNot Nothing Then PDFDoc.Close()
 
             ' The AUX extension turns the HRESULT into readable text for the log.
             Dim auxInst As IAUX_Inst = pdfctrl.Inst.GetExtension("AUX")
@@ -303,7 +315,7 @@ Partial Public Class frmPDFEditor_X
             annotRect.left = tPosition.x
             annotRect.bottom = tPosition.y
             annotRect.right = tPosition.x + sz.Width
-            annotRect.top = tPosition.y - sz.Height
+            annotRect.top = tPosition.y + sz.Height
 
             Dim stampFont As IPXC_Font = pdfctrl.Inst.ActiveDoc.CoreDoc.CreateNewFont("Arial", 0, 0)
 
