@@ -16,8 +16,8 @@ Partial Public Class frmPDFEditor_X
         End If
 
         ' frmOpVault is not added to the components container, so it has to be disposed here. This
-        ' block runs on both the disposing and the finalizer path.
-        If Not frmOpVault Is Nothing Then
+        ' block runs only on the disposing path.
+        If disposing AndAlso frmOpVault IsNot Nothing Then
             frmOpVault.Dispose()
         End If
         ' The base form is disposed last, after this form's own objects have been released.
@@ -354,6 +354,7 @@ Partial Public Class frmPDFEditor_X
     ''' </summary>
     Public Overloads Sub Dispose()
         Me.Dispose(True)
+        GC.SuppressFinalize(Me)
 
     End Sub
 
