@@ -136,7 +136,7 @@ Public Class frmPasswordProtectPDF
     Public Function IsPDFPasswordProtected() As Boolean
         Try
             Try
-                documentProcessor.LoadDocument(pdfFileSource)
+                documentProcessor.LoadDocument(New MemoryStream(File.ReadAllBytes(pdfFileSource)))
             Catch ex As Exception
                 WriteLog(ex.ToString)
                 documentProcessor.CloseDocument()
@@ -225,6 +225,12 @@ Public Class frmPasswordProtectPDF
         Catch ex As Exception
             WriteLog(ex.ToString)
             Return False
+        Finally
+            Try
+                If Not String.Equals(tempFile, finalFile, StringComparison.OrdinalIgnoreCase) AndAlso File.Exists(tempFile) Then File.Delete(tempFile)
+            Catch ex As Exception
+                WriteLog(ex.ToString)
+            End Try
         End Try
     End Function
 
