@@ -60,6 +60,7 @@ Partial Public Class frmPdfEditor
                 Dim i As Integer
                 Dim SourceFiles() As String
                 AxVSPDFEdit1.beginUpdate()
+                Try
                 For i = 1 To AxVSPDFEdit1.pageCount
                     ' Pages are numbered from 1, hence the loop runs 1 to pageCount.
                     AxVSPDFEdit1.CurrentPage = i
@@ -70,6 +71,7 @@ Partial Public Class frmPdfEditor
                     AxVSPDFEdit1.savePageAsBitmap(Path.GetTempPath() & "\Melranex\" + "pdfExp.bmp")
                     Application.DoEvents()
                     Dim bmpImage1 As New System.Drawing.Bitmap(Path.GetTempPath() & "\Melranex\pdfExp.bmp")
+                    Try
                     If Path.GetExtension(ofdlg.FileName).ToUpper(Cl_En) = ".TIFF" Then
                         ' For a TIFF target each page first goes to the temp folder as an
                         ' intermediate file. The file carries the .tiff name but JPEG-encoded
@@ -83,13 +85,21 @@ Partial Public Class frmPdfEditor
                     Else
                         ' Non-TIFF pages go beside the chosen file, with the page number inserted
                         ' before the extension.
-                        bmpImage1.Save(Path.GetDirectoryName(ofdlg.FileName) & "\" & Path.GetFileNameWithoutExtension(ofdlg.FileName) & i.ToString & Path.GetExtension(ofdlg.FileName), StrImgFormat)
+                        If Path.GetExtension(ofdlg.FileName).ToUpper(Cl_En) = ".ICO" Then
+                            saveAsIcon(bmpImage1, Path.GetDirectoryName(ofdlg.FileName) & "\" & Path.GetFileNameWithoutExtension(ofdlg.FileName) & i.ToString & Path.GetExtension(ofdlg.FileName))
+                        Else
+                            bmpImage1.Save(Path.GetDirectoryName(ofdlg.FileName) & "\" & Path.GetFileNameWithoutExtension(ofdlg.FileName) & i.ToString & Path.GetExtension(ofdlg.FileName), StrImgFormat)
+                        End If
                     End If
                     Application.DoEvents()
-                    bmpImage1.Dispose()
+                    Finally
+                        bmpImage1.Dispose()
+                    End Try
                 Next
-                AxVSPDFEdit1.endUpdate()
-                AxVSPDFEdit1.CurrentPage = intCur
+                Finally
+                    AxVSPDFEdit1.endUpdate()
+                    AxVSPDFEdit1.CurrentPage = intCur
+                End Try
                 If Path.GetExtension(ofdlg.FileName).ToUpper(Cl_En) = ".TIFF" Then
                     mergeTiffPages(SourceFiles, ofdlg.FileName)
                 End If
@@ -111,18 +121,21 @@ Partial Public Class frmPdfEditor
     ''' MultiFrame, each later file is appended with FrameDimensionPage, and a final Flush closes
     ''' the file. For example, 3 files give one Save, two SaveAdd calls in the loop, and one
     ''' flushing SaveAdd. This relies on assignEncoder having filled the shared codec and parameter
-    ''' sets. Any exception is written to the console and the function returns False.
+    ''' sets. Any exception is logged and shown to the user, and the function returns False.
     ''' </summary>
     Public Function mergeTiffPages(ByVal sourceFiles() As String, ByVal targetFile As String) As Boolean
 
         Dim success As Boolean = False
+        Dim primaryImage As System.Drawing.Image = Nothing
+        Dim addImage As System.Drawing.Image = Nothing
         Try
             ' Exit function if there is only one source image file specified since the
             ' merge can't occur
             If sourceFiles.Length = 1 Then
-                ' Copy file per corresponding parameters
-                File.Copy(sourceFiles(0), targetFile, True)
-                ' A single page needs no merge and skips the encoders entirely. The target is
+                ' Re-encode the single page as TIFF per corresponding parameters
+                primaryImage = System.Drawing.Image.FromFile(sourceFiles(0))
+                primaryImage.Save(targetFile, System.Drawing.Imaging.ImageFormat.Tiff)
+                ' A single page needs no merge and skips the shared encoder parameters. The target is
                 ' overwritten if it exists.
                 Return True
             End If
@@ -131,7 +144,7 @@ Partial Public Class frmPdfEditor
             Dim numSourceFiles As Integer = sourceFiles.Length
 
             ' Create an Image object to hold the primary image
-            Dim primaryImage = System.Drawing.Image.FromFile(sourceFiles(0))
+            primaryImage = System.Drawing.Image.FromFile(sourceFiles(0))
 
             ' Save primary image to output file with appropriate encoder and parameters
             primaryImage.Save(targetFile, tifImageCodecInfo, tifEncoderParametersPage1)
@@ -143,7 +156,7 @@ Partial Public Class frmPdfEditor
             ' Index 0 is already the primary image, so appending starts at 1.
             For i = 1 To numSourceFiles - 1
                 ' Create an Image object to hold each of the source images
-                Dim addImage = System.Drawing.Image.FromFile(sourceFiles(i))
+                addImage = System.Drawing.Image.FromFile(sourceFiles(i))
 
                 ' Add a page to the multiple tiff page
                 primaryImage.SaveAdd(addImage, tifEncoderParametersPageX)
@@ -166,12 +179,32 @@ Partial Public Class frmPdfEditor
 
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+            WriteLog(ex.ToString)
+            XtraMessageBox.Show(ex.Message, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Error)
             success = False
+        Finally
+            If addImage IsNot Nothing Then addImage.Dispose()
+            If primaryImage IsNot Nothing Then primaryImage.Dispose()
         End Try
 
         Return success
 
     End Function
+
+    Private Declare Auto Function DestroyIconHandle Lib "user32.dll" Alias "DestroyIcon" (ByVal hIcon As IntPtr) As Boolean
+
+    Private Sub saveAsIcon(ByVal bmp As System.Drawing.Bitmap, ByVal fileName As String)
+        Dim hIcon As IntPtr = bmp.GetHicon()
+        Try
+            Using ico As System.Drawing.Icon = System.Drawing.Icon.FromHandle(hIcon), fs As New FileStream(fileName, FileMode.Create)
+                ico.Save(fs)
+            End Using
+        Finally
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+                DestroyIconHandle(hIcon)
+            End If
+        End Try
+    End Sub
 
     Private Sub assignEncoder()
         ' encoderAssigned is set only after every object is built. If anything throws, the flag
@@ -325,7 +358,7 @@ Partial Public Class frmPdfEditor
                     objMain.cmdEditProfile.Image = My.Resources.editProfile
                     objMain.cmdEditProfile.ToolTip = My.Resources.Profile_Hint
                     objMain.ProfPropRightPanel.Show_lkpProfile = False
-                    If ProfileProperties1.dtProp.Rows.Count > 0 Then
+                    If objMain.ProfPropRightPanel.dtProp.Rows.Count > 0 Then
                         objMain.grpProfile.Text = My.Resources.PDFEditor_DocProfile & ": " & Replace(objMain.ProfPropRightPanel.dtProp.Rows(0).Item("ProfileName"), "&", "&&")
                     End If
                     objMain.ProfPropRightPanel.RightPanelProfile = True
@@ -494,9 +527,12 @@ Partial Public Class frmPdfEditor
                         End If
                         Me.UseWaitCursor = True
                         AxVSPDFEdit1.UseWaitCursor = True
-                        AxVSPDFEdit1.SaveEx(strfladrs, VSPDFEditorX.TxVSPDFSaveMode.saveDefault)
-                        AxVSPDFEdit1.UseWaitCursor = False
-                        Me.UseWaitCursor = False
+                        Try
+                            AxVSPDFEdit1.SaveEx(strfladrs, VSPDFEditorX.TxVSPDFSaveMode.saveDefault)
+                        Finally
+                            AxVSPDFEdit1.UseWaitCursor = False
+                            Me.UseWaitCursor = False
+                        End Try
                         ClickSaveButton = True
                         ' True overwrites an existing file at the chosen path.
                         File.Copy(strfladrs, strpath, True)
