@@ -30,13 +30,13 @@ Partial Public Class frmPdfEditor
             Dim left, top, right, bottom As Double
             objpdf.getBounds(left, top, right, bottom)
             Try
-                spnht.EditValue = Math.Round(bottom, 0)
+                spnht.EditValue = Math.Round(bottom - top, 0)
                 spnht.Enabled = True
             Catch ex As Exception
                 spnht.Enabled = False
             End Try
             Try
-                spnwd.EditValue = Math.Round(right, 0)
+                spnwd.EditValue = Math.Round(right - left, 0)
                 spnwd.Enabled = True
             Catch ex As Exception
                 spnwd.Enabled = False
@@ -158,7 +158,7 @@ Partial Public Class frmPdfEditor
                 clrFont.EditValue = decrypt_color(Hex(objtxt.fillColor))
                 clrFont.Enabled = True
             Catch ex As Exception
-                clrflclr.Enabled = False
+                clrFont.Enabled = False
             End Try
             Try
                 spnchrspc.EditValue = Math.Round(objtxt.charSpacing, 0)
@@ -185,8 +185,11 @@ Partial Public Class frmPdfEditor
                     ' The load is wrapped in beginUpdate and endUpdate so the editor redraws once
                     ' after the image changes.
                     AxVSPDFEdit1.beginUpdate()
-                    objImg.loadFromFile(ofd.FileName)
-                    AxVSPDFEdit1.endUpdate()
+                    Try
+                        objImg.loadFromFile(ofd.FileName)
+                    Finally
+                        AxVSPDFEdit1.endUpdate()
+                    End Try
                 End If
             End If
             ofd.Dispose()
@@ -373,12 +376,13 @@ Partial Public Class frmPdfEditor
             AxVSPDFEdit1.UseWaitCursor = True
             ' ClickSaveButton is set only when SaveEx returns without throwing.
             AxVSPDFEdit1.SaveEx(strfladrs, 1)
-            AxVSPDFEdit1.UseWaitCursor = False
-            Me.UseWaitCursor = False
             ClickSaveButton = True
         Catch ex As Exception
             DVCommon.ModMain.WriteLog(ex.ToString())
             If DVCommon.ModMain.show_error Then MessageBox.Show(ex.ToString())
+        Finally
+            AxVSPDFEdit1.UseWaitCursor = False
+            Me.UseWaitCursor = False
         End Try
     End Sub
     Private Sub btnprint_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnprint.ItemClick, tbtnPrint.ItemClick

@@ -283,7 +283,7 @@ Partial Public Class frmPdfEditor
                 objpdf = AxVSPDFEdit1.getSelectionObject()
                 If objpdf IsNot Nothing Then
                     AxVSPDFEdit1.beginUpdate()
-                    objpdf.setBounds(Me.spnx.EditValue, Me.spnY.EditValue, Me.spnwd.EditValue, Me.spnht.EditValue)
+                    objpdf.setBounds(Me.spnx.EditValue, Me.spnY.EditValue, Me.spnx.EditValue + Me.spnwd.EditValue, Me.spnY.EditValue + Me.spnht.EditValue)
                     AxVSPDFEdit1.endUpdate()
                 End If
             End If
@@ -304,7 +304,7 @@ Partial Public Class frmPdfEditor
             objpdf = AxVSPDFEdit1.getSelectionObject()
             If objpdf IsNot Nothing Then
                 AxVSPDFEdit1.beginUpdate()
-                objpdf.setBounds(Me.spnx.EditValue, Me.spnY.EditValue, Me.spnwd.EditValue, Me.spnht.EditValue)
+                objpdf.setBounds(Me.spnx.EditValue, Me.spnY.EditValue, Me.spnx.EditValue + Me.spnwd.EditValue, Me.spnY.EditValue + Me.spnht.EditValue)
                 AxVSPDFEdit1.endUpdate()
             End If
         Catch ex As Exception
