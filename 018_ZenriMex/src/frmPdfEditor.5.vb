@@ -135,10 +135,10 @@ Partial Public Class frmPdfEditor
     Private Sub btnzoomout_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnzoomout.ItemClick, tbtnzoomout2.ItemClick
         Try
             setViewTool_None()
-            ' Here Zoom is read before the mode switch, then lowered by 10. From 100 it becomes
+            ' Here Zoom is read after the mode switch, then lowered by 10. From 100 it becomes
             ' 90.
-            izoom = AxVSPDFEdit1.Zoom - 10
             AxVSPDFEdit1.ZoomMode = TxVSZoomMode.VSZM_ZOOM
+            izoom = AxVSPDFEdit1.Zoom - 10
             AxVSPDFEdit1.Zoom = izoom
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -498,6 +498,9 @@ Partial Public Class frmPdfEditor
 
         Try
 
+            If objfrmpswd IsNot Nothing Then
+                objfrmpswd.Dispose()
+            End If
             objfrmpswd = New frmPdfPswd()
             ' The new dialog starts with an empty box, so nothing typed earlier is offered again.
             objfrmpswd.Textbox1.Text = ""
