@@ -126,7 +126,7 @@ Partial Public Class frmPdfEditor
             End Select
             ' The three flags were stored as CBool text, "True" or "False", which is why they are
             ' compared to "TRUE" after upper-casing.
-            Dim strPosition() As String = e.Item.Tag.ToString.Split("~"c)
+            Dim strPosition() As String = e.Item.Tag.ToString.Split(New Char() {"~"c}, 5)
             Dim strText As String = strPosition(4).ToString
             If strPosition(1).ToString.ToUpper(Cl_En) = "TRUE" Then
                 If strPosition(2).ToString.ToUpper(Cl_En) = "TRUE" Then
@@ -218,8 +218,8 @@ Partial Public Class frmPdfEditor
     End Sub
 
     ''' <summary>
-    ''' This maps only single style values. A combined value such as 3 (bold plus italic) falls to
-    ''' Case Else and comes back Regular.
+    ''' Single style values map directly. A combined value such as 3 (bold plus italic) falls to
+    ''' Case Else and keeps its style flags.
     ''' </summary>
     Private Function GetFontStyle(ByVal intStyle As Integer) As FontStyle
         Try
@@ -235,7 +235,7 @@ Partial Public Class frmPdfEditor
                 Case 8
                     Return FontStyle.Strikeout
                 Case Else
-                    Return FontStyle.Regular
+                    Return CType(intStyle And 15, FontStyle)
             End Select
         Catch ex As Exception
             WriteLog(ex.ToString())
@@ -257,7 +257,7 @@ Partial Public Class frmPdfEditor
                     ot.fontName = fontDlg.Font.Name
                     ot.fontSize = fontDlg.Font.Size
                     ' The FontStyle enum is written back as its flag value, so Bold plus Italic is
-                    ' stored as 3, which GetFontStyle would later read as Regular.
+                    ' stored as 3, which GetFontStyle reads back as Bold plus Italic.
                     ot.fontStyle = fontDlg.Font.Style
                     AxVSPDFEdit1.endUpdate()
                     FillLocation_Size(AxVSPDFEdit1.getSelectionObject)
