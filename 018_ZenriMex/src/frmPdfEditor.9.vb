@@ -25,6 +25,7 @@ Partial Public Class frmPdfEditor
             If Not objpdf Is Nothing Then
                 ' Every property write goes between beginUpdate and endUpdate.
                 AxVSPDFEdit1.beginUpdate()
+                Try
                 ' Text objects keep their outline width on the object itself, while ellipses,
                 ' rectangles and paths hold it on a separate pen object.
                 If TypeOf objpdf Is VSPDFTextObj Then
@@ -37,7 +38,9 @@ Partial Public Class frmPdfEditor
                     objPen = objpdf.getPen
                     objPen.Width = Math.Round(spnPenWd.EditValue, 0)
                 End If
-                AxVSPDFEdit1.endUpdate()
+                Finally
+                    AxVSPDFEdit1.endUpdate()
+                End Try
             End If
         Catch ex As Exception
             ' Errors are always logged; the full exception text is shown only when show_error is
@@ -134,9 +137,12 @@ Partial Public Class frmPdfEditor
             objpdf = AxVSPDFEdit1.getSelectionObject
             If Not objpdf Is Nothing Then
                 AxVSPDFEdit1.beginUpdate()
-                ' Fill is set through the brush from getBrush, and only for ellipses, rectangles
-                ' and paths.
-                If TypeOf objpdf Is IVSPDFEllipseObj Or TypeOf objpdf Is IVSPDFRectangleObj Or TypeOf objpdf Is IVSPDFPathObj Then
+                ' Fill is set through the brush from getBrush for ellipses, rectangles and paths,
+                ' and directly as fillColor for text objects.
+                If TypeOf objpdf Is VSPDFTextObj Then
+                    Dim tobj As VSPDFTextObj = objpdf
+                    tobj.fillColor = ColorToUInteger(clrflclr.EditValue)
+                ElseIf TypeOf objpdf Is IVSPDFEllipseObj Or TypeOf objpdf Is IVSPDFRectangleObj Or TypeOf objpdf Is IVSPDFPathObj Then
                     Dim objBrush As IVSPDFSolidBrushObj
                     objBrush = objpdf.getBrush
                     objBrush.Color = ColorToUInteger(clrflclr.EditValue)
@@ -320,13 +326,14 @@ Partial Public Class frmPdfEditor
 
     Private Sub btnCropPage_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnCropPage.ItemClick, btnCrop.ItemClick
         Try
-            Dim frmPgs As New frmPDFCropPages(False)
+            Using frmPgs As New frmPDFCropPages(False)
             ' Cropping runs only when the dialog closes with OK; any other result leaves the pages
             ' as they are.
             If frmPgs.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' Margins are passed in the order top, left, bottom, right.
                 AxVSPDFEdit1.cropPages(frmPgs.strPageList, frmPgs.Topmargin, frmPgs.leftmargin, frmPgs.bottommargin, frmPgs.rightmargin)
             End If
+            End Using
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error Then
