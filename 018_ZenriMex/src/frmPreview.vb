@@ -175,6 +175,8 @@ Public Class frmPreview
                     Using fileStream As New IO.FileStream(strFilePath, IO.FileMode.Create, IO.FileAccess.Write)
                         e.FileContent.CopyTo(fileStream)
                     End Using
+                Else
+                    Exit Sub
                 End If
             Else
                 strFilePath = e.FilePath
