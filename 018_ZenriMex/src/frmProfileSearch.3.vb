@@ -21,6 +21,13 @@ Partial Public Class frmProfileSearch
         Try
             strPrevPropId = ""
 
+            If Not dttemp.Columns.Contains("ADD") Then
+                dttemp.Columns.Add("ADD", Type.GetType("System.Object"))
+            End If
+            If Not dttemp.Columns.Contains("MINUS") Then
+                dttemp.Columns.Add("MINUS", Type.GetType("System.Object"))
+            End If
+
             For Each dr In dttemp.Rows
                 If strPrevPropId <> "" Then
                     ' A later occurrence of the same property shows neither its name nor the plus
