@@ -4,6 +4,7 @@ Imports DevExpress.Utils
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraGrid
 Imports DVCommon
+Imports System.Linq
 
 Partial Public Class frmReportDisplay
     Inherits DevExpress.XtraEditors.XtraForm
@@ -17,18 +18,22 @@ Partial Public Class frmReportDisplay
         Try
             report1 = New XtraReport_Main
 
-            ' The tables and grid columns from the previous call are cleared first. Adding
+            ' The tables, grid columns and group summaries from the previous call are cleared first. Adding
             ' dtReports to ds1 while it is still in the set would throw, and clearing the columns
             ' lets the grid regenerate them for the new table's schema.
             ds1.Tables.Clear()
             gvReport.Columns.Clear()
+            gvReport.GroupSummary.Clear()
 
             Dim intDg As Integer = 0
             ' A single memo editor is registered with the grid and shared by every column in every
             ' case. Together with RowAutoHeight, it lets long names and locations wrap to several
             ' lines instead of being cut off.
-            Dim repLookupDocType1 As New RepositoryItemMemoEdit
-            Me.gdReport.RepositoryItems.Add(repLookupDocType1)
+            Dim repLookupDocType1 As RepositoryItemMemoEdit = Me.gdReport.RepositoryItems.OfType(Of RepositoryItemMemoEdit)().FirstOrDefault()
+            If repLookupDocType1 Is Nothing Then
+                repLookupDocType1 = New RepositoryItemMemoEdit
+                Me.gdReport.RepositoryItems.Add(repLookupDocType1)
+            End If
             gvReport.OptionsView.RowAutoHeight = True
 
             ' Every case follows the same order: set captions on dtReports, add it to ds1, bind
@@ -572,6 +577,7 @@ Partial Public Class frmReportDisplay
             ' and ReportCreation runs last on the finished report1.
             report1.PrintableComponentContainer1.PrintableComponent = gdReport
             ReportCreation()
+            Return report1
 
         Catch ex As Exception
             ' Exceptions are only logged and not rethrown, so the caller gets no error, and
