@@ -137,6 +137,7 @@ Partial Public Class frmReportWizard : Inherits DevExpress.XtraEditors.XtraForm
                 lblFrom.Enabled = False
                 lbldays.Enabled = False
                 lblflag.Enabled = False
+                imgCmbFlag.Enabled = False
                 cmbSize.Enabled = False
                 spnSize.Enabled = False
                 ' Both groups are cleared to -1 so a new report starts with neither the date range
