@@ -14,8 +14,8 @@ Partial Public Class frmReportWizard
     Inherits DevExpress.XtraEditors.XtraForm
 
     ''' <summary>
-    ''' Fills the three grids: properties loaded from the database, the 14 built-in document
-    ''' details, and the chosen columns. The chosen-columns table is created only when none exists
+    ''' Fills the three grids: properties loaded from the database and the 14 built-in document
+    ''' details, less any already chosen, and the chosen columns. The chosen-columns table is created only when none exists
     ''' yet, so choices made before a re-run are kept.
     ''' </summary>
     Private Sub DisplayColoumnChooser()
@@ -183,6 +183,9 @@ Partial Public Class frmReportWizard
                 End Select
             Next
 
+            RemoveChosenRows(dsAvailProp.Tables(0))
+            RemoveChosenRows(dsDefProp.Tables("DEFCOL"))
+
             Me.gvDefCol.Columns.Clear()
             ' The grid shows the table's DefaultView, so this sort sets the display order.
             dsDefProp.Tables("DEFCOL").DefaultView.Sort = "ORDERID"
@@ -214,16 +217,16 @@ Partial Public Class frmReportWizard
             repspn.MaxValue = 1000
             repspn.IsFloatValue = False
             Me.gvAssgProp.Columns("COL_WIDTH").ColumnEdit = repspn
-            Dim row_count As Integer = CInt(dsAssgProp.Tables("DEFCOL").AsEnumerable().Select(Function(N) N("ORDERID")).Max())
+            Dim row_count As Integer = CInt(dsAssgProp.Tables("DEFCOL").AsEnumerable().Where(Function(N) N.RowState <> DataRowState.Deleted).Select(Function(N) N("ORDERID")).Max())
 
             lkpSelectcolumns1.Properties.DataSource = dsAssgProp.Tables("DEFCOL")
-            lkpSelectcolumns1.Properties.PopulateColumns()
+            lkpSelectcolumns1.Properties.Columns.Clear()
             lkpSelectcolumns1.Properties.ValueMember = "PROPERTYID"
             lkpSelectcolumns1.Properties.DisplayMember = "FILE ATTRIBUTES"
             lkpSelectcolumns1.Properties.Columns.Add(New LookUpColumnInfo("FILE ATTRIBUTES"))
 
             lkpSelectcolumns2.Properties.DataSource = dsAssgProp.Tables("DEFCOL")
-            lkpSelectcolumns2.Properties.PopulateColumns()
+            lkpSelectcolumns2.Properties.Columns.Clear()
             lkpSelectcolumns2.Properties.ValueMember = "PROPERTYID"
             lkpSelectcolumns2.Properties.DisplayMember = "FILE ATTRIBUTES"
             lkpSelectcolumns2.Properties.Columns.Add(New LookUpColumnInfo("FILE ATTRIBUTES"))
@@ -235,6 +238,14 @@ Partial Public Class frmReportWizard
                 MessageBox.Show(ex.ToString)
             End If
         End Try
+    End Sub
+
+    Private Sub RemoveChosenRows(ByVal dtList As DataTable)
+        For Each listRow As DataRow In dtList.Select()
+            If dsAssgProp.Tables("DEFCOL").Select("PROPERTYID ='" & listRow("PROPERTYID").ToString.Replace("'", "''") & "'").Length > 0 Then
+                dtList.Rows.Remove(listRow)
+            End If
+        Next
     End Sub
 
     ''' <summary>
