@@ -17,9 +17,12 @@ Public Class frmRequestCheckIn
 
             Me.Text = strDVTitleClient & " - " & Me.Text
             ' The header shows the text before the last backslash of the checked-out user; a user
-            ' string with no backslash makes Substring throw, and the dialog then keeps its
-            ' designer text.
-            Me.lblHeader.Text = Me.lblHeader.Text & "<B> " & Me.strCheckedOutUser.Substring(0, Me.strCheckedOutUser.LastIndexOf("\")) & "</B>"
+            ' string with no backslash is shown whole.
+            If Me.strCheckedOutUser.LastIndexOf("\") < 0 Then
+                Me.lblHeader.Text = Me.lblHeader.Text & "<B> " & Me.strCheckedOutUser & "</B>"
+            Else
+                Me.lblHeader.Text = Me.lblHeader.Text & "<B> " & Me.strCheckedOutUser.Substring(0, Me.strCheckedOutUser.LastIndexOf("\")) & "</B>"
+            End If
             ' The label shows the path before the last ">", and FILEID later takes the part after
             ' it. For "Docs>Plan>42" the label reads "Docs>Plan" and FILEID is "42".
             Me.lblDocument.Text = Me.strDocumentPath.Substring(0, Me.strDocumentPath.LastIndexOf(">"))
