@@ -36,6 +36,7 @@ Public Class frmSaving
             gPath.AddArc(0, Me.Height - nRadius, nRadius, nRadius, 90, 90)
             gPath.CloseFigure()
             Me.Region = New System.Drawing.Region(gPath)
+            gPath.Dispose()
 
             'Hide the form from the taskbar
             Me.ShowInTaskbar = False
