@@ -35,7 +35,7 @@ Partial Public Class frmSearch
             ' Copies the first column of every search history row into the main window's search
             ' dropdown.
             For Each dr As DataRow In MainModule.dtfilesrch.Rows
-                MainModule.objMain.repmruSearch.Items.Add(dr(0).ToString())
+                If Not MainModule.objMain.repmruSearch.Items.Contains(dr(0).ToString()) Then MainModule.objMain.repmruSearch.Items.Add(dr(0).ToString())
             Next
         Catch ex As Exception
             WriteLog(ex.ToString)
