@@ -414,7 +414,7 @@ Partial Public Class frmSearch
                         If blnFromReport = False Then
                             dr("LOCATION") = strpath(1)
                         Else
-                            dr("LOCATION") = strpath(1).Substring(0, strpath(1).LastIndexOf("\"))
+                            dr("LOCATION") = If(strpath(1).LastIndexOf("\") >= 0, strpath(1).Substring(0, strpath(1).LastIndexOf("\")), strpath(1))
                         End If
                     End If
 
@@ -453,9 +453,8 @@ Partial Public Class frmSearch
                     dr("TYPE") = ""
 
                     If dstemp.Tables("FILE").Rows(ism).Item("FSIZE").ToString <> "" Then
-                        ' SIZE holds the raw byte count as Int32, limited to its range; DISPLAY
-                        ' SIZE is only text.
-                        dr("SIZE") = CInt(dstemp.Tables("FILE").Rows(ism).Item("FSIZE"))
+                        ' SIZE holds the raw byte count; DISPLAY SIZE is only text.
+                        dr("SIZE") = CLng(dstemp.Tables("FILE").Rows(ism).Item("FSIZE"))
                     End If
                     If dstemp.Tables("FILE").Rows(ism).Item("FFID").ToString.Substring(0, 2) = "FD" Then
                         dr("TAG") = "b"
@@ -504,7 +503,7 @@ Partial Public Class frmSearch
                     dr("SERIESID") = dstemp.Tables("FILE").Rows(ism).Item("SERIESID")
                     dr("SERIESNAME") = dstemp.Tables("FILE").Rows(ism).Item("SERIESNAME")
                     ' Document Paging of Files
-                    If dstemp.Tables("FILE").Rows(ism).Item("PAGECOUNTS").ToString <> "0" AndAlso dstemp.Tables("FILE").Rows(ism).Item("PAGECOUNTS").ToString <> "1" Then
+                    If Not IsDBNull(dstemp.Tables("FILE").Rows(ism).Item("PAGECOUNTS")) AndAlso dstemp.Tables("FILE").Rows(ism).Item("PAGECOUNTS").ToString <> "0" AndAlso dstemp.Tables("FILE").Rows(ism).Item("PAGECOUNTS").ToString <> "1" Then
                         dr("PAGECOUNT") = dstemp.Tables("FILE").Rows(ism).Item("PAGECOUNTS")
                         dr("PAGENO") = My.Resources.Page_cap + " 1/" & dstemp.Tables("FILE").Rows(ism).Item("PAGECOUNTS")
                     Else
