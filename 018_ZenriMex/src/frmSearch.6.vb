@@ -44,7 +44,7 @@ Partial Public Class frmSearch
                 ' double quotes, so they are added here. Example: doc* becomes '"doc*"'.
                 strcont = "(CONTAINS (F.DOCUMENT, '""" & strterm.Replace("'", "''") & """'))"
             ElseIf strterm.Contains("*") And strterm.StartsWith("""") And strterm.EndsWith("""") Then
-                strcont = "(CONTAINS (F.DOCUMENT, '" & strterm.Substring(1, strterm.Length - 2).Replace("'", "''") & "'))"
+                strcont = "(CONTAINS (F.DOCUMENT, '" & strterm.Replace("'", "''") & "'))"
             ElseIf strterm.ToUpperInvariant.Contains("W/") Then
                 ' A W/n token after the first word sets the distance for the whole list and is
                 ' never added as a term. If several appear, the last one wins, and without one the
@@ -61,6 +61,9 @@ Partial Public Class frmSearch
                             strlist = "(CONTAINS (F.DOCUMENT, 'NEAR((" & strm.Trim().Replace("'", "''")
                         End If
                     Else
+                        If strm.Trim = "" Then
+                            Continue For
+                        End If
                         If strm.Trim.ToUpperInvariant.StartsWith("W/") Then
                             Try
                                 ' An empty or non-numeric distance, such as a bare W/ or W/x,
