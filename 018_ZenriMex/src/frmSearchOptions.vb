@@ -20,6 +20,7 @@ Public Class frmSearchOptions
     ''' </summary>
     Dim dsAssgProp As DataSet = New DataSet
     Dim repchkAssign As RepositoryItemCheckEdit
+    Private blnSaved As Boolean = False
 
     Private Sub frmSearchOptions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -247,9 +248,9 @@ Public Class frmSearchOptions
                 Next
                 dsAssgProp.Tables(0).AcceptChanges()
             End If
-            ' Missing rows are added only when the table holds fewer rows than 11 plus the number
+            ' Missing rows are added only when the table holds fewer rows than 13 plus the number
             ' of properties.
-            If dsAssgProp.Tables(0).Rows.Count < (11 + dtprop.Rows.Count) Then
+            If dsAssgProp.Tables(0).Rows.Count < (13 + dtprop.Rows.Count) Then
                 ADD_ADDITIONAL_COLUMNS(dtprop)
             End If
             Call Set_Grid()
@@ -488,7 +489,7 @@ Public Class frmSearchOptions
             gvColumns.Columns(1).OptionsColumn.AllowEdit = False
             gvColumns.Columns(1).OptionsColumn.AllowMove = False
             gvColumns.Columns(1).OptionsColumn.AllowSize = False
-            gvColumns.Columns(1).OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.True
+            gvColumns.Columns(1).OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
             gvColumns.Columns("ORDERID").Visible = False
             gvColumns.Columns("ASSIGNED").VisibleIndex = 0
             gvColumns.Columns("ASSIGNED").ColumnEdit = repchkAssign
@@ -496,7 +497,7 @@ Public Class frmSearchOptions
             gvColumns.Columns("ASSIGNED").Width = 20
             gvColumns.Columns("ASSIGNED").OptionsColumn.AllowMove = False
             gvColumns.Columns("ASSIGNED").OptionsColumn.AllowSize = False
-            gvColumns.Columns("ASSIGNED").OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.True
+            gvColumns.Columns("ASSIGNED").OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error = True Then MsgBox(ex.ToString)
@@ -727,7 +728,7 @@ Public Class frmSearchOptions
                 r("PROPERTYID") = ipropertyid
                 r("FILE ATTRIBUTES") = fname
                 r("ORDERID") = IORDERID
-                r("ASSIGNED") = assigned
+                r("ASSIGNED") = gvColumns.GetRowCellValue(selectedRowIndex, "ASSIGNED")
                 dsAssgProp.Tables("DEFCOL").Rows.RemoveAt(selectedRowIndex)
                 dsAssgProp.Tables("DEFCOL").AcceptChanges()
                 dsAssgProp.Tables("DEFCOL").Rows.InsertAt(r, selectedRowIndex + 1)
@@ -901,6 +902,7 @@ Public Class frmSearchOptions
                 strBuilder = "INSERT INTO FOLDERSETTING (FOLDERID,USERID,PROPERTYID,SORTORDER,ORDERID) SELECT 'FD99999999', '" & strUserId & "','DC0000','',1"
             End If
             objDB.cmdExecuteNonQuery(strBuilder, Nothing, Nothing, Nothing, Nothing)
+            blnSaved = True
             Me.Close()
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -915,7 +917,9 @@ Public Class frmSearchOptions
             If blnIsAdmin Then
                 ' PerformClick runs the save handler synchronously. This user's settings are
                 ' therefore written before the procedure is called with this user's id.
+                blnSaved = False
                 btnSave.PerformClick()
+                If Not blnSaved Then Exit Sub
                 Dim arrParam As ArrayList = New ArrayList()
                 Dim arrVal As ArrayList = New ArrayList()
                 arrParam.Add("USERID")
