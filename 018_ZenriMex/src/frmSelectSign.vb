@@ -83,19 +83,23 @@ Public Class frmSelectSign
             ' which ends the caller's shrinking loop.
             If strsign = "sign" Then
                 sfont = CustomFont_selectSign.GetInstance(sfont.Name, fontsz, FontStyle.Regular)
-                Dim text_image As New Bitmap(400, 164)
-                ' Create graphics object for measuring and drawing.
-                Dim gr As Graphics = Graphics.FromImage(text_image)
-                gr.DrawString(txtSign.Text, sfont, Brushes.Black, 0, 0)
-                ' ToSize truncates the fractional width and height.
-                Return gr.MeasureString(txtSign.Text, sfont).ToSize
+                Using text_image As New Bitmap(400, 164)
+                    ' Create graphics object for measuring and drawing.
+                    Using gr As Graphics = Graphics.FromImage(text_image)
+                        gr.DrawString(txtSign.Text, sfont, Brushes.Black, 0, 0)
+                        ' ToSize truncates the fractional width and height.
+                        Return gr.MeasureString(txtSign.Text, sfont).ToSize
+                    End Using
+                End Using
             ElseIf strsign = "init" Then
                 sfont = CustomFont_selectSign.GetInstance(sfont.Name, fontsz, FontStyle.Regular)
-                Dim text_image As New Bitmap(300, 300)
-                ' Create graphics object for measuring and drawing.
-                Dim gr As Graphics = Graphics.FromImage(text_image)
-                gr.DrawString(txtInitials.Text, sfont, Brushes.Black, 0, 0)
-                Return gr.MeasureString(txtInitials.Text, sfont).ToSize
+                Using text_image As New Bitmap(300, 300)
+                    ' Create graphics object for measuring and drawing.
+                    Using gr As Graphics = Graphics.FromImage(text_image)
+                        gr.DrawString(txtInitials.Text, sfont, Brushes.Black, 0, 0)
+                        Return gr.MeasureString(txtInitials.Text, sfont).ToSize
+                    End Using
+                End Using
             End If
         Catch ex As Exception
             WriteLog(ex.ToString())
@@ -141,6 +145,7 @@ Public Class frmSelectSign
                     gr2.Clear(Color.FromArgb(0, 255, 255, 255))
                     gr2.DrawString(txtInitials.Text, sfont, Brushes.Black, 0, 0)
                     gr2.Flush()
+                    gr2.Dispose()
                     gr.Flush()
                     gr.Dispose()
                     Return text_image
@@ -181,6 +186,7 @@ Public Class frmSelectSign
                     gr2.Clear(Color.FromArgb(0, 255, 255, 255))
                     gr2.DrawString(txtSign.Text, sfont, Brushes.Black, 0, 0)
                     gr2.Flush()
+                    gr2.Dispose()
                     gr.Flush()
                     gr.Dispose()
                     Return text_image
@@ -258,7 +264,10 @@ Public Class frmSelectSign
                     ' Row indexes 0 to 9 match the ten rows created on load.
                     For a As Integer = 0 To 9
                         sfont = CustomFont_selectSign.GetInstance(fontcol(a), fontsizesig(a), FontStyle.Regular)
+                        Dim oldImg As Object = myTable.Rows(a)("Signature")
                         myTable.Rows(a)("Signature") = CreatepicviewerImage("Signatures")
+                        If oldImg Is imgsign Then imgsign = TryCast(myTable.Rows(a)("Signature"), System.Drawing.Image)
+                        If TypeOf oldImg Is IDisposable Then DirectCast(oldImg, IDisposable).Dispose()
                     Next
                     ' Commits the image edits so the rows are unchanged again, then repaints the
                     ' grid.
@@ -356,7 +365,10 @@ Public Class frmSelectSign
                         ' Every font is refreshed at a fixed 42 (84 after doubling), not at the
                         ' per-font sizes used on load.
                         sfont = CustomFont_selectSign.GetInstance(fontcol(a), 42, FontStyle.Regular)
+                        Dim oldImg As Object = myTable.Rows(a)("Initials")
                         myTable.Rows(a)("Initials") = CreatepicviewerImage("Initials")
+                        If oldImg Is imginitial Then imginitial = TryCast(myTable.Rows(a)("Initials"), System.Drawing.Image)
+                        If TypeOf oldImg Is IDisposable Then DirectCast(oldImg, IDisposable).Dispose()
                     Next
                     DirectCast(gdSelecSign.DataSource, DataTable).AcceptChanges()
                     gdSelecSign.Invalidate()
