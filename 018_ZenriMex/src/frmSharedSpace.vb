@@ -21,8 +21,8 @@ Public Class frmSharedSpace
         If mode = frmSharedSpace.SharedSpaceSaveMode.NewMode Then
             filefolderID = ffID.Replace("FD99999998♠", "")
         Else
-            ' In edit mode the file folder ID stays empty; that empty value is used for PR lookups
-            ' and saved as is.
+            ' In edit mode the callers pass no file folder ID, so it stays empty; that empty value
+            ' is used for PR lookups, and an edit does not save it.
             filefolderID = ""
         End If
         sharedSpaceID = ssid
@@ -79,7 +79,7 @@ Public Class frmSharedSpace
                 For i As Integer = 0 To CType(objSharedSpace.ACCESSRIGHTS.Length - 1, Integer)
                     ckhDocRights.Items.Item(i).CheckState = IIf(objSharedSpace.ACCESSRIGHTS(i).ToString = "Y", CheckState.Checked, CheckState.Unchecked)
                 Next
-                If objSharedSpace.EXPIRYDATE.ToString <> "" Then
+                If objSharedSpace.isExpire Then
                     ' Checked must be set before the date, because CheckedChanged overwrites the
                     ' date with today plus 30 days.
                     Me.chkExpiry.Checked = True
