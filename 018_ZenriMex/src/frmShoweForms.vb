@@ -145,6 +145,7 @@ Public Class frmShoweForms
             If frm.ShowDialog = DialogResult.OK Then
                 getEFormList()
             End If
+            frm.Dispose()
         Catch ex As Exception
             ModMain.WriteLog(ex.ToString)
             If ModMain.show_error Then
@@ -168,6 +169,7 @@ Public Class frmShoweForms
                     getEFormList()
                     Me.gvEForms.FocusedRowHandle = FocusedRowHandle
                 End If
+                frm.Dispose()
             End If
         Catch ex As Exception
             ModMain.WriteLog(ex.ToString)
