@@ -115,6 +115,7 @@ Public Class frmSignReq_AuditLog
             End If
         Catch ex As Exception
             WriteLogError(ModMain.LogLocation.DvJobService, ex)
+            XtraMessageBox.Show(ex.Message, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub Btnshowlog_Click(sender As Object, e As EventArgs) Handles btnshowlog.Click
@@ -159,7 +160,7 @@ Public Class frmSignReq_AuditLog
                 ' give "Ann, Bob". FILENAME takes the text after the last backslash of each path,
                 ' so "C:\docs\a.pdf" gives "a.pdf". Ordering puts the newest request first, with
                 ' its events in time order.
-                strSQL = " SELECT SH.CREATEDDATE, SH.USERNAME, SE.TOKENID,ACTIVITYDATE, IPADRESS, DEVICE,ACTIVITY, SR.RECIPIENTNAME , RECIPIENTS=STUFF((Select ', ' + SRe.RECIPIENTNAME FROM SIGNREQHISTORY_RECIPIENT SRe WHERE SR.TOKENID= Sre .TOKENID ORDER BY SRE.RECP_ORDER FOR XML PATH(''), TYPE).value('.[1]', 'nvarchar(max)'), 1, 2, '') ,
+                strSQL = " SELECT SH.CREATEDDATE, SH.USERNAME, SE.TOKENID,ACTIVITYDATE, IPADRESS, DEVICE,ACTIVITY, SR.RECIPIENTNAME , RECIPIENTS=STUFF((Select ', ' + SRe.RECIPIENTNAME FROM SIGNREQHISTORY_RECIPIENT SRe WHERE SE.TOKENID= Sre .TOKENID ORDER BY SRE.RECP_ORDER FOR XML PATH(''), TYPE).value('.[1]', 'nvarchar(max)'), 1, 2, '') ,
 FILENAME = (STUFF((SELECT ', ' + REVERSE( SUBSTRING(REVERSE(SF.FILENAMEPATH),1,CHARINDEX('\',REVERSE(SF.FILENAMEPATH))-1))  FROM SIGNREQHISTORY_FILEINFO SF WHERE SF.TOKENID= SH.TOKENID ORDER BY SF.TOKENID FOR XML PATH(''), TYPE).value('.[1]', 'nvarchar(max)'), 1, 2, '')) 
 From SIGNREQHISTORY_EVENTLOG SE
 Left OUTER JOIN SIGNREQHISTORY_RECIPIENT SR ON SE.TOKENID =SR.TOKENID And SE.RECIPIENTEMAILID =SR.RECIPIENTEMAILID 
