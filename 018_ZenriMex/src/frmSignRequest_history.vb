@@ -288,9 +288,6 @@ Public Class frmSignRequest_history
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         Try
-            ' This is set first, so the dialog still returns OK when saving fails and the error is
-            ' only logged.
-            Me.DialogResult = DialogResult.OK
             Dim boolchk As Boolean = False
             ' Turning expiry on or off always counts as a change. With the setting unchanged, a
             ' new date counts only if it is after today.
@@ -333,7 +330,10 @@ Public Class frmSignRequest_history
                 End If
                 tmpsign.UpdatePass_Expiry(objsignreq.TokenID)
             End If
+            ' This is set last, so the dialog returns OK only when saving succeeds.
+            Me.DialogResult = DialogResult.OK
         Catch ex As Exception
+            Me.DialogResult = DialogResult.None
             WriteLogError(LogLocation.Devexpress, ex)
         End Try
     End Sub
