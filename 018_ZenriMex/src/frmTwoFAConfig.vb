@@ -4,10 +4,11 @@ Imports DVCommon.ModMain
 Public Class frmTwoFAConfig
     Private Sub BtnReconfigure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReconfigure.Click
         Try
-            Dim objfrm As New frmTwoFAAuthApp(strUserId)
-            ' ShowDialog blocks until the authenticator dialog closes; this dialog stays open
-            ' afterwards.
-            objfrm.ShowDialog()
+            Using objfrm As New frmTwoFAAuthApp(strUserId)
+                ' ShowDialog blocks until the authenticator dialog closes; this dialog stays open
+                ' afterwards.
+                objfrm.ShowDialog()
+            End Using
         Catch ex As Exception
             WriteLogError(LogLocation.ErrorLogFile, ex)
         End Try
