@@ -23,12 +23,14 @@ Public Class frmUploadSign
                 ' any name ending in JPEG passes.
                 If Not ((OpenFileDialog1.FileName.ToUpper.EndsWith(".PNG")) Or OpenFileDialog1.FileName.ToUpper.EndsWith(".JPG") Or OpenFileDialog1.FileName.ToUpper.EndsWith("JPEG")) Then
                     XtraMessageBox.Show(Message("A487"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    bmp.Dispose()
                     Exit Sub
                 End If
                 ' The initials image must be exactly 100 by 100 pixels; any other size is rejected
                 ' and the previous preview is kept.
                 If Not bmp.Height = 100 Or Not bmp.Width = 100 Then
                     XtraMessageBox.Show(Message("A466"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    bmp.Dispose()
                     Exit Sub
                 Else
                     strinisign = OpenFileDialog1.FileName
@@ -50,6 +52,7 @@ Public Class frmUploadSign
                 ' The signature must be exactly 250 wide by 100 high.
                 If Not bmp.Height = 100 Or Not bmp.Width = 250 Then
                     XtraMessageBox.Show(Message("A467"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    bmp.Dispose()
                     Exit Sub
                 Else
                     strfilesign = OpenFileDialog1.FileName
