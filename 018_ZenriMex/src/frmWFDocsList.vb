@@ -244,9 +244,10 @@ Public Class frmWFDocsList
             ElseIf strAttachType = "REFDOCS" Then
                 FileOpenCommon(Me.dvAttachRefDoc.GetFocusedItem.AttachmentID, Me.dvAttachRefDoc.GetFocusedItem.AttachmentName, False, False)
             End If
-            DefaultCursorSB()
         Catch ex As Exception
             WriteLogError(LogLocation.General, ex)
+        Finally
+            DefaultCursorSB()
         End Try
     End Sub
 
