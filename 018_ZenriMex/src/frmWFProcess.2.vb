@@ -29,6 +29,11 @@ Partial Public Class frmWFProcess
     ''' </summary>
     Public Sub LoadFromBottomPanel(ByVal WFInstanceID As Integer)
         Try
+            ' The previous instance loses this user's viewer mark and is let go, so FormLoad does
+            ' not mark it again before loading the new one.
+            ViewedBytoProcess(False)
+            If objWFInstance IsNot Nothing Then objWFInstance.Dispose()
+            objWFInstance = Nothing
             ' Set before InitializeWFProcess because that method reads WFInstanceID for the
             ' participant control and the manager query.
             Me.WFInstanceID = WFInstanceID
@@ -227,7 +232,9 @@ Partial Public Class frmWFProcess
                         strLockBy = ""
                     End If
                     ShowProcessToolTip(String.Format(My.Resources.WFLockmsg, strLockBy))
+                    chkTakeOwnership.Properties.LockEvents()
                     chkTakeOwnership.Checked = False
+                    chkTakeOwnership.Properties.UnLockEvents()
                     chkTakeOwnership.Enabled = False
                     btnSave.Enabled = False
                 Else
