@@ -12,6 +12,7 @@ Partial Public Class frmWFProcess
 
 
     Private Sub FormLoad()
+        Dim objWF As Workflow = Nothing
         Try
             ViewedBytoProcess(True)
 
@@ -33,7 +34,7 @@ Partial Public Class frmWFProcess
             If objWFSteps IsNot Nothing Then objWFSteps.Dispose()
             objWFSteps = New WFSteps(objWFInstance.CurrentStep)
 
-            Dim objWF As New Workflow(objWFInstance.WFID)
+            objWF = New Workflow(objWFInstance.WFID)
             ' title is a format string, and the step name fills its {0} placeholder.
             Text = String.Format(title, objWFSteps.STEPNAME)
 
@@ -141,10 +142,11 @@ Partial Public Class frmWFProcess
 
             txtComments.Text = ""
 
-            objWF.Dispose()
         Catch ex As Exception
             WriteLogError(LogLocation.ProductionLog, ex)
 
+        Finally
+            If objWF IsNot Nothing Then objWF.Dispose()
         End Try
     End Sub
 
