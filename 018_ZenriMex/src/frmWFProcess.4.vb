@@ -82,6 +82,8 @@ Partial Public Class frmWFProcess
 
                     ' Cancel leaves before any signing or saving.
                     If objPasswordDialog.ShowDialog = Windows.Forms.DialogResult.Cancel Then
+                        objPasswordDialog.Dispose()
+                        wfAct.Dispose()
                         Exit Sub
                     End If
                     objPasswordDialog.Dispose()
@@ -99,6 +101,7 @@ Partial Public Class frmWFProcess
                                 If action.ActionBy = strUserId Then
                                     Dim strMsg As String = String.Format(Message("A458"), vbNewLine)
                                     If XtraMessageBox.Show(strMsg, strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+                                        wfAct.Dispose()
                                         Exit Sub
                                     Else
                                         Exit For
@@ -126,6 +129,7 @@ Partial Public Class frmWFProcess
                         If dtCert.Rows.Count <= 0 Then
 
                             XtraMessageBox.Show(Message("A407"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            wfAct.Dispose()
                             Exit Sub
 
                         End If
@@ -136,6 +140,7 @@ Partial Public Class frmWFProcess
                         If CInt(objDB.cmdExecuteScalar("SELECT COUNT(*) FROM SIGNATURE WHERE USERID ='" & SqlText(strUserId) & "'", False)) <= 0 Then
 
                             XtraMessageBox.Show(Message("A409"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            wfAct.Dispose()
                             Exit Sub
 
                         End If
@@ -153,6 +158,9 @@ Partial Public Class frmWFProcess
                         WaitCursor()
                         'Applying digital signature to document and check in
                         WaitDialogFrm(My.Resources.App_Processing, Nothing)
+                        Dim aPendingCheckin As CLSCHECKINCHECKOUT = Nothing
+                        Dim pendingCheckRow As DataRow = Nothing
+                        Dim strSignError As String = Nothing
 
                         Try
                             ' DocNames_Log ("♠"-separated) and DocIDs (comma-separated) are paired
@@ -208,6 +216,8 @@ Partial Public Class frmWFProcess
                                         Dim strPdfFileName = (objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.TemporaryPath, Nothing) & strFilePath)
 
                                         checkrow("PATH") = strDocStoragePath(0)
+                                        aPendingCheckin = aCheckin
+                                        pendingCheckRow = checkrow
 
                                         'Loading an existing PDF file
                                         Dim pdf As New GdPicturePDF
@@ -359,19 +369,30 @@ SkipCheckIn:
                                     checkrow = Nothing
                                     checktbl.Dispose()
                                     aCheckin = Nothing
+                                    aPendingCheckin = Nothing
                                 End If
                                 intFileCnt = intFileCnt + 1
                             Next
 
                             DefaultCursorSB()
                         Catch ex As Exception
-                            ' A failure while signing is only logged. The step is still delegated
-                            ' or completed below, so a step can finish with its documents
-                            ' unsigned.
+                            ' A failure while signing is logged, the current document's checkout
+                            ' is undone, and the step is neither delegated nor completed.
                             WriteLogError(Nothing, ex)
+                            DefaultCursorSB()
+                            strSignError = ex.Message
+                            If aPendingCheckin IsNot Nothing Then
+                                aPendingCheckin.UNDOCHECKOUT(pendingCheckRow, False)
+                            End If
                         Finally
                             WaitDialogFormClose(False)
                         End Try
+
+                        If strSignError IsNot Nothing Then
+                            XtraMessageBox.Show(Me, strSignError, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            wfAct.Dispose()
+                            Exit Sub
+                        End If
 
                     End If
 
