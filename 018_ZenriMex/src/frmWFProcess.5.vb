@@ -116,8 +116,8 @@ Partial Public Class frmWFProcess
             ' user continues with the following step.
             If wfTrans.Find(Function(m) m.TRANSID = TransID).TRANSOCCURSWHEN = TransOccursWhen.TransTo Then
                 If strStepID <> "" Then
-                    ' The check is Contains on the text that WF_GETUSERIDS returns.
-                    If objDB.cmdExecuteScalar("SELECT DBO.WF_GETUSERIDS('" & dvAttachNextParticipants.GetItemList.Replace("'", "''") & "', NULL, " & objWFInstance.ProcessID & ")", False).ToString.Contains(strUserId) Then
+                    ' The user must be one of the comma-separated IDs that WF_GETUSERIDS returns.
+                    If objDB.cmdExecuteScalar("SELECT DBO.WF_GETUSERIDS('" & dvAttachNextParticipants.GetItemList.Replace("'", "''") & "', NULL, " & objWFInstance.ProcessID & ")", False).ToString.Split(","c).Select(Function(s) s.Trim()).Contains(strUserId) Then
                         blnNext = True
                     End If
                 End If
@@ -324,6 +324,7 @@ Partial Public Class frmWFProcess
             If dtDueDt.DateTime <> objCurInstanceDetails.DueDate Then
                 Dim objWFInstanceDetails As New WFinstanceDetails
                 objWFInstanceDetails.UpdateDueDate(objCurInstanceDetails.ProcessID, dtDueDt.DateTime)
+                objCurInstanceDetails.DueDate = dtDueDt.DateTime
                 objWFInstanceDetails.Dispose()
                 objMain.mnuRefresh_ItemClick(Nothing, Nothing)
                 XtraMessageBox.Show(Message("W28"), strDVTitleClient, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
