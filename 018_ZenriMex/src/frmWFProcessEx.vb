@@ -141,7 +141,7 @@ Public Class frmWFProcessEx
         Try
             MainModule.LoadApplicationIcon(Me)
             ' The form caption is a format string. The step name is placed at {0} in FormLoad.
-            title = Me.Text
+            If title Is Nothing Then title = Me.Text
             FormLoad()
 
         Catch ex As Exception
@@ -296,7 +296,7 @@ Public Class frmWFProcessEx
                 pnlDocument.Visible = True
             End If
 
-            ShowProfile(objWFInstance.DocIDs.Substring(0, 10))
+            If objWFInstance.DocIDs <> "" Then ShowProfile(objWFInstance.DocIDs.Substring(0, 10))
 
             ' References documents
 
@@ -736,6 +736,7 @@ Public Class frmWFProcessEx
             If dtDueDt.DateTime <> objCurInstanceDetails.DueDate = True Then
                 objWFinstDtl = New MelranexBL.MelranexWorkflow.WFinstanceDetails()
                 objWFinstDtl.UpdateDueDate(objCurInstanceDetails.ProcessID, dtDueDt.DateTime)
+                objCurInstanceDetails.DueDate = dtDueDt.DateTime
                 objWFinstDtl.Dispose()
                 objWFinstDtl = Nothing
 
@@ -787,7 +788,7 @@ Public Class frmWFProcessEx
                 strCurrentUser = CType(objDB.cmdExecuteScalar("SELECT USERNAME FROM USERMASTER WHERE USERID=(SELECT INSTANCELOCKBY FROM WFINSTANCEMASTER WHERE INSTANCEID=" & InstanceID & ")", False), String)
                 If strCurrentUser = "-1" Then strCurrentUser = ""
 
-                If Not (strCurrentUser <> strUserName And Not blnIsAdmin) Then
+                If strCurrentUser <> strUserName And Not blnIsAdmin Then
                     blnResult = False
                 End If
             Else
@@ -846,9 +847,9 @@ Public Class frmWFProcessEx
             Else
                 vwInstLock = Convert.ToBoolean(strInstLock)
             End If
-            ' Locked and not admin gives a warning. Unlocked locks the instance to the current
-            ' user. Locked for an admin releases the lock.
-            If vwInstLock AndAlso Not blnIsAdmin Then
+            ' Locked by another user and not admin gives a warning. Unlocked locks the instance to
+            ' the current user. Locked for an admin or the lock holder releases the lock.
+            If vwInstLock AndAlso Not blnIsAdmin AndAlso CType(objDB.cmdExecuteScalar("SELECT INSTANCELOCKBY FROM WFINSTANCEMASTER WHERE INSTANCEID=" & WFInstanceID, False), String) <> strUserId Then
                 DevExpress.XtraEditors.XtraMessageBox.Show(Me, Message("W25"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             ElseIf Not vwInstLock Then
                 LockUnLockProcess(True, WFInstanceID)
@@ -1067,8 +1068,18 @@ Public Class frmWFProcessEx
     ''' <summary>
     ''' Opens the focused item of the list recorded in strLastContextMenuHolder.
     ''' </summary>
-    Private Sub dvAttachRefDoc_DoubleClickItem(ByVal e As System.EventArgs) Handles dvAttachRefDoc.DoubleClickItem, dvAttachDocs.DoubleClickItem
+    Private Sub dvAttachRefDoc_DoubleClickItem(ByVal e As System.EventArgs) Handles dvAttachRefDoc.DoubleClickItem
         Try
+            strLastContextMenuHolder = LastContextMenuHolder.dvAttachRefDoc
+            miView_ItemClick(Nothing, Nothing)
+        Catch ex As Exception
+            WriteLogError(LogLocation.Client, ex)
+        End Try
+    End Sub
+
+    Private Sub dvAttachDocs_DoubleClickItem(ByVal e As System.EventArgs) Handles dvAttachDocs.DoubleClickItem
+        Try
+            strLastContextMenuHolder = LastContextMenuHolder.dvAttachDocs
             miView_ItemClick(Nothing, Nothing)
         Catch ex As Exception
             WriteLogError(LogLocation.Client, ex)
