@@ -48,7 +48,7 @@ Partial Public Class frmWatchFolderFiling
 
                 For i As Integer = 0 To aryDirs.Count - 1
                     Dim strfilename As String = aryDirs(i).FullName
-                    Dim strfoldername, strsection, strdesc As String
+                    Dim strfoldername As String = Nothing, strsection As String = Nothing, strdesc As String = Nothing
                     Dim strdocid As String
                     ' If several FILEDETAILS rows share this path, the last one wins. If none
                     ' match, the folder, section and description stay Nothing.
@@ -89,7 +89,7 @@ Partial Public Class frmWatchFolderFiling
 
                 For j As Integer = 0 To aryfiles.Count - 1
                     Dim strfilename As String = aryfiles(j).FullName
-                    Dim strfoldername, strsection, strdesc As String
+                    Dim strfoldername As String = Nothing, strsection As String = Nothing, strdesc As String = Nothing
                     Dim strdocid As String
                     Dim catenodeList As Object = (From N In ProfPropWF.dsFl_Prof.Tables("FILEDETAILS") Select N Where N.Item("FILEPATH").Equals(aryfiles(j).FullName))
 
