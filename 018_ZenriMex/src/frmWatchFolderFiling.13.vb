@@ -112,7 +112,7 @@ Partial Public Class frmWatchFolderFiling
                         Invoke(ShowPanel, 1)
 
                         cts = New Threading.CancellationTokenSource()
-                        Await Task.Run(Function() GetAIData(listFilepath, cts.Token))
+                        Await GetAIData(listFilepath, cts.Token)
 
                         ' The Boolean from GetAIData is not checked, so these steps also run after
                         ' it returned False.
