@@ -164,12 +164,15 @@ Partial Public Class frmWatchFolderFiling
                 ' Every recursion level writes its subtotal here. The outermost call writes last,
                 ' so arrwf(ID) ends up holding the full count (5 in the example above). Only IDs
                 ' already in arrwf are updated.
-                If arrwf.Contains(ID) Then
-                    arrwf(ID) = GetTotalFiles
-                End If
-                ' RootNode holds the watch folder's FOLDERPATH, which is the node's WFPATH value,
-                ' so this finds the first-level node whose count changed.
-                trvWF.InvalidateNode(trvWF.FindNodeByFieldValue("WFPATH", RootNode))
+                Dim aTotal As Integer = GetTotalFiles
+                trvWF.BeginInvoke(New MethodInvoker(Sub()
+                                                        If arrwf.Contains(ID) Then
+                                                            arrwf(ID) = aTotal
+                                                        End If
+                                                        ' RootNode holds the watch folder's FOLDERPATH, which is the node's WFPATH value,
+                                                        ' so this finds the first-level node whose count changed.
+                                                        trvWF.InvalidateNode(trvWF.FindNodeByFieldValue("WFPATH", RootNode))
+                                                    End Sub))
                 Return GetTotalFiles
             Else
                 Return 0
@@ -211,6 +214,7 @@ Partial Public Class frmWatchFolderFiling
             End If
 
             trvWF.BeginUnboundLoad()
+            Try
             For i As Integer = 0 To objds.Tables(0).Rows.Count - 1
 
                 aTrvNode = trvWF.AppendNode(New Object() {objds.Tables(0).Rows(i).Item("FOLDERNAME").ToString}, parNode.Id, -1, -1, 26)
@@ -267,7 +271,7 @@ Partial Public Class frmWatchFolderFiling
 
                 ' A description row is added only when DESCRIPTION is non-empty. The table is
                 ' created on the first such row.
-                If objds.Tables(0).Rows(i).Item("DESCRIPTION") <> "" Then
+                If objds.Tables(0).Rows(i).Item("DESCRIPTION").ToString <> "" Then
                     If dtDesc_WFServer Is Nothing Then
                         dtDesc_WFServer = New DataTable
                         Dim WFIDColumn As New DataColumn("WFID", Type.GetType("System.String"))
@@ -289,8 +293,9 @@ Partial Public Class frmWatchFolderFiling
 
                 End If
             Next
-
-            trvWF.EndUnboundLoad()
+            Finally
+                trvWF.EndUnboundLoad()
+            End Try
             objds.Dispose()
 
 
