@@ -89,7 +89,7 @@ Partial Public Class frmWatchFolderFiling
                             Exit Sub
                         Else
                             trvFilingLoc.SetFocusedNode(tempnode)
-                            trvFilingLoc.FocusedNode.SetValue(0, Trim(Replace(strNametoValidate, "'", "''")))
+                            trvFilingLoc.FocusedNode.SetValue(0, Trim(strNametoValidate))
                             trvFilingLoc.OptionsBehavior.Editable = False
                             trvFilingLoc.Columns(1).OptionsColumn.AllowEdit = False
                             trvFilingLoc.Columns(0).OptionsColumn.AllowEdit = False
@@ -97,6 +97,7 @@ Partial Public Class frmWatchFolderFiling
                             objDB.cmdExecuteNonQuery("UPDATE FOLDERSTRUCTURE SET FOLDERNAME ='" & Trim(strNametoValidate.Replace("'", "''")) & "', FOLDERACCESSEDDATE =GETDATE()  WHERE FOLDERID='" & tempnode.GetDisplayText(1).ToString() & "'", Nothing, Nothing, Nothing, Nothing)
                             AddEvent(tempnode.GetDisplayText(1).ToString(), AuditEvent.Renamed, String.Format(My.Resources.AuditRemarks_FromTo, Trim(strOldObjName), Trim(strNametoValidate.Replace("'", "''"))), AuditAccess.Access, 2)
                             blnRename = False
+                            blnRename_trvFillingLoc = False
                         End If
                     Else
                         ' The root's PATH is "DV". Its name is kept in SERVERSETTINGS under
@@ -114,7 +115,7 @@ Partial Public Class frmWatchFolderFiling
                             If objDB.cmdExecuteScalar("SELECT COUNT(*) FROM FOLDERSTRUCTURE WHERE FOLDERHEADER='" & strFolderCode.ToString() & "' AND UPPER(FOLDERNAME) ='" & Trim(tempnode.GetDisplayText(0).Replace("'", "''").ToUpper) & "' AND FOLDERDELETEFLAG ='N' AND FOLDERID <> '" & Path.GetFileName(tempnode.GetDisplayText(1)) & "'", False) > 0 Then
                                 XtraMessageBox.Show(Me, Message("A23") & " " & tempnode.GetDisplayText(0) & " " & Message("A7"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 trvFilingLoc.SetFocusedNode(tempnode)
-                                trvFilingLoc.FocusedNode.SetValue(0, Trim(Replace(strNametoValidate, "'", "''")))
+                                trvFilingLoc.FocusedNode.SetValue(0, strOldObjName)
                                 trvFilingLoc.OptionsBehavior.Editable = True
                                 If Not blnthumbnail Then
                                     objMain.gvActiveView.OptionsSelection.InvertSelection = True
@@ -133,14 +134,14 @@ Partial Public Class frmWatchFolderFiling
                         If objMain.tcmain.TabPages(pageCount).Tag = tempnode.GetDisplayText(1) Then
                             objMain.tcmain.TabPages(pageCount).Text = strNametoValidate
                         End If
-                        If objMain.tcmain.TabPages(pageCount).Tag = Path.GetDirectoryName(tempnode.GetDisplayText(0)) Then
-                            EditHashTable(Path.GetFileName(Path.GetDirectoryName(tempnode.GetDisplayText(0))), True)
+                        If objMain.tcmain.TabPages(pageCount).Tag = Path.GetDirectoryName(tempnode.GetDisplayText(1)) Then
+                            EditHashTable(Path.GetFileName(Path.GetDirectoryName(tempnode.GetDisplayText(1))), True)
                         End If
                         If objMain.tcmain.TabPages(pageCount).Tag = "DV" Or objMain.tcmain.TabPages(pageCount).Tag = Path.GetDirectoryName(tempnode.GetDisplayText(1)) Then
                             For RowCount As Int16 = 0 To objMain.gvActiveView.DataRowCount - 1
                                 If Not IsDBNull(objMain.gvActiveView.GetRowCellValue(RowCount, "PATH")) Then
                                     If objMain.gvActiveView.GetRowCellValue(RowCount, "PATH") = tempnode.GetDisplayText(1) Then
-                                        objMain.gvActiveView.SetRowCellValue(RowCount, "NAME", Trim(Replace(strNametoValidate, "'", "''")))
+                                        objMain.gvActiveView.SetRowCellValue(RowCount, "NAME", Trim(strNametoValidate))
                                     End If
                                 End If
                             Next
