@@ -77,7 +77,7 @@ Partial Public Class frmWatchFolderFiling
                 trvFilingLoc.BeginUnboundLoad()
                 For js As Int32 = 0 To dsrFiling.Tables(0).Rows.Count - 1
                     ' Rows with this fixed FOLDERID are never added to the tree.
-                    If Not dsrFiling.Tables(0).Rows(js)("FOLDERID") = "FD99999998" Then
+                    If Not IsDBNull(dsrFiling.Tables(0).Rows(js)("FOLDERID")) AndAlso Not dsrFiling.Tables(0).Rows(js)("FOLDERID") = "FD99999998" Then
                         ' The owner of a row always sees it, and no LIST right is checked for it.
                         If Not strUserId = dsrFiling.Tables(0).Rows(js)("OWNERID") Then
                             ' arLstSec remembers security ids already granted LIST in this call,
@@ -447,7 +447,6 @@ Partial Public Class frmWatchFolderFiling
                         End If
                         Call GetWatchFolderDet(focNode)
                 End Select
-                DefaultCursorSB()
             End If
             'selected the first rows row 
             gvFiledata.FocusedRowHandle = 0
@@ -458,6 +457,8 @@ Partial Public Class frmWatchFolderFiling
             If show_error Then
                 MsgBox(ex.ToString)
             End If
+        Finally
+            DefaultCursorSB()
         End Try
     End Sub
 
