@@ -144,6 +144,7 @@ Partial Public Class frmWatchFolderFiling
         Dim strFilePath As String
         Dim strGrdPath As String
         Dim selectedRows As Int32()
+        Dim blnWaitShown As Boolean = False
 
         Try
 
@@ -193,6 +194,7 @@ Partial Public Class frmWatchFolderFiling
                             Return True
                         End If
                         WaitDialogFrm(Nothing, Nothing)
+                        blnWaitShown = True
                         For i = 0 To selectedRows.Length - 1
 
                             If Not (gvFiledata.GetRowCellValue(selectedRows(i), gvFiledata.Columns("PATH")) Is DBNull.Value) Then
@@ -241,6 +243,7 @@ Partial Public Class frmWatchFolderFiling
                         WaitDialogFormClose(True)
                     Else
                         WaitDialogFrm(Nothing, Nothing)
+                        blnWaitShown = True
                         strFilePath = trvWF.FocusedNode("WFPATH").ToString
                         strGrdPath = trvWF.FocusedNode("WFPATH")
                         Dim alcoltoupdate As New ArrayList
@@ -268,6 +271,9 @@ Partial Public Class frmWatchFolderFiling
             End If
 
         Catch ex As Exception
+            If blnWaitShown Then
+                WaitDialogFormClose(True)
+            End If
             WriteLog(ex.ToString)
             If DVCommon.show_error = True Then
                 MessageBox.Show(ex.ToString)
