@@ -27,7 +27,7 @@ Partial Public Class frmWatchFolderFiling
 
                     ' Filing by folder with the DV node focused gives no profile, so the fields
                     ' are cleared and filing stays disabled until a real folder is chosen.
-                    If rdgFiling.SelectedIndex = 0 And (trvFilingLoc.FocusedNode("PATH") = "DV") Then
+                    If rdgFiling.SelectedIndex = 0 AndAlso (trvFilingLoc.FocusedNode Is Nothing OrElse trvFilingLoc.FocusedNode("PATH") = "DV") Then
 
                         mruFlnmWF.Tag = ""
                         mruFlnmWF.Text = ""
@@ -132,7 +132,7 @@ Partial Public Class frmWatchFolderFiling
                         End If
 
                         ' Sections are loaded only for a real folder, never for the DV root.
-                        If ProfPropWF.FolderPath <> "DV" AndAlso ProfPropWF.FolderPath IsNot "" Then
+                        If ProfPropWF.FolderPath <> "DV" AndAlso ProfPropWF.FolderPath <> "" Then
                             GetSection_Batch(ProfPropWF.FolderPath)
                         End If
                     End If
@@ -146,6 +146,7 @@ Partial Public Class frmWatchFolderFiling
 
         Catch ex As Exception
             ' Errors are logged and not rethrown; they are shown only when show_error is set.
+            blnUpdating = False
             WriteLog(ex.ToString)
             If show_error = True Then
                 MessageBox.Show(ex.ToString)
@@ -291,7 +292,7 @@ Partial Public Class frmWatchFolderFiling
                     ProfPropWF.gdProfile.DataSource = ProfPropWF.dtProp
                 End If
 
-                If ProfPropWF.FolderPath <> "DV" AndAlso ProfPropWF.FolderPath IsNot "" Then
+                If ProfPropWF.FolderPath <> "DV" AndAlso ProfPropWF.FolderPath <> "" Then
                     GetSection_Batch(ProfPropWF.FolderPath)
                 End If
             End If
@@ -300,6 +301,7 @@ Partial Public Class frmWatchFolderFiling
             blnUpdating = False
 
         Catch ex As Exception
+            blnUpdating = False
             WriteLog(ex.ToString)
             If show_error = True Then
                 MsgBox(ex.ToString)
