@@ -101,7 +101,11 @@ Partial Public Class frmWatermarkPDF
             options.OwnerPasswordString = Guid.NewGuid().ToString()
             options.Algorithm = PdfEncryptionAlgorithm.AES128
             ' Save the protected PDF.      
-            processor.SaveDocument(file, New PdfSaveOptions() With {.EncryptionOptions = options})
+            Using output As New MemoryStream()
+                processor.SaveDocument(output, New PdfSaveOptions() With {.EncryptionOptions = options})
+                processor.CloseDocument()
+                System.IO.File.WriteAllBytes(file, output.ToArray())
+            End Using
         End Using
     End Sub
 
@@ -179,8 +183,11 @@ Partial Public Class frmWatermarkPDF
                 End Using
             End Using
             ' Save the result document.
-            pdfDocumentProcessor.SaveDocument(resultFileName)
-            pdfDocumentProcessor.CloseDocument()
+            Using output As New MemoryStream()
+                pdfDocumentProcessor.SaveDocument(output)
+                pdfDocumentProcessor.CloseDocument()
+                File.WriteAllBytes(resultFileName, output.ToArray())
+            End Using
             Return True
         Catch ex As Exception
             WriteLog(ex.ToString())

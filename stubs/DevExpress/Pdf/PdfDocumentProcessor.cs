@@ -93,6 +93,11 @@ namespace DevExpress.Pdf
             }
         }
 
+        public void SaveDocument(Stream stream)
+        {
+            SaveDocument(stream, null);
+        }
+
         public void SaveDocument(Stream stream, PdfSaveOptions options)
         {
             if (Document == null) throw new InvalidOperationException("No document is loaded.");
