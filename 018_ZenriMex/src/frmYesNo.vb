@@ -44,22 +44,28 @@ Public Class frmYesNo
                     ' The wait notice is owned by this form, and DoEvents lets it paint and
                     ' frmDelYesNo hide before the blocking delete starts.
                     objWait = New DevExpress.Utils.WaitDialogForm("", My.Resources.Deleting_FilesFolders & ControlChars.NewLine & My.Resources.App_PleaseWait, New Size(250, 80), Me)
-                    objWait.Owner = Me
-                    frmDelYesNo.Visible = False
-                    System.Windows.Forms.Application.DoEvents()
-                    objDeleteFileFolder = New clsDeleteFileFolders
-                    ' A .LNK entry only loses its CONTAINER row and is marked "T" in
-                    ' htSelectedRow; the target file or folder is left alone.
-                    If IO.Path.GetExtension(arrFileFolderNm(0)).ToUpper(Cl) = ".LNK" Then
-                        objDB.cmdExecuteNonQuery("DELETE FROM CONTAINER WHERE FILEID='" & Replace(CStr(arrFileFolderID(0)), "'", "''") & "'", Nothing, Nothing, Nothing, Nothing)
-                        htSelectedRow(arrFileFolderID(0)) = "T"
-                        blnDeleteFailed = False
-                    Else
-                        objDeleteFileFolder.Delete(arrFileFolderID(0))
-                    End If
-                    objMain.Activate()
-                    objWait.Close()
-                    objDeleteFileFolder = Nothing
+                    Try
+                        objWait.Owner = Me
+                        frmDelYesNo.Visible = False
+                        System.Windows.Forms.Application.DoEvents()
+                        objDeleteFileFolder = New clsDeleteFileFolders
+                        ' A .LNK entry only loses its CONTAINER row and is marked "T" in
+                        ' htSelectedRow; the target file or folder is left alone.
+                        If IO.Path.GetExtension(arrFileFolderNm(0)).ToUpper(Cl) = ".LNK" Then
+                            objDB.cmdExecuteNonQuery("DELETE FROM CONTAINER WHERE FILEID='" & Replace(CStr(arrFileFolderID(0)), "'", "''") & "'", Nothing, Nothing, Nothing, Nothing)
+                            htSelectedRow(arrFileFolderID(0)) = "T"
+                            blnDeleteFailed = False
+                        Else
+                            objDeleteFileFolder.Delete(arrFileFolderID(0))
+                        End If
+                        objMain.Activate()
+                        objWait.Close()
+                        objDeleteFileFolder = Nothing
+                    Catch
+                        objWait.Close()
+                        frmDelYesNo.Visible = True
+                        Throw
+                    End Try
                 Case "MULTIPLE"
                     DeleteFileFolder(arrFileFolderID, arrFileFolderNm, blnShowAgain)
             End Select
