@@ -247,6 +247,7 @@ Partial Public Class frmgdpict_scanner
                         ' Reaching here means the TWAIN state is 5 or lower. Under TWAIN that
                         ' means no transfer is pending, so the batch has ended and the user is
                         ' asked what comes next.
+                        oGdPictureImaging.TwainCloseSource()
                         Dim iresponse As Integer
                         Dim dlgScan As New frmdialogscan(ireverse, blndonescanning)
                         ' Later flags override earlier ones, so done beats reverse side and
