@@ -132,6 +132,7 @@ Partial Public Class frmFolderPropertyTemplate
                     LastUpdatedID = ""
                 End If
             End If
+            frmedittemp.Dispose()
 
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -154,6 +155,7 @@ Partial Public Class frmFolderPropertyTemplate
                             LastUpdatedID = ""
                         End If
                     End If
+                    frmedittemp.Dispose()
                 End If
             End If
 
