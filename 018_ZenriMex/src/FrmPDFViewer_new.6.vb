@@ -129,7 +129,7 @@ Partial Public Class FrmPDFViewer_new
                         Exit Function
                     End If
 
-                    objDB.cmdExecuteNonQuery("UPDATE CONTAINER SET FILENAME ='" & Trim(strnewfilename.Replace("'", "''")) & "', FILEACCESSEDDATE =GETDATE()  WHERE FILEID='" & strFileId.Replace("'", "''") & "'", Nothing, Nothing, Nothing, Nothing)
+                    objDB.cmdExecuteNonQuery("UPDATE CONTAINER SET FILENAME =N'" & Trim(strnewfilename.Replace("'", "''")) & "', FILEACCESSEDDATE =GETDATE()  WHERE FILEID='" & strFileId.Replace("'", "''") & "'", Nothing, Nothing, Nothing, Nothing)
 
                     AddEvent(strFileId, AuditEvent.Renamed, String.Format(My.Resources.AuditRemarks_FromTo, stroldfilename, strnewfilename), AuditAccess.Access, 2)
 

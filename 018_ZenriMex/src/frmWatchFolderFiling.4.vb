@@ -94,7 +94,7 @@ Partial Public Class frmWatchFolderFiling
                             trvFilingLoc.Columns(1).OptionsColumn.AllowEdit = False
                             trvFilingLoc.Columns(0).OptionsColumn.AllowEdit = False
                             trvFilingLoc.OptionsSelection.InvertSelection = True
-                            objDB.cmdExecuteNonQuery("UPDATE FOLDERSTRUCTURE SET FOLDERNAME ='" & Trim(strNametoValidate.Replace("'", "''")) & "', FOLDERACCESSEDDATE =GETDATE()  WHERE FOLDERID='" & tempnode.GetDisplayText(1).ToString() & "'", Nothing, Nothing, Nothing, Nothing)
+                            objDB.cmdExecuteNonQuery("UPDATE FOLDERSTRUCTURE SET FOLDERNAME =N'" & Trim(strNametoValidate.Replace("'", "''")) & "', FOLDERACCESSEDDATE =GETDATE()  WHERE FOLDERID='" & tempnode.GetDisplayText(1).ToString() & "'", Nothing, Nothing, Nothing, Nothing)
                             AddEvent(tempnode.GetDisplayText(1).ToString(), AuditEvent.Renamed, String.Format(My.Resources.AuditRemarks_FromTo, Trim(strOldObjName), Trim(strNametoValidate.Replace("'", "''"))), AuditAccess.Access, 2)
                             blnRename = False
                             blnRename_trvFillingLoc = False
@@ -122,7 +122,7 @@ Partial Public Class frmWatchFolderFiling
                                 End If
                                 Exit Sub
                             End If
-                            objDB.cmdExecuteNonQuery("UPDATE FOLDERSTRUCTURE SET FOLDERNAME ='" & Trim(strNametoValidate.Replace("'", "''")) & "', FOLDERACCESSEDDATE =GETDATE()   WHERE FOLDERID='" & Path.GetFileName(tempnode.GetDisplayText(1)) & "'", Nothing, Nothing, Nothing, Nothing)
+                            objDB.cmdExecuteNonQuery("UPDATE FOLDERSTRUCTURE SET FOLDERNAME =N'" & Trim(strNametoValidate.Replace("'", "''")) & "', FOLDERACCESSEDDATE =GETDATE()   WHERE FOLDERID='" & Path.GetFileName(tempnode.GetDisplayText(1)) & "'", Nothing, Nothing, Nothing, Nothing)
                             AddEvent(Path.GetFileName(tempnode.GetDisplayText(1)), AuditEvent.Renamed, String.Format(My.Resources.AuditRemarks_FromTo, Trim(strOldObjName), Trim(strNametoValidate.Replace("'", "''"))), AuditAccess.Access, 2)
                         End If
                         blnRename_trvFillingLoc = False
