@@ -29,6 +29,16 @@ Public Class FormsAMTests_AddSignature
     End Sub
 
     <Fact>
+    Public Sub ASavedSignatureIsStoredAsItsPngAlone()
+        Start()
+        Exec("DELETE FROM SIGNATURE WHERE USERID = 'UR0001'")
+        Save("Plain", "Jo Bloggs", False)
+        Dim png() As Byte = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT IMAGEFILE FROM SIGNATURE WHERE USERID = 'UR0001' AND SIGNNAME = 'Plain'", New ArrayList, New ArrayList, True), Byte())
+        ' (a PNG ends with its IEND chunk's check bytes)
+        Assert.Equal(New Byte() {&HAE, &H42, &H60, &H82}, png.Skip(png.Length - 4).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub ASignatureNeedsAName()
         Start()
         Using frm As New ZenriMex.frmAddSignature
