@@ -291,6 +291,7 @@ Partial Public Class frmgdpict_scanner
                         ' asking. Once the batch has ended, the user chooses whether to scan more,
                         ' scan the reverse side, or stop.
                         If oGdPictureImaging.TwainGetState <= TwainStatus.TWAIN_SOURCE_ENABLED Then
+                            oGdPictureImaging.TwainCloseSource()
                             Dim frmdialog As New frmdialogscan(ireverse, blndonescanning)
                             Dim DSresult As DialogResult
                             DSresult = frmdialog.ShowDialog()

@@ -378,6 +378,7 @@ Partial Public Class frmgdpict_scanner
                         ' scan the reverse side or stop. At 6 or above the loop runs again and
                         ' fetches the next image without asking.
                         If oGdPictureImaging.TwainGetState() < 6 Then
+                            oGdPictureImaging.TwainCloseSource()
                             frm = New frmdialogscan(ireverse, blndonescanning)
                             ' Later flags win: done overrides reverse side, which overrides scan
                             ' more. Closing the dialog with anything but OK counts as done.
@@ -676,6 +677,7 @@ Partial Public Class frmgdpict_scanner
 
 
                         If oGdPictureImaging.TwainGetState() < 6 Then
+                            oGdPictureImaging.TwainCloseSource()
                             frm = New frmdialogscan(ireverse, blndonescanning)
                             If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 If frm.blnscanmore = True Then

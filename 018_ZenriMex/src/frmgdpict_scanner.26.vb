@@ -211,6 +211,7 @@ Partial Public Class frmgdpict_scanner
                     ' acquires the next page without asking. At 5 or below the batch is over and
                     ' the user picks what happens next.
                     If oGdPictureImaging.TwainGetState <= 5 Then
+                        oGdPictureImaging.TwainCloseSource()
 
                         dialog = New frmdialogscan(ireverse, blndonescanning)
 

@@ -546,6 +546,7 @@ Partial Public Class frmgdpict_scanner
                     ' transfer, so the loop acquires again without asking. At 5 or below the batch
                     ' has ended and the user chooses whether to go on.
                     If oGdPictureImaging.TwainGetState <= 5 Then
+                        oGdPictureImaging.TwainCloseSource()
                         TotalPagecount()
 
                         Dim frmdialg As New frmdialogscan(ireverse, blndonescanning)

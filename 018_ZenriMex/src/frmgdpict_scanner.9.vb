@@ -458,6 +458,7 @@ Partial Public Class frmgdpict_scanner
                     ' directly. Once the state drops to source-enabled or lower, the batch is
                     ' finished and the user chooses what to do next.
                     If oGdPictureImaging.TwainGetState <= TwainStatus.TWAIN_SOURCE_ENABLED Then
+                        oGdPictureImaging.TwainCloseSource()
 
                         'page count message
                         TotalPagecount()
