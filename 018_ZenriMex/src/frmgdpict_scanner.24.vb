@@ -469,6 +469,17 @@ Partial Public Class frmgdpict_scanner
                                     Else
                                         oGdPictureImaging.TwainSetIndicators(True)
                                     End If
+                                    If blnApndFlg = True Then
+                                        If strsaveto.ToUpper(Cl_En).EndsWith("TIF") OrElse strsaveto.ToUpper(Cl_En).EndsWith("TIFF") Then
+                                            If cmbFileFormat.SelectedIndex = 0 Then
+                                                oGdPictureImaging.TwainSetPixelType(TwainPixelType.TwPT_BW)
+                                            End If
+                                        End If
+                                    Else
+                                        If cmbFileFormat.SelectedIndex = 0 Then
+                                            oGdPictureImaging.TwainSetPixelType(TwainPixelType.TwPT_BW)
+                                        End If
+                                    End If
                                 Else
                                     XtraMessageBox.Show(Message("A35"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     blnresponse = False
@@ -758,6 +769,17 @@ Partial Public Class frmgdpict_scanner
                                         oGdPictureImaging.TwainEnableDuplex(True)
                                     Else
                                         oGdPictureImaging.TwainEnableDuplex(False)
+                                    End If
+                                    If blnApndFlg = True Then
+                                        If strsaveto.ToUpper(Cl_En).EndsWith("TIF") OrElse strsaveto.ToUpper(Cl_En).EndsWith("TIFF") Then
+                                            If cmbFileFormat.SelectedIndex = 0 Then
+                                                oGdPictureImaging.TwainSetPixelType(TwainPixelType.TwPT_BW)
+                                            End If
+                                        End If
+                                    Else
+                                        If cmbFileFormat.SelectedIndex = 0 Then
+                                            oGdPictureImaging.TwainSetPixelType(TwainPixelType.TwPT_BW)
+                                        End If
                                     End If
                                 Else
                                     XtraMessageBox.Show(Message("A35"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
