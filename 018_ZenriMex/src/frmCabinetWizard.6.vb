@@ -111,7 +111,9 @@ Partial Public Class frmCabinetWizard
     Private Sub layoutIcon_CustomDrawCardFieldValue(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs) Handles layoutIcon.CustomDrawCardFieldValue
         Try
             If layoutIcon.IsRowSelected(e.RowHandle) Then
-                e.Graphics.DrawRectangle(New Pen(Color.Blue, 2), New Rectangle(e.Bounds.X - 2, e.Bounds.Y - 2, e.Bounds.Width + 4, e.Bounds.Height + 4))
+                Using pen As New Pen(Color.Blue, 2)
+                    e.Graphics.DrawRectangle(pen, New Rectangle(e.Bounds.X - 2, e.Bounds.Y - 2, e.Bounds.Width + 4, e.Bounds.Height + 4))
+                End Using
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)

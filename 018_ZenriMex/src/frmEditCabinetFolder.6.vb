@@ -346,7 +346,9 @@ Partial Public Class frmEditCabinetFolder
 
     Private Sub layoutIcon_CustomDrawCardFieldValue(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs) Handles layoutIcon.CustomDrawCardFieldValue
         If layoutIcon.IsRowSelected(e.RowHandle) Then
-            e.Graphics.DrawRectangle(New Pen(Color.Blue, 2), New Rectangle(e.Bounds.X - 2, e.Bounds.Y - 2, e.Bounds.Width + 4, e.Bounds.Height + 4))
+            Using pen As New Pen(Color.Blue, 2)
+                e.Graphics.DrawRectangle(pen, New Rectangle(e.Bounds.X - 2, e.Bounds.Y - 2, e.Bounds.Width + 4, e.Bounds.Height + 4))
+            End Using
         End If
     End Sub
 
