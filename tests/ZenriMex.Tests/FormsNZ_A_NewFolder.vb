@@ -23,6 +23,19 @@ Public Class FormsNZ_A_NewFolder
     End Sub
 
     <Fact>
+    Public Sub OverlongNameIsRefused()
+        StartClient()
+        Dim strCabinet As String = NewCabinet(Unique("Archive"))
+        Using frm As New ZenriMex.frmNewfolder(strCabinet, "", False, False)
+            frm.Show()
+            frm.txtName.Text = New String("x"c, ZenriMex.MainModule.maxFlFldrCharLen + 1)
+            frm.cmdSave.PerformClick()
+        End Using
+        Assert.Equal("0", Scalar("SELECT COUNT(*) FROM FOLDERSTRUCTURE WHERE FOLDERHEADER = @P", "P", strCabinet))
+        Assert.Contains(DVCommon.ModMain.Message("A720"), Messages)
+    End Sub
+
+    <Fact>
     Public Sub TemplateGivesTheFolderItsSubFolders()
         StartClient()
         Dim strCabinet As String = NewCabinet(Unique("Projects"))
