@@ -167,6 +167,7 @@ Partial Class frmPDFEditor_X
             If DocNotesWindow.Visible = True Then
                 ' Hiding the notes reuses the close handler, so both paths share the same layout
                 ' rules.
+                DocNotesWindow.Visible = False
                 DocNotesWindow_ControlClosed()
             Else
                 ' The dock panel is shown only when all three inner panels were hidden, checked
