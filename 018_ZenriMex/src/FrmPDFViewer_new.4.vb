@@ -165,7 +165,7 @@ Partial Public Class FrmPDFViewer_new
     ''' </summary>
     Public Sub CreateMenuCommand(ByVal cmdId As Integer, ByVal mnuname As String)
         Try
-            If uiInst.CmdManager Is Nothing Or uiInst.CmdManager.Cmds Is Nothing Then
+            If uiInst.CmdManager Is Nothing OrElse uiInst.CmdManager.Cmds Is Nothing Then
                 Exit Sub
             End If
             If mnuname = "Save_As" Then
