@@ -524,7 +524,11 @@ Partial Public Class frmPdfEditor
                 AxVSPDFEdit1.savePageAsBitmap(Path.GetTempPath & "\Melranex\PDFExp.bmp")
                 Application.DoEvents()
                 filename = New Drawing.Bitmap(Path.GetTempPath & "\Melranex\PDFExp.bmp")
-                filename.Save(sfldjpg.FileName, extens)
+                If fileExt = ".ICO" Then
+                    saveAsIcon(filename, sfldjpg.FileName)
+                Else
+                    filename.Save(sfldjpg.FileName, extens)
+                End If
                 Application.DoEvents()
                 ' GDI+ keeps the source file locked while the Bitmap is alive. It must be disposed
                 ' before the next export overwrites PDFExp.bmp.
