@@ -59,6 +59,7 @@ Partial Public Class frmPdfEditor
                 objpdf = AxVSPDFEdit1.getSelectionObject
                 If Not objpdf Is Nothing Then
                     AxVSPDFEdit1.beginUpdate()
+                    Try
                     If TypeOf objpdf Is VSPDFTextObj Then
                         Dim tobj As VSPDFTextObj = objpdf
                         tobj.strokePenWidth = Math.Round(spnPenWd.EditValue, 0)
@@ -67,7 +68,9 @@ Partial Public Class frmPdfEditor
                         objPen = objpdf.getPen
                         objPen.Width = Math.Round(spnPenWd.EditValue, 0)
                     End If
-                    AxVSPDFEdit1.endUpdate()
+                    Finally
+                        AxVSPDFEdit1.endUpdate()
+                    End Try
                 End If
             End If
         Catch ex As Exception
