@@ -21,4 +21,22 @@ Public Class FormsNZ_A_PasswordProtectPDF
             Assert.Equal(1, doc.PageCount)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub WatermarkLeavesNoUnprotectedCopyBesideIt()
+        Start()
+        Dim strFile As String = NewPdf("salaries")
+        Dim original() As Byte = IO.File.ReadAllBytes(strFile)
+        OnDialog("DialogForm") = Sub(f) f.DialogResult = DialogResult.Cancel
+        Using frm As New ZenriMex.frmPasswordProtectPDF(strFile)
+            Assert.False(frm.IsPDFPasswordProtected())
+            frm.Show()
+            frm.chkWatermark.Checked = True
+            frm.txtWatermark.Text = "CONFIDENTIAL"
+            frm.btnSaveAs.PerformClick()
+        End Using
+        Assert.NotEqual(original, IO.File.ReadAllBytes(strFile))
+        ' the watermarked copy made on the way is not left unprotected beside the file
+        Assert.Equal({strFile}, IO.Directory.GetFiles(IO.Path.GetDirectoryName(strFile)))
+    End Sub
 End Class
