@@ -221,8 +221,8 @@ Partial Public Class frmSearch
             End If
 
             myClsGrid.FillSearch(dtSearchTab)
-            ' The sort is reapplied from sortString after filling, whichever branch ran above.
-            dtSearchTab.DefaultView.Sort = "Tag," & sortString
+            ' The sort is reapplied after filling, using the same choice as above.
+            If dtSearchTab.Columns.Contains(treecol.Trim) Then dtSearchTab.DefaultView.Sort = "Tag," & sortString Else dtSearchTab.DefaultView.Sort = "Tag," & DefaultSortString
             Cursor.Current = Cursors.AppStarting
             blnSaveSearchEnable = True
             ' Close runs only after the results have been handed to FillSearch.
