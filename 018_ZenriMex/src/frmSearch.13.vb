@@ -27,9 +27,8 @@ Partial Public Class frmSearch
                     For index As Integer = 0 To rowcount
                         ' A property may not be both "Empty" and given a value, so any other row
                         ' with the same name and a real value stops the search. The focused row is
-                        ' skipped in this check.
-                        If index <> gvProfPropSearch.FocusedRowHandle AndAlso _
-                        (Not (gvProfPropSearch.GetRowCellValue(index, "PROPERTYVALUE").ToString = My.Resources.strEmpty) And _
+                        ' included in this check.
+                        If (Not (gvProfPropSearch.GetRowCellValue(index, "PROPERTYVALUE").ToString = My.Resources.strEmpty) And _
                         result.Contains(gvProfPropSearch.GetRowCellValue(index, "PROPERTYNAME").ToString)) Then
                             XtraMessageBox.Show(Me, MainModule.Message("A468"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Return
