@@ -259,8 +259,8 @@ Partial Public Class frmSearch
                             dr.Item("LOCATION") = strpath(1)
                         Else
                             ' For reports LOCATION drops its last "\" segment, so "A\B\C" gives
-                            ' "A\B". A part with no backslash throws here and ends the fill.
-                            dr.Item("LOCATION") = strpath(1).Substring(0, strpath(1).LastIndexOf("\"))
+                            ' "A\B". A part with no backslash is kept whole.
+                            dr.Item("LOCATION") = If(strpath(1).LastIndexOf("\") >= 0, strpath(1).Substring(0, strpath(1).LastIndexOf("\")), strpath(1))
                         End If
                     End If
 
