@@ -456,9 +456,9 @@ Partial Public Class clsGrid
                             Else
                                 newRow.Item("THUMBNAIL") = GetRetensionDocType2Image(32)
                             End If
-                            ' Any PAGECOUNTS other than "0" or "1", an empty one included, takes
-                            ' the multipage branch, e.g. 5 gives PAGENO "<caption> 1/5".
-                            If dsFile.Tables(0).Rows(i).Item("PAGECOUNTS").ToString <> "0" AndAlso dsFile.Tables(0).Rows(i).Item("PAGECOUNTS").ToString <> "1" Then
+                            ' Any PAGECOUNTS other than "0", "1" or a missing one takes the
+                            ' multipage branch, e.g. 5 gives PAGENO "<caption> 1/5".
+                            If Not IsDBNull(dsFile.Tables(0).Rows(i).Item("PAGECOUNTS")) AndAlso dsFile.Tables(0).Rows(i).Item("PAGECOUNTS").ToString <> "0" AndAlso dsFile.Tables(0).Rows(i).Item("PAGECOUNTS").ToString <> "1" Then
 
                                 If (blnthumbnail) Then
 
