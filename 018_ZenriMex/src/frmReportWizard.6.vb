@@ -779,7 +779,7 @@ Partial Public Class frmReportWizard
                         ' stored anywhere, so the cell does not show blank. It goes in at index 1,
                         ' ahead of "Empty".
                         Dim strval As String = gvProfPropSearch.GetRowCellValue(e.RowHandle, e.Column)
-                        If strval <> My.Resources.Search_Any And strval <> My.Resources.strEmpty And show_emptycondition() Then
+                        If strval <> My.Resources.Search_Any And strval <> My.Resources.strEmpty Then
                             ' The filter is an ADO.NET expression, so quotes are doubled the same
                             ' way as in SQL.
                             If ds.Tables("PROPVAL1").Select("PROPVAL='" & Replace(strval, "'", "''") & "'").Count = 0 Then
@@ -806,7 +806,7 @@ Partial Public Class frmReportWizard
                         replkupPropVal.CaseSensitiveSearch = False
                         replkupPropVal.HotTrackItems = True
                         replkupPropVal.NullText = ""
-                        replkupProperty.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoFilter
+                        replkupPropVal.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoFilter
                         replkupPropVal.ReadOnly = False
                         replkupPropVal.ShowFooter = False
                         replkupPropVal.ShowHeader = False
