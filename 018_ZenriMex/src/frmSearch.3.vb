@@ -296,6 +296,7 @@ Partial Public Class frmSearch
                     lblFrom.Enabled = False
                     lbldays.Enabled = False
                     lblflag.Enabled = False
+                    imgCmbFlag.Enabled = False
                     cmbSize.Enabled = False
                     Label4.Enabled = False
                     spnSize.Enabled = False
