@@ -78,8 +78,9 @@ Partial Public Class frmSignDocument
         Try
 
             ' InputPDF1 is closed before the thread is suspended, because the existing comment
-            ' notes that skipping it throws.
-            If thrsign IsNot Nothing Then
+            ' notes that skipping it throws. A close through the prompt below does this only once
+            ' the prompt is confirmed.
+            If blnclose = True AndAlso thrsign IsNot Nothing Then
                 If Not thrsign.ThreadState = ThreadState.Stopped Then
                     'Call the closedocument method here. otherwise it is throwing exception.
                     InputPDF1.CloseDocument()
@@ -121,6 +122,10 @@ Partial Public Class frmSignDocument
                     ' This is set before check-in or undo so that loadSignatureProps stops at its
                     ' next check instead of invoking into a closing form.
                     blnstopthreadSign = True
+                    If thrsign IsNot Nothing AndAlso Not thrsign.ThreadState = ThreadState.Stopped Then
+                        InputPDF1.CloseDocument()
+                        thrsign.Suspend()
+                    End If
                     If frm.rdoOption.SelectedIndex = 0 Then
                         ' save changes and undo check out.
                         Me.tbtnCheckIn_ItemClick(btnSave, Nothing)
@@ -273,7 +278,7 @@ Partial Public Class frmSignDocument
                         MyBase.Invoke(showdisplaySignPnl, My.Resources.PDFViewer_strstatus1)
                     ElseIf blnSignatureProperty = False Then
                         MyBase.Invoke(showdisplaySignPnl, My.Resources.PDFViewer_strstatus5)
-                    ElseIf blnSignatureProperty = False And blnDocCertificationProp = False Then
+                    ElseIf blnDocCertificationProp = False Then
                         MyBase.Invoke(showdisplaySignPnl, My.Resources.PDFViewer_strstatus3)
                     End If
                 End If
