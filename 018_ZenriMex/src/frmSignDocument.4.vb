@@ -449,6 +449,7 @@ Partial Public Class frmSignDocument
             Return
         Catch ex As Exception
             WriteLogError(LogLocation.Client, ex)
+            WaitDialogFormClose(True)
         Finally
             ' Runs on every exit, including the early Returns and exceptions, so the viewer is
             ' never left locked.
