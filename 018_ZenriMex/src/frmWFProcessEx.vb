@@ -1020,9 +1020,10 @@ Public Class frmWFProcessEx
                 FileOpenCommon(dvAttachRefDoc.GetFocusedItem.AttachmentID, dvAttachRefDoc.GetFocusedItem.AttachmentName, False, True)
             End If
 
-            DefaultCursorSB()
         Catch ex As Exception
             WriteLogError(LogLocation.Client, ex)
+        Finally
+            DefaultCursorSB()
         End Try
     End Sub
 
@@ -1037,9 +1038,10 @@ Public Class frmWFProcessEx
                 FileOpenCommon(dvAttachRefDoc.GetFocusedItem.AttachmentID, dvAttachRefDoc.GetFocusedItem.AttachmentName, True, False)
             End If
 
-            DefaultCursorSB()
         Catch ex As Exception
             WriteLogError(LogLocation.Client, ex)
+        Finally
+            DefaultCursorSB()
         End Try
     End Sub
 
