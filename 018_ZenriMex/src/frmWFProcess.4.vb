@@ -441,7 +441,7 @@ SkipCheckIn:
                     If wfTrans.Find(Function(m) m.TRANSID = SelectedTransID).TRANSOCCURSWHEN = MelranexBL.TransOccursWhen.OnFirstCompletion Then
                         If wfTrans.Find(Function(m) m.TRANSID = SelectedTransID).MOVESTOSTEP <> "" Then
                             Dim strUserIDs = objDB.cmdExecuteScalar("SELECT DBO.WF_GETUSERIDS('" & SqlText(dvAttachNextParticipants.GetItemList) & "', NULL, " & objWFInstance.ProcessID & ")", False)
-                            If strUserIDs.ToString.Contains(strUserId) Then
+                            If strUserIDs.ToString.Split(","c).Select(Function(s) s.Trim()).Contains(strUserId) Then
                                 blnConfirmTransaction = True
                             End If
                         End If
