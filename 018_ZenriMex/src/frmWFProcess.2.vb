@@ -270,7 +270,7 @@ Partial Public Class frmWFProcess
         Try
             LoadApplicationIcon(Me)
 
-            title = Me.Text
+            If title Is Nothing Then title = Me.Text
 
             Me.txtStepInstructions.BackColor = Me.BackColor
             Me.lbDocuments.ImageList = objMain.imglstmain
