@@ -130,6 +130,7 @@ Partial Public Class frmMain
                 Dim frmpswdprotectingpdf As frmWatermarkPDF = New frmWatermarkPDF(strpath)
                 ' Encrypted PDFs are not watermarked, and the action ends without a message.
                 If frmpswdprotectingpdf.IsPDFPasswordProtected Then
+                    frmpswdprotectingpdf.Dispose()
                     Return
                 End If
                 If frmpswdprotectingpdf.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -230,9 +231,11 @@ Partial Public Class frmMain
                 Dim frmpswdwatermarkingpdf As frmWatermarkPDF = New frmWatermarkPDF(strPDFPath)
 
                 If frmpswdwatermarkingpdf.IsPDFPasswordProtected() Then
+                    frmpswdwatermarkingpdf.Dispose()
                     Return
                 End If
                 frmpswdwatermarkingpdf.ShowDialog()
+                frmpswdwatermarkingpdf.Dispose()
 
             End If
 
