@@ -91,4 +91,15 @@ Public Class FormsNZ_PE_MainPdfJobs
             Assert.Equal(original, CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM FILEVERSION WHERE FILEID = '" & strId & "V0001'", False), Byte()))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub OptimizeSizeOfAPdfThatWillNotOpenGivesTheCheckoutBack()
+        Using w As New MainBWindow("Optimize")
+            Dim strId As String = w.AddDocument(Unique("Broken").Replace(" ", "_") & ".pdf", Text.Encoding.UTF8.GetBytes("not a PDF"))
+            w.ShowCabinet(1)
+            w.SelectDocument(strId)
+            w.Frm.popmnuOptimizeSize.PerformClick()
+            Assert.Equal("0|1", Scalar("SELECT COALESCE(CHECKOUTFLG, 0) || '|' || VERSIONS FROM CONTAINER WHERE FILEID = @I", "I", strId))
+        End Using
+    End Sub
 End Class
