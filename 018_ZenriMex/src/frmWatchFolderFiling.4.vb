@@ -280,6 +280,7 @@ Partial Public Class frmWatchFolderFiling
 
 
         Catch ex As Exception
+            blnUpdating = False
             WriteLog(ex.ToString())
             If DVCommon.show_error Then MessageBox.Show(ex.ToString())
         End Try
