@@ -176,7 +176,7 @@ Partial Public Class frmWatchFolderFiling
             'If FolderId is NULL then deleting the folder.so so don't have read permission 
             trvFilingLoc.BeginUnboundLoad()
             For js As Int32 = 0 To dsCabinetDet.Tables("FOLDERST").Rows.Count - 1
-                If Not dsCabinetDet.Tables(0).Rows(js)("FOLDERID") = "FD99999998" Then
+                If Not IsDBNull(dsCabinetDet.Tables(0).Rows(js)("FOLDERID")) AndAlso Not dsCabinetDet.Tables(0).Rows(js)("FOLDERID") = "FD99999998" Then
                     If Not strUserId = dsCabinetDet.Tables("FOLDERST").Rows(js)("OWNERID") Then
                         If Not arLstSec.Contains(dsCabinetDet.Tables(0).Rows(js)("SEID")) Then
                             Dim dr() As DataRow = dtSecurity.Select(String.Format("SECURITYID='{0}'", dsCabinetDet.Tables(0).Rows(js)("SEID")))
