@@ -75,6 +75,35 @@ Public Class FormsNZ_WF_WatchFolderFiling
         End Using
     End Sub
 
+    ' Two local watch folders whose description is null: the local root opened, both folders are listed under it.
+    <Fact>
+    Public Sub LocalWatchFoldersWithANullDescriptionAreAllListed()
+        Using w As New MainBWindow("Filing area")
+            Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "wf" & Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(strDir)
+            Dim ids As String() = {(800000000 + New Random().Next(99999999)).ToString, ""}
+            ids(1) = (CLng(ids(0)) + 1).ToString
+            For Each strWF As String In ids
+                Exec("INSERT INTO WATCHFOLDER (WFID, FOLDERNAME, FOLDERPATH, INCLUDESUBFOL, USERID, COMPUTERNAME, LOCAL_GLOBALWATCHFOLDER, KEEPORIGINALDATE, DELETEFROMSOURCE, DESCRIPTION) " &
+                     "VALUES (@W, @N, @P, 0, 'UR0001', @C, 0, 0, 0, NULL)", "W", strWF, "N", Unique("Scans"), "P", strDir, "C", ZenriMex.MainModule.strComputerName)
+            Next
+            w.Frm.tbtnFillingArea.PerformClick()
+            Dim frm As ZenriMex.frmWatchFolderFiling = Application.OpenForms.OfType(Of ZenriMex.frmWatchFolderFiling).Single
+            Try
+                Dim root As DevExpress.XtraTreeList.Nodes.TreeListNode = frm.trvWF.Nodes(0)
+                root.Expanded = True
+                Dim listed As String() = root.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Select(Function(n) CStr(n.Tag)).ToArray
+                Assert.Contains(ids(0), listed)
+                Assert.Contains(ids(1), listed)
+            Finally
+                frm.Close()
+                frm.Dispose()
+            End Try
+            Exec("DELETE FROM WATCHFOLDER WHERE WFID IN (@A, @B)", "A", ids(0), "B", ids(1))
+            IO.Directory.Delete(strDir, True)
+        End Using
+    End Sub
+
     ''' <summary>A click on the file of that name in the list, where its row is drawn.</summary>
     Private Shared Sub ClickRow(ByVal frm As ZenriMex.frmWatchFolderFiling, ByVal strName As String)
         Dim intRow As Integer = Enumerable.Range(0, frm.gvFiledata.RowCount).Single(Function(i) CStr(frm.gvFiledata.GetRowCellValue(i, "NAME")) = strName)
