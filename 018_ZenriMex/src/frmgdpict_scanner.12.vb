@@ -223,12 +223,12 @@ Partial Public Class frmgdpict_scanner
                 If ChkParameters(sender, ls) = False Then Exit Function
             ElseIf (sender Is btnBatImportSel) Then
                 Dim arr As ArrayList = New ArrayList
-                Dim DocSelected_row As DataRow
+                Dim DocSelected_row As DVImageViewer.DVViewer.DocDetails
                 arr = Me.dvScan.GetSelectedDocInfo
                 If arr.Count > 0 Then
 
                     For Each DocSelected_row In arr
-                        ls.Add(DocSelected_row("DOCID"))
+                        ls.Add(DocSelected_row.DocId)
 
                     Next
                     If ChkParameters(sender, ls) = False Then Exit Function
@@ -299,19 +299,22 @@ Partial Public Class frmgdpict_scanner
                     strOldPath(k) = strOldPath_1(k)
                 Next
 
+                Dim strMergePath As String = strScanFolderName & strfladrs
+                If ext.ToUpper(Cl_En) = ".PDF" Then strMergePath = strMergePath & ".TIFF"
                 If ext.ToUpper(Cl_En) = ".TIF" Or ext.ToUpper(Cl_En) = ".TIFF" Or ext.ToUpper(Cl_En) = ".PDF" Then
-                    ' The target is folder & name & ext & ".TIFF", so folder "C:\Scan\" and NAME
+                    ' For a TIFF target the merged file is folder & name & ext, the name recorded in
+                    ' FILEDETAILS. For a PDF target it is folder & name & ext & ".TIFF", so folder "C:\Scan\" and NAME
                     ' "Inv" with ext ".PDF" give "C:\Scan\Inv.PDF.TIFF". strScanFolderName must
                     ' end with a path separator, because nothing is inserted between folder and
                     ' name.
-                    oGdPictureImaging.TiffMergeFiles(strOldPath, strScanFolderName & strfladrs & ".TIFF", enmtfufformat)
+                    oGdPictureImaging.TiffMergeFiles(strOldPath, strMergePath, enmtfufformat)
                 End If
 
                 ' This blocks the UI thread for one second per document before the merged file is
                 ' reopened.
                 System.Threading.Thread.Sleep(1000)
                 oGdPictureImaging.TiffOpenMultiPageForWrite(False)
-                Dim img_1 As Integer = oGdPictureImaging.CreateGdPictureImageFromFile(strScanFolderName & strfladrs & ".TIFF")
+                Dim img_1 As Integer = oGdPictureImaging.CreateGdPictureImageFromFile(strMergePath)
 
 
                 If ext.ToUpper(Cl_En) = ".PDF" Then
@@ -319,6 +322,9 @@ Partial Public Class frmgdpict_scanner
                     ' to folder & strfladrs, for example "C:\Scan\Inv.PDF", since strfladrs
                     ' already ends in the extension.
                     oGdPictureImaging.PdfCreateFromMultipageTIFF(img_1, strScanFolderName & strfladrs, False, "", "", "", "", "Docsvault")
+                End If
+                If img_1 <> 0 Then
+                    oGdPictureImaging.ReleaseGdPictureImage(img_1)
                 End If
 
             Next
