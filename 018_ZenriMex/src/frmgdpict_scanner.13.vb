@@ -46,6 +46,7 @@ Partial Public Class frmgdpict_scanner
         btnBatImport.Enabled = False
         btnSimImport.Enabled = False
         btnBatImportSel.Enabled = False
+        Dim pdfDoc As GdPicturePDF = Nothing
         Try
             WaitCursor()
             WaitDialogFrm(My.Resources.App_Preparing_Data, Nothing)
@@ -57,7 +58,7 @@ Partial Public Class frmgdpict_scanner
             ' the queries below never meet a deleted row, which throws on access.
             dsscan.Tables("CHILD").AcceptChanges()
             dsscan.Tables("MASTER").AcceptChanges()
-            Dim pdfDoc As New GdPicturePDF
+            pdfDoc = New GdPicturePDF
             ' The license number is set on this PDF object before NewPDF is called for any
             ' document.
             pdfDoc.SetLicenseNumber("YOUR-GDPICTURE-LICENSE-KEY") ' for Melranex Version2.0
@@ -356,7 +357,8 @@ Partial Public Class frmgdpict_scanner
                         ' pages added so far are still saved below.
                         If docId Then
                             pdfDoc.AddImageFromGdPictureImage(docId, False, True)
-                            If Not (oGdPictureImaging.GetStat() = GdPictureStatus.OK) Then
+                            If Not (pdfDoc.GetStat() = GdPictureStatus.OK) Then
+                                oGdPictureImaging.ReleaseGdPictureImage(docId)
                                 Exit For
                             End If
                         End If
@@ -417,8 +419,8 @@ Partial Public Class frmgdpict_scanner
                 Next
                 If ext.ToUpper(Cl_En) = ".PDF" Then
                     Application.DoEvents()
-                    pdfDoc.SaveToFile(strScanFolderName & strfilenamepath)
                     pdfDoc.SetCreator("Melranex")
+                    pdfDoc.SaveToFile(strScanFolderName & strfilenamepath)
                     pdfDoc.CloseDocument()
                     intpageCount = 0
                     Application.DoEvents()
@@ -885,7 +887,12 @@ Partial Public Class frmgdpict_scanner
 
             If strfladrs.ToUpper(Cl_En).EndsWith("PDF") Then
                 Dim idocpagecnt As Integer = dsscan.Tables("CHILD").Rows.Count
-                If idocpagecnt < 1 Then Exit Sub
+                If idocpagecnt < 1 Then
+                    btnBatImport.Enabled = True
+                    btnSimImport.Enabled = True
+                    btnBatImportSel.Enabled = True
+                    Exit Sub
+                End If
 
                 ' The creator is read before the insert, so the OCR choice below follows the
                 ' existing file, not the added pages.
@@ -963,6 +970,9 @@ Partial Public Class frmgdpict_scanner
                 dvScan.ReleaseThumnailMemory()
                 Me.Close()
             Else
+                btnBatImport.Enabled = True
+                btnSimImport.Enabled = True
+                btnBatImportSel.Enabled = True
                 Exit Sub
             End If
         Catch ex As Exception
@@ -979,6 +989,7 @@ Partial Public Class frmgdpict_scanner
             blnscanProf = True
             DefaultCursorSB()
             iScan_OCR_apnd = -1
+            If pdfDoc IsNot Nothing Then pdfDoc.Dispose()
         End Try
     End Sub
 
