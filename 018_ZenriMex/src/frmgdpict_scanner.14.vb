@@ -78,19 +78,20 @@ Partial Public Class frmgdpict_scanner
     Private Sub fillproperty(Optional ByVal fldr As String = "", Optional ByVal blnsel As Boolean = False, Optional ByVal arrdocid1 As ArrayList = Nothing)
         Try
             If rdgScanner.SelectedIndex = 0 Then
-                ' In simple mode every PROPERTIES row is paired with every FILEDETAILS row, with
-                ' no DOCID match and no use of arrdocid1. Three files with four properties give
-                ' twelve rows.
+                ' In simple mode each FILEDETAILS row of a document in arrdocid1 (by ATTACH_ID, as
+                ' fillcontainer matches it) gets the PROPERTIES rows of that document (PROFCNT).
                 For Each rdr As DataRow In PropProfSim.dsFl_Prof.Tables("FILEDETAILS").Rows
-                    For Each rdrProperty As DataRow In PropProfSim.dsFl_Prof.Tables("PROPERTIES").Rows
-                        Dim rowfilemaster As DataRow = dsFile.Tables("FILEPROPERTIES").NewRow
-                        rowfilemaster("PROFILEID") = rdr("PROFILEID")
-                        rowfilemaster("PROPERTYID") = rdrProperty("PROPERTYID")
-                        rowfilemaster("PROPERTYVALUE") = rdrProperty("PROPERTYVALUE")
-                        rowfilemaster("SFILEPATH") = strScanFolderName & rdr("FILENAMEPATH")
-                        rowfilemaster("PARENTFOLDERPATH") = "\File"
-                        dsFile.Tables("FILEPROPERTIES").Rows.Add(rowfilemaster)
-                    Next
+                    If arrdocid1.Contains(rdr("ATTACH_ID")) Then
+                        For Each rdrProperty As DataRow In (From d In PropProfSim.dsFl_Prof.Tables("PROPERTIES") Where d.Field(Of Integer)("PROFCNT") = rdr.Item("ATTACH_ID") Select d)
+                            Dim rowfilemaster As DataRow = dsFile.Tables("FILEPROPERTIES").NewRow
+                            rowfilemaster("PROFILEID") = rdr("PROFILEID")
+                            rowfilemaster("PROPERTYID") = rdrProperty("PROPERTYID")
+                            rowfilemaster("PROPERTYVALUE") = rdrProperty("PROPERTYVALUE")
+                            rowfilemaster("SFILEPATH") = strScanFolderName & rdr("FILENAMEPATH")
+                            rowfilemaster("PARENTFOLDERPATH") = "\File"
+                            dsFile.Tables("FILEPROPERTIES").Rows.Add(rowfilemaster)
+                        Next
+                    End If
                 Next
                 Exit Sub
             End If
