@@ -47,6 +47,7 @@ Partial Public Class frmgdpict_scanner
                 ' dvScan.
                 If Main_image_id <> 0 Then
                     oGdPictureImaging.ReleaseGdPictureImage(Main_image_id)
+                    Main_image_id = 0
                     GdViewer1.CloseDocument()
                 End If
 
@@ -139,6 +140,10 @@ Partial Public Class frmgdpict_scanner
                         ' fields below have a page to read.
                         dvScan.MovePosition(DVImageViewer.DVViewer.MoveTo.FirstPage) 'firstpage()
                     ElseIf dvScan.GetFocusedDocInfo Is Nothing Then
+                        Exit Sub
+                    End If
+                    If dvScan.GetFocusedPageInfo Is Nothing Then
+                        tbtnPageView.Checked = False
                         Exit Sub
                     End If
                     ' Checking one view clears the other. The cleared button raises its own
