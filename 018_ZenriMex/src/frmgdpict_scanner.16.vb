@@ -154,7 +154,7 @@ Partial Public Class frmgdpict_scanner
                     strFLNmTmp = objNewScanSettings.cmbPrefix.SelectedIndex & "<"
                     strFLNmTmp += objNewScanSettings.txtFlNmText.Text & "<"
                     strFLNmTmp += objNewScanSettings.cmbSuffix.SelectedIndex & "<"
-                    strFLNmTmp += objNewScanSettings.cmbDateFormat.SelectedIndex
+                    strFLNmTmp &= objNewScanSettings.cmbDateFormat.SelectedIndex
                     drSetting(21) = strFLNmTmp
                     drSetting(22) = objNewScanSettings.spnAutoIncr.EditValue
                 Else
