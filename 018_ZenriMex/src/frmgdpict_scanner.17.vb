@@ -376,6 +376,7 @@ Partial Public Class frmgdpict_scanner
             End If
             blnstamp = True
             blnhighlight = False
+            blnerase = False
             GdViewer1.MouseMode = GdPicture.ViewerMouseMode.MouseModeAreaSelection
         Catch ex As Exception
             WriteLog(ex.ToString)

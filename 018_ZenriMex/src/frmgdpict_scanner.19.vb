@@ -334,6 +334,7 @@ Partial Public Class frmgdpict_scanner
             ' Highlight and stamp modes are exclusive here.
             blnhighlight = True
             blnstamp = False
+            blnerase = False
 
             tbtnHighlight.LargeGlyph = My.Resources.highlight_yellow
             ' In area-selection mode the user drags out the rectangle to highlight.
@@ -363,6 +364,7 @@ Partial Public Class frmgdpict_scanner
             tbtnHighlight.LargeGlyph = My.Resources.highlight_green
             blnhighlight = True
             blnstamp = False
+            blnerase = False
             GdViewer1.MouseMode = GdPicture.ViewerMouseMode.MouseModeAreaSelection
 
         Catch ex As Exception
