@@ -499,6 +499,7 @@ Partial Public Class frmgdpict_scanner
                             newfile = strScanFolderName & pageID & "\" & newfilename & ".png"
                             oGdPictureImaging.SaveAsPNG(imageID, strScanFolderName & pageID & "\" & newfilename & ".png")
                         End If
+                        oGdPictureImaging.ReleaseGdPictureImage(imageID)
                         ' Rows.Find needs a primary key on CHILD. A page id that is not found
                         ' returns Nothing, and the next line throws.
                         Dim drr As DataRow = dsscan.Tables("CHILD").Rows.Find(obj.PageId)
