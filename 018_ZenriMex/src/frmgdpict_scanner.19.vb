@@ -449,10 +449,13 @@ Partial Public Class frmgdpict_scanner
                         dtChanges.AcceptChanges()
 
                         Dim imageID As Integer = oGdPictureImaging.CreateGdPictureImageFromFile(newfile)
-                        ' If a page fails to load, the method returns at once. That page's change
-                        ' row is already added, and pages rotated before it are saved but not
-                        ' refreshed or serialised.
-                        If imageID = 0 Then Exit Sub
+                        ' If a page fails to load, its change row is removed and the page is
+                        ' skipped. The other pages of the selection carry on.
+                        If imageID = 0 Then
+                            dtChanges.Rows.Remove(dr)
+                            count = count + 1
+                            Continue While
+                        End If
 
 
                         oGdPictureImaging.Rotate(imageID, RotateFlipType.Rotate270FlipNone)

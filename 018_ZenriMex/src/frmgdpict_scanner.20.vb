@@ -77,11 +77,12 @@ Partial Public Class frmgdpict_scanner
                         dtChanges.Rows.Add(dr)
 
                         Dim i As Integer = oGdPictureImaging.CreateGdPictureImageFromFile(FileName)
-                        ' On a load failure the handler returns at once. This page's change row is
-                        ' already added, and UpdateImage, AcceptChanges and SerialiseDataset are
-                        ' not reached for any page of the selection.
+                        ' On a load failure this page's change row is removed and the page is
+                        ' skipped. The other pages of the selection carry on.
                         If i = 0 Then
-                            Exit Sub
+                            dtChanges.Rows.Remove(dr)
+                            c = c + 1
+                            Continue While
                         Else
 
                             oGdPictureImaging.Rotate(i, System.Drawing.RotateFlipType.Rotate90FlipNone)
