@@ -550,7 +550,7 @@ Partial Public Class frmgdpict_scanner
             Dim zoomTrackBar As ZoomTrackBarControl = CType(sender, ZoomTrackBarControl)
             ' The track bar value is a percentage: 150 becomes a zoom factor of 1.5.
             Me.GdViewer1.Zoom = zoomTrackBar.EditValue * 0.01
-            Me.GdViewer1.ZoomMode = ViewerZoomMode.ZoomModeHeightViewer
+            Me.GdViewer1.ZoomMode = ViewerZoomMode.vzmCustom
         Catch ex As Exception
             WriteLog(ex.ToString())
             If show_error Then MessageBox.Show(ex.ToString())
