@@ -412,7 +412,9 @@ Partial Public Class frmgdpict_scanner
             If Not cursorSize < 2 Then
                 g.FillEllipse(Brushes.White, 1F, 1F, cursorSize - 2, cursorSize - 2)
             End If
+            g.Dispose()
             Me.GdViewer1.Cursor = CreateCursor(tmpImg, False)
+            tmpImg.Dispose()
 
         Catch ex As Exception
             DVCommon.ModMain.WriteLog(ex.ToString)
@@ -523,7 +525,7 @@ Partial Public Class frmgdpict_scanner
                     End If
                     tmp_main_image_id = oGdPictureImaging.CreateClonedGdPictureImage(Main_image_id)
                     Dim trackctrl As DevExpress.XtraEditors.TrackBarControl = CType(sender, DevExpress.XtraEditors.TrackBarControl)
-                    Dim status As GdPicture.GdPictureStatus = oGdPictureImaging.SetGammaCorrection(tmp_main_image_id, CInt(trackctrl.EditValue))
+                    Dim status As GdPicture.GdPictureStatus = oGdPictureImaging.SetGammaCorrection(tmp_main_image_id, CInt(CType(e, DevExpress.XtraEditors.Controls.ChangingEventArgs).NewValue))
                     If status = 0 Then
                         GdViewer1.DisplayFromGdPictureImage(tmp_main_image_id)
                     End If
@@ -558,6 +560,7 @@ Partial Public Class frmgdpict_scanner
                         End If
                         Main_image_id = oGdPictureImaging.CreateClonedGdPictureImage(tmp_main_image_id)
                         oGdPictureImaging.ReleaseGdPictureImage(tmp_main_image_id)
+                        tmp_main_image_id = 0
                     End If
                     GdViewer1.DisplayFromGdPictureImage(Main_image_id)
                     'update dtChanges
