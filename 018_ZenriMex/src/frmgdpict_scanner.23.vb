@@ -60,6 +60,7 @@ Partial Public Class frmgdpict_scanner
                         If Main_image_id Then oGdPictureImaging.ReleaseGdPictureImage(Main_image_id)
                         Main_image_id = oGdPictureImaging.CreateClonedGdPictureImage(tmp_main_image_id)
                         oGdPictureImaging.ReleaseGdPictureImage(tmp_main_image_id)
+                        tmp_main_image_id = 0
                     End If
                     GdViewer1.DisplayFromGdPictureImage(Main_image_id)
 
@@ -107,6 +108,7 @@ Partial Public Class frmgdpict_scanner
                         If Main_image_id Then oGdPictureImaging.ReleaseGdPictureImage(Main_image_id)
                         Main_image_id = oGdPictureImaging.CreateClonedGdPictureImage(tmp_main_image_id)
                         oGdPictureImaging.ReleaseGdPictureImage(tmp_main_image_id)
+                        tmp_main_image_id = 0
                     End If
                     GdViewer1.DisplayFromGdPictureImage(Main_image_id)
 
@@ -171,18 +173,19 @@ Partial Public Class frmgdpict_scanner
         End Try
     End Sub
     ''' <summary>
-    ''' Unlike the brightness and contrast handlers, this commit does not first test Main_image_id.
+    ''' Like the brightness and contrast handlers, this commit first tests Main_image_id.
     ''' </summary>
     Private Sub rptbgreen_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles rptbgreen.Validating
         Try
 
-            If blnupdatingTracker = False Then
+            If blnupdatingTracker = False AndAlso Main_image_id Then
 
                 tbtnUndo.Enabled = True
                 If tmp_main_image_id Then
                     If Main_image_id Then oGdPictureImaging.ReleaseGdPictureImage(Main_image_id)
                     Main_image_id = oGdPictureImaging.CreateClonedGdPictureImage(tmp_main_image_id)
                     oGdPictureImaging.ReleaseGdPictureImage(tmp_main_image_id)
+                    tmp_main_image_id = 0
                 End If
                 GdViewer1.DisplayFromGdPictureImage(Main_image_id)
 
@@ -212,13 +215,14 @@ Partial Public Class frmgdpict_scanner
     Private Sub rptbblue_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles rptbblue.Validating
         Try
 
-            If blnupdatingTracker = False Then
+            If blnupdatingTracker = False AndAlso Main_image_id Then
 
                 tbtnUndo.enableD = True
                 If tmp_main_image_id Then
                     If Main_image_id Then oGdPictureImaging.ReleaseGdPictureImage(Main_image_id)
                     Main_image_id = oGdPictureImaging.CreateClonedGdPictureImage(tmp_main_image_id)
                     oGdPictureImaging.ReleaseGdPictureImage(tmp_main_image_id)
+                    tmp_main_image_id = 0
                 End If
                 GdViewer1.DisplayFromGdPictureImage(Main_image_id)
 
@@ -248,12 +252,13 @@ Partial Public Class frmgdpict_scanner
     Private Sub rptbred_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles rptbred.Validating
         Try
 
-            If blnupdatingTracker = False Then
+            If blnupdatingTracker = False AndAlso Main_image_id Then
                 tbtnUndo.Enabled = True
                 If tmp_main_image_id Then
                     If Main_image_id Then oGdPictureImaging.ReleaseGdPictureImage(Main_image_id)
                     Main_image_id = oGdPictureImaging.CreateClonedGdPictureImage(tmp_main_image_id)
                     oGdPictureImaging.ReleaseGdPictureImage(tmp_main_image_id)
+                    tmp_main_image_id = 0
                 End If
                 GdViewer1.DisplayFromGdPictureImage(Main_image_id)
 
