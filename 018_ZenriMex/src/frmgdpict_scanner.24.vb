@@ -236,7 +236,7 @@ Partial Public Class frmgdpict_scanner
                                     ' with non-digits there, throws, and the Catch below logs it.
                                     fileno = CInt(System.IO.Path.GetFileName(strfilename).Substring(8, icntpos - 8)) + 1
                                     sfile = "Etmpscan{0}"
-                                    strfilename = String.Format(sfile, fileno)
+                                    strfilename = strfilename.Substring(0, strfilename.LastIndexOf("\") + 1) & String.Format(sfile, fileno)
 
                                 End If
                                 ' Format index to file: 0 is TIFF CCITT4 (icompression 1), 1 and 2
@@ -282,7 +282,7 @@ Partial Public Class frmgdpict_scanner
                             Else
                                 Dim pd As DVImageViewer.DVViewer.PageDetails = PageIds.Item(PageIds.Count - 1)
                                 strDocid = pd.DocId
-                                iOrgOrderid = pd.OrderId
+                                If icnt = 1 Then iOrgOrderid = pd.OrderId
                                 ' With a highest page id of 40, the new page gets 41, and its
                                 ' folder under strScanFolderName is named 41.
                                 NewPageId = dvScan.GetMaxPageId() + 1
@@ -293,13 +293,14 @@ Partial Public Class frmgdpict_scanner
 
                                 dspages = dsscan.Tables("CHILD").AsEnumerable
                                 query1 = From PageD In dspages _
-                                     Where PageD.Item("DOCID") = strDocid _
+                                     Where PageD.Item("DOCID") = strDocid AndAlso PageD.Item("ORDERID") > iOrgOrderid _
                                      Order By PageD.Item("ORDERID") _
                                      Select PageD
                                 ' The query is sorted by ORDERID, so the first row holds the
-                                ' document's lowest ORDERID and the loop stops after reading it.
-                                ' With no CHILD rows for the document, iInsOrderid keeps its
-                                ' earlier value, 0 on the first pass.
+                                ' ORDERID of the next page after iOrgOrderid and the loop stops
+                                ' after reading it. With no later page in the document,
+                                ' iInsOrderid is iOrgOrderid + 1.
+                                iInsOrderid = iOrgOrderid + 1
                                 For Each row1 As DataRow In query1
                                     iInsOrderid = row1.Item("ORDERID")
                                     Exit For
@@ -331,9 +332,9 @@ Partial Public Class frmgdpict_scanner
                                         strfilename = strfilename & ".png"
                                         oGdPictureImaging.SaveAsPNG(m_imageid, strfilename)
                                 End Select
-                                ' The new page's ORDERID is the midpoint between the document's
-                                ' lowest ORDERID and the ORDERID of the last selected page. For
-                                ' example, lowest 1 and selected 4 give 2.5. ORDERID is a Double,
+                                ' The new page's ORDERID is the midpoint between the ORDERID of
+                                ' the last selected page, or of the page added before it, and the
+                                ' next page's ORDERID. For example, 4 and 5 give 4.5. ORDERID is a Double,
                                 ' so such a value fits between existing pages without renumbering
                                 ' them.
                                 iNewOrderid = (iInsOrderid + iOrgOrderid) / 2
@@ -632,7 +633,7 @@ Partial Public Class frmgdpict_scanner
                                 ' the rescan is written under a different name from the page's
                                 ' current file.
                                 ifileno = CInt(System.IO.Path.GetFileName(strfilename).Substring(8, iextnpos - 8)) + 1
-                                strfilename = String.Format("Etmpscan{0}", ifileno)
+                                strfilename = strfilename.Substring(0, strfilename.LastIndexOf("\") + 1) & String.Format("Etmpscan{0}", ifileno)
                             End If
                             Select Case cmbFileFormat.SelectedIndex
                                 Case 0
@@ -684,6 +685,8 @@ Partial Public Class frmgdpict_scanner
                             Changesrw("ACTION NAME") = My.Resources.Scanner_dtchanges_act_rescanreplace
                             dtChanges.Rows.Add(Changesrw)
                             SerialiseDataset()
+                        Else
+                            oGdPictureImaging.ReleaseGdPictureImage(m_imageid)
                         End If
 
 
