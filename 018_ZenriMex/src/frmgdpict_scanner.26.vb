@@ -258,7 +258,11 @@ Partial Public Class frmgdpict_scanner
                                 Else
                                     oGdPictureImaging.TwainEnableDuplex(0)
                                 End If
-                                oGdPictureImaging.TwainSetMultiTransfer(1)
+                                If cmbFileFormat.SelectedIndex > 2 Then
+                                    oGdPictureImaging.TwainSetMultiTransfer(0)
+                                Else
+                                    oGdPictureImaging.TwainSetMultiTransfer(1)
+                                End If
                                 If blnfeeder = True Then
                                     oGdPictureImaging.TwainSelectFeeder(1)
                                     oGdPictureImaging.TwainSetAutoFeed(1)
