@@ -568,6 +568,7 @@ Partial Public Class frmgdpict_scanner
                         Else
                             dlgrslt = 3
                         End If
+                        frmdialg.Dispose()
 
                         If dlgrslt <> 3 Then
                             blnresponse = True
@@ -727,12 +728,12 @@ Partial Public Class frmgdpict_scanner
             If arrids.Count > 0 Then
 
                 dvScan.DeletePages(arrids)
-                ' ipagecnt is reset to the CHILD row count. The next scan numbers its page folders
-                ' from there.
-                ipagecnt = dsscan.Tables("CHILD") _
+                ' ipagecnt never drops below the folder numbers already used. The next scan numbers
+                ' its page folders from there.
+                ipagecnt = Math.Max(ipagecnt, dsscan.Tables("CHILD") _
                     .AsEnumerable() _
                     .Select(Of Object)(Function(row) row.Field(Of Object)("PAGEID")) _
-                    .Count
+                    .Count)
 
                 If iTotCount <> pkChangeid Then
                     SerialiseDataset()
