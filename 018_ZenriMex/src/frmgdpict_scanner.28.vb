@@ -372,6 +372,8 @@ Partial Public Class frmgdpict_scanner
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error = True Then MessageBox.Show(ex.ToString)
+        Finally
+            If frmOpVault IsNot Nothing Then CType(frmOpVault, Form).Dispose()
         End Try
     End Sub
 
