@@ -241,6 +241,7 @@ Partial Public Class frmgdpict_scanner
                   ' Earlier entries that share this PKID belong to the same action and are flagged
                   ' too. The first active entry with another PKID names the snapshot (DSNAME) to
                   ' reload.
+                  strrxml = ""
                   For j = i - 1 To 0 Step -1
                     If dtChanges.Rows(j).Item(4) = 0 Then
                       If dtChanges.Rows(j).Item("PKID") = ubd_lkp Then
@@ -425,6 +426,7 @@ Partial Public Class frmgdpict_scanner
       If ilkpUnDo <> -1 Then
         Undo_LKP()
       End If
+      ilkpUnDo = -1
     Catch ex As Exception
       WriteLog(ex.ToString)
       If show_error Then MessageBox.Show(ex.ToString)
