@@ -143,10 +143,13 @@ Partial Public Class frmgdpict_scanner
     Private Sub tbtnApplyCrop_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbtnapplycrop.ItemClick
         Dim Arrpages As ArrayList
         Try
-            tbtnUndo.Enabled = True
             ' These are document (image) coordinates, kept in the form fields x1, y1, wd and ht1.
             GdViewer1.GetRectCoordinatesOnDocument(x1, y1, wd, ht1)
-            oGdPictureImaging.Crop(Main_image_id, x1, y1, wd, ht1)
+            If oGdPictureImaging.Crop(Main_image_id, x1, y1, wd, ht1) <> GdPictureStatus.OK Then
+                WriteLog("Crop not done")
+                Exit Sub
+            End If
+            tbtnUndo.Enabled = True
             ' The selection is cleared before the cropped image is shown, because its coordinates
             ' refer to the uncropped page.
             GdViewer1.ClearRect()
@@ -285,9 +288,9 @@ Partial Public Class frmgdpict_scanner
         Try
             ' SetBlns runs before the erase flag and mouse mode are set.
             SetBlns()
-            blnselectionerase = True
+            blnerase = True
             GdViewer1.Cursor = Me.DefaultCursor
-            GdViewer1.MouseMode = ViewerMouseMode.MouseModeAreaSelection
+            GdViewer1.MouseMode = ViewerMouseMode.MouseModeDefault
 
         Catch ex As Exception
             WriteLog(ex.ToString)
