@@ -41,6 +41,7 @@ Partial Public Class frmgdpict_scanner
                             ' download. File.Exists is not checked again afterwards, so the
                             ' language becomes active on the form's result alone.
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 ' The active language is set before the other choices are cleared.
                                 ' If removeChk_otherbtns_ocr throws, the Catch path returns False
@@ -81,6 +82,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("BULGARIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("BULGARIAN")
                                 removeChk_otherbtns_ocr(Language)
@@ -104,6 +106,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("CATALAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("CATALAN")
                                 removeChk_otherbtns_ocr(Language)
@@ -127,6 +130,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("CZECH")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("CZECH")
                                 removeChk_otherbtns_ocr(Language)
@@ -150,6 +154,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("CHINESE-SIMPLIFIED")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("CHINESE-SIMPLIFIED")
                                 removeChk_otherbtns_ocr(Language)
@@ -173,6 +178,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("CHINESE-TRADITIONAL")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("CHINESE-TRADITIONAL")
                                 removeChk_otherbtns_ocr(Language)
@@ -196,6 +202,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("CROATIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("CROATIAN")
                                 removeChk_otherbtns_ocr(Language)
@@ -219,6 +226,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("DANISH")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("DANISH")
                                 removeChk_otherbtns_ocr(Language)
@@ -242,6 +250,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("DANISH-FRAKTUR")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("DANISH-FRAKTUR")
                                 removeChk_otherbtns_ocr(Language)
@@ -265,6 +274,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("DUTCH")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("DUTCH")
                                 removeChk_otherbtns_ocr(Language)
@@ -288,6 +298,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("ENGLISH")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("ENGLISH").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -311,6 +322,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("FRAKTUR")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("FRAKTUR").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -334,6 +346,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("FRENCH")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("FRENCH").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -357,6 +370,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("GERMAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("GERMAN").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -380,6 +394,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("GREEK")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("GREEK")
                                 removeChk_otherbtns_ocr(Language)
@@ -403,6 +418,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("FINNISH")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("FINNISH")
                                 removeChk_otherbtns_ocr(Language)
@@ -426,6 +442,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("HEBREW")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("HEBREW")
                                 removeChk_otherbtns_ocr(Language)
@@ -449,6 +466,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("HINDI")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("HINDI")
                                 removeChk_otherbtns_ocr(Language)
@@ -472,6 +490,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("HUNGARIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("HUNGARIAN")
                                 removeChk_otherbtns_ocr(Language)
@@ -495,6 +514,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("INDONESIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("INDONESIAN")
                                 removeChk_otherbtns_ocr(Language)
@@ -518,6 +538,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("ITALIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("ITALIAN").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -541,6 +562,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("JAPANESE")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("JAPANESE")
                                 removeChk_otherbtns_ocr(Language)
@@ -564,6 +586,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("KOREAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("KOREAN").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -587,6 +610,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("LATVIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("LATVIAN").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -610,6 +634,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("LITHUANIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("LITHUANIAN").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -633,6 +658,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("NORWEGIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("NORWEGIAN").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -656,6 +682,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("POLISH")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("POLISH").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -679,6 +706,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("PORTUGUESE")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("PORTUGUESE").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -702,6 +730,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("ROMANIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("ROMANIAN")
                                 removeChk_otherbtns_ocr(Language)
@@ -725,6 +754,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("RUSSIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("RUSSIAN")
                                 removeChk_otherbtns_ocr(Language)
@@ -748,6 +778,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("SLOVAK")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("SLOVAK")
                                 removeChk_otherbtns_ocr(Language)
@@ -771,6 +802,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("SLOVAK-FRAKTUR")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("SLOVAK-FRAKTUR").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -794,6 +826,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("SLOVENIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("SLOVENIAN").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -817,6 +850,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("SPANISH")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("SPANISH").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -840,6 +874,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("SERBIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("SERBIAN").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -863,6 +898,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("SWEDISH")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("SWEDISH").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -886,6 +922,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("TAGALOG")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("TAGALOG").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -909,6 +946,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("THAI")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("THAI").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -931,6 +969,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("TURKISH")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("TURKISH").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -957,6 +996,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("UKRANIAN")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("UKRANIAN").ToString
                                 removeChk_otherbtns_ocr(Language)
@@ -980,6 +1020,7 @@ Partial Public Class frmgdpict_scanner
                         If ss = Windows.Forms.DialogResult.Yes Then
                             Dim frmDn_OCR As New frmDownloadOCR("Vietnamese")
                             Dim Download_OCR As DialogResult = frmDn_OCR.ShowDialog()
+                            frmDn_OCR.Dispose()
                             If Download_OCR = Windows.Forms.DialogResult.OK Then
                                 OCRLang = Tesseract_Dict("VIETNAMESE").ToString
                                 removeChk_otherbtns_ocr(Language)
