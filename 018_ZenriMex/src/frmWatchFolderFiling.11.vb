@@ -131,7 +131,7 @@ Partial Public Class frmWatchFolderFiling
             ptr = Marshal.AllocHGlobal(Marshal.SizeOf(tmp))
             Marshal.StructureToPtr(tmp, ptr, True)
             Dim icoPtr As IntPtr = CreateIconIndirect(ptr)
-            DestroyIcon(ptr)
+            Marshal.FreeHGlobal(ptr)
             DeleteObject(tmp.hbmMask)
             DeleteObject(tmp.hbmColor)
             cur = New Cursor(icoPtr)

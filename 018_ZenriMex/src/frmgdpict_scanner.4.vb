@@ -86,7 +86,7 @@ Partial Public Class frmgdpict_scanner
             Dim ptr As IntPtr = Marshal.AllocHGlobal(Marshal.SizeOf(tmp))
             Marshal.StructureToPtr(tmp, ptr, True)
             Dim cursorPtr As IntPtr = CreateIconIndirect(ptr)
-            DestroyIcon(ptr)
+            Marshal.FreeHGlobal(ptr)
             ' The icon holds its own copies, so these bitmap handles can be deleted.
             DeleteObject(tmp.hbmMask)
             DeleteObject(tmp.hbmColor)
