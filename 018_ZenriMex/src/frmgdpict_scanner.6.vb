@@ -100,9 +100,9 @@ Partial Public Class frmgdpict_scanner
 
                 ' This runs only when no section was preset and the form is not in append mode.
                 If section = "" And blnApndFlg = False Then
-                    ' Item(0) is SECTIONNAME. If several rows are flagged as default, the last one
-                    ' in ORDERID order wins.
-                    Dim expr = From myrd In dsSection.Tables(0) Where myrd.Item("DEFAULTSECTION") = 1 Select myrd.Item(0)
+                    ' Item(1) is SECTIONID, the lookup's value member; DEFAULTSECTION (a bit) reads as
+                    ' a Boolean. If several rows are flagged as default, the last one in ORDERID order wins.
+                    Dim expr = From myrd In dsSection.Tables(0) Where myrd.Item("DEFAULTSECTION") = True Select myrd.Item(1)
                     For Each rowVal As String In expr
                         section = rowVal
                     Next

@@ -8,7 +8,7 @@ Imports Xunit
 ' files the scanned document into the folder, a PDF of the pages in the viewer's order (J-018-AM19,
 ' AM24); a page turned (AM20) or deleted (AM21) in the thumbnails before the import; Zone OCR
 ' offers the missing data file of the language chosen in the OCR group's drop-down; the ribbon's
-' Scan settings makes a page template to split batches at (New..., frmNewADR), lists it and it is chosen in the drop-down.
+' Scan settings makes a page template to split batches at (New..., frmNewADR), lists it and it is chosen in the drop-down; the window opens on the cabinet's default section.
 Public Class FormsAMTests_Scan_Scanner
 
     ''' <summary>A folder of page pictures for the folder scanner, each of its own size, named in page order.</summary>
@@ -237,6 +237,35 @@ Public Class FormsAMTests_Scan_Scanner
         Finally
             CloseMain(frm)
             Directory.Delete(strDir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheScannerOpensOnTheDefaultSectionOfTheCabinet()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            ' a cabinet made in the wizard with one section (the first section added is the default)
+            Dim strName As String = Unique("Sectioned")
+            Using wiz As New ZenriMex.frmCabinetWizard
+                wiz.Show()
+                wiz.txtName.Text = strName
+                wiz.tabbctrlNew.SelectedTabPage = wiz.tabbctrlNew.TabPages.Cast(Of DevExpress.XtraTab.XtraTabPage).First(Function(p) p.Contains(wiz.cmdAddSection))
+                OnDialog("frmSection") = Later(Sub(f)
+                                                   Dim dlg = CType(f, ZenriMex.frmSection)
+                                                   dlg.txtSection.Text = "Invoices"
+                                                   dlg.btnAddSection.PerformClick()
+                                               End Sub)
+                wiz.cmdAddSection.PerformClick()
+                wiz.cmdFinish.PerformClick()
+            End Using
+            Dim strCab As String = Scalar("SELECT FOLDERID FROM FOLDERSTRUCTURE WHERE FOLDERNAME = @N AND FOLDERHEADER IS NULL", "N", strName)
+            Dim objSection As Object = Nothing
+            ShowFolder(frm, strCab)
+            OnScanner(Sub(scanner) objSection = CType(scanner.Controls.Find("lkpSimSection", True).First, DevExpress.XtraEditors.LookUpEdit).EditValue)
+            frm.tbtnScan.PerformClick()
+            Assert.Equal(Scalar("SELECT SECTIONID FROM SECTION WHERE FOLDERID = @F", "F", strCab).Trim, CStr(objSection).Trim)
+        Finally
+            CloseMain(frm)
         End Try
     End Sub
 
