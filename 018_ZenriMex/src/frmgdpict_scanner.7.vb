@@ -201,6 +201,7 @@ Partial Public Class frmgdpict_scanner
                                 Else
                                     blnres = 3
                                 End If
+                                frm.Dispose()
 
 
                                 If blnres <> 3 Then
@@ -265,8 +266,11 @@ Partial Public Class frmgdpict_scanner
 
                         End If
 
+                        oGdPictureImaging.ReleaseGdPictureImage(m_imageid)
+
                     Else
                         DevExpress.XtraEditors.XtraMessageBox.Show(Message("A35"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        blnresponse = False
                     End If
 
                 Loop Until blnresponse = False
@@ -292,14 +296,14 @@ Partial Public Class frmgdpict_scanner
             ' dsscan.GetType needs dsscan to be set already. If it is Nothing, the call throws,
             ' and all that follows is the log entry and the optional message.
             Dim serial As System.Xml.Serialization.XmlSerializer = New System.Xml.Serialization.XmlSerializer(dsscan.GetType)
-            Dim objStr As StreamReader = New StreamReader(path)
-            dsscan = CType(serial.Deserialize(objStr), DataSet)
-            ' The reader is closed before the folder is deleted, because an open handle on the XML
-            ' file would make the delete fail.
-            objStr.Close()
+            Using objStr As StreamReader = New StreamReader(path)
+                dsscan = CType(serial.Deserialize(objStr), DataSet)
+                ' The reader is closed once the XML file has been read.
+                objStr.Close()
+            End Using
             dscounter = 0
-            If Directory.Exists(strScanFolderName) Then
-                Directory.Delete(strScanFolderName, True)
+            If Directory.Exists(strScanFolderName + "\Scanner_sample") Then
+                Directory.Delete(strScanFolderName + "\Scanner_sample", True)
             End If
             Dim strscnFolderPath As String
             strscnFolderPath = strScanFolderName + "\Scanner_sample1"
