@@ -358,7 +358,7 @@ Partial Public Class frmgdpict_scanner
                         Dim strADRFl As String = strAdrFoldername
                         Dim strADRName As String = row("ADRNAME")
                         ' Single quotes are doubled so the id stays inside the SQL string literal.
-                        Dim Adrbyteini As Byte() = objDB.cmdExecuteScalar("SELECT ADRFILE FROM ADR WHERE ADRID='" & tmpAdrFl(0).Replace("'", "''") & "'", False)
+                        Dim Adrbyteini As Byte() = objDB.cmdExecuteScalar("SELECT ADRFILE FROM ADR WHERE ADRID='" & tmpAdrFl(0).Trim.Replace("'", "''") & "'", False)
 
                         ' The file is written under its ADRNAME, because GdPicture loads templates
                         ' from a file path.
