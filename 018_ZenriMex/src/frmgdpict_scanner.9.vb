@@ -257,6 +257,7 @@ Partial Public Class frmgdpict_scanner
                                     blnFrontBlank = False
                                     blnBackBlank = False
                                     blnBlankPage = False
+                                    ipagecountinScanDoc = 0
                                 End If
                             End If
                         ElseIf blnQRsep Then ' page interval separator
@@ -481,6 +482,7 @@ Partial Public Class frmgdpict_scanner
                         Else
                             choice = 3
                         End If
+                        objfrmDialogScan.Dispose()
 
                         If choice <> 3 Then
                             blnresponse = True
@@ -654,6 +656,7 @@ Partial Public Class frmgdpict_scanner
             tbtnSplitPgView.Enabled = False
             tbtnDeleteBlnkPg.Enabled = False
             tbtnSplit.Enabled = False
+            poptbtnSplit.Enabled = False
             tbtnReplaceRescan.Enabled = False
             tbtnDeskew.Enabled = False
             tbtnInsertRescan.Enabled = False
