@@ -49,7 +49,7 @@ Partial Public Class frmMain
 
             ' A shared-space folder whose header id is "-1" gets no task button and resets the
             ' form.
-            If objMain.trvExplorer.FocusedNode.Tag = "SHAREDSPACE" AndAlso gvActiveView.GetRowCellValue(gvActiveView.GetSelectedRows(0), "ID").ToString.StartsWith("FD") Then
+            If objMain.trvExplorer.FocusedNode IsNot Nothing AndAlso objMain.trvExplorer.FocusedNode.Tag = "SHAREDSPACE" AndAlso gvActiveView.SelectedRowsCount > 0 AndAlso gvActiveView.GetRowCellValue(gvActiveView.GetSelectedRows(0), "ID").ToString.StartsWith("FD") Then
                 If GetHeaderID(gvActiveView.GetRowCellValue(gvActiveView.GetSelectedRows(0), "ID").ToString()) = "-1" Then
                     picNewTask.Enabled = False
                     SetMainForm()
@@ -57,7 +57,7 @@ Partial Public Class frmMain
                 End If
             End If
 
-            If objMain.trvExplorer.FocusedNode.Tag = "MWFD" AndAlso gvActiveView.GetRowCellValue(gvActiveView.GetSelectedRows(0), "ID").ToString.StartsWith("FD") Then
+            If objMain.trvExplorer.FocusedNode IsNot Nothing AndAlso objMain.trvExplorer.FocusedNode.Tag = "MWFD" AndAlso gvActiveView.SelectedRowsCount > 0 AndAlso gvActiveView.GetRowCellValue(gvActiveView.GetSelectedRows(0), "ID").ToString.StartsWith("FD") Then
                 If GetHeaderID(gvActiveView.GetRowCellValue(gvActiveView.GetSelectedRows(0), "ID").ToString()) = "-1" Then
                     picNewTask.Enabled = False
                     SetMainForm()
@@ -258,16 +258,16 @@ Partial Public Class frmMain
                             Dim mthumbnaild As Byte() = createthumbnailDevexpress(CStr(gvActiveView.GetRowCellValue(gvActiveView.GetSelectedRows(0), "PATH")), WT, HT, pagecount, 1)
                             If mthumbnaild IsNot Nothing Then
                                 pictbtmpanel.Image = ShowThumbnails(mthumbnaild)
-                                ' The selected row handle is also used as the row index into
-                                ' ActiveTable.
-                                Dim dr = ActiveTable.Rows(gvActiveView.GetSelectedRows(0))
+                                ' The data row behind the selected row handle is looked up
+                                ' through the view.
+                                Dim dr As DataRow = gvActiveView.GetDataRow(gvActiveView.GetSelectedRows(0))
                                 dr("THUMBNAIL") = mthumbnaild
                                 If gvActiveView.GetRowCellValue(gvActiveView.GetSelectedRows(0), "PATH").ToString().ToUpper(Cl_En).EndsWith(".PDF") Then
                                     dr("PAGECOUNT") = pagecount
                                 End If
                                 ' AcceptChanges stops the cached thumbnail and page count from
                                 ' showing up as a pending edit of the row.
-                                ActiveTable.Rows(gvActiveView.GetSelectedRows(0)).AcceptChanges()
+                                dr.AcceptChanges()
                             Else
                                 pictbtmpanel.Image = SetNoPreviewImage()
                             End If
@@ -389,8 +389,7 @@ Partial Public Class frmMain
             ' The checkout dialog appears only when the user setting asks for it. Otherwise the
             ' open-after-checkout setting is used and subfolders are never included.
             If objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.USERDEFOPTSHOWCHECKOUTDIA, Nothing) = True Then
-                Dim FRMchk As frmCheckOut
-                FRMchk = New frmCheckOut
+                Using FRMchk As New frmCheckOut
                 FRMchk.blnSubFld = False
                 FRMchk.blnFileCheckout = True
                 FRMchk.rbtnOpen.Enabled = True
@@ -408,6 +407,7 @@ Partial Public Class frmMain
                 Else
                     objCheckIn.SETCHECKOUTPARAMETER(FRMchk.blnOpenFile, FRMchk.blnSubFld, True)
                 End If
+                End Using
             Else
                 objCheckIn.SETCHECKOUTPARAMETER(CBool(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.USERDEFOPTOPENFILEAFTERCHECKOUT, Nothing)), False, False)
             End If
