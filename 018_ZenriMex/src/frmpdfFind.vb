@@ -12,6 +12,9 @@ Public Class frmpdfFind
     Public Occurrence As Integer = 1
     Dim pg As Short = 1
     Dim lastPgSrch As Integer = -1
+    Dim lastFindText As String = ""
+    Dim lastFindCase As Boolean = False
+    Dim lastHitPg As Integer = -1
     Private Sub frmFind_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' A blank box keeps the earlier strfind.
@@ -62,6 +65,11 @@ Public Class frmpdfFind
                 frmobjPrev.GdViewer1.RemoveAllRegions()
                 frmobjPrev.GdViewer1.Refresh()
                 pg = frmobjPrev.GdViewer1.CurrentPage
+                If mruFind.Text.Trim <> lastFindText OrElse chkCase.Checked <> lastFindCase OrElse pg <> lastHitPg Then
+                    Occurrence = 1
+                End If
+                lastFindText = mruFind.Text.Trim
+                lastFindCase = chkCase.Checked
                 Dim i As Integer
                 Dim blFound As Boolean = False
                 ' Only pg is passed to the search, and it moves forward one page per miss, in step
@@ -79,6 +87,7 @@ Public Class frmpdfFind
                             lastPgSrch = pg
                         End If
                         Occurrence += 1
+                        lastHitPg = pg
                         frmobjPrev.GdViewer1.AddRegionInches("Region" & Str(Occurrence), left, top, right, bottom, ForegroundMixMode.ForegroundMixModeMASKPEN, frmobjPrev.GdViewer1.ARGB(&HFF, &HFF, &HFF, &H0))
                         frmobjPrev.GdViewer1.SetRectCoordinatesOnDocumentInches(left, top, right, bottom)
                         frmobjPrev.GdViewer1.CenterOnRect()
