@@ -7,12 +7,12 @@ namespace ACPDFCREXTLib
     
     
     /// <summary>
-    /// Flags 4160 combine TypeLibTypeFlags.FDispatchable and FDual. Calls may therefore go through
+    /// The flags FDispatchable and FDual let calls go through
     /// the vtable or through IDispatch with the DispIds below.
     /// </summary>
     [ComImport()]
     [GuidAttribute("D4F2ADD6-A7A6-4EF6-A19C-E18C51C78B07")]
-    [TypeLibTypeAttribute(((short)(4160)))]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
     public interface IacCategory : IEnumerable {
         
         /// <summary>
@@ -552,7 +552,7 @@ namespace ACPDFCREXTLib
     
     [ComImport()]
     [GuidAttribute("9F699AEA-2C30-41C8-BA54-DE89C0E7E3D9")]
-    [TypeLibTypeAttribute(((short)(4160)))]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
     public interface IacDocSettingsDlg {
         
         /// <summary>
@@ -753,7 +753,7 @@ namespace ACPDFCREXTLib
     
     [ComImport()]
     [GuidAttribute("076B9A50-7F09-4579-A190-30AC51EA7838")]
-    [TypeLibTypeAttribute(((short)(4160)))]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
     public interface IacGridUnitsDlg {
         
         /// <summary>
@@ -765,7 +765,7 @@ namespace ACPDFCREXTLib
     
     [ComImport()]
     [GuidAttribute("406DEDFC-2E41-41E0-B01A-5FACE4630CEC")]
-    [TypeLibTypeAttribute(((short)(4160)))]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
     public interface IacBookmarkCtrl {
         
         /// <summary>
@@ -788,7 +788,7 @@ namespace ACPDFCREXTLib
     
     [ComImport()]
     [GuidAttribute("C57D77E6-297E-4681-9026-50F4CDCB2603")]
-    [TypeLibTypeAttribute(((short)(4160)))]
+    [TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
     public interface IacFormatter : IEnumerable {
         
         /// <summary>

@@ -5,10 +5,10 @@ using System.Runtime.InteropServices;
 namespace ACPDFCREXTLib
 {
 	/// <summary>
-	/// TypeLibType 4096 is the Dispatchable flag; the interface is pure dispatch, so the source
+	/// The Dispatchable flag alone: the interface is pure dispatch, so the source
 	/// calls these members only by DispId.
 	/// </summary>
-	[TypeLibType(4096)]
+	[TypeLibType(TypeLibTypeFlags.FDispatchable)]
 	[Guid("497D7852-6F1F-4501-97A4-1F367DF398E9")]
 	[ComImport]
 	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]

@@ -7,7 +7,7 @@ namespace ACPDFCREXTLib
 	/// which advises a sink on the control's connection point for _IacBookmarkCtrlEvents.
 	/// </summary>
 	[ComEventInterface(typeof(_IacBookmarkCtrlEvents), typeof(_IacBookmarkCtrlEvents_EventProvider))]
-	[TypeLibType(16)]
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public interface _IacBookmarkCtrlEvents_Event
 	{

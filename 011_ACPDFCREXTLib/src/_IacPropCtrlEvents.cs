@@ -11,7 +11,7 @@ namespace ACPDFCREXTLib
 	[ComImport]
 	[Guid("76238F0F-0D67-4CC3-8FA1-DD0B02854091")]
 	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
-	[TypeLibType(4096)]
+	[TypeLibType(TypeLibTypeFlags.FDispatchable)]
 	public interface _IacPropCtrlEvents
 	{
 		/// <summary>

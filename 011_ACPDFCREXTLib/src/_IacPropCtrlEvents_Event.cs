@@ -7,7 +7,7 @@ namespace ACPDFCREXTLib
 	/// which advises a sink on the control's connection point for _IacPropCtrlEvents.
 	/// </summary>
 	[ComEventInterface(typeof(_IacPropCtrlEvents), typeof(_IacPropCtrlEvents_EventProvider))]
-	[TypeLibType(16)]
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public interface _IacPropCtrlEvents_Event
 	{

@@ -11,7 +11,7 @@ namespace ACPDFCREXTLib
 	[ComImport]
 	[Guid("10212EB4-DA3C-4AC0-AECA-EBE447D50442")]
 	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
-	[TypeLibType(4096)]
+	[TypeLibType(TypeLibTypeFlags.FDispatchable)]
 	public interface _IacThumbnailCtrlEvents
 	{
 		/// <summary>

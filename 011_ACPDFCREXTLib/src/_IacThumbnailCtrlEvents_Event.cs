@@ -7,7 +7,7 @@ namespace ACPDFCREXTLib
 	/// which advises a sink on the control's connection point for _IacThumbnailCtrlEvents.
 	/// </summary>
 	[ComEventInterface(typeof(_IacThumbnailCtrlEvents), typeof(_IacThumbnailCtrlEvents_EventProvider))]
-	[TypeLibType(16)]
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public interface _IacThumbnailCtrlEvents_Event
 	{

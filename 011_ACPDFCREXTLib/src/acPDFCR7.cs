@@ -17,11 +17,11 @@ namespace ACPDFCREXTLib
 	}
 
 	/// <summary>
-	/// TypeLibType 4160 is the Dual and Dispatchable flags, so calls can go through the vtable or
+	/// The Dual and Dispatchable flags let calls go through the vtable or
 	/// through IDispatch by DispId.
 	/// </summary>
 	[Guid("DCDD650D-53E4-467D-AF0E-24FE8DD659B4")]
-	[TypeLibType(4160)]
+	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
 	[ComImport]
 	public interface IacPropCtrl
 	{
@@ -35,7 +35,7 @@ namespace ACPDFCREXTLib
 	}
 
 	[ComImport]
-	[TypeLibType(4160)]
+	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
 	[Guid("31BD0563-DEF7-4442-ABC0-E38E3A4CE2B5")]
 	public interface IacPropertiesDlg
 	{
@@ -65,7 +65,7 @@ namespace ACPDFCREXTLib
 	}
 
 	[ComImport]
-	[TypeLibType(4160)]
+	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
 	[Guid("837E46DA-E72A-42E5-9D07-B025FE198837")]
 	public interface IacStatusCtrl
 	{
@@ -82,7 +82,7 @@ namespace ACPDFCREXTLib
 		void Reset();
 	}
 
-	[TypeLibType(4160)]
+	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
 	[Guid("39374D3A-CD4A-4613-B91E-69A0267BF2BF")]
 	[ComImport]
 	public interface IacThumbnailCtrl
@@ -120,7 +120,7 @@ namespace ACPDFCREXTLib
 	/// ComSourceInterfaces expects; the runtime builds the event sink from that interface.
 	/// </summary>
 	[ComSourceInterfaces("ACPDFCREXTLib._IacBookmarkCtrlEvents\0\0")]
-	[TypeLibType(2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ClassInterface(ClassInterfaceType.None)]
 	[Guid("02CA005A-5208-4455-910A-8F916C878AEA")]
 	[ComImport]
@@ -184,7 +184,7 @@ namespace ACPDFCREXTLib
 	[ClassInterface(ClassInterfaceType.None)]
 	[Guid("2564493B-2077-420E-B205-54C4ED338B0E")]
 	[ComImport]
-	[TypeLibType(2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	public class acDocSettingsDlgClass : IacDocSettingsDlg, acDocSettingsDlg
 	{
 		[DispId(1)]
@@ -198,7 +198,7 @@ namespace ACPDFCREXTLib
 
 	[ComImport]
 	[Guid("210BE69A-5EDF-4541-A92A-4AD391724695")]
-	[TypeLibType(2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ClassInterface(ClassInterfaceType.None)]
 	public class acFormatterClass : IacFormatter, acFormatter, IEnumerable
 	{
@@ -242,7 +242,7 @@ namespace ACPDFCREXTLib
 	[ClassInterface(ClassInterfaceType.None)]
 	[Guid("CB606433-6A88-438E-82CF-C4BAF1FF3BD9")]
 	[ComImport]
-	[TypeLibType(2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	public class acGridUnitsDlgClass : IacGridUnitsDlg, acGridUnitsDlg
 	{
 		/// <summary>
@@ -255,7 +255,7 @@ namespace ACPDFCREXTLib
 
 	[Guid("03A08E51-58AD-4173-B3A5-3F6B795EC9B2")]
 	[ClassInterface(ClassInterfaceType.None)]
-	[TypeLibType(2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ComSourceInterfaces("ACPDFCREXTLib._IacPropCtrlEvents\0\0")]
 	[ComImport]
 	public class acPropCtrlClass : IacPropCtrl, acPropCtrl, _IacPropCtrlEvents_Event
@@ -276,7 +276,7 @@ namespace ACPDFCREXTLib
 
 	[ClassInterface(ClassInterfaceType.None)]
 	[Guid("5740088E-FC50-4CC2-86F5-A59A3536C823")]
-	[TypeLibType(2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ComImport]
 	public class acPropertiesDlgClass : IacPropertiesDlg, acPropertiesDlg
 	{
@@ -300,7 +300,7 @@ namespace ACPDFCREXTLib
 	[ClassInterface(ClassInterfaceType.None)]
 	[Guid("67E6EB4E-A429-4D10-84E1-443D6BE717CE")]
 	[ComImport]
-	[TypeLibType(2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	public class acStatusCtrlClass : IacStatusCtrl, acStatusCtrl
 	{
 		[DispId(1)]
@@ -314,7 +314,7 @@ namespace ACPDFCREXTLib
 
 	[ComImport]
 	[ClassInterface(ClassInterfaceType.None)]
-	[TypeLibType(2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[Guid("0E63BB9E-7A41-4441-99D0-23BAC684AD36")]
 	[ComSourceInterfaces("ACPDFCREXTLib._IacThumbnailCtrlEvents\0\0")]
 	public class acThumbnailCtrlClass : IacThumbnailCtrl, acThumbnailCtrl, _IacThumbnailCtrlEvents_Event
