@@ -589,8 +589,8 @@ namespace WebManager
             // 260 characters is the path limit that SHGetFolderPath expects its buffer to hold.
             System.Text.StringBuilder path = new System.Text.StringBuilder(260);
             int CSIDL_COMMON_STARTMENU = 0x0016;
-            int rs = SHGetFolderPath((IntPtr)0, CSIDL_COMMON_STARTMENU,
-                                              (IntPtr)0, 0, path);
+            int rs = SHGetFolderPath(IntPtr.Zero, CSIDL_COMMON_STARTMENU,
+                                              IntPtr.Zero, 0, path);
             // A nonzero result means failure, so this falls back to the current user's Start Menu.
             if (rs == 0)
                 return path.ToString();
