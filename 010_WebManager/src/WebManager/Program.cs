@@ -299,7 +299,7 @@ namespace WebManager
                 {
                     enpSoft = servermessage.Substring(4);
                     enpSoft.Trim();
-                    Program.SendMessage(clientSocket, "USE5" + "user");
+                    Program.SendMessage(clientSocket, USER + "user");
                     return true;
                 }
                 else if (ServerCommand == SEND)
@@ -357,7 +357,7 @@ namespace WebManager
         public static bool DATABASEINFORMATION(ref string[] dbInfo)
         {
             bool blnRetVal;
-            SendMessage(clientSocket, "DBI5");
+            SendMessage(clientSocket, DATABASEINFO);
             byte[] buffer = new byte[4097];
             string serverlogT = null;
             int serverlog = 0;           
@@ -413,7 +413,7 @@ namespace WebManager
                 blnScoketSuccess = true;
                 if (clientSocket != null)
                 {
-                    SendMessage(clientSocket, "QUI5" + " Quit");
+                    SendMessage(clientSocket, QUIT + " Quit");
                     clientSocket.Close();
                 }
             }
