@@ -136,7 +136,7 @@ namespace ACPDFCREXTLib
             // m_ConnectionPoint stays null and the list is not created, so a later add tries
             // again.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref tmpGuid, out pConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pConnectionPoint));
+            this.m_ConnectionPoint = pConnectionPoint;
             // The list is created only after a connection point was found. Remove treats a null
             // list as having no subscriptions.
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -182,7 +182,7 @@ namespace ACPDFCREXTLib
                         // added twice has two sinks and needs two removes. A value that was never
                         // added changes nothing.
                         if (((eventSinkHelper.m_ThumbActivatedDelegate != null) 
-                                    && eventSinkHelper.m_ThumbActivatedDelegate.Equals(((object)(value))))) {
+                                    && eventSinkHelper.m_ThumbActivatedDelegate.Equals(value))) {
                             this.m_aEventSinkHelpers.RemoveAt(index);
                             // The cookie from Advise identifies this sink's connection. Without
                             // Unadvise the component would keep calling a sink that is no longer
@@ -234,7 +234,7 @@ namespace ACPDFCREXTLib
                     for (int index = 0; (index < count); index = (index + 1)) {
                         _IacThumbnailCtrlEvents_SinkHelper eventSinkHelper = ((_IacThumbnailCtrlEvents_SinkHelper)(this.m_aEventSinkHelpers[index]));
                         if (((eventSinkHelper.m_DeleteSelectedPagesDelegate != null) 
-                                    && eventSinkHelper.m_DeleteSelectedPagesDelegate.Equals(((object)(value))))) {
+                                    && eventSinkHelper.m_DeleteSelectedPagesDelegate.Equals(value))) {
                             this.m_aEventSinkHelpers.RemoveAt(index);
                             this.m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                             if ((count > 1)) {
@@ -279,7 +279,7 @@ namespace ACPDFCREXTLib
                     for (int index = 0; (index < count); index = (index + 1)) {
                         _IacThumbnailCtrlEvents_SinkHelper eventSinkHelper = ((_IacThumbnailCtrlEvents_SinkHelper)(this.m_aEventSinkHelpers[index]));
                         if (((eventSinkHelper.m_ThumbSelectedDelegate != null) 
-                                    && eventSinkHelper.m_ThumbSelectedDelegate.Equals(((object)(value))))) {
+                                    && eventSinkHelper.m_ThumbSelectedDelegate.Equals(value))) {
                             this.m_aEventSinkHelpers.RemoveAt(index);
                             this.m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                             if ((count > 1)) {
@@ -392,7 +392,7 @@ namespace ACPDFCREXTLib
                         64,
                         145});
             this.m_ConnectionPointContainer.FindConnectionPoint(ref tmpGuid, out pConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pConnectionPoint));
+            this.m_ConnectionPoint = pConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
@@ -422,7 +422,7 @@ namespace ACPDFCREXTLib
                     for (int index = 0; (index < count); index = (index + 1)) {
                         _IacPropCtrlEvents_SinkHelper eventSinkHelper = ((_IacPropCtrlEvents_SinkHelper)(this.m_aEventSinkHelpers[index]));
                         if (((eventSinkHelper.m_OpeningChildDialogDelegate != null) 
-                                    && eventSinkHelper.m_OpeningChildDialogDelegate.Equals(((object)(value))))) {
+                                    && eventSinkHelper.m_OpeningChildDialogDelegate.Equals(value))) {
                             this.m_aEventSinkHelpers.RemoveAt(index);
                             this.m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                             // As in the thumbnail provider, count is read before removal, and the
@@ -469,7 +469,7 @@ namespace ACPDFCREXTLib
                     for (int index = 0; (index < count); index = (index + 1)) {
                         _IacPropCtrlEvents_SinkHelper eventSinkHelper = ((_IacPropCtrlEvents_SinkHelper)(this.m_aEventSinkHelpers[index]));
                         if (((eventSinkHelper.m_ClosingChildDialogDelegate != null) 
-                                    && eventSinkHelper.m_ClosingChildDialogDelegate.Equals(((object)(value))))) {
+                                    && eventSinkHelper.m_ClosingChildDialogDelegate.Equals(value))) {
                             this.m_aEventSinkHelpers.RemoveAt(index);
                             this.m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                             if ((count > 1)) {
@@ -514,7 +514,7 @@ namespace ACPDFCREXTLib
                     for (int index = 0; (index < count); index = (index + 1)) {
                         _IacPropCtrlEvents_SinkHelper eventSinkHelper = ((_IacPropCtrlEvents_SinkHelper)(this.m_aEventSinkHelpers[index]));
                         if (((eventSinkHelper.m_SelectedObjectChangedDelegate != null) 
-                                    && eventSinkHelper.m_SelectedObjectChangedDelegate.Equals(((object)(value))))) {
+                                    && eventSinkHelper.m_SelectedObjectChangedDelegate.Equals(value))) {
                             this.m_aEventSinkHelpers.RemoveAt(index);
                             this.m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                             if ((count > 1)) {
@@ -638,7 +638,7 @@ namespace ACPDFCREXTLib
                         152,
                         233});
             this.m_ConnectionPointContainer.FindConnectionPoint(ref tmpGuid, out pConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pConnectionPoint));
+            this.m_ConnectionPoint = pConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
@@ -668,7 +668,7 @@ namespace ACPDFCREXTLib
                     for (int index = 0; (index < count); index = (index + 1)) {
                         _IacBookmarkCtrlEvents_SinkHelper eventSinkHelper = ((_IacBookmarkCtrlEvents_SinkHelper)(this.m_aEventSinkHelpers[index]));
                         if (((eventSinkHelper.m_DoubleClickDelegate != null) 
-                                    && eventSinkHelper.m_DoubleClickDelegate.Equals(((object)(value))))) {
+                                    && eventSinkHelper.m_DoubleClickDelegate.Equals(value))) {
                             this.m_aEventSinkHelpers.RemoveAt(index);
                             this.m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                             // Other sinks remain when count was above 1. Only the removal of the
@@ -715,7 +715,7 @@ namespace ACPDFCREXTLib
                     for (int index = 0; (index < count); index = (index + 1)) {
                         _IacBookmarkCtrlEvents_SinkHelper eventSinkHelper = ((_IacBookmarkCtrlEvents_SinkHelper)(this.m_aEventSinkHelpers[index]));
                         if (((eventSinkHelper.m_SizeToZeroDelegate != null) 
-                                    && eventSinkHelper.m_SizeToZeroDelegate.Equals(((object)(value))))) {
+                                    && eventSinkHelper.m_SizeToZeroDelegate.Equals(value))) {
                             this.m_aEventSinkHelpers.RemoveAt(index);
                             this.m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                             if ((count > 1)) {
