@@ -473,9 +473,7 @@ namespace WebManager
                 DecryptedCount = currcryptoStream.Read(plainTextBytes, 0, plainTextBytes.Length);
                 memoryStream.Close();
                 currcryptoStream.Close();
-                string plainText = null;
-                plainText = System.Text.Encoding.UTF8.GetString(plainTextBytes, 0, DecryptedCount);
-                functionReturnValue = plainText;
+                functionReturnValue = System.Text.Encoding.UTF8.GetString(plainTextBytes, 0, DecryptedCount);
             }
             catch (Exception ex)
             {
@@ -534,9 +532,7 @@ namespace WebManager
                 cipherTextBytes = memoryStream.ToArray();
                 memoryStream.Close();
                 cryptoStream.Close();
-                string cipherText = default(string);
-                cipherText = Convert.ToBase64String(cipherTextBytes);
-                functionReturnValue = cipherText;
+                functionReturnValue = Convert.ToBase64String(cipherTextBytes);
             }
             catch (Exception ex)
             {
