@@ -77,12 +77,12 @@ namespace WebManager
                 WebSiteName = getWebsiteName();
                                
                 //To Support Turkish Culture
-                Object language = getXmlNode("add", "LNCulture", appPath + "\\Web.config");
+                string language = getXmlNode("add", "LNCulture", appPath + "\\Web.config");
                 
                 if ((language != null))
                 {
                     string tr = "tr-TR";                    
-                    if ((string)language == tr)
+                    if (language == tr)
                     {
                         Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo(tr, false);
                         Thread.CurrentThread.CurrentUICulture = new System.Globalization.CultureInfo(tr, false);
@@ -653,7 +653,7 @@ namespace WebManager
                 {
                     if (nodeList[i].Attributes[0].Value == xmlKey)
                     {
-                      return nodeList[i].Attributes[1].Value.ToString();
+                      return nodeList[i].Attributes[1].Value;
                     }
                 }
                 return "";

@@ -492,7 +492,7 @@ namespace WebManager
                 {
                     // If no "v4." folder exists, the tool name is appended to the Framework folder
                     // itself.
-                    if (fil.Name.ToString().StartsWith("v4."))
+                    if (fil.Name.StartsWith("v4."))
                     {
                         RegsitrationToolPath = fil.FullName;
                         break;
@@ -570,7 +570,7 @@ namespace WebManager
                     return;
                 }
 
-                if (!Program.Enterprise_Validate(txtServerName.Text.ToString().Trim()))
+                if (!Program.Enterprise_Validate(txtServerName.Text.Trim()))
                 {
                     DevExpress.XtraEditors.XtraMessageBox.Show(WebManager.Properties.Resources.msg6, WebManager.Properties.Resources.msgHeader, MessageBoxButtons.OK, MessageBoxIcon.Error);
                     txtServerName.Focus();
@@ -626,25 +626,25 @@ namespace WebManager
                     }
                     else
                     {
-                        strSelectedSite = lblNewUrl.Text.ToString();
-                        if (txtPortNo.Text.ToString().Trim() != "80")
-                            strSelectedSite += ":" + txtPortNo.Text.ToString().Trim();
+                        strSelectedSite = lblNewUrl.Text;
+                        if (txtPortNo.Text.Trim() != "80")
+                            strSelectedSite += ":" + txtPortNo.Text.Trim();
                         ReadWriteWebconfig();
                         mgr = new ServerManager();
                         addApplicationPool();
                         String str = "";
-                        if (txtSiteName.Text.Trim().ToUpper().Contains("LOCALHOST") || txtSiteName.Text.Contains("127.0.0.1") || txtSiteName.Text.ToString().Trim() == Environment.MachineName.ToString())
+                        if (txtSiteName.Text.Trim().ToUpper().Contains("LOCALHOST") || txtSiteName.Text.Contains("127.0.0.1") || txtSiteName.Text.Trim() == Environment.MachineName)
                         {
                             str = System.Net.Dns.GetHostByName(Environment.MachineName).AddressList[0].ToString();
                         }
                         else
                         {
-                            str = txtSiteName.Text.ToString();
+                            str = txtSiteName.Text;
                         }
                         // IIS binding information has the form "address:port:host". For example,
                         // port 8080 and host "docs01" give "*:8080:docs01", which listens on all
                         // addresses.
-                        Site oSite = mgr.Sites.Add(webSite, "http", "*:" + txtPortNo.Text.ToString() + ":" + str, Program.appPath);
+                        Site oSite = mgr.Sites.Add(webSite, "http", "*:" + txtPortNo.Text + ":" + str, Program.appPath);
                         oSite.ApplicationDefaults.ApplicationPoolName = "MelranexAppPool";
                         mgr.CommitChanges();
                     }
@@ -655,15 +655,15 @@ namespace WebManager
                     String strProtocol = "";
                     try
                     {
-                        strSelectedSite = txtUrl.Text.ToString();
+                        strSelectedSite = txtUrl.Text;
                         mgr = new ServerManager();
-                        webSite = cmbExistingSite.Text.ToString();
+                        webSite = cmbExistingSite.Text;
                         // Only the last binding of the matching site is kept. With several
                         // bindings, the port and protocol come from whichever one is enumerated
                         // last.
                         foreach (Site site in mgr.Sites)
                         {
-                            if (site.Name.ToUpper() == cmbExistingSite.Text.ToString().ToUpper())
+                            if (site.Name.ToUpper() == cmbExistingSite.Text.ToUpper())
                             {
                                 BindingCollection sitebindings = site.Bindings;
                                 foreach (Microsoft.Web.Administration.Binding sitebinding in sitebindings)
@@ -752,7 +752,7 @@ namespace WebManager
                 // Every key is written into the Web.config under Program.appPath. That file must
                 // exist there before this runs.
                 Program.setXmlNode("add", "AppPath", Program.appPath, "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
-                Program.setXmlNode("add", "DocsServer", txtServerName.Text.ToString().Trim(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
+                Program.setXmlNode("add", "DocsServer", txtServerName.Text.Trim(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
                 // InstallbyUs records whether the wizard created the site (True) or added an
                 // application to an existing one (False).
                 Program.setXmlNode("add", "InstallbyUs", rgNewSite.SelectedIndex == 0 ? "True" : "False", "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
@@ -861,7 +861,7 @@ namespace WebManager
                 {
                     // An empty, localhost or loopback host is shown as the machine's first DNS
                     // address. The same happens when the new-site host box holds the machine name.
-                    if (b.Host == "" || b.Host.ToUpper() == "LOCALHOST" || b.Host == "127.0.0.1" || txtSiteName.Text.ToString().Trim() == Environment.MachineName.ToString())
+                    if (b.Host == "" || b.Host.ToUpper() == "LOCALHOST" || b.Host == "127.0.0.1" || txtSiteName.Text.Trim() == Environment.MachineName)
                     {
                         System.Net.IPHostEntry ipHostEntry = System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName());
                         str = System.Net.Dns.GetHostByName(Environment.MachineName).AddressList[0].ToString();
@@ -870,7 +870,7 @@ namespace WebManager
                     {
                         str = b.Host.ToString();
                     }
-                    URL = b.Protocol + "://" + str + "/" + txtApplicationName.Text.ToString();
+                    URL = b.Protocol + "://" + str + "/" + txtApplicationName.Text;
                     txtUrl.Text = URL;
                 }
 
@@ -912,18 +912,18 @@ namespace WebManager
         {
             try
             {
-                if (txtApplicationName.Text.ToString() == "")
+                if (txtApplicationName.Text == "")
                 {
                     txtUrl.Text = URL.Substring(0, URL.LastIndexOf("/") + 1);
 
                 }
                 else if (keyPres == "\b")
                 {
-                    txtUrl.Text = txtUrl.Text.Remove(txtUrl.Text.ToString().Length - 1);
+                    txtUrl.Text = txtUrl.Text.Remove(txtUrl.Text.Length - 1);
                 }
                 else
                 {
-                    txtUrl.Text = URL.Substring(0, URL.LastIndexOf("/") + 1) + txtApplicationName.Text.ToString();
+                    txtUrl.Text = URL.Substring(0, URL.LastIndexOf("/") + 1) + txtApplicationName.Text;
                 }
             }
             catch (Exception exp)
@@ -936,15 +936,15 @@ namespace WebManager
         {
             try
             {
-                if (txtSiteName.Text.ToString() == "")
+                if (txtSiteName.Text == "")
                 {
                     lblNewUrl.Text = NewURL.Substring(0, NewURL.LastIndexOf("//") + 2);
                 }
                 else if (keyPres == "\b")
                 {
-                    lblNewUrl.Text = lblNewUrl.Text.Remove(lblUrl.Text.ToString().Length - 1);
+                    lblNewUrl.Text = lblNewUrl.Text.Remove(lblUrl.Text.Length - 1);
                 }
-                else if (txtSiteName.Text.Trim().ToUpper().Contains("LOCALHOST") || txtSiteName.Text.Contains("127.0.0.1") || txtSiteName.Text.ToString().Trim() == Environment.MachineName.ToString())
+                else if (txtSiteName.Text.Trim().ToUpper().Contains("LOCALHOST") || txtSiteName.Text.Contains("127.0.0.1") || txtSiteName.Text.Trim() == Environment.MachineName)
                 {
                     // A local name is shown as the machine's first DNS address, which matches the
                     // binding btnNext_Click creates.
@@ -952,7 +952,7 @@ namespace WebManager
                 }
                 else
                 {
-                    lblNewUrl.Text = NewURL.Substring(0, NewURL.LastIndexOf("/") + 1) + txtSiteName.Text.ToString();
+                    lblNewUrl.Text = NewURL.Substring(0, NewURL.LastIndexOf("/") + 1) + txtSiteName.Text;
                 }
             }
             catch (Exception exp)

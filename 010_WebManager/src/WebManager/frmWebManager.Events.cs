@@ -253,7 +253,7 @@ namespace WebManager
                     return;
 
                 }
-                if (Program.Enterprise_Validate(txtServerName.Text.ToString().Trim()) == false)
+                if (Program.Enterprise_Validate(txtServerName.Text.Trim()) == false)
                 {
                     DevExpress.XtraEditors.XtraMessageBox.Show(Program.Message("msg6").ToString(), Properties.Resources.msgHeader,
                           (System.Windows.Forms.MessageBoxButtons)MessageBoxButtons.OK, (System.Windows.Forms.MessageBoxIcon)MessageBoxIcon.Error);
@@ -279,7 +279,7 @@ namespace WebManager
                             "MD5", 9, "<init-vector>", 192);
                     }
                     Program.AD = DBINFO[3].ToString();
-                    Program.setXmlNode("add", "DocsServer", txtServerName.Text.ToString().Trim(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
+                    Program.setXmlNode("add", "DocsServer", txtServerName.Text.Trim(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
                     Program.setXmlNode("add", "ConnStr", "Data Source=" + Program.SQLinstaceName + ";Initial Catalog=" + Program.dbName + ";connect timeout=0;MultipleActiveResultSets=True;User ID=DVSBSA;Password=" + Program.DBpwd, "configuration/connectionStrings", "name", "connectionString", Program.appPath + "\\Web.config");
                     // This call has to run before SiteName is written, because it is what fills
                     // strWebsiteName.
@@ -353,7 +353,7 @@ namespace WebManager
         {
             try
             {
-                Program.setXmlNode("add", "MaxSize", ((long)(Convert.ToDecimal(txtFileSize.Text.ToString().Trim()) * (1024 * 1024))).ToString(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
+                Program.setXmlNode("add", "MaxSize", ((long)(Convert.ToDecimal(txtFileSize.Text.Trim()) * (1024 * 1024))).ToString(), "configuration/appSettings", "key", "value", Program.appPath + "\\Web.config");
             }
             catch (Exception ex)
             {
@@ -519,7 +519,7 @@ namespace WebManager
                     string WebName = Program.getXmlNode("add", "SiteName", Program.appPath + "\\Web.config");
                     if (!WebName.EndsWith("/"))
                         WebName = WebName + "/";
-                    Clipboard.SetText(WebName.ToString() + "SharedLink.aspx" + "?TokenID=" + gvShare.GetFocusedRowCellValue(gvShare.Columns["TOKENID"]).ToString());
+                    Clipboard.SetText(WebName + "SharedLink.aspx" + "?TokenID=" + gvShare.GetFocusedRowCellValue(gvShare.Columns["TOKENID"]).ToString());
                     DevExpress.XtraEditors.XtraMessageBox.Show(Program.Message("A362").ToString(), ModMain.strDVTitleWeb, MessageBoxButtons.OK, MessageBoxIcon.Information);
                 }
 

@@ -351,7 +351,7 @@ namespace WebManager
                 this.mgr = new ServerManager();
                 foreach (Site site in this.mgr.Sites)
                 {
-                    if (site.Name.ToUpper() == websiteName.ToString().ToUpper())
+                    if (site.Name.ToUpper() == websiteName.ToUpper())
                     {
                         BindingCollection bindings = site.Bindings;
                         foreach (Microsoft.Web.Administration.Binding binding in bindings)

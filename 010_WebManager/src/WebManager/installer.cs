@@ -179,7 +179,7 @@ namespace WebManager
                     {
                         stateSaver.Add("STATUS", "EXISTING");
                         stateSaver.Add("SITE", dis.cmbExistingSite.Text);
-                        stateSaver.Add("APP", dis.txtApplicationName.Text.Trim().ToString());
+                        stateSaver.Add("APP", dis.txtApplicationName.Text.Trim());
                     }
                     else if (dis.rgNewSite.SelectedIndex == 0)
                     {
