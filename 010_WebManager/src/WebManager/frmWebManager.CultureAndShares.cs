@@ -589,10 +589,8 @@ namespace WebManager
             {
                 System.Data.DataRow drShares = null;
                 string strSize = null;
-                System.Data.DataTable dtShares = new System.Data.DataTable();
-                dtShares = GridTable();
-                System.Data.DataSet dsShares = new System.Data.DataSet();
-                dsShares = Program.objDB.cmdDataset("SELECT S.*,C.FILENAME,C.FILESIZE,C.FILEDESC,F.FOLDERDESC,F.FOLDERNAME,dbo.NAMEPATH(S.FFID,'X') TOOLTIP FROM SHARELINK S " +
+                System.Data.DataTable dtShares = GridTable();
+                System.Data.DataSet dsShares = Program.objDB.cmdDataset("SELECT S.*,C.FILENAME,C.FILESIZE,C.FILEDESC,F.FOLDERDESC,F.FOLDERNAME,dbo.NAMEPATH(S.FFID,'X') TOOLTIP FROM SHARELINK S " +
                 "LEFT OUTER JOIN CONTAINER C ON S.FFID = C.FILEID LEFT OUTER JOIN FOLDERSTRUCTURE F ON F.FOLDERID=S.FFID");
                 for (int counter = 0; counter <= dsShares.Tables[0].Rows.Count - 1; counter++)
                 {
