@@ -36,7 +36,7 @@ namespace WebManager
        
         public enum ConnMode { Connect = 1, Disconnect = 2 , Logoff = 3 }; 
         public static ConnMode strConnectMode;
-        static bool blnScoketSuccess = false;
+        static bool blnSocketSuccess = false;
         static Socket clientSocket;
        
         public static string WebSiteName;
@@ -124,7 +124,7 @@ namespace WebManager
         {
             try
             {
-                blnScoketSuccess = true;
+                blnSocketSuccess = true;
                 clientSocket = new Socket(AddressFamily.InterNetwork, SocketType.Stream,ProtocolType.Tcp);                
                 IPAddress serverIPAddress = Dns.Resolve(strServerName).AddressList[0];
                 IPEndPoint ServerEndPoint = new IPEndPoint(serverIPAddress, 3831);
@@ -142,7 +142,7 @@ namespace WebManager
             catch (Exception ex)
             {
                 strConnectMode = ConnMode.Disconnect;
-                blnScoketSuccess = false;
+                blnSocketSuccess = false;
                 if (clientSocket != null)
                 {
                     clientSocket.Close();
@@ -182,19 +182,19 @@ namespace WebManager
                 {
                     Program.SendMessage(clientSocket, WEBCONN);
                     byte[] buffer = new byte[513];
-                    string serverlogT = null;
-                    int serverlog = 0;
+                    string serverReply = null;
+                    int countRead = 0;
                     try
                     {
-                        serverlog = clientSocket.Receive(buffer, buffer.Length, SocketFlags.None);
-                        serverlogT = System.Text.Encoding.ASCII.GetString(buffer);
-                        serverlogT = serverlogT.Trim();
-                        if (serverlog > 0)
+                        countRead = clientSocket.Receive(buffer, buffer.Length, SocketFlags.None);
+                        serverReply = System.Text.Encoding.ASCII.GetString(buffer);
+                        serverReply = serverReply.Trim();
+                        if (countRead > 0)
                         {
-                            string strMsg = ParseMessage(serverlogT);
+                            string strMsg = ParseMessage(serverReply);
                             if (strMsg == WEBCONN)
                             {                              
-                                return (bool.Parse(serverlogT.Substring(4)));
+                                return (bool.Parse(serverReply.Substring(4)));
                             }
                             else
                             {
@@ -243,19 +243,19 @@ namespace WebManager
                     byte[] buffer = new byte[513];
                     try
                     {
-                        blnScoketSuccess = true;
+                        blnSocketSuccess = true;
                         int countRead = clientSocket.Receive(buffer, buffer.Length,SocketFlags.None);                       
-                        string serverlogT = Encoding.ASCII.GetString(buffer);
+                        string serverReply = Encoding.ASCII.GetString(buffer);
                         if (countRead > 0)
                         {
-                            strMess = ParseMessage(serverlogT);
+                            strMess = ParseMessage(serverReply);
                         }
-                        Talk = ParseCommand(strMess, serverlogT);
+                        Talk = ParseCommand(strMess, serverReply);
                     }
                     catch (Exception ex)
                     {
                         Talk = false;
-                        blnScoketSuccess = false;
+                        blnSocketSuccess = false;
                     }
                 }
         }
@@ -263,22 +263,22 @@ namespace WebManager
        /// <summary>
        /// Parse's the Message sent by Server 
        /// </summary>
-       /// <param name="clientlogt"></param>
+       /// <param name="serverReply"></param>
        /// <returns></returns>
 
-        public static string ParseMessage(string clientlogt)
+        public static string ParseMessage(string serverReply)
         {
             string str = null;
 
             try
             {
-                blnScoketSuccess = true;
-                str = clientlogt.Substring(0, 4);
+                blnSocketSuccess = true;
+                str = serverReply.Substring(0, 4);
                 return (str);
             }
             catch (Exception ex)
             {
-                blnScoketSuccess = false;
+                blnSocketSuccess = false;
                 return str;
             }
         }
@@ -294,7 +294,7 @@ namespace WebManager
             string enpSoft;
             try
             {
-                blnScoketSuccess = true;
+                blnSocketSuccess = true;
                 if (ServerCommand == SocketConnect)
                 {
                     enpSoft = servermessage.Substring(4);
@@ -317,7 +317,7 @@ namespace WebManager
             }
             catch (Exception ex)
             {
-                blnScoketSuccess = false;
+                blnSocketSuccess = false;
                 return false;
             }
         }
@@ -331,20 +331,20 @@ namespace WebManager
         {
             try
             {
-                if (blnScoketSuccess == false)
+                if (blnSocketSuccess == false)
                 { 
                     return;
                 }
                 else
                 {
-                    blnScoketSuccess = true;                   
+                    blnSocketSuccess = true;                   
                     byte[] sendtobyte = System.Text.Encoding.ASCII.GetBytes(message);
                     sendsock.Send(sendtobyte, sendtobyte.Length,SocketFlags.None);               
                 }
             }
             catch (Exception ex)
             {
-                blnScoketSuccess = false;
+                blnSocketSuccess = false;
             }
         }
 
@@ -359,19 +359,19 @@ namespace WebManager
             bool blnRetVal;
             SendMessage(clientSocket, DATABASEINFO);
             byte[] buffer = new byte[4097];
-            string serverlogT = null;
-            int serverlog = 0;           
+            string serverReply = null;
+            int countRead = 0;           
             try
             {
-                serverlog = clientSocket.Receive(buffer, buffer.Length, SocketFlags.None);
-                serverlogT = System.Text.Encoding.ASCII.GetString(buffer, 0, serverlog);
-                serverlogT = serverlogT.Trim();
-                if (serverlog > 0)
+                countRead = clientSocket.Receive(buffer, buffer.Length, SocketFlags.None);
+                serverReply = System.Text.Encoding.ASCII.GetString(buffer, 0, countRead);
+                serverReply = serverReply.Trim();
+                if (countRead > 0)
                 {
-                    string strMsg = ParseMessage(serverlogT);
+                    string strMsg = ParseMessage(serverReply);
                     if (strMsg == DATABASEINFO)
                     {
-                        dbInfo = serverlogT.Substring(4).Split('>');
+                        dbInfo = serverReply.Substring(4).Split('>');
                         blnRetVal = true;
                     }
                     else if (strMsg == ERRORINSOCKET)
@@ -410,7 +410,7 @@ namespace WebManager
         {
             try
             {
-                blnScoketSuccess = true;
+                blnSocketSuccess = true;
                 if (clientSocket != null)
                 {
                     SendMessage(clientSocket, QUIT + " Quit");
@@ -419,7 +419,7 @@ namespace WebManager
             }
             catch (Exception ex)
             {
-                blnScoketSuccess = false;
+                blnSocketSuccess = false;
                 WriteLog(ex.ToString());            
             }
         }
@@ -881,19 +881,19 @@ namespace WebManager
                 {
                     Program.SendMessage(clientSocket, DOMAINUSERAUTHENTICATION + UNAME + ">" + UPWD);                   
                     byte[] buffer = new byte[513];
-                    string serverlogT = null;
-                    int serverlog = 0;
+                    string serverReply = null;
+                    int countRead = 0;
                     try
                     {
-                        serverlog = clientSocket.Receive(buffer, buffer.Length, SocketFlags.None);                       
-                        serverlogT = System.Text.Encoding.ASCII.GetString(buffer);
-                        serverlogT = serverlogT.Trim();
-                        if (serverlog > 0)
+                        countRead = clientSocket.Receive(buffer, buffer.Length, SocketFlags.None);                       
+                        serverReply = System.Text.Encoding.ASCII.GetString(buffer);
+                        serverReply = serverReply.Trim();
+                        if (countRead > 0)
                         {
-                            string strMsg = ParseMessage(serverlogT);
+                            string strMsg = ParseMessage(serverReply);
                             if (strMsg == DOMAINUSERAUTHENTICATION)
                             {                              
-                                return (short.Parse(serverlogT.Substring(4).ToString()));
+                                return (short.Parse(serverReply.Substring(4).ToString()));
                             }
                             else
                             {
