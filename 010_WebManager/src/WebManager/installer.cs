@@ -133,22 +133,22 @@ namespace WebManager
                     }
 
                     Rectangle workingArea = Rectangle.Empty;
-                    Form frm1 = new Form();
-                    frm1.Size = new Size(1, 1);
-                    frm1.StartPosition = FormStartPosition.CenterScreen;
+                    Form ownerForm = new Form();
+                    ownerForm.Size = new Size(1, 1);
+                    ownerForm.StartPosition = FormStartPosition.CenterScreen;
                     workingArea = SystemInformation.VirtualScreen;
                     // The bottom and right edges go into X and Y in swapped order. The form also
                     // has opacity 0, so it is not visible wherever it lands. It exists only as the
                     // owner of the dialog below, so the dialog opens on top of the installer's
                     // window.
-                    frm1.Location = new Point(workingArea.Bottom + 10, workingArea.Right + 10);
-                    frm1.ControlBox = false;
-                    frm1.ShowInTaskbar = false;
-                    frm1.Opacity = 0;
-                    frm1.Show();
-                    frm1.Focus();
-                    frm1.BringToFront();
-                    frm1.TopMost = true;
+                    ownerForm.Location = new Point(workingArea.Bottom + 10, workingArea.Right + 10);
+                    ownerForm.ControlBox = false;
+                    ownerForm.ShowInTaskbar = false;
+                    ownerForm.Opacity = 0;
+                    ownerForm.Show();
+                    ownerForm.Focus();
+                    ownerForm.BringToFront();
+                    ownerForm.TopMost = true;
 
                     try
                     {
@@ -167,27 +167,27 @@ namespace WebManager
                         Program.WriteLog(webError.ToString());
                     }
 
-                    frmInstaller dis = new frmInstaller();
-                    dis.Activate();
-                    dis.Focus();
-                    dis.BringToFront();
-                    dis.TopMost = true;
+                    frmInstaller installerForm = new frmInstaller();
+                    installerForm.Activate();
+                    installerForm.Focus();
+                    installerForm.BringToFront();
+                    installerForm.TopMost = true;
                     // The outcome is taken only from the radio group indexes. If neither group has
                     // index 0, no STATUS is saved, and Uninstall will then skip the IIS removal.
-                    dis.ShowDialog(frm1);
-                    if (dis.rgExistingWebsite.SelectedIndex == 0)
+                    installerForm.ShowDialog(ownerForm);
+                    if (installerForm.rgExistingWebsite.SelectedIndex == 0)
                     {
                         stateSaver.Add("STATUS", "EXISTING");
-                        stateSaver.Add("SITE", dis.cmbExistingSite.Text);
-                        stateSaver.Add("APP", dis.txtApplicationName.Text.Trim());
+                        stateSaver.Add("SITE", installerForm.cmbExistingSite.Text);
+                        stateSaver.Add("APP", installerForm.txtApplicationName.Text.Trim());
                     }
-                    else if (dis.rgNewSite.SelectedIndex == 0)
+                    else if (installerForm.rgNewSite.SelectedIndex == 0)
                     {
                         //A new website named "MelranexWeb" is added in IIS.
                         stateSaver.Add("STATUS", "NEW");
                         stateSaver.Add("SITE", "MelranexWeb");
                     }
-                    frm1.Close();
+                    ownerForm.Close();
                 }
                 else
                 {
