@@ -732,7 +732,7 @@ namespace WebManager
         private void btnStop_Click(object sender, System.EventArgs e)
         {
             //Get Selected Row Handle
-            int val = gvWeb.FocusedRowHandle;
+            int rowHandle = gvWeb.FocusedRowHandle;
             try
             {
                 //Checks if service is already stopped
@@ -742,7 +742,7 @@ namespace WebManager
                 }
                 if (mgr != null) mgr.Dispose();
                 mgr = new Microsoft.Web.Administration.ServerManager();
-                switch (val)
+                switch (rowHandle)
                 {
                     //Apppool - 1st Row . 
                     case 0:

@@ -398,8 +398,8 @@ namespace WebManager
                         blnSpinFirstClick = false;
                         // A missing or non-boolean value throws here. The catch below then stops
                         // the rest of the tab from loading.
-                        blnRemeberMe = Convert.ToBoolean(Program.getXmlNode("add", "RemeberMe", Program.appPath + "\\Web.config"));
-                        if (blnRemeberMe == false)
+                        blnRememberMe = Convert.ToBoolean(Program.getXmlNode("add", "RemeberMe", Program.appPath + "\\Web.config"));
+                        if (blnRememberMe == false)
                         {
                             rdLogin.SelectedIndex = 0;
                         }

@@ -76,7 +76,7 @@ namespace WebManager
                 Program.Applocation();
                 this.FillIcon();
                 this.txtServerName.Text = Program.getXmlNode("add", "DocsServer", Program.appPath + @"\Web.config");
-                this.installyByUs = Program.getXmlNode("add", "InstallbyUs", Program.appPath + @"\Web.config");
+                this.installedByUs = Program.getXmlNode("add", "InstallbyUs", Program.appPath + @"\Web.config");
                 this.strWebsiteName = Program.getXmlNode("add", "SiteName", Program.appPath + @"\Web.config");
                 this.strLocation = Program.getXmlNode("add", "AppPath", Program.appPath + @"\Web.config");
                 this.lblAppPool.Text = Program.appPoolName;
@@ -121,10 +121,10 @@ namespace WebManager
                 this.blnSpinFirstClick = false;
                 // Convert.ToBoolean accepts only "True" or "False" in any case; anything else
                 // throws and leaves the login option and culture list unset.
-                this.blnRemeberMe = Convert.ToBoolean(Program.getXmlNode("add", "RemeberMe", Program.appPath + @"\Web.config"));
+                this.blnRememberMe = Convert.ToBoolean(Program.getXmlNode("add", "RemeberMe", Program.appPath + @"\Web.config"));
                 // Index 0 of the login radio group stands for remember-login off and index 1 for
                 // on.
-                if (!this.blnRemeberMe)
+                if (!this.blnRememberMe)
                 {
                     this.rdLogin.SelectedIndex = 0;
                 }
@@ -221,7 +221,7 @@ namespace WebManager
                 data.Rows.Add(row);
                 // A null InstallbyUs value throws here and the whole table is lost, including the
                 // app pool row already built.
-                if (this.installyByUs.ToUpper() == "TRUE")
+                if (this.installedByUs.ToUpper() == "TRUE")
                 {
                     str = this.getServiceStatus(Program.WebSiteName);
                     row = data.NewRow();
@@ -299,11 +299,11 @@ namespace WebManager
             {
                 // A tab page without a Tag throws here; the error is logged and the current tab
                 // stays selected.
-                foreach (XtraTabPage xxx in this.tcMain.TabPages)
+                foreach (XtraTabPage page in this.tcMain.TabPages)
                 {
-                    if (xxx.Tag.ToString().ToUpper() == tag.ToUpper())
+                    if (page.Tag.ToString().ToUpper() == tag.ToUpper())
                     {
-                        this.tcMain.SelectedTabPage = xxx;
+                        this.tcMain.SelectedTabPage = page;
                         break;
                     }
                 }

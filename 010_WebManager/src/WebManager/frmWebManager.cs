@@ -24,11 +24,11 @@ namespace WebManager
         /// Full key path starting with the hive name, the form Registry.GetValue and
         /// Registry.SetValue take, not a subkey path under an opened RegistryKey.
         /// </summary>
-        string installyByUs = "HKEY_LOCAL_MACHINE\\SOFTWARE\\DalreNex\\Installation";
+        string installedByUs = "HKEY_LOCAL_MACHINE\\SOFTWARE\\DalreNex\\Installation";
         string strWebsiteName = "";
         string strLocation = "";
         String portNo = "";
-        bool blnRemeberMe = false;
+        bool blnRememberMe = false;
         /// <summary>
         /// Null until a ServerManager is created, so check before use.
         /// </summary>
