@@ -893,7 +893,7 @@ namespace WebManager
                             string strMsg = ParseMessage(serverReply);
                             if (strMsg == DOMAINUSERAUTHENTICATION)
                             {                              
-                                return (short.Parse(serverReply.Substring(4).ToString()));
+                                return (short.Parse(serverReply.Substring(4)));
                             }
                             else
                             {
