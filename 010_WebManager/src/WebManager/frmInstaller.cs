@@ -478,33 +478,33 @@ namespace WebManager
                 // The path is built under the Windows folder: Microsoft.NET, then Framework64 on
                 // 64-bit Windows or Framework otherwise, then the first subfolder whose name
                 // starts with "v4.".
-                String RegsitrationToolPath = Environment.GetFolderPath(Environment.SpecialFolder.Windows).ToString() + "\\Microsoft.NET";
+                String RegistrationToolPath = Environment.GetFolderPath(Environment.SpecialFolder.Windows).ToString() + "\\Microsoft.NET";
                 if (is64Bit())
                 {
-                    RegsitrationToolPath += "\\Framework64";
+                    RegistrationToolPath += "\\Framework64";
                 }
                 else
                 {
-                    RegsitrationToolPath += "\\Framework";
+                    RegistrationToolPath += "\\Framework";
                 }
-                DirectoryInfo dir = new DirectoryInfo(RegsitrationToolPath);
-                foreach (DirectoryInfo fil in dir.GetDirectories())
+                DirectoryInfo dir = new DirectoryInfo(RegistrationToolPath);
+                foreach (DirectoryInfo folder in dir.GetDirectories())
                 {
                     // If no "v4." folder exists, the tool name is appended to the Framework folder
                     // itself.
-                    if (fil.Name.StartsWith("v4."))
+                    if (folder.Name.StartsWith("v4."))
                     {
-                        RegsitrationToolPath = fil.FullName;
+                        RegistrationToolPath = folder.FullName;
                         break;
                     }
                 }
-                RegsitrationToolPath += "\\aspnet_regiis.exe";
+                RegistrationToolPath += "\\aspnet_regiis.exe";
 
 
                 Process process = new Process();
                 ProcessStartInfo ps = new ProcessStartInfo();
                 ps.WindowStyle = ProcessWindowStyle.Hidden;
-                ps.FileName = RegsitrationToolPath;
+                ps.FileName = RegistrationToolPath;
                 // "-ir" registers ASP.NET with IIS without changing the script maps of existing
                 // sites.
                 ps.Arguments = "-ir";
