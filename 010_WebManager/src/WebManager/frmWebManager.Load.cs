@@ -35,10 +35,10 @@ namespace WebManager
                 // resource string, and any other caption is left as it is.
                 foreach (TreeListNode node in this.trMain.Nodes)
                 {
-                    string str;
-                    if ((str = node[0].ToString()) != null)
+                    string caption;
+                    if ((caption = node[0].ToString()) != null)
                     {
-                        switch (str)
+                        switch (caption)
                         {
                             case "Configuration":
                                 node[0] = Properties.Resources.tcMain_node_config;
@@ -193,17 +193,17 @@ namespace WebManager
         {
             try
             {
-                string str;
+                string status;
                 DataRow row = null;
                 DataTable data = new DataTable();
                 DataColumn[] columns = new DataColumn[] { new DataColumn("Name", Type.GetType("System.String")), new DataColumn("Status", Type.GetType("System.String")), new DataColumn("Start", Type.GetType("System.Object")), new DataColumn("Stopped", Type.GetType("System.Object")), new DataColumn("Restart", Type.GetType("System.Object")) };
                 data.Columns.AddRange(columns);
-                str = this.getServiceStatus(Program.appPoolName);
+                status = this.getServiceStatus(Program.appPoolName);
                 row = data.NewRow();
                 row["Name"] = Program.appPoolName;
                 // Any state other than STARTED, including the empty string for an object that was
                 // not found, is shown as stopped.
-                if (str.ToUpper() == "STARTED")
+                if (status.ToUpper() == "STARTED")
                 {
                     row["Status"] = Properties.Resources.ServiceStatus_Running;
                     // Image indexes select the enabled or disabled look of the start and stop
@@ -223,10 +223,10 @@ namespace WebManager
                 // app pool row already built.
                 if (this.installedByUs.ToUpper() == "TRUE")
                 {
-                    str = this.getServiceStatus(Program.WebSiteName);
+                    status = this.getServiceStatus(Program.WebSiteName);
                     row = data.NewRow();
                     row["Name"] = Program.WebSiteName;
-                    if (str.ToUpper() == "STARTED")
+                    if (status.ToUpper() == "STARTED")
                     {
                         row["Status"] = Properties.Resources.ServiceStatus_Running;
                         row["Start"] = this.imgIIService.Images[10];
