@@ -478,7 +478,7 @@ namespace WebManager
                 // The path is built under the Windows folder: Microsoft.NET, then Framework64 on
                 // 64-bit Windows or Framework otherwise, then the first subfolder whose name
                 // starts with "v4.".
-                String RegistrationToolPath = Environment.GetFolderPath(Environment.SpecialFolder.Windows).ToString() + "\\Microsoft.NET";
+                String RegistrationToolPath = Environment.GetFolderPath(Environment.SpecialFolder.Windows) + "\\Microsoft.NET";
                 if (is64Bit())
                 {
                     RegistrationToolPath += "\\Framework64";
