@@ -51,7 +51,7 @@ Public Class CheckInOutTests
         Assert.True(co.CHECKOUT(Row("ID", "NAME", "SEID", "OWNERID")))
     End Sub
 
-    ' J-002-13, J-002-14: a document checked out to the check-out folder, edited there and checked
+    ' A document checked out to the check-out folder, edited there and checked
     ' in as a new version: the vault keeps the old content as version 1 (FILEVERSION) and the
     ' document has the new one as version 2; the check-out ends and the local copy goes.
     <Fact>
@@ -81,7 +81,7 @@ Public Class CheckInOutTests
         Assert.False(IO.File.Exists(LocalCopy))
     End Sub
 
-    ' J-002-15: undoing the check-out leaves the vault's content as it was and forgets the local copy.
+    ' Undoing the check-out leaves the vault's content as it was and forgets the local copy.
     <Fact>
     Public Sub UndoCheckout_EndsTheCheckOutAndKeepsTheVaultContent()
         CheckOut()
@@ -94,7 +94,7 @@ Public Class CheckInOutTests
         Assert.Null(DVCommon.ModMain.FindXMlText(LocalCopy))
     End Sub
 
-    ' J-002-03: an add-in's undo (ADUC?local?id) answers DVUC|1|local.
+    ' An add-in's undo (ADUC?local?id) answers DVUC|1|local.
     <Fact>
     Public Sub ADUC_UndoesTheCheckOutAndAnswers()
         CheckOut()
@@ -104,7 +104,7 @@ Public Class CheckInOutTests
         Assert.False(CBool(Container("CHECKOUTFLG")))
     End Sub
 
-    ' J-002-02: an add-in's check-in of a saved document (ADCI?local?id?SV) shows the check-in
+    ' An add-in's check-in of a saved document (ADCI?local?id?SV) shows the check-in
     ' window; OK checks the local copy in and the answer is DVCI|1|id|SV.
     <Fact>
     Public Sub ADCI_ChecksInThroughTheCheckInWindowAndAnswers()
@@ -130,7 +130,7 @@ Public Class CheckInOutTests
         Assert.False(CBool(Container("CHECKOUTFLG")))
     End Sub
 
-    ' J-002-01: an add-in's save (ADSV?file?version?SV?direction) whose Import is pressed with "Import to" left
+    ' An add-in's save (ADSV?file?version?SV?direction) whose Import is pressed with "Import to" left
     ' empty: the import dialog asks for a location and stays open; cancelled, nothing is stored and the answer
     ' is DVSV||||0.
     <Fact>

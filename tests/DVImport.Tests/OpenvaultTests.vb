@@ -45,7 +45,7 @@ Public Class OpenvaultTests
         Return tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Import10 Cabinet").Nodes(0)
     End Function
 
-    ' J-012-09, J-002-04: a check-out from Excel (ADCO) picks a spreadsheet; documents of other
+    ' A check-out from Excel (ADCO) picks a spreadsheet; documents of other
     ' types are not offered. The picker gives the chosen file's id path, name path and name.
     <Fact>
     Public Sub Picker_ForAnOfficeCheckout_ReturnsTheChosenSpreadsheet()
@@ -88,7 +88,7 @@ Public Class OpenvaultTests
         End Using
     End Sub
 
-    ' J-002-16, J-002-08: the drop folder's picker (SCAN) asks the host, the import library (no
+    ' The drop folder's picker (SCAN) asks the host, the import library (no
     ' client window in its process), for a new cabinet and a new folder in it, which the client's
     ' cabinet wizard and new-folder dialog make; the picker reads the vault again and gives the new
     ' folder as the place to file into.

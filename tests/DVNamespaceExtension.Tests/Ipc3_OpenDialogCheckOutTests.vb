@@ -1,7 +1,7 @@
 Imports LogicNP.EZNamespaceExtensions
 Imports DVNamespaceExtension
 
-' J-003-04: in an Open dialog, OK on a vault file asks what to do with it (the check-in options);
+' In an Open dialog, OK on a vault file asks what to do with it (the check-in options);
 ' Check Out goes to DVImport (SHELLDVOPENSAVE?OPEN) and checks the file out to the logged-in user.
 Public Class Ipc3_OpenDialogCheckOutTests
     Implements IClassFixture(Of TestVault)

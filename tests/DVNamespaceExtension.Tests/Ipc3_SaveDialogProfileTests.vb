@@ -1,7 +1,7 @@
 Imports LogicNP.EZNamespaceExtensions
 Imports DVNamespaceExtension
 
-' J-003-05: in a Save dialog, OK on a new name asks for the folder profile's required properties;
+' In a Save dialog, OK on a new name asks for the folder profile's required properties;
 ' the file the application then writes there is filed by DVImport (SHELLDVOPENSAVE?SAVE) with
 ' that profile and the value given.
 Public Class Ipc3_SaveDialogProfileTests

@@ -3,7 +3,7 @@ Imports DVNamespaceExtension
 
 ' The extension as Explorer drives it through the kit's stand-in: the root class lists the
 ' cabinets, a child folder is bound from its ID list, the listing leaves out what the user may
-' not list (J-003-01); an Open dialog's OK on a file asks what to do with it (J-003-04).
+' not list; an Open dialog's OK on a file asks what to do with it.
 Public Class ShellTests
     Implements IClassFixture(Of TestVault)
 
