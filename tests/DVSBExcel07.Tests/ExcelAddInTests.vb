@@ -1,7 +1,7 @@
 Imports System.IO
 
 Partial Public Class ExcelAddInTests
-    ' J-005-01: the ribbon's Save with a workbook open: the import dialog's destination is picked
+    ' The ribbon's Save with a workbook open: the import dialog's destination is picked
     ' in the vault and the workbook lands there with its bytes.
     <Fact>
     Public Sub Save_PutsTheOpenWorkbookIntoThePickedFolder()
@@ -14,7 +14,7 @@ Partial Public Class ExcelAddInTests
         Assert.Equal(IO.File.ReadAllBytes(file), CType(document, Byte()))
     End Sub
 
-    ' J-005-05 then J-005-02: the vault's workbook checked out through the ribbon opens in Excel;
+    ' The vault's workbook checked out through the ribbon opens in Excel;
     ' changed there and checked in as a new version, the vault keeps the old content as version 1
     ' and holds the new one.
     <Fact>
@@ -35,7 +35,7 @@ Partial Public Class ExcelAddInTests
         Assert.Equal("Budget of 2024", Text.Encoding.UTF8.GetString(CType(old, Byte())))
     End Sub
 
-    ' J-005-05 then J-005-02: with two vault workbooks checked out, closing the one that is not
+    ' With two vault workbooks checked out, closing the one that is not
     ' active checks in that one and leaves the active one open and checked out; closing that one
     ' afterwards is checked in too. Fails without the mend of ThisAddIn.vb (4656fad), where the
     ' active workbook is checked in and closed instead.
@@ -60,7 +60,7 @@ Partial Public Class ExcelAddInTests
         Assert.False(checkedOut("FLX5000002"))
     End Sub
 
-    ' J-005-06: View with the vault's workbook picked opens a read-only copy of it in Excel.
+    ' View with the vault's workbook picked opens a read-only copy of it in Excel.
     <Fact>
     Public Sub View_OpensTheVaultWorkbookReadOnly()
         session.Pick = "Excel05 Files\Sheets\Budget.xlsx"

@@ -62,7 +62,7 @@ Partial Public Class OutlookAddInTests
         Next
     End Sub
 
-    ' J-006-04: a new mail's "Attach from" button: the document picked in the vault is fetched and
+    ' A new mail's "Attach from" button: the document picked in the vault is fetched and
     ' attached to the mail.
     <Fact>
     Public Sub AttachFromTheVault_AttachesThePickedDocumentToTheNewMail()

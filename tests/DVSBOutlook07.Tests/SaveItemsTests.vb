@@ -2,7 +2,7 @@ Imports System.IO
 Imports Outlook = Microsoft.Office.Interop.Outlook
 
 Partial Public Class OutlookAddInTests
-    ' J-006-01: the main window's "Save Items" with a mail selected: the mail goes into the vault
+    ' The main window's "Save Items" with a mail selected: the mail goes into the vault
     ' folder picked in the import dialog as "<subject>.msg".
     <Fact>
     Public Sub SaveItems_FilesTheSelectedMailIntoThePickedFolder()

@@ -1,7 +1,7 @@
 Imports System.IO
 
 Partial Public Class PowerpointAddInTests
-    ' J-007-01: the ribbon's Save with a presentation open: the import dialog's destination is
+    ' The ribbon's Save with a presentation open: the import dialog's destination is
     ' picked in the vault and the presentation lands there with its bytes.
     <Fact>
     Public Sub Save_PutsTheOpenPresentationIntoThePickedFolder()
@@ -14,7 +14,7 @@ Partial Public Class PowerpointAddInTests
         Assert.Equal(IO.File.ReadAllBytes(file), CType(document, Byte()))
     End Sub
 
-    ' J-007-05 then J-007-02: the vault's presentation checked out through the ribbon opens in
+    ' The vault's presentation checked out through the ribbon opens in
     ' PowerPoint; changed there and checked in as a new version, the vault keeps the old content as
     ' version 1 and holds the new one.
     <Fact>
@@ -35,7 +35,7 @@ Partial Public Class PowerpointAddInTests
         Assert.Equal("Roadmap 2024", Text.Encoding.UTF8.GetString(CType(old, Byte())))
     End Sub
 
-    ' J-007-06: View with the vault's presentation picked opens a read-only copy of it in PowerPoint.
+    ' View with the vault's presentation picked opens a read-only copy of it in PowerPoint.
     <Fact>
     Public Sub View_OpensTheVaultPresentationReadOnly()
         session.Pick = "Powerpoint07 Files\Decks\Roadmap.pptx"

@@ -1,7 +1,7 @@
 Imports System.IO
 
 Partial Public Class WordAddInTests
-    ' J-008-01: the ribbon's Save with a document open: the import dialog's destination is picked
+    ' The ribbon's Save with a document open: the import dialog's destination is picked
     ' in the vault and the document lands there with its bytes.
     <Fact>
     Public Sub Save_PutsTheOpenDocumentIntoThePickedFolder()
@@ -14,7 +14,7 @@ Partial Public Class WordAddInTests
         Assert.Equal(IO.File.ReadAllBytes(file), CType(document, Byte()))
     End Sub
 
-    ' J-008-05 then J-008-02: the vault's document checked out through the ribbon opens in Word;
+    ' The vault's document checked out through the ribbon opens in Word;
     ' changed there and checked in as a new version, the vault keeps the old content as version 1
     ' and holds the new one.
     <Fact>
@@ -35,7 +35,7 @@ Partial Public Class WordAddInTests
         Assert.Equal("Contract 2024", Text.Encoding.UTF8.GetString(CType(old, Byte())))
     End Sub
 
-    ' J-008-06: View with the vault's document picked opens it read-only in Word.
+    ' View with the vault's document picked opens it read-only in Word.
     <Fact>
     Public Sub View_OpensTheVaultDocumentReadOnly()
         session.Pick = "Word08 Files\Letters\Contract.docx"

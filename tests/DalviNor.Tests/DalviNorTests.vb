@@ -83,7 +83,7 @@ Public Class DalviNorTests
         Return file
     End Function
 
-    ' J-016-01: the File menu's "Save to" button saves the active workbook into the check-out
+    ' The File menu's "Save to" button saves the active workbook into the check-out
     ' folder under the vault folder picked (where the client files it from).
     <Fact>
     Public Sub SaveButton_SavesTheWorkbookUnderThePickedVaultFolder()
@@ -99,7 +99,7 @@ Public Class DalviNorTests
         Assert.Contains("frmOpenvault", dialogs)
     End Sub
 
-    ' J-016-08: with no client answering, the add-in asks, starts the client with "A" and waits
+    ' With no client answering, the add-in asks, starts the client with "A" and waits
     ' until the user has logged in (LIn) before it goes on.
     <Fact>
     Public Sub SaveButton_StartsTheClientAndWaitsForTheLogin()
@@ -122,7 +122,7 @@ Public Class DalviNorTests
         Assert.EndsWith(Path.Combine("Tests016", "Mail", "Plan.xlsx"), wb.FullName.Replace("\", "/"))
     End Sub
 
-    ' J-016-06: a mail arriving (NewMail) is run through the user's rules; one whose subject holds
+    ' A mail arriving (NewMail) is run through the user's rules; one whose subject holds
     ' the rule's text is saved with its attachments for the client to file into the rule's folder,
     ' and the newest mail filed is remembered for the next run. Another mail is left alone.
     <Fact>
@@ -155,7 +155,7 @@ Public Class DalviNorTests
             "DELETE FROM OUTLOOKUSERMASTER WHERE USERNAME = 'Rule Tester'")
     End Sub
 
-    ' J-016-04: Save Items on the selected mail checks for the client (user32 through stubs/User32:
+    ' Save Items on the selected mail checks for the client (user32 through stubs/User32:
     ' no client window here, so it is started with "A"), opens the vault picker and saves the mail
     ' as a file for the client to file, then hands it over.
     <Fact>
@@ -175,7 +175,7 @@ Public Class DalviNorTests
         Assert.True(New FileInfo(saved).Length > 0)
     End Sub
 
-    ' J-016-09: Outlook's options, opened with the add-in connected, show the add-in's page; each of
+    ' Outlook's options, opened with the add-in connected, show the add-in's page; each of
     ' its boxes saves its own setting at once (Prompt ticked: ShowOpenDV "1", which the add-in reads
     ' as "ask before starting the client"), and the page opened again shows what was saved.
     <Fact>
