@@ -4,8 +4,8 @@ Imports FirebirdSql.Data.FirebirdClient
 Imports Xunit
 
 ' The document server stand-in answering the desktop client's socket calls. Every request and
-' reply here follows 018_ZenriMex/src/clsClientSocket.vb (the lines are quoted); the same calls
-' made through clsClientSocket itself come with issue 19 (the client start), once 018 builds.
+' reply here follows 018_ZenriMex/src/clsClientSocket.vb (the lines are quoted); clsClientSocket
+' itself links to the stand-in in the client's tests (tests/ZenriMex.Tests).
 Public Class DocumentServerTests
     Implements IClassFixture(Of DocumentServerTests.Running), IDisposable
 

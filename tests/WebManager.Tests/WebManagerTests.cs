@@ -14,7 +14,7 @@ using WebManager;
 using Xunit;
 using Application = System.Windows.Forms.Application;
 
-// The web manager's jobs (J-010-01..23) through its forms and handlers: a portal set up as the
+// The web manager's jobs through its forms and handlers: a portal set up as the
 // wizard leaves it (Web.config beside dvWebMgr.exe on the test database DVSBTEST, DB_PASSWORD
 // overrides the password), IIS as a configuration file in a temporary folder, and the document
 // server stand-in on port 3831 (which refuses web access, as every licence question).
