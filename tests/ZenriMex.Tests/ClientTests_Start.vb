@@ -1,6 +1,6 @@
 Imports Xunit
 
-' The client's start (issue 19): the login lets a user in with his stored password and refuses a
+' The client's start: the login lets a user in with his stored password and refuses a
 ' wrong one; the main window shows the cabinet tree and, for a cabinet chosen in it, its documents
 ' in the grid, from the test database (the session of FormsAMSession).
 Public Class ClientTests_Start

@@ -1,6 +1,6 @@
 Imports Xunit
 
-' frmCabinetWizard (J-018-N37): a new cabinet from the main window's New > Cabinet with its security,
+' frmCabinetWizard: a new cabinet from the main window's New > Cabinet with its security,
 ' audit settings and a section; another cabinet's name is refused.
 Public Class FormsAMTests_CabinetWizard
     <Fact>

@@ -4,8 +4,8 @@ Imports Xunit
 ' The scanner window (frmgdpict_scanner) in batch mode, as the main window's Scan opens it on the
 ' folder chosen in the tree: Batch scan chosen, its Scan acquires the pages of the folder scanner (the
 ' image files of its default folder, the Scans folder of the user's documents), "scan more?" is
-' answered Done, and File documents' Import all files the scanned documents into the folder
-' (J-018-AM19, AM22, AM24), leaving no progress box open (also after the toolbar's Import was
+' answered Done, and File documents' Import all files the scanned documents into the folder,
+' leaving no progress box open (also after the toolbar's Import was
 ' refused for a required index left empty).
 Public Class FormsAMTests_Scan5
 

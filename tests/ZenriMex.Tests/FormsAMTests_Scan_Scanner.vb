@@ -5,8 +5,8 @@ Imports Xunit
 ' The scanner window (frmgdpict_scanner) as the main window's Scan opens it on the folder chosen in
 ' the tree: its Scan acquires the pages of the folder scanner (the image files of the folder that
 ' HKCU Software\Melranex\DVSB\Scanner "Folder" names), "scan more?" is answered Done, and Import
-' files the scanned document into the folder, a PDF of the pages in the viewer's order (J-018-AM19,
-' AM24); a page turned (AM20) or deleted (AM21) in the thumbnails before the import; Zone OCR
+' files the scanned document into the folder, a PDF of the pages in the viewer's order;
+' a page turned or deleted in the thumbnails before the import; Zone OCR
 ' offers the missing data file of the language chosen in the OCR group's drop-down; the ribbon's
 ' Scan settings makes a page template to split batches at (New..., frmNewADR), lists it and it is chosen in the drop-down; the window opens on the cabinet's default section.
 Public Class FormsAMTests_Scan_Scanner

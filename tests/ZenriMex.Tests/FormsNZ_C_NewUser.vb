@@ -2,10 +2,10 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ' What a new user (the seeded settings, no settings file of the client) gets from the main window:
-' View of a PDF hands the copy on (J-018-N21); after Tools > Options' OK a document is checked out
-' and the Filling Area shows the rows' colours (N12); the menus come back after a search (N27,
-' N28); Search Options opens (N29); a custom report made with Add/Edit Report is listed in the
-' report menu and shows what its search finds (N33).
+' View of a PDF hands the copy on; after Tools > Options' OK a document is checked out
+' and the Filling Area shows the rows' colours; the menus come back after a search;
+' Search Options opens; a custom report made with Add/Edit Report is listed in the
+' report menu and shows what its search finds.
 Public Class FormsNZ_C_NewUser
     ''' <summary>Runs act with the administrator's settings put back after it (Options' OK stores them).</summary>
     Private Shared Sub KeepingSettings(ByVal act As Action)

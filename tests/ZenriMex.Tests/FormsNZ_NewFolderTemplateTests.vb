@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmNewFolderTemplate (J-018-N04) as Bar Admin > Folder Templates > Folder Template's New opens it
+' frmNewFolderTemplate as Bar Admin > Folder Templates > Folder Template's New opens it
 ' on a fresh database: its top folder (with the folders' icon an install has) and two folders added
 ' with Add Folder (the button, then the tree's popup menu) and named in the tree's editor, kept with the
 ' name; Edit Folder Temp shows them again.

@@ -1,9 +1,9 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's PDF jobs on the grid's documents: Merge (J-018m-41) makes one new document of the
-' selected PDFs beside them; Convert to PDF and watermark (J-018m-38) writes the document as a PDF in the
-' user's file folder and lays the watermark over it; Optimize Size (J-018m-39) checks the PDF out, writes
+' The main window's PDF jobs on the grid's documents: Merge makes one new document of the
+' selected PDFs beside them; Convert to PDF and watermark writes the document as a PDF in the
+' user's file folder and lays the watermark over it; Optimize Size checks the PDF out, writes
 ' it again (the optimiser's output) and checks it in as a new version noted "Size Optimized".
 Public Class FormsNZ_PE_MainPdfJobs
     <Fact>

@@ -1,7 +1,7 @@
 ﻿Imports System.Windows.Forms
 Imports Xunit
 
-' The PDF-XChange viewer FrmPDFViewer_new (J-018-N21) opened by the main window's View on a PDF.
+' The PDF-XChange viewer FrmPDFViewer_new opened by the main window's View on a PDF.
 Public Class FormsNZ_PE_PdfEdits
 
     <Fact>

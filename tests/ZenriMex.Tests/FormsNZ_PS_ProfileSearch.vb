@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmProfileSearch from the main window's Profile Search (J-018-N27, J-018m-52): for a user with no
+' frmProfileSearch from the main window's Profile Search: for a user with no
 ' last profile kept it opens on "any profile"; a profile chosen, a value given to one of its
 ' indexes, Search lists in the main window's search tab the documents with that value and not the
 ' others; a second value of an index joined by OR lists the documents with either.

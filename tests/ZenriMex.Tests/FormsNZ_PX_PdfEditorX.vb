@@ -1,6 +1,6 @@
 ﻿Imports Xunit
 
-' The full PDF editor frmPDFEditor_X (J-018-N18): the grid's PDF opened from the main window's
+' The full PDF editor frmPDFEditor_X: the grid's PDF opened from the main window's
 ' Advanced Edit (checked out into the user's check-out folder), its stamp put on the first page, then
 ' the editor closed, which checks it in (the check-in dialog, a new version chosen): the document
 ' becomes version 2 whose content is the stamped PDF, and the content replaced is kept as version 1;

@@ -1,6 +1,6 @@
 Imports Xunit
 
-' frmPdfEditor's check-in (J-018-N17): the grid's PDF opened for editing from the main window's
+' frmPdfEditor's check-in: the grid's PDF opened for editing from the main window's
 ' PDF > Reorder (checked out into the user's check-out folder), a page rotated, then Check In; its
 ' Edit > Search finds a word in it.
 Public Class FormsNZ_Pdf_PdfEditor

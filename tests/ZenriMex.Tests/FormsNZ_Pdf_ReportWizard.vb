@@ -1,6 +1,6 @@
 Imports Xunit
 
-' frmReportWizard (J-018-N33), as the main window's Add/Edit Report opens it for a new report: a
+' frmReportWizard, as the main window's Add/Edit Report opens it for a new report: a
 ' name, one document detail chosen as its column, Finish.
 Public Class FormsNZ_Pdf_ReportWizard
     <Fact>

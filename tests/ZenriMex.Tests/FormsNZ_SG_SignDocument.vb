@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmSignDocument (J-018-N40): the main window's e-sign on a PDF of the grid; the signer's name is
+' frmSignDocument: the main window's e-sign on a PDF of the grid; the signer's name is
 ' placed on the page and saved: the document's next version holds the signed content.
 Public Class FormsNZ_SG_SignDocument
     ' A throw-away certificate "CN=Test Signer" with its key, password "secret" (as in the in-house libraries' tests).

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmSplitPDFDialog (J-018-N45) as the main window's Split PDF opens it: split at page 3 (typed), a four-page
+' frmSplitPDFDialog as the main window's Split PDF opens it: split at page 3 (typed), a four-page
 ' PDF of the grid becomes two new documents of its folder (pages 1-2 and 3-4); the original stays. With
 ' "At every" clicked where it is drawn, a three-page PDF split at every page becomes three documents.
 Public Class FormsNZ_SG_SplitPDFDialog

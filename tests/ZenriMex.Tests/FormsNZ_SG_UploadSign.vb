@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmUploadSign (J-018-N39) from the signing window's Manage Sign: a signature picture must be 250 x 100
+' frmUploadSign from the signing window's Manage Sign: a signature picture must be 250 x 100
 ' and an initials picture 100 x 100 (another size is refused); the two are kept as the user's signature
 ' and initials, and the next signing window still places the signer's name.
 Public Class FormsNZ_SG_UploadSign

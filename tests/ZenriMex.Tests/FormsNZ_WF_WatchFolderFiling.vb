@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmWatchFolderFiling (J-018-N62) as the main window's Filing Area opens it (its file list, location tree and name box in view): two documents waiting in
+' frmWatchFolderFiling as the main window's Filing Area opens it (its file list, location tree and name box in view): two documents waiting in
 ' the user's local watch folder (one that deletes what it files), the watch folder clicked in its
 ' tree, the cabinet chosen as the location, each document clicked in the list and filed in turn: File
 ' stores it in the cabinet under its own name and takes it out of the watch folder. The viewer's bar

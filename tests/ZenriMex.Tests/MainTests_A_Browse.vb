@@ -1,7 +1,7 @@
 Imports Xunit
 
-' frmMain's browsing (J-018m-01 a folder chosen in the tree fills the grid, J-018m-03 a folder row
-' opened in a new tab, J-018m-04 up one folder, a folder row double-clicked, a column sorted) on a
+' frmMain's browsing (a folder chosen in the tree fills the grid, a folder row
+' opened in a new tab, up one folder, a folder row double-clicked, a column sorted) on a
 ' cabinet with a subfolder and documents made for the test.
 Public Class MainTests_A_Browse
 

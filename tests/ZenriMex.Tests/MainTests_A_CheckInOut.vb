@@ -1,7 +1,7 @@
 Imports Xunit
 
-' frmMain's check-out (J-018m-22), check-in (J-018m-23), undo check-out (J-018m-24) and request
-' check-in (J-018m-25) on the grid's document, into the user's check-out folder as the seeded user
+' frmMain's check-out, check-in, undo check-out and request
+' check-in on the grid's document, into the user's check-out folder as the seeded user
 ' settings name it; View of a document checked out opens the copy there.
 Public Class MainTests_A_CheckInOut
 
@@ -134,7 +134,7 @@ Public Class MainTests_A_CheckInOut
     End Sub
 
     ''' <summary>
-    ''' The auto-save of the edited copy (J-018m-71): the saved copy, reported as the file monitor
+    ''' The auto-save of the edited copy: the saved copy, reported as the file monitor
     ''' reports it (its path as the client wrote it down at the check-out, no process id), is handed
     ''' to the client's handler as its listener does (clsHandleFileEvent): the copy is found in the
     ''' check-out's record and its document is taken out again (CHECKOUT_FILEFOLDER), then

@@ -1,8 +1,8 @@
 Imports Xunit
 
-' frmMain's New Folder (J-018m-17): on a cabinet chosen in the tree, the new-folder dialog makes the
+' frmMain's New Folder: on a cabinet chosen in the tree, the new-folder dialog makes the
 ' folder under it, and the tree and the grid show it (a first click on its node chooses it); New File
-' from a template (J-018m-18); the file templates kept (J-018m-20).
+' from a template; the file templates kept.
 Public Class MainTests_A_Create
 
     <Fact>

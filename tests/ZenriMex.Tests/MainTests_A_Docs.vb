@@ -1,8 +1,8 @@
 ﻿Imports Xunit
 
-' frmMain's commands on the grid's document: Open (J-018m-21), Properties (J-018m-10), Edit Description
-' (J-018m-11), flags (J-018m-33) and their pictures, the version history of the bottom panel (J-018m-29); Change Profile
-' to an auto-filing profile (J-018m-12).
+' frmMain's commands on the grid's document: Open, Properties, Edit Description,
+' flags and their pictures, the version history of the bottom panel; Change Profile
+' to an auto-filing profile.
 Public Class MainTests_A_Docs
 
     ''' <summary>The window on a new cabinet whose one document is selected in the grid.</summary>

@@ -1,7 +1,7 @@
 Imports Xunit
 
-' frmMain's exports: the grid's document written into a folder of the computer (J-018m-34), and the
-' grid's list exported as CSV (J-018m-35), into a temporary folder picked in the folder dialog.
+' frmMain's exports: the grid's document written into a folder of the computer, and the
+' grid's list exported as CSV, into a temporary folder picked in the folder dialog.
 Public Class MainTests_A_Export
 
     Private Shared Function NewDir() As String

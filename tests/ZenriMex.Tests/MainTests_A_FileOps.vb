@@ -1,6 +1,6 @@
 Imports Xunit
 
-' frmMain's Edit commands on the grid (J-018m-31): cut and paste a document into another folder
+' frmMain's Edit commands on the grid: cut and paste a document into another folder
 ' (one checked out there skipped under "Yes to All"), copy and paste one, delete one to the recycle bin
 ' and restore it, rename one (an empty name refused).
 Public Class MainTests_A_FileOps

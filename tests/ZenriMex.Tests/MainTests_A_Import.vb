@@ -1,8 +1,8 @@
 ﻿Imports Xunit
 
-' frmMain's Import (J-018m-26): on the folder chosen in the tree, the import dialog (Import to: the
+' frmMain's Import: on the folder chosen in the tree, the import dialog (Import to: the
 ' folder's names) files a file of the computer into it, and the grid lists it; Import New Version
-' (J-018m-28) of the grid's document.
+' of the grid's document.
 Public Class MainTests_A_Import
 
     <Fact>

@@ -1,6 +1,6 @@
 Imports Xunit
 
-' frmMain's shortcuts and relations (J-018m-32): Create Shortcut on the grid's document makes a
+' frmMain's shortcuts and relations: Create Shortcut on the grid's document makes a
 ' shortcut in the folder picked in the vault; Set New Relation ties the document to the one picked,
 ' and the bottom panel's Relations tab lists it.
 Public Class MainTests_A_Links

@@ -1,8 +1,8 @@
 Imports Xunit
 
-' frmMain's tree tools: the folder search of the tree's box (J-018m-14), a found folder opened with
-' Enter; Folder Usage of the tree's folder (J-018m-36); a folder dragged onto another, moved or
-' copied with Ctrl (J-018m-16), with the mouse.
+' frmMain's tree tools: the folder search of the tree's box, a found folder opened with
+' Enter; Folder Usage of the tree's folder; a folder dragged onto another, moved or
+' copied with Ctrl, with the mouse.
 Public Class MainTests_A_Tree
 
     Private Shared Sub KeyUp(ByVal ctl As Control, ByVal key As Keys)

@@ -1,11 +1,11 @@
 Imports Xunit
 
-' frmMain's view of the grid and its panels: the extension filter (J-018m-07), the bottom panel shown
-' and hidden (J-018m-06) with the Audit Trail tab of the focused document (J-018m-36), and a document
-' added to the user's favourites and taken out again (J-018m-13); the grid's menu as the selected
-' document's check-out makes it (J-018m-02); thumbnails and details of the grid (J-018m-05); the
-' bottom panel's Security tab (J-018m-08); the right-hand panel shown from the View menu, its index
-' values edited and saved (J-018m-09).
+' frmMain's view of the grid and its panels: the extension filter, the bottom panel shown
+' and hidden with the Audit Trail tab of the focused document, and a document
+' added to the user's favourites and taken out again; the grid's menu as the selected
+' document's check-out makes it; thumbnails and details of the grid; the
+' bottom panel's Security tab; the right-hand panel shown from the View menu, its index
+' values edited and saved.
 Public Class MainTests_A_View
 
     <Fact>

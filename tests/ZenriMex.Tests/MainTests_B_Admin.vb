@@ -1,8 +1,8 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's administration and session commands (J-018m-63): the recycle bin puts a
-' deleted document back, Change Password stores the user's new password; Log Out (J-018m-65)
+' The main window's administration and session commands: the recycle bin puts a
+' deleted document back, Change Password stores the user's new password; Log Out
 ' ends the session and the login starts it again.
 Public Class MainTests_B_Admin
     <Fact>

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's PDF tools (J-018m-37): a PDF document of the grid password-protected through
+' The main window's PDF tools: a PDF document of the grid password-protected through
 ' the grid's pop-up item; the copy the window takes out opens only with that password.
 Public Class MainTests_B_Pdf
     <Fact>

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's report menu (J-018m-64): List by Owner (no owner ticked: every owner) shows the
+' The main window's report menu: List by Owner (no owner ticked: every owner) shows the
 ' documents each owner has, with where they are.
 Public Class MainTests_B_Reports
     <Fact>

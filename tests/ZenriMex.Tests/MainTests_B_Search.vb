@@ -1,9 +1,9 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's searches (J-018m-52): the quick search box of the tool bar lists the vault's
+' The main window's searches: the quick search box of the tool bar lists the vault's
 ' documents whose name holds the text in the search tab, and so does Advanced Search; Save Search
-' (J-018m-53) of the After Search panel stores the advanced search, and a double click on it in the
+' of the After Search panel stores the advanced search, and a double click on it in the
 ' saved searches runs it again. Its Date finds by the days or the dates chosen. Refine Search and
 ' Save Search take the search of the tab chosen. A user's saved search takes none of the numbers
 ' kept for the program's own (SS0001, SS0005), and one added to Favourites has its button there.

@@ -1,8 +1,8 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's tasks: New Task of the task view's tool bar (J-018m-57) sends the task the
-' dialog gives to its member; Task Out of a document of the grid (J-018m-58) sends a task with the
+' The main window's tasks: New Task of the task view's tool bar sends the task the
+' dialog gives to its member; Task Out of a document of the grid sends a task with the
 ' document attached.
 Public Class MainTests_B_Tasks
     Private Shared Sub Member()

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's report menu (J-018m-64): New Files by Cabinet (this month, as the date range it
+' The main window's report menu: New Files by Cabinet (this month, as the date range it
 ' asks starts) counts the two documents added to the test's cabinet in the cabinet's row; Files by
 ' Extension counts them under their extension.
 Public Class MainTests_C_Reports

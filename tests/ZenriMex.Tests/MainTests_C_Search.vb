@@ -1,6 +1,6 @@
 Imports Xunit
 
-' The main window's quick search (J-018m-52) and Save Search (J-018m-53): a free-text search's
+' The main window's quick search and Save Search: a free-text search's
 ' results are not saved from the main window, so its Save Search is off after a quick search (the
 ' search dialog's own Save keeps a free-text search).
 Public Class MainTests_C_Search

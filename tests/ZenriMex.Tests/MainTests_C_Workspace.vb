@@ -1,6 +1,6 @@
 Imports Xunit
 
-' My Workspace (J-018m-13): a document added to the favourites with the grid's Add to Favorites is
+' My Workspace: a document added to the favourites with the grid's Add to Favorites is
 ' listed under Favorites > Favorite Files, and only there, not the cabinet's other document.
 Public Class MainTests_C_Workspace
     <Fact>

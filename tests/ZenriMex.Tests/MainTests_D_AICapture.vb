@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Xunit
 
-' frmAddFileFolder's AI capture of index values (J-018-AM03): the profile panel's AI button runs the
+' frmAddFileFolder's AI capture of index values: the profile panel's AI button runs the
 ' capture only while the AI tool's state allows it (its last stamp not later than this machine's clock,
 ' its status, stored encrypted, in trial or active); otherwise it says why and asks no service.
 Public Class MainTests_D_AICapture

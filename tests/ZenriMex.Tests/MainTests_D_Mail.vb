@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 Imports Xunit
 
-' frmMain's e-mail of documents through the user's mail program (J-018m-50): with the setting "e-mail
+' frmMain's e-mail of documents through the user's mail program: with the setting "e-mail
 ' using" Simple MAPI, the File menu's E-mail item hands the selected documents to MAPISendMail, which the
 ' Simple MAPI stand-in (stubs/MAPI32) writes as an .eml into the outbox folder the Mail settings name.
 Public Class MainTests_D_Mail

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's administration menu (J-018m-63): the Security Report lists each user's rights on
+' The main window's administration menu: the Security Report lists each user's rights on
 ' a cabinet, the Audit Query what was done in the date range asked, Edit Profile Index opens the
 ' options on the Profiles page, where a profile is edited; Manage Users refuses a new named user while
 ' the licence counts no free named key (no document server grants one). A user who is not an

@@ -1,8 +1,8 @@
 Imports Xunit
 
-' frmMain's grid list exported (J-018m-35) as PDF, XLSX and XML into the folder picked (the file
+' frmMain's grid list exported as PDF, XLSX and XML into the folder picked (the file
 ' named after the tab), or shown as a report in the print preview (the window's Export List menu
-' hides its XLS item); Print (J-018m-34): the grid's list in the print preview, written from there
+' hides its XLS item); Print: the grid's list in the print preview, written from there
 ' as a PDF file. Each export is told done.
 Public Class MainTests_E_AdminExport
 

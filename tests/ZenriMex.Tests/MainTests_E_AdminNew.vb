@@ -1,7 +1,7 @@
 ﻿Imports DevExpress.XtraBars
 Imports Xunit
 
-' frmMain's New menu (J-018m-19) in the basic edition (the document server grants no licence): new
+' frmMain's New menu in the basic edition (the document server grants no licence): new
 ' rich text, Excel and PDF documents and new retention records are enterprise commands, hidden
 ' when the menu opens on a cabinet, and the e-forms are hidden as the server allows none; a new
 ' file from a template is offered. The grid's menu on a PDF hides the other enterprise jobs (edit in

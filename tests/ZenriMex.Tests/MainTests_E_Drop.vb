@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Xunit
 
-' Files dropped on the desktop drop target (frmDropFolder, J-018-AM18) come up in the import dialog,
+' Files dropped on the desktop drop target (frmDropFolder) come up in the import dialog,
 ' which files them into the folder the user picks.
 Public Class MainTests_E_Drop
 

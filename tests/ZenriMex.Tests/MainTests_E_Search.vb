@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' The main window's saved searches (J-018m-53) and searches (J-018m-52): a saved search run from
+' The main window's saved searches and searches: a saved search run from
 ' the search tree lists its documents in a search tab named after it, with its criteria as the
 ' tab's tip; Refine shows its criteria in the search dialog to be run anew; Edit saves the dialog's
 ' changed criteria over it; Delete takes it out of the database and the tree. After a quick search

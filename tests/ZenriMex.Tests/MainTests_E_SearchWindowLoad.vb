@@ -1,6 +1,6 @@
 Imports Xunit
 
-' The main window's load (J-018m-01, its first tab; J-018m-07, the extended filter): the first tab
+' The main window's load: the first tab
 ' it opens on the vault is set up as a tab chosen later is, so the extended filter, which only
 ' search results and some places offer, is not shown there.
 Public Class MainTests_E_SearchWindowLoad

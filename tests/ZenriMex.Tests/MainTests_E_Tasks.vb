@@ -1,9 +1,9 @@
 ﻿Imports Xunit
 
-' The main window's task lists (J-018m-57): Tasks of the tool bar lists the tasks sent to the user
+' The main window's task lists: Tasks of the tool bar lists the tasks sent to the user
 ' in a tab of its own; Edit, Delete and Priority of the task tool bar (shown in the tasks only) and
-' Mark Done of the list's menu work on the list's focused task. The calendar (J-018m-60) shows the
-' tasks on their due dates; a task's reminder (J-018m-59) shows when the main window opens, and its
+' Mark Done of the list's menu work on the list's focused task. The calendar shows the
+' tasks on their due dates; a task's reminder shows when the main window opens, and its
 ' time when the task is opened again.
 Public Class MainTests_E_Tasks
     ''' <summary>A pending task from one user to another (TASKROUTING), new to its receiver.</summary>

@@ -3,7 +3,7 @@ Imports System.IO.Compression
 Imports System.Xml.Linq
 Imports Xunit
 
-' The grid's Convert To Word, Excel and PowerPoint of a PDF (J-018m-40): the PDF editor's export
+' The grid's Convert To Word, Excel and PowerPoint of a PDF: the PDF editor's export
 ' converters write the PDF's text, page by page, into a new folder under the user's file folder
 ' (<product folder>\<new id>\<name>.docx|xlsx|pptx; a new user's file folder is the seeded Documents folder
 ' of the user's home, where the test finds the folders the job wrote); no program is registered here to open the result.

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Xunit
 
-' The main window's drop-zone panel (J-018m-15): files dropped on it come up in the import dialog
+' The main window's drop-zone panel: files dropped on it come up in the import dialog
 ' set to filing by the profile's location, which files each into the folder the profile's location
 ' mapping gives: its base location \ the folder its index value names (made when missing). A file dragged onto
 ' the grid of a folder that offers a profile is taken there and filed with that profile.

@@ -4,8 +4,8 @@ Imports Outlook = Microsoft.Office.Interop.Outlook
 
 ' The main window's Outlook jobs, with the user's Outlook running (the stand-in of stubs/Office, which
 ' the client's CreateObject("Outlook.Application") gives): mails selected in Outlook and dropped on the
-' grid are filed as .msg documents into the folder shown (J-018m-26); E-mail of two documents (a new user
-' mails with Outlook) shows a new Outlook mail with both attached, kept in Outlook's Drafts (J-018m-50).
+' grid are filed as .msg documents into the folder shown; E-mail of two documents (a new user
+' mails with Outlook) shows a new Outlook mail with both attached, kept in Outlook's Drafts.
 Public Class MainTests_F_Outlook
 
     ''' <summary>Outlook running on a store of its own, with the user's mails.</summary>

@@ -1,6 +1,6 @@
 Imports Xunit
 
-' Change Profile (J-018m-12) as a new administrator meets it on a fresh database: a folder whose
+' Change Profile as a new administrator meets it on a fresh database: a folder whose
 ' profile files by location holds a document filed without a profile (as the import files it when
 ' no profile is chosen); the window lists the document's one row and gives it the new profile.
 Public Class MainTests_G_ChangeProfile

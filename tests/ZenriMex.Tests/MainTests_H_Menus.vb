@@ -2,10 +2,10 @@ Imports DevExpress.XtraBars
 Imports Xunit
 
 ' frmMain's jobs reached through its own menus: Archive and Reinstate of the tree's menu into the
-' archive cabinet a fresh install has (J-018m-62; Reinstate asks first and shows the folder back in place, issue 46), the thumbnail column chosen under View >
-' Customize (J-018m-68), Append PDF (J-018m-41), the skins of View > Item Theme (J-018m-06), Export
-' To of the tree's menu (J-018m-34); and the enterprise items the basic edition hides there (compare
-' on the Versions tab, J-018m-30; the workflow menu, J-018m-55); Tool > Address Book > Manage E-mails (who added each address).
+' archive cabinet a fresh install has (Reinstate asks first and shows the folder back in place), the thumbnail column chosen under View >
+' Customize, Append PDF, the skins of View > Item Theme, Export
+' To of the tree's menu; and the enterprise items the basic edition hides there (compare
+' on the Versions tab; the workflow menu); Tool > Address Book > Manage E-mails (who added each address).
 Public Class MainTests_H_Menus
 
     ''' <summary>The entry the item shows in an open menu (in that menu, when one is given).</summary>

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports DevExpress.XtraBars
 Imports Xunit
 
-' The main window's bars as a user sees and clicks them (issue 38): every tool bar entry is the one
+' The main window's bars as a user sees and clicks them: every tool bar entry is the one
 ' a click at the place it is drawn lands on, so PDF Options, clicked where it stands, gives its menu,
 ' whose Advance Edit (clicked where it stands) opens the focused PDF in the full PDF editor; the
 ' items its menus show have readable captions, none blank or the item's name; and the windows its

@@ -2,10 +2,10 @@ Imports System.Windows.Forms
 Imports Microsoft.Win32
 Imports Xunit
 
-' The main window after a search and its preview (issue 46): the cabinet chosen after a search shows
+' The main window after a search and its preview: the cabinet chosen after a search shows
 ' its own bar, panels and tool bar, and its grid is the one the commands work on; a document found
 ' inside its content is previewed with the searched word marked, also in Full Screen; the preview
-' follows the row clicked. Issue 51: Any word and All words as their captions say; a quick search's
+' follows the row clicked. Any word and All words as their captions say; a quick search's
 ' word marked; a PDF's word marked, also in Full Screen. Search lists laid out as the tree's fill lays
 ' out its list, their selection counted, the drop zone back in Explorer.
 Public Class MainTests_J_SearchPreview
@@ -130,7 +130,7 @@ Public Class MainTests_J_SearchPreview
                 Assert.Equal(ids.OrderBy(Function(s) s), GridIds(w.Frm).OrderBy(Function(s) s))
                 AdvancedSearch(w, strA & " " & strB, True, Nothing, "All words")
                 Assert.Empty(GridIds(w.Frm))
-                ' issue 58: Search Options > Columns..., All words and Save; reopened it shows All words, and its search finds neither
+                ' Search Options > Columns..., All words and Save; reopened it shows All words, and its search finds neither
                 Try
                     Dim strShown As String = Nothing
                     OnDialog("XtraForm") = Later(Sub(f)
