@@ -162,7 +162,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J01_SetupWizardStopsWhenTheServerRefusesWebAccess()
+    public void SetupWizardStopsWhenTheServerRefusesWebAccess()
     {
         using (var wizard = new frmInstaller())
         {
@@ -174,7 +174,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J02_AnAdministratorLogsInAndIsRemembered()
+    public void AnAdministratorLogsInAndIsRemembered()
     {
         using (var login = new frmLogin())
         {
@@ -188,7 +188,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J03_LogoutForgetsTheLoginAndAsksAgain()
+    public void LogoutForgetsTheLoginAndAsksAgain()
     {
         Registry.LocalMachine.CreateSubKey(@"Software\Melranex\DVWeb").SetValue("RemPass", "True");
         With(() => Call(Open(), "btnLogout_Click"), LogIn);
@@ -198,7 +198,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J04_SiteInformationShowsPoolAddressAndBindings()
+    public void SiteInformationShowsPoolAddressAndBindings()
     {
         Open();
         Assert.Equal(Program.appPoolName, Get<Control>(main, "lblAppPool").Text);
@@ -208,7 +208,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J05_ThePortalAddressGetsItsNewPortAfterTheHost()
+    public void ThePortalAddressGetsItsNewPortAfterTheHost()
     {
         Open();
         Call(main, "btnSiteUrlEdit_Click");
@@ -219,7 +219,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J06_TheAppPoolStopsAndRestarts()
+    public void TheAppPoolStopsAndRestarts()
     {
         var grid = Get<DevExpress.XtraGrid.Views.Grid.GridView>(Open(), "gvWeb");
         Assert.Equal(Program.appPoolName, grid.GetRowCellValue(0, "Name"));
@@ -232,7 +232,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J07_IisManagerStartsWhereItExists()
+    public void IisManagerStartsWhereItExists()
     {
         // An inetmgr.exe on the PATH (this machine has none) that leaves a mark when started.
         string mark = Path.Combine(dir, "started");
@@ -247,7 +247,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J08_ServerChangeStopsWhenTheServerRefusesWebAccess()
+    public void ServerChangeStopsWhenTheServerRefusesWebAccess()
     {
         Open();
         Get<Control>(main, "txtServerName").Text = "127.0.0.1";
@@ -256,7 +256,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J09_PortalOptionsAreWrittenToWebConfig()
+    public void PortalOptionsAreWrittenToWebConfig()
     {
         Open().selectTab("CONFIGURATION");
         Get<DevExpress.XtraEditors.SpinEdit>(main, "spSession").Value = 30;
@@ -270,7 +270,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J10_ConnectedWebUsersAreListed()
+    public void ConnectedWebUsersAreListed()
     {
         Sql("DELETE FROM WEBUSERLOGIN WHERE USERID = 'UR0901'");
         Open();
@@ -281,7 +281,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J11_PublicSharesAreListedWithTheirPlace()
+    public void PublicSharesAreListedWithTheirPlace()
     {
         Shares();
         Focus(FolderToken);
@@ -289,7 +289,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J12_AShareGetsAPasswordAndTheChangeIsAudited()
+    public void AShareGetsAPasswordAndTheChangeIsAudited()
     {
         Sql("DELETE FROM AUDITEVENT WHERE FILEID = 'FL09910001'");
         SetFileSharePassword();
@@ -298,7 +298,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J13_AShareIsDeleted()
+    public void AShareIsDeleted()
     {
         Shares();
         Focus(FileToken);
@@ -307,7 +307,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J14_AShareLinkIsCopied()
+    public void AShareLinkIsCopied()
     {
         Shares();
         Focus(FileToken);
@@ -316,7 +316,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J15_TheLogoIsWritten()
+    public void TheLogoIsWritten()
     {
         string logo = Path.Combine(Program.appPath, "images", "logo.png");
         if (File.Exists(logo)) File.Delete(logo);
@@ -326,7 +326,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J16_AboutShowsTheDistributorForTurkish()
+    public void AboutShowsTheDistributorForTurkish()
     {
         WriteConfig("tr-TR");
         Open().selectTab("ABOUT");
@@ -335,7 +335,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J17_AHelpLinkIsHandedToTheShell()
+    public void AHelpLinkIsHandedToTheShell()
     {
         // No browser here: the attempt shows in the program's log.
         string log = Path.Combine(Application.StartupPath, "Log", "DVWeb_Log.log");
@@ -345,7 +345,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J18_SetupRestoresAMissingWebConfigWhenThePoolExists()
+    public void SetupRestoresAMissingWebConfigWhenThePoolExists()
     {
         File.Delete(Path.Combine(Program.appPath, "Web.config"));
         var state = new Hashtable();
@@ -357,7 +357,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J19_UninstallRemovesTheSitePoolFolderAndKey()
+    public void UninstallRemovesTheSitePoolFolderAndKey()
     {
         string folder = Path.Combine(dir, "portal");
         Directory.CreateDirectory(folder);
@@ -371,7 +371,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J20_UninstallOptionsDialogGivesTheChoice()
+    public void UninstallOptionsDialogGivesTheChoice()
     {
         using (var options = new frmUninstaller())
         {
@@ -384,7 +384,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J21_AnAuditEventIsRecorded()
+    public void AnAuditEventIsRecorded()
     {
         Sql("DELETE FROM AUDITEVENT WHERE FILEID = 'FL09910002'");
         Program.AddEvent("FL09910002", Program.AuditEvent.Shared, "test remark", Program.AuditAccess.Access);
@@ -392,7 +392,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J21_TheAuditedShareChangeCarriesTheLoggedInUser()
+    public void TheAuditedShareChangeCarriesTheLoggedInUser()
     {
         Sql("DELETE FROM AUDITEVENT WHERE FILEID = 'FL09910001'");
         using (var login = new frmLogin())
@@ -405,7 +405,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J22_TheDatabaseVersionIsChecked()
+    public void TheDatabaseVersionIsChecked()
     {
         Program.SQLinstaceName = "localhost";
         Program.dbName = "DVSBTEST";
@@ -415,7 +415,7 @@ public class WebManagerTests : IDisposable
     }
 
     [Fact]
-    public void J23_ADesktopShortcutIsCreated()
+    public void ADesktopShortcutIsCreated()
     {
         string link = Path.Combine(dir, "Web Manager.lnk");
         Program.CreateShortCut(link, Path.Combine(Program.appPath, "dvWebMgr.exe"));
