@@ -243,7 +243,7 @@ Public Class FolderItem
                     Exit Sub
                 End If
                 Dim FL As FileItem = itemsOpen(0)
-                Dim idonotremember As Short = 0
+                Dim doNotRemember As Short = 0
                 Dim iscolsewithoutcheckin As Boolean = False
 
                 Dim CKDOPEN As Boolean
@@ -268,7 +268,7 @@ Public Class FolderItem
                     If myfrm.ShowDialog() = DialogResult.OK Then
                         opnoption = myfrm.rdoOption.SelectedIndex
                         If myfrm.chkDonotRem.Checked Then
-                            idonotremember = 1
+                            doNotRemember = 1
                         End If
                     Else
                         opnoption = -1
@@ -290,8 +290,8 @@ Public Class FolderItem
                 End If
 
                 If CheckMelranexRunning() Then
-                    Dim foo(0) As String
-                    DVImport.MainModule.Main(foo)
+                    Dim args(0) As String
+                    DVImport.MainModule.Main(args)
 
                     Dim msg As String
                     Dim message As New DVImport.clsIPC
@@ -299,7 +299,7 @@ Public Class FolderItem
                     ' IDPath "FD1\FD2", file ID "FL9", option 1 and no remember flag, this gives
                     ' "SHELLDVOPENSAVE?OPEN?Root\Docs\a.pdf?FD1\FD2\FL9.pdf?1?0?DOCSVAULT_TO_SHELL".
                     msg = "SHELLDVOPENSAVE?OPEN?" & FileFolderPath & "\" & FL.FileFolderName & "?" & IDPath & "\" & FL.FileFolderID & Path.GetExtension(FL.FileFolderName) & "?" _
-                    & opnoption & "?" & idonotremember & "?DOCSVAULT_TO_SHELL"
+                    & opnoption & "?" & doNotRemember & "?DOCSVAULT_TO_SHELL"
                     message.MessageParse(msg)
 
                 End If
@@ -378,8 +378,8 @@ Public Class FolderItem
             Try
 
                 If CheckMelranexRunning() Then
-                    Dim foo(0) As String
-                    DVImport.MainModule.Main(foo)
+                    Dim args(0) As String
+                    DVImport.MainModule.Main(args)
                     Dim msg As String
                     Dim message As New DVImport.clsIPC
                     msg = "SHELLDVWATCH?" & FileFolderPath & "\" & FLItem.FileFolderName & "?" & IDPath & "\" & FLItem.FileFolderID & Path.GetExtension(FLItem.FileFolderName)
@@ -401,8 +401,8 @@ Public Class FolderItem
 
             Try
                 If CheckMelranexRunning() Then
-                    Dim foo(0) As String
-                    DVImport.MainModule.Main(foo)
+                    Dim args(0) As String
+                    DVImport.MainModule.Main(args)
                     Dim msg As String
                     Dim message As New DVImport.clsIPC
 
