@@ -111,7 +111,7 @@ Public Class FolderItem
 
     Public Overrides Sub Serialize(ByVal writer As System.IO.BinaryWriter)
         writer.Write(CByte((1)))
-        writer.Write(CByte(1))
+        writer.Write(CByte(ItemType.Folder))
         writer.Write(FileFolderName)
         writer.Write(FileFolderID)
         writer.Write(Filesize)
@@ -237,7 +237,7 @@ Public Class FolderItem
 
             If Me.HostType = CType(0, CommonDialogType) Then
 
-                Dim itemsOpen As LogicNP.EZNamespaceExtensions.NSEItem() = currentView.GetItems(CType(1, LogicNP.EZNamespaceExtensions.ShellViewItems))
+                Dim itemsOpen As LogicNP.EZNamespaceExtensions.NSEItem() = currentView.GetItems(LogicNP.EZNamespaceExtensions.ShellViewItems.SelectedItems)
                 If itemsOpen.Length = 0 Then
                     Dowait = False
                     Exit Sub
@@ -249,7 +249,7 @@ Public Class FolderItem
                 Dim CKDOPEN As Boolean
                 ' The checkout-on-double-click setting is read from the shared memory map each
                 ' time, so it follows changes made by the vault application.
-                If CBool(CType(SharedMMF.ReadObjectFromMMF(CType(0, SharedMMF.MapMode)), MMFVariables).ONDBLCLICKCHECKOUTFILE) Then CKDOPEN = True Else CKDOPEN = False
+                If CBool(CType(SharedMMF.ReadObjectFromMMF(SharedMMF.MapMode.Read), MMFVariables).ONDBLCLICKCHECKOUTFILE) Then CKDOPEN = True Else CKDOPEN = False
 
 
                 Dim opnoption As Integer
@@ -275,7 +275,7 @@ Public Class FolderItem
                     End If
                     myfrm.Dispose()
                 Else
-                    If CBool(CType(SharedMMF.ReadObjectFromMMF(CType(0, SharedMMF.MapMode)), MMFVariables).ONDBLCLICKCHECKOUTFILE) Then
+                    If CBool(CType(SharedMMF.ReadObjectFromMMF(SharedMMF.MapMode.Read), MMFVariables).ONDBLCLICKCHECKOUTFILE) Then
                         opnoption = 1
                     Else
                         opnoption = 0
