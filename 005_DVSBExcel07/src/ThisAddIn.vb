@@ -160,10 +160,10 @@ Partial Public Class ThisAddIn
                     Dim strHashVersion As String
                     strHashVersion = DVCommon.ModMain.FindViewFileXmlValue(wbName)
                     If Not strHashVersion Is Nothing Then
-                        Dim agr(0) As String
+                        Dim args(0) As String
                         ' DVImport.MainModule.Main is run before its table or clsIPC is used, here
                         ' and in every request method below.
-                        DVImport.MainModule.Main(agr)
+                        DVImport.MainModule.Main(args)
                         ModMain.AddHashTableData(DVImport.MainModule.HashOpenDocuments, wbName, strHashVersion)
                     End If
 
@@ -241,8 +241,8 @@ Partial Public Class ThisAddIn
 
                 'call import functionality
             End If
-            Dim agr(0) As String
-            DVImport.MainModule.Main(agr)
+            Dim args(0) As String
+            DVImport.MainModule.Main(args)
 
             Dim clientParam As New DVImport.clsIPC
 
@@ -336,8 +336,8 @@ Partial Public Class ThisAddIn
                 ' No closes without saving and sends nothing. Cancel leaves the workbook open.
                 If bln_check_filesaved = True Then
 
-                    Dim agr(0) As String
-                    DVImport.MainModule.Main(agr)
+                    Dim args(0) As String
+                    DVImport.MainModule.Main(args)
 
                     Dim clientParam As New DVImport.clsIPC
                     clientParam.MessageParse("ADCI?" + CheckOutFileName + "?" + workbookName + "?SV?DOCSVAULT_TO_EXCEL")
@@ -395,8 +395,8 @@ Partial Public Class ThisAddIn
             Application.ActiveWorkbook.Close()
             blnCheckinClose = False
 
-            Dim agr(0) As String
-            DVImport.MainModule.Main(agr)
+            Dim args(0) As String
+            DVImport.MainModule.Main(args)
 
             Dim clientParam As New DVImport.clsIPC
 
@@ -474,8 +474,8 @@ Partial Public Class ThisAddIn
                 End If
 
             End If
-            Dim agr(0) As String
-            DVImport.MainModule.Main(agr)
+            Dim args(0) As String
+            DVImport.MainModule.Main(args)
 
             Dim clientParam As New DVImport.clsIPC
 
@@ -504,8 +504,8 @@ Partial Public Class ThisAddIn
                 Exit Function
             End If
 
-            Dim agr(0) As String
-            DVImport.MainModule.Main(agr)
+            Dim args(0) As String
+            DVImport.MainModule.Main(args)
 
             Dim clientParam As New DVImport.clsIPC
 
