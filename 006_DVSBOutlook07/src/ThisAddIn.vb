@@ -427,7 +427,7 @@ Public NotInheritable Class ThisAddIn
 
             For i As Integer = 1 To ArrAttchment.Count
 
-                AttachFilename = CType(ArrAttchment.Item(i).FileName, String)
+                AttachFilename = ArrAttchment.Item(i).FileName
                 Dim num As Integer = 1
 
                 newFileName = AttachFilename
@@ -764,7 +764,7 @@ Public NotInheritable Class ThisAddIn
                 mId = SyslectedItemArray(mailCount)
                 attachments = mId.Attachments
                 For i As Integer = 1 To attachments.Count
-                    AttachFilename = CType(attachments.Item(i).FileName, String)
+                    AttachFilename = attachments.Item(i).FileName
                     Dim num As Integer = 1
 
                     newFileName = AttachFilename
