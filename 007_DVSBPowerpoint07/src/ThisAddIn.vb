@@ -286,7 +286,7 @@ Partial Public NotInheritable Class ThisAddIn
 				objClsipcAdd.MessageParse("ADSV?" & strcheckinfilepath & "?" & appVersion & "?" & param & "?DOCSVAULT_TO_POWERPOINT")
 				Dim strIpcReturnMessageAdd = objClsipcAdd.ReturnMessageIPC
 				Dim objClsRecvipcAdd As New clsReceiveIPC
-				Dim blnStatus As Boolean = objClsRecvipcAdd.ReceiveIPCMessage(strIpcReturnMessageAdd)
+				objClsRecvipcAdd.ReceiveIPCMessage(strIpcReturnMessageAdd)
 				Globals.Ribbons.RibbonCtrl.btnSaveasNew.Enabled = True
 				' Blocks the calling thread for one second before the follow-up message.
 				Thread.Sleep(1000)
@@ -352,7 +352,7 @@ Partial Public NotInheritable Class ThisAddIn
 					strIpcReturnMessage = strIpcReturnMessage & "|" & strDvFilePath
 				End If
 				Dim objClsRecvipc As New clsReceiveIPC
-				Dim blnStatus As Boolean = objClsRecvipc.ReceiveIPCMessage(strIpcReturnMessage)
+				objClsRecvipc.ReceiveIPCMessage(strIpcReturnMessage)
 				Return True
 			End If
 		Catch ex As Exception
@@ -387,7 +387,7 @@ Partial Public NotInheritable Class ThisAddIn
 				objClsipcundo.MessageParse(strfilestr)
 				Dim strIpcReturnMessage = objClsipcundo.ReturnMessageIPC
 				Dim objClsRecvipcUndo As New clsReceiveIPC
-				Dim blnStatus As Boolean = objClsRecvipcUndo.ReceiveIPCMessage(strIpcReturnMessage)
+				objClsRecvipcUndo.ReceiveIPCMessage(strIpcReturnMessage)
 				Return True
 			End If
 		Catch ex As Exception
@@ -455,7 +455,7 @@ Partial Public NotInheritable Class ThisAddIn
 				objClsipcCheckout.MessageParse("ADCO?Check out File Path?" & appVersion & "?" & strReturnval & "?" & strDvFilePath & "?DOCSVAULT_TO_POWERPOINT")
 				Dim strIpcReturnMessage = objClsipcCheckout.ReturnMessageIPC
 				Dim objClsRecvipcCheckout As New clsReceiveIPC
-				Dim blnStatus As Boolean = objClsRecvipcCheckout.ReceiveIPCMessage(strIpcReturnMessage)
+				objClsRecvipcCheckout.ReceiveIPCMessage(strIpcReturnMessage)
 				Return True
 			End If
 		Catch ex As Exception
@@ -482,7 +482,7 @@ Partial Public NotInheritable Class ThisAddIn
 				objClsipcViewfile.MessageParse("ADVF?View File Path?" & appVersion & "?" & "DOCSVAULT_TO_POWERPOINT")
 				Dim strIpcReturnMessage = objClsipcViewfile.ReturnMessageIPC
 				Dim objClsRecvipciewFile As New clsReceiveIPC
-				Dim blnStatus As Boolean = objClsRecvipciewFile.ReceiveIPCMessage(strIpcReturnMessage)
+				objClsRecvipciewFile.ReceiveIPCMessage(strIpcReturnMessage)
 				Return True
 			End If
 		Catch ex As Exception
