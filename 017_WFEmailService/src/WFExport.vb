@@ -236,17 +236,17 @@ Public Class WFExport : Implements IDisposable
                     metadata = metadata & filecolumn.ColumnName.ToString.ToLower & ","
                 Next
 
-                Dim MTKN As Integer = 0
+                Dim maxRepeats As Integer = 0
                 Dim cnt As Integer = 0
                 ' Table 1 holds PROPERTYNAME/PROPERTYVALUE rows, and repeats of a name must be
-                ' adjacent. A name already in the header counts as a repeat: MTKN becomes the
+                ' adjacent. A name already in the header counts as a repeat: maxRepeats becomes the
                 ' longest run of repeats and the name goes to arrDB_SubFolderCNT. Contains is a
                 ' substring test on the comma-joined header, so a name that is part of an earlier
                 ' column name also counts as present.
                 For Each row As DataRow In dsFiles.Tables(1).Rows
                     If metadata.ToLower.Contains(row("PROPERTYNAME").ToString.ToLower) Then
                         cnt = cnt + 1
-                        If cnt > MTKN Then MTKN = cnt
+                        If cnt > maxRepeats Then maxRepeats = cnt
                         arrDB_SubFolderCNT.Add(row("PROPERTYNAME").ToString)
                     Else
                         cnt = 0
@@ -283,11 +283,11 @@ Public Class WFExport : Implements IDisposable
 
                 Dim strVarMetadata As String = metadata
 
-                ' Emits MTKN + 1 data rows. Properties in arrDB_SubFolderCNT contribute only their
+                ' Emits maxRepeats + 1 data rows. Properties in arrDB_SubFolderCNT contribute only their
                 ' i-th value to row i, and all other properties repeat in every row. Example:
-                ' property rows TAG=x, TAG=y, COLOR=red give MTKN 1, so row 0 ends "x","red" and
+                ' property rows TAG=x, TAG=y, COLOR=red give maxRepeats 1, so row 0 ends "x","red" and
                 ' row 1 ends "y","red".
-                For i = 0 To MTKN
+                For i = 0 To maxRepeats
                     ' Each row starts again from the quoted file columns, which are the same for
                     ' all rows.
                     metadata = strVarMetadata
@@ -324,10 +324,10 @@ Public Class WFExport : Implements IDisposable
                     WriteLogExport(String.Format("File {0} - {1} csv exported successfully.", strFileID, IO.Path.GetFileName(strFileName) & ".csv"))
                 Else
                     If System.IO.File.Exists(strExportLoc & "\" & strCSVFileName) Then ' Append to existing file
-                        Dim wx As System.IO.StreamWriter
-                        wx = System.IO.File.AppendText(strExportLoc & "\" & strCSVFileName)
-                        wx.Write(strCSV.ToString)
-                        wx.Close()
+                        Dim csvWriter As System.IO.StreamWriter
+                        csvWriter = System.IO.File.AppendText(strExportLoc & "\" & strCSVFileName)
+                        csvWriter.Write(strCSV.ToString)
+                        csvWriter.Close()
                         WriteLogExport(String.Format("File {0} - {1} csv entry appended successfully.", strFileID, strCSVFileName))
                     Else
                         System.IO.File.WriteAllText(strExportLoc & "\" & strCSVFileName, strCSV.ToString, Encoding.UTF8)
