@@ -489,7 +489,6 @@ Public Class WFEmail
     End Sub
     Private Function CreateWFActivityEmailAlertBody(AlertUserID As String, ByRef dt As DataTable) As String
         Try
-            Dim strBody As String
             Dim strEmailTr As String = "<tr height=10>"
             Dim strAlertDtls As String = ""
             Dim rows As EnumerableRowCollection(Of DataRow)
@@ -593,8 +592,7 @@ Public Class WFEmail
                 strAlertDtls = strAlertDtls & "</table></td></tr>"
                 strAlertDtls = strAlertDtls & strEmailTr
             End If
-            strBody = strAlertDtls
-            Return strBody
+            Return strAlertDtls
         Catch ex As Exception
             WriteLogServer(ex.ToString)
             Return ""
