@@ -481,8 +481,8 @@ Partial Public NotInheritable Class ThisAddIn
 				Dim objClsipcViewfile As New DVImport.clsIPC
 				objClsipcViewfile.MessageParse("ADVF?View File Path?" & appVersion & "?" & "DOCSVAULT_TO_POWERPOINT")
 				Dim strIpcReturnMessage = objClsipcViewfile.ReturnMessageIPC
-				Dim objClsRecvipciewFile As New clsReceiveIPC
-				objClsRecvipciewFile.ReceiveIPCMessage(strIpcReturnMessage)
+				Dim objClsRecvipcViewFile As New clsReceiveIPC
+				objClsRecvipcViewFile.ReceiveIPCMessage(strIpcReturnMessage)
 				Return True
 			End If
 		Catch ex As Exception
