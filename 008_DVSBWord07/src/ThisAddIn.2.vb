@@ -277,7 +277,7 @@ Public NotInheritable Class ThisAddIn
 
 
                 Dim strReturnvalue As String = String.Empty
-                Dim strVrsxml As String = String.Empty
+                Dim strDocFullName As String = String.Empty
                 Dim saveAsEdit As Boolean = False
                 If objApplication.Documents.Count = 0 Then
                     MsgBox(My.Resources.msg2, MsgBoxStyle.Information, strDVTitleClient)
@@ -309,7 +309,7 @@ Public NotInheritable Class ThisAddIn
                     ' For a saved document, its checkout data (if any) is kept so the checkout can
                     ' be undone after it is saved as new.
                     strReturnvalue = ArrCheckOutDocument.Item(Me.Application.ActiveDocument.FullName)
-                    strVrsxml = Me.Application.ActiveDocument.FullName
+                    strDocFullName = Me.Application.ActiveDocument.FullName
                     saveAsEdit = True
 
                     outputFileName = Me.Application.ActiveDocument.FullName
@@ -330,8 +330,8 @@ Public NotInheritable Class ThisAddIn
                 ' "DVSV||||0" is the reply that skips this step. For any other reply to a
                 ' checked-out document, its checkout is undone with ADUC and the buttons are set
                 ' back to the checked-out layout.
-                If strAdd <> "DVSV||||0" And saveAsEdit And Not String.IsNullOrEmpty(strReturnvalue) And Not String.IsNullOrEmpty(strVrsxml) Then
-                    clsIPC.MessageParse("ADUC?" & strVrsxml & "?" & strReturnvalue & "?" & "DOCSVAULT_TO_WORD")
+                If strAdd <> "DVSV||||0" And saveAsEdit And Not String.IsNullOrEmpty(strReturnvalue) And Not String.IsNullOrEmpty(strDocFullName) Then
+                    clsIPC.MessageParse("ADUC?" & strDocFullName & "?" & strReturnvalue & "?" & "DOCSVAULT_TO_WORD")
                     strAdd = clsIPC.ReturnMessageIPC
                     clsRecieveIpc.ReceiveIPCMessage(strAdd)
                     Globals.Ribbons.RibbonCtrl.btnCheckin.Enabled = True
