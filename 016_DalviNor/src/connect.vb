@@ -19,7 +19,7 @@ Public Class Connect
     Public Const MB_YESNO As Long = &H4&
     Const MB_TASKMODAL As Long = &H2000&
     Public Declare Function ShowWindow Lib "user32" (ByVal hwnd As Integer, ByVal nCmdShow As Integer) As Integer
-    Const SW_SHOWMAXIMIZED As Short = 1
+    Const SW_SHOWNORMAL As Short = 1
 #End Region
 
     Dim objInspector As Object
