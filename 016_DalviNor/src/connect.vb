@@ -1041,17 +1041,16 @@ Public Class Connect
                 If Not Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("LIn") = "True" Then
                     ' The client is running but not logged in. Its window, whose handle is stored
                     ' under DVHandle, is shown so the user can log in, and the wait below starts.
-                    ShowWindow(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True).GetValue("DVHandle"), 1)
+                    ShowWindow(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True).GetValue("DVHandle"), SW_SHOWNORMAL)
                 End If
                 Manual_check_DV_OUTLOOK = manual_IsLoggedIn()
             Else
                 If ForcefullyOpenDV = False Then
-                    ' 36 is MB_ICONQUESTION (&H20 = 32) plus MB_YESNO (&H4 = 4). The box is shown
-                    ' over the current foreground window.
-                    answer = MessageBox(handle, messageQustion, "Docsvault", 36)
+                    ' The box is shown over the current foreground window.
+                    answer = MessageBox(handle, messageQustion, "Docsvault", MB_ICONQUESTION Or MB_YESNO)
 
-                    ' 7 is the Win32 IDNO result. Any other answer goes on to start the client.
-                    If answer = 7 Then
+                    ' Any answer other than No goes on to start the client.
+                    If answer = MsgBoxResult.No Then
                         Exit Function
                     End If
                 Else
@@ -1178,7 +1177,7 @@ Public Class Connect
 
             If clsdvIPCMO.DOCSVAULT_exists() = True Then  '''DV is running
                 If Not Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", False).GetValue("LIn") = "True" Then
-                    ShowWindow(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True).GetValue("DVHandle"), 1)
+                    ShowWindow(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Melranex\DVSB", True).GetValue("DVHandle"), SW_SHOWNORMAL)
                 End If
                 check_DV_Before = manual_IsLoggedIn()
             Else
