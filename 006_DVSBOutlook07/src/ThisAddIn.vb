@@ -727,7 +727,7 @@ Public NotInheritable Class ThisAddIn
 
     End Function
 
-    Public Sub SaveAttachmentToMelranex(ByVal SyslectedItemArray As ArrayList)
+    Public Sub SaveAttachmentToMelranex(ByVal selectedItems As ArrayList)
         Dim AttachFilename As String
         Dim arrNameAttchment As New ArrayList()
         Try
@@ -740,7 +740,7 @@ Public NotInheritable Class ThisAddIn
             End If
 
             Dim attachments As Attachments
-            Dim mId As MailItem
+            Dim mail As MailItem
             If Globals.ThisAddIn.Application.ActiveExplorer.Selection().Count = 0 Then
                 MsgBox(My.Resources.msg2, vbInformation, strDVTitleClient)
                 Exit Sub
@@ -759,10 +759,10 @@ Public NotInheritable Class ThisAddIn
             End If
 
             Dim strMailName As String = ""
-            For mailCount As Integer = 0 To SyslectedItemArray.Count - 1
-                If Not TypeOf SyslectedItemArray(mailCount) Is MailItem Then Continue For
-                mId = SyslectedItemArray(mailCount)
-                attachments = mId.Attachments
+            For mailCount As Integer = 0 To selectedItems.Count - 1
+                If Not TypeOf selectedItems(mailCount) Is MailItem Then Continue For
+                mail = selectedItems(mailCount)
+                attachments = mail.Attachments
                 For i As Integer = 1 To attachments.Count
                     AttachFilename = attachments.Item(i).FileName
                     Dim num As Integer = 1
@@ -776,10 +776,10 @@ Public NotInheritable Class ThisAddIn
                         AttachFilename = newFileName
                     End If
                     arrNameAttchment.Add(AttachFilename)
-                    mId.Attachments.Item(i).SaveAsFile(strTempFolderNameSB & AttachFilename)
+                    mail.Attachments.Item(i).SaveAsFile(strTempFolderNameSB & AttachFilename)
                     ' One date is added per attachment, not per mail. For example, mail A with two
                     ' attachments and mail B with one give "dA<dA<dB<", matching the three names.
-                    strMailName = strMailName & SyslectedItemArray(mailCount).ReceivedTime & "<"
+                    strMailName = strMailName & selectedItems(mailCount).ReceivedTime & "<"
                 Next
             Next
             AttachFilename = ""
