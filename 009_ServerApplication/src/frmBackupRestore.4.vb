@@ -37,14 +37,14 @@ Partial Public Class frmBackupRestore
                 _lastFolderPath = FolderPath
             End If
             Dim CInfo As IO.DirectoryInfo
-            Dim sirs() As IO.DirectoryInfo
+            Dim subDirs() As IO.DirectoryInfo
             Dim f() As IO.FileInfo
 
             ' THE DIRECTORY OBJECT
             CInfo = New IO.DirectoryInfo(FolderPath)
 
             ' GET ALL SUBFOLDERS IN THE CURRENT DIRECTORY
-            sirs = CInfo.GetDirectories
+            subDirs = CInfo.GetDirectories
 
             ' GET ALL FILES IN THE CURRENT DIRECTORY
             f = CInfo.GetFiles
@@ -54,8 +54,8 @@ Partial Public Class frmBackupRestore
             Next
 
             ' LOOP THROUGH SUBFOLDERS AND RUN THIS OBJECT
-            For i = 0 To sirs.Length - 1
-                GetFolderSize(sirs(i).FullName)
+            For i = 0 To subDirs.Length - 1
+                GetFolderSize(subDirs(i).FullName)
             Next
             If FolderPath = _lastFolderPath Then
                 _lastFolderPath = ""

@@ -17,7 +17,7 @@ Public Class frmChangePassword
     End Sub
 
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
-        Dim StrsUrNWP As String
+        Dim strEncryptedPwd As String
         Dim strCOMP As ArrayList, strFUSER As ArrayList
         Dim strQuery As String
         Dim strBODY As String, strUNAME As String
@@ -32,11 +32,11 @@ Public Class frmChangePassword
                 txtNew.Focus()
                 Exit Sub
             End If
-            StrsUrNWP = Encrypt(Trim(txtNew.Text), "<PASSPHRASE>", "<SALT_VALUE>", "MD5", 9, "<INIT_VECTOR_16>", 192)
+            strEncryptedPwd = Encrypt(Trim(txtNew.Text), "<PASSPHRASE>", "<SALT_VALUE>", "MD5", 9, "<INIT_VECTOR_16>", 192)
             If sUID.StartsWith("EU") Then
-                objDB.cmdExecuteNonQuery("UPDATE EXTERNALUSER SET PASSWARD='" & Replace(StrsUrNWP, "'", "''") & "'WHERE USERID='" & Replace(sUID, "'", "''") & "'")
+                objDB.cmdExecuteNonQuery("UPDATE EXTERNALUSER SET PASSWARD='" & Replace(strEncryptedPwd, "'", "''") & "'WHERE USERID='" & Replace(sUID, "'", "''") & "'")
             Else
-                objDB.cmdExecuteNonQuery("UPDATE USERMASTER SET PASSWARD='" & Replace(StrsUrNWP, "'", "''") & "'WHERE USERID='" & Replace(sUID, "'", "''") & "'")
+                objDB.cmdExecuteNonQuery("UPDATE USERMASTER SET PASSWARD='" & Replace(strEncryptedPwd, "'", "''") & "'WHERE USERID='" & Replace(sUID, "'", "''") & "'")
             End If
             XtraMessageBox.Show(Message("GU14"), strDVTitleServer, MessageBoxButtons.OK, MessageBoxIcon.Information)
             If chkAlert.Checked Then

@@ -373,14 +373,14 @@ Partial Public Class frmServer
     Private Sub DeleteFolderRep(ByVal dirName As String)
         Try
             Dim di As New DirectoryInfo(dirName)
-            Dim discan As DirectoryInfo()
+            Dim subDirs As DirectoryInfo()
             Dim fi As System.IO.FileInfo()
             Dim i As Short
             Dim booDel As Boolean = False
             '---delete all sub directories---
-            discan = di.GetDirectories()
-            For i = 0 To discan.Length - 1
-                DeleteFolderRep(discan(i).FullName)
+            subDirs = di.GetDirectories()
+            For i = 0 To subDirs.Length - 1
+                DeleteFolderRep(subDirs(i).FullName)
             Next i
             '---delete all files---
             fi = di.GetFiles()
