@@ -589,7 +589,7 @@ Partial Public Class frmServer
 
     Private Sub gvEForms_MouseUp(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles gvEForms.MouseUp
         Try
-            pt = New Point(CType(e, MouseEventArgs).X, CType(e, MouseEventArgs).Y)
+            pt = New Point(e.X, e.Y)
         Catch ex As Exception
             WriteLogServer(ex.ToString())
             If MainModule.Show_Error Then
