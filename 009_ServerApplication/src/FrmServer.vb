@@ -123,9 +123,9 @@ Partial Public Class frmServer
             RefreshIcon()
             DefaultCursorSB()
 
-            ' In connect mode 3 the tabs are switched as for a stopped server, whatever the state
+            ' Logged off, the tabs are switched as for a stopped server, whatever the state
             ' of the services.
-            If strConnectMode = 3 Then
+            If strConnectMode = connMode.ServerLogOff Then
                 showtab_change(False, "SERVER")
             Else
                 ' Or, not OrElse, so both service checks always run even when the first one fails.
@@ -158,7 +158,7 @@ Partial Public Class frmServer
             Else
                 Me.Visible = True
             End If
-            If strConnectMode = 3 Then
+            If strConnectMode = connMode.ServerLogOff Then
                 dvpNotifyIcon.Visible = True
                 dvpNotifyIcon.Text = My.Resources.DVSB_LogOff
 

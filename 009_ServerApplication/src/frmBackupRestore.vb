@@ -141,7 +141,7 @@ Partial Public Class frmBackupRestore
         'tcBackupRestore
         '
         Me.tcBackupRestore.Dock = System.Windows.Forms.DockStyle.Top
-        Me.tcBackupRestore.HeaderButtons = CType(0, DevExpress.XtraTab.TabButtons)
+        Me.tcBackupRestore.HeaderButtons = DevExpress.XtraTab.TabButtons.None
         Me.tcBackupRestore.Location = New System.Drawing.Point(0, 0)
         Me.tcBackupRestore.Name = "tcBackupRestore"
         Me.tcBackupRestore.SelectedTabPage = Me.tpBackup
