@@ -367,8 +367,7 @@ Partial Public Class frmServer
             If objDB.sqlcon.State = ConnectionState.Open Then
                 ' CInt converts the scalar COUNT result. A failed conversion lands in the Catch
                 ' and returns 0.
-                Dim intuserCont As Integer = CInt(objDB.cmdExecuteScalar("SELECT COUNT(USERID) FROM USERMASTER WHERE LOGIN='1'", False))
-                Return intuserCont
+                Return CInt(objDB.cmdExecuteScalar("SELECT COUNT(USERID) FROM USERMASTER WHERE LOGIN='1'", False))
             Else
                 Return 0
             End If
