@@ -66,7 +66,7 @@ Partial Public Class frmMain
     ''' A NotifyIcon left visible stays in the tray after the process ends, until the mouse passes
     ''' over it. It has to be hidden or disposed on exit and on logout.
     ''' </summary>
-    Friend WithEvents dvNotify As System.Windows.Forms.NotifyIcon 'Bug#4830 27May2016
+    Friend WithEvents dvNotify As System.Windows.Forms.NotifyIcon
     ''' <summary>
     ''' A second tray icon, with the same rule as dvNotify: hide or dispose it before the process
     ''' ends.
@@ -159,7 +159,7 @@ Partial Public Class frmMain
     Private strloc As ArrayList
 
     Private fieldPhoto As DevExpress.XtraGrid.Views.Layout.LayoutViewField '05Mar2012
-    Private fieldpageno As DevExpress.XtraGrid.Views.Layout.LayoutViewField  '19Aug2014 Bug#2696
+    Private fieldpageno As DevExpress.XtraGrid.Views.Layout.LayoutViewField
     Public blnFolderSearch As Boolean
     Private WFHeaderItem As DevExpress.XtraBars.BarHeaderItem
     Private picNext As DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
@@ -205,7 +205,7 @@ Partial Public Class frmMain
     ''' An Integer that starts at 0, so a count read before it is filled reads as "none".
     ''' </summary>
     Dim iEmailTempltCount As Integer '15-May-2014
-    Private searchText As String  '10-11-2016 Bug#6027
+    Private searchText As String
     Dim dateControlExists As Boolean ' 12 oct 2017
     Private DonotCallSelectChange As Boolean
 
@@ -229,7 +229,7 @@ Partial Public Class frmMain
     ''' Same as the other ArrayList fields: Nothing until created, and items come back as Object.
     ''' </summary>
     Public arrSpecialTags As ArrayList
-    'Bug#1669-Special tags
+    'Special tags
     Private blnflgSSCheckRightclick As Boolean
 
 #End Region
@@ -254,9 +254,8 @@ Partial Public Class frmMain
     ''' Defaults to (0, 0), which is also a real position, so an unset value cannot be told apart
     ''' from the top-left corner.
     ''' </summary>
-    Dim pt As System.Drawing.Point ' Bug #2543
-    Private blnRightClick As Boolean ''10 Jul 2014 , Bug#2502
-    ''Bug 2528
+    Dim pt As System.Drawing.Point
+    Private blnRightClick As Boolean
     Public documents As ArrayList
 
 #End Region
@@ -292,36 +291,21 @@ Partial Public Class frmMain
     Private DVNode As String
     Public frmOpt As frmOptions
     Private dtProperty As DataTable
-    ''Bug# 1477(10 Jan 2015): wrong count on Version Info and target info auditlog 
+    ''wrong count on Version Info and target info auditlog
     Private blnhandle As Boolean
     ''' <summary>
     ''' Short holds -32,768 to 32,767. With VB's default overflow checking, adding 1 at 32,767
     ''' throws OverflowException instead of wrapping.
     ''' </summary>
     Private inthandle As Short
-    ''Bug# 1477(10 Jan 2015): wrong count on Version Info and target info auditlog 
+    ''wrong count on Version Info and target info auditlog
 
-    Private dslkp As DataSet  '' (Bug# 1516)(23 Nov 2015 )
+    Private dslkp As DataSet
     Private rpiCmbt As RepositoryItemComboBox
     Private rpiCmbs As RepositoryItemComboBox
 
-    'Bug#1216-Sort By-09 Feb 2013 
-
-    'Bug#1245-23Aug2020-Workflow in Treelist
-
-    'Bug#1289- Search Relocation- 11 Jan 2024
-
-    'Bug #1561 Share button from Documents tab
-
-    'Bug #2486-16-09-2022-Favorites
-
-    'Bug #2500-10-Oct-22
-
-    'Bug#2566-DocView
-
     ''15Dec2024
 
-    'Bug#2566-DocView
 #End Region
 
 #Region " Folder Icon "
@@ -330,38 +314,16 @@ Partial Public Class frmMain
 
 #Region " Workflow Toolbar "
 
-    '19 Jul2022 new folder popup menu items bug#2475
-
-    'Bug# 2060 22-11-2021
-
     'Down panel share links
     ''23 Jan 2024
     ' 23 May 2024
 
 
-    'Bug#4034-E-Forms
-
-    'Bug#4034-E-Forms
-    'Bug#3302
-    'End facl#3302
-
-    'Bug#3302-Start new toolbar in sharelink panel
-
-    'Bug#3302-End facl
-
     '29 Aug 2024
 
 
-    'Bug#3465-Show In Tree-Start-12-sep-2023
-    'Bug#3465-Show In Tree-End
-    'Bug#3924-Tricky-Create Pdf-version-14 Feb 2024 -start
-    'Bug#3924-Tricky-Create Pdf-version-14 Feb 2024 -end
-
     Friend WithEvents miEditInMelranex As DevExpress.XtraBars.BarButtonItem
 
-
-    'Bug#4549-create window window new change-06 Nov 2024
-    'Bug#4717 default Email 21/3/2025
 
 #End Region
 
@@ -561,7 +523,7 @@ Partial Public Class frmMain
 
 #End Region
 
-#Region "Bug#3104-Show Window On Windows10-3-Feb-2023"
+#Region "Show Window On Windows10"
 
     ''' <summary>
     ''' nCmdShow takes the Win32 SW_ values, for example 9 (SW_RESTORE) to bring a minimized window
