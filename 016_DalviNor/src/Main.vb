@@ -144,7 +144,6 @@ Module Main
             If Not File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Melranex\DVClient_Log.log") Then
                 SW = File.CreateText(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Melranex\DVClient_Log.log")
             Else
-                ''changes for request number 4115
                 If FileLen(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Melranex\DVClient_Log.log") > 1000000 Then
                     ' Above 1,000,000 bytes the log restarts empty, so it stays near that size.
                     File.Delete(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Melranex\DVClient_Log.log")

@@ -34,7 +34,6 @@ Module CustomFont
         Try
             '   maintain a list of custom fonts
             _pfc = New System.Drawing.Text.PrivateFontCollection()
-            ' CR 51227
             Dim pFB As IntPtr = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(My.Resources.DawningofaNewDay.Length)
             System.Runtime.InteropServices.Marshal.Copy(My.Resources.DawningofaNewDay, 0, pFB, My.Resources.DawningofaNewDay.Length)
             _pfc.AddMemoryFont(pFB, My.Resources.DawningofaNewDay.Length)
@@ -85,7 +84,6 @@ Module CustomFont
             _pfc.AddMemoryFont(pFB9, My.Resources.Sweetly_Broken.Length)
             _fontMem.Add(pFB9)
 
-            ' CR 51227
         Catch ex As Exception
             ' The error is logged and not rethrown. Lookups then run against whatever fonts were
             ' added before the failure.

@@ -105,7 +105,6 @@ Partial Public Class clsFile
                                         blnCancelOverwrite = True
                                     End If
 
-                                    'Task 1315 & 1433 Start
                                     If blnImport = False And blnScan = False Then
                                         ' Each segment of the failed item's source directory goes
                                         ' into arrNotDeleted once. For example, "C:\In\A" adds
@@ -119,7 +118,6 @@ Partial Public Class clsFile
                                             Next
                                         End If
                                     End If
-                                    'Task 949
                                     If blnImport = True OrElse blnScan = True Then
                                         ' Import and scan add the whole directory path instead of
                                         ' its segments, with no duplicate check.
@@ -177,7 +175,7 @@ Partial Public Class clsFile
                 objProg.pbcFile.Update()
                 Application.DoEvents()
             Next
-            'task#2217 as we are now deleting files from server as soon as archived so no need to delete the complete folder at the end.
+            'as we are now deleting files from server as soon as archived so no need to delete the complete folder at the end.
             If Not blnCTran Then
                 If Not blnImport AndAlso Not blnScan Then
                     If blnDragOrCopy AndAlso blnFlagDragCopy = False Then

@@ -534,7 +534,7 @@ Partial Public Class clsFile
                                 blnDupFolder = True
                                 subFolder = True
                             Else
-                                'for cutpasting the same files, if both exists bug10308   
+                                'for cutpasting the same files, if both exists
                                 If Not arrFolderList.Contains(arrDestFolder(1).ToString) Then
                                     blnDupFolder = True
                                     If strDupFolderMsg = "Yes" Or strDupFolderMsg = "No" Then
@@ -580,7 +580,7 @@ Partial Public Class clsFile
                                     fm.ShowDialog()
                                     If strDupFolderMsg = "No" Then
 
-                                        If blnOuttoIn Then ''bug 10103
+                                        If blnOuttoIn Then
                                             arrNotDeleted.Add(System.IO.Path.GetDirectoryName(dsFile.Tables("CONTAINER").Rows(intFolderIndex)("SFILEPATH").ToString))
                                         Else
                                             ' write the bypass folder in notdeleted file folder table for e-message
@@ -1042,7 +1042,7 @@ Partial Public Class clsFile
                     End If
                 End If
             Else
-                'bug 1869-display the error message if source folderid is not exists in the database
+                'display the error message if source folderid is not exists in the database
                 If Path.GetFileName(strDestPath).Trim.StartsWith("FD") = True Then
                     XtraMessageBox.Show(Message("A103"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If

@@ -81,7 +81,7 @@ Partial Public Class clsFile
                                 ' incoming file gets a new name from FILEMAXNAME and is added as a
                                 ' separate file. Returning False tells the caller there is no
                                 ' clash.
-                                dr("FILENAME") = objDB.cmdExecuteScalar("SELECT DBO.FILEMAXNAME('" & strFilename.ToString.Replace("'", "''") & "','" & Microsoft.VisualBasic.Strings.Replace(strFolderId, "'", "''") & "'," & 1 & ")", False) 'BugID 44113
+                                dr("FILENAME") = objDB.cmdExecuteScalar("SELECT DBO.FILEMAXNAME('" & strFilename.ToString.Replace("'", "''") & "','" & Microsoft.VisualBasic.Strings.Replace(strFolderId, "'", "''") & "'," & 1 & ")", False)
                                 Return False
                             End If
 
@@ -103,7 +103,6 @@ Partial Public Class clsFile
                                     frmVerOverwriteObj.TopMost = True
                                 End If
 
-                                'Edited for Outlook Security Bug ID: 43554
                                 If FileFolderRight(strSecurityID, strOwnerId, RIGHT.OVERWRITEANDDELETE, strDestPath.Substring(strDestPath.LastIndexOf("\") + 1)) = False AndAlso FileFolderRight(strSecurityID, strOwnerId, RIGHT.CREATEVERSION, strDestPath.Substring(strDestPath.LastIndexOf("\") + 1)) = False Then
                                     blnOWRights = True
                                     Dim drRow As DataRow = dsNotDoneFileFolders.Tables(0).NewRow

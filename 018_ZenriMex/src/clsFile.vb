@@ -191,7 +191,7 @@ Partial Public Class clsFile
                             End If
 
 
-                            'DV-3976 : This is to delete existing file
+                            'This is to delete existing file
                             If File.Exists(strDownloadPath.ToString() & "\" & strFileName) Then
                                 ' A read-only file cannot be deleted, so the attribute is cleared
                                 ' first. The old local copy is removed so the download below
@@ -233,7 +233,7 @@ Partial Public Class clsFile
                                     Exit For
                                 End If
                             Else
-                                'DV-3220 : Properly disposing the streammed object.
+                                'Properly disposing the streammed object.
                                 If Not DownloadFile(strFileName, Path.GetFileNameWithoutExtension(arrPathParts(0)), False, False, Nothing, True, blnLatestVersion) Then
                                     Exit For
                                 End If

@@ -56,8 +56,8 @@ Partial Public Class clsGrid
             gvExplorer.Columns("NAME").Caption = My.Resources.clsGrid_Cap_FName
             gvExplorer.Columns("DESCRIPTION").Caption = My.Resources.clsGrid_Cap_FDesc
             gvExplorer.Columns("DISPLAY SIZE").Caption = My.Resources.clsGrid_Cap_DisplaySize
-            gvExplorer.Columns("VERSION").Caption = My.Resources.clsGrid_Cap_Version 'Added on 27/09/2012 'Ref bug id: DV-201259 
-            gvExplorer.Columns("OUT BY").Caption = My.Resources.clsGrid_Cap_OutBy 'Added on 27/09/2012 'Ref bug id: DV-201259 
+            gvExplorer.Columns("VERSION").Caption = My.Resources.clsGrid_Cap_Version
+            gvExplorer.Columns("OUT BY").Caption = My.Resources.clsGrid_Cap_OutBy
             gvExplorer.Columns("ACCESSED DATE").Caption = My.Resources.clsGrid_Cap_AccessedDt
             gvExplorer.Columns("MODIFIED DATE").Caption = My.Resources.clsGrid_Cap_ModifiedDt
             gvExplorer.Columns("CREATED DATE").Caption = My.Resources.clsGrid_Cap_CreatedDt
@@ -75,7 +75,7 @@ Partial Public Class clsGrid
             gvExplorer.Columns("SERIESID").Visible = False
             gvExplorer.Columns("SERIESNAME").Visible = False
 
-            '-------------------------------- ID address form removed# 1348 ---------------------------------------------------
+            '-------------------------------- ID address form removed ---------------------------------------------------
             gvExplorer.Columns("FOLDERHEADERID").VisibleIndex = -1
             gvExplorer.Columns("SECTIONID").VisibleIndex = -1
             gvExplorer.Columns("SECTIONNAME").Caption = My.Resources.Section
@@ -114,11 +114,9 @@ Partial Public Class clsGrid
                 gvExplorer.OptionsSelection.EnableAppearanceFocusedRow = True
                 gvExplorer.OptionsSelection.EnableAppearanceFocusedCell = False
                 gvExplorer.Columns("THUMBNAIL").OptionsColumn.AllowFocus = False
-                objMain.tbtnthumbnails.LargeImageIndex = 13 'DV Fixes 0000201 Providing thumb icon for toggle button if thumbnail is off
-                'Start Changes on 26-Oct-2011 for Bug 201081
+                objMain.tbtnthumbnails.LargeImageIndex = 13 'Providing thumb icon for toggle button if thumbnail is off
                 objMain.tbtnthumbnails.Caption = My.Resources.Details_Text
                 objMain.tbtnthumbnails.Hint = My.Resources.Details_Hint
-                'End Changes on 26-Oct-2011 for Bug 201081
 
             Else
                 ' When thumbnails are hidden, the toggle button offers the thumbnail view instead,

@@ -48,9 +48,7 @@ Partial Public Class frmImageEditor
     Dim pkChangeid As Integer
     Dim blnNegate As Boolean
     Dim blnhighlight As Boolean
-    'added for 9249
     Dim blnselectionerase As Boolean
-    'end
     Dim strFileIDPath As String
     Dim blnredact As Boolean
     Dim oGdPictureImaging As GdPictureImaging

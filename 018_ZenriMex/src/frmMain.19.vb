@@ -108,7 +108,7 @@ Partial Public Class frmMain
                     .Appearance.ViewCaption.Options.UseForeColor = True
                     .OptionsBehavior.Editable = False
                     .OptionsBehavior.ScrollVisibility = DevExpress.XtraGrid.Views.Base.ScrollVisibility.Auto
-                    .OptionsCustomization.AllowSort = False 'FB-7552
+                    .OptionsCustomization.AllowSort = False
                     .OptionsMultiRecordMode.MultiRowScrollBarOrientation = DevExpress.XtraGrid.Views.Layout.ScrollBarOrientation.Vertical
                     .OptionsView.AllowHotTrackFields = False
                     .OptionsView.CardArrangeRule = LayoutCardArrangeRule.AllowPartialCards
@@ -301,24 +301,24 @@ Partial Public Class frmMain
                 ' therefore does not move focus into a cell or reorder the album.
                 lvexplorerMain.Columns("NEXT").OptionsColumn.AllowFocus = False
                 lvexplorerMain.Columns("NEXT").OptionsFilter.AllowFilter = False
-                lvexplorerMain.Columns("NEXT").OptionsColumn.AllowSort = DefaultBoolean.False 'FB-7552
+                lvexplorerMain.Columns("NEXT").OptionsColumn.AllowSort = DefaultBoolean.False
                 lvexplorerMain.Columns("PREV").Visible = True
                 lvexplorerMain.Columns("PREV").OptionsColumn.AllowFocus = False
                 lvexplorerMain.Columns("PREV").OptionsFilter.AllowFilter = False
-                lvexplorerMain.Columns("PREV").OptionsColumn.AllowSort = DefaultBoolean.False 'FB-7552
+                lvexplorerMain.Columns("PREV").OptionsColumn.AllowSort = DefaultBoolean.False
                 lvexplorerMain.Columns("PAGENO").OptionsFilter.AllowFilter = False
                 lvexplorerMain.Columns("PAGENO").OptionsColumn.AllowFocus = False
-                lvexplorerMain.Columns("PAGENO").OptionsColumn.AllowSort = DefaultBoolean.False 'FB-7552
+                lvexplorerMain.Columns("PAGENO").OptionsColumn.AllowSort = DefaultBoolean.False
                 lvexplorerMain.Columns("NAME").AppearanceCell.TextOptions.HAlignment = HorzAlignment.Center
                 lvexplorerMain.Columns("THUMBNAIL").OptionsColumn.AllowFocus = False
                 lvexplorerMain.Columns("THUMBNAIL").OptionsFilter.AllowFilter = False
-                lvexplorerMain.Columns("THUMBNAIL").OptionsColumn.AllowSort = DefaultBoolean.False 'FB-7552
+                lvexplorerMain.Columns("THUMBNAIL").OptionsColumn.AllowSort = DefaultBoolean.False
                 lvexplorerMain.Columns("NAME").OptionsColumn.AllowFocus = False
                 lvexplorerMain.Columns("NAME").OptionsFilter.AllowFilter = False
-                lvexplorerMain.Columns("NAME").OptionsColumn.AllowSort = DefaultBoolean.False 'FB-7552
+                lvexplorerMain.Columns("NAME").OptionsColumn.AllowSort = DefaultBoolean.False
                 lvexplorerMain.Columns("DISPLAY SIZE").OptionsColumn.AllowFocus = False
                 lvexplorerMain.Columns("DISPLAY SIZE").OptionsFilter.AllowFilter = False
-                lvexplorerMain.Columns("DISPLAY SIZE").OptionsColumn.AllowSort = DefaultBoolean.False 'FB-7552
+                lvexplorerMain.Columns("DISPLAY SIZE").OptionsColumn.AllowSort = DefaultBoolean.False
             End If
             lvexplorerMain.EndUpdate()
             blnUpdating = False

@@ -43,7 +43,7 @@ Partial Public Class frmMain
                 End If
 
                 If FileFolderRight(CStr(trvExplorer.FocusedNode("SEID")), CStr(trvExplorer.FocusedNode("OWNERID")), MainModule.RIGHT.NEWFOLDER) = True Then
-                    'RMDV-1867 Added strProfileTemplateID to the below frmnewFolder object initialisation.
+                    'Added strProfileTemplateID to the below frmnewFolder object initialisation.
                     Dim frm As frmNewfolder
                     ' The profile template ID is the Tag of the selected page in the nested
                     ' tcChild tab control. If the current main tab has no tcChild, an empty ID is
@@ -59,7 +59,7 @@ Partial Public Class frmMain
                     XtraMessageBox.Show(Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
             ElseIf trvExplorer.FocusedNode.Tag.substring(0, 2) = "FD" Then 'if right click comes on a folder
-                'RMDV-1867 Added strProfileTemplateID to the below frmnewFolder object initialisation.
+                'Added strProfileTemplateID to the below frmnewFolder object initialisation.
                 '01-10-2014 cehck folder right before displaying nesting popup
                 If IsFileFolderExist(trvExplorer.FocusedNode.Tag) = False Then
                     XtraMessageBox.Show(Message("A44"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -180,7 +180,7 @@ Partial Public Class frmMain
                 ' As with new folders, exactly one target is needed, so several selected rows exit
                 ' silently.
                 If gvActiveView.SelectedRowsCount > 1 Then Exit Sub
-                'Cannot create a new file in a restricted folder (OV-4174) 
+                'Cannot create a new file in a restricted folder
                 Dim selectedFolderID As String, folderSEID As String = "", folderOwnerID As String = ""
                 If gvActiveView.SelectedRowsCount = 0 Then
                     selectedFolderID = SharedSpaceSelectedFolderID

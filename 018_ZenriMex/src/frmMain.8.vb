@@ -115,7 +115,7 @@ Partial Public Class frmMain
                                 End If
                                 If Not trvExplorer.FindNodeByFieldValue("PATH", e.Page.Tag) Is Nothing Then
 
-                                    'SPE 7311 - calling preview after making sure that node selected is not in local folder
+                                    'calling preview after making sure that node selected is not in local folder
                                     If trvExplorer.FindNodeByFieldValue("PATH", e.Page.Tag).RootNode.Tag <> "LC" Then
                                         SetRightPanel()
                                     Else
@@ -267,7 +267,7 @@ Partial Public Class frmMain
                                     ElseIf TypeOf DirectCast(celtest, DevExpress.XtraGrid.GridControl).MainView Is DevExpress.XtraGrid.Views.Grid.GridView Then
                                         blnthumbnail = False
                                     End If
-                                    'SPE-7311 folder doc search tab file open ... previewing file
+                                    'folder doc search tab file open ... previewing file
                                     If Not e.Page.Tag.ToString.StartsWith("<") Or e.Page.Tag.ToString = "<Search>" Then
                                         ' Unlike the direct-grid branch, this path also
                                         ' accepts the "<Search>" tag, so nested search result
@@ -307,7 +307,7 @@ Partial Public Class frmMain
                                         ' DataSet, the empty catch leaves dsMaster empty and
                                         ' tcChild unchanged without any log entry.
                                         Try
-                                            'SPA-10133-If condition to check for folder locking enabled
+                                            'If condition to check for folder locking enabled
                                             If TypeOf DirectCast(celtest, Global.DevExpress.XtraGrid.GridControl).DataSource Is DataView Then
                                                 ActiveTable = CType(DirectCast(celtest, Global.DevExpress.XtraGrid.GridControl).DataSource, DataView).Table
                                             Else
@@ -634,7 +634,7 @@ Partial Public Class frmMain
                         Setstdocbarmain("DETAIL")
                         LCMenuEnableDisable(2, "E", "S")
                         objMain.tbtnExtFilter.Visibility = BarItemVisibility.Never
-                        'Bug #:SPE-4493 folder icon showing on Name after coming from newtab.
+                        'folder icon showing on Name after coming from newtab.
                         BarStaticLeftPane.Caption = My.Resources.frmMain_ZeroObjSelected
                         barStaticTotal.Caption = My.Resources.frmMain_ZereTotObjects
                         BarStaticblnk.Caption = ""

@@ -94,8 +94,6 @@ Partial Public Class frmSearch
     Friend myClsGrid As clsGrid
     Private dsFlag As DataSet
     Private strContentSearchQuery As String
-    '*** CR Ref No: CR20110124_06 - Client Enhancement 4.6 - 25-Apr-2011:System is not allowing Save search with dot(.)-Start
-    '*** CR Ref No: CR20110124_06 - Client Enhancement 4.6 - 25-Apr-2011:System is not allowing Save search with dot(.)-End
 
     '*************CR clientenhancment5.1_see more search result button-start
     Private objfrmSearchWaitForm As frmSearchWaitForm

@@ -31,10 +31,10 @@ Public Class frmTaskNotes
     Public Sub New(ByVal taskid As String, ByVal usertype As Char, ByVal userORownerName As String, status As Char, Optional ByVal newTaskFlag As Boolean = False)
         strTaskId = taskid
         chUserType = usertype
-        ' DV-2277-Owner/Member name shud be shown in the title bar of notes window
+        ' Owner/Member name shud be shown in the title bar of notes window
         strUserOROwner = userORownerName
         blnNewTaskFlag = newTaskFlag
-        'DV-2463-Close button color change issue in windows10 
+        'Close button color change issue in windows10 
         chStatus = status
         InitializeComponent()
     End Sub
@@ -43,7 +43,7 @@ Public Class frmTaskNotes
     Private Sub frmTaskNotes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Call LoadApplicationIcon(CType(Me, Form))
-            'DVP-2626- To hide the spell check mender when spell check entry is off
+            'To hide the spell check mender when spell check entry is off
             If blnIsSpellCheckEnabled = True Then
                 Call setSpellCheckProperties(SpellChecker1)
             Else
@@ -54,12 +54,12 @@ Public Class frmTaskNotes
                 Me.SpellChecker1.SetShowSpellCheckMenu(txtNote, False)
             End If
             Me.Text = strDVTitleClient & " - " & Me.Text
-            'Dv-2315-Owner: User doesn't have permission to post any content
+            'Owner: User doesn't have permission to post any content
             If chStatus <> "C" Then
                 Me.txtNote.Enabled = False
             End If
             FillNotesEvents()
-            'DV-2502-Notes: Need to focus on type message area while opening notes window
+            'Notes: Need to focus on type message area while opening notes window
             Me.txtNote.Focus()
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -117,7 +117,7 @@ Public Class frmTaskNotes
     End Sub
     Private Sub cmdSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSend.Click
         Try
-            'DV-1971-Med- Need to show an error message when the length of the notes exceeds 255 char 
+            'Need to show an error message when the length of the notes exceeds 255 char 
             'if the text contain more than 255 char
             If txtNote.Text.Trim.Length > 255 Then
                 ' The limit is passed as the format argument of message A11.
@@ -147,14 +147,14 @@ Public Class frmTaskNotes
             ' Apostrophes in the task id are doubled so the id stays inside the SQL string
             ' literal, e.g. O'B becomes O''B.
             Dim strTaskTitle As String = objDB.cmdExecuteScalar("SELECT TASKTITLE FROM TASKROUTING WHERE TASKID='" & strTaskId.Replace("'", "''") & "'", False)
-            'DV-2503-Notification for user type member
+            'Notification for user type member
             If chUserType = "M" Then
                 ' A member's note notifies the task owner; any other user type notifies the task's
                 ' member, read from USERID.
                 strUseridOfOwnerORMember = objDB.cmdExecuteScalar("SELECT OWNERID FROM TASKROUTING WHERE TASKID='" & strTaskId.Replace("'", "''") & "'", False)
                 CreateNotification(strTaskId, strUseridOfOwnerORMember, strTaskTitle, "", SYSTEMNOFICATIONTYPE.NEWNOTEOUT)
             Else
-                'DV-2503-Notification for user type member
+                'Notification for user type member
                 strUseridOfOwnerORMember = objDB.cmdExecuteScalar("SELECT USERID FROM TASKROUTING WHERE TASKID='" & strTaskId.Replace("'", "''") & "'", False)
                 CreateNotification(strTaskId, strUseridOfOwnerORMember, strTaskTitle, "", SYSTEMNOFICATIONTYPE.NEWNOTEIN)
             End If
@@ -194,7 +194,7 @@ Public Class frmTaskNotes
 
     Private Sub txtNote_TextChanged(sender As Object, e As EventArgs) Handles txtNote.TextChanged
         Try
-            'Dv-2511-Send button should be disabled if there is no text in the message area
+            'Send button should be disabled if there is no text in the message area
             If txtNote.Text.Trim.Length = 0 Then
                 ' Whitespace-only text counts as empty, so Send stays disabled.
                 cmdSend.Enabled = False
@@ -225,7 +225,7 @@ Public Class frmTaskNotes
             End If
             'refreshing the tree view and gridview to change the font to bold if there are notes not read by user or member
             objMain.tmrCheckForNewTasks_Tick(Me, New EventArgs)
-            'Dv-2280-Notes: Enhancement-Icon should appear when tasks has unread notes
+            'Notes: Icon should appear when tasks has unread notes
             'refresh treeview to show note icon for member
             objMain.trvTask.Refresh()
         Catch ex As Exception

@@ -223,7 +223,6 @@ Partial Public Class frmgdpict_scanner
                                         ' is hidden. With the UI shown they are left to the driver
                                         ' dialog.
                                         If chkScanUI.Checked = False Then
-                                            '[04-10-2012] Bug Id:#11034
                                             setBrit_cont_thresh()
                                             setpapersize()
                                             setresolution()

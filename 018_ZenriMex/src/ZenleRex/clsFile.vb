@@ -223,7 +223,6 @@ Partial Public Class clsFile
                 End If
 
 
-                'REM Jira 554
                 If Mid(strSelectedID, 1, 2) = "FL" Then
                     If FileFolderRight(strSelectedID, RIGHT.FREAD) Then
                         ' A file that no longer exists is skipped here without a message.
