@@ -37,8 +37,8 @@ Partial Public Class ExcelAddInTests
 
     ' With two vault workbooks checked out, closing the one that is not
     ' active checks in that one and leaves the active one open and checked out; closing that one
-    ' afterwards is checked in too. Fails without the mend of ThisAddIn.vb (4656fad), where the
-    ' active workbook is checked in and closed instead.
+    ' afterwards is checked in too. It catches a close that checks in and closes the active
+    ' workbook instead, and a check-in flag left set so that the later close is not checked in.
     <Fact>
     Public Sub Close_ChecksInTheClosedWorkbookNotTheActiveOne()
         DVCommon.ModMain.objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, OWNERID, FILESIZE, VERSIONS, DOCUMENT, DOCUMENTTYPE, FILEDELETEFLAG, CHECKOUTFLG) VALUES ('FLX5000002', 'Forecast.xlsx', 'FDX5000002', 'UR0001', 16, 1, @DOC, 0, 'N', 0)",
