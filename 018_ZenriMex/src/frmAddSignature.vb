@@ -556,12 +556,12 @@ Public Class frmAddSignature
     Dim cntSign As Integer
 
     ''' <summary>
-    ''' KeyPress fires before the box updates, so sText tracks typing by hand. Backspace, code 8,
+    ''' KeyPress fires before the box updates, so sText tracks typing by hand. Backspace
     ''' drops one character, or three when the last one is a carriage return.
     ''' </summary>
     Private Sub txtName_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtName.KeyPress
         Try
-            If Asc(e.KeyChar) = 8 Then
+            If Asc(e.KeyChar) = Keys.Back Then
                 If Len(sText) > 0 Then
                     If Mid(sText, Len(sText)) = vbCr Then
                         If Len(sText) - 3 > 0 Then

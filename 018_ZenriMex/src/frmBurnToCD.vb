@@ -15,7 +15,7 @@ Public Class frmBurnToCD
     Dim FreeSizeAvailable As Boolean
     Dim blnLCFileFolder As Boolean
     ''' <summary>
-    ''' Compared with MCDBurner.CtlState; FormClosing also tests 0 directly as idle.
+    ''' Compared with MCDBurner.CtlState.
     ''' </summary>
     Const CS_IDLE As Integer = 0
     Const CS_WRITING As Integer = 1
@@ -77,7 +77,7 @@ Public Class frmBurnToCD
                     e.Cancel = True
                     Exit Sub
                 End If
-                If MCDBurner.CtlState <> 0 Then
+                If MCDBurner.CtlState <> CS_IDLE Then
                     Dim dlgResult As DialogResult = XtraMessageBox.Show(Me, Message("A142"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                     If dlgResult = DialogResult.Yes Then
                         lblMessage.Text = My.Resources.Burn_msg_Cancelling
@@ -86,8 +86,8 @@ Public Class frmBurnToCD
                         Application.DoEvents()
                         tmrProgress.Change(-1, 500)
                         MCDBurner.AbortOperation()
-                        ' Waits on the UI thread with no timeout until the control reports 0.
-                        Do Until MCDBurner.CtlState = 0
+                        ' Waits on the UI thread with no timeout until the control reports CS_IDLE.
+                        Do Until MCDBurner.CtlState = CS_IDLE
                         Loop
                         ' The form stays open after an abort. The Close caption set below lets the
                         ' next close skip the first prompt.

@@ -116,8 +116,7 @@ Partial Public Class frmSearch
 
     Private Sub txtFreeTextSearch_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFreeTextSearch.KeyPress
         Try
-            ' Character 13 is Enter.
-            If Asc(e.KeyChar) = 13 Then
+            If Asc(e.KeyChar) = Keys.Enter Then
                 btnFreeTextSearch_Click(sender, e)
             End If
         Catch ex As Exception
