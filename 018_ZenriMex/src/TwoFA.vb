@@ -87,8 +87,7 @@ Public Class TwoFA
             Dim user As String
             user = objDB.cmdExecuteScalar(sqlStr, False).ToString()
             ' The label is issuer:username, and the issuer parameter repeats the label prefix.
-            Dim uri As String = "otpauth://totp/" & issuer & ":" & System.Uri.EscapeDataString(user) & "?secret=" & secret & "&issuer=" & issuer
-            Return uri
+            Return "otpauth://totp/" & issuer & ":" & System.Uri.EscapeDataString(user) & "?secret=" & secret & "&issuer=" & issuer
         Catch ex As Exception
             WriteLogError(LogLocation.Local, ex)
             Return False

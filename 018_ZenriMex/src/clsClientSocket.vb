@@ -445,8 +445,7 @@ Public Class clsClientSocket
                 Dim serverinfo As String
                 If ServerCommand = DELWINSCHEDULER Then
                     serverinfo = servermessage.Substring(4)
-                    Dim blnStatus As Boolean = CBool(serverinfo)
-                    Return blnStatus
+                    Return CBool(serverinfo)
                 Else
                     Return False
                 End If

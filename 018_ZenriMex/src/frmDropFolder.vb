@@ -210,7 +210,7 @@ Public Class frmDropFolder
                 End If
 
                 For Each key As String In entryIdStoreIdCollection.Keys
-                    If mailEntryIdPathCollection.ContainsKey(CStr(key)) Then
+                    If mailEntryIdPathCollection.ContainsKey(key) Then
                         ' Each value holds two parts joined by "♠". Part 0 and part 1 are passed
                         ' in that order. A key is only used if the import also filled
                         ' mailEntryIdPathCollection for it.

@@ -92,7 +92,7 @@ Partial Public Class frmEmailTemplate_Client
 
 
             ' Offers the current user's own contacts plus those with VISIBILITY 0.
-            Dim dtalluser As DataTable = objDB.cmdDataTable("SELECT USERID, EMAILID,ENAME FROM EMAILCOLLECTION WHERE USERID='" & CStr(strUserId).Replace("'", "''") & "' OR VISIBILITY =0")
+            Dim dtalluser As DataTable = objDB.cmdDataTable("SELECT USERID, EMAILID,ENAME FROM EMAILCOLLECTION WHERE USERID='" & strUserId.Replace("'", "''") & "' OR VISIBILITY =0")
 
 
             For Each dr As DataRow In dtalluser.Rows

@@ -370,7 +370,7 @@ Partial Public Class frmMain
                 Select Case selectedTab
                     Case "WFLOWATM", "WFLOWPBM", "WFLOWMW"
                         mnuTask.Enabled = True
-                        If Not gvActiveView Is Nothing AndAlso CType(gvActiveView, DevExpress.XtraGrid.Views.Base.ColumnView).RowCount > 0 Then
+                        If Not gvActiveView Is Nothing AndAlso gvActiveView.RowCount > 0 Then
                             Dim strVal As String = CType(gvActiveView.GetRowCellValue(0, gvActiveView.Columns(0)), String)
                             Dim idx As Integer = 0
 
@@ -518,7 +518,7 @@ Partial Public Class frmMain
                                 objMain.tbtnSortBy.EditValue = (sortString.Split(",")(1)).ToUpper
                             End If
                         End If
-                        If Not gvActiveView Is Nothing AndAlso CType(gvActiveView, DevExpress.XtraGrid.Views.Base.ColumnView).RowCount > 0 Then
+                        If Not gvActiveView Is Nothing AndAlso gvActiveView.RowCount > 0 Then
                             Dim strVal As String = CType(gvActiveView.GetRowCellValue(0, gvActiveView.Columns(0)), String)
                             Dim idx As Integer = 0
 
@@ -714,7 +714,7 @@ Partial Public Class frmMain
                     ' focused tree node, so the tree focus must be moved before this.
                     Case Else
                         mnuTask.Enabled = True
-                        If Not gvActiveView Is Nothing AndAlso CType(gvActiveView, DevExpress.XtraGrid.Views.Base.ColumnView).RowCount > 0 Then
+                        If Not gvActiveView Is Nothing AndAlso gvActiveView.RowCount > 0 Then
                             Dim strVal As String = CType(gvActiveView.GetRowCellValue(0, gvActiveView.Columns(0)), String)
                             Dim idx As Integer = 0
 

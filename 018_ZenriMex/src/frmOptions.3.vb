@@ -206,7 +206,7 @@ Partial Public Class frmOptions
                 intRowhandle = gvProperty.FocusedRowHandle
                 ' Indexes with PROPERTYFLAG 2 cannot be edited or deleted.
                 If gvProperty.GetRowCellValue(gvProperty.FocusedRowHandle, gvProperty.Columns("PROPERTYFLAG")).ToString = "2" Then
-                    XtraMessageBox.Show(MainModule.Message("A387"), CStr(strDVCommonTitle), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    XtraMessageBox.Show(MainModule.Message("A387"), strDVCommonTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
                 strName = gvProperty.GetRowCellValue(gvProperty.FocusedRowHandle, gvProperty.Columns(1)).ToString()
@@ -258,7 +258,7 @@ Partial Public Class frmOptions
 
                 strPropertyID = gvProperty.GetRowCellValue(gvProperty.FocusedRowHandle, gvProperty.Columns(0))
                 If gvProperty.GetRowCellValue(gvProperty.FocusedRowHandle, gvProperty.Columns("PROPERTYFLAG")).ToString = "2" Then
-                    XtraMessageBox.Show(MainModule.Message("A387"), CStr(strDVCommonTitle), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    XtraMessageBox.Show(MainModule.Message("A387"), strDVCommonTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
                 strname = gvProperty.GetRowCellValue(gvProperty.FocusedRowHandle, gvProperty.Columns(1)).ToString

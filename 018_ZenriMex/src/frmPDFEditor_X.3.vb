@@ -57,7 +57,7 @@ Partial Public Class frmPDFEditor_X
                     ' This check stops repeated calls from adding a second toolbar button. The
                     ' Else branch inserts without it, because that command has only just been
                     ' created.
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(CType(cmdId, Integer)) Is Nothing Then
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         ' Toolbar positions are check in 0, undo checkout 1, Word 4, Excel 5,
                         ' PowerPoint 6 and OCR 4. Each is an index into whatever the bar already
                         ' holds, so call order changes the final layout.
@@ -96,7 +96,7 @@ Partial Public Class frmPDFEditor_X
                 If UndoCheckoutCmd IsNot Nothing Then
                     UndoCheckoutCmd.Title = My.Resources.frmAudit_Events_Items22
                     UndoCheckoutCmd.Icon = IconUndoCheckout
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(CType(cmdId, Integer)) Is Nothing Then
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(UndoCheckoutCmd, 1, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
@@ -127,7 +127,7 @@ Partial Public Class frmPDFEditor_X
                 If savepdfasdocCmd IsNot Nothing Then
                     savepdfasdocCmd.Title = "Convert to Word"
                     savepdfasdocCmd.Icon = IconConDocx
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(CType(cmdId, Integer)) Is Nothing Then
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savepdfasdocCmd, 4, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
@@ -157,7 +157,7 @@ Partial Public Class frmPDFEditor_X
                 If savepdfasxlscmd IsNot Nothing Then
                     savepdfasxlscmd.Title = "Convert to Excel"
                     savepdfasxlscmd.Icon = IconConXlsx
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(CType(cmdId, Integer)) Is Nothing Then
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savepdfasxlscmd, 5, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
@@ -186,7 +186,7 @@ Partial Public Class frmPDFEditor_X
                 If savepdfasppc IsNot Nothing Then
                     savepdfasppc.Title = "Convert to Powerpoint"
                     savepdfasppc.Icon = IconConppc
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(CType(cmdId, Integer)) Is Nothing Then
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savepdfasppc, 6, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
@@ -219,7 +219,7 @@ Partial Public Class frmPDFEditor_X
                     ' In this branch the duplicate check and the insert both use the frame's top
                     ' pane at position 6, not CmdBar2(nIDS(2)). A newly created import command
                     ' goes into CmdBar2 at position 1 instead.
-                    If pdfctrl.Inst.MainFrm(MainFrmCntforEditor - 1).View.CmdPane(UIX_CmdPaneSides.UIX_CmdPaneTop)(1)(0).FindFirstItemByCmdID(CType(cmdId, Integer)) Is Nothing Then
+                    If pdfctrl.Inst.MainFrm(MainFrmCntforEditor - 1).View.CmdPane(UIX_CmdPaneSides.UIX_CmdPaneTop)(1)(0).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         pdfctrl.Inst.MainFrm(MainFrmCntforEditor - 1).View.CmdPane(UIX_CmdPaneSides.UIX_CmdPaneTop)(1)(0).InsertItem(ImportCmd, 6, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
@@ -285,7 +285,7 @@ Partial Public Class frmPDFEditor_X
 
                     OCRDocumentCmd.Icon = IconOCR
 
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(CType(cmdId, Integer)) Is Nothing Then
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(OCRDocumentCmd, 4, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
@@ -321,7 +321,7 @@ Partial Public Class frmPDFEditor_X
                     savetoclientCmd.Tip = "Save as a new document to Melranex"
                     savetoclientCmd.Icon = IconSaveAs
 
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(CType(cmdId, Integer)) Is Nothing Then
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         ' Save As is inserted at position 1, with different trailing arguments
                         ' from the other commands.
                         pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savetoclientCmd, 1, 0, 0, 0)

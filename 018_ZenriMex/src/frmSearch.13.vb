@@ -135,7 +135,7 @@ Partial Public Class frmSearch
                 objMain.gvActiveView.Columns("MODIFIED DATE").SortOrder = DevExpress.Data.ColumnSortOrder.Descending
                 If AllowDateGrouping Then
                     For Each column As DevExpress.XtraGrid.Columns.GridColumn In objMain.gvActiveView.Columns
-                        If CStr(column.ColumnType.ToString) = "System.DateTime" And CStr(column.FieldName) = "MODIFIED DATE" Then
+                        If column.ColumnType.ToString = "System.DateTime" And column.FieldName = "MODIFIED DATE" Then
                             ' Date grouping is added only if MODIFIED DATE is not already grouped.
                             ' A single other grouping is dropped first so the date range becomes
                             ' the only group, but two or more existing groups are kept.

@@ -449,7 +449,7 @@ Partial Public Class frmSearch
                     Else
                         dblicon = 2
                     End If
-                    dr("ICON") = GetIconIDX(CStr(flname), dblicon, IIf(dstemp.Tables("FILE").Rows(ism).Item("DOCUMENTTYPE").ToString = "", 0, dstemp.Tables("FILE").Rows(ism).Item("DOCUMENTTYPE").ToString), link_flg)
+                    dr("ICON") = GetIconIDX(flname, dblicon, IIf(dstemp.Tables("FILE").Rows(ism).Item("DOCUMENTTYPE").ToString = "", 0, dstemp.Tables("FILE").Rows(ism).Item("DOCUMENTTYPE").ToString), link_flg)
                     dr("TYPE") = ""
 
                     If dstemp.Tables("FILE").Rows(ism).Item("FSIZE").ToString <> "" Then

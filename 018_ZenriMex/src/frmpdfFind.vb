@@ -112,7 +112,7 @@ Public Class frmpdfFind
                         frmobjPrev.GdViewer1.DisplayPage(lastPgSrch)
                         frmobjPrev.GdViewer1.Redraw()
                     End If
-                    XtraMessageBox.Show(Message("A206"), CType(strDVTitleClient, String), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    XtraMessageBox.Show(Message("A206"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     blnstrFirst = False
                     Return
                 Else
@@ -120,7 +120,7 @@ Public Class frmpdfFind
                         frmobjPrev.GdViewer1.DisplayPage(lastPgSrch)
                         frmobjPrev.GdViewer1.Redraw()
                     End If
-                    XtraMessageBox.Show(Message("A205") & mruFind.Text.Trim, CType(strDVTitleClient, String), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    XtraMessageBox.Show(Message("A205") & mruFind.Text.Trim, strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 Return
             End If

@@ -38,8 +38,8 @@ Partial Public Class frmEditCabinetFolder
                 ' The incoming index runs 21 above the icon's position in the list, so 21 selects
                 ' the first icon and 23 the third.
                 idx = idx - 21
-                Me.imgIcon.SelectedIndex = CInt(idx)
-                Me.pictFolfil.Image = imgDIcon.Images(CInt(idx))
+                Me.imgIcon.SelectedIndex = idx
+                Me.pictFolfil.Image = imgDIcon.Images(idx)
             End If
         Catch ex As Exception
             MainModule.WriteLog(ex.ToString)
