@@ -329,10 +329,10 @@ Partial Public Class FrmPDFViewer_new
 
             If objMain.tcmain.SelectedTabPage.Tag = IDS_search Then
 
-                ' The pane nIDS(24) stays open only on saved-search tabs.
-                pdfctrl.ShowPane2(nIDS(24), True)
+                ' The pane nIDS(IDS.searchView) stays open only on saved-search tabs.
+                pdfctrl.ShowPane2(nIDS(IDS.searchView), True)
             Else
-                pdfctrl.ShowPane2(nIDS(24), False)
+                pdfctrl.ShowPane2(nIDS(IDS.searchView), False)
 
 
 
@@ -462,7 +462,7 @@ Partial Public Class FrmPDFViewer_new
                         ' Each bar change has its own Try, so a failure on one does not stop the
                         ' other.
                         Try
-                            CType(scrollCont.CmdBar(nIDS(7)), PDFXEdit.IUIX_CmdBar).Show()
+                            CType(scrollCont.CmdBar(nIDS(IDS.cmdbar_pageLayout)), PDFXEdit.IUIX_CmdBar).Show()
                         Catch ex As Exception
                             Dim aux As PDFXEdit.IAUX_Inst = CType(pdfctrl.Inst.GetExtension("AUX"), PDFXEdit.IAUX_Inst)
                             WriteLog("auxInst created")
@@ -471,7 +471,7 @@ Partial Public Class FrmPDFViewer_new
 
                         End Try
                         Try
-                            CType(scrollCont.CmdBar(nIDS(8)), PDFXEdit.IUIX_CmdBar).Hide()
+                            CType(scrollCont.CmdBar(nIDS(IDS.cmdbar_docOptions)), PDFXEdit.IUIX_CmdBar).Hide()
                         Catch ex As Exception
                             Dim aux As PDFXEdit.IAUX_Inst = CType(pdfctrl.Inst.GetExtension("AUX"), PDFXEdit.IAUX_Inst)
                             WriteLog("auxInst created")

@@ -49,9 +49,9 @@ Partial Public Class frmWatchFolderFiling
                         ' the function returns the default False.
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("ARABIC")
-                            ' A result of 1 is DialogResult.OK. Cancel, closing the window or any
+                            ' Cancel, closing the window or any
                             ' other result falls to the failure path.
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 ' The Tesseract_Dict key is the same literal as the case label, so
                                 ' renaming a label means changing the key in the same branch.
                                 objUserDefaults.SetTagCodeValue(MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("ARABIC"))
@@ -88,7 +88,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("BULGARIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("BULGARIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -110,7 +110,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("CATALAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("CATALAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -133,7 +133,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("CZECH")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("CZECH"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -156,7 +156,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("CHINESE-SIMPLIFIED")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("CHINESE-SIMPLIFIED"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -179,7 +179,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("CHINESE-TRADITIONAL")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("CHINESE-TRADITIONAL"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -201,7 +201,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("CROATIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("CROATIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -224,7 +224,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("DANISH")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("DANISH"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -247,7 +247,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("DANISH-FRAKTUR")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("DANISH-FRAKTUR"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -269,7 +269,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("DUTCH")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("DUTCH"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -293,7 +293,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("ENGLISH")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("ENGLISH"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -316,7 +316,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("FRAKTUR")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("FRAKTUR"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -338,7 +338,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("FRENCH")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("FRENCH"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -361,7 +361,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("GERMAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("GERMAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -383,7 +383,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("GREEK")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("GREEK"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -406,7 +406,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("FINNISH")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("FINNISH"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -428,7 +428,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("HEBREW")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("HEBREW"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -450,7 +450,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("HINDI")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("HINDI"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -472,7 +472,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("HUNGARIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("HUNGARIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -494,7 +494,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("INDONESIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("INDONESIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -516,7 +516,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("ITALIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("ITALIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -538,7 +538,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("JAPANESE")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("JAPANESE"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -560,7 +560,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("KOREAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("KOREAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -582,7 +582,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("LATVIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("LATVIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -604,7 +604,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("LITHUANIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("LITHUANIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -626,7 +626,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("NORWEGIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("NORWEGIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -648,7 +648,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("POLISH")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("POLISH"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -670,7 +670,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("PORTUGUESE")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("PORTUGUESE"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -692,7 +692,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("ROMANIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("ROMANIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -714,7 +714,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("RUSSIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("RUSSIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -737,7 +737,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("SLOVAK")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("SLOVAK"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -760,7 +760,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("SLOVAK-FRAKTUR")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("SLOVAK-FRAKTUR"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -782,7 +782,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("SLOVENIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("SLOVENIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -804,7 +804,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("SPANISH")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("SPANISH"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -826,7 +826,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("SERBIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("SERBIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -848,7 +848,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("SWEDISH")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("SWEDISH"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -870,7 +870,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("TAGALOG")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("TAGALOG"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -892,7 +892,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("THAI")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("THAI"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -914,7 +914,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("TURKISH")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("TURKISH"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -938,7 +938,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("UKRANIAN")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("UKRANIAN"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True
@@ -960,7 +960,7 @@ Partial Public Class frmWatchFolderFiling
                         ans = XtraMessageBox.Show(Me, Message("A338"), strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ans = Windows.Forms.DialogResult.Yes Then
                             Dim _frmDownloadOCR As frmDownloadOCR = New frmDownloadOCR("VIETNAMESE")
-                            If _frmDownloadOCR.ShowDialog() = 1 Then
+                            If _frmDownloadOCR.ShowDialog() = Windows.Forms.DialogResult.OK Then
                                 objUserDefaults.SetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.Unstructured_Translation_Destination_Language, Tesseract_Dict("VIETNAMESE"))
                                 removeChk_otherbtns_ocr(Language)
                                 Check_OCR_langauage = True

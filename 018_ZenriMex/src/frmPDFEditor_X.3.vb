@@ -57,11 +57,11 @@ Partial Public Class frmPDFEditor_X
                     ' This check stops repeated calls from adding a second toolbar button. The
                     ' Else branch inserts without it, because that command has only just been
                     ' created.
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         ' Toolbar positions are check in 0, undo checkout 1, Word 4, Excel 5,
                         ' PowerPoint 6 and OCR 4. Each is an index into whatever the bar already
                         ' holds, so call order changes the final layout.
-                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(checkinCmd, 0, 2, 1, 0)
+                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(checkinCmd, 0, 2, 1, 0)
                     End If
                     ' These locks bracket the visibility change and are released below in reverse
                     ' order. Keep them paired.
@@ -84,7 +84,7 @@ Partial Public Class frmPDFEditor_X
 
                     checkinCmd1.Title = My.Resources.app_checkin1
                     checkinCmd1.Icon = IconCheckin
-                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(checkinCmd1, 0, 2, 1, 0)
+                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(checkinCmd1, 0, 2, 1, 0)
 
                 End If
 
@@ -96,8 +96,8 @@ Partial Public Class frmPDFEditor_X
                 If UndoCheckoutCmd IsNot Nothing Then
                     UndoCheckoutCmd.Title = My.Resources.frmAudit_Events_Items22
                     UndoCheckoutCmd.Icon = IconUndoCheckout
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
-                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(UndoCheckoutCmd, 1, 2, 1, 0)
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).FindFirstItemByCmdID(cmdId) Is Nothing Then
+                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(UndoCheckoutCmd, 1, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
                     uiInst.CmdManager.LockAllPanesUpdates()
@@ -117,7 +117,7 @@ Partial Public Class frmPDFEditor_X
                     End If
                     UndoCheckoutCmd1.Title = My.Resources.frmAudit_Events_Items22
                     UndoCheckoutCmd1.Icon = IconUndoCheckout
-                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(UndoCheckoutCmd1, 1, 2, 1, 0)
+                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(UndoCheckoutCmd1, 1, 2, 1, 0)
                 End If
             ElseIf mnuname = "savepdfasdoc" Then
                 Dim savepdfasdocCmd As IUIX_Cmd = uiInst.CmdManager.Cmds.Find("cmd.SavePDFasDoc")
@@ -127,8 +127,8 @@ Partial Public Class frmPDFEditor_X
                 If savepdfasdocCmd IsNot Nothing Then
                     savepdfasdocCmd.Title = "Convert to Word"
                     savepdfasdocCmd.Icon = IconConDocx
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
-                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savepdfasdocCmd, 4, 2, 1, 0)
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).FindFirstItemByCmdID(cmdId) Is Nothing Then
+                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(savepdfasdocCmd, 4, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
                     uiInst.CmdManager.LockAllPanesUpdates()
@@ -146,7 +146,7 @@ Partial Public Class frmPDFEditor_X
                     End If
                     savepdfasdocCmd1.Title = "Convert to Word"
                     savepdfasdocCmd1.Icon = IconConDocx
-                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savepdfasdocCmd1, 4, 2, 1, 0)
+                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(savepdfasdocCmd1, 4, 2, 1, 0)
 
                 End If
             ElseIf mnuname = "savepdfasxlsx" Then
@@ -157,8 +157,8 @@ Partial Public Class frmPDFEditor_X
                 If savepdfasxlscmd IsNot Nothing Then
                     savepdfasxlscmd.Title = "Convert to Excel"
                     savepdfasxlscmd.Icon = IconConXlsx
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
-                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savepdfasxlscmd, 5, 2, 1, 0)
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).FindFirstItemByCmdID(cmdId) Is Nothing Then
+                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(savepdfasxlscmd, 5, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
                     uiInst.CmdManager.LockAllPanesUpdates()
@@ -176,7 +176,7 @@ Partial Public Class frmPDFEditor_X
                     End If
                     savepdfasxlscmd1.Title = "Convert to Excel"
                     savepdfasxlscmd1.Icon = IconConXlsx
-                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savepdfasxlscmd1, 5, 2, 1, 0)
+                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(savepdfasxlscmd1, 5, 2, 1, 0)
                 End If
             ElseIf mnuname = "savepdfaspptx" Then
                 Dim savepdfasppc As IUIX_Cmd = uiInst.CmdManager.Cmds.Find("cmd.SavePDFasPptx")
@@ -186,8 +186,8 @@ Partial Public Class frmPDFEditor_X
                 If savepdfasppc IsNot Nothing Then
                     savepdfasppc.Title = "Convert to Powerpoint"
                     savepdfasppc.Icon = IconConppc
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
-                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savepdfasppc, 6, 2, 1, 0)
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).FindFirstItemByCmdID(cmdId) Is Nothing Then
+                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(savepdfasppc, 6, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
                     uiInst.CmdManager.LockAllPanesUpdates()
@@ -205,7 +205,7 @@ Partial Public Class frmPDFEditor_X
                     End If
                     savepdfasppc1.Title = "Convert to Powerpoint"
                     savepdfasppc1.Icon = IconConppc
-                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savepdfasppc1, 6, 2, 1, 0)
+                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(savepdfasppc1, 6, 2, 1, 0)
                 End If
 
             ElseIf mnuname = "import" Then
@@ -217,7 +217,7 @@ Partial Public Class frmPDFEditor_X
                     ImportCmd.Title = My.Resources.pdfeditor_SavebuttonCap
                     ImportCmd.Icon = IconImport
                     ' In this branch the duplicate check and the insert both use the frame's top
-                    ' pane at position 6, not CmdBar2(nIDS(2)). A newly created import command
+                    ' pane at position 6, not CmdBar2(nIDS(IDS.cmdbar_file)). A newly created import command
                     ' goes into CmdBar2 at position 1 instead.
                     If pdfctrl.Inst.MainFrm(MainFrmCntforEditor - 1).View.CmdPane(UIX_CmdPaneSides.UIX_CmdPaneTop)(1)(0).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         pdfctrl.Inst.MainFrm(MainFrmCntforEditor - 1).View.CmdPane(UIX_CmdPaneSides.UIX_CmdPaneTop)(1)(0).InsertItem(ImportCmd, 6, 2, 1, 0)
@@ -238,7 +238,7 @@ Partial Public Class frmPDFEditor_X
                     End If
                     ImportCmd1.Title = My.Resources.pdfeditor_SavebuttonCap
                     ImportCmd1.Icon = IconImport
-                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(ImportCmd1, 1, 2, 1, 0)
+                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(ImportCmd1, 1, 2, 1, 0)
 
 
                 End If
@@ -285,8 +285,8 @@ Partial Public Class frmPDFEditor_X
 
                     OCRDocumentCmd.Icon = IconOCR
 
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
-                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(OCRDocumentCmd, 4, 2, 1, 0)
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).FindFirstItemByCmdID(cmdId) Is Nothing Then
+                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(OCRDocumentCmd, 4, 2, 1, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
                     uiInst.CmdManager.LockAllPanesUpdates()
@@ -306,7 +306,7 @@ Partial Public Class frmPDFEditor_X
 
                     OCRDocumentCmd1.Icon = IconOCR
 
-                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(OCRDocumentCmd1, 4, 2, 1, 0)
+                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(OCRDocumentCmd1, 4, 2, 1, 0)
 
                 End If
             ElseIf mnuname = "SaveCopyToMelranexEditor" Then
@@ -321,10 +321,10 @@ Partial Public Class frmPDFEditor_X
                     savetoclientCmd.Tip = "Save as a new document to Melranex"
                     savetoclientCmd.Icon = IconSaveAs
 
-                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdID(cmdId) Is Nothing Then
+                    If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).FindFirstItemByCmdID(cmdId) Is Nothing Then
                         ' Save As is inserted at position 1, with different trailing arguments
                         ' from the other commands.
-                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savetoclientCmd, 1, 0, 0, 0)
+                        pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(savetoclientCmd, 1, 0, 0, 0)
                     End If
                     pdfctrl.Inst.LockCmdCustomizationEvent()
                     uiInst.CmdManager.LockAllPanesUpdates()
@@ -344,7 +344,7 @@ Partial Public Class frmPDFEditor_X
                     savetoclientCmd1.Tip = "Save as a new document to Melranex"
                     savetoclientCmd1.Icon = IconSaveAs
 
-                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).InsertItem(savetoclientCmd1, 1, 0, 0, 0)
+                    pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).InsertItem(savetoclientCmd1, 1, 0, 0, 0)
                 End If
             End If
         Catch ex As Exception
@@ -393,9 +393,9 @@ Partial Public Class frmPDFEditor_X
             End If
             ' The name check means the drop-down is attached to this toolbar only once, however
             ' often this runs.
-            If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2)).FindFirstItemByCmdName("cmd.Save_As_Editor") Is Nothing Then
+            If pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file)).FindFirstItemByCmdName("cmd.Save_As_Editor") Is Nothing Then
                 Dim mnu As IUIX_CmdItem
-                mnu = pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(2))(0).InsertItem(Save_As_EditorCmd, 2, 768, 768)
+                mnu = pdfctrl.Inst.ActiveMainView.CmdBar2(nIDS(IDS.cmdbar_file))(0).InsertItem(Save_As_EditorCmd, 2, 768, 768)
                 SavetoMelranex_EditorCmd = uiInst.CreateCmdMenu
 
                 mnu.SubMenu = SavetoMelranex_EditorCmd
