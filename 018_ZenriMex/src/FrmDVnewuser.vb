@@ -38,7 +38,7 @@ Public Class FrmDVnewuser
         Catch ex As Exception
             ' Fields assigned before a failure keep their values; the rest stay at the designer's
             ' zero, and the dialog still opens.
-            WriteLogError(0, ex)
+            WriteLogError(LogLocation.Client, ex)
         End Try
 
     End Sub

@@ -223,9 +223,9 @@ Partial Public Class clsFile
                                             blnExportQueue = True
                                         Else
                                             iCount += 1
-                                            ' No audit event is written when ExportFrom is its
-                                            ' zero member.
-                                            If ExportFrom <> 0 Then
+                                            ' No audit event is written when ExportFrom is
+                                            ' Client.
+                                            If ExportFrom <> clsFile.ExportFrom.Client Then
                                                 AddEvent(Path.GetFileName(arrFile(0)), AuditEvent.Export, String.Format(My.Resources.Resources.AuditRemarks_Export, strActionToBePerformed, ds.SelectedPath & "\" & arrFile(1).ToString.Substring(arrFile(1).LastIndexOf("\") + 1)), AuditAccess.Access, 2)
                                             End If
                                         End If
@@ -234,7 +234,7 @@ Partial Public Class clsFile
                                             blnExportQueue = True
                                         Else
                                             iCount += 1
-                                            If ExportFrom <> 0 Then
+                                            If ExportFrom <> clsFile.ExportFrom.Client Then
                                                 AddEvent(Path.GetFileName(arrFile(0)), AuditEvent.Export, String.Format(My.Resources.Resources.AuditRemarks_Export, strActionToBePerformed, ds.SelectedPath & "\" & arrFile(1).ToString.Substring(arrFile(1).LastIndexOf("\") + 1)), AuditAccess.Access, 2)
                                             End If
                                         End If
