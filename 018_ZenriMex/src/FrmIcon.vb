@@ -24,14 +24,14 @@ Partial Public Class FrmIcon
     ''' Type 1 works with "D" icons and falls back to icon 2. Any other value works with "F" icons
     ''' and falls back to icon 1.
     ''' </summary>
-    Sub New(ByVal strType As Integer)
+    Sub New(ByVal intType As Integer)
 
         ' This call is required by the designer.
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        intIconType = strType
-        If strType = 1 Then
+        intIconType = intType
+        If intType = 1 Then
             intCabinetFolder = 2
         Else
             intCabinetFolder = 1

@@ -198,16 +198,16 @@ Partial Public Class clsFile
                                 If strSourcePath.Length <> 15 Then
                                     If File.Exists(strDestinationFilePath) Then
                                         If strDupMsg = "" Then
-                                            Dim strFileSize As Double = objDB.cmdExecuteScalar("SELECT FILESIZE FROM CONTAINER WHERE FILEID ='" & arrFile(0).Substring(arrFile(0).LastIndexOf("\") + 1).Replace("'", "''") & "'", False)
-                                            Dim fov As New frmOverwrite(arrFile(0).Substring(arrFile(0).LastIndexOf("\") + 1), 0, 0, strFileSize, "", "")
+                                            Dim dblFileSize As Double = objDB.cmdExecuteScalar("SELECT FILESIZE FROM CONTAINER WHERE FILEID ='" & arrFile(0).Substring(arrFile(0).LastIndexOf("\") + 1).Replace("'", "''") & "'", False)
+                                            Dim fov As New frmOverwrite(arrFile(0).Substring(arrFile(0).LastIndexOf("\") + 1), 0, 0, dblFileSize, "", "")
                                             fov.ShowDialog()
                                         End If
                                     End If
                                 Else
                                     If File.Exists(strDestinationFilePath) Then
                                         If strDupMsg = "" Then
-                                            Dim strFileSize As Double = objDB.cmdExecuteScalar("SELECT FILESIZE FROM FILEVERSION WHERE FILEID ='" & strSourcePath.Replace("'", "''") & "'", False)
-                                            Dim fov As New frmOverwrite(strSourcePath, 0, 0, strFileSize, "", "")
+                                            Dim dblFileSize As Double = objDB.cmdExecuteScalar("SELECT FILESIZE FROM FILEVERSION WHERE FILEID ='" & strSourcePath.Replace("'", "''") & "'", False)
+                                            Dim fov As New frmOverwrite(strSourcePath, 0, 0, dblFileSize, "", "")
                                             fov.ShowDialog()
                                         End If
                                     End If

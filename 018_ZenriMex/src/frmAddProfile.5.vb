@@ -179,17 +179,17 @@ Partial Public Class frmAddProfile
 
                                     Dim dt1 As Date = New Date
                                     dt1 = CType(Trim(gvAssgProp.GetRowCellValue(intLoop, gvAssgProp.Columns("DEFAULT VALUE")).ToString), Date)
-                                    Dim intmonth As String = dt1.Month().ToString
-                                    Dim intyear As String = dt1.Year().ToString
-                                    Dim intDay As String = dt1.Day().ToString
+                                    Dim strMonth As String = dt1.Month().ToString
+                                    Dim strYear As String = dt1.Year().ToString
+                                    Dim strDay As String = dt1.Day().ToString
 
                                     If dt1.Month() < 10 Then
-                                        intmonth = "0" & dt1.Month()
+                                        strMonth = "0" & dt1.Month()
                                     End If
                                     If dt1.Day() < 10 Then
-                                        intDay = "0" & dt1.Day()
+                                        strDay = "0" & dt1.Day()
                                     End If
-                                    DefaultValue = intmonth & "/" & intDay & "/" & intyear
+                                    DefaultValue = strMonth & "/" & strDay & "/" & strYear
                                 End If
                             Else
                                 DefaultValue = Trim(gvAssgProp.GetRowCellValue(intLoop, gvAssgProp.Columns("DEFAULT VALUE")).ToString)
@@ -211,17 +211,17 @@ Partial Public Class frmAddProfile
                                 Else
                                     Dim dt1 As Date = New Date
                                     dt1 = CType(Trim(gvAssgProp.GetRowCellValue(intLoop, gvAssgProp.Columns("DEFAULT VALUE")).ToString), Date)
-                                    Dim intmonth As String = dt1.Month().ToString
-                                    Dim intyear As String = dt1.Year().ToString
-                                    Dim intDay As String = dt1.Day().ToString
+                                    Dim strMonth As String = dt1.Month().ToString
+                                    Dim strYear As String = dt1.Year().ToString
+                                    Dim strDay As String = dt1.Day().ToString
 
                                     If dt1.Month() < 10 Then
-                                        intmonth = "0" & dt1.Month()
+                                        strMonth = "0" & dt1.Month()
                                     End If
                                     If dt1.Day() < 10 Then
-                                        intDay = "0" & dt1.Day()
+                                        strDay = "0" & dt1.Day()
                                     End If
-                                    DefaultValue = DefaultValue + ("♠") + intmonth & "/" & intDay & "/" & intyear
+                                    DefaultValue = DefaultValue + ("♠") + strMonth & "/" & strDay & "/" & strYear
 
                                 End If
                             Else
@@ -532,17 +532,17 @@ Partial Public Class frmAddProfile
                                 Else
                                     Dim dt1 As Date = New Date
                                     dt1 = CType(Trim(gvAssgProp.GetRowCellValue(intLoop, gvAssgProp.Columns("DEFAULT VALUE")).ToString), Date)
-                                    Dim intmonth As String = dt1.Month().ToString
-                                    Dim intyear As String = dt1.Year().ToString
-                                    Dim intDay As String = dt1.Day().ToString
+                                    Dim strMonth As String = dt1.Month().ToString
+                                    Dim strYear As String = dt1.Year().ToString
+                                    Dim strDay As String = dt1.Day().ToString
 
                                     If dt1.Month() < 10 Then
-                                        intmonth = "0" & dt1.Month()
+                                        strMonth = "0" & dt1.Month()
                                     End If
                                     If dt1.Day() < 10 Then
-                                        intDay = "0" & dt1.Day()
+                                        strDay = "0" & dt1.Day()
                                     End If
-                                    DefaultValue = intmonth & "/" & intDay & "/" & intyear
+                                    DefaultValue = strMonth & "/" & strDay & "/" & strYear
 
                                 End If
                             Else
@@ -572,17 +572,17 @@ Partial Public Class frmAddProfile
                                 Else
                                     Dim dt1 As Date = New Date
                                     dt1 = CType(Trim(gvAssgProp.GetRowCellValue(intLoop, gvAssgProp.Columns("DEFAULT VALUE")).ToString), Date)
-                                    Dim intmonth As String = dt1.Month().ToString
-                                    Dim intyear As String = dt1.Year().ToString
-                                    Dim intDay As String = dt1.Day().ToString
+                                    Dim strMonth As String = dt1.Month().ToString
+                                    Dim strYear As String = dt1.Year().ToString
+                                    Dim strDay As String = dt1.Day().ToString
 
                                     If dt1.Month() < 10 Then
-                                        intmonth = "0" & dt1.Month()
+                                        strMonth = "0" & dt1.Month()
                                     End If
                                     If dt1.Day() < 10 Then
-                                        intDay = "0" & dt1.Day()
+                                        strDay = "0" & dt1.Day()
                                     End If
-                                    DefaultValue = DefaultValue + ("♠") + intmonth & "/" & intDay & "/" & intyear
+                                    DefaultValue = DefaultValue + ("♠") + strMonth & "/" & strDay & "/" & strYear
 
 
                                 End If

@@ -134,7 +134,7 @@ Public Class frmChangeProfile
                     If query.Count > 0 Then
 
                         strSelectedProfId = query.First().Item("PROFILEID")
-                        Dim strDefaultProfile As Boolean = query.First().Item("ISLIVE")
+                        Dim blnIsLive As Boolean = query.First().Item("ISLIVE")
                         lkpAutoProfiles.EditValue = strSelectedProfId
 
                     ElseIf Not objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.PROFILENAME, Nothing) Is Nothing Then
@@ -143,7 +143,7 @@ Public Class frmChangeProfile
                         If queryDefault.Count > 0 Then
 
                             strSelectedProfId = objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.PROFILENAME, Nothing).ToString()
-                            Dim strDefaultProfile As Boolean = queryDefault.First().Item("ISLIVE")
+                            Dim blnIsLive As Boolean = queryDefault.First().Item("ISLIVE")
                             lkpAutoProfiles.EditValue = strSelectedProfId
 
                         End If
@@ -310,14 +310,14 @@ Handles gvMappingProfile.CustomRowCellEdit
 
 
             Dim strFIndex As String = ""
-            Dim strCount As Integer = 0
+            Dim intCount As Integer = 0
             For Each strIndex As String In strMissingIndexes
-                If strCount = 0 Then
+                If intCount = 0 Then
                     strFIndex = dtProperties.Select("PROPERTYID = '" & strIndex & "'")(0)("PROPERTYNAME").ToString() & ":"
                 Else
                     strFIndex = strFIndex & vbCrLf & dtProperties.Select("PROPERTYID = '" & strIndex & "'")(0)("PROPERTYNAME").ToString() & ":"
                 End If
-                strCount = strCount + 1
+                intCount = intCount + 1
             Next
 
             If strMissingIndexes.Count > 0 Then

@@ -9,13 +9,13 @@ Public Class frmFlag
     Private strFlagID As String
     Private strRecMode As String
     Private cmbImg As RepositoryItemPictureEdit
-    Private strFormsize As Integer
+    Private intFormHeight As Integer
     Private Sub cmdAddNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddNew.Click
         Try
             Dim blnflg As Boolean
             Dim intRowCnt As Integer
             Dim shtValCnt As Short
-            If strFormsize <> Me.Height Then
+            If intFormHeight <> Me.Height Then
                 Me.Height = Me.Height + grpFlagDetails.Height + cmdSave.Height + 13
             End If
             strRecMode = "Add"
@@ -96,7 +96,7 @@ Public Class frmFlag
             FldLock(False)
             grdFlag.Update()
             grdFlag.Refresh()
-            If strFormsize <> Me.Height Then
+            If intFormHeight <> Me.Height Then
                 Me.Height = Me.Height + grpFlagDetails.Height + cmdSave.Height + 13
             End If
 
@@ -147,7 +147,7 @@ Public Class frmFlag
             ' Keeps the full height from the designer. Add and Edit grow the form back only when
             ' the current height differs from this value, so the details panel is never added
             ' twice.
-            strFormsize = Me.Height
+            intFormHeight = Me.Height
             ' Hides the details panel and the Save/Cancel row. For example, 400 - 120 - 23 - 13 =
             ' 244. Cancel and Save subtract the same amount again, so grow and shrink must stay
             ' paired.

@@ -367,11 +367,11 @@ Partial Public Class frmMain
                         intParamType.Add((1))
                         strParamDataType.Add((SqlDbType.VarBinary))
 
-                        Dim strParamSizeThumb As Double = 0
+                        Dim dblParamSizeThumb As Double = 0
                         If (mthumb IsNot Nothing AndAlso Not mthumb Is System.DBNull.Value) Then
-                            strParamSizeThumb = mthumb.Length
+                            dblParamSizeThumb = mthumb.Length
                         End If
-                        strParamSize.Add(strParamSizeThumb)
+                        strParamSize.Add(dblParamSizeThumb)
                         strParamName.Add("PGCOUNT")
                         strParamValue.Add((pgcount))
                         intParamType.Add((1))

@@ -594,25 +594,25 @@ Partial Public Class frmNewfolder
                         Values.Clear()
                     End If
                     'End cabinet restriction
-                    Dim dtValues As String = ""
+                    Dim strPropertyValue As String = ""
                     ' Swaps PROPERTYVALUE and PROPERTYVALUEFORINHERIT so that, while
                     ' InsertTemplateSubFolder runs, PROPERTYVALUE holds this row's resolved
                     ' index values instead of the column names or defaults. The loop after the
                     ' call swaps them back. Without that restore, the next CSV row would treat
                     ' resolved values as column names or defaults.
                     For intCount As Integer = 0 To dtProfileIndex.Rows.Count - 1
-                        dtValues = dtProfileIndex.Rows(intCount)("PROPERTYVALUE").ToString
+                        strPropertyValue = dtProfileIndex.Rows(intCount)("PROPERTYVALUE").ToString
                         dtProfileIndex.Rows(intCount)("PROPERTYVALUE") = dtProfileIndex.Rows(intCount)("PROPERTYVALUEFORINHERIT")
-                        dtProfileIndex.Rows(intCount)("PROPERTYVALUEFORINHERIT") = dtValues
+                        dtProfileIndex.Rows(intCount)("PROPERTYVALUEFORINHERIT") = strPropertyValue
                     Next
                     InsertTemplateSubFolder(dt.Tables("FOLDERTEMPLATE").Rows(0).Item("FILEFOLDERID").ToString, NewFolderId)
 
                     ' Restores the mapping from before the swap. PROPERTYVALUE must again name
                     ' a CSV column or hold a default before the next row is read.
                     For intCount As Integer = 0 To dtProfileIndex.Rows.Count - 1
-                        dtValues = dtProfileIndex.Rows(intCount)("PROPERTYVALUEFORINHERIT").ToString
+                        strPropertyValue = dtProfileIndex.Rows(intCount)("PROPERTYVALUEFORINHERIT").ToString
                         dtProfileIndex.Rows(intCount)("PROPERTYVALUEFORINHERIT") = dtProfileIndex.Rows(intCount)("PROPERTYVALUE")
-                        dtProfileIndex.Rows(intCount)("PROPERTYVALUE") = dtValues
+                        dtProfileIndex.Rows(intCount)("PROPERTYVALUE") = strPropertyValue
                     Next
                 End If
             Next i

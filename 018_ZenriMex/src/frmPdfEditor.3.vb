@@ -184,23 +184,23 @@ Partial Public Class frmPdfEditor
             ElseIf dcProfileProp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible Then
                 SharedMMF.strDVVariables.PDFEDITPROFILE = "V" & position
             End If
-            Dim strMaximize As Integer
+            Dim intMaximized As Integer
             If Me.WindowState = FormWindowState.Maximized Then
-                strMaximize = 1
+                intMaximized = 1
             Else
-                strMaximize = 0
+                intMaximized = 0
             End If
             ' A minimized window leaves the stored size unchanged.
             If (Me.WindowState <> FormWindowState.Minimized) Then
-                If strMaximize = 1 Then
+                If intMaximized = 1 Then
                     ' When maximized, the stored width, height and position are kept and only the
                     ' last flag changes, so the restored size is not overwritten by the maximized
                     ' bounds. The stored value needs at least four comma fields, e.g.
                     ' "1024,768,100,50,1".
-                    SharedMMF.strDVVariables.PDFEDITORSIZE = SharedMMF.strDVVariables.PDFEDITORSIZE.Split(",")(0).ToString & "," & SharedMMF.strDVVariables.PDFEDITORSIZE.Split(",")(1).ToString & "," & SharedMMF.strDVVariables.PDFEDITORSIZE.Split(",")(2).ToString & "," & SharedMMF.strDVVariables.PDFEDITORSIZE.Split(",")(3).ToString & "," & strMaximize
+                    SharedMMF.strDVVariables.PDFEDITORSIZE = SharedMMF.strDVVariables.PDFEDITORSIZE.Split(",")(0).ToString & "," & SharedMMF.strDVVariables.PDFEDITORSIZE.Split(",")(1).ToString & "," & SharedMMF.strDVVariables.PDFEDITORSIZE.Split(",")(2).ToString & "," & SharedMMF.strDVVariables.PDFEDITORSIZE.Split(",")(3).ToString & "," & intMaximized
                 Else
                     SharedMMF.strDVVariables.PDFEDITORSIZE = Me.Width.ToString() & "," & Me.Height.ToString() & "," & _
-                                                       Me.Location.X & "," & Me.Location.Y & "," & strMaximize
+                                                       Me.Location.X & "," & Me.Location.Y & "," & intMaximized
                 End If
 
             End If

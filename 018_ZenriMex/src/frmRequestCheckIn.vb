@@ -76,10 +76,10 @@ Public Class frmRequestCheckIn
             dbColValues.Add("TASK OUT")
             dbColValues.Add("")
             dbColValues.Add(Me.txtTaskTitle.Text)
-            Dim strDueDate As Date
-            strDueDate = FormatDateTime(Me.dtpDueDate.EditValue, DateFormat.ShortDate)
-            strDueDate.ToString("MM/dd/yyyy")
-            dbColValues.Add(strDueDate)
+            Dim dtDueDate As Date
+            dtDueDate = FormatDateTime(Me.dtpDueDate.EditValue, DateFormat.ShortDate)
+            dtDueDate.ToString("MM/dd/yyyy")
+            dbColValues.Add(dtDueDate)
             ' Index 0 is stored as "H" and any other index as "N".
             dbColValues.Add(IIf(Me.rbtnPriority.SelectedIndex = 0, "H", "N"))
             dbColValues.Add(DBNull.Value)

@@ -102,7 +102,7 @@ Partial Public Class frmgdpict_scanner
         Dim NewPageId As Integer
         Dim iOrgOrderid As Double
         Dim iInsOrderid As Double
-        Dim strDocid As Integer
+        Dim intDocId As Integer
         Dim PageIds As New ArrayList
         Dim Changesrw As DataRow
         Dim icnt As Integer = 0
@@ -212,7 +212,7 @@ Partial Public Class frmgdpict_scanner
                             ' 1, placed by ORDERID in the document of the last selected page.
                             If icnt < 1 Then
                                 Dim pd As DVImageViewer.DVViewer.PageDetails = PageIds.Item(icnt)
-                                strDocid = pd.DocId
+                                intDocId = pd.DocId
                                 strfilename = pd.FileName
                                 NewPageId = pd.PageId
                                 ' A page whose file name starts with "_" gets its own folder under
@@ -281,7 +281,7 @@ Partial Public Class frmgdpict_scanner
                                 icnt = icnt + 1
                             Else
                                 Dim pd As DVImageViewer.DVViewer.PageDetails = PageIds.Item(PageIds.Count - 1)
-                                strDocid = pd.DocId
+                                intDocId = pd.DocId
                                 If icnt = 1 Then iOrgOrderid = pd.OrderId
                                 ' With a highest page id of 40, the new page gets 41, and its
                                 ' folder under strScanFolderName is named 41.
@@ -293,7 +293,7 @@ Partial Public Class frmgdpict_scanner
 
                                 dspages = dsscan.Tables("CHILD").AsEnumerable
                                 query1 = From PageD In dspages _
-                                     Where PageD.Item("DOCID") = strDocid AndAlso PageD.Item("ORDERID") > iOrgOrderid _
+                                     Where PageD.Item("DOCID") = intDocId AndAlso PageD.Item("ORDERID") > iOrgOrderid _
                                      Order By PageD.Item("ORDERID") _
                                      Select PageD
                                 ' The query is sorted by ORDERID, so the first row holds the
@@ -341,7 +341,7 @@ Partial Public Class frmgdpict_scanner
                                 Dim drchild As DataRow
                                 drchild = dsscan.Tables("CHILD").NewRow
                                 drchild("PAGEID") = NewPageId
-                                drchild("DOCID") = strDocid
+                                drchild("DOCID") = intDocId
                                 drchild("ORDERID") = iNewOrderid
                                 drchild("FILENAME") = strfilename
 
@@ -512,7 +512,7 @@ Partial Public Class frmgdpict_scanner
 
     Private Sub tbtnReplaceRescan_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbtnReplaceRescan.ItemClick
         Dim PageIds As New ArrayList
-        Dim strDocid As Integer
+        Dim intDocId As Integer
         Dim Changesrw As DataRow
         Dim icnt As Integer = 0
         Dim orgPageid As Integer
@@ -619,7 +619,7 @@ Partial Public Class frmgdpict_scanner
                             pd = PageIds.Item(icnt)
                             strfilename = pd.FileName
                             orgPageid = pd.PageId
-                            strDocid = pd.DocId
+                            intDocId = pd.DocId
 
                             If strfilename.Substring(strfilename.LastIndexOf("\") + 1).StartsWith("_") = True Then
                                 strfilename = "Etmpscan" & 0
