@@ -406,17 +406,17 @@ Partial Public Class FrmPDFViewer_new
             ' Field 0 is converted to a number. 0 shows the dock panel if any sub-panel is on, 1
             ' always hides it, and 2 shows it in auto-hide. Any other value leaves the visibility
             ' set above.
-            Dim intRes As Double = resval.Split(",")(0)
-            If intRes = 0 Then
+            Dim dblRes As Double = resval.Split(",")(0)
+            If dblRes = 0 Then
                 If (resval.Split(",")(1) = "False") And (resval.Split(",")(2) = "False") And (resval.Split(",")(3) = "False") Then
                     dcProfileProp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden
                 Else
                     dcProfileProp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible
                 End If
 
-            ElseIf intRes = 1 Then
+            ElseIf dblRes = 1 Then
                 dcProfileProp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden
-            ElseIf intRes = 2 Then
+            ElseIf dblRes = 2 Then
 
                 If ((resval.Split(",")(1) = "False") And (resval.Split(",")(2) = "False") And (resval.Split(",")(3) = "False")) Then
                     dcProfileProp.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden

@@ -26,7 +26,7 @@ Partial Public Class clsFile
 
         Dim strSQL As String
         Dim dsFold As Data.DataSet = Nothing
-        Dim dsRow As DataRow
+        Dim drFile As DataRow
         Dim frmVerOverwriteObj As frmOverwrite = Nothing
         Dim Trantype As Boolean = False 'Transaction type shifted from OSS to SQL
         Dim blnPrivileges As Boolean
@@ -46,36 +46,36 @@ Partial Public Class clsFile
 
                     ' Every path inside the loop returns, so only the first matching row is ever
                     ' looked at.
-                    For Each dsRow In dsFold.Tables(0).Rows
-                        If dsRow.Item("CHECKOUTFLG") = True Then
+                    For Each drFile In dsFold.Tables(0).Rows
+                        If drFile.Item("CHECKOUTFLG") = True Then
                             ' Storing "No" makes later calls return True at once without querying.
                             strDupFileMsg = "No"
                             Dim drRow As DataRow = dsNotDoneFileFolders.Tables(0).NewRow
-                            drRow(0) = dsRow.Item("FILENAME")
+                            drRow(0) = drFile.Item("FILENAME")
                             drRow(1) = My.Resources.clsFile_FLNoOverrite     'File could not be versioned as it is Checked Out.
                             dsNotDoneFileFolders.Tables(0).Rows.Add(drRow)
                             blnNo = True
                             Return True
-                        ElseIf dsRow("DOCUMENTTYPE") = 1 OrElse dsRow("DOCUMENTTYPE") = 2 Then
+                        ElseIf drFile("DOCUMENTTYPE") = 1 OrElse drFile("DOCUMENTTYPE") = 2 Then
                             strDupFileMsg = "No"
                             Dim drRow As DataRow = dsNotDoneFileFolders.Tables(0).NewRow
-                            drRow(0) = dsRow.Item("FILENAME")
+                            drRow(0) = drFile.Item("FILENAME")
                             drRow(1) = My.Resources.clsFile_FLUnderRetention '"File could not be versioned as it is Retained."
                             dsNotDoneFileFolders.Tables(0).Rows.Add(drRow)
                             blnNo = True
                             Return True
-                        ElseIf dsRow("LINKTO") IsNot DBNull.Value AndAlso dsRow("LINKTO").ToString().Trim() <> "" Then
+                        ElseIf drFile("LINKTO") IsNot DBNull.Value AndAlso drFile("LINKTO").ToString().Trim() <> "" Then
                             strDupFileMsg = "No"
                             Dim drRow As DataRow = dsNotDoneFileFolders.Tables(0).NewRow
-                            drRow(0) = dsRow.Item("FILENAME")
+                            drRow(0) = drFile.Item("FILENAME")
                             drRow(1) = My.Resources.clsFile_DuplicateLink
                             dsNotDoneFileFolders.Tables(0).Rows.Add(drRow)
                             blnNo = True
                             Return True
                         Else
 
-                            blnPrivileges = FileFolderRight(strSecurityID, strOwnerId, RIGHT.OVERWRITEANDDELETE, dsRow("FILEID")) 'Outlook Security
-                            blnReadPrivileges = FileFolderRight(strSecurityID, strOwnerId, RIGHT.CREATEVERSION, dsRow("FILEID"))
+                            blnPrivileges = FileFolderRight(strSecurityID, strOwnerId, RIGHT.OVERWRITEANDDELETE, drFile("FILEID")) 'Outlook Security
+                            blnReadPrivileges = FileFolderRight(strSecurityID, strOwnerId, RIGHT.CREATEVERSION, drFile("FILEID"))
                             If blnPrivileges = False AndAlso blnReadPrivileges = False Then
                                 ' Without overwrite or version rights on the existing file, the
                                 ' incoming file gets a new name from FILEMAXNAME and is added as a
@@ -94,10 +94,10 @@ Partial Public Class clsFile
                                     If Path.GetExtension(strFilename.ToString).ToUpper(Cl_En) = ".LNK" Then
                                         ' For shortcuts, the dialog opens with its second option
                                         ' preselected.
-                                        frmVerOverwriteObj = New frmOverwrite(dsRow("FILEID"), , 0, dsFile.Tables("CONTAINER").Rows(Index)("FILESIZE"))
+                                        frmVerOverwriteObj = New frmOverwrite(drFile("FILEID"), , 0, dsFile.Tables("CONTAINER").Rows(Index)("FILESIZE"))
                                         frmVerOverwriteObj.rbtnVersion.SelectedIndex = 1
                                     Else
-                                        frmVerOverwriteObj = New frmOverwrite(dsRow("FILEID"), , , dsFile.Tables("CONTAINER").Rows(Index)("FILESIZE"))
+                                        frmVerOverwriteObj = New frmOverwrite(drFile("FILEID"), , , dsFile.Tables("CONTAINER").Rows(Index)("FILESIZE"))
                                     End If
 
                                     frmVerOverwriteObj.TopMost = True
@@ -107,7 +107,7 @@ Partial Public Class clsFile
                                 If FileFolderRight(strSecurityID, strOwnerId, RIGHT.OVERWRITEANDDELETE, strDestPath.Substring(strDestPath.LastIndexOf("\") + 1)) = False AndAlso FileFolderRight(strSecurityID, strOwnerId, RIGHT.CREATEVERSION, strDestPath.Substring(strDestPath.LastIndexOf("\") + 1)) = False Then
                                     blnOWRights = True
                                     Dim drRow As DataRow = dsNotDoneFileFolders.Tables(0).NewRow
-                                    drRow(0) = dsRow.Item("FILENAME")
+                                    drRow(0) = drFile.Item("FILENAME")
                                     drRow(1) = My.Resources.clsFile_Privileges '"Privileges have been revoked so you can't overwrite file"
                                     dsNotDoneFileFolders.Tables(0).Rows.Add(drRow)
                                     strDupFileMsg = "No"
@@ -137,7 +137,7 @@ Partial Public Class clsFile
 
                         ' Hands the existing file's ID and stored name to the caller. The name is
                         ' re-read because the match ignores case.
-                        strMaxFileID = dsRow.Item("FILEID")
+                        strMaxFileID = drFile.Item("FILEID")
                         strMaxFileName = objDB.cmdExecuteScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID = '" & Microsoft.VisualBasic.Strings.Replace(strMaxFileID, "'", "''") & "'", False).ToString()
                         Return True
                     Next
@@ -152,11 +152,11 @@ Partial Public Class clsFile
                 strSQL = "SELECT FILEID,FILENAME,FILESIZE,FILECREATEDDATE,CHECKOUTFLG,DOCUMENTTYPE FROM CONTAINER WHERE FOLDERID ='" & Microsoft.VisualBasic.Strings.Replace(strFolderId, "'", "''") & "' AND FILEDELETEFLAG='N' AND UPPER(FILENAME) ='" & Microsoft.VisualBasic.Strings.Replace(strFilename.ToUpper, "'", "''") & "'"
                 dsFold = objDB.cmdDataset(strSQL)
                 If dsFold.Tables(0).Rows.Count > 0 Then
-                    For Each dsRow In dsFold.Tables(0).Rows
-                        strMaxFileID = dsRow.Item("FILEID")
+                    For Each drFile In dsFold.Tables(0).Rows
+                        strMaxFileID = drFile.Item("FILEID")
                         strMaxFileName = objDB.cmdExecuteScalar("SELECT FILENAME FROM CONTAINER WHERE FILEID = '" & Microsoft.VisualBasic.Strings.Replace(strMaxFileID, "'", "''") & "'", False).ToString()
 
-                        If dsRow("CHECKOUTFLG") = True Then
+                        If drFile("CHECKOUTFLG") = True Then
                             Dim drRow As DataRow = dsNotDoneFileFolders.Tables(0).NewRow
                             ' Column 0 receives the stored file name, as in the first branch.
                             drRow(0) = strMaxFileName
@@ -166,7 +166,7 @@ Partial Public Class clsFile
                             ' no dialog is shown.
                             blnBypass = True
                             Return True
-                        ElseIf dsRow("DOCUMENTTYPE") = 1 OrElse dsRow("DOCUMENTTYPE") = 2 Then
+                        ElseIf drFile("DOCUMENTTYPE") = 1 OrElse drFile("DOCUMENTTYPE") = 2 Then
                             Dim drRow As DataRow = dsNotDoneFileFolders.Tables(0).NewRow
                             drRow(0) = strMaxFileName
                             drRow(1) = My.Resources.clsFile_FLUnderRetention '"Document is Retained."

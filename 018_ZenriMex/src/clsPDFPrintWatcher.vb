@@ -11,7 +11,7 @@ Public Class clsPDFPrintWatcher
     Const tryCountLimit As Int16 = 10
 
     Private frmImport As ZenriMex.frmAddFileFolder
-    Private strDropFile As DropFileList
+    Private objDropFile As DropFileList
     Private htDropFileList As New ArrayList()
     Private LastCreatedFile As String
 
@@ -128,14 +128,14 @@ Public Class clsPDFPrintWatcher
                 ' spool file at once.
                 Select Case (frmImport.ShowDialog())
                     Case DialogResult.OK
-                        strDropFile = New DropFileList()
-                        strDropFile.SourceFilePath = e.FullPath
-                        strDropFile.SourceFileName = e.Name
-                        strDropFile.FileSize = fz
-                        strDropFile.DVFileID = frmImport.filePath(1)
-                        strDropFile.DVLocation = frmImport.filePath(0)
+                        objDropFile = New DropFileList()
+                        objDropFile.SourceFilePath = e.FullPath
+                        objDropFile.SourceFileName = e.Name
+                        objDropFile.FileSize = fz
+                        objDropFile.DVFileID = frmImport.filePath(1)
+                        objDropFile.DVLocation = frmImport.filePath(0)
                         SyncLock htDropFileList
-                            htDropFileList.Add(strDropFile)
+                            htDropFileList.Add(objDropFile)
                         End SyncLock
 
 

@@ -282,10 +282,10 @@ Partial Public Class frmMain
                                     txtGeneralTabWFname.Text = ""
                                     txtGeneralTabWFname.ToolTip = ""
                                 Else
-                                    Dim dsWF As New MelranexBL.MelranexWorkflow.WFInstance
-                                    txtGeneralTabWFname.Text = dsWF.GetWorkflowNameByInstace(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, "WFINSTANCEID")).Replace("&", "&&")
+                                    Dim objWF As New MelranexBL.MelranexWorkflow.WFInstance
+                                    txtGeneralTabWFname.Text = objWF.GetWorkflowNameByInstace(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, "WFINSTANCEID")).Replace("&", "&&")
                                     txtGeneralTabWFname.ToolTip = txtGeneralTabWFname.Text
-                                    dsWF.Dispose()
+                                    objWF.Dispose()
                                 End If
                                 txtDescp.Text = IIf(CType(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, "DESCRIPTION"), Object).ToString = "", "", CType(gvActiveView.GetRowCellValue(gvActiveView.FocusedRowHandle, "DESCRIPTION"), Object).ToString)
                                 txtDescp.ToolTip = txtDescp.Text

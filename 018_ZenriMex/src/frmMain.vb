@@ -244,11 +244,11 @@ Partial Public Class frmMain
     Private objTask As clsTask
     Private objclsWorkflow As clsWorkflow
     ''' <summary>
-    ''' Despite the str prefix, strStartdt and strEnddt hold DateTime values, not text. Unset they
+    ''' dtStart and dtEnd hold DateTime values. Unset they
     ''' are DateTime.MinValue, never an empty string.
     ''' </summary>
-    Dim strStartdt As DateTime
-    Dim strEnddt As DateTime
+    Dim dtStart As DateTime
+    Dim dtEnd As DateTime
     Dim tp As String
     ''' <summary>
     ''' Defaults to (0, 0), which is also a real position, so an unset value cannot be told apart

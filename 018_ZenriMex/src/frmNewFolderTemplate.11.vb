@@ -65,23 +65,23 @@ Partial Public Class frmNewFolderTemplate
         Try
             If trvFolder.FocusedNode Is Nothing = True Then Return
             If XtraMessageBox.Show(Message("A14") + " " + My.Resources.FileFolder, strDVTitleClient, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-                Dim intNod As TreeListNode
+                Dim nodeToFocus As TreeListNode
                 ' The next focus target is the previous sibling, or the parent when there is none.
                 ' It is chosen before deletion, while the links still exist.
                 If trvFolder.FocusedNode.PrevNode Is Nothing Then
-                    intNod = trvFolder.FocusedNode.ParentNode
+                    nodeToFocus = trvFolder.FocusedNode.ParentNode
                 Else
-                    intNod = trvFolder.FocusedNode.PrevNode
+                    nodeToFocus = trvFolder.FocusedNode.PrevNode
                 End If
-                Dim intNodDelete As TreeListNode
-                intNodDelete = trvFolder.FocusedNode
+                Dim nodeToDelete As TreeListNode
+                nodeToDelete = trvFolder.FocusedNode
                 ' Focus leaves the node before its row is removed.
-                trvFolder.FocusedNode = intNod
-                If intNodDelete.Item("FOLDERNAME").ToString.Trim <> "" Then
-                    DeleteFolder(intNodDelete.Item("FOLTEMPLATEID"))
-                    trvFolder.FocusedNode = intNod
+                trvFolder.FocusedNode = nodeToFocus
+                If nodeToDelete.Item("FOLDERNAME").ToString.Trim <> "" Then
+                    DeleteFolder(nodeToDelete.Item("FOLTEMPLATEID"))
+                    trvFolder.FocusedNode = nodeToFocus
                     ' strFolderID follows the node that received focus after the delete.
-                    strFolderID = intNod.Item("FOLTEMPLATEID").ToString
+                    strFolderID = nodeToFocus.Item("FOLTEMPLATEID").ToString
                 End If
             End If
         Catch ex As Exception
