@@ -451,7 +451,7 @@ Partial Public Class frmMain
             If objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString().Contains(",") Then
                 fileId = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString().Substring(0, 10)
             Else
-                fileId = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString().ToString()
+                fileId = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString()
             End If
 
             If fileId.StartsWith("FL") Then

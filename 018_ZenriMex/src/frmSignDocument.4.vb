@@ -479,7 +479,7 @@ Partial Public Class frmSignDocument
                 ' SRCFILEID is declared with.
                 docid = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString.Substring(0, 10)
             Else
-                docid = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString.ToString
+                docid = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString
             End If
             If IsFileFolderExist(docid) = True Then
                 ' Undo runs only if this user holds the checkout or has the undo-checkout right.

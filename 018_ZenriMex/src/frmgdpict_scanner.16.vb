@@ -139,7 +139,7 @@ Partial Public Class frmgdpict_scanner
                 ElseIf objNewScanSettings.rdgflsep.SelectedIndex = 1 Then
                     drSetting(20) = objNewScanSettings.spnPgs.EditValue
                 ElseIf objNewScanSettings.rdgflsep.SelectedIndex = 2 Then 'barcode
-                    drSetting(20) = setBarcode(CType(objNewScanSettings.popBarcode.EditValue, Object).ToString)
+                    drSetting(20) = setBarcode(objNewScanSettings.popBarcode.EditValue.ToString)
                     ' Only the barcode option updates strFlSepOption. The other options leave its
                     ' previous value in place.
                     strFlSepOption = drSetting(20)
