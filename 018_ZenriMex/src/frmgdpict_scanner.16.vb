@@ -404,43 +404,43 @@ Partial Public Class frmgdpict_scanner
                 If imgid <> 0 Then
                     ' Detection uses the English dictionary and the data folder in strtesslib,
                     ' which is set through the folder dialog.
-                    Dim obj1 As RotateFlipType = oGdPictureImaging.OCRTesseractGetOrientation(imgid, Tesseract_Dict.Item("ENGLISH"), strtesslib)
+                    Dim detectedOrientation As RotateFlipType = oGdPictureImaging.OCRTesseractGetOrientation(imgid, Tesseract_Dict.Item("ENGLISH"), strtesslib)
                     ' Each detected orientation is undone by the opposite turn. A page found at
                     ' 270 degrees is turned 90 more to reach 360, while 180-degree and mirrored
                     ' cases are their own inverse.
-                    If obj1 = RotateFlipType.Rotate270FlipNone Then
+                    If detectedOrientation = RotateFlipType.Rotate270FlipNone Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate90FlipNone)
-                    ElseIf obj1 = RotateFlipType.Rotate90FlipNone Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate90FlipNone Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate270FlipNone)
-                    ElseIf obj1 = RotateFlipType.Rotate180FlipNone Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate180FlipNone Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate180FlipNone)
-                    ElseIf obj1 = RotateFlipType.Rotate180FlipX Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate180FlipX Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate180FlipX)
-                    ElseIf obj1 = RotateFlipType.RotateNoneFlipNone Then
+                    ElseIf detectedOrientation = RotateFlipType.RotateNoneFlipNone Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.RotateNoneFlipNone)
-                    ElseIf obj1 = RotateFlipType.RotateNoneFlipX Then
+                    ElseIf detectedOrientation = RotateFlipType.RotateNoneFlipX Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.RotateNoneFlipX)
-                    ElseIf obj1 = RotateFlipType.Rotate270FlipX Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate270FlipX Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate90FlipX)
-                    ElseIf obj1 = RotateFlipType.Rotate90FlipNone Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate90FlipNone Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate270FlipNone)
-                    ElseIf obj1 = RotateFlipType.Rotate90FlipX Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate90FlipX Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate270FlipX)
-                    ElseIf obj1 = RotateFlipType.Rotate90FlipX Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate90FlipX Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate270FlipX)
-                    ElseIf obj1 = RotateFlipType.Rotate270FlipNone Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate270FlipNone Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate90FlipNone)
-                    ElseIf obj1 = RotateFlipType.Rotate270FlipX Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate270FlipX Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate90FlipX)
-                    ElseIf obj1 = RotateFlipType.RotateNoneFlipX Then
+                    ElseIf detectedOrientation = RotateFlipType.RotateNoneFlipX Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.RotateNoneFlipX)
-                    ElseIf obj1 = RotateFlipType.Rotate180FlipNone Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate180FlipNone Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate180FlipNone)
-                    ElseIf obj1 = RotateFlipType.Rotate180FlipX Then
+                    ElseIf detectedOrientation = RotateFlipType.Rotate180FlipX Then
                         oGdPictureImaging.Rotate(imgid, RotateFlipType.Rotate180FlipX)
                     End If
                     ' Upright pages skip redisplay and keep their existing thumbnail.
-                    If obj1 <> RotateFlipType.RotateNoneFlipNone Then
+                    If detectedOrientation <> RotateFlipType.RotateNoneFlipNone Then
                         Dim imgstatus As GdPictureStatus = GdViewer1.DisplayFromGdPictureImage(imgid)
                         If imgstatus = GdPictureStatus.OK Then
                             ' The thumbnail is taken of page 1, sized picwd by picht, on a gray

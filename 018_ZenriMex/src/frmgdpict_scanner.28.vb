@@ -454,26 +454,26 @@ Partial Public Class frmgdpict_scanner
     ''' </summary>
     Private Function setFileName() As String
         Try
-            Dim str1 As String = ""
-            Dim str2 As String = ""
+            Dim strPrefix As String = ""
+            Dim strSuffix As String = ""
             Dim strDt As String = String.Empty
             Dim strNum As String = String.Empty
             Dim strNum1 As String = String.Empty
             If iprefix = 0 Then
-                str1 = ""
+                strPrefix = ""
             ElseIf iprefix = 1 Then
-                str1 = setdate()
+                strPrefix = setdate()
             ElseIf iprefix = 2 Then
                 ' The counter is converted implicitly here, so the prefix counter is never
                 ' zero-padded.
-                str1 = iflnmcntr + iDocucnt
+                strPrefix = iflnmcntr + iDocucnt
             ElseIf iprefix = 3 Then
-                str1 = strUserName
+                strPrefix = strUserName
             ElseIf iprefix = 4 Then
-                str1 = Environment.MachineName.ToString
+                strPrefix = Environment.MachineName.ToString
             End If
             If isuffix = 0 Then
-                str2 = setdate()
+                strSuffix = setdate()
             ElseIf isuffix = 1 Then
                 strNum = (iflnmcntr + iDocucnt).ToString
                 ' Counters shorter than 4 digits are padded to 4, and longer ones get one extra
@@ -483,13 +483,13 @@ Partial Public Class frmgdpict_scanner
                 Else
                     strNum1 = strNum.PadLeft(4, "0")
                 End If
-                str2 = strNum1
+                strSuffix = strNum1
             ElseIf isuffix = 2 Then
-                str2 = strUserName
+                strSuffix = strUserName
             ElseIf isuffix = 3 Then
-                str2 = Environment.MachineName.ToString
+                strSuffix = Environment.MachineName.ToString
             End If
-            Return String.Format(RemoveUnreadablechrs(strDefFileNm), str1, str2)
+            Return String.Format(RemoveUnreadablechrs(strDefFileNm), strPrefix, strSuffix)
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error = True Then MessageBox.Show(ex.ToString)
