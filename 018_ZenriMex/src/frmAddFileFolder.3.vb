@@ -322,7 +322,7 @@ Partial Public Class frmAddFileFolder
             Loop
 
             If Me.rdgFiling.SelectedIndex = 1 Then
-                objUserDefaults.SetTagCodeValue(120, PropProf.ProfileId.ToString)
+                objUserDefaults.SetTagCodeValue(UserSettings.UserProperty.PROFILENAME, PropProf.ProfileId.ToString)
             End If
 
             Me.DialogResult = System.Windows.Forms.DialogResult.OK

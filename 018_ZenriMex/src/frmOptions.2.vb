@@ -286,7 +286,7 @@ Partial Public Class frmOptions
 
                     ' The temp location is read on every visit, outside the blnOthers guard, and
                     ' strTempPathChange is reset to the loaded path each time.
-                    btntemplocation.Text = objUserDefaults.GetTagCodeValue("14", "Y")
+                    btntemplocation.Text = objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.TempLocationClient, "Y")
                     strTempPathChange = btntemplocation.Text
                     If Not blnOthers Then
                         Me.chknotfyexit.Checked = CBool(objUserDefaults.GetTagCodeValue("19"))
@@ -336,10 +336,10 @@ Partial Public Class frmOptions
                         If ShowWorkFlow Then
                             Me.chklstLeftPanelNode.Items.Add("Shared Space")
                         End If
-                        ' Tag 301 yields a Hashtable of node caption to Boolean. Only True entries
+                        ' SYS_FAV_ITEMS yields a Hashtable of node caption to Boolean. Only True entries
                         ' check an item. Keys with no matching item are ignored, and the freshly
                         ' added items start unchecked.
-                        Dim SubInfo As Hashtable = objUserDefaults.GetTagCodeValue("301")
+                        Dim SubInfo As Hashtable = objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.SYS_FAV_ITEMS)
                         For j As Int16 = 0 To SubInfo.Count - 1
                             For i As Int16 = 0 To Me.chklstLeftPanelNode.ItemCount - 1
                                 If Me.chklstLeftPanelNode.Items(i).Value = SubInfo.Keys(j) Then
