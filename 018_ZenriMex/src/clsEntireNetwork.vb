@@ -76,7 +76,7 @@ Public Class clsEntireNetwork
 				aList.Add(STRlist_Name)
 
 				'Call myself again and get servers.
-				If ((pNR.dwUsage And &H2) = &H2) Then
+				If ((pNR.dwUsage And ResourceUsage.RESOURCEUSAGE_CONTAINER) = ResourceUsage.RESOURCEUSAGE_CONTAINER) Then
 					EnumerateServers(rScope, rType, rDisplayType, rUsage, pNR)
 				End If
 

@@ -222,7 +222,7 @@ Partial Public Class frmPdfEditor
     End Sub
     Private Sub AxVSPDFEdit1_OnKeyPress(ByVal sender As Object, ByVal e As AxVSPDFEditorX.IVSPDFEditEvents_OnKeyPressEvent) Handles AxVSPDFEdit1.OnKeyPress
         Try
-            If e.key = &H73 Then 'Is it 'F4' key
+            If e.key = Keys.F4 Then 'Is it 'F4' key
                 If Not objpdf Is Nothing Then
                     ' Only the listed object types open the panel. Any other selected type leaves
                     ' the panel untouched.
@@ -255,13 +255,13 @@ Partial Public Class frmPdfEditor
                     dcpnlProperty.Visibility = DockVisibility.AutoHide
                     Exit Sub
                 End If
-            ElseIf e.key = &H1B Then
+            ElseIf e.key = Keys.Escape Then
                 ' Hides the panel and clears blnCamera.
                 dcpnlProperty.HideSliding()
                 blnCamera = False
                 Exit Sub
                 'Delete Key
-            ElseIf e.key = &H2E Then
+            ElseIf e.key = Keys.Delete Then
                 dcpnlProperty.HideSliding()
                 Exit Sub
             End If
