@@ -542,8 +542,7 @@ Partial Public Class frmgdpict_scanner
                 height = ratio * ht
             End If
 
-            Dim t As New Size(wd, ht)
-            Return t
+            Return New Size(wd, ht)
         Catch ex As Exception
             WriteLog(ex.ToString)
             If show_error = True Then
