@@ -198,16 +198,16 @@ Partial Public Class clsFile
                                 If strSourcePath.Length <> 15 Then
                                     If File.Exists(strDestinationFilePath) Then
                                         If strDupMsg = "" Then
-                                            Dim strFileSize As Double = objDB.cmdExecuteScalar("SELECT FILESIZE FROM CONTAINER WHERE FILEID ='" & arrFile(0).Substring(arrFile(0).LastIndexOf("\") + 1).Replace("'", "''") & "'", False)
-                                            Dim fov As New frmOverwrite(arrFile(0).Substring(arrFile(0).LastIndexOf("\") + 1), 0, 0, strFileSize, "", "")
+                                            Dim dblFileSize As Double = objDB.cmdExecuteScalar("SELECT FILESIZE FROM CONTAINER WHERE FILEID ='" & arrFile(0).Substring(arrFile(0).LastIndexOf("\") + 1).Replace("'", "''") & "'", False)
+                                            Dim fov As New frmOverwrite(arrFile(0).Substring(arrFile(0).LastIndexOf("\") + 1), 0, 0, dblFileSize, "", "")
                                             fov.ShowDialog()
                                         End If
                                     End If
                                 Else
                                     If File.Exists(strDestinationFilePath) Then
                                         If strDupMsg = "" Then
-                                            Dim strFileSize As Double = objDB.cmdExecuteScalar("SELECT FILESIZE FROM FILEVERSION WHERE FILEID ='" & strSourcePath.Replace("'", "''") & "'", False)
-                                            Dim fov As New frmOverwrite(strSourcePath, 0, 0, strFileSize, "", "")
+                                            Dim dblFileSize As Double = objDB.cmdExecuteScalar("SELECT FILESIZE FROM FILEVERSION WHERE FILEID ='" & strSourcePath.Replace("'", "''") & "'", False)
+                                            Dim fov As New frmOverwrite(strSourcePath, 0, 0, dblFileSize, "", "")
                                             fov.ShowDialog()
                                         End If
                                     End If
@@ -223,9 +223,9 @@ Partial Public Class clsFile
                                             blnExportQueue = True
                                         Else
                                             iCount += 1
-                                            ' No audit event is written when ExportFrom is its
-                                            ' zero member.
-                                            If ExportFrom <> 0 Then
+                                            ' No audit event is written when ExportFrom is
+                                            ' Client.
+                                            If ExportFrom <> clsFile.ExportFrom.Client Then
                                                 AddEvent(Path.GetFileName(arrFile(0)), AuditEvent.Export, String.Format(My.Resources.Resources.AuditRemarks_Export, strActionToBePerformed, ds.SelectedPath & "\" & arrFile(1).ToString.Substring(arrFile(1).LastIndexOf("\") + 1)), AuditAccess.Access, 2)
                                             End If
                                         End If
@@ -234,7 +234,7 @@ Partial Public Class clsFile
                                             blnExportQueue = True
                                         Else
                                             iCount += 1
-                                            If ExportFrom <> 0 Then
+                                            If ExportFrom <> clsFile.ExportFrom.Client Then
                                                 AddEvent(Path.GetFileName(arrFile(0)), AuditEvent.Export, String.Format(My.Resources.Resources.AuditRemarks_Export, strActionToBePerformed, ds.SelectedPath & "\" & arrFile(1).ToString.Substring(arrFile(1).LastIndexOf("\") + 1)), AuditAccess.Access, 2)
                                             End If
                                         End If

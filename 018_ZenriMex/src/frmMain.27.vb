@@ -367,11 +367,11 @@ Partial Public Class frmMain
                         intParamType.Add((1))
                         strParamDataType.Add((SqlDbType.VarBinary))
 
-                        Dim strParamSizeThumb As Double = 0
+                        Dim dblParamSizeThumb As Double = 0
                         If (mthumb IsNot Nothing AndAlso Not mthumb Is System.DBNull.Value) Then
-                            strParamSizeThumb = mthumb.Length
+                            dblParamSizeThumb = mthumb.Length
                         End If
-                        strParamSize.Add(strParamSizeThumb)
+                        strParamSize.Add(dblParamSizeThumb)
                         strParamName.Add("PGCOUNT")
                         strParamValue.Add((pgcount))
                         intParamType.Add((1))
@@ -451,7 +451,7 @@ Partial Public Class frmMain
             If objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString().Contains(",") Then
                 fileId = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString().Substring(0, 10)
             Else
-                fileId = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString().ToString()
+                fileId = objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("DOCIDS")).ToString()
             End If
 
             If fileId.StartsWith("FL") Then
