@@ -3,7 +3,7 @@ Imports DVNamespaceExtension
 
 ' In an Open dialog, OK on a vault file asks what to do with it (the check-in options);
 ' Check Out goes to DVImport (SHELLDVOPENSAVE?OPEN) and checks the file out to the logged-in user.
-Public Class Ipc3_OpenDialogCheckOutTests
+Public Class OpenDialogCheckOutTests
     Implements IClassFixture(Of TestVault)
 
     <Fact>

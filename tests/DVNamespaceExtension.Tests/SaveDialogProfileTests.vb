@@ -4,7 +4,7 @@ Imports DVNamespaceExtension
 ' In a Save dialog, OK on a new name asks for the folder profile's required properties;
 ' the file the application then writes there is filed by DVImport (SHELLDVOPENSAVE?SAVE) with
 ' that profile and the value given.
-Public Class Ipc3_SaveDialogProfileTests
+Public Class SaveDialogProfileTests
     Implements IClassFixture(Of TestVault)
 
     <Fact>
