@@ -21,7 +21,7 @@ Public Class MainTests_Bars
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
             Dim original() As Byte = Nothing
-            FormsNZ_PdfEditorCheckInAndSearch.SelectedPdf(frm, "bars", original)
+            FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "bars", original)
             frm.tbMain.Refresh()
             For Each entry As ToolStripItem In frm.tbMain.Items
                 If entry.Available AndAlso entry.Placement = ToolStripItemPlacement.Main Then Assert.Same(entry, Hit(entry))
@@ -82,7 +82,7 @@ Public Class MainTests_Bars
         Dim frm As ZenriMex.frmMain = OpenMain()
         Try
             Dim original() As Byte = Nothing
-            Dim strId As String = FormsNZ_PdfEditorCheckInAndSearch.SelectedPdf(frm, "looks", original)
+            Dim strId As String = FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "looks", original)
             Dim unreadable As New List(Of String)
             For Each strForm As String In {"frmSearch", "frmBurnToCD", "frmCreateFileFromTemplate", "frmNewfolder"}
                 OnDialog(strForm) = Sub(f) f.BeginInvoke(Sub()

@@ -24,7 +24,7 @@ Public Class MainTests_ConvertPdf
         Dim before As String() = If(Directory.Exists(strOut), Directory.GetDirectories(strOut, "*", SearchOption.AllDirectories), New String() {})
         Try
             Dim original() As Byte = Nothing
-            FormsNZ_PdfEditorCheckInAndSearch.SelectedPdf(frm, "report", original)
+            FormsNZ_Pdf_PdfEditor.SelectedPdf(frm, "report", original)
             frm.submnuCnvrtWord.PerformClick()
             frm.submnuCnvrtExcel.PerformClick()
             frm.submnuCnvrtPptx.PerformClick()
