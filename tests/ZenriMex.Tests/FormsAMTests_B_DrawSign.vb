@@ -20,7 +20,7 @@ Public Class FormsAMTests_B_DrawSign
 
     <Fact>
     Public Sub APairDrawnIsKeptForTheSigningWindowAndATypedOneTakesItsPlace()
-        Using w As New MainSessionWindow("Sign")
+        Using w As New MainBWindow("Sign")
             FormsNZ_SG_SignDocument.OwnCertificate()
             Exec("DELETE FROM SIGNATURE WHERE USERID = 'UR0001'")
             Dim strId As String = w.AddDocument(Unique("Lease").Replace(" ", "_") & ".pdf", IO.File.ReadAllBytes(NewPdf("lease")))

@@ -32,7 +32,7 @@ Public Class FormsNZ_C_NewUser
 
     <Fact>
     Public Sub ViewOfAPdfHandsTheCopyOnWithoutASettingsFile()
-        Using w As New MainSessionWindow("View new user")
+        Using w As New MainBWindow("View new user")
             Dim strId As String = w.AddDocument(Unique("Lease") & ".pdf", IO.File.ReadAllBytes(NewPdf("lease")))
             w.ShowCabinet(1)
             w.SelectDocument(strId)
@@ -50,7 +50,7 @@ Public Class FormsNZ_C_NewUser
     <Fact>
     Public Sub AfterOptionsOkADocumentIsCheckedOut()
         KeepingSettings(Sub()
-                            Using w As New MainSessionWindow("Options then out")
+                            Using w As New MainBWindow("Options then out")
                                 Dim strId As String = w.AddDocument(Unique("Plan") & ".txt", Text.Encoding.ASCII.GetBytes("plan"))
                                 OptionsOk(w.Frm, False)
                                 w.ShowCabinet(1)
@@ -65,7 +65,7 @@ Public Class FormsNZ_C_NewUser
     <Fact>
     Public Sub TheFilingAreaShowsTheRowColoursChosenInOptions()
         KeepingSettings(Sub()
-                            Using w As New MainSessionWindow("Options then filing")
+                            Using w As New MainBWindow("Options then filing")
                                 OptionsOk(w.Frm, True)
                                 w.Frm.tbtnFillingArea.PerformClick()
                                 Dim frm As ZenriMex.frmWatchFolderFiling = Application.OpenForms.OfType(Of ZenriMex.frmWatchFolderFiling).Single
@@ -83,13 +83,13 @@ Public Class FormsNZ_C_NewUser
 
     <Fact>
     Public Sub TheMenusComeBackAfterASearch()
-        Using w As New MainSessionWindow("Menus after search")
+        Using w As New MainBWindow("Menus after search")
             Dim strWord As String = "Zm" & Guid.NewGuid.ToString("N").Substring(0, 8)
             Dim strHit As String = w.AddDocument("Note " & strWord & ".txt", Text.Encoding.ASCII.GetBytes("note"))
             w.Frm.tbtnSearchMain.EditValue = strWord
             GetType(ZenriMex.frmMain).GetMethod("repmruSearch_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w.Frm, {Nothing, New DevExpress.XtraEditors.Controls.ButtonPressedEventArgs(w.Frm.repmruSearch.Buttons(0))})
             ' the search tab's list, not the list shown before it (a slow run may check between the two)
-            MainSessionWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView.RowCount > 0 AndAlso CStr(w.Frm.gvActiveView.GetRowCellValue(0, "ID")).Trim = strHit)
+            MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView.RowCount > 0 AndAlso CStr(w.Frm.gvActiveView.GetRowCellValue(0, "ID")).Trim = strHit)
             Assert.Equal(strHit, CStr(w.Frm.gvActiveView.GetRowCellValue(0, "ID")).Trim)
             For Each bar As DevExpress.XtraBars.BarItem In {w.Frm.barFile, w.Frm.barEdit, w.Frm.barView, w.Frm.barTool, w.Frm.barHelp}
                 Assert.True(bar.Enabled, bar.Name)
@@ -99,7 +99,7 @@ Public Class FormsNZ_C_NewUser
 
     <Fact>
     Public Sub SearchOptionsOpensWithTheFieldsOfANewUser()
-        Using w As New MainSessionWindow("Search options")
+        Using w As New MainBWindow("Search options")
             Dim strFields As String = Nothing
             OnDialog("XtraForm") = Sub(f)
                                        Dim ctl As ZenriMex.SearchinTab = Inside(Of ZenriMex.SearchinTab)(f).Single
@@ -115,7 +115,7 @@ Public Class FormsNZ_C_NewUser
 
     <Fact>
     Public Sub ACustomReportIsListedInTheReportMenuAndShowsWhatItFinds()
-        Using w As New MainSessionWindow("Custom report")
+        Using w As New MainBWindow("Custom report")
             Dim strWord As String = "Zr" & Guid.NewGuid.ToString("N").Substring(0, 8)
             w.AddDocument("Invoice " & strWord & ".txt", Text.Encoding.ASCII.GetBytes("invoice"))
             w.AddDocument(Unique("Memo") & ".txt", Text.Encoding.ASCII.GetBytes("memo"))
@@ -146,7 +146,7 @@ Public Class FormsNZ_C_NewUser
             Dim item As DevExpress.XtraBars.BarItem = w.Frm.popupReport.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Select(Function(l) l.Item).Single(Function(i) i.Caption = strName)
             w.Frm.popupReport.Close()
             CType(item, DevExpress.XtraBars.BarButtonItem).PerformClick()
-            MainSessionWindow.WaitFor(Function() rows IsNot Nothing)
+            MainBWindow.WaitFor(Function() rows IsNot Nothing)
             Assert.Equal({"Invoice " & strWord & ".txt"}, rows)
         End Using
     End Sub

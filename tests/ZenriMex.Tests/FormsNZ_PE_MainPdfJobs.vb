@@ -8,7 +8,7 @@ Imports Xunit
 Public Class FormsNZ_PE_MainPdfJobs
     <Fact>
     Public Sub MergeOfTwoPdfsIsANewDocumentOfTheirPages()
-        Using w As New MainSessionWindow("Merge")
+        Using w As New MainBWindow("Merge")
             Dim strName As String = Unique("Part").Replace(" ", "_")
             Dim strFirst As String = w.AddDocument(strName & "_a.pdf", IO.File.ReadAllBytes(NewPdf("one", "two")))
             Dim strSecond As String = w.AddDocument(strName & "_b.pdf", IO.File.ReadAllBytes(NewPdf("three")))
@@ -30,7 +30,7 @@ Public Class FormsNZ_PE_MainPdfJobs
 
     <Fact>
     Public Sub ConvertToPdfAndWatermarkOfATextDocument()
-        Using w As New MainSessionWindow("Convert")
+        Using w As New MainBWindow("Convert")
             ' (a new user's file folder: the Documents folder of the user's home; the PDF lies in a folder under it)
             Dim strFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Documents")
             Dim strName As String = Unique("Memo").Replace(" ", "_")
@@ -58,7 +58,7 @@ Public Class FormsNZ_PE_MainPdfJobs
 
     <Fact>
     Public Sub OptimizeSizeChecksTheCompressedPdfInAsANewVersion()
-        Using w As New MainSessionWindow("Optimize")
+        Using w As New MainBWindow("Optimize")
             Dim original() As Byte
             Using doc As New PdfSharp.Pdf.PdfDocument
                 ' uncompressed page contents, as a scanner's PDF may have them
@@ -94,7 +94,7 @@ Public Class FormsNZ_PE_MainPdfJobs
 
     <Fact>
     Public Sub OptimizeSizeOfAPdfThatWillNotOpenGivesTheCheckoutBack()
-        Using w As New MainSessionWindow("Optimize")
+        Using w As New MainBWindow("Optimize")
             Dim strId As String = w.AddDocument(Unique("Broken").Replace(" ", "_") & ".pdf", Text.Encoding.UTF8.GetBytes("not a PDF"))
             w.ShowCabinet(1)
             w.SelectDocument(strId)

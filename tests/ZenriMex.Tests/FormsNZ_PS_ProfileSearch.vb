@@ -28,7 +28,7 @@ Public Class FormsNZ_PS_ProfileSearch
     End Sub
 
     ''' <summary>A profile (PFS + k) with one text index, Customer (PRS + k), and a document of the window's cabinet per value given.</summary>
-    Private Shared Function ProfiledDocuments(ByVal w As MainSessionWindow, ByVal k As String, ByVal ParamArray values() As String) As List(Of String)
+    Private Shared Function ProfiledDocuments(ByVal w As MainBWindow, ByVal k As String, ByVal ParamArray values() As String) As List(Of String)
         Exec("INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME, DATATYPE) VALUES (@P, 'Customer', 'Text')", "P", "PRS" & k)
         Exec("INSERT INTO PROFILE (PROFILEID, PROFILENAME) VALUES (@F, @N)", "F", "PFS" & k, "N", Unique("Invoice"))
         Exec("INSERT INTO PROFILEPROPERTIES (PROFILEID, PROPERTYID, SEQUENCE) VALUES (@F, @P, 1)", "F", "PFS" & k, "P", "PRS" & k)
@@ -43,7 +43,7 @@ Public Class FormsNZ_PS_ProfileSearch
     End Function
 
     ''' <summary>Profile Search of the main window with the dialog's part done by fill (errors kept in strError).</summary>
-    Private Shared Function RunProfileSearch(ByVal w As MainSessionWindow, ByVal fill As Action(Of ZenriMex.frmProfileSearch), ByVal strExpected As String) As String
+    Private Shared Function RunProfileSearch(ByVal w As MainBWindow, ByVal fill As Action(Of ZenriMex.frmProfileSearch), ByVal strExpected As String) As String
         Dim strError As String = Nothing
         OnDialog("frmProfileSearch") = Sub(f)
                                            Try
@@ -55,14 +55,14 @@ Public Class FormsNZ_PS_ProfileSearch
                                            If f.Visible Then f.Close()
                                        End Sub
         w.Frm.tbtnProfileSearchs.PerformClick()
-        MainSessionWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strExpected), 20)
+        MainBWindow.WaitFor(Function() CStr(w.Frm.tcmain.SelectedTabPage.Tag & "") = "<Search>" AndAlso w.Frm.gvActiveView IsNot Nothing AndAlso GridIds(w.Frm).Contains(strExpected), 20)
         Return strError
     End Function
 
     <Fact>
     Public Sub IndexValueSearchListsTheMatchingDocumentOnly()
         ForgetLastProfile()
-        Using w As New MainSessionWindow("Profile search")
+        Using w As New MainBWindow("Profile search")
             Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
             Dim strCustomer As String = Unique("Acme")
             Dim ids As List(Of String) = ProfiledDocuments(w, k, strCustomer, Unique("Bolt"))
@@ -87,7 +87,7 @@ Public Class FormsNZ_PS_ProfileSearch
     ''' <summary>The plus of an index adds a second value below it; OR picked for it, Search lists the documents with either value.</summary>
     <Fact>
     Public Sub SecondValueJoinedByOrListsTheDocumentsWithEither()
-        Using w As New MainSessionWindow("Profile search or")
+        Using w As New MainBWindow("Profile search or")
             Dim k As String = Guid.NewGuid.ToString("N").Substring(0, 7).ToUpperInvariant
             Dim strFirst As String = Unique("Acme"), strSecond As String = Unique("Bolt")
             Dim ids As List(Of String) = ProfiledDocuments(w, k, strFirst, strSecond, Unique("Cord"))

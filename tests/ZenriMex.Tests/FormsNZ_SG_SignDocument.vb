@@ -16,7 +16,7 @@ Public Class FormsNZ_SG_SignDocument
 
     <Fact>
     Public Sub ASignedPdfIsSavedAsTheDocumentsNextVersion()
-        Using w As New MainSessionWindow("Sign")
+        Using w As New MainBWindow("Sign")
             OwnCertificate()
             Dim original As Byte() = IO.File.ReadAllBytes(NewPdf("contract"))
             Dim strId As String = w.AddDocument(Unique("Contract").Replace(" ", "_") & ".pdf", original)

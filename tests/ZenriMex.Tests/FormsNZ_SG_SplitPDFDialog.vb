@@ -7,7 +7,7 @@ Imports Xunit
 Public Class FormsNZ_SG_SplitPDFDialog
     <Fact>
     Public Sub SplitAtAPageOrAtEveryPageMakesTheParts()
-        Using w As New MainSessionWindow("Split")
+        Using w As New MainBWindow("Split")
             Dim strName As String = Unique("Report").Replace(" ", "_")
             Dim strId As String = w.AddDocument(strName & ".pdf", IO.File.ReadAllBytes(NewPdf("one", "two", "three", "four")))
             Dim strEvery As String = Unique("Minutes").Replace(" ", "_")

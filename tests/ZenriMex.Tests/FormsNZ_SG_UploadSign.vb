@@ -26,7 +26,7 @@ Public Class FormsNZ_SG_UploadSign
     End Sub
 
     ''' <summary>The main window's Sign on the document, the signing window's part done by act.</summary>
-    Private Shared Sub Sign(ByVal w As MainSessionWindow, ByVal strId As String, ByVal act As Action(Of ZenriMex.frmSignDocument))
+    Private Shared Sub Sign(ByVal w As MainBWindow, ByVal strId As String, ByVal act As Action(Of ZenriMex.frmSignDocument))
         w.SelectDocument(strId)
         OnDialog("frmSignDocument") = Later(Sub(f)
                                                 act(CType(f, ZenriMex.frmSignDocument))
@@ -37,7 +37,7 @@ Public Class FormsNZ_SG_UploadSign
 
     <Fact>
     Public Sub UploadedPicturesOfTheRightSizeAreKeptAndTheSignerIsStillNamed()
-        Using w As New MainSessionWindow("Sign")
+        Using w As New MainBWindow("Sign")
             FormsNZ_SG_SignDocument.OwnCertificate()
             Exec("DELETE FROM SIGNATURE WHERE USERID = 'UR0001'")
             Dim strId As String = w.AddDocument(Unique("Deed").Replace(" ", "_") & ".pdf", IO.File.ReadAllBytes(NewPdf("deed")))

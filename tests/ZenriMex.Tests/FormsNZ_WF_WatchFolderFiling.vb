@@ -9,7 +9,7 @@ Imports Xunit
 Public Class FormsNZ_WF_WatchFolderFiling
     <Fact>
     Public Sub LocalWatchFolderDocumentsAreFiledIntoTheCabinetEachUnderItsOwnName()
-        Using w As New MainSessionWindow("Filing area")
+        Using w As New MainBWindow("Filing area")
             Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "wf" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(strDir)
             Dim strStem As String = Unique("Letter").Replace(" ", "_")
@@ -78,7 +78,7 @@ Public Class FormsNZ_WF_WatchFolderFiling
     ' Two local watch folders whose description is null: the local root opened, both folders are listed under it.
     <Fact>
     Public Sub LocalWatchFoldersWithANullDescriptionAreAllListed()
-        Using w As New MainSessionWindow("Filing area")
+        Using w As New MainBWindow("Filing area")
             Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "wf" & Guid.NewGuid.ToString("N"))
             IO.Directory.CreateDirectory(strDir)
             Dim ids As String() = {(800000000 + New Random().Next(99999999)).ToString, ""}
