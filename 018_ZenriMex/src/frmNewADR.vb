@@ -32,8 +32,8 @@ Public Class frmNewADR
                         oPDF.SetLicenseNumber("YOUR-GDPICTURE-PDF-LICENSE-KEY")
                         Dim retv As Integer
                         retv = oPDF.LoadFromFile(OFD1.FileName, False)
-                        If retv Then
-                            ioNewImageID = oPDF.RenderPageToGdPictureImage(retv, True)
+                        If retv = GdPicture.GdPictureStatus.OK Then
+                            ioNewImageID = oPDF.RenderPageToGdPictureImage(200, True)
                             If ioNewImageID Then
                                 oGdPictureImaging.TiffSaveAsMultiPageFile(ioNewImageID, Path.GetTempPath() & "\Melranex\ADR\ADRTIFF.tif", GdPicture.TiffCompression.TiffCompressionAUTO)
                                 PictureEdit1.Image = (oGdPictureImaging.GetBitmapFromGdPictureImage(ioNewImageID))

@@ -29,4 +29,28 @@ Public Class FormsNZ_A_NewADR
         Assert.Equal(dt.Rows(0)("ADRID").ToString, Scalar("SELECT ADRID FROM ADR WHERE ADRNAME = @N", "N", strName))
         Assert.Equal(New IO.FileInfo(strImage).Length.ToString, Scalar("SELECT OCTET_LENGTH(ADRFILE) FROM ADR WHERE ADRNAME = @N", "N", strName))
     End Sub
+
+    <Fact>
+    Public Sub ImportedPdfIsKeptAsItsFirstPageRendered()
+        StartClient()
+        ' the scanner window that opens this dialog makes its page-template folder
+        Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Melranex", "ADR")
+        IO.Directory.CreateDirectory(strFolder)
+        Dim strPdf As String = NewPdf("alpha")
+        Dim strName As String = Unique("Separator page")
+        Dim dt As New DataTable
+        dt.Columns.Add("SELECT", GetType(Boolean))
+        dt.Columns.Add("ADRID")
+        dt.Columns.Add("ADRNAME")
+        dt.Columns.Add("ADRTHUMBNAIL", GetType(Object))
+        dt.Columns.Add("DELETE", GetType(Object))
+        OnDialog("DialogForm") = Sub(f) FormsNZAHelpers.PickFile(f, strPdf)
+        Using frm As New ZenriMex.frmNewADR(dt)
+            frm.Show()
+            frm.btnImport.PerformClick()
+            frm.txtName.Text = strName
+            frm.btnSave.PerformClick()
+        End Using
+        Assert.Equal(New IO.FileInfo(IO.Path.Combine(strFolder, "ADRTIFF.tif")).Length.ToString, Scalar("SELECT OCTET_LENGTH(ADRFILE) FROM ADR WHERE ADRNAME = @N", "N", strName))
+    End Sub
 End Class

@@ -63,4 +63,47 @@ Public Class FormsNZ_PdfEditorTests
             Assert.Contains(dynamic.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink), Function(l) l.Item.Caption.StartsWith(strText))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DeleteOfAPageRangeRemovesThosePages()
+        Using frm As ZenriMex.frmPdfEditor = OpenEditor(NewPdf("alpha", "bravo", "charlie"))
+            OnDialog("frmPdfDelete") = Sub(f) f.BeginInvoke(Sub()
+                                                            Dim dlg = DirectCast(f, ZenriMex.frmPdfDelete)
+                                                            dlg.rdgrpDelete.SelectedIndex = 1
+                                                            dlg.spnFrom.EditValue = 2
+                                                            dlg.spnTo.EditValue = 3
+                                                            dlg.btnOk.PerformClick()
+                                                            ' (a range refused leaves the dialog open: it is cancelled)
+                                                            If dlg.DialogResult <> DialogResult.OK Then dlg.DialogResult = DialogResult.Cancel
+                                                        End Sub)
+            Answers.Enqueue(DialogResult.Yes)
+            frm.tbtnDeletePg.PerformClick()
+            Assert.Equal(1, frm.AxVSPDFEdit1.pageCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SplitGivesTheNewDocumentThePagesFromTheSplitPageOn()
+        StartClient()
+        Dim strFolder As String = NewCabinet(Unique("Split"))
+        Dim strId As String = NewDocument(strFolder, Unique("split") & ".pdf", "")
+        Exec("UPDATE CONTAINER SET PROFID = 'PF0001' WHERE FILEID = @I", "I", strId)
+        Dim strName As String = Unique("part")
+        Using frm As New ZenriMex.frmPdfEditor("\" & strFolder & "\" & strId, NewPdf("alpha", "bravo", "charlie"), False, "")
+            frm.Show()
+            OnDialog("frmPdfExtract") = Sub(f)
+                                            Dim dlg = DirectCast(f, ZenriMex.frmPdfExtract)
+                                            dlg.rdgSplt.SelectedIndex = 1
+                                            dlg.spnSplit.EditValue = 2
+                                            dlg.mrufilename.Text = strName
+                                            dlg.btnOK.PerformClick()
+                                        End Sub
+            frm.tbtnSplit.PerformClick()
+            Assert.Equal(1, frm.AxVSPDFEdit1.pageCount)
+        End Using
+        Dim bytes() As Byte = CType(ZenriMex.MainModule.objDB.cmdExecuteScalar("SELECT DOCUMENT FROM CONTAINER WHERE FILENAME = '" & strName & ".pdf'", False), Byte())
+        Using doc As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(New IO.MemoryStream(bytes), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+            Assert.Equal(2, doc.PageCount)
+        End Using
+    End Sub
 End Class
