@@ -943,6 +943,9 @@ Public Class clsIPC
     End Function
     Private Sub DeleteDropFile(ByVal FPath)
         Try
+            ' Only the shell extension's drop folder (its DVDrivePath) is emptied: a message naming any other folder deletes nothing.
+            Dim strDropFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Melranex", "DropShadow") & IO.Path.DirectorySeparatorChar
+            If Not (IO.Path.GetFullPath(FPath) & IO.Path.DirectorySeparatorChar).StartsWith(strDropFolder, StringComparison.OrdinalIgnoreCase) Then Exit Sub
             Dim dirToCopy As IO.DirectoryInfo
             dirToCopy = New IO.DirectoryInfo(FPath)
             Dim file As IO.FileSystemInfo

@@ -254,6 +254,8 @@ Module Module1
                 End Try
                 Return objDB.blnConOpen
             End If
+            ' Not kept when the open failed, so the next call connects again.
+            objDB = Nothing
         Catch ex As Exception
             WriteLog(ex.ToString)
             If DVCommon.ModMain.show_error = True Then

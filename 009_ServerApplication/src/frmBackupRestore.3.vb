@@ -280,7 +280,7 @@ Partial Public Class frmBackupRestore
                 For i = 0 To fileInfo.Length - 1
                     Dim zip As New ZipArchive( _
                     strBackupSubDirectory & "\Idx Data\" & fileInfo(i).Name & ".zip", _
-                    FileMode.CreateNew)
+                    FileMode.Create)
                     zip.Add(fileInfo(i).FullName)
                     zip.Close()
                     ' Unlike BackUpDocs, this adds the uncompressed file length, not the zip

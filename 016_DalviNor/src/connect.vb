@@ -1147,8 +1147,8 @@ Public Class Connect
                         IsLoggedIn = manual_IsLoggedIn()
                     Else
                         AskForLogin = False
+                        IsLoggedIn = False
                     End If
-                    IsLoggedIn = False
                     Exit Function
                 End If
 

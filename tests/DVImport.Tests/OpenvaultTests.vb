@@ -118,6 +118,28 @@ Public Class OpenvaultTests
         End Using
     End Sub
 
+    ' A drop message naming a folder that is not the shell extension's drop folder, the picker
+    ' cancelled: the folder's files stay where they are.
+    <Fact>
+    Public Sub DropMessage_PickerCancelled_LeavesAFolderOutsideTheDropFolder()
+        Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "Import10 " & Guid.NewGuid().ToString("N").Substring(0, 8))
+        IO.Directory.CreateDirectory(strFolder)
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "notes.txt"), "keep")
+        Dim cancel As EventHandler = Sub(s, e)
+                                         For Each f As Openvault.frmOpenvault In Application.OpenForms.OfType(Of Openvault.frmOpenvault)().Where(Function(x) x.Visible).ToArray()
+                                             f.CancelButton.PerformClick()
+                                         Next
+                                     End Sub
+        AddHandler Application.Idle, cancel
+        Try
+            Call New clsIPC().MessageParse("SHELLDVDROP?" & strFolder)
+        Finally
+            RemoveHandler Application.Idle, cancel
+        End Try
+        Assert.True(IO.File.Exists(IO.Path.Combine(strFolder, "notes.txt")))
+        IO.Directory.Delete(strFolder, True)
+    End Sub
+
     ' The library's start: the client's database and logged-in user once, the same session on the
     ' next call; another user logging in gets that user's settings.
     <Fact>

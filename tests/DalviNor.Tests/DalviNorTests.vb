@@ -207,6 +207,22 @@ Public Class DalviNorTests
         End Using
     End Sub
 
+    ' The client running but nobody logged in: the add-in asks, the user agrees and logs in, and
+    ' the login check (the first step of a rule's silent save) says the user is logged in.
+    <Fact>
+    Public Sub LoginAskedFor_UserLogsIn_TheLoginCheckSaysSo()
+        Key.SetValue("LIn", "False")
+        Dim login As New Threading.Thread(Sub()
+                                              Threading.Thread.Sleep(1500)
+                                              Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("LIn", "True")
+                                          End Sub)
+        login.Start()
+        Dim check As Reflection.MethodInfo = GetType(DalviNor.Connect).GetMethod("IsLoggedIn", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Assert.True(CBool(check.Invoke(New DalviNor.Connect(), {True})))
+        login.Join()
+        Assert.Contains("frmMsgBox", dialogs)
+    End Sub
+
     ' The login wait's countdown starts at the 30 seconds it tells the user.
     <Fact>
     Public Sub LoginWait_CountsDownFrom30Seconds()

@@ -142,6 +142,41 @@ Public Class BackupRestoreTests
         Assert.Equal("added later", IO.File.ReadAllText(IO.Path.Combine(strData, "Docs", "FD001", "b.txt")))
     End Sub
 
+    ' An incremental backup run again in the same minute goes into the folder of the first one,
+    ' whose index zip is there already: it completes all the same.
+    <Fact>
+    Public Sub IncrementalBackupRunAgainIntoItsFolderCompletes()
+        IO.File.WriteAllText(IO.Path.Combine(strData, "Idx Data", "segments"), "index")
+        Dim lstMessages As New List(Of String)
+        Using frm As frmServer = StartConsole(strData, strDb, {"Admin@2026"})
+            OpenPage(frm, "BR")
+            Handling(AddressOf frm.btnFullbackup.PerformClick,
+                     Sub(f) RunWizard(f, Sub(w)
+                                             w.cmdNext.PerformClick()
+                                             w.txtBackupLocation.Text = IO.Path.Combine(strRoot, "Backups")
+                                             w.txtLocalBackupFileName.Text = "Test Backup"
+                                             w.cmdNext.PerformClick()
+                                         End Sub))
+            ' both runs within one minute, so that both name the same folder
+            While Now.Second > 30
+                Threading.Thread.Sleep(1000)
+            End While
+            For i As Integer = 1 To 2
+                Handling(AddressOf frm.brnIncBackup.PerformClick,
+                         Sub(f)
+                             Dim strMessage As String = RunWizard(f, Sub(w)
+                                                                         w.cmdNext.PerformClick()
+                                                                         Choose(w.rbtnFullIncremental, 1)
+                                                                         w.cmdBrowse.PerformClick()
+                                                                         w.cmdNext.PerformClick()
+                                                                     End Sub, IO.Path.Combine(strRoot, "Backups", "Test Backup", "DVbackconf.dvf"))
+                             If strMessage IsNot Nothing Then lstMessages.Add(strMessage)
+                         End Sub)
+            Next
+        End Using
+        Assert.Equal({"Backup completed successfully.", "Backup completed successfully."}, lstMessages.ToArray())
+    End Sub
+
     <Fact>
     Public Sub BackupToCdIsRestoredFromTheDisc()
         Dim strDisc As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "DiscBurner")

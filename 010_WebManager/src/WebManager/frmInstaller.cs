@@ -840,6 +840,8 @@ namespace WebManager
                 oApplicationPool.ProcessModel.MaxProcesses = 1;
 
                 mgr.CommitChanges();
+                // A committed ServerManager is read-only: the caller's site or application goes on a new one.
+                mgr = new ServerManager();
             }
             catch (Exception exp)
             {
