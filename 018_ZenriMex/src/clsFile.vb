@@ -164,8 +164,8 @@ Partial Public Class clsFile
                                         strfileName1 = objMain.gvActiveView.GetRowCellValue(aryFileIDs(k), objMain.gvActiveView.Columns("NAME")).ToString()
                                         ' Drops the last extension and keeps any dot part left
                                         ' before it. NAME "a.v2.pdf" gives ".v2" and NAME "a.pdf"
-                                        ' gives "", which is then appended to the stored path.
-                                        strfileName1 = strfileName1.Substring(0, strfileName1.LastIndexOf("."))
+                                        ' or "a" gives "", which is then appended to the stored path.
+                                        If InStr(strfileName1, ".") Then strfileName1 = strfileName1.Substring(0, strfileName1.LastIndexOf("."))
                                         If InStr(strfileName1, ".") Then
                                             strfileName1 = strfileName1.Substring(strfileName1.LastIndexOf("."))
                                         Else

@@ -125,7 +125,7 @@ UpdateGrid:
                     If Not (blnIsAdmin) Then
                         ' Single quotes in strUserId are doubled so the value stays inside the SQL
                         ' literal.
-                        If objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & objWF.InstanceID & " AND DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) LIKE '%" & Replace(strUserId, "'", "''") & "%'") <= 0 Then
+                        If objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & objWF.InstanceID & " AND ',' + DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) + ',' LIKE '%," & Replace(strUserId, "'", "''") & ",%'") <= 0 Then
                             tbWFTakeOwnerShip.Enabled = False
                             tbWFPriority.Enabled = False
                         End If

@@ -192,7 +192,7 @@ Partial Public Class frmMain
                     ' Cancel is enabled for admins, or when this incomplete instance lists the
                     ' user among its managers. Single quotes in the user id are doubled so it
                     ' stays inside the SQL literal.
-                    If (blnIsAdmin = True Or objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & CInt(ProfileOrWFId) & " AND DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) LIKE '%" & Replace(strUserId, "'", "''") & "%'", False) > 0) Then
+                    If (blnIsAdmin = True Or objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & CInt(ProfileOrWFId) & " AND ',' + DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) + ',' LIKE '%," & Replace(strUserId, "'", "''") & ",%'", False) > 0) Then
                         WFItem.Enabled = True
                     Else
                         WFItem.Enabled = False

@@ -102,9 +102,9 @@ Partial Public Class frmSearch
             ds = New DataSet
             ' With no usable rows, every file that has a profile is returned.
             If strcon Is Nothing Then
-                objDB.cmdDataset("Select distinct(FileID) from FileProfile")
+                ds = objDB.cmdDataset("Select distinct(FileID) from FileProfile")
             Else
-                objDB.cmdDataset("select distinct(A.FileID) from " & tbl & " where " & strcon)
+                ds = objDB.cmdDataset("select distinct(A.FileID) from " & tbl & " where " & strcon)
             End If
 
 

@@ -104,7 +104,7 @@ Partial Public Class frmWFProcess
             ' Admins count as managers outright. Otherwise the user must be listed in the managers
             ' of an instance that is not completed yet. Quotes in the user ID are doubled so the
             ' SQL literal stays intact.
-            If blnIsAdmin = True OrElse objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & WFInstanceID & " AND DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) LIKE '%" & Replace(strUserId, "'", "''") & "%'", False) > 0 Then
+            If blnIsAdmin = True OrElse objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & WFInstanceID & " AND ',' + DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) + ',' LIKE '%," & Replace(strUserId, "'", "''") & ",%'", False) > 0 Then
                 IsManager = True
             Else
                 IsManager = False

@@ -69,9 +69,9 @@ Public Class frmWFProcessEx
             dvAttachRefDoc.UserControlMode = dvAttachment.dvAttachment.BrowseMode.None
 
             ' The admin test short-circuits the query. Otherwise the user counts as manager when
-            ' their ID appears inside the manager ID list of an uncompleted instance. Single
-            ' quotes in the ID are doubled for the SQL literal.
-            If blnIsAdmin OrElse objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & WFInstanceID & " AND DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) LIKE '%" & Replace(strUserId, "'", "''") & "%'", False) > 0 Then
+            ' their ID is one of the comma-separated IDs of the manager list of an uncompleted
+            ' instance. Single quotes in the ID are doubled for the SQL literal.
+            If blnIsAdmin OrElse objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & WFInstanceID & " AND ',' + DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) + ',' LIKE '%," & Replace(strUserId, "'", "''") & ",%'", False) > 0 Then
                 IsManager = True
             Else
                 IsManager = False
@@ -800,7 +800,7 @@ Public Class frmWFProcessEx
 
             End If
 
-            If blnIsAdmin OrElse objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & InstanceID & " AND DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) LIKE '%" & Replace(strUserId, "'", "''") & "%'", False) > 0 Then
+            If blnIsAdmin OrElse objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & InstanceID & " AND ',' + DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) + ',' LIKE '%," & Replace(strUserId, "'", "''") & ",%'", False) > 0 Then
                 blnIsManager = True
             Else
                 blnIsManager = False
@@ -876,7 +876,7 @@ Public Class frmWFProcessEx
 
     Private Sub miCancelWF_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles miCancelWF.ItemClick
         Try
-            If blnIsAdmin Or objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & WFInstanceID & " AND DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) LIKE '%" & Replace(strUserId, "'", "''") & "%'", False) > 0 Then
+            If blnIsAdmin Or objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & WFInstanceID & " AND ',' + DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) + ',' LIKE '%," & Replace(strUserId, "'", "''") & ",%'", False) > 0 Then
                 objMain.CancelWorkflow(WFInstanceID)
             Else
                 DevExpress.XtraEditors.XtraMessageBox.Show(Message("A49"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -930,7 +930,7 @@ Public Class frmWFProcessEx
         Dim strINSTLOCK, strStnUserID As String
         Dim blnLock As Boolean
         Try
-            If blnIsAdmin OrElse objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & WFInstanceID & " AND DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) LIKE '%" & Replace(strUserId, "'", "''") & "%'", False) > 0 Then
+            If blnIsAdmin OrElse objDB.cmdExecuteScalar("SELECT COUNT(WFIM.INSTANCEID) FROM WFINSTANCEMASTER WFIM WHERE WFIM.COMPLETED=0 AND WFIM.INSTANCEID=" & WFInstanceID & " AND ',' + DBO.WF_GETUSERIDS( WFIM.MANAGERS,NULL,NULL ) + ',' LIKE '%," & Replace(strUserId, "'", "''") & ",%'", False) > 0 Then
                 blnIsManager = True
             Else
                 blnIsManager = False

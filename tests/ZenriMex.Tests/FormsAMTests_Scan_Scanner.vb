@@ -7,7 +7,8 @@ Imports Xunit
 ' HKCU Software\Melranex\DVSB\Scanner "Folder" names), "scan more?" is answered Done, and Import
 ' files the scanned document into the folder, a PDF of the pages in the viewer's order;
 ' a page turned or deleted in the thumbnails before the import; Zone OCR
-' offers the missing data file of the language chosen in the OCR group's drop-down; the ribbon's
+' offers the missing data file of the language chosen in the OCR group's drop-down (its download
+' replaces an older, longer copy of the file); the ribbon's
 ' Scan settings makes a page template to split batches at (New..., frmNewADR), lists it and it is chosen in the drop-down; the window opens on the cabinet's default section.
 Public Class FormsAMTests_Scan_Scanner
 
@@ -302,5 +303,35 @@ Public Class FormsAMTests_Scan_Scanner
             CloseMain(frm)
             Directory.Delete(strDir, True)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheOcrLanguageDownloadReplacesAnOlderLongerCopyOfTheFile()
+        Start()
+        Dim strDir As String = Path.Combine(Path.GetTempPath(), "FormsAMTests_Scan", Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strDir)
+        File.WriteAllText(Path.Combine(strDir, "deu.traineddata"), "an older and longer language file")
+        ' the update site: a web server on this machine that answers with the new file
+        Dim port As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        port.Start()
+        Dim strUrl As String = "http://127.0.0.1:" & CType(port.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        port.Stop()
+        Using site As New Net.HttpListener
+            site.Prefixes.Add(strUrl)
+            site.Start()
+            site.BeginGetContext(Sub(ar)
+                                     Dim ctx As Net.HttpListenerContext = site.EndGetContext(ar)
+                                     Dim data() As Byte = Text.Encoding.ASCII.GetBytes("new data")
+                                     ctx.Response.ContentLength64 = data.Length
+                                     ctx.Response.OutputStream.Write(data, 0, data.Length)
+                                     ctx.Response.Close()
+                                 End Sub, Nothing)
+            Using dlg As New ZenriMex.frmDownloadOCR("GERMAN")
+                Assert.NotEqual(IntPtr.Zero, dlg.Handle) ' (its progress is shown through the window)
+                Assert.True(dlg.downloadOCRLanguage(strUrl & "deu.traineddata", strDir))
+            End Using
+        End Using
+        Assert.Equal("new data", File.ReadAllText(Path.Combine(strDir, "deu.traineddata")))
+        Directory.Delete(strDir, True)
     End Sub
 End Class

@@ -5,7 +5,8 @@ Imports Xunit
 ' archive cabinet a fresh install has (Reinstate asks first and shows the folder back in place), the thumbnail column chosen under View >
 ' Customize, Append PDF, the skins of View > Item Theme, Export
 ' To of the tree's menu; and the enterprise items the basic edition hides there (compare
-' on the Versions tab; the workflow menu); Tool > Address Book > Manage E-mails (who added each address).
+' on the Versions tab; the workflow menu); Tool > Address Book > Manage E-mails (who added each address);
+' the workflow menu's step window, where a user whose ID is only part of a manager's is no manager.
 Public Class MainTests_H_Menus
 
     ''' <summary>The entry the item shows in an open menu (in that menu, when one is given).</summary>
@@ -205,6 +206,34 @@ Public Class MainTests_H_Menus
                                      ZenriMex.My.Resources.strPrivate, ZenriMex.My.Resources.Grid_Cap_CreatedBy), strHeaders)
             Assert.Equal("admin", strAddedBy)
             Assert.Equal(0, intShow)
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheStepWindowGivesNoManagersEditingToAUserWhoseIdIsPartOfAManagersId()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            ' a clerk (no administrator), and a workflow run whose manager's ID begins with the clerk's
+            Dim strUser As String = ("UT" & Guid.NewGuid.ToString("N").ToUpperInvariant).Substring(0, 5)
+            Exec("INSERT INTO USERMASTER (USERID, USERNAME, FULLNAME, DELFLAG, ACTIVE, USERTYPE) VALUES (@I, @N, 'Clerk', '1', 1, 0)", "I", strUser, "N", "clerk" & strUser.ToLowerInvariant)
+            Dim intRun As Integer = CInt(Scalar("SELECT COALESCE(MAX(INSTANCEID), 0) + 1 FROM WFINSTANCEMASTER"))
+            Exec("INSERT INTO WFINSTANCEMASTER (INSTANCEID, INITIATEDBY, INITIATEDATE, MANAGERS, COMPLETED) VALUES (@I, 'UR0001', CURRENT_TIMESTAMP, @M, 0)", "I", intRun, "M", strUser & "9")
+            ZenriMex.StartSession(ZenriMex.MainModule.objDB.cmdDataTable("SELECT * FROM USERMASTER WHERE USERID = '" & strUser & "'").Rows(0))
+            frm.trvExplorer.SetFocusedNode(frm.Getnode("DV"))
+            ' the step window as the workflow menu opens it (and the older one): the participants stay as they are
+            Using wnd As New ZenriMex.frmWFProcessEx(intRun, Nothing)
+                Assert.False(wnd.dvAttachParticipants.AllowDelete)
+            End Using
+            Using wnd As New ZenriMex.frmWFProcess(intRun, Nothing)
+                Assert.False(wnd.dvAttachParticipants.AllowDelete)
+            End Using
+            ' the clerk made one of the run's managers: now he may
+            Exec("UPDATE WFINSTANCEMASTER SET MANAGERS = @M WHERE INSTANCEID = @I", "M", strUser & "9," & strUser, "I", intRun)
+            Using wnd As New ZenriMex.frmWFProcessEx(intRun, Nothing)
+                Assert.True(wnd.dvAttachParticipants.AllowDelete)
+            End Using
         Finally
             CloseMain(frm)
         End Try

@@ -51,7 +51,7 @@ Partial Public Class clsFile
 
                 ElseIf (strFilepath.ToString.Substring(0, 2)) = "FL" Then
 
-                    If DuplicateValue("FOLDERSTRUCTURE", "FOLDERNAME", strFileName.ToString, "FOLDERHEADER", objMain.trvExplorer.FocusedNode.ParentNode.Tag) Then
+                    If DuplicateValue("CONTAINER", "FILENAME", strFileName.ToString, "FOLDERID", objMain.trvExplorer.FocusedNode.ParentNode.Tag) Then
                         Return False
                     Else
                         objDB.cmdExecuteNonQuery("Update container set Filename='" & Replace(strFileName, "'", "''") & "' where Fileid = '" & Replace(strFilepath, "'", "''") & "'", Nothing, Nothing)

@@ -89,9 +89,9 @@ Partial Public Class clsFile
                                     strFileName = objMain.gvActiveView.GetRowCellValue(selRows(i), objMain.gvActiveView.Columns("Name")).ToString
                                     ' For a linked row, the last extension is dropped and the one
                                     ' before it is kept. For example, "Plan.pdf.x" gives ".pdf",
-                                    ' and "Plan.x" gives "", so only the linked server path is
-                                    ' used.
-                                    strFileName = strFileName.Substring(0, strFileName.LastIndexOf("."))
+                                    ' and "Plan.x" or "Plan" gives "", so only the linked server
+                                    ' path is used.
+                                    If InStr(strFileName, ".") Then strFileName = strFileName.Substring(0, strFileName.LastIndexOf("."))
                                     If InStr(strFileName, ".") Then
                                         strFileName = strFileName.Substring(strFileName.LastIndexOf("."))
                                     Else
@@ -233,8 +233,12 @@ Partial Public Class clsFile
 
                             If objMain.gvActiveView.GetRowCellValue(selRows(i), objMain.gvActiveView.Columns("LinkTo")).ToString.Length > 0 Then
                                 strFileName = objMain.gvActiveView.GetRowCellValue(selRows(i), objMain.gvActiveView.Columns("Name")).ToString
-                                strFileName = strFileName.Substring(0, strFileName.LastIndexOf("."))
-                                strFileName = strFileName.Substring(strFileName.LastIndexOf("."))
+                                If InStr(strFileName, ".") Then strFileName = strFileName.Substring(0, strFileName.LastIndexOf("."))
+                                If InStr(strFileName, ".") Then
+                                    strFileName = strFileName.Substring(strFileName.LastIndexOf("."))
+                                Else
+                                    strFileName = ""
+                                End If
                                 strFilePath = strIDPath(0).ToString + strFileName
                             Else
                                 If InStr(objMain.gvActiveView.GetRowCellValue(selRows(i), objMain.gvActiveView.Columns("Name")).ToString, ".") Then
