@@ -69,6 +69,16 @@ Public Class DalviNorTests
         Next
     End Sub
 
+    ' The user logs in to the client a moment later (LIn turns True).
+    Private Shared Function LogInSoon() As Threading.Thread
+        Dim login As New Threading.Thread(Sub()
+                                              Threading.Thread.Sleep(1500)
+                                              Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("LIn", "True")
+                                          End Sub)
+        login.Start()
+        Return login
+    End Function
+
     Private Shared Function NewMail(ByVal subject As String, ByVal attachment As String) As String
         Dim file As String = Path.Combine(Work, subject & ".msg")
         Using email As New MsgKit.Email(New MsgKit.Sender("billing@example.com", "Billing"), subject)
@@ -106,11 +116,7 @@ Public Class DalviNorTests
         Dim started As String = Path.Combine(Work, "client", "started.txt")
         If IO.File.Exists(started) Then IO.File.Delete(started)
         Key.SetValue("LIn", "False")
-        Dim login As New Threading.Thread(Sub()
-                                              Threading.Thread.Sleep(1500)
-                                              Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("LIn", "True")
-                                          End Sub)
-        login.Start()
+        Dim login As Threading.Thread = LogInSoon()
         Dim file As String = Path.Combine(Work, "Plan.xlsx")
         IO.File.WriteAllText(file, "plan")
         Dim app As New Excel.Application()
@@ -212,11 +218,7 @@ Public Class DalviNorTests
     <Fact>
     Public Sub LoginAskedFor_UserLogsIn_TheLoginCheckSaysSo()
         Key.SetValue("LIn", "False")
-        Dim login As New Threading.Thread(Sub()
-                                              Threading.Thread.Sleep(1500)
-                                              Registry.CurrentUser.OpenSubKey("Software\Melranex\DVSB", True).SetValue("LIn", "True")
-                                          End Sub)
-        login.Start()
+        Dim login As Threading.Thread = LogInSoon()
         Dim check As Reflection.MethodInfo = GetType(DalviNor.Connect).GetMethod("IsLoggedIn", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Assert.True(CBool(check.Invoke(New DalviNor.Connect(), {True})))
         login.Join()
