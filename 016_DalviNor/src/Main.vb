@@ -102,18 +102,18 @@ Module Main
 
     Public Function getMax() As Integer
         Dim max As Integer
-        ' Any exception retries the query, with no delay and no attempt limit.
-        Do While True
+        ' Any exception retries the query, up to three attempts; the third one's exception reaches the caller.
+        For attempt As Integer = 1 To 3
             Try
                 max = CInt(objDBOperation.cmdExecuteScalar("select  max(ruleid)  from rulemaster", False))
                 ' A result of -1 starts numbering at 1; otherwise, for example, 41 gives 42.
                 Return CInt(IIf(max = -1, 1, max + 1))
-            Catch ex1 As Exception
+            Catch ex1 As Exception When attempt < 3
             Finally
                 ' Runs after every attempt, including the successful one.
                 objDBOperation.closeConnection()
             End Try
-        Loop
+        Next
     End Function
     Private Declare Auto Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal procHandle As IntPtr, ByVal min As Int32, ByVal max As Int32) As Boolean
     Public Sub LoadApplicationIcon(ByVal frm As Form)

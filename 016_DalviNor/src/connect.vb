@@ -1819,10 +1819,10 @@ Public Class Connect
                                 strFileName = strFileName & ".msg"
                             End If
                         Else
+                            arrListNote.Add(strFileName)
                             If strFileName.EndsWith(".msg") = False Then
                                 strFileName = strFileName & ".msg"
                             End If
-                            arrListNote.Add(strFileName)
                         End If
 
                         ' The base name is cut by nameLengthProblemSolver and the extension is put
@@ -1845,10 +1845,10 @@ Public Class Connect
                                 strFileName = strFileName & ".msg"
                             End If
                         Else
+                            arrListNote.Add(strFileName)
                             If strFileName.EndsWith(".msg") = False Then
                                 strFileName = strFileName & ".msg"
                             End If
-                            arrListNote.Add(strFileName)
                         End If
 
                         myNoteSafe.SaveAs(nameLengthProblemSolver(strPath & IO.Path.GetFileNameWithoutExtension(strFileName)) & IO.Path.GetExtension(strFileName))
@@ -1870,10 +1870,10 @@ Public Class Connect
                                 strFileName = strFileName & ".msg"
                             End If
                         Else
+                            arrListNote.Add(strFileName)
                             If strFileName.EndsWith(".msg") = False Then
                                 strFileName = strFileName & ".msg"
                             End If
-                            arrListNote.Add(strFileName)
                         End If
                         myTaskSafe.SaveAs(nameLengthProblemSolver(strPath & IO.Path.GetFileNameWithoutExtension(strFileName)) & IO.Path.GetExtension(strFileName))
                         myTaskSafe = Nothing
@@ -1894,10 +1894,10 @@ Public Class Connect
                                 strFileName = strFileName & ".msg"
                             End If
                         Else
+                            arrListNote.Add(strFileName)
                             If strFileName.EndsWith(".msg") = False Then
                                 strFileName = strFileName & ".msg"
                             End If
-                            arrListNote.Add(strFileName)
                         End If
                         myJournalSafe.SaveAs(nameLengthProblemSolver(strPath & IO.Path.GetFileNameWithoutExtension(strFileName)) & IO.Path.GetExtension(strFileName))
                         myJournalSafe = Nothing
@@ -1918,10 +1918,10 @@ Public Class Connect
                                 strFileName = strFileName & ".msg"
                             End If
                         Else
+                            arrListNote.Add(strFileName)
                             If strFileName.EndsWith(".msg") = False Then
                                 strFileName = strFileName & ".msg"
                             End If
-                            arrListNote.Add(strFileName)
                         End If
                         myContactSafe.SaveAs(nameLengthProblemSolver(strPath & IO.Path.GetFileNameWithoutExtension(strFileName)) & IO.Path.GetExtension(strFileName))
                         myContactSafe = Nothing
@@ -1941,10 +1941,10 @@ Public Class Connect
                                 strFileName = strFileName & ".msg"
                             End If
                         Else
+                            arrListNote.Add(strFileName)
                             If strFileName.EndsWith(".msg") = False Then
                                 strFileName = strFileName & ".msg"
                             End If
-                            arrListNote.Add(strFileName)
                         End If
                         myCalendarSafe.SaveAs(nameLengthProblemSolver(strPath & IO.Path.GetFileNameWithoutExtension(strFileName)) & IO.Path.GetExtension(strFileName))
                         myCalendarSafe = Nothing

@@ -124,8 +124,7 @@ Public Class WFExport : Implements IDisposable
                     System.IO.Directory.CreateDirectory(strParentPath)
                     ' Digit 0 exports the file itself plus its CSV row, and any other digit writes
                     ' only the CSV. Flag "T" gives one CSV per file; otherwise rows go to the
-                    ' shared file named in FILENAME. blnColumnName keeps its value from the
-                    ' previous row when isMeta is False.
+                    ' shared file named in FILENAME.
                     If strLoc.ToString.Substring(strLoc.IndexOf("♥") + 1, 1) = 0 Then
                         isMeta = True
                         If strLoc.ToString.Substring(strLoc.LastIndexOf("♥") + 1) = "T" Then
@@ -135,6 +134,7 @@ Public Class WFExport : Implements IDisposable
                         End If
                     Else
                         isMeta = False
+                        blnColumnName = (strLoc.ToString.Substring(strLoc.LastIndexOf("♥") + 1) = "T")
                     End If
                     ' Every id is looked up, but only ids starting with "FL" are exported; other
                     ' ids leave blnExportedSuccessfully as it was.

@@ -161,6 +161,17 @@ Public Class DalviNorTests
             "DELETE FROM OUTLOOKUSERMASTER WHERE USERNAME = 'Rule Tester'")
     End Sub
 
+    ' The next rule number with the database out of reach: the failure reaches the caller after a
+    ' few attempts instead of the query being tried again without end.
+    <Fact>
+    Public Sub NextRuleNumber_DatabaseOutOfReach_FailsInsteadOfHanging()
+        Dim main As Type = GetType(DalviNor.Connect).Assembly.GetType("DalviNor.Main")
+        main.GetField("objDBOperation").SetValue(Nothing, New DBOperation.clsDBOperation("Server=localhost;Database=NoSuchDatabase;User=SYSDBA;Password=" & Pwd))
+        Dim ask As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub() main.GetMethod("getMax").Invoke(Nothing, Nothing))
+        Assert.Same(ask, Threading.Tasks.Task.WhenAny(ask, Threading.Tasks.Task.Delay(30000)).Result)
+        Assert.True(ask.IsFaulted)
+    End Sub
+
     ' Save Items on the selected mail checks for the client (user32 through stubs/User32:
     ' no client window here, so it is started with "A"), opens the vault picker and saves the mail
     ' as a file for the client to file, then hands it over.
@@ -179,6 +190,22 @@ Public Class DalviNorTests
         Assert.Equal("A", IO.File.ReadAllText(Path.Combine(Work, "client", "started.txt")).Trim())
         Dim saved As String = Directory.GetDirectories(Path.GetTempPath()).Select(Function(d) Path.Combine(d, "outlook", "Minutes of May.msg")).Single(AddressOf IO.File.Exists)
         Assert.True(New FileInfo(saved).Length > 0)
+    End Sub
+
+    ' Save Items on two selected mails with the same subject saves both, the second under a
+    ' numbered name.
+    <Fact>
+    Public Sub SaveItems_TwoMailsWithTheSameSubject_AreBothSaved()
+        Dim store As String = Path.Combine(Work, "Store")
+        If Directory.Exists(store) Then Directory.Delete(store, True)
+        Dim app As New Outlook.Application(store, "Rule Tester", "rule.tester@example.com")
+        Connect(app)
+        app.ActiveExplorer().AddToSelection(app.Deliver(NewMail("Weekly report", "week1.pdf")))
+        app.ActiveExplorer().AddToSelection(app.Deliver(NewMail("Weekly report", "week2.pdf")))
+        Dim menu As Microsoft.Office.Core.CommandBarPopup = app.ActiveExplorer().CommandBars.FindControl(Id:=30002)
+        CType(menu.Controls("ZenriMex"), Microsoft.Office.Core.CommandBarPopup).Controls.Cast(Of Microsoft.Office.Core.CommandBarControl)().First(Function(c) c.Caption = "Save &Items").Execute()
+        Dim folder As String = Directory.GetDirectories(Path.GetTempPath()).Select(Function(d) Path.Combine(d, "outlook")).Single(Function(d) IO.File.Exists(Path.Combine(d, "Weekly report.msg")))
+        Assert.True(IO.File.Exists(Path.Combine(folder, "Weekly report2.msg")))
     End Sub
 
     ' Outlook's options, opened with the add-in connected, show the add-in's page; each of

@@ -133,4 +133,25 @@ Public Class WFEmailServiceTests
         Assert.Equal("filepath,name,id,description,owner,created,modified,path", csv(0))
         Assert.StartsWith("""" & folder & "\figures.txt"",""figures.txt"",""FL00000096"",""Q3""", csv(1))
     End Sub
+
+    ' A CSV-only queue row (digit 1, no "T": the shared CSV) after a row that asked for one CSV
+    ' per file writes its row into its own shared CSV.
+    <Fact>
+    Public Sub ExportJobCsvOnlyRowKeepsItsOwnCsvChoice()
+        Dim folder = Path.Combine(Path.GetTempPath(), "wfexport-" & Guid.NewGuid.ToString("N"))
+        Sql("DELETE FROM WFEXPORT WHERE DOCGUID STARTING WITH 'WFEXPORT-TEST'", "DELETE FROM CONTAINER WHERE FILEID='FL00000096'")
+        Using objDB = TestDB()
+            objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FILEDESC, OWNERID, INDEXFLG, DOCUMENT) VALUES ('FL00000096', 'figures.txt', 'Q3', 'UR0001', 'Y', @DOC)",
+                                     New ArrayList From {"@DOC"}, New ArrayList From {Text.Encoding.UTF8.GetBytes("Quarterly figures")})
+            objDB.cmdExecuteNonQuery("INSERT INTO WFEXPORT (DOCGUID, FILENAME, EXPORTLOCATION, DOCIDS) VALUES ('WFEXPORT-TEST', 'export.csv', @LOC, 'FL00000096')",
+                                     New ArrayList From {"@LOC"}, New ArrayList From {Path.Combine(folder, "files") & "♥0♥T"})
+            objDB.cmdExecuteNonQuery("INSERT INTO WFEXPORT (DOCGUID, FILENAME, EXPORTLOCATION, DOCIDS) VALUES ('WFEXPORT-TEST2', 'export.csv', @LOC, 'FL00000096')",
+                                     New ArrayList From {"@LOC"}, New ArrayList From {Path.Combine(folder, "csv") & "♥1♥F"})
+        End Using
+        Using smtp As New SmtpListener()
+            RunService(smtp, Function() CInt(Scalar("SELECT COUNT(*) FROM WFEXPORT WHERE DOCGUID STARTING WITH 'WFEXPORT-TEST'")) = 0)
+        End Using
+        Assert.True(File.Exists(Path.Combine(folder, "files", "figures.txt.csv")))
+        Assert.Equal({"export.csv"}, Directory.GetFiles(Path.Combine(folder, "csv")).Select(AddressOf Path.GetFileName))
+    End Sub
 End Class

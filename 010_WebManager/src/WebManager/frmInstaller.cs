@@ -702,6 +702,7 @@ namespace WebManager
                             Program.WriteLog("The specified path already exists.");
                             return;
                         }
+                        throw;
                     }
                 }
                 // Folder rights are granted only after one of the two publish branches has run.
