@@ -319,7 +319,7 @@ Partial Public Class frmBackupRestore
                 ' copied. The expected size is the current DVSB.fdb length.
                 Backup.BackupFiles.Add(New FirebirdSql.Data.Services.FbBackupFile(LocalPath(IO.Path.GetTempPath & "\DVSB.gbk"), (FileLen(IO.Path.GetDirectoryName(strDocsLocation) & "\Tab\DVSB.fdb"))))
                 Backup.Execute()
-                File.Copy(IO.Path.GetTempPath & "DVSB.gbk", strBackupSubDirectory & "\DVSB.gbk")
+                File.Copy(IO.Path.GetTempPath & "DVSB.gbk", strBackupSubDirectory & "\DVSB.gbk", True)
                 Application.DoEvents()
                 ' A failed temp delete is ignored because the copy already exists.
                 Try

@@ -496,13 +496,9 @@ Partial Public Class frmBackupRestore
 
                 Catch ex As Exception
 
-                    ' Errors on a single archive are skipped without logging so the remaining
-                    ' archives still extract. Only a thread abort stops the restore.
-                    If TypeOf ex Is System.Threading.ThreadAbortException Then
-
-                        Throw ex
-
-                    End If
+                    ' An archive that cannot be read stops the restore, as a thread abort does:
+                    ' the Catch below logs it, and the restore reports its failure.
+                    Throw ex
 
                 End Try
             Next
@@ -537,11 +533,8 @@ Partial Public Class frmBackupRestore
 
                 Catch ex As Exception
 
-                    If TypeOf ex Is System.Threading.ThreadAbortException Then
-
-                        Throw ex
-
-                    End If
+                    ' As for the documents, an archive that cannot be read stops the restore.
+                    Throw ex
 
                 End Try
             Next

@@ -53,7 +53,8 @@ Partial Public Class frmBackupRestore
     ''' <summary>
     ''' Returns 0 when the archive drive already has more free space than the backup needs, and
     ''' allows a safe-point copy. Returns 1 when there is only enough once the current archive
-    ''' folder's space is counted, so no safe point is made. Returns 2 when even that is too little.
+    ''' folder's space is counted, so no safe point is made. Returns 2 when even that is too little,
+    ''' or when the backup's configuration or the disk cannot be read.
     ''' </summary>
     Public Function restoreCheck(ByVal LocalRestore As Boolean) As Int16
         Try
@@ -105,6 +106,7 @@ Partial Public Class frmBackupRestore
             If Show_Error Then
                 MessageBox.Show(ex.ToString)
             End If
+            Return 2
         End Try
     End Function
 
@@ -438,14 +440,15 @@ Partial Public Class frmBackupRestore
             MCDBurner.SetDeviceSpeed(CInt(Val(cmbSpeed.Text)), CInt(Val(cmbSpeed.Text)))
 
             ' SplitsBurnOnDisk is a String used as a number. At "0" the backup is not split and
-            ' names stay as they are. At "1" the suffix "1" is appended to both name and folder.
+            ' names stay as they are. At "1" the suffix "1" is appended to both name and folder, once:
+            ' a call again for the same disc (another disc put in) finds it there already.
             ' Later values replace a suffix of the same length, e.g. "Backup1" with "2" becomes
             ' "Backup2".
             If CDbl(SplitsBurnOnDisk) > 0 Then
                 If CDbl(SplitsBurnOnDisk) > 1 Then
                     strBackupFileName = strBackupFileName.Substring(0, strBackupFileName.Length - SplitsBurnOnDisk.ToString.Length) & SplitsBurnOnDisk
                     strBackupSubDirectory = strBackupSubDirectory.Substring(0, strBackupSubDirectory.Length - SplitsBurnOnDisk.ToString.Length) & SplitsBurnOnDisk
-                Else
+                ElseIf strBackupFileName = txtMediaBackupFileName.Text Then
                     strBackupFileName = strBackupFileName & SplitsBurnOnDisk
                     strBackupSubDirectory = strBackupSubDirectory & SplitsBurnOnDisk
                 End If

@@ -496,7 +496,16 @@ Partial Public Class frmBackupRestore
         Try
             cmbSpeed.Properties.Items.Clear()
             If cmbBackupDevice.SelectedIndex >= 0 And blnMediaChanged = False Then
-                MCDBurner.SelectDevice(cmbBackupDevice.SelectedIndex)
+                ' The entry's device is found as rbtnDiskType_SelectedIndexChanged filled the list:
+                ' every device for CD, only the DVD devices for DVD.
+                Dim intEntry As Int16 = -1
+                For i As Int16 = 0 To MCDBurner.DeviceCount - 1
+                    If rbtnDiskType.SelectedIndex = 0 OrElse InStr(MCDBurner.DeviceName(i), "DVD", CompareMethod.Text) > 0 Then intEntry += 1
+                    If intEntry = cmbBackupDevice.SelectedIndex Then
+                        MCDBurner.SelectDevice(i)
+                        Exit For
+                    End If
+                Next
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)
@@ -531,15 +540,16 @@ Partial Public Class frmBackupRestore
     End Sub
     ''' <summary>
     ''' The guard service is stopped before the indexer, and start_indexing brings them back in the
-    ''' reverse order. A service in a pending state is left alone. Each wait polls every 100 ms with
-    ''' no timeout, and Refresh is needed because ServiceController caches Status.
+    ''' reverse order. A service in a pending state is left alone. Each wait polls every 100 ms for
+    ''' at most 30 seconds, and Refresh is needed because ServiceController caches Status.
     ''' </summary>
     Private Sub stop_indexing()
         Try
             docsGuard.Refresh()
             If docsGuard.Status = ServiceControllerStatus.Running Then
                 docsGuard.Stop()
-                While docsGuard.Status <> ServiceControllerStatus.Stopped
+                Dim dtWaitUntil As Date = Now.AddSeconds(30)
+                While docsGuard.Status <> ServiceControllerStatus.Stopped AndAlso Now < dtWaitUntil
                     Threading.Thread.Sleep(100)
                     docsGuard.Refresh()
                 End While
@@ -547,7 +557,8 @@ Partial Public Class frmBackupRestore
             docsIndexer.Refresh()
             If docsIndexer.Status = ServiceControllerStatus.Running Then
                 docsIndexer.Stop()
-                While docsIndexer.Status <> ServiceControllerStatus.Stopped
+                Dim dtWaitUntil As Date = Now.AddSeconds(30)
+                While docsIndexer.Status <> ServiceControllerStatus.Stopped AndAlso Now < dtWaitUntil
                     Threading.Thread.Sleep(100)
                     docsIndexer.Refresh()
                 End While
@@ -570,7 +581,8 @@ Partial Public Class frmBackupRestore
             docsIndexer.Refresh()
             If docsIndexer.Status = ServiceControllerStatus.Stopped Then
                 docsIndexer.Start()
-                While docsIndexer.Status <> ServiceControllerStatus.Running
+                Dim dtWaitUntil As Date = Now.AddSeconds(30)
+                While docsIndexer.Status <> ServiceControllerStatus.Running AndAlso Now < dtWaitUntil
                     Threading.Thread.Sleep(100)
                     docsIndexer.Refresh()
                 End While
@@ -578,7 +590,8 @@ Partial Public Class frmBackupRestore
             docsGuard.Refresh()
             If docsGuard.Status = ServiceControllerStatus.Stopped Then
                 docsGuard.Start()
-                While docsGuard.Status <> ServiceControllerStatus.Running
+                Dim dtWaitUntil As Date = Now.AddSeconds(30)
+                While docsGuard.Status <> ServiceControllerStatus.Running AndAlso Now < dtWaitUntil
                     Threading.Thread.Sleep(100)
                     docsGuard.Refresh()
                 End While

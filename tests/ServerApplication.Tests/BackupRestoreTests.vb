@@ -142,10 +142,57 @@ Public Class BackupRestoreTests
         Assert.Equal("added later", IO.File.ReadAllText(IO.Path.Combine(strData, "Docs", "FD001", "b.txt")))
     End Sub
 
-    ' An incremental backup run again in the same minute goes into the folder of the first one,
-    ' whose index zip is there already: it completes all the same.
+    ' A full backup to the Backups folder as "Test Backup".
+    Private Sub FullBackup()
+        Using frm As frmServer = StartConsole(strData, strDb, {"Admin@2026"})
+            OpenPage(frm, "BR")
+            Handling(AddressOf frm.btnFullbackup.PerformClick,
+                     Sub(f) RunWizard(f, Sub(w)
+                                             w.cmdNext.PerformClick()
+                                             w.txtBackupLocation.Text = IO.Path.Combine(strRoot, "Backups")
+                                             w.txtLocalBackupFileName.Text = "Test Backup"
+                                             w.cmdNext.PerformClick()
+                                         End Sub))
+        End Using
+    End Sub
+
+    ' A document's or the index's archive in the backup damaged since: the restore says it failed.
+    <Theory>
+    <InlineData("Docs")>
+    <InlineData("Idx Data")>
+    Public Sub RestoreOfADamagedArchiveFails(ByVal strFolder As String)
+        IO.File.WriteAllText(IO.Path.Combine(strData, "Idx Data", "segments"), "index")
+        FullBackup()
+        Dim strSep As String = IO.Path.DirectorySeparatorChar
+        IO.File.WriteAllText(IO.Directory.GetFiles(IO.Path.Combine(strRoot, "Backups"), "*.zip", IO.SearchOption.AllDirectories).Single(Function(s) s.Contains(strSep & strFolder & strSep)), "damaged")
+        LoseDatabase()
+        Assert.Equal("Restore failed due to errors.", Restore(Sub(w)
+                                                                   w.cmbBackupIncrements.SelectedIndex = 0
+                                                                   w.cmdNext.PerformClick()
+                                                               End Sub))
+    End Sub
+
+    ' The backup's configuration file gone after its entry was picked: its space can't be checked,
+    ' so the restore doesn't start.
     <Fact>
-    Public Sub IncrementalBackupRunAgainIntoItsFolderCompletes()
+    Public Sub RestoreDoesNotStartWhenItsSpaceCannotBeChecked()
+        FullBackup()
+        LoseDatabase()
+        Restore(Sub(w)
+                    w.cmbBackupIncrements.SelectedIndex = 0
+                    IO.File.Delete(IO.Path.Combine(strRoot, "Backups", "Test Backup", "DVbackconf.dvf"))
+                    w.cmdNext.PerformClick()
+                End Sub)
+        Assert.False(IO.File.Exists(strDb))
+    End Sub
+
+    ' An incremental backup run again in the same minute goes into the folder of the first one,
+    ' whose index zip and database backup are there already: it completes all the same, also when
+    ' the set is named as on a network share (its UNC form, which names the same folder here).
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub IncrementalBackupRunAgainIntoItsFolderCompletes(ByVal blnNetwork As Boolean)
         IO.File.WriteAllText(IO.Path.Combine(strData, "Idx Data", "segments"), "index")
         Dim lstMessages As New List(Of String)
         Using frm As frmServer = StartConsole(strData, strDb, {"Admin@2026"})
@@ -168,6 +215,7 @@ Public Class BackupRestoreTests
                                                                          w.cmdNext.PerformClick()
                                                                          Choose(w.rbtnFullIncremental, 1)
                                                                          w.cmdBrowse.PerformClick()
+                                                                         If blnNetwork Then w.txtBackupLocation.Text = "\" & w.txtBackupLocation.Text.Replace("/", "\")
                                                                          w.cmdNext.PerformClick()
                                                                      End Sub, IO.Path.Combine(strRoot, "Backups", "Test Backup", "DVbackconf.dvf"))
                              If strMessage IsNot Nothing Then lstMessages.Add(strMessage)
