@@ -55,18 +55,18 @@ Partial Public Class frmAddFileFolder
                 Exit Sub
             End If
 
-            'If duplicate name then show message and put old name in the node.
-            If DuplicateName(e.Node.ParentNode, e.Node) = True Then
-                DevExpress.XtraEditors.XtraMessageBox.Show(Message("Imp1"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                e.Node.Item("NAME") = oldVal
-                Exit Sub
-            End If
-
             ' A changed or dropped extension is never accepted; the old one is appended instead,
             ' e.g. old "a.pdf" and new "b" give "b.pdf", and new "b.txt" gives "b.txt.pdf".
             If IO.Path.GetExtension(strNewName) <> IO.Path.GetExtension(oldVal) Then
                 e.Node.Item("NAME") = strNewName + IO.Path.GetExtension(oldVal)
                 strNewName = e.Node.Item("NAME")
+            End If
+
+            'If duplicate name then show message and put old name in the node.
+            If DuplicateName(e.Node.ParentNode, e.Node) = True Then
+                DevExpress.XtraEditors.XtraMessageBox.Show(Message("Imp1"), strDVTitleClient, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                e.Node.Item("NAME") = oldVal
+                Exit Sub
             End If
 
             ' SOURCE rows and DIR values are kept in step only while blnNameUpdated is False.
@@ -240,10 +240,10 @@ Partial Public Class frmAddFileFolder
         Try
 
             For intI As Integer = 0 To trvAdd.Selection.Count - 1 Step 1
-                ' The path is escaped before "%" is appended so that only the trailing wildcard
+                ' The path is escaped before "\%" is appended so that only the trailing wildcard
                 ' stays active, and quotes are doubled for the filter string; this matches the
-                ' selected row and every row whose PATH starts with it.
-                Dim drSelRwsSub As DataRow() = dsTree.Tables("SOURCE").Select("PATH LIKE '" & Replace(insertEscChar(trvAdd.Selection.Item(intI).GetValue("PATH").ToString) & "%", "'", "''") & "'")
+                ' selected row and every row under it.
+                Dim drSelRwsSub As DataRow() = dsTree.Tables("SOURCE").Select("PATH = '" & Replace(trvAdd.Selection.Item(intI).GetValue("PATH").ToString, "'", "''") & "' OR PATH LIKE '" & Replace(insertEscChar(trvAdd.Selection.Item(intI).GetValue("PATH").ToString.TrimEnd("\"c)) & "\%", "'", "''") & "'")
                 Dim blnupdateSourceTable As Boolean = False
                 ' Node NAME and DIR are copied back from the rows only when blnupdateSourceTable
                 ' is True after the call.
@@ -400,7 +400,7 @@ Partial Public Class frmAddFileFolder
             For intK As Integer = 0 To arrSelProfilePath.Count - 1 Step 1
                 ' The LIKE prefix match also removes every row under a selected folder, so the
                 ' counters drop by the whole subtree.
-                drSelRwsSub = dsTree.Tables("SOURCE").Select("PATH LIKE '" & Replace(insertEscChar(arrSelProfilePath(intK).ToString) & "%", "'", "''") & "'")
+                drSelRwsSub = dsTree.Tables("SOURCE").Select("PATH = '" & Replace(arrSelProfilePath(intK).ToString, "'", "''") & "' OR PATH LIKE '" & Replace(insertEscChar(arrSelProfilePath(intK).ToString.TrimEnd("\"c)) & "\%", "'", "''") & "'")
                 If drSelRwsSub.Count > 0 Then
                     For Each dr As DataRow In drSelRwsSub
                         ' "DF" and "FF" rows count as files; every other FILEFOLDER value counts

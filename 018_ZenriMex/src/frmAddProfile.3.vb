@@ -203,9 +203,9 @@ Partial Public Class frmAddProfile
                     ' it keeps whatever value dtProp already had.
                     dtProp.Rows(l)("EXTERNALID") = ""
                     For h = 0 To dt_exttable.Rows.Count - 1
-                        ' This is a text containment test on the PROPERTYIDS string, and the first
-                        ' matching dependency row wins because of Exit For.
-                        If (dt_exttable.Rows(h)("PROPERTYIDS").ToString.Contains(dtProp.Rows(l)("PROPERTYID").ToString) And dt_exttable.Rows(h)("INDEXRELATION").ToString = "True") Then
+                        ' This matches whole entries of the comma-separated PROPERTYIDS, and the
+                        ' first matching dependency row wins because of Exit For.
+                        If (("," & dt_exttable.Rows(h)("PROPERTYIDS").ToString & ",").Contains("," & dtProp.Rows(l)("PROPERTYID").ToString & ",") And dt_exttable.Rows(h)("INDEXRELATION").ToString = "True") Then
 
                             dtProp.Rows(l)("EXTERNALID") = dt_exttable.Rows(h)("ID").ToString
                             dtProp.Rows(l)("DEPENDSON") = dt_exttable.Rows(h)("DEPENDENTON").ToString

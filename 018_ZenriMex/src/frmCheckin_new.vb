@@ -780,7 +780,9 @@ Public Class frmCheckin_new
                                         Else
                                             drCheckin("NOTIFYUSERLIST") = CheckIn_NotifyUserList
                                         End If
-                                        CheckinParam.CHECKIN(drCheckin, blnScancheckin, -1, blnEditInMelranex, IIf(chkSaveAs.Checked = True, CLSCHECKINCHECKOUT.VersionSaveAs.PDF, CLSCHECKINCHECKOUT.VersionSaveAs.KeepOriginal))
+                                        If CheckinParam.CHECKIN(drCheckin, blnScancheckin, -1, blnEditInMelranex, IIf(chkSaveAs.Checked = True, CLSCHECKINCHECKOUT.VersionSaveAs.PDF, CLSCHECKINCHECKOUT.VersionSaveAs.KeepOriginal)) = False Then
+                                            Return False
+                                        End If
                                     End If
                                 Else
                                     blnCheckRights = False
@@ -844,7 +846,7 @@ Public Class frmCheckin_new
                             Name = strPath
                             Name = Name.ToString.Substring(Name.LastIndexOf("\") + 1)
                             If vSEID.ToString IsNot Nothing Then
-                                strSEID = strSEID
+                                strSEID = vSEID
                                 strOWNERID = vOWNERID
                             Else
                                 strSEID = Nothing

@@ -10,7 +10,7 @@ Public Class frmTempForm
     Dim blnRollback As Boolean
     Dim dtSMTPsetting As DataTable
     Dim RepoPict As New DevExpress.XtraEditors.Repository.RepositoryItemPictureEdit
-    Dim profcont As ProfileProperty.ProfileProperty
+    Dim profcont As New ProfileProperty.ProfileProperty
     Private DSUSER As New DataSet
 
 
@@ -531,13 +531,12 @@ Public Class frmTempForm
 
     End Sub
     Private Sub SimpleButton13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButton13.Click
-        ' profcont is Nothing until btnProfprop has been clicked, and this call has no handler
-        ' around it.
+        ' Until btnProfprop has been clicked, profcont is not on the form and has nothing to cancel.
         profcont.Cancel_prop()
     End Sub
 
     Private Sub SimpleButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButton12.Click
-        ' This also needs btnProfprop to have been clicked first.
+        ' Until btnProfprop has been clicked, profcont has no object, so nothing is saved.
         profcont.save_Property(False)
     End Sub
 
@@ -546,7 +545,7 @@ Public Class frmTempForm
     End Sub
 
     Private Sub SimpleButton14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButton14.Click
-        ' This also needs btnProfprop to have been clicked first.
+        ' Until btnProfprop has been clicked, profcont is not on the form, so this shows nothing.
         profcont.Show_lkpProfile = True
     End Sub
     Private Sub chkAlertResetPwd_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAlertResetPwd.CheckedChanged

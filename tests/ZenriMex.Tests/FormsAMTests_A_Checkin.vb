@@ -54,4 +54,34 @@ Public Class FormsAMTests_A_Checkin
             ZenriMex.MainModule.objMain = objMainSaved
         End Try
     End Sub
+
+    <Fact>
+    Public Sub AFailedCheckInIsNotReportedAsDone()
+        Start()
+        Dim objMainSaved As ZenriMex.frmMain = ZenriMex.MainModule.objMain
+        ZenriMex.MainModule.objMain = Nothing
+        Try
+            Dim strCabName As String = Unique("Terms")
+            Dim strCab As String = NewCabinet(strCabName)
+            Dim strId As String = "FL" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpperInvariant
+            Exec("INSERT INTO CONTAINER (FILEID, FILENAME, FOLDERID, FILESIZE, OWNERID, VERSIONS, VERSIONNOTE, DOCUMENT, DOCUMENTTYPE, FILEDELETEFLAG, CHECKOUTFLG, SECURITYID) " &
+                 "SELECT @I, 'terms.txt', FOLDERID, 8, 'UR0001', 1, 'first', @D, 0, 'N', 0, SECURITYID FROM FOLDERSTRUCTURE WHERE FOLDERID = @F",
+                 "I", strId, "D", Text.Encoding.ASCII.GetBytes("terms v1"), "F", strCab)
+            Dim dt As New DataTable
+            For Each c As String In {"ID", "NAME", "SEID", "OWNERID"} : dt.Columns.Add(c) : Next
+            Dim co As New ZenriMex.CLSCHECKINCHECKOUT(False)
+            co.SETCHECKOUTPARAMETER(False, False, False)
+            Assert.True(co.CHECKOUT(dt.Rows.Add(strId, "terms.txt")))
+            ' (the local copy is gone, so the check-in fails)
+            File.Delete(CStr(ZenriMex.MainModule.objUserDefaults.GetTagCodeValue(MelranexBL.MelranexUserSettings.UserSettings.UserProperty.CHECKOUTPATH)) & strCabName & "\terms.txt")
+
+            OnDialog("frmCheckin_new") = Sub(f) f.BeginInvoke(Sub() CType(f, ZenriMex.frmCheckin_new).btnOk.PerformClick())
+            Using frm As New ZenriMex.frmCheckin_new(strId, ZenriMex.frmCheckin_new.OpenMode.Addins, "", "")
+                Assert.Equal(DialogResult.Cancel, frm.ShowDialog())
+            End Using
+            Assert.Equal({ZenriMex.MainModule.Message("A164")}, Messages)
+        Finally
+            ZenriMex.MainModule.objMain = objMainSaved
+        End Try
+    End Sub
 End Class
