@@ -126,7 +126,7 @@ Partial Public Class clsFile
                                     ' unless check-outs go to a server location.
                                     If arrPathParts(1).ToUpper(Cl_En).EndsWith(".PDF") AndAlso CBool(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.lockpdfonFileOpen, Nothing)) = True And objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.FileCheckoutMode, Nothing) <> UserSettings.FileCheckoutMode.CheckoutToServerLocation Then
 
-                                        EditInMelranex(strFileID, objMain.gvActiveView.GetFocusedRowCellValue(objMain.gvActiveView.Columns("NAME")).ToString, strSEID, strOwnerid, objMain.trvExplorer.FocusedNode("PATH").ToString)
+                                        EditInMelranex(strFileID, Path.GetFileName(arrPathParts(1)), strSEID, strOwnerid, objMain.trvExplorer.FocusedNode("PATH").ToString)
                                         Continue For
                                     Else
                                         Dim strcheckoutpath = CStr(objUserDefaults.GetTagCodeValue(UserSettings.UserProperty.Checkoutpath, Nothing))
@@ -319,9 +319,10 @@ Partial Public Class clsFile
                         Return True
                     End If
                 ElseIf Mid(strFileID, 1, 2) = "WF" Then
-                    ' The WF path is taken from the focused row. The file is downloaded under a WF
-                    ' subfolder and started by the shell with no audit entry.
-                    strFileName = "WF\" & objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, "PATH")
+                    ' The WF path is taken from the item's own row (the focused row for IDs passed
+                    ' in). The file is downloaded under a WF subfolder and started by the shell with
+                    ' no audit entry.
+                    strFileName = "WF\" & objMain.gvActiveView.GetRowCellValue(If(arrfileids Is Nothing AndAlso ViewAddins = "", CInt(aryFileIDs(k)), objMain.gvActiveView.FocusedRowHandle), "PATH")
                     If File.Exists(strDownloadPath.ToString() & "\" & strFileName.ToString()) Then
                         File.SetAttributes(strDownloadPath.ToString() & "\" & strFileName.ToString(), FileAttributes.Normal)
                         Try
@@ -358,7 +359,7 @@ Partial Public Class clsFile
                         ' access date is stamped.
                         Dim Nodes As DevExpress.XtraTreeList.Nodes.TreeListNode
                         Nodes = objMain.trvExplorer.FocusedNode
-                        Dim ownerPath As String = CType(objMain.gvActiveView.GetRowCellValue(objMain.gvActiveView.FocusedRowHandle, objMain.gvActiveView.Columns("PATH")), String)
+                        Dim ownerPath As String = CType(objMain.gvActiveView.GetRowCellValue(If(arrfileids Is Nothing AndAlso ViewAddins = "", CInt(aryFileIDs(k)), objMain.gvActiveView.FocusedRowHandle), objMain.gvActiveView.Columns("PATH")), String)
                         FolderOpenByPath(Nodes, ownerPath)
                         objDB.cmdExecuteNonQuery("UPDATE FOLDERSTRUCTURE SET FOLDERACCESSEDDATE =GETDATE() WHERE FOLDERID ='" & strFileID.Replace("'", "''") & "'", Nothing, Nothing, Nothing, Nothing)
                     End If

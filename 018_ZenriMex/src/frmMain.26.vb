@@ -54,7 +54,7 @@ Partial Public Class frmMain
                     Dim strFolderID = arrFileNames(0).ToString().Split("\").Last().ToString()
                     ' OrElse stops at the first right that passes. Admins never reach the database
                     ' queries, and owners are only looked up when the CHANGESECURITY check fails.
-                    If ISADMIN OrElse FileFolderRight((strFolderID), MainModule.RIGHT.CHANGESECURITY, strUserId) OrElse objDB.cmdExecuteScalar("SELECT DBO.GET_OWNER('" & strFileName.Replace("'", "''") & "')") = strUserId Then
+                    If ISADMIN OrElse FileFolderRight((strFolderID), MainModule.RIGHT.CHANGESECURITY, strUserId) OrElse objDB.cmdExecuteScalar("SELECT DBO.GET_OWNER('" & strFolderID.Replace("'", "''") & "')") = strUserId Then
                         ' If this item already has a share whose ID starts with "SS", that share
                         ' is opened for editing instead of creating a second one.
                         Dim pFileFolderId As String = objDB.cmdExecuteScalar("SELECT SHAREDSPACEID FROM SHARED_SPACE WHERE FILEFOLDERID='" & (arrFileNames(0).ToString().Split("\").Last()).ToString().Replace("'", "''") & "'").ToString()

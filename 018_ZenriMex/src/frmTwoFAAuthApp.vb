@@ -35,11 +35,12 @@ Public Class frmTwoFAAuthApp
             Dim ts As New TwoFA
 
             If ts.SaveTwoFA(secret, userid) Then
+                DialogResult = DialogResult.OK
                 ' Looks through slots _rdev0 to _rdev9. Only the first entry whose decrypted value
                 ' starts with userid is deleted.
                 For index As Short = 0 To 9
-                    ' If the key is missing, the exception is logged. The dialog then stays open
-                    ' even though SaveTwoFA already succeeded.
+                    ' If the key is missing, the exception is logged. The dialog still closes
+                    ' with OK, as SaveTwoFA already succeeded.
                     If Registry.CurrentUser.OpenSubKey("SOFTWARE\MELRANEX\DVSB", False).[GetValue]("_rdev" & index) IsNot Nothing Then
                         Dim ar As String = Registry.CurrentUser.OpenSubKey("SOFTWARE\MELRANEX\DVSB", False).[GetValue]("_rdev" & index)
 
@@ -55,7 +56,6 @@ Public Class frmTwoFAAuthApp
 
 
                 Next
-                DialogResult = DialogResult.OK
             End If
         Catch ex As Exception
             WriteLogError(ModMain.LogLocation.Client, ex)

@@ -240,7 +240,7 @@ Partial Public Class frmWatchFolderFiling
                 Dim objError As New frmErrorFileList(Ds.Tables(0), True)
                 objError.TopMost = True
                 objError.ShowDialog()
-                btnFilling.Enabled = False
+                btnFilling.Enabled = True
                 Exit Sub
             End If
 
@@ -291,7 +291,11 @@ Partial Public Class frmWatchFolderFiling
 
 
                 Else
-                    alll_File_Folder(0) = 1
+                    For Each selRowHandle As Integer In gvFiledata.GetSelectedRows
+                        If Not IsDBNull(gvFiledata.GetRowCellValue(selRowHandle, "PATH")) Then
+                            alll_File_Folder.Add(String.Format("{0}♠{1}", gvFiledata.GetRowCellValue(selRowHandle, "PATH"), gvFiledata.GetRowCellValue(selRowHandle, "ID")))
+                        End If
+                    Next
                 End If
 
                 ' One import runs per distinct FOLDERPATH in FILEDETAILS.

@@ -33,4 +33,31 @@ Public Class FormsNZ_TwoFATests
             Exec("UPDATE USERMASTER SET TWOFACODE = NULL WHERE USERID = 'UR0001'")
         End Try
     End Sub
+
+    ' A registry slot that cannot be read (binary) after the save: the dialog still closes with OK.
+    <Fact>
+    Public Sub AppSavedClosesWithOKThoughASlotCannotBeRead()
+        Start()
+        Dim app As New TwoFactorAuthNet.TwoFactorAuth("Melranex")
+        Dim strSlot As String = Nothing
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\MELRANEX\DVSB")
+            strSlot = Enumerable.Range(0, 10).Select(Function(i) "_rdev" & i).First(Function(n) key.GetValue(n) Is Nothing)
+            key.SetValue(strSlot, New Byte() {1, 2, 3}, Microsoft.Win32.RegistryValueKind.Binary)
+        End Using
+        Try
+            Using frm As New ZenriMex.frmTwoFAAuthApp("UR0001")
+                frm.Show()
+                frm.txtCode.Text = app.GetCode(frm.lblQRCODE.Text.Replace("-", ""))
+                frm.btnverify.PerformClick()
+                frm.btnSave.PerformClick()
+                Assert.NotEqual("", Scalar("SELECT TWOFACODE FROM USERMASTER WHERE USERID = 'UR0001'"))
+                Assert.Equal(DialogResult.OK, frm.DialogResult)
+            End Using
+        Finally
+            Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\MELRANEX\DVSB")
+                key.DeleteValue(strSlot, False)
+            End Using
+            Exec("UPDATE USERMASTER SET TWOFACODE = NULL WHERE USERID = 'UR0001'")
+        End Try
+    End Sub
 End Class

@@ -75,6 +75,44 @@ Public Class FormsNZ_WF_WatchFolderFiling
         End Using
     End Sub
 
+    ' A local watch folder's document clicked in the list, then a key pressed in the watch folder
+    ' tree (Right), the cabinet chosen and File pressed: the selected document is filed.
+    <Fact>
+    Public Sub LocalWatchFolderDocumentIsFiledWithoutAClickInTheList()
+        Using w As New MainBWindow("Filing area")
+            Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "wf" & Guid.NewGuid.ToString("N"))
+            IO.Directory.CreateDirectory(strDir)
+            Dim strName As String = Unique("Memo").Replace(" ", "_") & ".txt"
+            IO.File.WriteAllText(IO.Path.Combine(strDir, strName), "memo text")
+            Dim strWF As String = (800000000 + New Random().Next(99999999)).ToString
+            Exec("INSERT INTO WATCHFOLDER (WFID, FOLDERNAME, FOLDERPATH, INCLUDESUBFOL, USERID, COMPUTERNAME, LOCAL_GLOBALWATCHFOLDER, KEEPORIGINALDATE, DELETEFROMSOURCE) " &
+                 "VALUES (@W, @N, @P, 0, 'UR0001', @C, 0, 0, 1)", "W", strWF, "N", Unique("Scans"), "P", strDir, "C", ZenriMex.MainModule.strComputerName)
+            w.Frm.tbtnFillingArea.PerformClick()
+            Dim frm As ZenriMex.frmWatchFolderFiling = Application.OpenForms.OfType(Of ZenriMex.frmWatchFolderFiling).Single
+            Try
+                Dim root As DevExpress.XtraTreeList.Nodes.TreeListNode = frm.trvWF.Nodes(0)
+                root.Expanded = True
+                Dim node As DevExpress.XtraTreeList.Nodes.TreeListNode = root.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Single(Function(n) CStr(n.Tag) = strWF)
+                frm.trvWF.SetFocusedNode(node)
+                Raise(frm.trvWF, "OnMouseUp", Center(node.Bounds))
+                ClickRow(frm, strName)
+                GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.trvWF, New Object() {New KeyEventArgs(Keys.Right)})
+                Dim dvRoot As DevExpress.XtraTreeList.Nodes.TreeListNode = frm.trvFilingLoc.Nodes(0)
+                dvRoot.Expanded = True
+                frm.trvFilingLoc.SetFocusedNode(dvRoot.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Single(Function(n) CStr(n("PATH") & "") = w.CabinetId))
+                Assert.Equal(1, frm.gvFiledata.SelectedRowsCount)
+                frm.btnFilling.PerformClick()
+            Finally
+                frm.Close()
+                frm.Dispose()
+            End Try
+            Assert.False(IO.File.Exists(IO.Path.Combine(strDir, strName)))
+            Assert.Equal("1", Scalar("SELECT COUNT(*) FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", w.CabinetId, "N", strName))
+            Exec("DELETE FROM WATCHFOLDER WHERE WFID = @W", "W", strWF)
+            IO.Directory.Delete(strDir, True)
+        End Using
+    End Sub
+
     ' Two local watch folders whose description is null: the local root opened, both folders are listed under it.
     <Fact>
     Public Sub LocalWatchFoldersWithANullDescriptionAreAllListed()
