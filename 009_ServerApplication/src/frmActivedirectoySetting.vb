@@ -118,7 +118,7 @@ Public Class frmActivedirectoySetting
             Next
             ' Drops the trailing comma left by the loop.
             strBase = strBase.Substring(0, strBase.Length - 1)
-            ADentry.Path = "LDAP://" & txtServerName.Text.Trim & strBase
+            ADentry.Path = "LDAP://" & txtServerName.Text.Trim & ":" & txtPort.Text.Trim & strBase
             ADentry.Username = txtUser.Text.Trim
             ADentry.Password = txtPwd.Text.Trim
             ADentry.AuthenticationType = AuthenticationTypes.Secure

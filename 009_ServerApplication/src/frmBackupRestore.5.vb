@@ -442,12 +442,12 @@ Partial Public Class frmBackupRestore
             ' SplitsBurnOnDisk is a String used as a number. At "0" the backup is not split and
             ' names stay as they are. At "1" the suffix "1" is appended to both name and folder, once:
             ' a call again for the same disc (another disc put in) finds it there already.
-            ' Later values replace a suffix of the same length, e.g. "Backup1" with "2" becomes
-            ' "Backup2".
+            ' Later values take the place of the suffix after the typed name, e.g. "Backup1" with
+            ' "2" becomes "Backup2" and "Backup9" with "10" becomes "Backup10".
             If CDbl(SplitsBurnOnDisk) > 0 Then
                 If CDbl(SplitsBurnOnDisk) > 1 Then
-                    strBackupFileName = strBackupFileName.Substring(0, strBackupFileName.Length - SplitsBurnOnDisk.ToString.Length) & SplitsBurnOnDisk
-                    strBackupSubDirectory = strBackupSubDirectory.Substring(0, strBackupSubDirectory.Length - SplitsBurnOnDisk.ToString.Length) & SplitsBurnOnDisk
+                    strBackupFileName = txtMediaBackupFileName.Text & SplitsBurnOnDisk
+                    strBackupSubDirectory = TmpDir & "\Melranex Temp Folder\" & strBackupFileName
                 ElseIf strBackupFileName = txtMediaBackupFileName.Text Then
                     strBackupFileName = strBackupFileName & SplitsBurnOnDisk
                     strBackupSubDirectory = strBackupSubDirectory & SplitsBurnOnDisk

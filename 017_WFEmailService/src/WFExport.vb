@@ -240,11 +240,11 @@ Public Class WFExport : Implements IDisposable
                 Dim cnt As Integer = 0
                 ' Table 1 holds PROPERTYNAME/PROPERTYVALUE rows, and repeats of a name must be
                 ' adjacent. A name already in the header counts as a repeat: maxRepeats becomes the
-                ' longest run of repeats and the name goes to arrDB_SubFolderCNT. Contains is a
-                ' substring test on the comma-joined header, so a name that is part of an earlier
-                ' column name also counts as present.
+                ' longest run of repeats and the name goes to arrDB_SubFolderCNT. The test looks for
+                ' the whole name between commas of the header, so a name that is only part of an
+                ' earlier column name gets a column of its own.
                 For Each row As DataRow In dsFiles.Tables(1).Rows
-                    If metadata.ToLower.Contains(row("PROPERTYNAME").ToString.ToLower) Then
+                    If ("," & metadata.ToLower).Contains("," & row("PROPERTYNAME").ToString.ToLower & ",") Then
                         cnt = cnt + 1
                         If cnt > maxRepeats Then maxRepeats = cnt
                         arrDB_SubFolderCNT.Add(row("PROPERTYNAME").ToString)
@@ -276,7 +276,7 @@ Public Class WFExport : Implements IDisposable
 
                 For Each fileEachAttributes As DataRow In dsFiles.Tables(0).Rows
                     For Each filecolumn As DataColumn In dsFiles.Tables(0).Columns
-                        metadata += """" + fileEachAttributes(filecolumn.ColumnName) + """" + ","
+                        metadata += """" + fileEachAttributes(filecolumn.ColumnName).ToString.Replace("""", """""") + """" + ","
 
                     Next
                 Next
@@ -295,19 +295,19 @@ Public Class WFExport : Implements IDisposable
                     Dim strpropertyname As String = String.Empty
                     For Each folderRow As DataRow In dsFiles.Tables(1).Rows
                         If strpropertyname <> folderRow("PROPERTYNAME").ToString Then
-                            ' When a repeated property's run ends after exactly i values, an empty
+                            ' When a repeated property's run ends after i values or fewer, an empty
                             ' quoted field keeps its column in row i.
-                            If cntx <> 0 And cntx = i Then metadata &= """"","
+                            If cntx <> 0 And cntx <= i Then metadata &= """"","
                             cntx = 0
                         End If
                         If arrDB_SubFolderCNT.Contains(folderRow("PROPERTYNAME").ToString) Then
 
                             If cntx = i Then
-                                metadata += """" + folderRow("PROPERTYVALUE") + """" + ","
+                                metadata += """" + folderRow("PROPERTYVALUE").ToString.Replace("""", """""") + """" + ","
                             End If
                             cntx = cntx + 1
                         Else
-                            metadata += """" + folderRow("PROPERTYVALUE") + """" + ","
+                            metadata += """" + folderRow("PROPERTYVALUE").ToString.Replace("""", """""") + """" + ","
                         End If
                         strpropertyname = folderRow("PROPERTYNAME").ToString
                     Next

@@ -45,7 +45,7 @@ Public Class MySkinTabPagePainter
         path.AddArc(arc, 180, 90)
         If e.State <> DevExpress.Utils.Drawing.ObjectState.Hot AndAlso e.State <> DevExpress.Utils.Drawing.ObjectState.Selected Then
             Dim gradient As New LinearGradientBrush(e.Bounds, Color.White, brColor, 90.0F, True)
-            e.Graphics.FillPath(brushCurrent, path)
+            e.Graphics.FillPath(gradient, path)
             gradient.Dispose()
         End If
 

@@ -224,11 +224,9 @@ Partial Public Class frmAddFileFolder
     Private Sub trvAdd_CellValueChanging(sender As Object, e As DevExpress.XtraTreeList.CellValueChangedEventArgs) Handles trvAdd.CellValueChanging
         Try
 
-            ' Only the first value seen during an edit is kept, so later changing events in the
-            ' same edit do not overwrite the name used for rollback.
-            If oldVal Is String.Empty Then
-                oldVal = e.Node.Item("NAME")
-            End If
+            ' The node keeps its stored name until the edit is posted, so each changing event
+            ' takes that name for rollback, and an edit cancelled with Escape leaves none behind.
+            oldVal = e.Node.Item("NAME")
 
         Catch ex As Exception
             WriteLog(ex.ToString())

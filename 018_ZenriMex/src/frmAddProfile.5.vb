@@ -772,9 +772,9 @@ Partial Public Class frmAddProfile
                     End If
 
                     ' For each entry in dt_removerow, this deletes the external detail rows of
-                    ' this profile whose PROPERTYIDS text contains that entry.
+                    ' this profile whose comma-separated PROPERTYIDS hold that entry as a whole item.
                     For inti As Integer = 0 To dt_removerow.Count - 1
-                        objDB.cmdExecuteNonQuery("DELETE FROM EXT_PROFILE_DETAIL WHERE PROPERTYIDS LIKE '%" & Replace(Convert.ToString(dt_removerow(inti)), "'", "''") & "%' " & "AND PROFILEID='" & Replace(strProfID, "'", "''") & "'", Nothing, Nothing, Nothing, Nothing)
+                        objDB.cmdExecuteNonQuery("DELETE FROM EXT_PROFILE_DETAIL WHERE ',' || PROPERTYIDS || ',' LIKE '%," & Replace(Convert.ToString(dt_removerow(inti)), "'", "''") & ",%' " & "AND PROFILEID='" & Replace(strProfID, "'", "''") & "'", Nothing, Nothing, Nothing, Nothing)
                     Next
 
 

@@ -1112,7 +1112,7 @@ Public Class frmCheckin_new
                                                         ' stays 0 and the notes stay Nothing.
                                                         For Each dr As DataRow In ds.Tables(0).Rows
                                                             dispsize = dr("FILESIZE")
-                                                            versionnotes = dr("VERSIONNOTE")
+                                                            versionnotes = Convert.ToString(dr("VERSIONNOTE"))
                                                         Next
                                                         ' Size is shown in KB rounded by CInt, which rounds
                                                         ' halves to even. For example, 1536 bytes gives 2 KB

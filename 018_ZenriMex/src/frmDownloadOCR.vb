@@ -30,7 +30,7 @@ Public Class frmDownloadOCR
                 webreq.UserAgent = "Melranex"
                 webresponce = webreq.GetResponse
             Catch ex As Exception
-                Return False
+                Throw
             End Try
             Dim arrcross() As String
             Dim newloc As String = String.Empty
@@ -55,7 +55,7 @@ Public Class frmDownloadOCR
                     Me.DialogResult = Windows.Forms.DialogResult.Cancel
                 End If
             Else
-                Return False
+                Me.DialogResult = Windows.Forms.DialogResult.Cancel
             End If
         Catch ex As Exception
             WriteLog(ex.ToString)

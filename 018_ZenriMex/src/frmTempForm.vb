@@ -49,10 +49,14 @@ Public Class frmTempForm
 
     End Sub
     Private Sub SimpleButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButton2.Click
-        ' Interval is in milliseconds. Text that is not numeric throws on conversion, and a value
-        ' below 1 is rejected by Timer.
-        Timer1.Interval = TextBox1.Text
-        Timer1.Start()
+        ' Interval is in milliseconds. Text that is not numeric fails the conversion, and Timer
+        ' rejects a value below 1; either error is shown and the timer is not started.
+        Try
+            Timer1.Interval = TextBox1.Text
+            Timer1.Start()
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
     End Sub
     Private Sub AddAlert(ByVal taskid As String, ByVal tasktitle As String)
         Try
@@ -570,9 +574,9 @@ Public Class frmTempForm
 
     End Sub
     Private Sub LkpSearch_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LkpSearch.EditValueChanged
-        ' No search runs until three characters are typed. The length is taken before trimming, so
-        ' leading spaces count toward the three.
-        If LkpSearch.EditValue.ToString.Length >= 3 Then
+        ' No search runs until three characters are typed; a cleared value counts as empty. The
+        ' length is taken before trimming, so leading spaces count toward the three.
+        If Convert.ToString(LkpSearch.EditValue).Length >= 3 Then
             Dim Str As String
             ' Wildcards are turned into SQL LIKE form. "*.*" matches everything, "*" becomes "%",
             ' and text without "*" is wrapped as "%text%". For example, "rep*" becomes "rep%" and

@@ -976,11 +976,15 @@ Partial Public Class frmgdpict_scanner
                 Exit Sub
             End If
         Catch ex As Exception
-            ' Errors are logged in full and shown only when show_error is set.
+            ' Errors are logged in full and shown only when show_error is set. The import
+            ' buttons are enabled again, as on the other ways out.
             WriteLog(ex.ToString)
             If show_error Then
                 MessageBox.Show(ex.ToString)
             End If
+            btnBatImport.Enabled = True
+            btnSimImport.Enabled = True
+            btnBatImportSel.Enabled = True
         Finally
             WaitDialogFormClose(False)
             DefaultCursorSB()

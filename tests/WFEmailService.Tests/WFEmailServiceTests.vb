@@ -154,4 +154,40 @@ Public Class WFEmailServiceTests
         Assert.True(File.Exists(Path.Combine(folder, "files", "figures.txt.csv")))
         Assert.Equal({"export.csv"}, Directory.GetFiles(Path.Combine(folder, "csv")).Select(AddressOf Path.GetFileName))
     End Sub
+
+    ' The document's properties follow its columns, a repeated one a value a row: every row keeps
+    ' the header's columns though a property has fewer values than another, is named inside a
+    ' column's name ("own" in "owner") or holds a quote.
+    <Fact>
+    Public Sub ExportJobCsvRowsKeepTheHeadersColumns()
+        Dim folder = Path.Combine(Path.GetTempPath(), "wfexport-" & Guid.NewGuid.ToString("N"))
+        Sql("DELETE FROM WFEXPORT WHERE DOCGUID='WFEXPORT-TEST'", "DELETE FROM CONTAINER WHERE FILEID='FL00000097'", "DELETE FROM FILEPROPERTIES WHERE FILEID='FL00000097'",
+            "DELETE FROM PROPERTIES WHERE PROPERTYID IN ('PR970', 'PR971', 'PR972')",
+            "INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME) VALUES ('PR970', 'Alias')",
+            "INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME) VALUES ('PR971', 'Colour')",
+            "INSERT INTO PROPERTIES (PROPERTYID, PROPERTYNAME) VALUES ('PR972', 'Own')",
+            "INSERT INTO FILEPROPERTIES (FILEID, PROPERTYID, PROPERTYVALUE) SELECT 'FL00000097', 'PR970', 'a' || RDB$RELATION_ID FROM RDB$RELATIONS WHERE RDB$RELATION_ID < 2",
+            "INSERT INTO FILEPROPERTIES (FILEID, PROPERTYID, PROPERTYVALUE) SELECT 'FL00000097', 'PR971', 'c' || RDB$RELATION_ID FROM RDB$RELATIONS WHERE RDB$RELATION_ID < 4",
+            "INSERT INTO FILEPROPERTIES (FILEID, PROPERTYID, PROPERTYVALUE) VALUES ('FL00000097', 'PR972', 'Ann ""the boss""')")
+        Using objDB = TestDB()
+            objDB.cmdExecuteNonQuery("INSERT INTO CONTAINER (FILEID, FILENAME, FILEDESC, OWNERID, INDEXFLG, DOCUMENT) VALUES ('FL00000097', 'figures.txt', 'Q3', 'UR0001', 'Y', @DOC)",
+                                     New ArrayList From {"@DOC"}, New ArrayList From {Text.Encoding.UTF8.GetBytes("Quarterly figures")})
+            objDB.cmdExecuteNonQuery("INSERT INTO WFEXPORT (DOCGUID, FILENAME, EXPORTLOCATION, DOCIDS) VALUES ('WFEXPORT-TEST', 'export.csv', @LOC, 'FL00000097')",
+                                     New ArrayList From {"@LOC"}, New ArrayList From {folder & "♥0♥T"})
+        End Using
+        Using smtp As New SmtpListener()
+            RunService(smtp, Function() CInt(Scalar("SELECT COUNT(*) FROM WFEXPORT WHERE DOCGUID='WFEXPORT-TEST'")) = 0)
+        End Using
+        Dim rows As New List(Of String())
+        Using csv As New FileIO.TextFieldParser(Path.Combine(folder, "figures.txt.csv"))
+            csv.SetDelimiters(",")
+            Do Until csv.EndOfData
+                rows.Add(csv.ReadFields())
+            Loop
+        End Using
+        Assert.Equal("filepath,name,id,description,owner,created,modified,path,alias,colour,own", String.Join(",", rows(0)))
+        Assert.Equal(5, rows.Count)
+        Assert.All(rows.Skip(1), Sub(r) Assert.Equal({"Ann ""the boss"""}, r.Skip(10)))
+        Assert.Equal("", rows(4)(8))
+    End Sub
 End Class

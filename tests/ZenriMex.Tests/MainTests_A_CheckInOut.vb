@@ -102,6 +102,32 @@ Public Class MainTests_A_CheckInOut
         End Try
     End Sub
 
+    ' Documents without a version note (NULL, as a document made without one has), checked in
+    ' together without a new version: each is checked in.
+    <Fact>
+    Public Sub CheckInOfDocumentsWithoutAVersionNoteChecksInEach()
+        Dim frm As ZenriMex.frmMain = OpenMain()
+        Try
+            Dim strCab As String = NewCabinet(Unique("Out"))
+            Dim strNames As String() = {Unique("plan") & ".txt", Unique("memo") & ".txt"}
+            For Each strName As String In strNames
+                Exec("UPDATE CONTAINER SET VERSIONNOTE = NULL WHERE FILEID = @I", "I", NewDocument(strCab, strName, "draft"))
+            Next
+            ShowFolder(frm, strCab)
+            SelectRows(frm, strNames)
+            OnDialog("frmCheckOut") = Sub(f) CType(f, ZenriMex.frmCheckOut).cmdOK.PerformClick()
+            frm.popCheckOutGrid.PerformClick()
+            SelectRows(frm, strNames)
+            OnDialog("frmCheckin_new") = Sub(f) CType(f, ZenriMex.frmCheckin_new).btnOk.PerformClick()
+            frm.popCheckInGrid.PerformClick()
+            For Each strName As String In strNames
+                Assert.Equal("0|" & strName, Scalar("SELECT CHECKOUTFLG || '|' || FILENAME FROM CONTAINER WHERE FOLDERID = @F AND FILENAME = @N", "F", strCab, "N", strName))
+            Next
+        Finally
+            CloseMain(frm)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ViewOfTheDocumentCheckedOutOpensTheCheckOutsCopy()
         Dim strDoc As String = Nothing, strId As String = Nothing

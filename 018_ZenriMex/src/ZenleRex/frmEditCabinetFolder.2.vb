@@ -86,7 +86,6 @@ Partial Public Class frmEditCabinetFolder
     Dim strVersionOwner As String = ""
     Dim Prop As New DataTable()
     Dim StrDelete As String = ""
-    Dim rpilookupedit As New RepositoryItemLookUpEdit
     Dim strtempuserid As String = ""
     Dim blnCCSet As Boolean = False
 #End Region

@@ -110,7 +110,7 @@ Partial Public Class frmEditCabinetFolder
     Friend WithEvents gvAssgProp As DevExpress.XtraGrid.Views.Grid.GridView
     Friend WithEvents grpDefProp As DevExpress.XtraEditors.GroupControl
     Friend WithEvents grpAssgProp As DevExpress.XtraEditors.GroupControl
-    Friend WithEvents rpilookupedit As DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
+    Friend WithEvents rpilookupedit As New DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit
     Dim iTextProp As Integer
 #Region " Windows Form Designer generated code "
     'Required by the Windows Form Designer
